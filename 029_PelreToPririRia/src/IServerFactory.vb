@@ -1,0 +1,3 @@
+Public Interface IServerFactory
+    Function GetServer() As IServer
+End Interface

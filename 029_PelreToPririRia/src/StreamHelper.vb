@@ -1,0 +1,148 @@
+Imports System.IO
+Imports System.Text
+Imports System.Runtime.Serialization.Formatters.Binary
+
+Public Module StreamHelper
+
+    Public Sub Copy(ByVal source As Stream, ByVal target As Stream)
+        Dim buffer As Byte() = New Byte(4095) {}
+        Dim numRead As Integer = source.Read(buffer, 0, buffer.Length)
+
+        Do While numRead > 0
+            target.Write(buffer, 0, numRead)
+            numRead = source.Read(buffer, 0, buffer.Length)
+        Loop
+    End Sub
+
+    Public Sub SaveToFile(ByVal source As Stream, ByVal fileName As String)
+        Dim fs As FileStream = File.Create(fileName)
+        Copy(source, fs)
+        fs.Close()
+    End Sub
+
+    Public Sub AppendToFile(ByVal source As Stream, ByVal fileName As String)
+        Dim fs As FileStream = File.Open(fileName, FileMode.Append)
+        Copy(source, fs)
+        fs.Close()
+    End Sub
+
+    Public Function ConvertToString(ByVal source As Stream) As String
+        Dim buffer As Byte() = New Byte(CInt(source.Length - 1)) {}
+        source.Read(buffer, 0, buffer.Length)
+
+        Return Encoding.ASCII.GetString(buffer)
+    End Function
+
+    Public Function ConvertToImage(ByVal source As Stream) As Image
+        Dim target As New MemoryStream()
+        Copy(source, target)
+
+        target.Position = 0
+        Dim img As Image = Image.FromStream(target)
+        target.Close()
+
+        Return img
+    End Function
+
+    Public Sub WriteLong(ByVal data As Long, ByVal target As Stream)
+        Dim data8 As Byte() = New Byte(7) {}
+        data8(0) = CByte((data And 255) / 1)
+        data8(1) = CByte((data And &HFF00) / &H100)
+        data8(2) = CByte((data And &HFF0000) / &H10000)
+        data8(3) = CByte((data And &HFF000000L) / &H1000000)
+        data8(4) = CByte((data And &HFF00000000) / &H100000000)
+        data8(5) = CByte((data And &HFF0000000000) / &H10000000000)
+        data8(6) = CByte((data And &HFF000000000000) / &H1000000000000)
+        data8(7) = CByte((data And &HFF00000000000000) / &H100000000000000)
+
+        target.Write(data8, 0, 8)
+    End Sub
+
+    Public Function ReadLong(ByVal source As Stream) As Long
+        Dim data8 As Byte() = New Byte(7) {}
+        source.Read(data8, 0, 8)
+
+        Dim data As Long
+        data += data8(0) * CDbl(1)
+        data += data8(1) * CDbl(&H100)
+        data += data8(2) * CDbl(&H10000)
+        data += data8(3) * CDbl(&H1000000)
+        data += data8(4) * CDbl(&H100000000)
+        data += data8(5) * CDbl(&H10000000000)
+        data += data8(6) * CDbl(&H1000000000000)
+        data += data8(7) * CDbl(&H100000000000000)
+
+        Return data
+    End Function
+
+    Public Sub WriteObject(ByVal obj As Object, ByVal target As Stream)
+        Dim buff As New MemoryStream
+        Dim format As New BinaryFormatter
+
+        format.Serialize(buff, obj)
+        buff.Position = 0
+        Dim length As Long = buff.Length
+
+        WriteLong(length, target)
+        buff.WriteTo(target)
+        buff.Close()
+    End Sub
+
+    Public Function ReadObject(ByVal source As Stream) As Object
+        Dim format As New BinaryFormatter
+
+        Dim length As Long = ReadLong(source)
+        Dim buffer As Byte() = New Byte(CInt(length - 1)) {}
+        Dim offset As Integer = 0
+        Do While offset < CInt(length)
+            Dim numRead As Integer = source.Read(buffer, offset, CInt(length) - offset)
+            If numRead <= 0 Then Exit Do
+            offset += numRead
+        Loop
+
+        Dim buff As New MemoryStream(buffer)
+
+        Dim obj As Object = Nothing
+
+        Try
+            obj = format.Deserialize(buff)
+        Catch ex As Exception
+        Finally
+            buff.Close()
+        End Try
+
+        Return obj
+    End Function
+
+    Public Function ParseException(ByVal Ex As Exception) As String
+
+        Dim strResult As String
+        Dim strCRLF As String
+
+        strCRLF = vbCrLf
+        strResult = ""
+
+        If Not Ex Is Nothing Then
+
+            If Not Ex.Message Is Nothing Then
+                strResult = Ex.Message 'this is the simple error message
+            End If
+
+            If Not Ex.InnerException Is Nothing Then
+                'this error tends to be a bit more descriptive but not always
+                'so this condition writes both errors
+                strResult &= strCRLF & " [" & Ex.InnerException.Message & "]"
+            End If
+
+            If Not Ex.StackTrace Is Nothing Then
+                strResult = strResult & strCRLF & strCRLF & Ex.StackTrace
+                ' stack trace helps to identify location/cause/etc..
+            End If
+
+        End If
+
+        Return strResult
+
+    End Function
+
+End Module

@@ -1,0 +1,14 @@
+namespace CREvalLoader.My
+{
+    [global::System.CodeDom.Compiler.GeneratedCodeAttribute("MyTemplate", "8.0.0.0")]
+    [global::System.ComponentModel.EditorBrowsableAttribute(global::System.ComponentModel.EditorBrowsableState.Never)]
+    internal class MyApplication : global::Microsoft.VisualBasic.ApplicationServices.ConsoleApplicationBase
+    {
+        /// <summary>
+        /// Nothing to set up here; all behaviour comes from ConsoleApplicationBase.
+        /// </summary>
+        public MyApplication()
+        {
+        }
+    }
+}

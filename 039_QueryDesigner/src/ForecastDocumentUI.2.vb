@@ -1,0 +1,4 @@
+Partial Public Class ForecastDocumentUI
+    Inherits DevExpress.XtraEditors.XtraForm
+
+End Class

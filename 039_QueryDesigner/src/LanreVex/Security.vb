@@ -1,0 +1,4 @@
+Namespace LanreVex
+Partial Public Class Security
+End Class
+End Namespace

@@ -1,0 +1,57 @@
+Partial Class PerformanceBookColorPicker
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents XtraTabControl1 As DevExpress.XtraTab.XtraTabControl
+    Friend WithEvents tbLines As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents tpPie As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents ColorDialog1 As System.Windows.Forms.ColorDialog
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents txtLineColor8 As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents txtLineColor7 As System.Windows.Forms.TextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents txtLineColor6 As System.Windows.Forms.TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txtLineColor5 As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents txtLineColor4 As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txtLineColor3 As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtLineColor2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txtLineColor1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents txtLineColor12 As System.Windows.Forms.TextBox
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents txtLineColor11 As System.Windows.Forms.TextBox
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents txtLineColor10 As System.Windows.Forms.TextBox
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents txtLineColor9 As System.Windows.Forms.TextBox
+    Friend WithEvents lineColor1 As DevExpress.XtraEditors.ColorEdit
+    Friend WithEvents lineColor12 As DevExpress.XtraEditors.ColorEdit
+    Friend WithEvents lineColor11 As DevExpress.XtraEditors.ColorEdit
+    Friend WithEvents lineColor10 As DevExpress.XtraEditors.ColorEdit
+    Friend WithEvents lineColor9 As DevExpress.XtraEditors.ColorEdit
+    Friend WithEvents lineColor8 As DevExpress.XtraEditors.ColorEdit
+    Friend WithEvents lineColor7 As DevExpress.XtraEditors.ColorEdit
+    Friend WithEvents lineColor6 As DevExpress.XtraEditors.ColorEdit
+    Friend WithEvents lineColor5 As DevExpress.XtraEditors.ColorEdit
+    Friend WithEvents lineColor4 As DevExpress.XtraEditors.ColorEdit
+    Friend WithEvents lineColor3 As DevExpress.XtraEditors.ColorEdit
+    Friend WithEvents lineColor2 As DevExpress.XtraEditors.ColorEdit
+    Friend WithEvents btnCancel As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnOK As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnRestoreDefault As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents PieColorTo12 As DevExpress.XtraEditors.ColorEdit
+    Friend WithEvents PieColorTo11 As DevExpress.XtraEditors.ColorEdit
+    Friend WithEvents PieColorTo10 As DevExpress.XtraEditors.ColorEdit
+    Friend WithEvents PieColorTo9 As DevExpress.XtraEditors.ColorEdit
+    Friend WithEvents PieColorTo8 As DevExpress.XtraEditors.ColorEdit
+    Friend WithEvents PieColorTo7 As DevExpress.XtraEditors.ColorEdit
+    Friend WithEvents PieColorTo6 As DevExpress.XtraEditors.ColorEdit
+    Friend WithEvents PieColorTo5 As DevExpress.XtraEditors.ColorEdit
+    Friend WithEvents PieColorTo4 As DevExpress.XtraEditors.ColorEdit
+End Class

@@ -1,0 +1,4 @@
+Partial Class UserControl
+    Inherits RSI.Framework.UI.UserControl
+
+End Class

@@ -1,0 +1,11 @@
+''' <summary>
+''' Adds no settings beyond the inherited model type.
+''' </summary>
+<Serializable()> Public Class fmExpertSelection
+    Inherits ForecastModelBase
+
+    Sub New()
+      MyBase.new()
+    End Sub
+
+End Class

@@ -1,0 +1,55 @@
+Namespace Parsers
+    ''' <summary>
+    ''' Holds one parsed reply that maps an object ID to a path. The constructor parses immediately.
+    ''' </summary>
+    Public Class GetPathFromObjectId
+        Public ReturnType As ReturnTypes
+        Public appSeparator As String
+        Public ObjectPath As String
+        Public ErrorMessage As String
+
+        Public Sub New(ByVal ReturnValue As String, ByVal BlueSkySeparator As String)
+            appSeparator = BlueSkySeparator
+            ParseValue(ReturnValue)
+        End Sub
+
+        Public Sub ParseValue(ByVal ReturnValue As String)
+            Dim RetValues() As String
+            Dim separator(1) As String
+
+            ' Reset on each call. ObjectPath is not reset, so it keeps its value when no field 1
+            ' is present.
+            ErrorMessage = ""
+            ReturnType = ReturnTypes.OK
+
+            separator(0) = appSeparator
+
+            If ReturnValue Is Nothing Then
+                ReturnValue = "[ERROR]-Server Error, no response from the server"
+            End If
+            If ReturnValue.Trim = "" Then
+                ReturnValue = "[ERROR]-Server Error, no response from the server"
+            End If
+            ' InStr is 1-based and returns 0 only when the separator is absent.
+            If InStr(ReturnValue, appSeparator) = 0 Then
+                ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+            End If
+
+            RetValues = ReturnValue.Split(separator, System.StringSplitOptions.RemoveEmptyEntries)
+            If RetValues(0) = "[OK]" Then
+                ReturnType = ReturnTypes.OK
+                If RetValues.GetUpperBound(0) >= 1 Then
+                    ' With separator "|", "[OK]|a/b" gives ObjectPath "a/b". Fields after it are
+                    ' ignored.
+                    ObjectPath = RetValues(1)
+                End If
+            Else
+                ReturnType = ReturnTypes.ERROR
+                If RetValues.GetUpperBound(0) >= 1 Then
+                    ErrorMessage = "Server Error: " & RetValues(1)
+                End If
+            End If
+        End Sub
+
+    End Class
+End Namespace

@@ -1,0 +1,58 @@
+Namespace Parsers
+    ''' <summary>
+    ''' Holds one parsed performance book report reply, with the XML in ReportXML. The constructor
+    ''' parses immediately.
+    ''' </summary>
+    Public Class GetPerformanceBookReport
+        Public ReturnType As ReturnTypes
+        Public appSeparator As String
+        Public ReportXML As String
+        Public ErrorMessage As String
+
+
+        Public Sub New(ByVal ReturnValue As String, ByVal BlueSkySeparator As String)
+            appSeparator = BlueSkySeparator
+            ParseValue(ReturnValue)
+        End Sub
+
+        Public Sub ParseValue(ByVal ReturnValue As String)
+            Dim RetValues() As String
+            Dim separator(1) As String
+
+            ' Reset on every call. ReportXML is not reset, so it keeps an earlier value when no
+            ' field 1 arrives.
+            ErrorMessage = ""
+            ReturnType = ReturnTypes.OK
+
+            separator(0) = appSeparator
+
+            If ReturnValue Is Nothing Then
+                ReturnValue = "[ERROR]-Server Error, no response from the server"
+            End If
+            If ReturnValue.Trim = "" Then
+                ReturnValue = "[ERROR]-Server Error, no response from the server"
+            End If
+            If InStr(ReturnValue, appSeparator) = 0 Then
+                ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+            End If
+
+            ' Empty fields are dropped, so "[OK]||<r/>" with separator "|" still puts the XML at
+            ' index 1.
+            RetValues = ReturnValue.Split(separator, System.StringSplitOptions.RemoveEmptyEntries)
+            If RetValues(0) = "[OK]" Then
+                ReturnType = ReturnTypes.OK
+                If RetValues.GetUpperBound(0) >= 1 Then
+                    ' Text after a further separator is not part of ReportXML.
+                    ReportXML = RetValues(1)
+                End If
+            Else
+                ReturnType = ReturnTypes.ERROR
+                If RetValues.GetUpperBound(0) >= 1 Then
+                    ErrorMessage = "Server Error: " & RetValues(1)
+                End If
+            End If
+        End Sub
+
+
+    End Class
+End Namespace
