@@ -23,4 +23,24 @@ Public Class ConfigFileTests
         again.Cleanup()
     End Sub
 
+    <Fact>
+    Public Sub CRServerInitFile_CreatesDefaultsOnFirstUseAndKeepsChanges()
+        Dim path As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "BlueSkyConfig_" & Guid.NewGuid().ToString("N") & ".xml")
+        Dim init As New CRServerInit.CR.CRServerInitFile()
+        init.ConfigFilePath = path
+        Assert.True(File.Exists(path))
+        Assert.Equal("7570", init.ConfigSettings.DefaultPort)
+        init.ConfigSettings.DefaultPort = "7600"
+        init.ConfigSettings.NumberOfConcurrentRunningReports = 3
+        Assert.True(init.WriteConfigFile())
+        init.Cleanup()
+
+        Dim again As New CRServerInit.CR.CRServerInitFile()
+        again.ConfigFilePath = path
+        Assert.Equal("7600", again.ConfigSettings.DefaultPort)
+        Assert.Equal(3, again.ConfigSettings.NumberOfConcurrentRunningReports)
+        again.Cleanup()
+        File.Delete(path)
+    End Sub
+
 End Class
