@@ -5,13 +5,13 @@ Imports System.Data
 Imports System.IO
 
 
-Namespace PelmeRixFiles
+Namespace CRTextFiles
     <Serializable()> _
-    Public Class PelmeRixClass
+    Public Class CRTextClass
 
 #Region "Class Declarations/Variables"
 
-        Dim fs As PelmeRixFileStructure = Nothing 'Should match MetaData.MetaDataStructure Table
+        Dim fs As CRTextFileStructure = Nothing 'Should match MetaData.MetaDataStructure Table
         Private m_FilePath As String = ""
         ''''''''''''''''''''''''''''''''''''''''''''''
         Private m_FileTimeout As Integer
@@ -21,13 +21,13 @@ Namespace PelmeRixFiles
         Private stream_writer As StreamWriter = Nothing
         Private m_encoding As System.Text.Encoding
         ''''''''''''''''''''''''''''''''''''''''''''''
-        Private m_delimiter As PelmeRixClass.DelimiterTypes
+        Private m_delimiter As CRTextClass.DelimiterTypes
         ''' <summary>
         ''' Character code passed to Chr when TextDelimiter is Other.
         ''' </summary>
         Private m_delimiterother As Integer
-        Private m_layout As PelmeRixClass.LayoutTypes
-        Private m_EOFMarker As PelmeRixClass.EOFMarkers
+        Private m_layout As CRTextClass.LayoutTypes
+        Private m_EOFMarker As CRTextClass.EOFMarkers
         ''''''''''''''''''''''''''''''''''''''''''''''
         Private m_SkipFirstRecord As Boolean
         Private m_StringsWrappedIn As Boolean
@@ -41,9 +41,10 @@ Namespace PelmeRixFiles
         Private m_SkipHeaderRows As Integer = 0
         ''''''''''''''''''''''''''''''''''''''''''''''
         Public Enum InitTypes
-            ForRead
-            ForWrite
-            ForWriteAppend
+            InitForFileRead
+            InitForFileWrite
+            AppendMode
+            [ReadOnly] = InitForFileRead
         End Enum
 
         ''' <summary>
@@ -65,10 +66,10 @@ Namespace PelmeRixFiles
         End Enum
 
         ''' <summary>
-        ''' Unset marker means DOS, written as CR LF; UNIX writes LF only.
+        ''' Unset marker means CRLF, written as CR LF; UNIX writes LF only.
         ''' </summary>
         Public Enum EOFMarkers
-            DOS
+            CRLF
             UNIX
         End Enum
 
@@ -85,7 +86,7 @@ Namespace PelmeRixFiles
             End Try
         End Sub
 
-        Public Sub New(ByVal FilePath As String, ByVal iFs As PelmeRixFileStructure)
+        Public Sub New(ByVal FilePath As String, ByVal iFs As CRTextFileStructure)
             fs = iFs
             m_FilePath = FilePath
             m_FirstRowFlag = False
@@ -104,7 +105,7 @@ Namespace PelmeRixFiles
             Dim result As Boolean = True
             m_FirstRowFlag = True
 
-            If InitType = PelmeRixClass.InitTypes.ForRead Then
+            If InitType = CRTextClass.InitTypes.InitForFileRead Then
                 ' A missing file fails at once, with no retry wait.
                 If IO.File.Exists(m_FilePath) Then
                     If GetLockedFileHandle(FileMode.Open, FileAccess.ReadWrite) Then
@@ -126,7 +127,7 @@ Namespace PelmeRixFiles
                 End If
             End If
 
-            If InitType = PelmeRixClass.InitTypes.ForWrite Then
+            If InitType = CRTextClass.InitTypes.InitForFileWrite Then
                 If IO.File.Exists(m_FilePath) Then
                     Try
                         ' The file is deleted and then opened with CreateNew. If another process
@@ -156,7 +157,7 @@ Namespace PelmeRixFiles
                 End If
             End If
 
-            If InitType = PelmeRixClass.InitTypes.ForWriteAppend Then
+            If InitType = CRTextClass.InitTypes.AppendMode Then
                 If GetLockedFileHandle(FileMode.OpenOrCreate, FileAccess.ReadWrite) Then
                     Try
                         If m_encoding Is Nothing Then
@@ -183,7 +184,7 @@ Namespace PelmeRixFiles
         ''' <summary>
         ''' Same as Write for a row.
         ''' </summary>
-        Public Function Insert(ByVal Value As PelmeRixRow) As Boolean
+        Public Function Insert(ByVal Value As CRTextRow) As Boolean
             Return Write(Value)
         End Function
 
@@ -300,11 +301,11 @@ Namespace PelmeRixFiles
             End Set
         End Property
         ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-        Public Property TextDelimiter() As PelmeRixClass.DelimiterTypes
+        Public Property TextDelimiter() As CRTextClass.DelimiterTypes
             Get
                 Return m_delimiter
             End Get
-            Set(ByVal Value As PelmeRixClass.DelimiterTypes)
+            Set(ByVal Value As CRTextClass.DelimiterTypes)
                 m_delimiter = Value
             End Set
         End Property
@@ -318,20 +319,20 @@ Namespace PelmeRixFiles
             End Set
         End Property
         ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-        Public Property TextLayout() As PelmeRixClass.LayoutTypes
+        Public Property TextLayout() As CRTextClass.LayoutTypes
             Get
                 Return m_layout
             End Get
-            Set(ByVal Value As PelmeRixClass.LayoutTypes)
+            Set(ByVal Value As CRTextClass.LayoutTypes)
                 m_layout = Value
             End Set
         End Property
         ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-        Public Property EOFMarker() As PelmeRixClass.EOFMarkers
+        Public Property EOFMarker() As CRTextClass.EOFMarkers
             Get
                 Return m_EOFMarker
             End Get
-            Set(ByVal Value As PelmeRixClass.EOFMarkers)
+            Set(ByVal Value As CRTextClass.EOFMarkers)
                 m_EOFMarker = Value
             End Set
         End Property
@@ -390,11 +391,11 @@ Namespace PelmeRixFiles
             End Set
         End Property
         ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-        Public Property FileStructure() As PelmeRixFileStructure
+        Public Property FileStructure() As CRTextFileStructure
             Get
                 Return fs
             End Get
-            Set(ByVal Value As PelmeRixFileStructure)
+            Set(ByVal Value As CRTextFileStructure)
                 fs = Value
             End Set
         End Property
@@ -404,8 +405,8 @@ Namespace PelmeRixFiles
 
 #Region "General Calls"
 
-        Public Function GetNewRow() As PelmeRixRow
-            Dim Tr As New PelmeRixRow(fs)
+        Public Function GetNewRow() As CRTextRow
+            Dim Tr As New CRTextRow(fs)
             Return Tr
         End Function
 
@@ -413,10 +414,10 @@ Namespace PelmeRixFiles
         ''' Returns Nothing both at end of file and on failure. A non-empty LastError tells them
         ''' apart, because it is reset on entry and set by ParseLine or the catch below.
         ''' </summary>
-        Public Function GetNext() As PelmeRixRow
+        Public Function GetNext() As CRTextRow
 
             Dim recBuffer As String
-            Dim Tr As PelmeRixRow
+            Dim Tr As CRTextRow
             Dim Ex As LogMessageEx = Nothing
             m_LastError = ""
             Dim i As Integer
@@ -478,7 +479,7 @@ Namespace PelmeRixFiles
                 End If
 
             Catch e As Exception
-                Ex = New LogMessageEx("Error", ParseException(e), "Error in PelmeRixClass.Read", "")
+                Ex = New LogMessageEx("Error", ParseException(e), "Error in CRTextClass.Read", "")
                 m_LastError = Ex.BuildMessage
                 Tr = Nothing
             Finally
@@ -505,18 +506,18 @@ Namespace PelmeRixFiles
 
             Try
                 Select Case m_delimiter
-                    Case PelmeRixClass.DelimiterTypes.Comma
+                    Case CRTextClass.DelimiterTypes.Comma
                         Del = ","
-                    Case PelmeRixClass.DelimiterTypes.Space
+                    Case CRTextClass.DelimiterTypes.Space
                         Del = " "
-                    Case PelmeRixClass.DelimiterTypes.Tab
+                    Case CRTextClass.DelimiterTypes.Tab
                         Del = vbTab
-                    Case PelmeRixClass.DelimiterTypes.Other
+                    Case CRTextClass.DelimiterTypes.Other
                         Del = Chr(m_delimiterother)
                 End Select
 
                 result = ""
-                If m_layout = PelmeRixClass.LayoutTypes.Delimited Then
+                If m_layout = CRTextClass.LayoutTypes.Delimited Then
                     If Not fs Is Nothing Then
                         cnt = 0
                         For Each col In fs
@@ -527,7 +528,7 @@ Namespace PelmeRixFiles
                     End If
                 End If
 
-                If m_layout = PelmeRixClass.LayoutTypes.FixedWidth Then
+                If m_layout = CRTextClass.LayoutTypes.FixedWidth Then
                     If Not fs Is Nothing Then
                         For Each col In fs
                             ' Column names are cut or padded to ColumnSize: "CUSTOMER" at size 4
@@ -567,7 +568,7 @@ Namespace PelmeRixFiles
                         GoTo Exit_Label
                     End If
 
-                    If m_EOFMarker = PelmeRixClass.EOFMarkers.DOS Then
+                    If m_EOFMarker = CRTextClass.EOFMarkers.CRLF Then
                         stream_writer.NewLine = vbCrLf
                     Else
                         stream_writer.NewLine = vbLf
@@ -583,7 +584,7 @@ Namespace PelmeRixFiles
                 End If
 
             Catch Ex As Exception
-                ExLog = New LogMessageEx("Error", ParseException(Ex), "Error in PelmeRixClass.WriteColumnHeaders", "")
+                ExLog = New LogMessageEx("Error", ParseException(Ex), "Error in CRTextClass.WriteColumnHeaders", "")
                 m_LastError = ExLog.BuildMessage
                 result = False
             Finally
@@ -625,7 +626,7 @@ Exit_Label:
                         dt.Columns.Add(dc)
                     Next
 
-                    Dim Tmp As PelmeRixRow = New PelmeRixRow(Nothing)
+                    Dim Tmp As CRTextRow = New CRTextRow(Nothing)
                     ' Tmp is seeded with a non-Nothing row only so the loop is entered. The first
                     ' Nothing from GetNext ends the table, and that includes a line that failed to
                     ' parse, so check LastError.
@@ -719,7 +720,7 @@ Exit_Label:
                 If Not stream_writer Is Nothing Then
                     ' NewLine is set on every write so a change to EOFMarker between calls takes
                     ' effect at once.
-                    If m_EOFMarker = PelmeRixClass.EOFMarkers.DOS Then
+                    If m_EOFMarker = CRTextClass.EOFMarkers.CRLF Then
                         stream_writer.NewLine = vbCrLf
                     Else
                         stream_writer.NewLine = vbLf
@@ -733,7 +734,7 @@ Exit_Label:
                 End If
 
             Catch Ex As Exception
-                ExLog = New LogMessageEx("Error", ParseException(Ex), "Error in PelmeRixClass.Write", "")
+                ExLog = New LogMessageEx("Error", ParseException(Ex), "Error in CRTextClass.Write", "")
                 m_LastError = ExLog.BuildMessage
                 result = False
             Finally
@@ -746,7 +747,7 @@ Exit_Label:
 
         End Function
 
-        Public Function Write(ByVal Tr As PelmeRixRow) As Boolean
+        Public Function Write(ByVal Tr As CRTextRow) As Boolean
 
             Dim recBuffer As String
             Dim result As Boolean = True
@@ -763,7 +764,7 @@ Exit_Label:
                 If Not (recBuffer = "") Then
 
                     If Not stream_writer Is Nothing Then
-                        If m_EOFMarker = PelmeRixClass.EOFMarkers.DOS Then
+                        If m_EOFMarker = CRTextClass.EOFMarkers.CRLF Then
                             stream_writer.NewLine = vbCrLf
                         Else
                             stream_writer.NewLine = vbLf
@@ -781,7 +782,7 @@ Exit_Label:
                 End If
 
             Catch Ex As Exception
-                ExLog = New LogMessageEx("Error", ParseException(Ex), "Error in PelmeRixClass.Write", "")
+                ExLog = New LogMessageEx("Error", ParseException(Ex), "Error in CRTextClass.Write", "")
                 m_LastError = ExLog.BuildMessage
                 result = False
             Finally
@@ -847,7 +848,7 @@ Exit_Label:
         ''' Despite the note below, exceptions are caught: the result is "" and LastError holds the
         ''' message.
         ''' </summary>
-        Public Function BuildLine(ByVal Tr As PelmeRixRow) As String
+        Public Function BuildLine(ByVal Tr As CRTextRow) As String
             'NOTE: This function throws execptions to the calling application
             Dim cParse As Char
 
@@ -860,20 +861,20 @@ Exit_Label:
             Try
 
                 Select Case m_delimiter
-                    Case PelmeRixClass.DelimiterTypes.Comma
+                    Case CRTextClass.DelimiterTypes.Comma
                         cParse = ","c
-                    Case PelmeRixClass.DelimiterTypes.Space
+                    Case CRTextClass.DelimiterTypes.Space
                         cParse = " "c
-                    Case PelmeRixClass.DelimiterTypes.Tab
+                    Case CRTextClass.DelimiterTypes.Tab
                         cParse = CChar(vbTab)
-                    Case PelmeRixClass.DelimiterTypes.Other
+                    Case CRTextClass.DelimiterTypes.Other
                         cParse = Chr(m_delimiterother)
                 End Select
 
-                If m_layout = PelmeRixClass.LayoutTypes.Delimited Then
+                If m_layout = CRTextClass.LayoutTypes.Delimited Then
                     BuildLine = ""
                     Dim i As Integer = 0
-                    For Each col As PelmeRixColumn In Tr
+                    For Each col As CRTextColumn In Tr
                         If i > 0 Then
                             BuildLine = BuildLine & cParse
                         End If
@@ -897,9 +898,9 @@ Exit_Label:
                     Next
                 End If
 
-                If m_layout = PelmeRixClass.LayoutTypes.FixedWidth Then
+                If m_layout = CRTextClass.LayoutTypes.FixedWidth Then
                     BuildLine = ""
-                    For Each col As PelmeRixColumn In Tr
+                    For Each col As CRTextColumn In Tr
                         If Not col.GetValue Is Nothing Then
                             strValue = Tr.ConvertValueToString(col.GetValue, col.ColumnDef)
                         Else
@@ -947,7 +948,7 @@ Exit_Label:
                 End If
 
             Catch Ex As Exception
-                ExLog = New LogMessageEx("Error", ParseException(Ex), "Error in PelmeRixClass.BuildLine", "")
+                ExLog = New LogMessageEx("Error", ParseException(Ex), "Error in CRTextClass.BuildLine", "")
                 m_LastError = ExLog.BuildMessage
                 BuildLine = ""
             Finally
@@ -962,7 +963,7 @@ Exit_Label:
         ''' <summary>
         ''' Returns Nothing on any failure, with LastError set.
         ''' </summary>
-        Private Function ParseLine(ByVal Fs As PelmeRixFileStructure, ByVal recBuffer As String) As PelmeRixRow
+        Private Function ParseLine(ByVal Fs As CRTextFileStructure, ByVal recBuffer As String) As CRTextRow
             'This function parses the record buffer into record fields
             'based on their file position (start,length) and returns the record
 
@@ -975,17 +976,17 @@ Exit_Label:
             Try
 
                 Select Case m_delimiter
-                    Case PelmeRixClass.DelimiterTypes.Comma
+                    Case CRTextClass.DelimiterTypes.Comma
                         cParse = ","c
-                    Case PelmeRixClass.DelimiterTypes.Space
+                    Case CRTextClass.DelimiterTypes.Space
                         cParse = " "c
-                    Case PelmeRixClass.DelimiterTypes.Tab
+                    Case CRTextClass.DelimiterTypes.Tab
                         cParse = CChar(vbTab)
-                    Case PelmeRixClass.DelimiterTypes.Other
+                    Case CRTextClass.DelimiterTypes.Other
                         cParse = Chr(m_delimiterother)
                 End Select
 
-                If m_layout = PelmeRixClass.LayoutTypes.Delimited Then
+                If m_layout = CRTextClass.LayoutTypes.Delimited Then
                     Dim tmpBuffer As String = recBuffer
                     If m_StringsWrappedIn Then
                         ' Delimiters inside a wrapped string are swapped for a placeholder before
@@ -1021,7 +1022,7 @@ Exit_Label:
                     End If
                 End If
 
-                If m_layout = PelmeRixClass.LayoutTypes.FixedWidth Then
+                If m_layout = CRTextClass.LayoutTypes.FixedWidth Then
                     ' If there is only 1 column in the structure, then there is nothing to parse
 
                     Try
@@ -1054,19 +1055,19 @@ Exit_Label:
                     End If
                 End If
 
-                ParseLine = New PelmeRixRow(Fs)
+                ParseLine = New CRTextRow(Fs)
 
                 p2 = 0
                 ' Fields are taken by position, one per structure column. If a delimited line has
                 ' fewer fields than columns, the indexing throws, and the whole line comes back as
                 ' Nothing with LastError set. Extra fields are ignored.
-                For Each col As PelmeRixColumn In ParseLine
+                For Each col As CRTextColumn In ParseLine
                     col.Value = ConvertStringToValue(Parse(p2), col.ColumnDef)
                     p2 = p2 + 1
                 Next
 
             Catch Ex As Exception
-                ExLog = New LogMessageEx("Error", ParseException(Ex), "Error in PelmeRixClass.ParseLine", "")
+                ExLog = New LogMessageEx("Error", ParseException(Ex), "Error in CRTextClass.ParseLine", "")
                 m_LastError = ExLog.BuildMessage
                 ParseLine = Nothing
             Finally
