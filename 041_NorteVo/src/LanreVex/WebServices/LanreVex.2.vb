@@ -900,13 +900,13 @@ Namespace LanreVex
     End Class
     
     ''' <summary>
-    ''' This holds the SaveValtaTecGroup reply as text. Result throws before reading anything if the
+    ''' This holds the SaveBlueSkyGroup reply as text. Result throws before reading anything if the
     ''' call failed.
     ''' </summary>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927"),  _
      System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.ComponentModel.DesignerCategoryAttribute("code")>  _
-    Public Class SaveValtaTecGroupCompletedEventArgs
+    Public Class SaveBlueSkyGroupCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
         
         Private results() As Object
@@ -925,14 +925,14 @@ Namespace LanreVex
     End Class
     
     ''' <summary>
-    ''' Result is a String, not a Boolean, so the answer to DoesValtaTecGroupExist arrives as text.
+    ''' Result is a String, not a Boolean, so the answer to DoesBlueSkyGroupExist arrives as text.
     ''' Callers must compare or convert it themselves, and a Nothing reply is neither true nor
     ''' false.
     ''' </summary>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927"),  _
      System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.ComponentModel.DesignerCategoryAttribute("code")>  _
-    Public Class DoesValtaTecGroupExistCompletedEventArgs
+    Public Class DoesBlueSkyGroupExistCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
         
         Private results() As Object
@@ -951,13 +951,13 @@ Namespace LanreVex
     End Class
     
     ''' <summary>
-    ''' This holds the DeleteValtaTecGroup reply as text. A cancelled call throws
+    ''' This holds the DeleteBlueSkyGroup reply as text. A cancelled call throws
     ''' InvalidOperationException from Result.
     ''' </summary>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927"),  _
      System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.ComponentModel.DesignerCategoryAttribute("code")>  _
-    Public Class DeleteValtaTecGroupCompletedEventArgs
+    Public Class DeleteBlueSkyGroupCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
         
         Private results() As Object
@@ -976,13 +976,13 @@ Namespace LanreVex
     End Class
     
     ''' <summary>
-    ''' This holds the GetValtaTecGroupList reply as a DataSet. Only element 0 of the reply array is
+    ''' This holds the GetBlueSkyGroupList reply as a DataSet. Only element 0 of the reply array is
     ''' used.
     ''' </summary>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927"),  _
      System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.ComponentModel.DesignerCategoryAttribute("code")>  _
-    Public Class GetValtaTecGroupListCompletedEventArgs
+    Public Class GetBlueSkyGroupListCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
         
         Private results() As Object
@@ -1001,13 +1001,13 @@ Namespace LanreVex
     End Class
     
     ''' <summary>
-    ''' This holds the GetValtaTecGroup reply as a DataSet. It is a different type from the list
+    ''' This holds the GetBlueSkyGroup reply as a DataSet. It is a different type from the list
     ''' holder, so handlers are not interchangeable.
     ''' </summary>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927"),  _
      System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.ComponentModel.DesignerCategoryAttribute("code")>  _
-    Public Class GetValtaTecGroupCompletedEventArgs
+    Public Class GetBlueSkyGroupCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
         
         Private results() As Object
@@ -1026,13 +1026,13 @@ Namespace LanreVex
     End Class
     
     ''' <summary>
-    ''' This holds the CopyValtaTecGroup reply as text. Numbers or Booleans in element 0 come back
+    ''' This holds the CopyBlueSkyGroup reply as text. Numbers or Booleans in element 0 come back
     ''' in text form.
     ''' </summary>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927"),  _
      System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.ComponentModel.DesignerCategoryAttribute("code")>  _
-    Public Class CopyValtaTecGroupCompletedEventArgs
+    Public Class CopyBlueSkyGroupCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
         
         Private results() As Object

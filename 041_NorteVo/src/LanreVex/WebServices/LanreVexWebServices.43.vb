@@ -12,14 +12,14 @@ Namespace LanreVex
     Partial Public Class LanreVexWebServices
         Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/SetValtaTecAnalyticsURL", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
-        Public Function SetValtaTecAnalyticsURL(ByVal ValtaTecAnalyticsURL As String, ByVal cert As String) As String
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/SetBlueSkyAnalyticsURL", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function SetBlueSkyAnalyticsURL(ByVal BlueSkyAnalyticsURL As String, ByVal cert As String) As String
             ' Invoke looks up the SOAP metadata by this method name, so the string must stay equal
             ' to the Visual Basic method name. Renaming one without the other makes every call
             ' fail. The array is serialized by position, so its order must match the parameter
             ' order in the signature. A fault returned by the service surfaces here as a
             ' SoapException.
-            Dim results() As Object = Me.Invoke("SetValtaTecAnalyticsURL", New Object() {ValtaTecAnalyticsURL, cert})
+            Dim results() As Object = Me.Invoke("SetBlueSkyAnalyticsURL", New Object() {BlueSkyAnalyticsURL, cert})
             ' results(0) holds the operation's return value. With Option Strict Off, CType
             ' converts it at run time and throws InvalidCastException if it cannot become a
             ' String. A Nothing result stays Nothing, so callers must allow for a missing value.
@@ -30,163 +30,163 @@ Namespace LanreVex
         ''' Starts the call with Nothing as user state, so handlers see UserState as Nothing and
         ''' cannot tell overlapping calls of this operation apart.
         ''' </summary>
-        Public Overloads Sub SetValtaTecAnalyticsURLAsync(ByVal ValtaTecAnalyticsURL As String, ByVal cert As String)
-            Me.SetValtaTecAnalyticsURLAsync(ValtaTecAnalyticsURL, cert, Nothing)
+        Public Overloads Sub SetBlueSkyAnalyticsURLAsync(ByVal BlueSkyAnalyticsURL As String, ByVal cert As String)
+            Me.SetBlueSkyAnalyticsURLAsync(BlueSkyAnalyticsURL, cert, Nothing)
         End Sub
         
-        Public Overloads Sub SetValtaTecAnalyticsURLAsync(ByVal ValtaTecAnalyticsURL As String, ByVal cert As String, ByVal userState As Object)
+        Public Overloads Sub SetBlueSkyAnalyticsURLAsync(ByVal BlueSkyAnalyticsURL As String, ByVal cert As String, ByVal userState As Object)
             ' The callback delegate is created on first use and kept in the field. Later async
             ' calls reuse it rather than allocating a new delegate each time.
-            If (Me.SetValtaTecAnalyticsURLOperationCompleted Is Nothing) Then
-                Me.SetValtaTecAnalyticsURLOperationCompleted = AddressOf Me.OnSetValtaTecAnalyticsURLOperationCompleted
+            If (Me.SetBlueSkyAnalyticsURLOperationCompleted Is Nothing) Then
+                Me.SetBlueSkyAnalyticsURLOperationCompleted = AddressOf Me.OnSetBlueSkyAnalyticsURLOperationCompleted
             End If
             ' InvokeAsync returns at once and later posts the callback through the synchronization
             ' context current when the call starts. Started from a Windows Forms thread, the
             ' Completed event therefore runs back on that thread, where touching controls is
             ' allowed. A non-Nothing userState must differ from the state of every call still
             ' pending, because it also identifies the call for CancelAsync.
-            Me.InvokeAsync("SetValtaTecAnalyticsURL", New Object() {ValtaTecAnalyticsURL, cert}, Me.SetValtaTecAnalyticsURLOperationCompleted, userState)
+            Me.InvokeAsync("SetBlueSkyAnalyticsURL", New Object() {BlueSkyAnalyticsURL, cert}, Me.SetBlueSkyAnalyticsURLOperationCompleted, userState)
         End Sub
         
-        Private Sub OnSetValtaTecAnalyticsURLOperationCompleted(ByVal arg As Object)
-            ' SetValtaTecAnalyticsURLCompletedEvent is the backing delegate Visual Basic generates
+        Private Sub OnSetBlueSkyAnalyticsURLOperationCompleted(ByVal arg As Object)
+            ' SetBlueSkyAnalyticsURLCompletedEvent is the backing delegate Visual Basic generates
             ' for the event. When nothing is subscribed, the result is dropped without building
             ' event arguments, and any error is lost with it. Subscribe before starting the call,
             ' or the outcome is never seen.
-            If (Not (Me.SetValtaTecAnalyticsURLCompletedEvent) Is Nothing) Then
+            If (Not (Me.SetBlueSkyAnalyticsURLCompletedEvent) Is Nothing) Then
                 ' InvokeAsync hands its callback an InvokeCompletedEventArgs. Results carries the
                 ' return value at index 0. Error is set instead when the call failed or the
                 ' service returned a fault, and Cancelled is set when CancelAsync stopped it.
                 Dim invokeArgs As System.Web.Services.Protocols.InvokeCompletedEventArgs = CType(arg,System.Web.Services.Protocols.InvokeCompletedEventArgs)
                 ' The event arguments take the raw Results array, so the typed result is read from
                 ' index 0 there, matching the synchronous path.
-                RaiseEvent SetValtaTecAnalyticsURLCompleted(Me, New SetValtaTecAnalyticsURLCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
+                RaiseEvent SetBlueSkyAnalyticsURLCompleted(Me, New SetBlueSkyAnalyticsURLCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
             End If
         End Sub
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/SetValtaTecAnalyticsViewerURL", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
-        Public Function SetValtaTecAnalyticsViewerURL(ByVal ValtaTecAnalyticsViewerURL As String, ByVal cert As String) As String
-            ' As in SetValtaTecAnalyticsURL, the operation string, method name and parameter order
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/SetBlueSkyAnalyticsViewerURL", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function SetBlueSkyAnalyticsViewerURL(ByVal BlueSkyAnalyticsViewerURL As String, ByVal cert As String) As String
+            ' As in SetBlueSkyAnalyticsURL, the operation string, method name and parameter order
             ' must stay in step.
-            Dim results() As Object = Me.Invoke("SetValtaTecAnalyticsViewerURL", New Object() {ValtaTecAnalyticsViewerURL, cert})
+            Dim results() As Object = Me.Invoke("SetBlueSkyAnalyticsViewerURL", New Object() {BlueSkyAnalyticsViewerURL, cert})
             Return CType(results(0),String)
         End Function
         
-        Public Overloads Sub SetValtaTecAnalyticsViewerURLAsync(ByVal ValtaTecAnalyticsViewerURL As String, ByVal cert As String)
-            Me.SetValtaTecAnalyticsViewerURLAsync(ValtaTecAnalyticsViewerURL, cert, Nothing)
+        Public Overloads Sub SetBlueSkyAnalyticsViewerURLAsync(ByVal BlueSkyAnalyticsViewerURL As String, ByVal cert As String)
+            Me.SetBlueSkyAnalyticsViewerURLAsync(BlueSkyAnalyticsViewerURL, cert, Nothing)
         End Sub
         
-        Public Overloads Sub SetValtaTecAnalyticsViewerURLAsync(ByVal ValtaTecAnalyticsViewerURL As String, ByVal cert As String, ByVal userState As Object)
-            If (Me.SetValtaTecAnalyticsViewerURLOperationCompleted Is Nothing) Then
-                Me.SetValtaTecAnalyticsViewerURLOperationCompleted = AddressOf Me.OnSetValtaTecAnalyticsViewerURLOperationCompleted
+        Public Overloads Sub SetBlueSkyAnalyticsViewerURLAsync(ByVal BlueSkyAnalyticsViewerURL As String, ByVal cert As String, ByVal userState As Object)
+            If (Me.SetBlueSkyAnalyticsViewerURLOperationCompleted Is Nothing) Then
+                Me.SetBlueSkyAnalyticsViewerURLOperationCompleted = AddressOf Me.OnSetBlueSkyAnalyticsViewerURLOperationCompleted
             End If
-            Me.InvokeAsync("SetValtaTecAnalyticsViewerURL", New Object() {ValtaTecAnalyticsViewerURL, cert}, Me.SetValtaTecAnalyticsViewerURLOperationCompleted, userState)
+            Me.InvokeAsync("SetBlueSkyAnalyticsViewerURL", New Object() {BlueSkyAnalyticsViewerURL, cert}, Me.SetBlueSkyAnalyticsViewerURLOperationCompleted, userState)
         End Sub
         
-        Private Sub OnSetValtaTecAnalyticsViewerURLOperationCompleted(ByVal arg As Object)
-            If (Not (Me.SetValtaTecAnalyticsViewerURLCompletedEvent) Is Nothing) Then
+        Private Sub OnSetBlueSkyAnalyticsViewerURLOperationCompleted(ByVal arg As Object)
+            If (Not (Me.SetBlueSkyAnalyticsViewerURLCompletedEvent) Is Nothing) Then
                 Dim invokeArgs As System.Web.Services.Protocols.InvokeCompletedEventArgs = CType(arg,System.Web.Services.Protocols.InvokeCompletedEventArgs)
-                RaiseEvent SetValtaTecAnalyticsViewerURLCompleted(Me, New SetValtaTecAnalyticsViewerURLCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
+                RaiseEvent SetBlueSkyAnalyticsViewerURLCompleted(Me, New SetBlueSkyAnalyticsViewerURLCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
             End If
         End Sub
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/SetValtaTecControlCenterURL", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
-        Public Function SetValtaTecControlCenterURL(ByVal ValtaTecControlCenterURL As String, ByVal cert As String) As String
-            ' As in SetValtaTecAnalyticsURL, the operation string, method name and parameter order
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/SetBlueSkyControlCenterURL", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function SetBlueSkyControlCenterURL(ByVal BlueSkyControlCenterURL As String, ByVal cert As String) As String
+            ' As in SetBlueSkyAnalyticsURL, the operation string, method name and parameter order
             ' must stay in step.
-            Dim results() As Object = Me.Invoke("SetValtaTecControlCenterURL", New Object() {ValtaTecControlCenterURL, cert})
+            Dim results() As Object = Me.Invoke("SetBlueSkyControlCenterURL", New Object() {BlueSkyControlCenterURL, cert})
             Return CType(results(0),String)
         End Function
         
-        Public Overloads Sub SetValtaTecControlCenterURLAsync(ByVal ValtaTecControlCenterURL As String, ByVal cert As String)
-            Me.SetValtaTecControlCenterURLAsync(ValtaTecControlCenterURL, cert, Nothing)
+        Public Overloads Sub SetBlueSkyControlCenterURLAsync(ByVal BlueSkyControlCenterURL As String, ByVal cert As String)
+            Me.SetBlueSkyControlCenterURLAsync(BlueSkyControlCenterURL, cert, Nothing)
         End Sub
         
-        Public Overloads Sub SetValtaTecControlCenterURLAsync(ByVal ValtaTecControlCenterURL As String, ByVal cert As String, ByVal userState As Object)
-            If (Me.SetValtaTecControlCenterURLOperationCompleted Is Nothing) Then
-                Me.SetValtaTecControlCenterURLOperationCompleted = AddressOf Me.OnSetValtaTecControlCenterURLOperationCompleted
+        Public Overloads Sub SetBlueSkyControlCenterURLAsync(ByVal BlueSkyControlCenterURL As String, ByVal cert As String, ByVal userState As Object)
+            If (Me.SetBlueSkyControlCenterURLOperationCompleted Is Nothing) Then
+                Me.SetBlueSkyControlCenterURLOperationCompleted = AddressOf Me.OnSetBlueSkyControlCenterURLOperationCompleted
             End If
-            Me.InvokeAsync("SetValtaTecControlCenterURL", New Object() {ValtaTecControlCenterURL, cert}, Me.SetValtaTecControlCenterURLOperationCompleted, userState)
+            Me.InvokeAsync("SetBlueSkyControlCenterURL", New Object() {BlueSkyControlCenterURL, cert}, Me.SetBlueSkyControlCenterURLOperationCompleted, userState)
         End Sub
         
-        Private Sub OnSetValtaTecControlCenterURLOperationCompleted(ByVal arg As Object)
-            If (Not (Me.SetValtaTecControlCenterURLCompletedEvent) Is Nothing) Then
+        Private Sub OnSetBlueSkyControlCenterURLOperationCompleted(ByVal arg As Object)
+            If (Not (Me.SetBlueSkyControlCenterURLCompletedEvent) Is Nothing) Then
                 Dim invokeArgs As System.Web.Services.Protocols.InvokeCompletedEventArgs = CType(arg,System.Web.Services.Protocols.InvokeCompletedEventArgs)
-                RaiseEvent SetValtaTecControlCenterURLCompleted(Me, New SetValtaTecControlCenterURLCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
+                RaiseEvent SetBlueSkyControlCenterURLCompleted(Me, New SetBlueSkyControlCenterURLCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
             End If
         End Sub
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetValtaTecAnalyticsURL", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
-        Public Function GetValtaTecAnalyticsURL(ByVal cert As String) As String
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetBlueSkyAnalyticsURL", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function GetBlueSkyAnalyticsURL(ByVal cert As String) As String
             ' Like the other getters, this sends only the cert element, so the reply depends on
             ' the service's state rather than on anything passed from this client.
-            Dim results() As Object = Me.Invoke("GetValtaTecAnalyticsURL", New Object() {cert})
+            Dim results() As Object = Me.Invoke("GetBlueSkyAnalyticsURL", New Object() {cert})
             Return CType(results(0),String)
         End Function
         
-        Public Overloads Sub GetValtaTecAnalyticsURLAsync(ByVal cert As String)
-            Me.GetValtaTecAnalyticsURLAsync(cert, Nothing)
+        Public Overloads Sub GetBlueSkyAnalyticsURLAsync(ByVal cert As String)
+            Me.GetBlueSkyAnalyticsURLAsync(cert, Nothing)
         End Sub
         
-        Public Overloads Sub GetValtaTecAnalyticsURLAsync(ByVal cert As String, ByVal userState As Object)
-            If (Me.GetValtaTecAnalyticsURLOperationCompleted Is Nothing) Then
-                Me.GetValtaTecAnalyticsURLOperationCompleted = AddressOf Me.OnGetValtaTecAnalyticsURLOperationCompleted
+        Public Overloads Sub GetBlueSkyAnalyticsURLAsync(ByVal cert As String, ByVal userState As Object)
+            If (Me.GetBlueSkyAnalyticsURLOperationCompleted Is Nothing) Then
+                Me.GetBlueSkyAnalyticsURLOperationCompleted = AddressOf Me.OnGetBlueSkyAnalyticsURLOperationCompleted
             End If
-            Me.InvokeAsync("GetValtaTecAnalyticsURL", New Object() {cert}, Me.GetValtaTecAnalyticsURLOperationCompleted, userState)
+            Me.InvokeAsync("GetBlueSkyAnalyticsURL", New Object() {cert}, Me.GetBlueSkyAnalyticsURLOperationCompleted, userState)
         End Sub
         
-        Private Sub OnGetValtaTecAnalyticsURLOperationCompleted(ByVal arg As Object)
-            If (Not (Me.GetValtaTecAnalyticsURLCompletedEvent) Is Nothing) Then
+        Private Sub OnGetBlueSkyAnalyticsURLOperationCompleted(ByVal arg As Object)
+            If (Not (Me.GetBlueSkyAnalyticsURLCompletedEvent) Is Nothing) Then
                 Dim invokeArgs As System.Web.Services.Protocols.InvokeCompletedEventArgs = CType(arg,System.Web.Services.Protocols.InvokeCompletedEventArgs)
-                RaiseEvent GetValtaTecAnalyticsURLCompleted(Me, New GetValtaTecAnalyticsURLCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
+                RaiseEvent GetBlueSkyAnalyticsURLCompleted(Me, New GetBlueSkyAnalyticsURLCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
             End If
         End Sub
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetValtaTecAnalyticsViewerURL", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
-        Public Function GetValtaTecAnalyticsViewerURL(ByVal cert As String) As String
-            Dim results() As Object = Me.Invoke("GetValtaTecAnalyticsViewerURL", New Object() {cert})
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetBlueSkyAnalyticsViewerURL", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function GetBlueSkyAnalyticsViewerURL(ByVal cert As String) As String
+            Dim results() As Object = Me.Invoke("GetBlueSkyAnalyticsViewerURL", New Object() {cert})
             Return CType(results(0),String)
         End Function
         
-        Public Overloads Sub GetValtaTecAnalyticsViewerURLAsync(ByVal cert As String)
-            Me.GetValtaTecAnalyticsViewerURLAsync(cert, Nothing)
+        Public Overloads Sub GetBlueSkyAnalyticsViewerURLAsync(ByVal cert As String)
+            Me.GetBlueSkyAnalyticsViewerURLAsync(cert, Nothing)
         End Sub
         
-        Public Overloads Sub GetValtaTecAnalyticsViewerURLAsync(ByVal cert As String, ByVal userState As Object)
-            If (Me.GetValtaTecAnalyticsViewerURLOperationCompleted Is Nothing) Then
-                Me.GetValtaTecAnalyticsViewerURLOperationCompleted = AddressOf Me.OnGetValtaTecAnalyticsViewerURLOperationCompleted
+        Public Overloads Sub GetBlueSkyAnalyticsViewerURLAsync(ByVal cert As String, ByVal userState As Object)
+            If (Me.GetBlueSkyAnalyticsViewerURLOperationCompleted Is Nothing) Then
+                Me.GetBlueSkyAnalyticsViewerURLOperationCompleted = AddressOf Me.OnGetBlueSkyAnalyticsViewerURLOperationCompleted
             End If
-            Me.InvokeAsync("GetValtaTecAnalyticsViewerURL", New Object() {cert}, Me.GetValtaTecAnalyticsViewerURLOperationCompleted, userState)
+            Me.InvokeAsync("GetBlueSkyAnalyticsViewerURL", New Object() {cert}, Me.GetBlueSkyAnalyticsViewerURLOperationCompleted, userState)
         End Sub
         
-        Private Sub OnGetValtaTecAnalyticsViewerURLOperationCompleted(ByVal arg As Object)
-            If (Not (Me.GetValtaTecAnalyticsViewerURLCompletedEvent) Is Nothing) Then
+        Private Sub OnGetBlueSkyAnalyticsViewerURLOperationCompleted(ByVal arg As Object)
+            If (Not (Me.GetBlueSkyAnalyticsViewerURLCompletedEvent) Is Nothing) Then
                 Dim invokeArgs As System.Web.Services.Protocols.InvokeCompletedEventArgs = CType(arg,System.Web.Services.Protocols.InvokeCompletedEventArgs)
-                RaiseEvent GetValtaTecAnalyticsViewerURLCompleted(Me, New GetValtaTecAnalyticsViewerURLCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
+                RaiseEvent GetBlueSkyAnalyticsViewerURLCompleted(Me, New GetBlueSkyAnalyticsViewerURLCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
             End If
         End Sub
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetValtaTecControlCenterURL", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
-        Public Function GetValtaTecControlCenterURL(ByVal cert As String) As String
-            Dim results() As Object = Me.Invoke("GetValtaTecControlCenterURL", New Object() {cert})
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetBlueSkyControlCenterURL", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function GetBlueSkyControlCenterURL(ByVal cert As String) As String
+            Dim results() As Object = Me.Invoke("GetBlueSkyControlCenterURL", New Object() {cert})
             Return CType(results(0),String)
         End Function
         
-        Public Overloads Sub GetValtaTecControlCenterURLAsync(ByVal cert As String)
-            Me.GetValtaTecControlCenterURLAsync(cert, Nothing)
+        Public Overloads Sub GetBlueSkyControlCenterURLAsync(ByVal cert As String)
+            Me.GetBlueSkyControlCenterURLAsync(cert, Nothing)
         End Sub
         
-        Public Overloads Sub GetValtaTecControlCenterURLAsync(ByVal cert As String, ByVal userState As Object)
-            If (Me.GetValtaTecControlCenterURLOperationCompleted Is Nothing) Then
-                Me.GetValtaTecControlCenterURLOperationCompleted = AddressOf Me.OnGetValtaTecControlCenterURLOperationCompleted
+        Public Overloads Sub GetBlueSkyControlCenterURLAsync(ByVal cert As String, ByVal userState As Object)
+            If (Me.GetBlueSkyControlCenterURLOperationCompleted Is Nothing) Then
+                Me.GetBlueSkyControlCenterURLOperationCompleted = AddressOf Me.OnGetBlueSkyControlCenterURLOperationCompleted
             End If
-            Me.InvokeAsync("GetValtaTecControlCenterURL", New Object() {cert}, Me.GetValtaTecControlCenterURLOperationCompleted, userState)
+            Me.InvokeAsync("GetBlueSkyControlCenterURL", New Object() {cert}, Me.GetBlueSkyControlCenterURLOperationCompleted, userState)
         End Sub
         
-        Private Sub OnGetValtaTecControlCenterURLOperationCompleted(ByVal arg As Object)
-            If (Not (Me.GetValtaTecControlCenterURLCompletedEvent) Is Nothing) Then
+        Private Sub OnGetBlueSkyControlCenterURLOperationCompleted(ByVal arg As Object)
+            If (Not (Me.GetBlueSkyControlCenterURLCompletedEvent) Is Nothing) Then
                 Dim invokeArgs As System.Web.Services.Protocols.InvokeCompletedEventArgs = CType(arg,System.Web.Services.Protocols.InvokeCompletedEventArgs)
-                RaiseEvent GetValtaTecControlCenterURLCompleted(Me, New GetValtaTecControlCenterURLCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
+                RaiseEvent GetBlueSkyControlCenterURLCompleted(Me, New GetBlueSkyControlCenterURLCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
             End If
         End Sub
         
@@ -280,51 +280,51 @@ Namespace LanreVex
             End If
         End Sub
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetValtaTecHome", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
-        Public Function GetValtaTecHome(ByVal cert As String) As String
-            Dim results() As Object = Me.Invoke("GetValtaTecHome", New Object() {cert})
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetBlueSkyHome", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function GetBlueSkyHome(ByVal cert As String) As String
+            Dim results() As Object = Me.Invoke("GetBlueSkyHome", New Object() {cert})
             Return CType(results(0),String)
         End Function
         
-        Public Overloads Sub GetValtaTecHomeAsync(ByVal cert As String)
-            Me.GetValtaTecHomeAsync(cert, Nothing)
+        Public Overloads Sub GetBlueSkyHomeAsync(ByVal cert As String)
+            Me.GetBlueSkyHomeAsync(cert, Nothing)
         End Sub
         
-        Public Overloads Sub GetValtaTecHomeAsync(ByVal cert As String, ByVal userState As Object)
-            If (Me.GetValtaTecHomeOperationCompleted Is Nothing) Then
-                Me.GetValtaTecHomeOperationCompleted = AddressOf Me.OnGetValtaTecHomeOperationCompleted
+        Public Overloads Sub GetBlueSkyHomeAsync(ByVal cert As String, ByVal userState As Object)
+            If (Me.GetBlueSkyHomeOperationCompleted Is Nothing) Then
+                Me.GetBlueSkyHomeOperationCompleted = AddressOf Me.OnGetBlueSkyHomeOperationCompleted
             End If
-            Me.InvokeAsync("GetValtaTecHome", New Object() {cert}, Me.GetValtaTecHomeOperationCompleted, userState)
+            Me.InvokeAsync("GetBlueSkyHome", New Object() {cert}, Me.GetBlueSkyHomeOperationCompleted, userState)
         End Sub
         
-        Private Sub OnGetValtaTecHomeOperationCompleted(ByVal arg As Object)
-            If (Not (Me.GetValtaTecHomeCompletedEvent) Is Nothing) Then
+        Private Sub OnGetBlueSkyHomeOperationCompleted(ByVal arg As Object)
+            If (Not (Me.GetBlueSkyHomeCompletedEvent) Is Nothing) Then
                 Dim invokeArgs As System.Web.Services.Protocols.InvokeCompletedEventArgs = CType(arg,System.Web.Services.Protocols.InvokeCompletedEventArgs)
-                RaiseEvent GetValtaTecHomeCompleted(Me, New GetValtaTecHomeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
+                RaiseEvent GetBlueSkyHomeCompleted(Me, New GetBlueSkyHomeCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
             End If
         End Sub
         
-        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetValtaTecHomes", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
-        Public Function GetValtaTecHomes(ByVal cert As String) As String
-            Dim results() As Object = Me.Invoke("GetValtaTecHomes", New Object() {cert})
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://tempuri.org/GetBlueSkyHomes", RequestNamespace:="http://tempuri.org/", ResponseNamespace:="http://tempuri.org/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function GetBlueSkyHomes(ByVal cert As String) As String
+            Dim results() As Object = Me.Invoke("GetBlueSkyHomes", New Object() {cert})
             Return CType(results(0),String)
         End Function
         
-        Public Overloads Sub GetValtaTecHomesAsync(ByVal cert As String)
-            Me.GetValtaTecHomesAsync(cert, Nothing)
+        Public Overloads Sub GetBlueSkyHomesAsync(ByVal cert As String)
+            Me.GetBlueSkyHomesAsync(cert, Nothing)
         End Sub
         
-        Public Overloads Sub GetValtaTecHomesAsync(ByVal cert As String, ByVal userState As Object)
-            If (Me.GetValtaTecHomesOperationCompleted Is Nothing) Then
-                Me.GetValtaTecHomesOperationCompleted = AddressOf Me.OnGetValtaTecHomesOperationCompleted
+        Public Overloads Sub GetBlueSkyHomesAsync(ByVal cert As String, ByVal userState As Object)
+            If (Me.GetBlueSkyHomesOperationCompleted Is Nothing) Then
+                Me.GetBlueSkyHomesOperationCompleted = AddressOf Me.OnGetBlueSkyHomesOperationCompleted
             End If
-            Me.InvokeAsync("GetValtaTecHomes", New Object() {cert}, Me.GetValtaTecHomesOperationCompleted, userState)
+            Me.InvokeAsync("GetBlueSkyHomes", New Object() {cert}, Me.GetBlueSkyHomesOperationCompleted, userState)
         End Sub
         
-        Private Sub OnGetValtaTecHomesOperationCompleted(ByVal arg As Object)
-            If (Not (Me.GetValtaTecHomesCompletedEvent) Is Nothing) Then
+        Private Sub OnGetBlueSkyHomesOperationCompleted(ByVal arg As Object)
+            If (Not (Me.GetBlueSkyHomesCompletedEvent) Is Nothing) Then
                 Dim invokeArgs As System.Web.Services.Protocols.InvokeCompletedEventArgs = CType(arg,System.Web.Services.Protocols.InvokeCompletedEventArgs)
-                RaiseEvent GetValtaTecHomesCompleted(Me, New GetValtaTecHomesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
+                RaiseEvent GetBlueSkyHomesCompleted(Me, New GetBlueSkyHomesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
             End If
         End Sub
         

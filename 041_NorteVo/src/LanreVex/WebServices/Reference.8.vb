@@ -354,7 +354,7 @@ Namespace LanreVex
     <System.Diagnostics.DebuggerStepThrough(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927"),  _
      System.ComponentModel.DesignerCategoryAttribute("code")>  _
-    Public Class zentavioGetValtaTecEmailAlertConfigDataCompletedEventArgs
+    Public Class zentavioGetBlueSkyEmailAlertConfigDataCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
         
         Private results() As Object
@@ -411,7 +411,7 @@ Namespace LanreVex
     <System.Diagnostics.DebuggerStepThrough(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927"),  _
      System.ComponentModel.DesignerCategoryAttribute("code")>  _
-    Public Class zentavioSaveValtaTecEmailAlertConfigDataCompletedEventArgs
+    Public Class zentavioSaveBlueSkyEmailAlertConfigDataCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
         
         Private results() As Object
@@ -474,7 +474,7 @@ Namespace LanreVex
     <System.Diagnostics.DebuggerStepThrough(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927"),  _
      System.ComponentModel.DesignerCategoryAttribute("code")>  _
-    Public Class SetZENTAVIOValtaTecWebServiceURLCompletedEventArgs
+    Public Class SetZENTAVIOBlueSkyWebServiceURLCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
         
         Private results() As Object
@@ -496,7 +496,7 @@ Namespace LanreVex
     <System.Diagnostics.DebuggerStepThrough(),  _
      System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927"),  _
      System.ComponentModel.DesignerCategoryAttribute("code")>  _
-    Public Class GetZENTAVIOValtaTecWebServiceURLCompletedEventArgs
+    Public Class GetZENTAVIOBlueSkyWebServiceURLCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
         
         Private results() As Object

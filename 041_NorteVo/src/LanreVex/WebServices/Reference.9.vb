@@ -105,35 +105,35 @@ Namespace LanreVex
     
     '''<remarks/>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927")>  _
-    Public Delegate Sub GetValtaTecHomesCompletedEventHandler(ByVal sender As Object, ByVal e As GetValtaTecHomesCompletedEventArgs)
+    Public Delegate Sub GetBlueSkyHomesCompletedEventHandler(ByVal sender As Object, ByVal e As GetBlueSkyHomesCompletedEventArgs)
     
     '''<remarks/>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927")>  _
-    Public Delegate Sub GetValtaTecHomeCompletedEventHandler(ByVal sender As Object, ByVal e As GetValtaTecHomeCompletedEventArgs)
+    Public Delegate Sub GetBlueSkyHomeCompletedEventHandler(ByVal sender As Object, ByVal e As GetBlueSkyHomeCompletedEventArgs)
     
     '''<remarks/>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927")>  _
-    Public Delegate Sub GetValtaTecGroupListCompletedEventHandler(ByVal sender As Object, ByVal e As GetValtaTecGroupListCompletedEventArgs)
+    Public Delegate Sub GetBlueSkyGroupListCompletedEventHandler(ByVal sender As Object, ByVal e As GetBlueSkyGroupListCompletedEventArgs)
     
     '''<remarks/>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927")>  _
-    Public Delegate Sub GetValtaTecGroupCompletedEventHandler(ByVal sender As Object, ByVal e As GetValtaTecGroupCompletedEventArgs)
+    Public Delegate Sub GetBlueSkyGroupCompletedEventHandler(ByVal sender As Object, ByVal e As GetBlueSkyGroupCompletedEventArgs)
     
     '''<remarks/>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927")>  _
-    Public Delegate Sub CopyValtaTecGroupCompletedEventHandler(ByVal sender As Object, ByVal e As CopyValtaTecGroupCompletedEventArgs)
+    Public Delegate Sub CopyBlueSkyGroupCompletedEventHandler(ByVal sender As Object, ByVal e As CopyBlueSkyGroupCompletedEventArgs)
     
     '''<remarks/>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927")>  _
-    Public Delegate Sub GetValtaTecAnalyticsViewerURLCompletedEventHandler(ByVal sender As Object, ByVal e As GetValtaTecAnalyticsViewerURLCompletedEventArgs)
+    Public Delegate Sub GetBlueSkyAnalyticsViewerURLCompletedEventHandler(ByVal sender As Object, ByVal e As GetBlueSkyAnalyticsViewerURLCompletedEventArgs)
     
     '''<remarks/>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927")>  _
-    Public Delegate Sub GetValtaTecAnalyticsURLCompletedEventHandler(ByVal sender As Object, ByVal e As GetValtaTecAnalyticsURLCompletedEventArgs)
+    Public Delegate Sub GetBlueSkyAnalyticsURLCompletedEventHandler(ByVal sender As Object, ByVal e As GetBlueSkyAnalyticsURLCompletedEventArgs)
     
     '''<remarks/>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927")>  _
-    Public Delegate Sub GetValtaTecControlCenterURLCompletedEventHandler(ByVal sender As Object, ByVal e As GetValtaTecControlCenterURLCompletedEventArgs)
+    Public Delegate Sub GetBlueSkyControlCenterURLCompletedEventHandler(ByVal sender As Object, ByVal e As GetBlueSkyControlCenterURLCompletedEventArgs)
     
     '''<remarks/>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927")>  _
@@ -141,7 +141,7 @@ Namespace LanreVex
     
     '''<remarks/>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927")>  _
-    Public Delegate Sub GetZENTAVIOValtaTecWebServiceURLCompletedEventHandler(ByVal sender As Object, ByVal e As GetZENTAVIOValtaTecWebServiceURLCompletedEventArgs)
+    Public Delegate Sub GetZENTAVIOBlueSkyWebServiceURLCompletedEventHandler(ByVal sender As Object, ByVal e As GetZENTAVIOBlueSkyWebServiceURLCompletedEventArgs)
     
     '''<remarks/>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927")>  _
@@ -485,11 +485,11 @@ Namespace LanreVex
     
     '''<remarks/>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927")>  _
-    Public Delegate Sub DoesValtaTecGroupExistCompletedEventHandler(ByVal sender As Object, ByVal e As DoesValtaTecGroupExistCompletedEventArgs)
+    Public Delegate Sub DoesBlueSkyGroupExistCompletedEventHandler(ByVal sender As Object, ByVal e As DoesBlueSkyGroupExistCompletedEventArgs)
     
     '''<remarks/>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927")>  _
-    Public Delegate Sub DeleteValtaTecGroupCompletedEventHandler(ByVal sender As Object, ByVal e As DeleteValtaTecGroupCompletedEventArgs)
+    Public Delegate Sub DeleteBlueSkyGroupCompletedEventHandler(ByVal sender As Object, ByVal e As DeleteBlueSkyGroupCompletedEventArgs)
     
     '''<remarks/>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.4927")>  _
