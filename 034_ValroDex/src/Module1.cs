@@ -101,10 +101,96 @@ namespace ValroDex
         }
 
         /// <summary>
-        /// Spreadsheet mode is accepted here and returns without doing anything.
+        /// Renames the first sheet of the workbook and removes lines from its top, then saves the
+        /// workbook over the same file. Errors are logged, never thrown.
         /// </summary>
         private static void DoExcelWork(CommandParameters cmds)
         {
+            NPOI.SS.UserModel.IWorkbook wb = null;
+            NPOI.SS.UserModel.ISheet sheet;
+            NPOI.SS.UserModel.IRow row;
+            FileStream fs = null;
+            int i;
+            int last;
+            try
+            {
+                if (cmds.FileName == null)
+                    cmds.FileName = "";
+                if (cmds.FileName.Trim() == "")
+                {
+                    // filename required
+                    return;
+                }
+                if (System.IO.File.Exists(cmds.FileName) == false)
+                {
+                    TraceLog("Excel file not found: " + cmds.FileName);
+                    return;
+                }
+
+                TraceLog("Opening Excel file: " + cmds.FileName);
+                fs = File.OpenRead(cmds.FileName);
+                wb = NPOI.SS.UserModel.WorkbookFactory.Create(fs);
+                fs.Close();
+                fs = null;
+                sheet = wb.GetSheetAt(0);
+                if (cmds.SheetName == null)
+                    cmds.SheetName = "";
+                if (cmds.SheetName.Trim() != "")
+                {
+                    TraceLog("Renaming sheet " + sheet.SheetName + " to " + cmds.SheetName);
+                    wb.SetSheetName(0, cmds.SheetName);
+                }
+
+                if (cmds.RemoveFirstXLines > 0)
+                {
+                    TraceLog("Removing the first " + Conversions.ToString(cmds.RemoveFirstXLines) + " lines");
+                    for (i = 0; i < cmds.RemoveFirstXLines; i++)
+                    {
+                        row = sheet.GetRow(i);
+                        if (row != null)
+                        {
+                            sheet.RemoveRow(row);
+                        }
+                    }
+
+                    // The lines below the removed ones move up to the top of the sheet, and the
+                    // rows they leave empty at the bottom go.
+                    last = sheet.LastRowNum;
+                    if (last >= cmds.RemoveFirstXLines)
+                    {
+                        sheet.ShiftRows(cmds.RemoveFirstXLines, last, -cmds.RemoveFirstXLines);
+                        for (i = last - cmds.RemoveFirstXLines + 1; i <= last; i++)
+                        {
+                            row = sheet.GetRow(i);
+                            if (row != null)
+                            {
+                                sheet.RemoveRow(row);
+                            }
+                        }
+                    }
+                }
+
+                fs = File.Create(cmds.FileName);
+                wb.Write(fs);
+                TraceLog("Saved Excel file: " + cmds.FileName);
+            }
+            catch (Exception ex)
+            {
+                TraceLog("EXCEPTION in DoExcelWork: " + ex.Message);
+            }
+            finally
+            {
+                if (fs != null)
+                {
+                    fs.Close();
+                    fs = null;
+                }
+
+                if (wb != null)
+                {
+                    wb.Close();
+                }
+            }
         }
 
         /// <summary>
@@ -418,8 +504,9 @@ namespace ValroDex
                             if (cmdParameters[i].ToUpper().StartsWith("CMD="))
                             {
                                 // The value is upper-cased before comparison, so "--cmd=unzip" is
-                                // accepted.
-                                s = cmdParameters[i].ToUpper().Replace("CMD=", "").Trim();
+                                // accepted. Quotes go as in the other values: the quote of a next
+                                // quoted argument ends up here.
+                                s = cmdParameters[i].ToUpper().Replace("CMD=", "").Replace('"'.ToString(), "").Trim();
                                 string sCmd = s.Trim().ToUpper();
                                 if (sCmd == "UNZIP")
                                 {

@@ -357,8 +357,6 @@ namespace CROLEDB.CROLEDB
 		
 		public bool BuildTablesDataTable()
 		{
-			// cn stays null if the constructor throws, so cn.Close in finally would then throw out
-			// of this method.
 			OleDbConnection cn = null;
 			bool status = true;
 			try
@@ -381,7 +379,11 @@ namespace CROLEDB.CROLEDB
 			}
 			finally
 			{
-				cn.Close();
+				// cn stays null when the constructor throws (OleDb is not implemented on Mono).
+				if (cn != null)
+				{
+					cn.Close();
+				}
 			}
 			return status;
 		}
