@@ -1,0 +1,43 @@
+Option Strict On
+
+Imports System.IO
+Imports System.Xml.Serialization
+
+''' <summary>
+''' An EDI schema: the tree of segments, each with its elements, as read from the schema XML file.
+''' </summary>
+<Serializable()> _
+Public Class Message
+
+    Public Segments As Segments
+
+    Public Sub New()
+        Segments = New Segments()
+    End Sub
+
+    ''' <summary>
+    ''' Reads a schema file written as this class's XML and returns it as a new Message.
+    ''' </summary>
+    Public Function Deserialize(ByVal SchemaFile As String) As Message
+        Dim serializer As New XmlSerializer(GetType(Message))
+        Using stream As New FileStream(SchemaFile, FileMode.Open, FileAccess.Read, FileShare.Read)
+            Return CType(serializer.Deserialize(stream), Message)
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Sets seg to the first segment, top level first and then depth-first below it, whose startTag
+    ''' is startTag, or to Nothing when none has it.
+    ''' </summary>
+    Public Sub GetSegmentByStartTag(ByVal startTag As String, ByRef seg As Segment)
+        seg = Nothing
+        For Each xseg As Segment In Segments
+            If xseg.startTag = startTag Then
+                seg = xseg
+            Else
+                seg = xseg.GetSegmentByStartTag(startTag)
+            End If
+            If seg IsNot Nothing Then Exit For
+        Next
+    End Sub
+End Class

@@ -1,0 +1,70 @@
+Imports System.IO
+Imports System.Runtime.Serialization.Formatters.Binary
+Imports Xunit
+Imports DrataRa.CRStructure
+
+' 002: the type mapping file DBTypeMapping.xml and the column layouts built on it.
+Public Class TypeMappingTests
+
+    Private Shared Function Column(ByVal name As String, ByVal dataType As String, ByVal size As Integer, ByVal decs As Integer) As FileStructure
+        Dim fs As New FileStructure()
+        fs.ActualColumnName = name
+        fs.Datatype = dataType
+        fs.ColumnSize = size
+        fs.ColumnDecs = decs
+        Return fs
+    End Function
+
+    <Fact>
+    Public Sub MappingFile_IsWrittenOnFirstUseAndMapsAColumnToItsDatabaseType()
+        Dim first As New DBTypeMappingFunctions()
+        File.Delete(first.Filename)
+
+        Dim map As New DBTypeMappingFunctions()
+        Assert.True(File.Exists(map.Filename))
+        Dim oracle As DBTypeMappingCollection = map.DBTypes.GetTypes("Oracle")
+        Assert.Equal(12, oracle.Count)
+        Assert.Equal(" Price     DECIMAL(10,2)", Column("dbo.Price", "Decimal", 10, 2).GetCreateTableDefinition(oracle))
+    End Sub
+
+    <Fact>
+    Public Sub InsertUpdateDBType_ReplacesTheMappingOfAnExistingTypeInsteadOfAddingOne()
+        Dim map As New DBTypeMappingFunctions()
+        Assert.True(map.InsertUpdateDBType("MySQL", "String", "TEXT", False))
+        Assert.True(map.LoadDBTypes())
+        Dim mysql As DBTypeMappingCollection = map.DBTypes.GetTypes("MySQL")
+        Assert.Equal(12, mysql.Count)
+        Assert.Equal(" Name     TEXT", Column("Name", "String", 40, 0).GetCreateTableDefinition(mysql))
+
+        map.WriteDefaultSystemTable()
+        Assert.True(map.LoadDBTypes())
+        Assert.Equal(" Name     VARCHAR(40)", Column("Name", "String", 40, 0).GetCreateTableDefinition(map.DBTypes.GetTypes("MySQL")))
+    End Sub
+
+    <Fact>
+    Public Sub CreateTableDefinition_SizesOnlyWhereTheMappingSaysAndDropsDecimalsNotBelowTheSize()
+        Dim map As New DBTypeMappingFunctions()
+        Dim oracle As DBTypeMappingCollection = map.DBTypes.GetTypes("Oracle")
+        Assert.Equal(" Shipped     DATE", Column("Shipped", "DateTime", 8, 0).GetCreateTableDefinition(oracle))
+        Assert.Equal(" Rate     DECIMAL(4)", Column("Rate", "Decimal", 4, 4).GetCreateTableDefinition(oracle))
+        Assert.Equal(" Note     VARCHAR(12)", Column("Note", "Memo", 12, 0).GetCreateTableDefinition(oracle))
+    End Sub
+
+    <Fact>
+    Public Sub ColumnLayout_CrossesTheWireAsABinaryStreamWithItsColumnsInOrder()
+        Dim layout As New CRFileStructure()
+        layout.Add(Column("ID", "Integer", 9, 0))
+        layout.Add(Column("NAME", "String", 30, 0))
+        Dim stream As New MemoryStream()
+        Dim bf As New BinaryFormatter()
+        bf.Serialize(stream, layout)
+        stream.Position = 0
+
+        Dim names As New List(Of String)
+        For Each fs As FileStructure In CType(bf.Deserialize(stream), CRFileStructure)
+            names.Add(fs.ActualColumnName)
+        Next
+        Assert.Equal(New String() {"ID", "NAME"}, names.ToArray())
+    End Sub
+
+End Class
