@@ -129,7 +129,7 @@ namespace ValroDex
 
                 TraceLog("Opening Excel file: " + cmds.FileName);
                 fs = File.OpenRead(cmds.FileName);
-                wb = NPOI.SS.UserModel.WorkbookFactory.Create(fs);
+                wb = new NPOI.HSSF.UserModel.HSSFWorkbook(fs);
                 fs.Close();
                 fs = null;
                 sheet = wb.GetSheetAt(0);

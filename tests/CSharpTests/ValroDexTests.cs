@@ -84,7 +84,7 @@ namespace CSharpTests
 
             IWorkbook wb;
             using (FileStream fs = File.OpenRead(xls))
-                wb = WorkbookFactory.Create(fs);
+                wb = new HSSFWorkbook(fs);
             ISheet sheet = wb.GetSheetAt(0);
             Assert.Equal("Data", sheet.SheetName);
             Assert.Equal("Other", wb.GetSheetAt(1).SheetName);
