@@ -46,12 +46,17 @@ End Class
         Return True
     End Function
 
-    Public Function Item(ByVal Username As String) As CRUser
-        For Each u As CRUser In InnerList
-            If u.Username.ToUpper = Username.ToUpper Then Return u
-        Next
-        Return Nothing
-    End Function
+    ''' <summary>
+    ''' Nothing when there is no user of that name.
+    ''' </summary>
+    Default Public ReadOnly Property Item(ByVal Username As String) As CRUser
+        Get
+            For Each u As CRUser In InnerList
+                If u.Username.ToUpper = Username.ToUpper Then Return u
+            Next
+            Return Nothing
+        End Get
+    End Property
 
     Public Function Remove(ByVal Username As String) As Boolean
         Dim u As CRUser = Item(Username)
