@@ -1422,7 +1422,7 @@ Public Class CRCorLibMethods
         Dim t As New Threading.Thread(AddressOf _ParseVBCodeBlock)
         t.Start()
     End Sub
-    Public Sub ParseVBCodeBlock(ByVal Code As String, ByVal LineDelimiter As Char)
+    Public Sub ParseVBCodeBlock(ByVal Code As String, Optional ByVal LineDelimiter As Char = ControlChars.Lf)
         m_ThreadCode = Code
         m_ThreadDelimiter = LineDelimiter
         m_ThreadVISType = 10
