@@ -402,7 +402,7 @@ Public Class CRSendAndWaitForm
     ''' <summary>
     ''' The cancel flow here is the same as for Escape.
     ''' </summary>
-    Private Sub PictureBox1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox1.DoubleClick
         Me.Cursor = System.Windows.Forms.Cursors.Default
         If MsgBox("Waiting for server response. " & _
                                 "Timeout is set for " & _
@@ -426,7 +426,7 @@ Public Class CRSendAndWaitForm
     ''' <summary>
     ''' The cancel flow here is the same as for Escape.
     ''' </summary>
-    Private Sub lblMessage_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub lblMessage_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblMessage.DoubleClick
         Me.Cursor = System.Windows.Forms.Cursors.Default
         If MsgBox("Waiting for server response. " & _
                                 "Timeout is set for " & _
