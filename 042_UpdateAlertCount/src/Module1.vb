@@ -193,7 +193,7 @@ Module Module1
             '|Get the web service url from the global config
             '---------------------------------------------------------------
             zentavioInitFile = New CRServerInit.CR.CRServerInitFile
-            WebServiceURL = zentavioInitFile.ConfigSettings.ValtaTecEnterpriseWebServiceURL
+            WebServiceURL = zentavioInitFile.ConfigSettings.BlueSkyEnterpriseWebServiceURL
             ScheduledOlapDirectory = zentavioInitFile.ConfigSettings.ScheduledOlapReportsPath
             TraceLog("SecId[" & ProcessFLAG & "]: Starting Process..." & Now.ToShortDateString & " " & Now.ToLongTimeString)
             TraceLog("SecId[" & ProcessFLAG & "]: Working Path: " & System.AppDomain.CurrentDomain.BaseDirectory)

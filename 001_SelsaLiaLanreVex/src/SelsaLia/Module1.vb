@@ -34,7 +34,7 @@ Module Module1
         Try
             Dim crServerInitFile = New CRServerInit.CR.CRServerInitFile
 
-            sWebServiceURL = crServerInitFile.ConfigSettings.ValtaTecEnterpriseWebServiceURL
+            sWebServiceURL = crServerInitFile.ConfigSettings.BlueSkyEnterpriseWebServiceURL
             ' This keeps the URL from being Nothing when the setting is missing.
             nvl(sWebServiceURL)
             crServerInitFile.Cleanup()

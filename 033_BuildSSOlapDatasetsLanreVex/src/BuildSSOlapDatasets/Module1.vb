@@ -199,7 +199,7 @@ Module Module1
             '*************************************************************************************************************
 
             zentavioInitFile = New CRServerInit.CR.CRServerInitFile
-            WebServiceURL = zentavioInitFile.ConfigSettings.ValtaTecEnterpriseWebServiceURL
+            WebServiceURL = zentavioInitFile.ConfigSettings.BlueSkyEnterpriseWebServiceURL
             ScheduledOlapDirectory = zentavioInitFile.ConfigSettings.ScheduledOlapReportsPath
             ' Paths are joined by plain concatenation. ScheduledOlapReportsPath must therefore end
             ' with a backslash, or the shared folder and the owner report path run into the

@@ -1,0 +1,249 @@
+Imports System.Data
+Imports System.IO
+Imports System.IO.Compression
+Imports System.Xml
+Imports NorteVo.LanreVex
+Imports Xunit
+
+''' <summary>The first slice of the LanreVex stand-in, called through the proxy: each test reads back what an earlier call stored.</summary>
+Public Class LanreVexServiceTests
+    Implements IClassFixture(Of ServiceFixture)
+
+    Private ReadOnly S As ServiceFixture
+
+    Public Sub New(ByVal fixture As ServiceFixture)
+        S = fixture
+    End Sub
+
+    Private Shared Function Names(ByVal ds As DataSet, ByVal table As String, ByVal column As String) As List(Of String)
+        Assert.Equal(table, ds.Tables(0).TableName)
+        Return (From r As DataRow In ds.Tables(0).Rows Select CStr(r(column).ToString)).ToList
+    End Function
+
+    <Fact>
+    Public Sub Connection_GivesSeparatorHomeSettingsAndNewIds()
+        Dim ws = S.Proxy()
+        Assert.Equal("[OK]", ws.PingSimple())
+        Assert.Equal("|~|", S.Sep)
+        Assert.Equal("TRUE", S.Fields(ws.ValidateBasicSettings("c"))(1))
+        Assert.Equal(S.Home, ws.GetBlueSkyHome("c"))
+        Assert.Equal({"[OK]", S.Home, S.Home & "/PerformanceBooks"}, S.Fields(ws.GetBlueSkyHomes("c")))
+        Assert.Equal("10", ws.GetAppSettingsParameter("KeepXNumberOfVersions", "c"))
+        Assert.Equal("NONE", ws.GetSystemSetting("ServerCertificate", "c"))
+        Assert.Equal("[OK]-~~", ws.GetSystemLineSeparator("c"))
+        Dim first As Integer = CInt(S.Fields(ws.GetUniqueId("c"))(1))
+        Assert.Equal(first + 1, CInt(S.Fields(ws.GetUniqueId("c"))(1)))
+    End Sub
+
+    <Fact>
+    Public Sub SignOn_AdministratorIsAcceptedAndABadPasswordRefused()
+        Dim ws = S.Proxy()
+        Dim ok() As String = S.Fields(ws.ValidateUserSignon("admin", "admin", "c"))
+        Assert.Equal("TRUE", ok(1))
+        Assert.Equal(S.Home, ok(2))
+        Assert.Equal(S.AdminId, CInt(ok(5)))
+        Assert.Equal({"[OK]", "FALSE"}, S.Fields(ws.ValidateUserSignon("admin", "wrong", "c")))
+        Assert.Equal({"[OK]", "FALSE"}, S.Fields(ws.ValidateUserSignon("nobody", "admin", "c")))
+        Assert.True(ws.IsUserASysAdmin("admin", "c"))
+        Assert.Equal({"admin"}, Names(ws.GetUserById(S.AdminId, "c"), "USERS", "USER_NAME"))
+        Assert.Equal("admin", ws.GetUserName(S.AdminId, "c"))
+        Assert.StartsWith("[ERROR]", ws.GetUserName(9999, "c"))
+        Assert.StartsWith("[ERROR]", ws.GetUserId("nobody", "c"))
+    End Sub
+
+    <Fact>
+    Public Sub UsersAndRoles_ListMembershipAndTheWorldsARoleGives()
+        Dim ws = S.Proxy()
+        Dim userId As Integer = CInt(S.Exec("INSERT INTO USERS (USER_NAME, PASSWORD) VALUES ('ann', 'x'); SELECT last_insert_rowid()"))
+        Dim roleId As Integer = CInt(S.Exec("INSERT INTO ROLES (ROLE_NAME) VALUES ('Sales'); SELECT last_insert_rowid()"))
+        S.Exec("INSERT INTO USER_ROLES VALUES (" & userId & ", " & roleId & ")")
+        Dim worldId As Integer = S.AddDocument("WORLD", "/World/RoleWorld.XML", "RoleWorld", S.AdminId)
+        S.AddDocument("WORLD", "/World/Hidden.XML", "Hidden", S.AdminId)
+        S.Exec("INSERT INTO OBJECT_ROLES VALUES (" & worldId & ", " & roleId & ")")
+        Assert.Contains("ann", Names(ws.GetUsers("c"), "USERS", "USER_NAME"))
+        Assert.Contains("Sales", Names(ws.GetRoles("c"), "ROLES", "ROLE_NAME"))
+        Assert.Equal({"ann"}, Names(ws.GetUsersInRole(roleId, "c"), "USERS", "USER_NAME"))
+        Assert.Equal("TRUE", S.Fields(ws.IsUserInRole(userId, roleId, "c"))(1))
+        Assert.Equal("FALSE", S.Fields(ws.IsUserInRole(S.AdminId, roleId, "c"))(1))
+        Assert.False(ws.IsUserASysAdmin("ann", "c"))
+        Assert.Equal({S.Home & "/World/RoleWorld.XML"}, ws.GetWorldLocationsUserHasAccessTo(userId, "c").Cast(Of String))
+        Assert.Contains(S.Home & "/World/Hidden.XML", ws.GetWorldLocationsUserHasAccessTo(S.AdminId, "c").Cast(Of String))
+        S.Exec("INSERT INTO PROFILES (PROFILE_NAME, WORLD_ID, ROLE_ID) VALUES ('East', " & worldId & ", " & roleId & ")")
+        Assert.Equal(1, ws.GetProfileCountForUserInWorlds(userId, worldId & ",12345", "c"))
+        Assert.Equal(0, ws.GetProfileCountForUserInWorlds(S.AdminId, CStr(worldId), "c"))
+    End Sub
+
+    <Fact>
+    Public Sub Explorer_FolderWorldAndQuery_SavedListedMovedAndDeleted()
+        Dim ws = S.Proxy()
+        Assert.Equal("[OK]", ws.CreateFolder("World", "\", "Plant", "c"))
+        Dim worldId As Integer = CInt(S.Fields(ws.GetUniqueId("c"))(1))
+        Dim worldPath As String = S.Home & "\World\Plant\Output.XML"
+        Assert.Equal("[OK]", ws.SaveWorld(worldId, worldPath, "<World>v1</World>", False, "Output", "Plant output", S.AdminId, "12/15/2026", "c"))
+        Dim queryId As Integer = CInt(S.Fields(ws.GetUniqueId("c"))(1))
+        Dim queryPath As String = S.Home & "/Queries/Daily.XML"
+        Assert.Equal("[OK]", ws.SaveQuery(queryId, worldId, "WORLD", queryPath, "<Query/>", False, "Daily", "Daily output", S.AdminId, "12/15/2026", "c"))
+
+        ' The tree the explorer deserializes into BlueSkyDirectoryNode.
+        Dim tree As New XmlDocument
+        tree.LoadXml(S.Fields(ws.GetDirectoryTree("World", False, "c"))(1))
+        Dim file As XmlNode = tree.SelectSingleNode("/BlueSkyDirectoryNode/Nodes/BlueSkyDirectoryNode[Name='Plant']/Nodes/BlueSkyDirectoryNode[FileName='Output.XML']")
+        Assert.Equal("File", file("Type").InnerText)
+        Assert.Equal("\Plant\", file("RelativePath").InnerText)
+        Assert.Equal(worldId, CInt(S.Fields(ws.GetWorldIdFromPath(file("FullPath").InnerText, "c"))(1)))
+        Assert.Equal("<World>v1</World>", S.Fields(ws.GetWorld(worldPath, False, "c"))(1))
+        Assert.Equal("<Query/>", S.Fields(ws.GetQuery(queryPath, False, "c"))(1))
+        Assert.Equal(queryId, CInt(S.Fields(ws.GetQueryIdFromPath(queryPath, "c"))(1)))
+        Dim meta As DataSet = ws.GetMetadataDescriptions("World", "", "c")
+        Assert.Contains("Plant output", Names(meta, "METADATA", "DESCRIPTION"))
+
+        ' The dependency check before a world is deleted: "[OK]" line, then id..name..location.
+        Dim lines() As String = ws.GetQueriesBasedOnSource(worldId, "WORLD", "c").Split({"~~"}, StringSplitOptions.RemoveEmptyEntries)
+        Assert.Equal(2, lines.Length)
+        Dim q() As String = lines(1).Split({S.Sep}, StringSplitOptions.None)
+        Assert.Equal({CStr(queryId), "Daily", queryPath}, {q(0), q(3), q(5)})
+
+        ' Move out of the folder, which can then be removed; a folder that holds a document stays.
+        Assert.StartsWith("[ERROR]", ws.RemoveFolder("World", "\Plant", "c"))
+        Dim moved As String = S.Home & "/World/Output.XML"
+        Assert.Equal({"[OK]", "TRUE"}, S.Fields(ws.MoveWorld(worldId, worldPath, moved, "c")))
+        Assert.Equal(worldId, CInt(S.Fields(ws.GetWorldIdFromPath(moved, "c"))(1)))
+        Assert.StartsWith("[ERROR]", ws.GetWorldIdFromPath(worldPath, "c"))
+        Assert.Equal("[OK]", ws.RemoveFolder("World", "\Plant", "c"))
+        Assert.False(Directory.Exists(S.Home & "/World/Plant"))
+
+        Dim movedQuery As String = S.Home & "/Queries/Old/Daily.XML"
+        Assert.Equal("TRUE", S.Fields(ws.MoveQuery(queryId, queryPath, movedQuery, "c"))(1))
+        Assert.Equal({"[OK]", "1"}, S.Fields(ws.DeleteQuery(queryId, movedQuery, "c")))
+        Assert.Equal({"[OK]", "1"}, S.Fields(ws.DeleteWorld(worldId, moved, "c")))
+        Assert.StartsWith("[ERROR]", ws.GetWorld(moved, False, "c"))
+        Assert.Equal("FALSE", S.Fields(ws.DoesFileExist(moved, "c"))(1))
+        Assert.Equal("[OK]", ws.GetQueriesBasedOnSource(worldId, "WORLD", "c"))
+    End Sub
+
+    <Fact>
+    Public Sub Explorer_OwnerAndApplicationAreas_FoldersTreesAndDocuments()
+        Dim ws = S.Proxy()
+        Assert.Equal("[OK]", ws.CreateFolderInOlapReports("admin", "\", "Monthly", "c"))
+        Assert.Equal("[OK]", ws.CreateFolderInMSOfficeQueries("admin", "\", "Sheets", "c"))
+        Assert.Equal("[OK]", ws.sysCreateFolder(S.Home & "\Applications\Forecast", "Docs", "c"))
+        Assert.Contains("<Name>Monthly</Name>", ws.GetOlapReportsDirectoryTree("admin", False, "c"))
+        Assert.Contains("<Name>Sheets</Name>", ws.GetMSOfficeQueriesDirectoryTree("admin", False, "c"))
+        Assert.Contains("<Name>Docs</Name>", ws.sysGetDirectoryTree(S.Home & "\Applications\Forecast", False, "c"))
+        Assert.StartsWith("[ERROR]", ws.GetDirectoryTree("World", True, "c"))
+
+        Dim report As Integer = S.AddDocument("OLAPREPORT", "/OlapReports/admin/Monthly/Sales.XML", "Sales", S.AdminId)
+        Assert.Equal(report, CInt(S.Fields(ws.GetOlapReportIdFromPath(S.Home & "/OlapReports/admin/Monthly/Sales.XML", "c"))(1)))
+        Assert.Equal("TRUE", S.Fields(ws.MoveOlapReport(report, "admin", S.Home & "/OlapReports/admin/Monthly/Sales.XML", S.Home & "/OlapReports/admin/Sales.XML", "c"))(1))
+        Assert.Equal("admin" & S.Sep & S.AdminId, ws.GetOlapReportOwnerInfo(report, "c"))
+        Assert.Equal("Sales", ws.GetOlapReportNameById(report, "admin", "c"))
+        Assert.StartsWith("[ERROR]", ws.GetOlapReportNameById(report, "ann2", "c"))
+        Assert.Equal("[OK]", ws.RemoveFolderInOlapReports("admin", "\Monthly", "c"))
+        Assert.Equal("[OK]", ws.RemoveFolderInMSOfficeQueries("admin", "\Sheets", "c"))
+        Assert.Equal("[OK]", ws.sysRemoveFolder(S.Home & "\Applications\Forecast", "Docs", "c"))
+        Assert.Equal("1", S.Fields(ws.DeleteOlapReport(report, S.Home & "/OlapReports/admin/Sales.XML", "admin", "c"))(1))
+
+        Dim dataset As Integer = S.AddDocument("DATASET", "/SPDatasets/Cube.XML", "Cube", S.AdminId)
+        Assert.Equal(dataset, CInt(S.Fields(ws.GetDatasetIdFromPath(S.Home & "/SPDatasets/Cube.XML", "c"))(1)))
+        Assert.Equal("TRUE", S.Fields(ws.MoveDataset(dataset, S.Home & "/SPDatasets/Cube.XML", S.Home & "/SPDatasets/A/Cube.XML", "c"))(1))
+        Assert.Equal("1", S.Fields(ws.DeleteDataset(dataset, S.Home & "/SPDatasets/A/Cube.XML", "c"))(1))
+
+        Dim doc As Integer = S.AddDocument("APPLICATIONDOC", "/Applications/Forecast/F1.XML", "F1", S.AdminId)
+        Assert.Equal(doc, CInt(S.Fields(ws.GetApplicationDocIdFromPath(S.Home & "/Applications/Forecast/F1.XML", "c"))(1)))
+        Assert.Equal("TRUE", S.Fields(ws.MoveApplicationDoc(doc, "Forecast", S.Home & "/Applications/Forecast/F1.XML", S.Home & "/Applications/Forecast/F2.XML", "c"))(1))
+
+        Dim book As Integer = S.AddDocument("PERFORMANCEBOOK", "/PerformanceBooks/Book.XML", "Book", S.AdminId)
+        Dim page As Integer = S.AddDocument("PERFORMANCEBOOKREPORT", "/PerformanceBookReports/Page.XML", "Page", S.AdminId)
+        Assert.Equal(book, CInt(S.Fields(ws.GetPerformanceBookIdFromPath(S.Home & "/PerformanceBooks/Book.XML", "c"))(1)))
+        Assert.Equal(page, CInt(S.Fields(ws.GetPerformanceBookReportIdFromPath(S.Home & "/PerformanceBookReports/Page.XML", "c"))(1)))
+        Assert.Equal("1", S.Fields(ws.DeletePerformanceBook(book, "c"))(1))
+        Assert.Equal("1", S.Fields(ws.DeletePerformanceBookReport(page, "c"))(1))
+        Assert.False(File.Exists(S.Home & "/PerformanceBooks/Book.XML"))
+        Assert.StartsWith("[ERROR]", ws.DeletePerformanceBook(book, "c"))
+    End Sub
+
+    <Fact>
+    Public Sub Explorer_UploadedFileIsRemoved()
+        Dim ws = S.Proxy()
+        Directory.CreateDirectory(S.Home & "/Files")
+        File.WriteAllText(S.Home & "/Files/up.txt", "x")
+        Assert.Equal("TRUE", S.Fields(ws.DoesFileExist(S.Home & "\Files\up.txt", "c"))(1))
+        Assert.Equal("[OK]", S.Fields(ws.RemoveUploadedFile(S.Home & "\Files\up.txt", "c"))(0))
+        Assert.False(File.Exists(S.Home & "/Files/up.txt"))
+        Assert.StartsWith("[ERROR]", ws.RemoveUploadedFile(S.Home & "\Files\up.txt", "c"))
+    End Sub
+
+    <Fact>
+    Public Sub Versioning_NewVersionIsListedAndRolledBack()
+        Dim ws = S.Proxy()
+        Dim worldPath As String = S.Home & "/World/Versioned.XML"
+        Dim id As Integer = CInt(S.Fields(ws.GetUniqueId("c"))(1))
+        ws.SaveWorld(id, worldPath, "<World>first</World>", False, "Versioned", "", S.AdminId, "", "c")
+        Dim msg As String = Nothing
+        Assert.Empty(ws.VersioningGetVersionList(worldPath, "admin", "WORLD", msg, "c"))
+        Dim versions() As VersionFile = ws.VersioningCreateNewVersion(worldPath, "admin", "WORLD", msg, "c")
+        Assert.Equal("[OK]", msg)
+        Assert.Single(versions)
+        ws.SaveWorld(id, worldPath, "<World>second</World>", False, "Versioned", "", S.AdminId, "", "c")
+        Assert.Single(ws.VersioningGetVersionList(worldPath, "admin", "WORLD", msg, "c"))
+        Assert.Empty(ws.VersioningRollbackVersion(versions(0).VersionGroupStamp, "admin", "WORLD", msg, "c"))
+        Assert.Equal("<World>first</World>", S.Fields(ws.GetWorld(worldPath, False, "c"))(1))
+        Assert.NotEmpty(ws.VersioningRollbackVersion("19990101000000000", "admin", "WORLD", msg, "c"))
+        Assert.Null(ws.VersioningCreateNewVersion(S.Home & "/World/None.XML", "admin", "WORLD", msg, "c"))
+        Assert.StartsWith("[ERROR]", msg)
+    End Sub
+
+    <Fact>
+    Public Sub Shares_ListedForTheUserAndTheUsersOfARole()
+        Dim ws = S.Proxy()
+        Dim bob As Integer = CInt(S.Exec("INSERT INTO USERS (USER_NAME, PASSWORD, EMAIL) VALUES ('bob', 'x', 'bob@example.com'); SELECT last_insert_rowid()"))
+        Dim roleId As Integer = CInt(S.Exec("INSERT INTO ROLES (ROLE_NAME) VALUES ('Buyers'); SELECT last_insert_rowid()"))
+        S.Exec("INSERT INTO USER_ROLES VALUES (" & bob & ", " & roleId & ")")
+        Dim report As Integer = S.AddDocument("OLAPREPORT", "/OlapReports/admin/Stock.XML", "Stock", S.AdminId)
+        Dim dataset As Integer = S.AddDocument("DATASET", "/SPDatasets/Stock.XML", "StockSet", S.AdminId)
+        Dim doc As Integer = S.AddDocument("APPLICATIONDOC", "/Applications/Forecast/Plan.XML", "Plan", S.AdminId)
+        S.Exec("INSERT INTO SHARES (OBJECT_ID, SHARED_WITH, SHARED_BY, SHARED_ON) VALUES (" & report & ", 'bob', 'admin', '2026-12-01T10:00:00')")
+        S.Exec("INSERT INTO SHARES (OBJECT_ID, SHARED_WITH, SHARED_BY) VALUES (" & dataset & ", 'Buyers', 'admin')")
+        S.Exec("INSERT INTO SHARES (OBJECT_ID, SHARED_WITH, SHARED_BY, APP_NAME) VALUES (" & doc & ", 'bob', 'admin', 'Forecast')")
+        Assert.Equal({S.Home & "/OlapReports/admin/Stock.XML"}, Names(ws.GetOlapReportSharesBySharedWith("bob", "c"), "OLAPREPORTSHARES", "LOCATION"))
+        Assert.Equal({S.Home & "/SPDatasets/Stock.XML"}, Names(ws.GetDatasetSharesBySharedWith("bob", "c"), "DATASETSHARES", "LOCATION"))
+        Assert.Equal({"Plan"}, Names(ws.GetApplicationDocSharesBySharedWith("bob", "Forecast", "c"), "APPLICATIONDOCSHARES", "NAME"))
+        Assert.Empty(Names(ws.GetApplicationDocSharesBySharedWith("bob", "Other", "c"), "APPLICATIONDOCSHARES", "NAME"))
+        Dim latest As DataTable = ws.GetLatestSharedWorkbooks(bob, "c").Tables(0)
+        Assert.Equal("LATESTSHARES", latest.TableName)
+        Assert.Equal(20261201100000D, CDec(latest.Rows(0)("SHARED_ON")))
+        Assert.Equal("Stock", latest.Rows(0)("RPT_NAME"))
+
+        ' The alert console's lists: users shared with by name or through a role, and the roles.
+        S.Exec("INSERT INTO SHARES (OBJECT_ID, SHARED_WITH) VALUES (" & report & ", 'Buyers')")
+        Assert.Equal({"bob"}, Names(ws.GetAllUsersToRunAlertFor(report, "c"), "ALERTUSERS", "USER_NAME"))
+        Assert.Equal({"Buyers"}, Names(ws.GetRolesSharedWithOlapReport(report, "c"), "ROLES", "ROLE_NAME"))
+    End Sub
+
+    <Fact>
+    Public Sub Alerts_FieldsStoredAndSummarizedPerUser()
+        Dim ws = S.Proxy()
+        Dim report As Integer = S.AddDocument("OLAPREPORT", "/OlapReports/admin/Alerted.XML", "Alerted", S.AdminId)
+        Assert.Equal({"[OK]", "1"}, S.Fields(ws.UpdateAlertUserDetailField(report, S.AdminId, "RECORD_COUNT", "7", "c")))
+        ws.UpdateAlertUserDetailField(report, S.AdminId, "LAST_RAN_ON", "20261215", "c")
+        Assert.StartsWith("[ERROR]", ws.UpdateAlertUserDetailField(report, S.AdminId, "USER_ID", "1", "c"))
+        Dim dt As DataTable = ws.GetAlertUserDetailForEmailSummary("admin", "c").Tables(0)
+        Assert.Equal("ALERTUSERDETAILFOREMAILSUMMARY", dt.TableName)
+        Dim row As DataRow = dt.Select("REPORT_ID = " & report)(0)
+        Assert.Equal({"7", "20261215", "Alerted"}, {CStr(row("RECORD_COUNT")), CStr(row("LAST_RAN_ON")), CStr(row("REPORT_NAME"))})
+        Assert.Equal(dt.Rows.Count, ws.GetAlertUserDetailForEmailSummary("*", "c").Tables(0).Select("USER_NAME = 'admin'").Length)
+        Assert.Empty(ws.GetAlertUserDetailForEmailSummary("nobody", "c").Tables(0).Rows)
+    End Sub
+
+    <Fact>
+    Public Sub KPIPackage_ZipsTheUsersSpreadsheetsOrSaysNone()
+        Dim ws = S.Proxy()
+        Directory.CreateDirectory(S.Home & "/KPISpreadsheets/admin/Q4")
+        File.WriteAllText(S.Home & "/KPISpreadsheets/admin/Q4/kpi.xls", "kpi")
+        Using zip As New ZipArchive(New MemoryStream(Convert.FromBase64String(ws.GetKPISpreadsheetPackage(S.AdminId, "admin", "c"))))
+            Assert.Equal({"Q4/kpi.xls"}, zip.Entries.Select(Function(e) e.FullName.Replace("\", "/")))
+        End Using
+        Assert.Equal("[NONE]", ws.GetKPISpreadsheetPackage(0, "nobody", "c"))
+    End Sub
+
+End Class
