@@ -133,7 +133,9 @@ Partial Public Class LanreVexWebServices
 
 #Region "Documents: save, read, ids, move, delete"
 
-    ''' <summary>Writes a document's file and records its id, type, path, name, owner and source.</summary>
+    ''' <summary>Writes a document's file and records its id, type, path, name, owner and source. A path already recorded keeps
+    ''' its id; a new path takes the id given unless another document holds it (a new id then: the callers read it back
+    ''' with Get...IdFromPath and save again under it).</summary>
     Private Function SaveDocument(ByVal objectType As String, ByVal id As Integer, ByVal docPath As String, ByVal xml As String, ByVal Compressed As Boolean,
                                   ByVal name As String, ByVal description As String, ByVal userId As Integer, ByVal createdDate As String,
                                   Optional ByVal sourceId As Integer = 0, Optional ByVal sourceType As String = Nothing) As String
@@ -142,10 +144,14 @@ Partial Public Class LanreVexWebServices
             Dim target As String = Full(docPath)
             Directory.CreateDirectory(Path.GetDirectoryName(target))
             File.WriteAllText(target, xml)
-            Exec("DELETE FROM OBJECTS WHERE PATH = @p1 AND OBJECT_ID <> @p0", id, Rel(docPath))
-            Exec("INSERT OR IGNORE INTO OBJECTS (OBJECT_ID, OBJECT_TYPE, PATH, OWNER_ID, CREATED_DATE) VALUES (@p0, @p1, @p2, @p3, @p4)", id, objectType, Rel(docPath), userId, createdDate)
-            Exec("UPDATE OBJECTS SET PATH = @p1, NAME = @p2, DESCRIPTION = @p3, SOURCE_ID = @p4, SOURCE_TYPE = @p5, MODIFIED_DATE = @p6 WHERE OBJECT_ID = @p0",
-                 id, Rel(docPath), name, description, sourceId, sourceType, Now.ToString("s"))
+            If ObjectId(docPath) >= 0 Then
+                id = ObjectId(docPath)
+            Else
+                If id <= 0 OrElse Scalar("SELECT COUNT(*) FROM OBJECTS WHERE OBJECT_ID = @p0", id) > 0 Then id = NewId()
+                Exec("INSERT INTO OBJECTS (OBJECT_ID, OBJECT_TYPE, PATH, OWNER_ID, CREATED_DATE) VALUES (@p0, @p1, @p2, @p3, @p4)", id, objectType, Rel(docPath), userId, createdDate)
+            End If
+            Exec("UPDATE OBJECTS SET NAME = @p1, DESCRIPTION = @p2, SOURCE_ID = @p3, SOURCE_TYPE = @p4, MODIFIED_DATE = @p5 WHERE OBJECT_ID = @p0",
+                 id, name, description, sourceId, sourceType, Now.ToString("s"))
             Return Ok()
         Catch ex As Exception
             Return Err(ex.Message)

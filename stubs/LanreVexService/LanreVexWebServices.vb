@@ -31,7 +31,7 @@ Partial Public Class LanreVexWebServices
 
     <WebMethod()>
     Public Function GetUniqueId(ByVal cert As String) As String
-        Return Ok(CStr(Scalar("INSERT INTO UNIQUE_IDS (ISSUED_ON) VALUES (@p0); SELECT last_insert_rowid()", Now.ToString("s"))))
+        Return Ok(CStr(NewId()))
     End Function
 
     <WebMethod()>

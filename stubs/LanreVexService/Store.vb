@@ -125,6 +125,11 @@ Friend Module Store
         Return ds
     End Function
 
+    ''' <summary>A new id for a document (GetUniqueId).</summary>
+    Public Function NewId() As Integer
+        Return CInt(Scalar("INSERT INTO UNIQUE_IDS (ISSUED_ON) VALUES (@p0); SELECT last_insert_rowid()", Now.ToString("s")))
+    End Function
+
     ''' <summary>The id recorded for a document path, or -1.</summary>
     Public Function ObjectId(ByVal anyPath As String) As Integer
         Dim o As Object = Scalar("SELECT OBJECT_ID FROM OBJECTS WHERE PATH = @p0", Rel(anyPath))

@@ -83,6 +83,9 @@ Public Class LanreVexServiceTests
         Dim queryId As Integer = CInt(S.Fields(ws.GetUniqueId("c"))(1))
         Dim queryPath As String = S.Home & "/Queries/Daily.XML"
         Assert.Equal("[OK]", ws.SaveQuery(queryId, worldId, "WORLD", queryPath, "<Query/>", False, "Daily", "Daily output", S.AdminId, "12/15/2026", "c"))
+        ' Saved as another file, the world gets a new id there, which the designers read back; its own path keeps its id.
+        Assert.Equal("[OK]", ws.SaveWorld(worldId, S.Home & "/World/Copy.XML", "<World>v1</World>", False, "Copy", "", S.AdminId, "", "c"))
+        Assert.NotEqual(worldId, CInt(S.Fields(ws.GetWorldIdFromPath(S.Home & "/World/Copy.XML", "c"))(1)))
 
         ' The tree the explorer deserializes into BlueSkyDirectoryNode.
         Dim tree As New XmlDocument
