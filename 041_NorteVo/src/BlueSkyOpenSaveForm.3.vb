@@ -225,6 +225,7 @@ Partial Public Class BlueSkyOpenSaveForm
         Me.btnDelete.Visible = True
         Me.btnFolderUp.Visible = True
         Try
+            cfg = New MyAppConfig(MyAppConfig.BlueSkyApplications.DefaultSettings)
             ' Only Explorer and Open dialogs read ExplorerStartIn. Other dialog types keep
             ' whatever area was already set.
             If (Me.m_DialogType = DialogTypes.Explorer) Or (Me.m_DialogType = DialogTypes.Open) Then

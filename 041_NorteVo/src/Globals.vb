@@ -303,9 +303,9 @@ Public Module Globals
     ''' If ShowDialog throws, the error is swallowed and Result keeps its default (zero) value.
     ''' </summary>
     Public Function bsMessageBox(ByVal Message As String, _
-                                    ByVal Buttons As bsMsgBox.Buttons, _
-                                    ByVal Style As bsMsgBox.MsgBoxStyle, _
-                                    ByVal Header As String) As NorteVo.bsMsgBox.ReturnValues
+                                    Optional ByVal Buttons As bsMsgBox.Buttons = bsMsgBox.Buttons.OkOnly, _
+                                    Optional ByVal Style As bsMsgBox.MsgBoxStyle = bsMsgBox.MsgBoxStyle.Information, _
+                                    Optional ByVal Header As String = "") As NorteVo.bsMsgBox.ReturnValues
 
         Dim Result As NorteVo.bsMsgBox.ReturnValues
 

@@ -167,7 +167,7 @@ Public Class VersionManagement
             Exit Sub
         End If
 
-        Dim vFileItem As VersionFile = Nothing
+        Dim vFileItem As LanreVex.VersionFile = Nothing
 
         ' The selected display text is matched back to a VersionFile case-insensitively, and the
         ' first match wins. This relies on vFiles still being the array that filled lstVersions,

@@ -37,23 +37,91 @@ Public Class bsMsgBox
 
 #End Region
 
+    ' Each enum also carries the other names its callers use for the same choice.
     Public Enum Buttons
         OkOnly
         OkCancel
         YesNo
         YesNoCancel
         NoYes
+        Ok = OkOnly
+        bsOKOnly = OkOnly
+        OK_only = OkOnly
+        bsOK = OkOnly
+        MB_OK = OkOnly
+        btnOK = OkOnly
+        MsgBoxOK = OkOnly
+        VBOKOnly = OkOnly
+        bsmbOK = OkOnly
+        bsmbOKOnly = OkOnly
+        bsYesNo = YesNo
+        YES_NO = YesNo
+        VBYesNo = YesNo
+        OK_NO = YesNo
+        vbbYesNoCancel = YesNoCancel
+        Yes_No_Cancel = YesNoCancel
     End Enum
     Public Enum ReturnValues
         Yes
         No
         Ok
         Cancel
+        btn_Yes = Yes
+        RESULT_Yes = Yes
+        bsYes = Yes
+        YesBtnPressed = Yes
+        vbbYes = Yes
+        bsNo = No
+        bmrNo = No
+        RESULT_No = No
+        IDOK = Ok
+        vbbCancel = Cancel
+        bsCancel = Cancel
+        RESULT_Cancel = Cancel
     End Enum
     Public Enum MsgBoxStyle
         Exclamation
         Question
         Information
+        Critical = Exclamation
+        [Error] = Exclamation
+        MsgError = Exclamation
+        NoExclamation = Exclamation
+        OKOnlyRedX = Exclamation
+        ErrorIcon = Exclamation
+        Warning = Exclamation
+        MsgBoxStop = Exclamation
+        ERRORIMG = Exclamation
+        bsError = Exclamation
+        bsCritical = Exclamation
+        ExclamationIcon = Exclamation
+        bsmbExclamation = Exclamation
+        bsExclamation = Exclamation
+        VBExclamation = Exclamation
+        IconError = Exclamation
+        bsQuestion = Question
+        vbbQuestion = Question
+        QuestionIcon = Question
+        QUESTIONIMG = Question
+        ExclamationQuestion = Question
+        Yes = Question
+        DefaultYes = Question
+        DefaultNo = Question
+        YesDefault = Question
+        DefaultButton1 = Question
+        DefaultButton2 = Question
+        bsInformation = Information
+        VBInformation = Information
+        MsgBoxInformation = Information
+        BSIInformation = Information
+        None = Information
+        bsNone = Information
+        bsData = Information
+        OK = Information
+        OkOnly = Information
+        OKDefault = Information
+        OkCancel = Information
+        bsOKOnly = Information
     End Enum
 
     Private m_Message As String

@@ -61,6 +61,21 @@ Namespace LanreVex
             End If
         End Sub
         
+        '''<remarks/>
+        Public Overloads Sub CreateUserAsync(ByVal UserName As String, ByVal FirstName As String, ByVal LastName As String, ByVal Description As String, ByVal Password As String, ByVal Email As String, ByVal UserType As String, ByVal AllowScheduling As String, ByVal AllowControlCenter As String, ByVal AllowVMI As String, ByVal IsDisabled As String, ByVal cert As String, ByVal userState As Object)
+            If (Me.CreateUserOperationCompleted Is Nothing) Then
+                Me.CreateUserOperationCompleted = AddressOf Me.OnCreateUserOperationCompleted
+            End If
+            Me.InvokeAsync("CreateUser", New Object() {UserName, FirstName, LastName, Description, Password, Email, UserType, AllowScheduling, AllowControlCenter, AllowVMI, IsDisabled, cert}, Me.CreateUserOperationCompleted, userState)
+        End Sub
+        
+        Private Sub OnCreateUserOperationCompleted(ByVal arg As Object)
+            If (Not (Me.CreateUserCompletedEvent) Is Nothing) Then
+                Dim invokeArgs As System.Web.Services.Protocols.InvokeCompletedEventArgs = CType(arg,System.Web.Services.Protocols.InvokeCompletedEventArgs)
+                RaiseEvent CreateUserCompleted(Me, New CreateUserCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
+            End If
+        End Sub
+        
     End Class
     
 End Namespace

@@ -1,0 +1,245 @@
+' Stand-in for Aspose.Cells (no registry serves it): workbooks, sheets, cells and styles with the members the parts
+' call, read and written through NPOI. License.SetLicense refuses every licence, as a licence check must here.
+Imports System.Data
+Imports System.IO
+Imports NPOI.SS.UserModel
+
+Namespace Aspose.Cells
+    Public Class License
+        ''' <summary>Always refuses: no licence file can be checked here, so none is taken as valid.</summary>
+        Public Sub SetLicense(licenseName As String)
+            If Not File.Exists(licenseName) AndAlso Not File.Exists(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, licenseName)) Then
+                Throw New FileNotFoundException("Cannot find license '" & licenseName & "'.", licenseName)
+            End If
+            Throw New InvalidOperationException("The license '" & licenseName & "' is not valid.")
+        End Sub
+    End Class
+
+    Public Class Workbook
+        Friend ReadOnly Book As IWorkbook
+
+        ''' <summary>A new workbook holds one empty sheet, "Sheet1".</summary>
+        Public Sub New()
+            Book = New NPOI.HSSF.UserModel.HSSFWorkbook()
+            Book.CreateSheet("Sheet1")
+            Worksheets = New WorksheetCollection(Me)
+        End Sub
+
+        Public Sub New(fileName As String)
+            Using fs As New FileStream(fileName, FileMode.Open, FileAccess.Read)
+                Book = WorkbookFactory.Create(fs)
+            End Using
+            Worksheets = New WorksheetCollection(Me)
+        End Sub
+
+        Public ReadOnly Property Worksheets As WorksheetCollection
+
+        Public Sub Save(fileName As String)
+            Using fs As New FileStream(fileName, FileMode.Create, FileAccess.Write)
+                Book.Write(fs)
+            End Using
+        End Sub
+    End Class
+
+    Public Class WorksheetCollection
+        Implements IEnumerable
+        Private ReadOnly m_Wb As Workbook
+        Friend Sub New(wb As Workbook)
+            m_Wb = wb
+        End Sub
+
+        Public ReadOnly Property Count As Integer
+            Get
+                Return m_Wb.Book.NumberOfSheets
+            End Get
+        End Property
+
+        ''' <summary>The sheet with this name, or Nothing.</summary>
+        Default Public ReadOnly Property Item(name As String) As Worksheet
+            Get
+                Dim i As Integer = m_Wb.Book.GetSheetIndex(name)
+                Return If(i < 0, Nothing, New Worksheet(m_Wb, i))
+            End Get
+        End Property
+
+        Default Public ReadOnly Property Item(index As Integer) As Worksheet
+            Get
+                Return New Worksheet(m_Wb, index)
+            End Get
+        End Property
+
+        Public Function Add(sheetName As String) As Worksheet
+            m_Wb.Book.CreateSheet(sheetName)
+            Return New Worksheet(m_Wb, m_Wb.Book.NumberOfSheets - 1)
+        End Function
+
+        Public Sub RemoveAt(name As String)
+            Dim i As Integer = m_Wb.Book.GetSheetIndex(name)
+            If i >= 0 Then m_Wb.Book.RemoveSheetAt(i)
+        End Sub
+
+        Public Property ActiveSheetIndex As Integer
+            Get
+                Return m_Wb.Book.ActiveSheetIndex
+            End Get
+            Set(value As Integer)
+                m_Wb.Book.SetActiveSheet(value)
+                m_Wb.Book.SetSelectedTab(value)
+            End Set
+        End Property
+
+        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+            Dim l As New List(Of Worksheet)
+            For i As Integer = 0 To Count - 1
+                l.Add(New Worksheet(m_Wb, i))
+            Next
+            Return l.GetEnumerator()
+        End Function
+    End Class
+
+    Public Class Worksheet
+        Friend ReadOnly Wb As Workbook
+        Friend ReadOnly Sheet As ISheet
+        Friend Sub New(wb As Workbook, index As Integer)
+            Me.Wb = wb
+            Sheet = wb.Book.GetSheetAt(index)
+        End Sub
+
+        Public ReadOnly Property Index As Integer
+            Get
+                Return Wb.Book.GetSheetIndex(Sheet)
+            End Get
+        End Property
+
+        Public ReadOnly Property Name As String
+            Get
+                Return Sheet.SheetName
+            End Get
+        End Property
+
+        Public ReadOnly Property Cells As Cells
+            Get
+                Return New Cells(Me)
+            End Get
+        End Property
+    End Class
+
+    Public Class Cells
+        Private ReadOnly m_Ws As Worksheet
+        Friend Sub New(ws As Worksheet)
+            m_Ws = ws
+        End Sub
+
+        Default Public ReadOnly Property Item(row As Integer, column As Integer) As Cell
+            Get
+                Dim r As IRow = If(m_Ws.Sheet.GetRow(row), m_Ws.Sheet.CreateRow(row))
+                Return New Cell(m_Ws, If(r.GetCell(column), r.CreateCell(column)))
+            End Get
+        End Property
+
+        ''' <summary>The highest column index that holds a cell, or -1 on an empty sheet.</summary>
+        Public ReadOnly Property MaxDataColumn As Integer
+            Get
+                Dim max As Integer = -1
+                For i As Integer = m_Ws.Sheet.FirstRowNum To m_Ws.Sheet.LastRowNum
+                    Dim r As IRow = m_Ws.Sheet.GetRow(i)
+                    If r IsNot Nothing AndAlso r.LastCellNum > 0 Then max = Math.Max(max, r.LastCellNum - 1)
+                Next
+                Return max
+            End Get
+        End Property
+
+        Public Sub Clear()
+            For i As Integer = m_Ws.Sheet.LastRowNum To 0 Step -1
+                Dim r As IRow = m_Ws.Sheet.GetRow(i)
+                If r IsNot Nothing Then m_Ws.Sheet.RemoveRow(r)
+            Next
+        End Sub
+
+        ''' <summary>Writes rowNumber rows and columnNumber columns of the table from (firstRow, firstColumn), with the
+        ''' column names first when isFieldNameShown; dates take dateFormatString, numbers stay numbers.</summary>
+        Public Function ImportDataTable(dataTable As DataTable, isFieldNameShown As Boolean, firstRow As Integer, firstColumn As Integer, rowNumber As Integer, columnNumber As Integer, convertStringToNumber As Boolean, dateFormatString As String) As Integer
+            Dim sheet As ISheet = m_Ws.Sheet
+            Dim dateStyle As ICellStyle = m_Ws.Wb.Book.CreateCellStyle()
+            dateStyle.DataFormat = m_Ws.Wb.Book.CreateDataFormat().GetFormat(dateFormatString)
+            Dim r As Integer = firstRow
+            Dim cols As Integer = Math.Min(columnNumber, dataTable.Columns.Count)
+            If isFieldNameShown Then
+                Dim hr As IRow = If(sheet.GetRow(r), sheet.CreateRow(r))
+                For c As Integer = 0 To cols - 1
+                    hr.CreateCell(firstColumn + c).SetCellValue(dataTable.Columns(c).ColumnName)
+                Next
+                r += 1
+            End If
+            For i As Integer = 0 To Math.Min(rowNumber, dataTable.Rows.Count) - 1
+                Dim row As IRow = If(sheet.GetRow(r), sheet.CreateRow(r))
+                For c As Integer = 0 To cols - 1
+                    Dim v As Object = dataTable.Rows(i)(c)
+                    Dim cell As ICell = row.CreateCell(firstColumn + c)
+                    If v Is Nothing OrElse TypeOf v Is DBNull Then Continue For
+                    If TypeOf v Is Date Then
+                        cell.SetCellValue(CDate(v))
+                        cell.CellStyle = dateStyle
+                    ElseIf TypeOf v Is Boolean Then
+                        cell.SetCellValue(CBool(v))
+                    ElseIf TypeOf v Is IConvertible AndAlso IsNumericType(v) Then
+                        cell.SetCellValue(Convert.ToDouble(v))
+                    ElseIf convertStringToNumber AndAlso IsNumeric(v) Then
+                        cell.SetCellValue(CDbl(v))
+                    Else
+                        cell.SetCellValue(v.ToString())
+                    End If
+                Next
+                r += 1
+            Next
+            Return r - firstRow
+        End Function
+
+        Private Shared Function IsNumericType(v As Object) As Boolean
+            Select Case Type.GetTypeCode(v.GetType())
+                Case TypeCode.Byte, TypeCode.SByte, TypeCode.Int16, TypeCode.UInt16, TypeCode.Int32, TypeCode.UInt32,
+                     TypeCode.Int64, TypeCode.UInt64, TypeCode.Single, TypeCode.Double, TypeCode.Decimal
+                    Return True
+            End Select
+            Return False
+        End Function
+    End Class
+
+    Public Class Cell
+        Private ReadOnly m_Ws As Worksheet
+        Private ReadOnly m_Cell As ICell
+        Friend Sub New(ws As Worksheet, cell As ICell)
+            m_Ws = ws
+            m_Cell = cell
+        End Sub
+
+        Public ReadOnly Property StringValue As String
+            Get
+                Return m_Cell.ToString()
+            End Get
+        End Property
+
+        Public Function GetStyle() As Style
+            Dim f As IFont = m_Cell.CellStyle.GetFont(m_Ws.Wb.Book)
+            Return New Style With {.Font = New Font With {.IsBold = f IsNot Nothing AndAlso f.IsBold}}
+        End Function
+
+        Public Sub SetStyle(style As Style)
+            Dim book As IWorkbook = m_Ws.Wb.Book
+            Dim cs As ICellStyle = book.CreateCellStyle()
+            cs.CloneStyleFrom(m_Cell.CellStyle)
+            Dim f As IFont = book.CreateFont()
+            f.IsBold = style.Font.IsBold
+            cs.SetFont(f)
+            m_Cell.CellStyle = cs
+        End Sub
+    End Class
+
+    Public Class Style
+        Public Property Font As New Font
+    End Class
+
+    Public Class Font
+        Public Property IsBold As Boolean
+    End Class
+End Namespace

@@ -1,0 +1,379 @@
+' Stand-in for DevExpress.XtraTreeList (no registry serves DevExpress): the tree list is a TreeView whose nodes
+' hold one value per column; it holds and returns its nodes, shows the first column's value as the node text
+' and the state image as the node image.
+Imports System.ComponentModel
+Imports System.Drawing
+Imports System.Windows.Forms
+Imports DevExpress.Utils
+Imports DevExpress.XtraTreeList.Columns
+Imports DevExpress.XtraTreeList.Nodes
+
+Namespace DevExpress.XtraTreeList
+    Public Class TreeListOptionsBehavior
+        Public Property DragNodes As Boolean
+        Public Property Editable As Boolean = True
+        Public Property ImmediateEditor As Boolean = True
+    End Class
+    Public Class TreeListOptionsMenu
+        Public Property EnableColumnMenu As Boolean = True
+        Public Property EnableFooterMenu As Boolean = True
+    End Class
+    Public Class TreeListOptionsSelection
+        Public Property InvertSelection As Boolean
+    End Class
+    Public Class TreeListOptionsView
+        Public Property ShowColumns As Boolean = True
+        Public Property ShowFocusedFrame As Boolean = True
+        Public Property ShowHorzLines As Boolean = True
+        Public Property ShowIndicator As Boolean = True
+        Public Property ShowVertLines As Boolean = True
+    End Class
+
+    Public Class FocusedNodeChangedEventArgs
+        Inherits EventArgs
+        Public Sub New(oldNode As TreeListNode, node As TreeListNode)
+            Me.OldNode = oldNode
+            Me.Node = node
+        End Sub
+        Public ReadOnly Property OldNode As TreeListNode
+        Public ReadOnly Property Node As TreeListNode
+    End Class
+
+    Public Delegate Sub FocusedNodeChangedEventHandler(sender As Object, e As FocusedNodeChangedEventArgs)
+
+    Public Class TreeListHitInfo
+        Public Property Node As TreeListNode
+        Public Property Column As TreeListColumn
+    End Class
+
+    Public Class TreeListCellToolTipInfo
+        Public Sub New(node As TreeListNode, column As TreeListColumn, obj As Object)
+            Me.Node = node
+            Me.Column = column
+            Me.Object = obj
+        End Sub
+        Public ReadOnly Property Node As TreeListNode
+        Public ReadOnly Property Column As TreeListColumn
+        Public ReadOnly Property [Object] As Object
+
+        Public Overrides Function Equals(obj As Object) As Boolean
+            Dim o As TreeListCellToolTipInfo = TryCast(obj, TreeListCellToolTipInfo)
+            Return o IsNot Nothing AndAlso o.Node Is Node AndAlso o.Column Is Column
+        End Function
+        Public Overrides Function GetHashCode() As Integer
+            Return If(Node Is Nothing, 0, Node.GetHashCode())
+        End Function
+    End Class
+
+    ''' <summary>The selected nodes: the focused node, if any.</summary>
+    Public Class TreeListMultiSelection
+        Private ReadOnly m_Tree As TreeList
+        Friend Sub New(tree As TreeList)
+            m_Tree = tree
+        End Sub
+        Public ReadOnly Property Count As Integer
+            Get
+                Return If(m_Tree.FocusedNode Is Nothing, 0, 1)
+            End Get
+        End Property
+        Default Public ReadOnly Property Item(index As Integer) As TreeListNode
+            Get
+                Return If(index = 0, m_Tree.FocusedNode, Nothing)
+            End Get
+        End Property
+    End Class
+
+    Public Class TreeList
+        Inherits TreeView
+        Implements ISupportInitialize
+        Private m_NextId As Integer
+        Private m_ToolTipController As ToolTipController
+        Public Event FocusedNodeChanged As FocusedNodeChangedEventHandler
+
+        Public Sub New()
+            HideSelection = False
+            Selection = New TreeListMultiSelection(Me)
+        End Sub
+
+        Public ReadOnly Property Columns As New TreeListColumnCollection
+        Public ReadOnly Property Appearance As New ViewAppearances
+        Public ReadOnly Property LookAndFeel As New DevExpress.LookAndFeel.UserLookAndFeel
+        Public ReadOnly Property OptionsBehavior As New TreeListOptionsBehavior
+        Public ReadOnly Property OptionsMenu As New TreeListOptionsMenu
+        Public ReadOnly Property OptionsSelection As New TreeListOptionsSelection
+        Public ReadOnly Property OptionsView As New TreeListOptionsView
+        Public ReadOnly Property Selection As TreeListMultiSelection
+
+        Public Shadows ReadOnly Property Nodes As TreeListNodes
+            Get
+                Return New TreeListNodes(MyBase.Nodes)
+            End Get
+        End Property
+
+        ''' <summary>The node images; a node's StateImageIndex picks one.</summary>
+        Public Property StateImageList As Object
+            Get
+                Return ImageList
+            End Get
+            Set(value As Object)
+                ImageList = TryCast(value, ImageList)
+            End Set
+        End Property
+
+        Public Property ToolTipController As ToolTipController
+            Get
+                Return m_ToolTipController
+            End Get
+            Set(value As ToolTipController)
+                If m_ToolTipController IsNot Nothing Then m_ToolTipController.Detach(Me)
+                m_ToolTipController = value
+                If value IsNot Nothing Then value.Attach(Me)
+            End Set
+        End Property
+
+        Public Property FocusedNode As TreeListNode
+            Get
+                Return TryCast(SelectedNode, TreeListNode)
+            End Get
+            Set(value As TreeListNode)
+                SelectedNode = value
+            End Set
+        End Property
+
+        Public Sub SetFocusedNode(node As TreeListNode)
+            FocusedNode = node
+        End Sub
+
+        Protected Overrides Sub OnAfterSelect(e As TreeViewEventArgs)
+            MyBase.OnAfterSelect(e)
+            RaiseEvent FocusedNodeChanged(Me, New FocusedNodeChangedEventArgs(Nothing, TryCast(e.Node, TreeListNode)))
+        End Sub
+
+        ''' <summary>Adds a node holding one value per column under parentNode (a TreeListNode, or Nothing for the root).</summary>
+        Public Function AppendNode(nodeData As Object, parentNode As Object) As TreeListNode
+            m_NextId += 1
+            Dim node As New TreeListNode(m_NextId, Me, TryCast(nodeData, Object()))
+            Dim parent As TreeListNode = TryCast(parentNode, TreeListNode)
+            If parent Is Nothing Then
+                MyBase.Nodes.Add(node)
+            Else
+                parent.BaseNodes.Add(node)
+            End If
+            Return node
+        End Function
+
+        Friend Function ColumnIndex(column As Object) As Integer
+            If TypeOf column Is TreeListColumn Then Return Columns.IndexOf(DirectCast(column, TreeListColumn))
+            If TypeOf column Is String Then
+                For i As Integer = 0 To Columns.Count - 1
+                    If String.Equals(Columns(i).FieldName, CStr(column), StringComparison.OrdinalIgnoreCase) OrElse
+                       String.Equals(Columns(i).Name, CStr(column), StringComparison.OrdinalIgnoreCase) Then Return i
+                Next
+                Return -1
+            End If
+            Return CInt(column)
+        End Function
+
+        ''' <summary>The first node, searched depth first, whose value in the column fieldName equals value.</summary>
+        Public Function FindNodeByFieldValue(fieldName As String, value As Object) As TreeListNode
+            Return FindIn(MyBase.Nodes, ColumnIndex(fieldName), value)
+        End Function
+
+        Private Function FindIn(nodes As TreeNodeCollection, col As Integer, value As Object) As TreeListNode
+            For Each n As TreeListNode In nodes
+                If Object.Equals(n(col), value) Then Return n
+                Dim f As TreeListNode = FindIn(n.BaseNodes, col, value)
+                If f IsNot Nothing Then Return f
+            Next
+            Return Nothing
+        End Function
+
+        Public Function CalcHitInfo(pt As Point) As TreeListHitInfo
+            Dim info As New TreeListHitInfo With {.Node = TryCast(GetNodeAt(pt), TreeListNode)}
+            If Columns.Count > 0 Then info.Column = Columns(0)
+            Return info
+        End Function
+
+        Public Function GetNodeIndex(node As TreeListNode) As Integer
+            Return node.Index
+        End Function
+
+        Public Sub SetNodeIndex(node As TreeListNode, index As Integer)
+            Dim owner As TreeNodeCollection = If(node.Parent Is Nothing, MyBase.Nodes, node.Parent.Nodes)
+            If owner.IndexOf(node) = index Then Return
+            node.Remove()
+            owner.Insert(Math.Min(Math.Max(index, 0), owner.Count), node)
+        End Sub
+
+        Public Sub MoveNode(node As TreeListNode, destinationNode As TreeListNode, Optional modifySource As Boolean = True)
+            node.Remove()
+            If destinationNode Is Nothing Then
+                MyBase.Nodes.Add(node)
+            Else
+                destinationNode.BaseNodes.Add(node)
+            End If
+        End Sub
+
+        Public Sub BeginSort()
+        End Sub
+
+        ''' <summary>Sorts the nodes by the column that has a sort order, if any.</summary>
+        Public Sub EndSort()
+            For i As Integer = 0 To Columns.Count - 1
+                If Columns(i).SortOrder <> SortOrder.None Then
+                    TreeViewNodeSorter = New NodeComparer(i, Columns(i).SortOrder = SortOrder.Descending)
+                    Sort()
+                    Exit For
+                End If
+            Next
+        End Sub
+
+        Private Class NodeComparer
+            Implements IComparer
+            Private ReadOnly m_Col As Integer
+            Private ReadOnly m_Desc As Boolean
+            Public Sub New(col As Integer, desc As Boolean)
+                m_Col = col
+                m_Desc = desc
+            End Sub
+            Public Function Compare(x As Object, y As Object) As Integer Implements IComparer.Compare
+                Dim r As Integer = String.Compare(CStr(DirectCast(x, TreeListNode)(m_Col) & ""), CStr(DirectCast(y, TreeListNode)(m_Col) & ""), StringComparison.CurrentCultureIgnoreCase)
+                Return If(m_Desc, -r, r)
+            End Function
+        End Class
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
+    End Class
+End Namespace
+
+Namespace DevExpress.XtraTreeList.Nodes
+    Public Class TreeListNodes
+        Implements IEnumerable
+        Private ReadOnly m_Nodes As TreeNodeCollection
+        Friend Sub New(nodes As TreeNodeCollection)
+            m_Nodes = nodes
+        End Sub
+        Public ReadOnly Property Count As Integer
+            Get
+                Return m_Nodes.Count
+            End Get
+        End Property
+        Default Public ReadOnly Property Item(index As Integer) As TreeListNode
+            Get
+                Return DirectCast(m_Nodes(index), TreeListNode)
+            End Get
+        End Property
+        Public Sub Clear()
+            m_Nodes.Clear()
+        End Sub
+        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+            Return m_Nodes.GetEnumerator()
+        End Function
+    End Class
+
+    Public Class TreeListNode
+        Inherits TreeNode
+        Private ReadOnly m_Values As New List(Of Object)
+        Private ReadOnly m_Tree As TreeList
+
+        Friend Sub New(id As Integer, tree As TreeList, values As Object())
+            Me.Id = id
+            m_Tree = tree
+            If values IsNot Nothing Then m_Values.AddRange(values)
+            Text = If(m_Values.Count > 0 AndAlso m_Values(0) IsNot Nothing, m_Values(0).ToString(), "")
+        End Sub
+
+        Public ReadOnly Property Id As Integer
+
+        Public ReadOnly Property TreeList As TreeList
+            Get
+                Return m_Tree
+            End Get
+        End Property
+
+        ''' <summary>The value in a column, given as its index, its field name or the column itself.</summary>
+        Default Public Property Item(column As Object) As Object
+            Get
+                Dim i As Integer = m_Tree.ColumnIndex(column)
+                Return If(i >= 0 AndAlso i < m_Values.Count, m_Values(i), Nothing)
+            End Get
+            Set(value As Object)
+                Dim i As Integer = m_Tree.ColumnIndex(column)
+                If i < 0 Then Return
+                While m_Values.Count <= i
+                    m_Values.Add(Nothing)
+                End While
+                m_Values(i) = value
+                If i = 0 Then Text = If(value Is Nothing, "", value.ToString())
+            End Set
+        End Property
+
+        Public Shadows ReadOnly Property Nodes As TreeListNodes
+            Get
+                Return New TreeListNodes(MyBase.Nodes)
+            End Get
+        End Property
+
+        Friend ReadOnly Property BaseNodes As TreeNodeCollection
+            Get
+                Return MyBase.Nodes
+            End Get
+        End Property
+
+        Public ReadOnly Property ParentNode As TreeListNode
+            Get
+                Return TryCast(Parent, TreeListNode)
+            End Get
+        End Property
+
+        Public Property Expanded As Boolean
+            Get
+                Return IsExpanded
+            End Get
+            Set(value As Boolean)
+                If value Then Expand() Else Collapse()
+            End Set
+        End Property
+
+        Public Shadows Property StateImageIndex As Integer
+            Get
+                Return ImageIndex
+            End Get
+            Set(value As Integer)
+                ImageIndex = value
+                SelectedImageIndex = value
+            End Set
+        End Property
+    End Class
+End Namespace
+
+Namespace DevExpress.XtraTreeList.Columns
+    Public Class TreeListOptionsColumn
+        Public Property AllowEdit As Boolean = True
+        Public Property AllowMove As Boolean = True
+        Public Property AllowMoveToCustomizationForm As Boolean = True
+        Public Property AllowSort As Boolean = True
+        Public Property [ReadOnly] As Boolean
+        Public Property ShowInCustomizationForm As Boolean = True
+    End Class
+
+    Public Class TreeListColumn
+        Inherits Component
+        Public Property Name As String = ""
+        Public Property Caption As String = ""
+        Public Property FieldName As String = ""
+        Public Property MinWidth As Integer
+        Public Property Width As Integer
+        Public Property Visible As Boolean = True
+        Public Property VisibleIndex As Integer = -1
+        Public Property SortOrder As SortOrder = SortOrder.None
+        Public ReadOnly Property OptionsColumn As New TreeListOptionsColumn
+    End Class
+
+    Public Class TreeListColumnCollection
+        Inherits List(Of TreeListColumn)
+    End Class
+End Namespace
