@@ -96,7 +96,6 @@ Public Class ELDENIAMessages
         ' added before the failure stay in m_Lines.
         Try
             ws = New CyroVia.ELDENIAMessagesWebService.ELDENIAMessageClass
-            ws.Url = "http://www.vendor-news.example/ELDENIAMessages/ELDENIAMessagesService.asmx"
             ' Timeout is in milliseconds: 180000 ms is 3 minutes.
             ws.Timeout = 180000
             s = New Stopwatch
