@@ -424,7 +424,7 @@ Public Class CopyTablesMappings
             Chr(10) & "Would you like to open the file?" & Chr(13) & Chr(10), bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.OkCancel, "Export")
         If result = NorteVo.bsMsgBox.ReturnValues.RESULT_Yes Then
             Try
-                oProcess = New NorteVo.IxviVio.ELDENIAProcess(FileName, "")
+                oProcess = New NorteVo.IxviVio.RSIProcess(FileName, "")
                 oProcess.RunNoWait()
                 oProcess = Nothing
             Catch ex

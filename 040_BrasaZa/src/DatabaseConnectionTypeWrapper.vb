@@ -16,7 +16,7 @@ Public Class DatabaseConnectionTypeWrapper
     End Enum
 
     Private m_ConnectionMode As ConnectionModes
-    Private ws As BrasaZa.LanreVex.LanreVexWebServices
+    Private ws As NorteVo.LanreVex.LanreVexWebServices
 
     Private m_WebServiceURL As String
     Private DBI As DBInstance
@@ -157,7 +157,7 @@ Public Class DatabaseConnectionTypeWrapper
     ''' because a failed ping replaces the proxy and the caller's field must get the new one. The
     ''' timeout is given in seconds and the proxy takes milliseconds, e.g. 180 s becomes 180000.
     ''' </summary>
-    Public Function ValidateWebServiceConnection(ByRef ws As BrasaZa.LanreVex.LanreVexWebServices, ByVal WebServiceURL As String, ByVal TimeoutInSeconds As Integer, ByVal ShowErrors As Boolean) As Boolean
+    Public Function ValidateWebServiceConnection(ByRef ws As NorteVo.LanreVex.LanreVexWebServices, ByVal WebServiceURL As String, ByVal TimeoutInSeconds As Integer, ByVal ShowErrors As Boolean) As Boolean
         Dim i As Integer
 
         Dim PingResult As String
@@ -173,7 +173,7 @@ Public Class DatabaseConnectionTypeWrapper
         Try
             Try
                 If ws Is Nothing Then
-                    ws = New BrasaZa.LanreVex.LanreVexWebServices
+                    ws = New NorteVo.LanreVex.LanreVexWebServices
                     ws.Url = WebServiceURL
                     ws.Timeout = TimeoutInSeconds * 1000
                 End If
@@ -193,7 +193,7 @@ Public Class DatabaseConnectionTypeWrapper
                     ' A failed ping discards the proxy and starts again from a fresh one with the
                     ' same URL and timeout.
                     ws.Dispose()
-                    ws = New BrasaZa.LanreVex.LanreVexWebServices
+                    ws = New NorteVo.LanreVex.LanreVexWebServices
                     ws.Url = WebServiceURL
                     ws.Timeout = TimeoutInSeconds * 1000
                     ' The delay also runs after the third failure, so a service that never answers
@@ -210,7 +210,7 @@ Public Class DatabaseConnectionTypeWrapper
         Finally
             If ws Is Nothing Then
                 ws.Dispose()
-                ws = New BrasaZa.LanreVex.LanreVexWebServices
+                ws = New NorteVo.LanreVex.LanreVexWebServices
                 ws.Url = WebServiceURL
                 ws.Timeout = TimeoutInSeconds * 1000
             End If
@@ -241,7 +241,7 @@ Public Class DatabaseConnectionTypeWrapper
                     ' Every web call pings first: one extra round trip when the service answers,
                     ' up to three when it does not.
                     If ValidateWebServices(ShowErrors) Then
-                        ds = ws.RunQuery(DBConnectionObject.CloneForWebService, sql, m_TimeoutSeconds, Globals.GenCert("RunQuery"))
+                        ds = ws.RunQuery(DBConnectionObject.CloneForWebService, sql, m_TimeoutSeconds, NorteVo.Globals.GenCert("RunQuery"))
                         If ds Is Nothing Then
                         Else
                             If ds.Tables Is Nothing = False Then
@@ -311,7 +311,7 @@ Public Class DatabaseConnectionTypeWrapper
                     RetVal = DBI.RunNonQuery(DBConn, sql, m_TimeoutSeconds, Errs)
                 Case ConnectionModes.WebServices
                     If ValidateWebServices(ShowErrors) Then
-                        ws_result = ws.RunNonQuery(DBConnectionObject.CloneForWebService, sql, RunInTransaction, m_TimeoutSeconds, RetVal, Globals.GenCert("RunNonQuery"))
+                        ws_result = ws.RunNonQuery(DBConnectionObject.CloneForWebService, sql, RunInTransaction, m_TimeoutSeconds, RetVal, NorteVo.Globals.GenCert("RunNonQuery"))
                         If ws_result Is Nothing Then ws_result = ""
                         ' A reply starting with "[ERROR]" is copied whole into Errs. Any other
                         ' reply is ignored, and RetVal comes from the ByRef argument.
@@ -348,7 +348,7 @@ Public Class DatabaseConnectionTypeWrapper
                     d = DBI.GetQuerySchema(CustomSQL, DBTypeMappingName)
                 Case ConnectionModes.WebServices
                     If ValidateWebServices(ShowErrors) Then
-                        fsw = ws.GetQuerySchema(DBConnectionObject.CloneForWebService, CustomSQL, DBTypeMappingName, Globals.GenCert("GetQuerySchema"))
+                        fsw = ws.GetQuerySchema(DBConnectionObject.CloneForWebService, CustomSQL, DBTypeMappingName, NorteVo.Globals.GenCert("GetQuerySchema"))
                         d = New FileStructureCollection
                         d.LoadFromWebServiceArray(fsw)
                     End If
@@ -378,7 +378,7 @@ Public Class DatabaseConnectionTypeWrapper
                     d = DBI.GetTableSchema(CanonicalTableName)
                 Case ConnectionModes.WebServices
                     If ValidateWebServices(ShowErrors) Then
-                        fsw = ws.GetTableSchema(DBConnectionObject.CloneForWebService, CanonicalTableName, Globals.GenCert("GetTableSchema"))
+                        fsw = ws.GetTableSchema(DBConnectionObject.CloneForWebService, CanonicalTableName, NorteVo.Globals.GenCert("GetTableSchema"))
                         d = New FileStructureCollection
                         d.LoadFromWebServiceArray(fsw)
                     End If

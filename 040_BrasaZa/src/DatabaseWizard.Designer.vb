@@ -36,9 +36,9 @@ Partial Class DatabaseWizard
         Dim SuperToolTip5 As DevExpress.Utils.SuperToolTip = New DevExpress.Utils.SuperToolTip
         Dim ToolTipTitleItem5 As DevExpress.Utils.ToolTipTitleItem = New DevExpress.Utils.ToolTipTitleItem
         Dim ToolTipItem5 As DevExpress.Utils.ToolTipItem = New DevExpress.Utils.ToolTipItem
-        Me.Header1 = New ELDENIA.Gui.Wizard.Header
-        Me.Wizard1 = New ELDENIA.Gui.Wizard.Wizard
-        Me.DBTypePage = New ELDENIA.Gui.Wizard.WizardPage
+        Me.Header1 = New VIS.Gui.Wizard.Header
+        Me.Wizard1 = New VIS.Gui.Wizard.Wizard
+        Me.DBTypePage = New VIS.Gui.Wizard.WizardPage
         Me.PictureEdit1 = New DevExpress.XtraEditors.PictureEdit
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
         Me.rdoMySQL = New System.Windows.Forms.RadioButton
@@ -48,14 +48,14 @@ Partial Class DatabaseWizard
         Me.rdoMSSQL = New System.Windows.Forms.RadioButton
         Me.Label1 = New System.Windows.Forms.Label
         Me.Panel1 = New System.Windows.Forms.Panel
-        Me.FinishedPage = New ELDENIA.Gui.Wizard.WizardPage
+        Me.FinishedPage = New VIS.Gui.Wizard.WizardPage
         Me.ERImage = New System.Windows.Forms.Panel
         Me.lblFinalMessage = New DevExpress.XtraEditors.LabelControl
         Me.Progress = New DevExpress.XtraEditors.ProgressBarControl
         Me.lblLoadingMessage = New DevExpress.XtraEditors.LabelControl
         Me.PictureEdit5 = New DevExpress.XtraEditors.PictureEdit
         Me.Panel5 = New System.Windows.Forms.Panel
-        Me.SelectTablesPage = New ELDENIA.Gui.Wizard.WizardPage
+        Me.SelectTablesPage = New VIS.Gui.Wizard.WizardPage
         Me.btnShowAllTables = New System.Windows.Forms.Button
         Me.btnApply = New System.Windows.Forms.Button
         Me.txtFilter = New DevExpress.XtraEditors.TextEdit
@@ -65,14 +65,14 @@ Partial Class DatabaseWizard
         Me.LabelControl3 = New DevExpress.XtraEditors.LabelControl
         Me.PictureEdit4 = New DevExpress.XtraEditors.PictureEdit
         Me.lblTableCount = New System.Windows.Forms.Label
-        Me.SelectDBPage = New ELDENIA.Gui.Wizard.WizardPage
+        Me.SelectDBPage = New VIS.Gui.Wizard.WizardPage
         Me.Panel3 = New System.Windows.Forms.Panel
         Me.lstCatalogs = New DevExpress.XtraEditors.ListBoxControl
         Me.lblDatabaseCatalogs = New DevExpress.XtraEditors.LabelControl
         Me.lblDatabaseID = New DevExpress.XtraEditors.LabelControl
         Me.LabelControl2 = New DevExpress.XtraEditors.LabelControl
         Me.PictureEdit3 = New DevExpress.XtraEditors.PictureEdit
-        Me.ConnectionInfoPage = New ELDENIA.Gui.Wizard.WizardPage
+        Me.ConnectionInfoPage = New VIS.Gui.Wizard.WizardPage
         Me.LabelControl5 = New DevExpress.XtraEditors.LabelControl
         Me.ddFavs = New ScrewTurn.DropDownPanel
         Me.Dbf = New DBFavoritesBookshelf.DBFavorites
@@ -143,7 +143,7 @@ Partial Class DatabaseWizard
         Me.Wizard1.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Wizard1.Location = New System.Drawing.Point(0, 48)
         Me.Wizard1.Name = "Wizard1"
-        Me.Wizard1.Pages.AddRange(New ELDENIA.Gui.Wizard.WizardPage() {Me.DBTypePage, Me.ConnectionInfoPage, Me.SelectDBPage, Me.SelectTablesPage, Me.FinishedPage})
+        Me.Wizard1.Pages.AddRange(New VIS.Gui.Wizard.WizardPage() {Me.DBTypePage, Me.ConnectionInfoPage, Me.SelectDBPage, Me.SelectTablesPage, Me.FinishedPage})
         Me.Wizard1.Size = New System.Drawing.Size(570, 338)
         Me.Wizard1.TabIndex = 1
         '
@@ -804,13 +804,13 @@ Partial Class DatabaseWizard
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents Header1 As ELDENIA.Gui.Wizard.Header
-    Friend WithEvents Wizard1 As ELDENIA.Gui.Wizard.Wizard
-    Friend WithEvents DBTypePage As ELDENIA.Gui.Wizard.WizardPage
+    Friend WithEvents Header1 As VIS.Gui.Wizard.Header
+    Friend WithEvents Wizard1 As VIS.Gui.Wizard.Wizard
+    Friend WithEvents DBTypePage As VIS.Gui.Wizard.WizardPage
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents ConnectionInfoPage As ELDENIA.Gui.Wizard.WizardPage
-    Friend WithEvents SelectDBPage As ELDENIA.Gui.Wizard.WizardPage
-    Friend WithEvents SelectTablesPage As ELDENIA.Gui.Wizard.WizardPage
+    Friend WithEvents ConnectionInfoPage As VIS.Gui.Wizard.WizardPage
+    Friend WithEvents SelectDBPage As VIS.Gui.Wizard.WizardPage
+    Friend WithEvents SelectTablesPage As VIS.Gui.Wizard.WizardPage
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents rdoODBC As System.Windows.Forms.RadioButton
     Friend WithEvents rdoOracle As System.Windows.Forms.RadioButton
@@ -844,7 +844,7 @@ Partial Class DatabaseWizard
     Friend WithEvents cboDrivers As System.Windows.Forms.ComboBox
     Friend WithEvents btnViewConnectString As System.Windows.Forms.LinkLabel
     Friend WithEvents txtCatalog As DevExpress.XtraEditors.TextEdit
-    Friend WithEvents FinishedPage As ELDENIA.Gui.Wizard.WizardPage
+    Friend WithEvents FinishedPage As VIS.Gui.Wizard.WizardPage
     Friend WithEvents Panel5 As System.Windows.Forms.Panel
     Friend WithEvents lblLoadingMessage As DevExpress.XtraEditors.LabelControl
     Friend WithEvents PictureEdit5 As DevExpress.XtraEditors.PictureEdit

@@ -240,7 +240,7 @@ Public Class DatabaseWizard
     ''' OLE DB provider names. For other types the list stays empty. If the helper reports failure
     ''' or throws, the list also stays empty and the wizard still moves on.
     ''' </summary>
-    Private Sub DBTypePage_CloseFromNext(ByVal sender As Object, ByVal e As ELDENIA.Gui.Wizard.PageEventArgs) Handles DBTypePage.CloseFromNext
+    Private Sub DBTypePage_CloseFromNext(ByVal sender As Object, ByVal e As VIS.Gui.Wizard.PageEventArgs) Handles DBTypePage.CloseFromNext
 
         'Variables
         Dim dr As DataRow
@@ -299,7 +299,7 @@ Public Class DatabaseWizard
     ''' values even when the connect fails. The connection is opened only to list catalogs and is
     ''' closed in Finally.
     ''' </summary>
-    Private Sub ConnectionInfoPage_CloseFromNext(ByVal sender As Object, ByVal e As ELDENIA.Gui.Wizard.PageEventArgs) Handles ConnectionInfoPage.CloseFromNext
+    Private Sub ConnectionInfoPage_CloseFromNext(ByVal sender As Object, ByVal e As VIS.Gui.Wizard.PageEventArgs) Handles ConnectionInfoPage.CloseFromNext
         Dim ConnectString, Catalog As String
         Dim dbi As DatabaseClasses.DBInstance = Nothing
         Try
@@ -614,7 +614,7 @@ Public Class DatabaseWizard
     Private Sub Wizard1_CloseFromCancel(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Wizard1.CloseFromCancel
         m_Status = False
     End Sub
-    Private Sub SelectDBPage_CloseFromNext(ByVal sender As Object, ByVal e As ELDENIA.Gui.Wizard.PageEventArgs) Handles SelectDBPage.CloseFromNext
+    Private Sub SelectDBPage_CloseFromNext(ByVal sender As Object, ByVal e As VIS.Gui.Wizard.PageEventArgs) Handles SelectDBPage.CloseFromNext
         FillTablesList()
     End Sub
     ''' <summary>

@@ -262,9 +262,9 @@ Public Class ExportGridDataWizard
         ' Failures to launch the file are swallowed, so the export still counts as done.
         If Globals.bsMessageBox("File created! " & vbNewLine & vbNewLine & "Would you like to open the file?" & vbNewLine, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.ExclamationQuestion, "Export") = bsMsgBox.ReturnValues.Yes Then
             Try
-                Dim Process As NorteVo.IxviVio.ELDENIAProcess
+                Dim Process As NorteVo.IxviVio.RSIProcess
 
-                Process = New IxviVio.ELDENIAProcess(FileName, "")
+                Process = New IxviVio.RSIProcess(FileName, "")
                 Process.RunNoWait()
                 Process = Nothing
 

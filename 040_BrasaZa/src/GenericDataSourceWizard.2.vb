@@ -80,7 +80,7 @@ Partial Public Class GenericDataSourceWizard
 
     End Function
 
-    Private Sub btnViewConnectString_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub btnViewConnectString_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles btnViewConnectString.LinkClicked
         ViewConnectString()
     End Sub
 
@@ -378,19 +378,19 @@ Partial Public Class GenericDataSourceWizard
         End If
     End Sub
 
-    Private Sub ConnectionInfoPage_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ConnectionInfoPage_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ConnectionInfoPage.Click
         ' SwitchStatus is called only while the favourites control is taller than 50.
         If ddFavs.Height > 50 Then
             ddFavs.SwitchStatus()
         End If
     End Sub
 
-    Private Sub ConnectionInfoPage_CloseFromBack(ByVal sender As Object, ByVal e As ELDENIA.Gui.Wizard.PageEventArgs)
+    Private Sub ConnectionInfoPage_CloseFromBack(ByVal sender As Object, ByVal e As VIS.Gui.Wizard.PageEventArgs) Handles ConnectionInfoPage.CloseFromBack
         'go back to the connection type if not connection by properties
         e.Page = DBTypePage
     End Sub
 
-    Private Sub ConnectionInfoPage_CloseFromNext(ByVal sender As Object, ByVal e As ELDENIA.Gui.Wizard.PageEventArgs)
+    Private Sub ConnectionInfoPage_CloseFromNext(ByVal sender As Object, ByVal e As VIS.Gui.Wizard.PageEventArgs) Handles ConnectionInfoPage.CloseFromNext
         'Select the catalog page
         'See if oledb or odbc
         Dim s As String = ""
@@ -467,7 +467,7 @@ Partial Public Class GenericDataSourceWizard
         End Try
     End Sub
 
-    Private Sub SelectDBPage_CloseFromNext(ByVal sender As Object, ByVal e As ELDENIA.Gui.Wizard.PageEventArgs)
+    Private Sub SelectDBPage_CloseFromNext(ByVal sender As Object, ByVal e As VIS.Gui.Wizard.PageEventArgs) Handles SelectDBPage.CloseFromNext
         FillTablesList()
     End Sub
 

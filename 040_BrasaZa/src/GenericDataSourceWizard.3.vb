@@ -2,7 +2,7 @@ Imports System.Data.OleDb
 Imports System.Data.SqlClient
 Imports System.IO
 Imports NorteVo
-Imports ELDENIA.Gui.Wizard
+Imports VIS.Gui.Wizard
 Imports ActiveDatabaseSoftware.ActiveQueryBuilder
 Imports BrasaZa.DatabaseClasses
 
@@ -59,11 +59,11 @@ Partial Public Class GenericDataSourceWizard
 
 #Region " Wizard Pages "
 
-    Private Sub SelectDBPage_ShowFromNext(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SelectDBPage_ShowFromNext(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelectDBPage.ShowFromNext
         lstCatalogs.Select()
     End Sub
 
-    Private Sub SelectTablesPage_CloseFromBack(ByVal sender As Object, ByVal e As ELDENIA.Gui.Wizard.PageEventArgs)
+    Private Sub SelectTablesPage_CloseFromBack(ByVal sender As Object, ByVal e As VIS.Gui.Wizard.PageEventArgs) Handles SelectTablesPage.CloseFromBack
         If rdoExcel.Checked Or rdoAccess.Checked Then
             e.Page = FileConnectionPage
             Exit Sub
@@ -76,7 +76,7 @@ Partial Public Class GenericDataSourceWizard
         End If
     End Sub
 
-    Private Sub SelectTablesPage_CloseFromNext(ByVal sender As Object, ByVal e As ELDENIA.Gui.Wizard.PageEventArgs)
+    Private Sub SelectTablesPage_CloseFromNext(ByVal sender As Object, ByVal e As VIS.Gui.Wizard.PageEventArgs) Handles SelectTablesPage.CloseFromNext
         If lstTables.SelectedIndex >= 0 Then
             ' The selected table is stored only when a row is selected. Otherwise the previous
             ' value is kept.
@@ -84,17 +84,17 @@ Partial Public Class GenericDataSourceWizard
         End If
     End Sub
 
-    Private Sub FinishedPage_CloseFromBack(ByVal sender As Object, ByVal e As ELDENIA.Gui.Wizard.PageEventArgs)
+    Private Sub FinishedPage_CloseFromBack(ByVal sender As Object, ByVal e As VIS.Gui.Wizard.PageEventArgs) Handles FinishedPage.CloseFromBack
         ' This mirrors the skip on Next: with user-supplied SQL, Back returns to the
         ' table-or-query page.
         If rdoAutoOrSupplySQL.SelectedIndex = 1 Then e.Page = TableOrQuery
     End Sub
 
-    Private Sub FinishedPage_CloseFromNext(ByVal sender As Object, ByVal e As ELDENIA.Gui.Wizard.PageEventArgs)
+    Private Sub FinishedPage_CloseFromNext(ByVal sender As Object, ByVal e As VIS.Gui.Wizard.PageEventArgs) Handles FinishedPage.CloseFromNext
         SaveLocalDataObject()
     End Sub
 
-    Private Sub FinishedPage_ShowFromNext(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FinishedPage_ShowFromNext(ByVal sender As Object, ByVal e As System.EventArgs) Handles FinishedPage.ShowFromNext
         Dim sqlText As String = ""
         Dim lf As String
         Dim crlf As String = vbCrLf
@@ -136,7 +136,7 @@ Partial Public Class GenericDataSourceWizard
 
 #Region "Table / Query"
 
-    Private Sub rdoAutoOrSupplySQL_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rdoAutoOrSupplySQL_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdoAutoOrSupplySQL.SelectedIndexChanged
         If rdoAutoOrSupplySQL.SelectedIndex = 0 Then
             txtSQLStatement.Properties.ReadOnly = True
             txtSQLStatement.BackColor = Color.LightYellow
@@ -195,7 +195,7 @@ Partial Public Class GenericDataSourceWizard
 
 #End Region
 
-    Private Sub Wizard1_CloseFromCancel(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub Wizard1_CloseFromCancel(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Wizard1.CloseFromCancel
         ' Cancelling marks the wizard result as not completed.
         m_Status = False
     End Sub
@@ -204,7 +204,7 @@ Partial Public Class GenericDataSourceWizard
 
 #Region " Table Filter "
 
-    Private Sub btnApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApply.Click
         Dim tbl As String = ""
         Dim cnt As Integer = 0
         Dim hold() As String = Nothing
@@ -238,7 +238,7 @@ Partial Public Class GenericDataSourceWizard
         End Try
     End Sub
 
-    Private Sub btnShowAllTables_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnShowAllTables_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShowAllTables.Click
         Dim tbl As String = ""
         Dim cnt As Integer = 0
 
@@ -266,54 +266,54 @@ Partial Public Class GenericDataSourceWizard
 
 #Region " Favorites Panel "
 
-    Private Sub cboDrivers_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cboDrivers_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboDrivers.GotFocus
         ' The favourites panel is toggled only while taller than 50, so focusing or clicking a
         ' connection field collapses an expanded panel and leaves a collapsed one alone. The
         ' handlers below follow the same rule.
         If ddFavs.Height > 50 Then ddFavs.SwitchStatus()
     End Sub
 
-    Private Sub txtServer_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtServer_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtServer.GotFocus
         If ddFavs.Height > 50 Then ddFavs.SwitchStatus()
     End Sub
 
-    Private Sub txtUserName_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtUserName_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtUserName.GotFocus
         If ddFavs.Height > 50 Then ddFavs.SwitchStatus()
     End Sub
 
-    Private Sub txtPassword_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtPassword_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPassword.GotFocus
         If ddFavs.Height > 50 Then ddFavs.SwitchStatus()
     End Sub
 
-    Private Sub txtOtherParams_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtOtherParams_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtOtherParams.GotFocus
         If ddFavs.Height > 50 Then ddFavs.SwitchStatus()
     End Sub
 
-    Private Sub txtCatalog_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtCatalog_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCatalog.GotFocus
         If ddFavs.Height > 50 Then ddFavs.SwitchStatus()
     End Sub
 
-    Private Sub txtFilter_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtFilter_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFilter.GotFocus
         If ddFavs.Height > 50 Then ddFavs.SwitchStatus()
     End Sub
 
-    Private Sub lblDriver_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lblDriver_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblDriver.Click
         If ddFavs.Height > 50 Then ddFavs.SwitchStatus()
     End Sub
 
-    Private Sub lblOtherParams_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lblOtherParams_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblOtherParams.Click
         If ddFavs.Height > 50 Then ddFavs.SwitchStatus()
     End Sub
 
-    Private Sub lblPassword_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lblPassword_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblPassword.Click
         If ddFavs.Height > 50 Then ddFavs.SwitchStatus()
     End Sub
 
-    Private Sub lblServer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lblServer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblServer.Click
         If ddFavs.Height > 50 Then ddFavs.SwitchStatus()
     End Sub
 
-    Private Sub lblUsername_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lblUsername_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblUsername.Click
         If ddFavs.Height > 50 Then ddFavs.SwitchStatus()
     End Sub
 
@@ -321,7 +321,7 @@ Partial Public Class GenericDataSourceWizard
 
 #Region " File Based Connection "
 
-    Private Sub btnSelectFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSelectFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectFile.Click
         Dim fDlg As New OpenFileDialog
         Dim fileName As String = ""
         Dim ex As EventArgs = Nothing
@@ -352,7 +352,7 @@ Partial Public Class GenericDataSourceWizard
         End Try
     End Sub
 
-    Private Sub llViewFileBasedConnectString_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub llViewFileBasedConnectString_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles llViewFileBasedConnectString.LinkClicked
         ViewConnectString()
     End Sub
 
@@ -360,7 +360,7 @@ Partial Public Class GenericDataSourceWizard
 
 #Region " Field Selection "
 
-    Private Sub SelectFieldsPage_ShowFromNext(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SelectFieldsPage_ShowFromNext(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelectFieldsPage.ShowFromNext
         LoadAvailableFields()
     End Sub
 
@@ -368,7 +368,7 @@ Partial Public Class GenericDataSourceWizard
 
 #Region " Table Selection "
 
-    Private Sub btnSelectOneFld_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSelectOneFld_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectOneFld.Click
         Dim pos As Integer
         Dim selItem As String
 
@@ -386,7 +386,7 @@ Partial Public Class GenericDataSourceWizard
         slFields.SelectedIndex = slFields.Items.Count - 1
     End Sub
 
-    Private Sub btnSelectAllFld_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSelectAllFld_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectAllFld.Click
         Dim pos As Integer
         slFields.Items.Clear()
         For pos = 0 To alFields.Items.Count - 1
@@ -394,7 +394,7 @@ Partial Public Class GenericDataSourceWizard
         Next
     End Sub
 
-    Private Sub btnRemoveOneFld_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnRemoveOneFld_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemoveOneFld.Click
         Dim pos As Integer
         Dim selItem() As String
 
@@ -414,22 +414,22 @@ Partial Public Class GenericDataSourceWizard
         End If
     End Sub
 
-    Private Sub btnRemoveAllFld_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnRemoveAllFld_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemoveAllFld.Click
         slFields.Items.Clear()
         If slFields.Items.Count > 0 Then slFields.SelectedIndex = 0
     End Sub
 
-    Private Sub alFields_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub alFields_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles alFields.DoubleClick
         ' Double-click reuses the button handlers, so both paths share the duplicate check and the
         ' selection rules.
         btnSelectOneFld_Click(sender, e)
     End Sub
 
-    Private Sub slFields_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub slFields_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles slFields.DoubleClick
         btnRemoveOneFld_Click(sender, e)
     End Sub
 
-    Private Sub btnMoveUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnMoveUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMoveUp.Click
         Dim newPos As Integer
 
         '**** ONLY ONE ITEM SELECTED
@@ -444,7 +444,7 @@ Partial Public Class GenericDataSourceWizard
         slFields.SelectedIndex = newPos
     End Sub
 
-    Private Sub btnMoveDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnMoveDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMoveDown.Click
         Dim newPos As Integer
 
         '**** ONLY ONE ITEM SELECTED
@@ -463,11 +463,11 @@ Partial Public Class GenericDataSourceWizard
         slFields.SelectedIndex = newPos - 1
     End Sub
 
-    Private Sub SelectTablesPage_ShowFromNext(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SelectTablesPage_ShowFromNext(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelectTablesPage.ShowFromNext
 
     End Sub
 
-    Private Sub llPreviewTheData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub llPreviewTheData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles llPreviewTheData.Click
         Dim [cstr] As String = ""
         Dim dbo As DBInstance = Nothing
         Dim dt As DataTable
@@ -603,7 +603,7 @@ Partial Public Class GenericDataSourceWizard
 
 #Region " Click Close Events "
 
-    Private Sub llExpandSQLWindow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub llExpandSQLWindow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles llExpandSQLWindow.Click
         Dim tew As TextEditorWindow
         Try
             tew = New TextEditorWindow(txtSQLStatement.Text)
@@ -618,7 +618,7 @@ Partial Public Class GenericDataSourceWizard
         End Try
     End Sub
 
-    Private Sub TableOrQuery_CloseFromNext(ByVal sender As Object, ByVal e As ELDENIA.Gui.Wizard.PageEventArgs)
+    Private Sub TableOrQuery_CloseFromNext(ByVal sender As Object, ByVal e As VIS.Gui.Wizard.PageEventArgs) Handles TableOrQuery.CloseFromNext
         ' Index 1 means the user supplies the SQL. Next jumps straight to the finished page,
         ' skipping field selection.
         If rdoAutoOrSupplySQL.SelectedIndex = 1 Then e.Page = FinishedPage
@@ -626,7 +626,7 @@ Partial Public Class GenericDataSourceWizard
 
 #End Region
 
-    Private Sub btnQueryBuilder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnQueryBuilder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnQueryBuilder.Click
         '**** Preserve the data source, meaning save this source
         SaveLocalDataObject()
 
@@ -647,7 +647,7 @@ Partial Public Class GenericDataSourceWizard
 
     Public Delegate Sub ManageParametersClickEventHandler(ByVal sender As Object)
 
-    Private Sub llManageParameters_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub llManageParameters_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles llManageParameters.LinkClicked
         ' The form passes itself as sender. Parameter management is left to whoever subscribes to
         ' this event.
         RaiseEvent ManageParametersClick(Me)

@@ -41,8 +41,8 @@ Partial Public Class GenericDataSourceWizard
     ''' instance and attaches them to the new one.
     ''' </summary>
     Friend WithEvents ToolTipController1 As DevExpress.Utils.ToolTipController
-    Friend WithEvents Wizard1 As ELDENIA.Gui.Wizard.Wizard
-    Friend WithEvents DBTypePage As ELDENIA.Gui.Wizard.WizardPage
+    Friend WithEvents Wizard1 As VIS.Gui.Wizard.Wizard
+    Friend WithEvents DBTypePage As VIS.Gui.Wizard.WizardPage
     Friend WithEvents PictureEdit1 As DevExpress.XtraEditors.PictureEdit
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents rdoOLEDB As System.Windows.Forms.RadioButton
@@ -51,7 +51,7 @@ Partial Public Class GenericDataSourceWizard
     Friend WithEvents rdoMSSQL As System.Windows.Forms.RadioButton
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents ConnectionInfoPage As ELDENIA.Gui.Wizard.WizardPage
+    Friend WithEvents ConnectionInfoPage As VIS.Gui.Wizard.WizardPage
     Friend WithEvents LabelControl5 As DevExpress.XtraEditors.LabelControl
     Friend WithEvents ddFavs As ScrewTurn.DropDownPanel
     Friend WithEvents Dbf As DBFavoritesBookshelf.DBFavorites
@@ -73,26 +73,26 @@ Partial Public Class GenericDataSourceWizard
     Friend WithEvents lblDriver As DevExpress.XtraEditors.LabelControl
     Friend WithEvents PictureEdit2 As DevExpress.XtraEditors.PictureEdit
     Friend WithEvents LabelControl1 As DevExpress.XtraEditors.LabelControl
-    Friend WithEvents SelectDBPage As ELDENIA.Gui.Wizard.WizardPage
+    Friend WithEvents SelectDBPage As VIS.Gui.Wizard.WizardPage
     Friend WithEvents lstCatalogs As DevExpress.XtraEditors.ListBoxControl
     Friend WithEvents lblDatabase As DevExpress.XtraEditors.LabelControl
     Friend WithEvents LabelControl2 As DevExpress.XtraEditors.LabelControl
     Friend WithEvents PictureEdit3 As DevExpress.XtraEditors.PictureEdit
-    Friend WithEvents SelectTablesPage As ELDENIA.Gui.Wizard.WizardPage
+    Friend WithEvents SelectTablesPage As VIS.Gui.Wizard.WizardPage
     Friend WithEvents txtFilter As DevExpress.XtraEditors.TextEdit
     Friend WithEvents LabelControl4 As DevExpress.XtraEditors.LabelControl
     Friend WithEvents lstTables As DevExpress.XtraEditors.ListBoxControl
     Friend WithEvents lblSelectTableViewSheet As DevExpress.XtraEditors.LabelControl
     Friend WithEvents lblTableCount As System.Windows.Forms.Label
-    Friend WithEvents FinishedPage As ELDENIA.Gui.Wizard.WizardPage
-    Friend WithEvents Header1 As ELDENIA.Gui.Wizard.Header
+    Friend WithEvents FinishedPage As VIS.Gui.Wizard.WizardPage
+    Friend WithEvents Header1 As VIS.Gui.Wizard.Header
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents Panel5 As System.Windows.Forms.Panel
     Friend WithEvents Panel4 As System.Windows.Forms.Panel
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
     Friend WithEvents rdoAccess As System.Windows.Forms.RadioButton
     Friend WithEvents rdoExcel As System.Windows.Forms.RadioButton
-    Friend WithEvents FileConnectionPage As ELDENIA.Gui.Wizard.WizardPage
+    Friend WithEvents FileConnectionPage As VIS.Gui.Wizard.WizardPage
     Friend WithEvents btnSelectFile As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents Panel6 As System.Windows.Forms.Panel
     Friend WithEvents txtOfficeFileName As DevExpress.XtraEditors.TextEdit
@@ -105,7 +105,7 @@ Partial Public Class GenericDataSourceWizard
     Friend WithEvents chkExcelHasColumnHeaders As DevExpress.XtraEditors.CheckEdit
     Friend WithEvents chkReadIntermixedColumnsAsText As DevExpress.XtraEditors.CheckEdit
     Friend WithEvents grpOptions As DevExpress.XtraEditors.GroupControl
-    Friend WithEvents SelectFieldsPage As ELDENIA.Gui.Wizard.WizardPage
+    Friend WithEvents SelectFieldsPage As VIS.Gui.Wizard.WizardPage
     Friend WithEvents Panel7 As System.Windows.Forms.Panel
     Friend WithEvents btnRemoveAllFld As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents btnRemoveOneFld As DevExpress.XtraEditors.SimpleButton
@@ -126,7 +126,7 @@ Partial Public Class GenericDataSourceWizard
     Friend WithEvents btnMoveUp As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents llPreviewTheData As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents llExpandSQLWindow As DevExpress.XtraEditors.SimpleButton
-    Friend WithEvents TableOrQuery As ELDENIA.Gui.Wizard.WizardPage
+    Friend WithEvents TableOrQuery As VIS.Gui.Wizard.WizardPage
     Friend WithEvents rdoAutoOrSupplySQL As DevExpress.XtraEditors.RadioGroup
     Friend WithEvents LabelControl9 As DevExpress.XtraEditors.LabelControl
     Friend WithEvents LabelControl3 As DevExpress.XtraEditors.LabelControl

@@ -28,8 +28,8 @@ Partial Public Class LocalDataSourceQueryWizard
         Dim ToolTipTitleItem7 As DevExpress.Utils.ToolTipTitleItem = New DevExpress.Utils.ToolTipTitleItem
         Dim ToolTipItem7 As DevExpress.Utils.ToolTipItem = New DevExpress.Utils.ToolTipItem
         Me.ToolTipController1 = New DevExpress.Utils.ToolTipController(Me.components)
-        Me.Wizard1 = New RSI.Gui.Wizard.Wizard
-        Me.ConnectionInfoPage = New RSI.Gui.Wizard.WizardPage
+        Me.Wizard1 = New VIS.Gui.Wizard.Wizard
+        Me.ConnectionInfoPage = New VIS.Gui.Wizard.WizardPage
         Me.Panel2 = New System.Windows.Forms.Panel
         Me.LabelControl5 = New DevExpress.XtraEditors.LabelControl
         Me.ddFavs = New ScrewTurn.DropDownPanel
@@ -48,7 +48,7 @@ Partial Public Class LocalDataSourceQueryWizard
         Me.lblDriver = New DevExpress.XtraEditors.LabelControl
         Me.PictureEdit2 = New DevExpress.XtraEditors.PictureEdit
         Me.LabelControl1 = New DevExpress.XtraEditors.LabelControl
-        Me.FileConnectionPage = New RSI.Gui.Wizard.WizardPage
+        Me.FileConnectionPage = New VIS.Gui.Wizard.WizardPage
         Me.grpOptions = New DevExpress.XtraEditors.GroupControl
         Me.txtAccessDatabasePassword = New DevExpress.XtraEditors.TextEdit
         Me.lblDatabasePassword = New DevExpress.XtraEditors.LabelControl
@@ -63,7 +63,7 @@ Partial Public Class LocalDataSourceQueryWizard
         Me.LabelControl7 = New DevExpress.XtraEditors.LabelControl
         Me.PictureEdit6 = New DevExpress.XtraEditors.PictureEdit
         Me.LabelControl8 = New DevExpress.XtraEditors.LabelControl
-        Me.DBTypePage = New RSI.Gui.Wizard.WizardPage
+        Me.DBTypePage = New VIS.Gui.Wizard.WizardPage
         Me.PictureEdit1 = New DevExpress.XtraEditors.PictureEdit
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
         Me.rdoAccess = New System.Windows.Forms.RadioButton
@@ -74,14 +74,14 @@ Partial Public Class LocalDataSourceQueryWizard
         Me.rdoMSSQL = New System.Windows.Forms.RadioButton
         Me.Label1 = New System.Windows.Forms.Label
         Me.Panel1 = New System.Windows.Forms.Panel
-        Me.FinishedPage = New RSI.Gui.Wizard.WizardPage
+        Me.FinishedPage = New VIS.Gui.Wizard.WizardPage
         Me.llPreviewTheData = New DevExpress.XtraEditors.SimpleButton
         Me.llExpandSQLWindow = New DevExpress.XtraEditors.SimpleButton
         Me.lblQuery = New DevExpress.XtraEditors.LabelControl
         Me.txtSQLStatement = New DevExpress.XtraEditors.MemoEdit
         Me.rdoAutoOrSupplySQL = New DevExpress.XtraEditors.RadioGroup
         Me.Panel5 = New System.Windows.Forms.Panel
-        Me.SelectFieldsPage = New RSI.Gui.Wizard.WizardPage
+        Me.SelectFieldsPage = New VIS.Gui.Wizard.WizardPage
         Me.btnMoveDown = New DevExpress.XtraEditors.SimpleButton
         Me.btnMoveUp = New DevExpress.XtraEditors.SimpleButton
         Me.Label2 = New System.Windows.Forms.Label
@@ -94,7 +94,7 @@ Partial Public Class LocalDataSourceQueryWizard
         Me.Label10 = New System.Windows.Forms.Label
         Me.Label11 = New System.Windows.Forms.Label
         Me.Panel7 = New System.Windows.Forms.Panel
-        Me.SelectTablesPage = New RSI.Gui.Wizard.WizardPage
+        Me.SelectTablesPage = New VIS.Gui.Wizard.WizardPage
         Me.btnShowAllTables = New DevExpress.XtraEditors.SimpleButton
         Me.btnApply = New DevExpress.XtraEditors.SimpleButton
         Me.Panel4 = New System.Windows.Forms.Panel
@@ -103,13 +103,13 @@ Partial Public Class LocalDataSourceQueryWizard
         Me.lstTables = New DevExpress.XtraEditors.ListBoxControl
         Me.lblSelectTableViewSheet = New DevExpress.XtraEditors.LabelControl
         Me.lblTableCount = New System.Windows.Forms.Label
-        Me.SelectDBPage = New RSI.Gui.Wizard.WizardPage
+        Me.SelectDBPage = New VIS.Gui.Wizard.WizardPage
         Me.Panel3 = New System.Windows.Forms.Panel
         Me.lstCatalogs = New DevExpress.XtraEditors.ListBoxControl
         Me.lblDatabase = New DevExpress.XtraEditors.LabelControl
         Me.LabelControl2 = New DevExpress.XtraEditors.LabelControl
         Me.PictureEdit3 = New DevExpress.XtraEditors.PictureEdit
-        Me.Header1 = New RSI.Gui.Wizard.Header
+        Me.Header1 = New VIS.Gui.Wizard.Header
         Me.Wizard1.SuspendLayout()
         Me.ConnectionInfoPage.SuspendLayout()
         Me.ddFavs.SuspendLayout()
@@ -160,7 +160,7 @@ Partial Public Class LocalDataSourceQueryWizard
         Me.Wizard1.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Wizard1.Location = New System.Drawing.Point(0, 48)
         Me.Wizard1.Name = "Wizard1"
-        Me.Wizard1.Pages.AddRange(New RSI.Gui.Wizard.WizardPage() {Me.DBTypePage, Me.FileConnectionPage, Me.ConnectionInfoPage, Me.SelectDBPage, Me.SelectTablesPage, Me.SelectFieldsPage, Me.FinishedPage})
+        Me.Wizard1.Pages.AddRange(New VIS.Gui.Wizard.WizardPage() {Me.DBTypePage, Me.FileConnectionPage, Me.ConnectionInfoPage, Me.SelectDBPage, Me.SelectTablesPage, Me.SelectFieldsPage, Me.FinishedPage})
         Me.Wizard1.Size = New System.Drawing.Size(568, 336)
         Me.Wizard1.TabIndex = 3
         '

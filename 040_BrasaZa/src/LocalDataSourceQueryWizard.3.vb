@@ -240,7 +240,7 @@ Partial Public Class LocalDataSourceQueryWizard
     ''' Runs when leaving the type page. The visible fields must be set first, because the
     ''' favourites and connect-string code read Visible to decide which values to use.
     ''' </summary>
-    Private Sub DBTypePage_CloseFromNext(ByVal sender As Object, ByVal e As ELDENIA.Gui.Wizard.PageEventArgs)
+    Private Sub DBTypePage_CloseFromNext(ByVal sender As Object, ByVal e As VIS.Gui.Wizard.PageEventArgs) Handles DBTypePage.CloseFromNext
 
         Dim row As DataRow
         Dim ODBCSourceDB As DatabaseClasses.ODBCHelper
@@ -315,7 +315,7 @@ Partial Public Class LocalDataSourceQueryWizard
     ''' The LocalDataSourceQuery flow moves to table selection without calling SaveLocalDataObject.
     ''' The other flows save first.
     ''' </summary>
-    Private Sub FileConnectionPage_CloseFromNext(ByVal sender As Object, ByVal e As ELDENIA.Gui.Wizard.PageEventArgs)
+    Private Sub FileConnectionPage_CloseFromNext(ByVal sender As Object, ByVal e As VIS.Gui.Wizard.PageEventArgs) Handles FileConnectionPage.CloseFromNext
         Try
 
 
@@ -562,7 +562,7 @@ Partial Public Class LocalDataSourceQueryWizard
         End If
         Return ConnectString
     End Function
-    Private Sub btnViewConnectString_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub btnViewConnectString_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles btnViewConnectString.LinkClicked
         ViewConnectString()
     End Sub
     ''' <summary>

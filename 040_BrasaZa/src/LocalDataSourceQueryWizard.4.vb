@@ -9,7 +9,7 @@ Imports DevExpress.XtraGrid.Columns
 Imports DevExpress.XtraPrinting
 Imports DevExpress.Utils
 Imports DevExpress.XtraGrid
-Imports ZalveVan.Wizard
+Imports VIS.Gui.Wizard
 Imports DevExpress.Utils.Menu
 Imports ActiveDatabaseSoftware.ActiveQueryBuilder
 Imports BrasaZa.DatabaseClasses
@@ -160,7 +160,7 @@ Partial Public Class LocalDataSourceQueryWizard
 
     End Sub
 
-    Private Sub ConnectionInfoPage_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ConnectionInfoPage_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ConnectionInfoPage.Click
 
         If ddFavs.Height > 50 Then
             ' The favorites panel is collapsed only when its height is over 50. At 50 or less
@@ -170,13 +170,13 @@ Partial Public Class LocalDataSourceQueryWizard
 
     End Sub
 
-    Private Sub ConnectionInfoPage_CloseFromBack(ByVal sender As Object, ByVal e As PageEventArgs)
+    Private Sub ConnectionInfoPage_CloseFromBack(ByVal sender As Object, ByVal e As PageEventArgs) Handles ConnectionInfoPage.CloseFromBack
 
         e.Page = DBTypePage
 
     End Sub
 
-    Private Sub ConnectionInfoPage_CloseFromNext(ByVal sender As Object, ByVal e As PageEventArgs)
+    Private Sub ConnectionInfoPage_CloseFromNext(ByVal sender As Object, ByVal e As PageEventArgs) Handles ConnectionInfoPage.CloseFromNext
 
         Dim strConnect As String = ""
         Dim dbConn As DatabaseClasses.DBInstance = Nothing
@@ -264,7 +264,7 @@ Partial Public Class LocalDataSourceQueryWizard
 
 #Region " SelectDBPage "
 
-    Private Sub SelectDBPage_CloseFromNext(ByVal sender As Object, ByVal e As PageEventArgs)
+    Private Sub SelectDBPage_CloseFromNext(ByVal sender As Object, ByVal e As PageEventArgs) Handles SelectDBPage.CloseFromNext
 
         FillTablesList()
         ' FillTablesList also sets txtCatalog for MSSQL and OLE DB. Setting it here covers the
@@ -538,9 +538,193 @@ Partial Public Class LocalDataSourceQueryWizard
 
 #End Region
 
+#Region " Field Selection "
+
+    Private Sub SelectFieldsPage_ShowFromNext(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelectFieldsPage.ShowFromNext
+        LoadAvailableFields()
+    End Sub
+
+    Private Sub btnSelectOneFld_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectOneFld.Click
+        Dim pos As Integer
+        Dim selItem As String
+
+        For pos = 0 To alFields.SelectedIndices.Count - 1
+            selItem = alFields.Items(alFields.SelectedIndices(pos))
+            If slFields.Items.IndexOf(selItem) = -1 Then
+                slFields.Items.Add(selItem)
+            End If
+        Next
+        slFields.SelectedIndex = slFields.Items.Count - 1
+    End Sub
+
+    Private Sub btnSelectAllFld_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectAllFld.Click
+        Dim pos As Integer
+        slFields.Items.Clear()
+        For pos = 0 To alFields.Items.Count - 1
+            slFields.Items.Add(alFields.Items(pos))
+        Next
+    End Sub
+
+    Private Sub btnRemoveOneFld_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemoveOneFld.Click
+        Dim pos As Integer
+        Dim selItem() As String
+
+        If slFields.SelectedIndex >= 0 Then
+            ReDim selItem(slFields.SelectedIndices.Count)
+            For pos = 0 To slFields.SelectedIndices.Count - 1
+                selItem(pos) = slFields.Items(slFields.SelectedIndices(pos))
+            Next
+            For pos = 0 To slFields.SelectedIndices.Count - 1
+                slFields.Items.Remove(selItem(pos))
+            Next
+            If slFields.Items.Count > 0 Then slFields.SelectedIndex = slFields.Items.Count - 1
+        End If
+    End Sub
+
+    Private Sub btnRemoveAllFld_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemoveAllFld.Click
+        slFields.Items.Clear()
+    End Sub
+
+    Private Sub alFields_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles alFields.DoubleClick
+        btnSelectOneFld_Click(sender, e)
+    End Sub
+
+    Private Sub slFields_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles slFields.DoubleClick
+        btnRemoveOneFld_Click(sender, e)
+    End Sub
+
+    Private Sub btnMoveUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMoveUp.Click
+        Dim newPos As Integer
+
+        If slFields.SelectedIndices.Count <> 1 Then Exit Sub
+        If slFields.SelectedIndex = 0 Then Exit Sub
+        newPos = slFields.SelectedIndex - 1
+        slFields.Items.Insert(newPos, slFields.Items(slFields.SelectedIndex))
+        slFields.Items.RemoveAt(slFields.SelectedIndex)
+        slFields.SelectedIndex = newPos
+    End Sub
+
+    Private Sub btnMoveDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMoveDown.Click
+        Dim newPos As Integer
+
+        If slFields.SelectedIndices.Count <> 1 Then Exit Sub
+        If slFields.SelectedIndex = slFields.Items.Count - 1 Then Exit Sub
+        ' The copy goes two slots down while the original still holds its slot; removing the
+        ' original moves the copy up one.
+        newPos = slFields.SelectedIndex + 2
+        slFields.Items.Insert(newPos, slFields.Items(slFields.SelectedIndex))
+        slFields.Items.RemoveAt(slFields.SelectedIndex)
+        slFields.SelectedIndex = newPos - 1
+    End Sub
+
+    Private Sub llPreviewTheData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles llPreviewTheData.Click
+        Dim [cstr] As String = ""
+        Dim dbo As DBInstance = Nothing
+        Dim dt As DataTable
+        Dim maxErrStr As String = ""
+        Dim msx As Integer
+        Dim maxMin As NoteAndAskMaxTimeout
+
+        Try
+            Me.Cursor = Cursors.WaitCursor
+
+            If rdoOLEDB.Checked Then
+                m_ConnectionType = ConnectionTypes.Oledb
+                [cstr] = BuildOLEDBConnectString()
+            End If
+            If rdoODBC.Checked Then
+                m_ConnectionType = ConnectionTypes.Odbc
+                [cstr] = BuildODBCConnectString()
+            End If
+            If rdoMSSQL.Checked Then
+                m_ConnectionType = ConnectionTypes.MsSql
+                [cstr] = BuildMSSQLConnectString()
+            End If
+            If rdoOracle.Checked Then
+                m_ConnectionType = ConnectionTypes.Oracle
+                [cstr] = BuildOracleConnectString()
+            End If
+            If rdoExcel.Checked Then
+                m_ConnectionType = ConnectionTypes.Oledb
+                [cstr] = BuildExcelConnectString()
+            End If
+            If rdoAccess.Checked Then
+                m_ConnectionType = ConnectionTypes.Oledb
+                [cstr] = BuildAccessConnectString()
+            End If
+            ' A source given through the ConnectString property (no type button checked) keeps it.
+            If [cstr] <> "" Then m_ConnectString = [cstr]
+
+            maxMin = Nothing
+            msx = 60
+            If Globals.DontAskTimeoutFileExists() = False Then
+                maxMin = New NoteAndAskMaxTimeout
+                maxMin.ShowDialog()
+                If maxMin.Status = False Then Exit Sub
+                msx = maxMin.Timeout
+                maxMin = Nothing
+            Else
+                msx = 120
+            End If
+
+            dbo = New DBInstance(m_ConnectString, m_ConnectionType)
+            dbo.Connect()
+            CreateConnectionObject(dbo)
+
+            dt = dbo.RunQuery(m_ConnectString, m_ConnectionType, txtSQLStatement.Text, msx, maxErrStr)
+            If maxErrStr Is Nothing Then maxErrStr = ""
+            If maxErrStr.Trim <> "" Then
+                bsMessageBox(maxErrStr, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Error, "Error")
+                Exit Sub
+            End If
+            If Not dt Is Nothing Then
+                PreviewData(dt)
+            End If
+
+        Catch ex As Exception
+            bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Error, "Error")
+        Finally
+            If Not dbo Is Nothing Then dbo.Close()
+            dbo = Nothing
+            Me.Cursor = Cursors.Default
+        End Try
+
+    End Sub
+
+    Private Sub PreviewData(ByVal dt As DataTable)
+        Dim pdf As PreviewDataForm
+
+        Try
+            pdf = New PreviewDataForm
+            pdf.SetDataSource(dt, dt.Rows.Count)
+            pdf.SetTitle("Preview...")
+            pdf.ShowDialog()
+        Catch ex As Exception
+            bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Error, "Error")
+        Finally
+            pdf = Nothing
+        End Try
+
+    End Sub
+
+    Private Sub llExpandSQLWindow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles llExpandSQLWindow.Click
+        Dim tew As TextEditorWindow
+        Try
+            tew = New TextEditorWindow(txtSQLStatement.Text)
+            tew.ShowDialog()
+            If tew.Status Then txtSQLStatement.Text = tew.InputText
+        Catch ex As Exception
+            bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Error, "Error")
+        Finally
+            tew = Nothing
+        End Try
+    End Sub
+
+#End Region
+
 #Region " SelectDBPage "
 
-    Private Sub SelectDBPage_ShowFromNext(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SelectDBPage_ShowFromNext(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelectDBPage.ShowFromNext
 
         ' This puts focus on the catalog list as soon as the page opens.
         lstCatalogs.Select()
@@ -551,7 +735,7 @@ Partial Public Class LocalDataSourceQueryWizard
 
 #Region " SelectTablesPage "
 
-    Private Sub SelectTablesPage_CloseFromBack(ByVal sender As Object, ByVal e As PageEventArgs)
+    Private Sub SelectTablesPage_CloseFromBack(ByVal sender As Object, ByVal e As PageEventArgs) Handles SelectTablesPage.CloseFromBack
 
         If rdoExcel.Checked Or rdoAccess.Checked = True Then
             e.Page = FileConnectionPage
@@ -565,7 +749,7 @@ Partial Public Class LocalDataSourceQueryWizard
 
     End Sub
 
-    Private Sub SelectTablesPage_CloseFromNext(ByVal sender As Object, ByVal e As PageEventArgs)
+    Private Sub SelectTablesPage_CloseFromNext(ByVal sender As Object, ByVal e As PageEventArgs) Handles SelectTablesPage.CloseFromNext
 
         If lstTables.SelectedIndex >= 0 Then
             m_LocalDataObject.SelectedTable = lstTables.Items(lstTables.SelectedIndex)
@@ -580,13 +764,13 @@ Partial Public Class LocalDataSourceQueryWizard
 
 #Region " FinishedPage "
 
-    Private Sub FinishedPage_CloseFromNext(ByVal sender As Object, ByVal e As PageEventArgs)
+    Private Sub FinishedPage_CloseFromNext(ByVal sender As Object, ByVal e As PageEventArgs) Handles FinishedPage.CloseFromNext
 
         SaveLocalDataObject()
 
     End Sub
 
-    Private Sub FinishedPage_ShowFromNext(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FinishedPage_ShowFromNext(ByVal sender As Object, ByVal e As System.EventArgs) Handles FinishedPage.ShowFromNext
 
         Dim strSQL As String = ""
         Dim strToReplace As String = vbNewLine
@@ -706,7 +890,7 @@ Partial Public Class LocalDataSourceQueryWizard
 
     End Sub
 
-    Private Sub Wizard1_CloseFromCancel(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub Wizard1_CloseFromCancel(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Wizard1.CloseFromCancel
 
         ' m_Status False marks the wizard as cancelled.
         m_Status = False
@@ -801,7 +985,7 @@ Partial Public Class LocalDataSourceQueryWizard
     End Sub
 
 
-    Private Sub cboDrivers_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cboDrivers_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboDrivers.GotFocus
 
         If ddFavs.Height > 50 Then
             ddFavs.SwitchStatus()
@@ -809,7 +993,7 @@ Partial Public Class LocalDataSourceQueryWizard
 
     End Sub
 
-    Private Sub txtServer_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtServer_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtServer.GotFocus
 
         If ddFavs.Height > 50 Then
             ddFavs.SwitchStatus()
@@ -817,7 +1001,7 @@ Partial Public Class LocalDataSourceQueryWizard
 
     End Sub
 
-    Private Sub txtUserName_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtUserName_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtUserName.GotFocus
 
         If ddFavs.Height > 50 Then
             ddFavs.SwitchStatus()
@@ -825,7 +1009,7 @@ Partial Public Class LocalDataSourceQueryWizard
 
     End Sub
 
-    Private Sub txtPassword_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtPassword_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPassword.GotFocus
 
         If ddFavs.Height > 50 Then
             ddFavs.SwitchStatus()
@@ -833,7 +1017,7 @@ Partial Public Class LocalDataSourceQueryWizard
 
     End Sub
 
-    Private Sub txtOtherParams_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtOtherParams_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtOtherParams.GotFocus
 
         If ddFavs.Height > 50 Then
             ddFavs.SwitchStatus()
@@ -841,7 +1025,7 @@ Partial Public Class LocalDataSourceQueryWizard
 
     End Sub
 
-    Private Sub txtCatalog_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtCatalog_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCatalog.GotFocus
 
         If ddFavs.Height > 50 Then
             ddFavs.SwitchStatus()
@@ -849,7 +1033,7 @@ Partial Public Class LocalDataSourceQueryWizard
 
     End Sub
 
-    Private Sub txtFilter_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtFilter_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFilter.GotFocus
 
         If ddFavs.Height > 50 Then
             ddFavs.SwitchStatus()
@@ -861,7 +1045,7 @@ Partial Public Class LocalDataSourceQueryWizard
 
 #Region " Favorites "
 
-    Private Sub lblDriver_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lblDriver_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblDriver.Click
 
         If ddFavs.Height > 50 Then
             ddFavs.SwitchStatus()
@@ -869,7 +1053,7 @@ Partial Public Class LocalDataSourceQueryWizard
 
     End Sub
 
-    Private Sub lblOtherParams_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lblOtherParams_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblOtherParams.Click
 
         If ddFavs.Height > 50 Then
             ddFavs.SwitchStatus()
@@ -877,7 +1061,7 @@ Partial Public Class LocalDataSourceQueryWizard
 
     End Sub
 
-    Private Sub lblPassword_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lblPassword_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblPassword.Click
 
         If ddFavs.Height > 50 Then
             ddFavs.SwitchStatus()
@@ -885,7 +1069,7 @@ Partial Public Class LocalDataSourceQueryWizard
 
     End Sub
 
-    Private Sub lblServer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lblServer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblServer.Click
 
         If ddFavs.Height > 50 Then
             ddFavs.SwitchStatus()
@@ -893,7 +1077,7 @@ Partial Public Class LocalDataSourceQueryWizard
 
     End Sub
 
-    Private Sub lblUsername_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lblUsername_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblUsername.Click
 
         If ddFavs.Height > 50 Then
             ddFavs.SwitchStatus()
@@ -901,7 +1085,7 @@ Partial Public Class LocalDataSourceQueryWizard
 
     End Sub
 
-    Private Sub btnSelectFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSelectFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectFile.Click
 
         Dim dlgOFD As New OpenFileDialog
         Dim strFilename As String = ""

@@ -1,4 +1,4 @@
-Imports ELDENIA.Gui.Wizard
+Imports VIS.Gui.Wizard
 Imports System.io
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
@@ -15,8 +15,8 @@ Partial Public Class LocalDataSourceQueryWizard
     ''' moves those handlers from the old control to the new one.
     ''' </summary>
     Friend WithEvents ToolTipController1 As DevExpress.Utils.ToolTipController
-    Friend WithEvents Wizard1 As ELDENIA.Gui.Wizard.Wizard
-    Friend WithEvents DBTypePage As ELDENIA.Gui.Wizard.WizardPage
+    Friend WithEvents Wizard1 As VIS.Gui.Wizard.Wizard
+    Friend WithEvents DBTypePage As VIS.Gui.Wizard.WizardPage
     Friend WithEvents PictureEdit1 As DevExpress.XtraEditors.PictureEdit
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents rdoOLEDB As System.Windows.Forms.RadioButton
@@ -25,7 +25,7 @@ Partial Public Class LocalDataSourceQueryWizard
     Friend WithEvents rdoMSSQL As System.Windows.Forms.RadioButton
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents ConnectionInfoPage As ELDENIA.Gui.Wizard.WizardPage
+    Friend WithEvents ConnectionInfoPage As VIS.Gui.Wizard.WizardPage
     Friend WithEvents LabelControl5 As DevExpress.XtraEditors.LabelControl
     Friend WithEvents ddFavs As ScrewTurn.DropDownPanel
     Friend WithEvents Dbf As DBFavoritesBookshelf.DBFavorites
@@ -43,26 +43,26 @@ Partial Public Class LocalDataSourceQueryWizard
     Friend WithEvents lblDriver As DevExpress.XtraEditors.LabelControl
     Friend WithEvents PictureEdit2 As DevExpress.XtraEditors.PictureEdit
     Friend WithEvents LabelControl1 As DevExpress.XtraEditors.LabelControl
-    Friend WithEvents SelectDBPage As ELDENIA.Gui.Wizard.WizardPage
+    Friend WithEvents SelectDBPage As VIS.Gui.Wizard.WizardPage
     Friend WithEvents lstCatalogs As DevExpress.XtraEditors.ListBoxControl
     Friend WithEvents lblDatabase As DevExpress.XtraEditors.LabelControl
     Friend WithEvents LabelControl2 As DevExpress.XtraEditors.LabelControl
     Friend WithEvents PictureEdit3 As DevExpress.XtraEditors.PictureEdit
-    Friend WithEvents SelectTablesPage As ELDENIA.Gui.Wizard.WizardPage
+    Friend WithEvents SelectTablesPage As VIS.Gui.Wizard.WizardPage
     Friend WithEvents txtFilter As DevExpress.XtraEditors.TextEdit
     Friend WithEvents LabelControl4 As DevExpress.XtraEditors.LabelControl
     Friend WithEvents lstTables As DevExpress.XtraEditors.ListBoxControl
     Friend WithEvents lblSelectTableViewSheet As DevExpress.XtraEditors.LabelControl
     Friend WithEvents lblTableCount As System.Windows.Forms.Label
-    Friend WithEvents FinishedPage As ELDENIA.Gui.Wizard.WizardPage
-    Friend WithEvents Header1 As ELDENIA.Gui.Wizard.Header
+    Friend WithEvents FinishedPage As VIS.Gui.Wizard.WizardPage
+    Friend WithEvents Header1 As VIS.Gui.Wizard.Header
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents Panel5 As System.Windows.Forms.Panel
     Friend WithEvents Panel4 As System.Windows.Forms.Panel
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
     Friend WithEvents rdoAccess As System.Windows.Forms.RadioButton
     Friend WithEvents rdoExcel As System.Windows.Forms.RadioButton
-    Friend WithEvents FileConnectionPage As ELDENIA.Gui.Wizard.WizardPage
+    Friend WithEvents FileConnectionPage As VIS.Gui.Wizard.WizardPage
     Friend WithEvents btnSelectFile As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents Panel6 As System.Windows.Forms.Panel
     Friend WithEvents txtOfficeFileName As DevExpress.XtraEditors.TextEdit
@@ -75,7 +75,7 @@ Partial Public Class LocalDataSourceQueryWizard
     Friend WithEvents chkExcelHasColumnHeaders As DevExpress.XtraEditors.CheckEdit
     Friend WithEvents chkReadIntermixedColumnsAsText As DevExpress.XtraEditors.CheckEdit
     Friend WithEvents grpOptions As DevExpress.XtraEditors.GroupControl
-    Friend WithEvents SelectFieldsPage As ELDENIA.Gui.Wizard.WizardPage
+    Friend WithEvents SelectFieldsPage As VIS.Gui.Wizard.WizardPage
     Friend WithEvents Panel7 As System.Windows.Forms.Panel
     Friend WithEvents btnRemoveAllFld As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents btnRemoveOneFld As DevExpress.XtraEditors.SimpleButton
