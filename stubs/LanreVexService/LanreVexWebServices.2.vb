@@ -16,10 +16,10 @@ Partial Public Class LanreVexWebServices
         Directory.CreateDirectory(folder)
         Dim root As DirNode = Node(New DirectoryInfo(folder), folder)
         root.RelativePath = "\"
-        Using sw As New StringWriter
+        Using ms As New MemoryStream, sw As New StreamWriter(ms, New Text.UTF8Encoding(False))
             Dim ser As New XmlSerializer(GetType(DirNode))
             ser.Serialize(sw, root)
-            Return Ok(sw.ToString)
+            Return Ok(Text.Encoding.UTF8.GetString(ms.ToArray))
         End Using
     End Function
 
@@ -335,8 +335,9 @@ Partial Public Class LanreVexWebServices
 
 #Region "Shares, descriptions, recent workbooks, KPI package"
 
+    ''' <summary>The documents of a type shared with a user, by name or through a role, each once (the explorer keys them by LOCATION).</summary>
     Private Function Shares(ByVal tableName As String, ByVal objectType As String, ByVal user As String, Optional ByVal appName As String = Nothing) As DataSet
-        Return Rows(tableName, "SELECT O.OBJECT_ID AS ID, O.NAME, O.DESCRIPTION, U.USER_NAME AS OWNER, @p2 || O.PATH AS LOCATION, S.SHARED_BY, S.SHARED_ON" &
+        Return Rows(tableName, "SELECT DISTINCT O.OBJECT_ID AS ID, O.NAME, O.DESCRIPTION, U.USER_NAME AS OWNER, @p2 || O.PATH AS LOCATION" &
             " FROM SHARES S JOIN OBJECTS O ON O.OBJECT_ID = S.OBJECT_ID LEFT JOIN USERS U ON U.USER_ID = O.OWNER_ID WHERE O.OBJECT_TYPE = @p0" &
             " AND (S.SHARED_WITH = @p1 OR S.SHARED_WITH IN (SELECT R.ROLE_NAME FROM ROLES R JOIN USER_ROLES UR ON UR.ROLE_ID = R.ROLE_ID JOIN USERS X ON X.USER_ID = UR.USER_ID WHERE X.USER_NAME = @p1))" &
             " AND (@p3 IS NULL OR S.APP_NAME = @p3) ORDER BY O.NAME", objectType, user, Home(), appName)
@@ -357,10 +358,11 @@ Partial Public Class LanreVexWebServices
         Return Shares("APPLICATIONDOCSHARES", "APPLICATIONDOC", SharedWith, AppName)
     End Function
 
-    ''' <summary>The descriptions of the documents of an area (of one owner's folder for OlapReports and MSOfficeQueries).</summary>
+    ''' <summary>The descriptions of the documents of an area: of one owner's folder for OlapReports and MSOfficeQueries,
+    ''' of Applications\<name> for "APP:<name>".</summary>
     <WebMethod()>
     Public Function GetMetadataDescriptions(ByVal Area As String, ByVal Owner As String, ByVal cert As String) As DataSet
-        Dim folder As String = Rel(If(Area = "OlapReports" OrElse Area = "MSOfficeQueries", Area & "/" & Owner, Area))
+        Dim folder As String = Rel(If(Area = "OlapReports" OrElse Area = "MSOfficeQueries", Area & "/" & Owner, If(Area.StartsWith("APP:"), "Applications/" & Area.Substring(4), Area)))
         Return Rows("METADATA", "SELECT OBJECT_ID AS ID, NAME, DESCRIPTION, @p1 || PATH AS LOCATION FROM OBJECTS WHERE PATH LIKE @p0 || '/%' ORDER BY PATH", folder, Home())
     End Function
 

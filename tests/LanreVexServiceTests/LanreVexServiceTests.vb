@@ -1,7 +1,7 @@
 Imports System.Data
 Imports System.IO
 Imports System.IO.Compression
-Imports System.Xml
+Imports System.Xml.Serialization
 Imports NorteVo.LanreVex
 Imports Xunit
 
@@ -18,6 +18,11 @@ Public Class LanreVexServiceTests
     Private Shared Function Names(ByVal ds As DataSet, ByVal table As String, ByVal column As String) As List(Of String)
         Assert.Equal(table, ds.Tables(0).TableName)
         Return (From r As DataRow In ds.Tables(0).Rows Select CStr(r(column).ToString)).ToList
+    End Function
+
+    Private Function Tree(ByVal reply As String) As BlueSkyDirectoryNode
+        Dim ser As New XmlSerializer(GetType(BlueSkyDirectoryNode))
+        Return CType(ser.Deserialize(New MemoryStream(Text.Encoding.UTF8.GetBytes(S.Fields(reply)(1)))), BlueSkyDirectoryNode)
     End Function
 
     <Fact>
@@ -87,13 +92,14 @@ Public Class LanreVexServiceTests
         Assert.Equal("[OK]", ws.SaveWorld(worldId, S.Home & "/World/Copy.XML", "<World>v1</World>", False, "Copy", "", S.AdminId, "", "c"))
         Assert.NotEqual(worldId, CInt(S.Fields(ws.GetWorldIdFromPath(S.Home & "/World/Copy.XML", "c"))(1)))
 
-        ' The tree the explorer deserializes into BlueSkyDirectoryNode.
-        Dim tree As New XmlDocument
-        tree.LoadXml(S.Fields(ws.GetDirectoryTree("World", False, "c"))(1))
-        Dim file As XmlNode = tree.SelectSingleNode("/BlueSkyDirectoryNode/Nodes/BlueSkyDirectoryNode[Name='Plant']/Nodes/BlueSkyDirectoryNode[FileName='Output.XML']")
-        Assert.Equal("File", file("Type").InnerText)
-        Assert.Equal("\Plant\", file("RelativePath").InnerText)
-        Assert.Equal(worldId, CInt(S.Fields(ws.GetWorldIdFromPath(file("FullPath").InnerText, "c"))(1)))
+        ' The tree as the explorer reads it: UTF-8 bytes deserialized into BlueSkyDirectoryNode.
+        Dim root As BlueSkyDirectoryNode = Tree(ws.GetDirectoryTree("World", False, "c"))
+        Dim plant As BlueSkyDirectoryNode = root.Nodes.Cast(Of BlueSkyDirectoryNode).Single(Function(n) n.Name = "Plant")
+        Assert.Equal("\Plant", plant.RelativePath)
+        Dim file As BlueSkyDirectoryNode = plant.Nodes(0)
+        Assert.Equal({"Output.XML", "\Plant\"}, {file.FileName, file.RelativePath})
+        Assert.Equal(BlueSkyDirectoryNode.NodeTypes.File, file.Type)
+        Assert.Equal(worldId, CInt(S.Fields(ws.GetWorldIdFromPath(file.FullPath, "c"))(1)))
         Assert.Equal("<World>v1</World>", S.Fields(ws.GetWorld(worldPath, False, "c"))(1))
         Assert.Equal("<Query/>", S.Fields(ws.GetQuery(queryPath, False, "c"))(1))
         Assert.Equal(queryId, CInt(S.Fields(ws.GetQueryIdFromPath(queryPath, "c"))(1)))
@@ -130,9 +136,9 @@ Public Class LanreVexServiceTests
         Assert.Equal("[OK]", ws.CreateFolderInOlapReports("admin", "\", "Monthly", "c"))
         Assert.Equal("[OK]", ws.CreateFolderInMSOfficeQueries("admin", "\", "Sheets", "c"))
         Assert.Equal("[OK]", ws.sysCreateFolder(S.Home & "\Applications\Forecast", "Docs", "c"))
-        Assert.Contains("<Name>Monthly</Name>", ws.GetOlapReportsDirectoryTree("admin", False, "c"))
-        Assert.Contains("<Name>Sheets</Name>", ws.GetMSOfficeQueriesDirectoryTree("admin", False, "c"))
-        Assert.Contains("<Name>Docs</Name>", ws.sysGetDirectoryTree(S.Home & "\Applications\Forecast", False, "c"))
+        Assert.Equal("Monthly", Tree(ws.GetOlapReportsDirectoryTree("admin", False, "c")).Nodes(0).Name)
+        Assert.Equal("Sheets", Tree(ws.GetMSOfficeQueriesDirectoryTree("admin", False, "c")).Nodes(0).Name)
+        Assert.Equal("Docs", Tree(ws.sysGetDirectoryTree(S.Home & "\Applications\Forecast", False, "c")).Nodes(0).Name)
         Assert.StartsWith("[ERROR]", ws.GetDirectoryTree("World", True, "c"))
 
         Dim report As Integer = S.AddDocument("OLAPREPORT", "/OlapReports/admin/Monthly/Sales.XML", "Sales", S.AdminId)
@@ -153,6 +159,8 @@ Public Class LanreVexServiceTests
 
         Dim doc As Integer = S.AddDocument("APPLICATIONDOC", "/Applications/Forecast/F1.XML", "F1", S.AdminId)
         Assert.Equal(doc, CInt(S.Fields(ws.GetApplicationDocIdFromPath(S.Home & "/Applications/Forecast/F1.XML", "c"))(1)))
+        S.Exec("UPDATE OBJECTS SET DESCRIPTION = 'First forecast' WHERE OBJECT_ID = " & doc)
+        Assert.Contains("First forecast", Names(ws.GetMetadataDescriptions("APP:Forecast", "admin", "c"), "METADATA", "DESCRIPTION"))
         Assert.Equal("TRUE", S.Fields(ws.MoveApplicationDoc(doc, "Forecast", S.Home & "/Applications/Forecast/F1.XML", S.Home & "/Applications/Forecast/F2.XML", "c"))(1))
 
         Dim book As Integer = S.AddDocument("PERFORMANCEBOOK", "/PerformanceBooks/Book.XML", "Book", S.AdminId)
@@ -208,6 +216,7 @@ Public Class LanreVexServiceTests
         S.Exec("INSERT INTO SHARES (OBJECT_ID, SHARED_WITH, SHARED_BY, SHARED_ON) VALUES (" & report & ", 'bob', 'admin', '2026-12-01T10:00:00')")
         S.Exec("INSERT INTO SHARES (OBJECT_ID, SHARED_WITH, SHARED_BY) VALUES (" & dataset & ", 'Buyers', 'admin')")
         S.Exec("INSERT INTO SHARES (OBJECT_ID, SHARED_WITH, SHARED_BY, APP_NAME) VALUES (" & doc & ", 'bob', 'admin', 'Forecast')")
+        S.Exec("INSERT INTO SHARES (OBJECT_ID, SHARED_WITH) VALUES (" & report & ", 'Buyers')")
         Assert.Equal({S.Home & "/OlapReports/admin/Stock.XML"}, Names(ws.GetOlapReportSharesBySharedWith("bob", "c"), "OLAPREPORTSHARES", "LOCATION"))
         Assert.Equal({S.Home & "/SPDatasets/Stock.XML"}, Names(ws.GetDatasetSharesBySharedWith("bob", "c"), "DATASETSHARES", "LOCATION"))
         Assert.Equal({"Plan"}, Names(ws.GetApplicationDocSharesBySharedWith("bob", "Forecast", "c"), "APPLICATIONDOCSHARES", "NAME"))
@@ -218,7 +227,6 @@ Public Class LanreVexServiceTests
         Assert.Equal("Stock", latest.Rows(0)("RPT_NAME"))
 
         ' The alert console's lists: users shared with by name or through a role, and the roles.
-        S.Exec("INSERT INTO SHARES (OBJECT_ID, SHARED_WITH) VALUES (" & report & ", 'Buyers')")
         Assert.Equal({"bob"}, Names(ws.GetAllUsersToRunAlertFor(report, "c"), "ALERTUSERS", "USER_NAME"))
         Assert.Equal({"Buyers"}, Names(ws.GetRolesSharedWithOlapReport(report, "c"), "ROLES", "ROLE_NAME"))
     End Sub
