@@ -1,4 +1,5 @@
 ' Stand-in host of the LanreVex web service: serves this folder's ASMX service at http://127.0.0.1:<Port>/LanreVex/
+' (also named http://localhost:<Port>/LanreVex/, as the programs' default URLs name it)
 ' through Mono's ASP.NET runtime (System.Web.Hosting), as xsp4 would. Debian's xsp4 4.2 does not start on Mono 6.8
 ' (it needs Mono.Security.Protocol.Tls, which Mono 6 dropped), so this small HttpListener front takes its place.
 ' Start: mono bin/LanreVexService.exe [port]   (the port defaults to Web.config's appSetting "Port").
@@ -22,6 +23,7 @@ Public Module Host
         Dim app As AspHost = CType(ApplicationHost.CreateApplicationHost(GetType(AspHost), "/LanreVex", appDir), AspHost)
         Dim listener As New HttpListener
         listener.Prefixes.Add("http://127.0.0.1:" & port & "/LanreVex/")
+        listener.Prefixes.Add("http://localhost:" & port & "/LanreVex/")
         listener.Start()
         Console.WriteLine("LanreVex web service listening on http://127.0.0.1:" & port & "/LanreVex/LanreVexWebServices.asmx")
         Do

@@ -29,6 +29,8 @@ Public Class LanreVexServiceTests
     Public Sub Connection_GivesSeparatorHomeSettingsAndNewIds()
         Dim ws = S.Proxy()
         Assert.Equal("[OK]", ws.PingSimple())
+        ' The programs' default URLs name localhost.
+        Assert.Equal("[OK]", New LanreVexWebServices With {.Url = S.Url.Replace("127.0.0.1", "localhost")}.PingSimple())
         Assert.Equal("|~|", S.Sep)
         Assert.Equal("TRUE", S.Fields(ws.ValidateBasicSettings("c"))(1))
         Assert.Equal(S.Home, ws.GetBlueSkyHome("c"))
