@@ -435,14 +435,14 @@ Partial Public Class CRServer
                     p_oSQLSTM = New CRSimpleMessage("OK")
                     With CType(obj, CRSimpleMessage)
 
-                        If .UDF1 = "ODBC" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.DirectODBCConnection)
-                        If .UDF1 = "OLEDB" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.DirectOLEDBConnection)
-                        If .UDF1 = "TDDN" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.DirectTDDNConnection)
-                        If .UDF1 = "BSDB" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.DirectBtrieveDBase)
-                        If .UDF1 = "MYSQL" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.DirectMySQLConnection)
-                        If .UDF1 = "POSTGRESQL" Or .UDF1 = "POSTGRE" Or .UDF1 = "XTREME" Or .UDF1 = "XTREMEDATA" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.DirectPostgreConnection)
-                        If .UDF1 = "ORACLE" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.DirectOracleConnection)
-                        If .UDF1 = "DB2" Or .UDF1 = "DB2DOTNET" Or .UDF1 = "DB2BULK" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.DirectDB2DotNetConnection)
+                        If .UDF1 = "ODBC" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.Odbc)
+                        If .UDF1 = "OLEDB" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.Oledb)
+                        If .UDF1 = "TDDN" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.Teradata)
+                        If .UDF1 = "BSDB" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.SqlLite)
+                        If .UDF1 = "MYSQL" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.MySQL)
+                        If .UDF1 = "POSTGRESQL" Or .UDF1 = "POSTGRE" Or .UDF1 = "XTREME" Or .UDF1 = "XTREMEDATA" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.PostgreSQL)
+                        If .UDF1 = "ORACLE" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.Oracle)
+                        If .UDF1 = "DB2" Or .UDF1 = "DB2DOTNET" Or .UDF1 = "DB2BULK" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.DB2)
 
                         If p_oDatabaseInstance Is Nothing = False Then
                             p_oDBCon = p_oDatabaseInstance.Connect
@@ -494,15 +494,15 @@ Partial Public Class CRServer
                 Try
                     p_oSQLSTM = New CRSimpleMessage("OK")
                     With CType(obj, CRSimpleMessage)
-                        If .UDF1 = "MSSQL" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.DirectSQLConnection)
-                        If .UDF1 = "ODBC" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.DirectODBCConnection)
-                        If .UDF1 = "OLEDB" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.DirectOLEDBConnection)
-                        If .UDF1 = "TDDN" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.DirectTDDNConnection)
-                        If .UDF1 = "BSDB" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.DirectBtrieveDBase)
-                        If .UDF1 = "MYSQL" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.DirectMySQLConnection)
-                        If .UDF1 = "POSTGRESQL" Or .UDF1 = "POSTGRE" Or .UDF1 = "XTREME" Or .UDF1 = "XTREMEDATA" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.DirectPostgreConnection)
-                        If .UDF1 = "ORACLE" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.DirectOracleConnection)
-                        If .UDF1 = "DB2" Or .UDF1 = "DB2DOTNET" Or .UDF1 = "DB2BULK" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.DirectDB2DotNetConnection)
+                        If .UDF1 = "MSSQL" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.MsSql)
+                        If .UDF1 = "ODBC" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.Odbc)
+                        If .UDF1 = "OLEDB" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.Oledb)
+                        If .UDF1 = "TDDN" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.Teradata)
+                        If .UDF1 = "BSDB" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.SqlLite)
+                        If .UDF1 = "MYSQL" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.MySQL)
+                        If .UDF1 = "POSTGRESQL" Or .UDF1 = "POSTGRE" Or .UDF1 = "XTREME" Or .UDF1 = "XTREMEDATA" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.PostgreSQL)
+                        If .UDF1 = "ORACLE" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.Oracle)
+                        If .UDF1 = "DB2" Or .UDF1 = "DB2DOTNET" Or .UDF1 = "DB2BULK" Then p_oDatabaseInstance = New DatabaseClasses.DBInstance(.Message, ConnectionTypes.DB2)
                         If p_oDatabaseInstance Is Nothing = False Then
                             p_oDBCon = p_oDatabaseInstance.Connect
                             If p_oDBCon Is Nothing = False Then

@@ -65,7 +65,7 @@ Partial Public Class CRServer
             End If
             If ImportTableMetaData.DataType = "TDDN" Then
                 oServer = New DBInstance.DatabaseClasses.DBInstance( _
-                                ImportTableMetaData.ConnString, DBInstance.DatabaseClasses.ConnectionTypes.TERADATADOTNET)
+                                ImportTableMetaData.ConnString, DBInstance.DatabaseClasses.ConnectionTypes.Teradata)
                 oServer.Connect()
             End If
             If ImportTableMetaData.DataType = "MYSQL" Then
@@ -94,7 +94,7 @@ Partial Public Class CRServer
             End If
             If ImportTableMetaData.DataType = "BSDB" Then
                 oServer = New DBInstance.DatabaseClasses.DBInstance( _
-                                ImportTableMetaData.ConnString, DBInstance.DatabaseClasses.ConnectionTypes.BERKELEYDB)
+                                ImportTableMetaData.ConnString, DBInstance.DatabaseClasses.ConnectionTypes.SqlLite)
                 oServer.Connect()
             End If
 
@@ -300,12 +300,12 @@ Partial Public Class CRServer
             End If
             If ImportTableMetaData.DataType = "TDDN" Then
                 oServer = New DBInstance.DatabaseClasses.DBInstance( _
-                                ImportTableMetaData.ConnString, DBInstance.DatabaseClasses.ConnectionTypes.TERADATADOTNET)
+                                ImportTableMetaData.ConnString, DBInstance.DatabaseClasses.ConnectionTypes.Teradata)
                 oServer.Connect()
             End If
             If ImportTableMetaData.DataType = "BSDB" Then
                 oServer = New DBInstance.DatabaseClasses.DBInstance( _
-                                ImportTableMetaData.ConnString, DBInstance.DatabaseClasses.ConnectionTypes.BERKELEYDB)
+                                ImportTableMetaData.ConnString, DBInstance.DatabaseClasses.ConnectionTypes.SqlLite)
                 oServer.Connect()
             End If
             If ImportTableMetaData.DataType = "MYSQL" Then

@@ -201,7 +201,7 @@ Partial Public Class CRServer
         Try
             ConnectString = CStr(obj)
             'If this fails, we control shutdown of this object with the Kill process.
-            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.ct_ODBC)
+            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.Odbc)
             ThisDB.Connect()
 
             ds = ThisDB.GetTables("*").AsDataTable
@@ -246,7 +246,7 @@ Partial Public Class CRServer
         Try
             ConnectString = CStr(obj)
             'If this fails, we control shutdown of this object with the Kill process.
-            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.ct_SQLITE)
+            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.SqlLite)
             ThisDB.Connect()
 
             ds = ThisDB.GetTables("*").AsDataTable
@@ -287,7 +287,7 @@ Partial Public Class CRServer
         Try
             ConnectString = CStr(obj)
             'If this fails, we control shutdown of this object with the Kill process.
-            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.ct_MySQL)
+            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.MySQL)
             ThisDB.Connect()
 
             ds = ThisDB.GetTables("*").AsDataTable
@@ -328,7 +328,7 @@ Partial Public Class CRServer
         Try
             ConnectString = CStr(obj)
             'If this fails, we control shutdown of this object with the Kill process.
-            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.ct_PostgreSQL)
+            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.PostgreSQL)
             ThisDB.Connect()
 
             ds = ThisDB.GetTables("*").AsDataTable
@@ -369,7 +369,7 @@ Partial Public Class CRServer
         Try
             ConnectString = CStr(obj)
             'If this fails, we control shutdown of this object with the Kill process.
-            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.ct_DB2)
+            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.DB2)
             ThisDB.Connect()
 
             ds = ThisDB.GetTables("*").AsDataTable
@@ -410,7 +410,7 @@ Partial Public Class CRServer
         Try
             ConnectString = CStr(obj)
             'If this fails, we control shutdown of this object with the Kill process.
-            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.ct_ORACLE)
+            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.Oracle)
             ThisDB.Connect()
 
             ds = ThisDB.GetTables("*").AsDataTable
@@ -454,7 +454,7 @@ Partial Public Class CRServer
 
             ConnectString = CStr(obj)
             'If this fails, we control shutdown of this object with the Kill process.
-            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.ct_TERADATA)
+            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.Teradata)
             ThisDB.Connect()
 
 
@@ -505,7 +505,7 @@ Partial Public Class CRServer
             ConnectString = NC.Message
 
             'If this fails, we control shutdown of this object with the Kill process.
-            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.ct_TERADATA)
+            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.Teradata)
             ThisDB.Connect()
 
             ds = ThisDB.GetProcedures("*")
@@ -562,7 +562,7 @@ Partial Public Class CRServer
             ProcName = NC.UDF2
 
             'If this fails, we control shutdown of this object with the Kill process.
-            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.ct_TERADATA)
+            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.Teradata)
             ThisDB.Connect()
 
             ds = ThisDB.GetProcedureParameters(ProcSchema, ProcName)
@@ -619,7 +619,7 @@ Partial Public Class CRServer
             ProcName = NC.UDF2
             SQLStatement = NC.UDF3
 
-            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.ct_TERADATA)
+            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.Teradata)
             ThisDB.Connect()
 
             ProcResponse = ThisDB.CreateProcedure(SQLStatement)
@@ -680,7 +680,7 @@ Partial Public Class CRServer
             ProcSchema = NC.UDF1
             ProcName = NC.UDF2
 
-            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.ct_TERADATA)
+            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.Teradata)
             ThisDB.Connect()
 
             Response = ThisDB.GetTeradataProcedureCode(ProcSchema.Trim & "." & ProcName.Trim)
@@ -731,7 +731,7 @@ Partial Public Class CRServer
             ConnectString = NC.Message
 
             'If this fails, we control shutdown of this object with the Kill process.
-            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.ct_ODBC)
+            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.Odbc)
             ThisDB.Connect()
 
             ds = ThisDB.GetProcedures("*")
@@ -788,7 +788,7 @@ Partial Public Class CRServer
             ProcName = NC.UDF2
 
             'If this fails, we control shutdown of this object with the Kill process.
-            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.ct_ODBC)
+            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.Odbc)
             ThisDB.Connect()
 
             ds = ThisDB.GetProcedureParameters(ProcSchema, ProcName)
@@ -847,7 +847,7 @@ Partial Public Class CRServer
             ProcName = NC.UDF2
             SQLStatement = NC.UDF3
 
-            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.ct_ODBC)
+            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.Odbc)
             ThisDB.Connect()
             ProcResponse = ThisDB.CreateProcedure(SQLStatement)
             If ProcResponse = True Then
@@ -907,7 +907,7 @@ Partial Public Class CRServer
             ProcSchema = NC.UDF1
             ProcName = NC.UDF2
 
-            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.ct_ODBC)
+            ThisDB = New DBInstance.DatabaseClasses.DBInstance(ConnectString, DBInstance.DatabaseClasses.ConnectionTypes.Odbc)
             ThisDB.Connect()
 
             Response = ThisDB.GetNetezzaProcedureCode(ProcSchema.Trim, ProcName.Trim)

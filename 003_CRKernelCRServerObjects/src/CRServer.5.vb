@@ -42,7 +42,7 @@ Partial Public Class CRServer
             If DropOption Is Nothing Then DropOption = "NODROP"
             If DropOption.Trim = "" Then DropOption = "NODROP"
 
-            DBI = New DBInstance.DatabaseClasses.DBInstance(ConnectInfo, DBInstance.DatabaseClasses.ConnectionTypes.DB2_DOT_NET_MANAGED_DRIVER)
+            DBI = New DBInstance.DatabaseClasses.DBInstance(ConnectInfo, DBInstance.DatabaseClasses.ConnectionTypes.DB2)
 
             Conn = DBI.Connect()
 
@@ -110,7 +110,7 @@ Partial Public Class CRServer
             Dim MyConnDef As CRSimpleMessage = CType(obj, CRSimpleMessage)
 
             ConnectInfo = MyConnDef.Message
-            DBI = New DBInstance.DatabaseClasses.DBInstance(ConnectInfo, DBInstance.DatabaseClasses.ConnectionTypes.DB2_DOT_NET_MANAGED_DRIVER)
+            DBI = New DBInstance.DatabaseClasses.DBInstance(ConnectInfo, DBInstance.DatabaseClasses.ConnectionTypes.DB2)
 
             DBI.Connect()
 
@@ -159,7 +159,7 @@ Partial Public Class CRServer
             ConnectInfo = MyConnDef.Message
             SchemaName = MyConnDef.UDF1
             ProcName = MyConnDef.UDF2
-            DBI = New DBInstance.DatabaseClasses.DBInstance(ConnectInfo, DBInstance.DatabaseClasses.ConnectionTypes.DB2_DOT_NET_MANAGED_DRIVER)
+            DBI = New DBInstance.DatabaseClasses.DBInstance(ConnectInfo, DBInstance.DatabaseClasses.ConnectionTypes.DB2)
 
             DBI.Connect()
 
@@ -207,7 +207,7 @@ Partial Public Class CRServer
             SchemaName = MyConnDef.UDF1
             ProcName = MyConnDef.UDF2
 
-            DBI = New DBInstance.DatabaseClasses.DBInstance(ConnectInfo, DBInstance.DatabaseClasses.ConnectionTypes.DB2_DOT_NET_MANAGED_DRIVER)
+            DBI = New DBInstance.DatabaseClasses.DBInstance(ConnectInfo, DBInstance.DatabaseClasses.ConnectionTypes.DB2)
 
             DBI.Connect()
 

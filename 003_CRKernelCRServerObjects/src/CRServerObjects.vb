@@ -550,7 +550,7 @@ Partial Public Class CRServer
 
             sConnectionString = CType(obj, String)
             dbInst = New DBInstance.DatabaseClasses.DBInstance( _
-               sConnectionString, DBInstance.DatabaseClasses.ConnectionTypes.eOleDb)
+               sConnectionString, DBInstance.DatabaseClasses.ConnectionTypes.Oledb)
             dbInst.Connect()
             dtTableList = dbInst.GetTables("*").AsDataTable()
             Dim responseCmd As New CRProcessCommand("PROCESSODBCTABLES", CRProcessCommand.CRCommandState.bTerminal)

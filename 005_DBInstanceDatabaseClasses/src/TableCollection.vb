@@ -396,4 +396,6 @@ Public Enum ConnectionTypes
     MySQL
     DB2
     PostgreSQL
+    Excel
+    Access
 End Enum

@@ -1,7 +1,5 @@
 #Region " Imports "
 
-Imports CRAdmin
-Imports CRAdmin.Common
 Imports System.IO
 Imports System.Runtime.Serialization
 
@@ -368,6 +366,56 @@ Public Class CRScheduler
             End If
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Works out NextRun from curDateTime for the schedule's mode and returns it. A held or
+    ''' expired schedule gets no next run (DateTime.MinValue).
+    ''' </summary>
+    Public Function CalculateNextRun(ByVal curDateTime As DateTime) As DateTime
+        Dim cur As New DateTime(curDateTime.Year, curDateTime.Month, curDateTime.Day, curDateTime.Hour, curDateTime.Minute, 0)
+        Dim nxt As DateTime = Nothing
+
+        If rdoOn Then
+            nxt = New DateTime(cboOnDate.Year, cboOnDate.Month, cboOnDate.Day, txtRunAt.Hour, txtRunAt.Minute, 0)
+            If nxt < cur Then nxt = Nothing
+        ElseIf rdoLastDayOfEachMonth Then
+            nxt = New DateTime(cur.Year, cur.Month, Date.DaysInMonth(cur.Year, cur.Month), txtRunAt.Hour, txtRunAt.Minute, 0)
+            If nxt < cur Then
+                nxt = cur.AddMonths(1)
+                nxt = New DateTime(nxt.Year, nxt.Month, Date.DaysInMonth(nxt.Year, nxt.Month), txtRunAt.Hour, txtRunAt.Minute, 0)
+            End If
+        ElseIf rdoEvery Then
+            ' Day-of-month entries are braced ("{5},{20}"), weekdays bare ("Mon,Fri").
+            If InStr(lstDays, "{") > 0 Then
+                nxt = GetNextDay(cur)
+            Else
+                nxt = GetNextWeekDay(cur)
+            End If
+        ElseIf rdoFrequency AndAlso txtMinutes > 0 Then
+            If LastRan = Nothing Then
+                nxt = cur.AddMinutes(txtMinutes)
+            Else
+                nxt = New DateTime(LastRan.Year, LastRan.Month, LastRan.Day, LastRan.Hour, LastRan.Minute, 0).AddMinutes(txtMinutes)
+                If nxt < cur Then nxt = cur.AddMinutes(1)
+            End If
+            If rdoBetween Then
+                Dim tFrom As New DateTime(nxt.Year, nxt.Month, nxt.Day, txtBetweenFrom.Hour, txtBetweenFrom.Minute, 0)
+                Dim tTo As New DateTime(nxt.Year, nxt.Month, nxt.Day, txtBetweenTo.Hour, txtBetweenTo.Minute, 0)
+                If nxt < tFrom Then
+                    nxt = tFrom
+                ElseIf nxt > tTo Then
+                    nxt = tFrom.AddDays(1)
+                End If
+            End If
+        End If
+
+        If rdoHoldFlag Then nxt = Nothing
+        If rdoExpireOn AndAlso nxt <> Nothing Then
+            If nxt > New DateTime(rdoExpireOnDate.Year, rdoExpireOnDate.Month, rdoExpireOnDate.Day, rdoExpireOnTime.Hour, rdoExpireOnTime.Minute, 0) Then nxt = Nothing
+        End If
+        NextRun = nxt
+        Return nxt
+    End Function
 
     ''' <summary>
     ''' Returns the next run for a weekly day list such as "Mon,Fri", at txtRunAt's hour and

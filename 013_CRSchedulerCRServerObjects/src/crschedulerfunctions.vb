@@ -220,6 +220,33 @@ Public Class CRSchedulerFunctions
         End Try
         RemoveScheduleRecord = result
     End Function
+    ''' <summary>
+    ''' Writes LastRan and NextRun of js back to the file's entry with the same job name, job type
+    ''' and scheduled-by. Returns False when the file or the entry is not there.
+    ''' </summary>
+    Public Function UpdateRunTimes(ByVal js As CRScheduler) As Boolean
+        Dim result As Boolean = False
+        Dim x As Integer
+        m_LastError = ""
+        Try
+            If LoadSchedule() Then
+                x = m_Schedule.IndexOf(js.JobName, js.JobType, js.ScheduledBy)
+                If x >= 0 Then
+                    m_Schedule.Item(x).LastRan = js.LastRan
+                    m_Schedule.Item(x).NextRun = js.NextRun
+                    result = WriteScheduleFile()
+                End If
+                m_Schedule = Nothing
+            End If
+        Catch Ex As Exception
+            result = False
+            m_LastError = ParseException(Ex)
+        Finally
+            Cleanup()
+        End Try
+        Return result
+    End Function
+
     Public Function LoadSchedule() As Boolean
         LoadSchedule = True
         m_Schedule = Nothing

@@ -1,4 +1,3 @@
-Imports CRUtilities
 
 ''' <summary>
 ''' Hands out sequential queue IDs from QUEUEUID.DAT in the application base directory. The file

@@ -39,12 +39,13 @@ Partial Public Class Main
         If sBasePath.Chars(sBasePath.Length - 1) <> "\" Then
             sBasePath &= "\"
         End If
-        ' The background images must sit beside the executable. Image.FromFile throws here if they
-        ' are missing.
+        ' The background images must sit beside the executable; opening them throws here if they
+        ' are missing. They are read through a file stream, which also takes the backslash path
+        ' under Mono.
         If IntPtr.Size = 8 Then
-            BackgroundPanel.BackgroundImage = Image.FromFile(sBasePath & "ESBackground64.jpg")
+            BackgroundPanel.BackgroundImage = Image.FromStream(File.OpenRead(sBasePath & "ESBackground64.jpg"))
         Else
-            BackgroundPanel.BackgroundImage = Image.FromFile(sBasePath & "ESBackground32.jpg")
+            BackgroundPanel.BackgroundImage = Image.FromStream(File.OpenRead(sBasePath & "ESBackground32.jpg"))
         End If
 
     End Sub

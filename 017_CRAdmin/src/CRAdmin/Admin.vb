@@ -223,7 +223,7 @@ Namespace CRAdmin
    Dim crConfig As New CRAppConfig.CR.CRConfigFile
    Dim lServerTimeout As Integer
 
-   lServerTimeout = crConfig.ConfigSettings.ServerTimeout()
+   lServerTimeout = crConfig.ConfigSettings.ServerTimeout
    crConfig.Cleanup()
    crConfig = Nothing
 
@@ -249,7 +249,7 @@ Namespace CRAdmin
    Dim crConfig As New CRAppConfig.CR.CRConfigFile
    Dim lServerTimeout As Integer
 
-   lServerTimeout = crConfig.ConfigSettings.ServerTimeout()
+   lServerTimeout = crConfig.ConfigSettings.ServerTimeout
    crConfig.Cleanup()
    crConfig = Nothing
 

@@ -1,6 +1,5 @@
 Imports CRUsersRoles
 Imports CRAppConfig
-Imports CRText
 
 
 Namespace CRAdmin

@@ -1,6 +1,4 @@
 Imports System.Xml.Serialization
-Imports CRAdmin.CRFileStructure
-Imports CRAdmin.CRScheduler
 
 Namespace CRAdmin
 

@@ -1,4 +1,3 @@
-Imports CRUtilities
 
 Namespace QueueManagement
     ''' <summary>

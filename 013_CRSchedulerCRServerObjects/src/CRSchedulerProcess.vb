@@ -1,12 +1,16 @@
 Imports System.Diagnostics
 Imports System.Threading
 
-Namespace BlueSkyScheduler
-Public Class BSSchedulerProcess
-    Private sf As BSSchedulerFunctions
+''' <summary>
+''' Runs the due jobs of one schedule file (the scheduler service keeps one per application
+''' domain): a timer checks every IntervalSeconds, reloads the file every seventh check, and starts
+''' a job whose NextRun falls in the current minute.
+''' </summary>
+Public Class CRSchedulerProcess
+    Private sf As CRSchedulerFunctions
     Private m_FileName As String
-    Private s As BSScheduler
-    Private m_Schedule As BSSchedulerCollection
+    Private s As CRScheduler
+    Private m_Schedule As CRSchedulerCollection
     Private m_Command As String = ""
     Private m_CommandLineArgs As String = ""
     Private m_LastError As String = ""
@@ -59,7 +63,7 @@ Public Class BSSchedulerProcess
         End Get
     End Property
 
-    Public ReadOnly Property Schedule() As BSSchedulerCollection
+    Public ReadOnly Property Schedule() As CRSchedulerCollection
         Get
             Return m_Schedule
         End Get
@@ -70,7 +74,7 @@ Public Class BSSchedulerProcess
             m_Schedule.Clear()
             m_Schedule = Nothing
         End If
-        sf = New BSSchedulerFunctions(m_FileName, m_ServerWaitTime)
+        sf = New CRSchedulerFunctions(m_FileName, m_ServerWaitTime)
         If (Not sf Is Nothing) Then
             sf.LoadSchedule()
             m_Schedule = sf.Schedule
@@ -110,14 +114,23 @@ Public Class BSSchedulerProcess
             For Each s In m_Schedule
                 If Tm.Year = s.NextRun.Year AndAlso Tm.Month = s.NextRun.Month AndAlso Tm.Day = s.NextRun.Day AndAlso Tm.Hour = s.NextRun.Hour AndAlso Tm.Minute = s.NextRun.Minute Then
                     m_Command = ""
+                    s.LastRan = Now
+                    s.CalculateNextRun(Now.AddMinutes(2))
+                    ' The run and the next run go back to the file, where the reload finds them.
+                    sf = New CRSchedulerFunctions(m_FileName, m_ServerWaitTime)
+                    sf.UpdateRunTimes(s)
+                    sf = Nothing
                     If Not (s.JobPath Is Nothing) Then
                         'Run the job
                         m_Command = s.JobPath
-                        m_CommandLineArgs = ""
-                        RunNoWait()
+                        m_CommandLineArgs = s.JobParameters
+                        Try
+                            RunNoWait()
+                        Catch ex As Exception
+                            m_LastError = s.FormatException(ex)
+                            CRScheduler.TraceLog(m_LastError)
+                        End Try
                     End If
-                    s.LastRan = Now
-                    s.CalculateNextRun(Now.AddMinutes(2))
                 End If
             Next
         End If
@@ -148,9 +161,8 @@ Public Class TimerState
 End Class
 
 <Serializable()> _
-Public Class BSSchedulerObject
+Public Class CRSchedulerObject
     Public SchedulerPath As String = ""
     Public JobName As String = ""
-    Public SchedulerObj As BSScheduler = Nothing
+    Public SchedulerObj As CRScheduler = Nothing
 End Class
-End Namespace

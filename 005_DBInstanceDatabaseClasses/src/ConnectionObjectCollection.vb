@@ -1,7 +1,5 @@
 Imports System.Runtime.Serialization
 
-Namespace DatabaseClasses
-
 #Region " Class ConnectionObject "
 
 	<Serializable()> _
@@ -42,32 +40,6 @@ Public Class ConnectionObject
         loConnectionObject.DatabaseMatrixMapping = Me.DatabaseMatrixMapping
 
         Return loConnectionObject
-
-    End Function
-
-    ''' <summary>
-    ''' As with Clone, the name is left empty and DefaultRowsPerTransaction is not copied.
-    ''' </summary>
-    Public Function CloneForWebService() As LanreVex.ConnectionObject
-
-        Dim loConnectionObjectWS As New LanreVex.ConnectionObject
-
-        loConnectionObjectWS.DescriptiveName = ""
-        ' The cast goes by the underlying numeric value, so both ConnectionTypes enums must keep
-        ' the same value for each member or the type changes without any error.
-        loConnectionObjectWS.ConnectionType = CType(Me.ConnectionType, LanreVex.ConnectionTypes)
-        loConnectionObjectWS.Driver = Me.Driver
-        loConnectionObjectWS.Server = Me.Server
-        loConnectionObjectWS.UseAlternateServerForRunDirect = Me.UseAlternateServerForRunDirect
-        loConnectionObjectWS.ServerForRunDirect = Me.ServerForRunDirect
-        loConnectionObjectWS.Catalog = Me.Catalog
-        loConnectionObjectWS.UserName = Me.UserName
-        loConnectionObjectWS.Password = Me.Password
-        loConnectionObjectWS.OtherParams = Me.OtherParams
-        loConnectionObjectWS.DefaultDateFormat = Me.DefaultDateFormat
-        loConnectionObjectWS.DatabaseMatrixMapping = Me.DatabaseMatrixMapping
-
-        Return loConnectionObjectWS
 
     End Function
 
@@ -927,5 +899,3 @@ End Class
     End Class
 
 #End Region
-
-End Namespace
