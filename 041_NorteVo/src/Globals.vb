@@ -77,7 +77,6 @@ Public Module Globals
             End If
         Finally
             If ws Is Nothing Then
-                ws.Dispose()
                 ws = New NorteVo.LanreVex.LanreVexWebServices
                 ws.Url = WebServiceURL
                 ws.Timeout = TimeoutInSeconds * 1000
