@@ -1,7 +1,7 @@
 Imports System.Data
 Imports System.IO
 Imports System.IO.Compression
-Imports System.Xml.Serialization
+Imports NorteVo
 Imports NorteVo.LanreVex
 Imports Xunit
 
@@ -20,38 +20,44 @@ Public Class LanreVexServiceTests
         Return (From r As DataRow In ds.Tables(0).Rows Select CStr(r(column).ToString)).ToList
     End Function
 
+    ''' <summary>A directory tree reply read as the explorer reads it (Parsers.GetDirectoryTree, BlueSkyDirectory).</summary>
     Private Function Tree(ByVal reply As String) As BlueSkyDirectoryNode
-        Dim ser As New XmlSerializer(GetType(BlueSkyDirectoryNode))
-        Return CType(ser.Deserialize(New MemoryStream(Text.Encoding.UTF8.GetBytes(S.Fields(reply)(1)))), BlueSkyDirectoryNode)
+        Return New BlueSkyDirectory().DeserializeFromXMLText(New Parsers.GetDirectoryTree(reply, S.Sep).XMLString, False)
     End Function
 
     <Fact>
     Public Sub Connection_GivesSeparatorHomeSettingsAndNewIds()
         Dim ws = S.Proxy()
+        Dim ping As New Parsers.Ping(ws.Ping("c"))
+        Assert.Equal({"|~|", S.Home}, {ping.AppSeparator, ping.BlueSkyHome})
+        Assert.False(ping.UseCompression)
         Assert.Equal("[OK]", ws.PingSimple())
         ' The programs' default URLs name localhost.
         Assert.Equal("[OK]", New LanreVexWebServices With {.Url = S.Url.Replace("127.0.0.1", "localhost")}.PingSimple())
-        Assert.Equal("|~|", S.Sep)
         Assert.Equal("TRUE", S.Fields(ws.ValidateBasicSettings("c"))(1))
         Assert.Equal(S.Home, ws.GetBlueSkyHome("c"))
-        Assert.Equal({"[OK]", S.Home, S.Home & "/PerformanceBooks"}, S.Fields(ws.GetBlueSkyHomes("c")))
+        Dim homes As New Parsers.GetBlueSkyHomes(ws.GetBlueSkyHomes("c"), S.Sep)
+        Assert.Equal({S.Home, S.Home & "/PerformanceBooks"}, {homes.BlueSkyHome, homes.PerformanceBookHome})
         Assert.Equal("10", ws.GetAppSettingsParameter("KeepXNumberOfVersions", "c"))
         Assert.Equal("NONE", ws.GetSystemSetting("ServerCertificate", "c"))
         Assert.Equal("[OK]-~~", ws.GetSystemLineSeparator("c"))
-        Dim first As Integer = CInt(S.Fields(ws.GetUniqueId("c"))(1))
-        Assert.Equal(first + 1, CInt(S.Fields(ws.GetUniqueId("c"))(1)))
+        Dim first As Integer = New Parsers.GetUniqueId(ws.GetUniqueId("c"), S.Sep).UID
+        Assert.Equal(first + 1, New Parsers.GetUniqueId(ws.GetUniqueId("c"), S.Sep).UID)
     End Sub
 
     <Fact>
     Public Sub SignOn_AdministratorIsAcceptedAndABadPasswordRefused()
+        ' 041's sign-on check: Ping, ValidateBasicSettings, ValidateUserSignon, IsUserASysAdmin, GetWorldLocationsUserHasAccessTo.
+        Dim errs As String = ""
+        Dim signOn As New ValidateUserHelper
+        Assert.True(signOn.ValidateBlueSkyUser(S.Url, "admin", "admin", errs), errs)
+        Assert.Equal(S.AdminId, signOn.UserId)
+        Assert.True(signOn.IsUserASysAdmin)
+        Assert.Equal(S.Home, signOn.BlueSkyHome)
+        Assert.False(New ValidateUserHelper().ValidateBlueSkyUser(S.Url, "admin", "wrong", errs))
+        Assert.Equal("Invalid user name / password combination", errs)
+        Assert.False(New ValidateUserHelper().ValidateBlueSkyUser(S.Url, "nobody", "admin", errs))
         Dim ws = S.Proxy()
-        Dim ok() As String = S.Fields(ws.ValidateUserSignon("admin", "admin", "c"))
-        Assert.Equal("TRUE", ok(1))
-        Assert.Equal(S.Home, ok(2))
-        Assert.Equal(S.AdminId, CInt(ok(5)))
-        Assert.Equal({"[OK]", "FALSE"}, S.Fields(ws.ValidateUserSignon("admin", "wrong", "c")))
-        Assert.Equal({"[OK]", "FALSE"}, S.Fields(ws.ValidateUserSignon("nobody", "admin", "c")))
-        Assert.True(ws.IsUserASysAdmin("admin", "c"))
         Assert.Equal({"admin"}, Names(ws.GetUserById(S.AdminId, "c"), "USERS", "USER_NAME"))
         Assert.Equal("admin", ws.GetUserName(S.AdminId, "c"))
         Assert.StartsWith("[ERROR]", ws.GetUserName(9999, "c"))
@@ -83,28 +89,28 @@ Public Class LanreVexServiceTests
     <Fact>
     Public Sub Explorer_FolderWorldAndQuery_SavedListedMovedAndDeleted()
         Dim ws = S.Proxy()
-        Assert.Equal("[OK]", ws.CreateFolder("World", "\", "Plant", "c"))
-        Dim worldId As Integer = CInt(S.Fields(ws.GetUniqueId("c"))(1))
+        Assert.Equal(Parsers.ReturnTypes.OK, New Parsers.CreateFolder(ws.CreateFolder("World", "\", "Plant", "c"), S.Sep).ReturnType)
+        Dim worldId As Integer = New Parsers.GetUniqueId(ws.GetUniqueId("c"), S.Sep).UID
         Dim worldPath As String = S.Home & "\World\Plant\Output.XML"
         Assert.Equal("[OK]", ws.SaveWorld(worldId, worldPath, "<World>v1</World>", False, "Output", "Plant output", S.AdminId, "12/15/2026", "c"))
-        Dim queryId As Integer = CInt(S.Fields(ws.GetUniqueId("c"))(1))
+        Dim queryId As Integer = New Parsers.GetUniqueId(ws.GetUniqueId("c"), S.Sep).UID
         Dim queryPath As String = S.Home & "/Queries/Daily.XML"
-        Assert.Equal("[OK]", ws.SaveQuery(queryId, worldId, "WORLD", queryPath, "<Query/>", False, "Daily", "Daily output", S.AdminId, "12/15/2026", "c"))
+        Assert.Equal(Parsers.ReturnTypes.OK, New Parsers.SaveQuery(ws.SaveQuery(queryId, worldId, "WORLD", queryPath, "<Query/>", False, "Daily", "Daily output", S.AdminId, "12/15/2026", "c"), S.Sep).ReturnType)
         ' Saved as another file, the world gets a new id there, which the designers read back; its own path keeps its id.
         Assert.Equal("[OK]", ws.SaveWorld(worldId, S.Home & "/World/Copy.XML", "<World>v1</World>", False, "Copy", "", S.AdminId, "", "c"))
-        Assert.NotEqual(worldId, CInt(S.Fields(ws.GetWorldIdFromPath(S.Home & "/World/Copy.XML", "c"))(1)))
+        Assert.NotEqual(worldId, New Parsers.GetObjectIdFromPath(ws.GetWorldIdFromPath(S.Home & "/World/Copy.XML", "c"), S.Sep).ID)
 
-        ' The tree as the explorer reads it: UTF-8 bytes deserialized into BlueSkyDirectoryNode.
+        ' The tree as the explorer reads it.
         Dim root As BlueSkyDirectoryNode = Tree(ws.GetDirectoryTree("World", False, "c"))
         Dim plant As BlueSkyDirectoryNode = root.Nodes.Cast(Of BlueSkyDirectoryNode).Single(Function(n) n.Name = "Plant")
         Assert.Equal("\Plant", plant.RelativePath)
         Dim file As BlueSkyDirectoryNode = plant.Nodes(0)
         Assert.Equal({"Output.XML", "\Plant\"}, {file.FileName, file.RelativePath})
         Assert.Equal(BlueSkyDirectoryNode.NodeTypes.File, file.Type)
-        Assert.Equal(worldId, CInt(S.Fields(ws.GetWorldIdFromPath(file.FullPath, "c"))(1)))
-        Assert.Equal("<World>v1</World>", S.Fields(ws.GetWorld(worldPath, False, "c"))(1))
-        Assert.Equal("<Query/>", S.Fields(ws.GetQuery(queryPath, False, "c"))(1))
-        Assert.Equal(queryId, CInt(S.Fields(ws.GetQueryIdFromPath(queryPath, "c"))(1)))
+        Assert.Equal(worldId, New Parsers.GetObjectIdFromPath(ws.GetWorldIdFromPath(file.FullPath, "c"), S.Sep).ID)
+        Assert.Equal("<World>v1</World>", New Parsers.GetWorld(ws.GetWorld(worldPath, False, "c"), S.Sep).WorldXML)
+        Assert.Equal("<Query/>", New Parsers.GetQuery(ws.GetQuery(queryPath, False, "c"), S.Sep).QueryXML)
+        Assert.Equal(queryId, New Parsers.GetObjectIdFromPath(ws.GetQueryIdFromPath(queryPath, "c"), S.Sep).ID)
         Dim meta As DataSet = ws.GetMetadataDescriptions("World", "", "c")
         Assert.Contains("Plant output", Names(meta, "METADATA", "DESCRIPTION"))
 
@@ -115,20 +121,20 @@ Public Class LanreVexServiceTests
         Assert.Equal({CStr(queryId), "Daily", queryPath}, {q(0), q(3), q(5)})
 
         ' Move out of the folder, which can then be removed; a folder that holds a document stays.
-        Assert.StartsWith("[ERROR]", ws.RemoveFolder("World", "\Plant", "c"))
+        Assert.Equal(Parsers.ReturnTypes.ERROR, New Parsers.DeleteFolder(ws.RemoveFolder("World", "\Plant", "c"), S.Sep).ReturnType)
         Dim moved As String = S.Home & "/World/Output.XML"
-        Assert.Equal({"[OK]", "TRUE"}, S.Fields(ws.MoveWorld(worldId, worldPath, moved, "c")))
-        Assert.Equal(worldId, CInt(S.Fields(ws.GetWorldIdFromPath(moved, "c"))(1)))
-        Assert.StartsWith("[ERROR]", ws.GetWorldIdFromPath(worldPath, "c"))
-        Assert.Equal("[OK]", ws.RemoveFolder("World", "\Plant", "c"))
+        Assert.Equal("True", New Parsers.MoveObject(ws.MoveWorld(worldId, worldPath, moved, "c"), S.Sep).BooleanFlag)
+        Assert.Equal(worldId, New Parsers.GetObjectIdFromPath(ws.GetWorldIdFromPath(moved, "c"), S.Sep).ID)
+        Assert.Equal(Parsers.ReturnTypes.ERROR, New Parsers.GetObjectIdFromPath(ws.GetWorldIdFromPath(worldPath, "c"), S.Sep).ReturnType)
+        Assert.Equal(Parsers.ReturnTypes.OK, New Parsers.DeleteFolder(ws.RemoveFolder("World", "\Plant", "c"), S.Sep).ReturnType)
         Assert.False(Directory.Exists(S.Home & "/World/Plant"))
 
         Dim movedQuery As String = S.Home & "/Queries/Old/Daily.XML"
-        Assert.Equal("TRUE", S.Fields(ws.MoveQuery(queryId, queryPath, movedQuery, "c"))(1))
-        Assert.Equal({"[OK]", "1"}, S.Fields(ws.DeleteQuery(queryId, movedQuery, "c")))
-        Assert.Equal({"[OK]", "1"}, S.Fields(ws.DeleteWorld(worldId, moved, "c")))
-        Assert.StartsWith("[ERROR]", ws.GetWorld(moved, False, "c"))
-        Assert.Equal("FALSE", S.Fields(ws.DoesFileExist(moved, "c"))(1))
+        Assert.Equal("True", New Parsers.MoveObject(ws.MoveQuery(queryId, queryPath, movedQuery, "c"), S.Sep).BooleanFlag)
+        Assert.Equal(1, New Parsers.DeleteObject(ws.DeleteQuery(queryId, movedQuery, "c"), S.Sep).RowsAffected)
+        Assert.Equal(1, New Parsers.DeleteObject(ws.DeleteWorld(worldId, moved, "c"), S.Sep).RowsAffected)
+        Assert.Equal(Parsers.ReturnTypes.ERROR, New Parsers.GetWorld(ws.GetWorld(moved, False, "c"), S.Sep).ReturnType)
+        Assert.False(New Parsers.DoesFileExist(ws.DoesFileExist(moved, "c"), S.Sep).FileExists)
         Assert.Equal("[OK]", ws.GetQueriesBasedOnSource(worldId, "WORLD", "c"))
     End Sub
 
