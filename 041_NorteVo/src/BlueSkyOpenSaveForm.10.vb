@@ -27,6 +27,7 @@ Partial Public Class BlueSkyOpenSaveForm
         Files
         MSOfficeQueries
         Application
+        SPDatasets
     End Enum
     Public Enum DialogTypes
         Explorer
@@ -35,6 +36,18 @@ Partial Public Class BlueSkyOpenSaveForm
         SaveSelectedAreaOnly
         Save
         SaveAs
+        ' The other names callers use for these dialogs.
+        Browse = Explorer
+        OpenForm = Open
+        OpenDialog = Open
+        OpenQuery = Open
+        OpenOrRun = Open
+        DOUBLEOPEN = Open
+        ImportDialog = Open
+        SaveDialog = Save
+        SaveQuery = Save
+        DOUBLESAVE = Save
+        SaveNew = SaveAs
     End Enum
     Public Enum ApplicationAreas
         BlueSkyReportsOlap
@@ -44,6 +57,7 @@ Partial Public Class BlueSkyOpenSaveForm
         Files
         Temp
         Worlds
+        Forecast
     End Enum
     Public Enum MyOrSharedAreas
         MyObjects

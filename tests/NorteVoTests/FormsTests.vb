@@ -1,0 +1,78 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports NorteVo
+Imports Xunit
+
+''' <summary>The library's forms opened as their callers open them, under Xvfb.</summary>
+Public Class FormsTests
+    Implements IClassFixture(Of ServiceFixture)
+
+    Private ReadOnly S As ServiceFixture
+
+    Public Sub New(ByVal fixture As ServiceFixture)
+        S = fixture
+    End Sub
+
+    ''' <summary>Runs the message loop until done() holds or the time is up.</summary>
+    Private Shared Function PumpUntil(ByVal done As Func(Of Boolean), Optional ByVal seconds As Integer = 30) As Boolean
+        Dim until As Date = Date.Now.AddSeconds(seconds)
+        Do Until done() OrElse Date.Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Return done()
+    End Function
+
+    Private Shared Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
+        Return DirectCast(parent.Controls.Find(name, True)(0), T)
+    End Function
+
+    ''' <summary>Presses a button of the next message box that opens and gives back its text.</summary>
+    Private Shared Function AnswerNextMessageBox(ByVal button As String) As Func(Of String)
+        Dim text As String = Nothing
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If TypeOf f Is bsMsgBox AndAlso f.Visible Then
+                                       t.Stop()
+                                       text = DirectCast(f, bsMsgBox).Message
+                                       Find(Of Button)(f, button).PerformClick()
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Return Function() text
+    End Function
+
+    <Fact>
+    Public Sub MessageBox_ReturnsTheButtonPressed_UnderTheCallersNames()
+        Dim shown = AnswerNextMessageBox("btnYes")
+        Dim answer = Globals.bsMessageBox("Delete the selected rows?", bsMsgBox.Buttons.bsYesNo, bsMsgBox.MsgBoxStyle.Question, "Delete?")
+        Assert.Equal("Delete the selected rows?", shown())
+        Assert.Equal(bsMsgBox.ReturnValues.RESULT_Yes, answer)
+        shown = AnswerNextMessageBox("btnOK")
+        Assert.Equal(bsMsgBox.ReturnValues.Ok, Globals.bsMessageBox("Done"))
+    End Sub
+
+    <Fact>
+    Public Sub Explorer_ShowsTheServersWorldFoldersAndTheirDocuments()
+        S.AddDocument("WORLD", "/World/Sales/Orders.XML", "Orders", S.AdminId)
+        Using f As New BlueSkyOpenSaveForm(BlueSkyOpenSaveForm.DialogTypes.Explorer, S.Url)
+            f.CurrentUserId = S.AdminId
+            f.Show()
+            Dim tree = Find(Of DevExpress.XtraTreeList.TreeList)(f, "DirTree")
+            Assert.True(PumpUntil(Function() tree.Nodes.Count > 0), "the world tree did not load")
+            Dim root = tree.Nodes(0)
+            Dim sales = (From n As DevExpress.XtraTreeList.Nodes.TreeListNode In root.Nodes Where CStr(n(0)) = "Sales").Single
+            tree.FocusedNode = sales
+            Dim grid = Find(Of DevExpress.XtraGrid.GridControl)(f, "grd")
+            Assert.True(PumpUntil(Function() grid.Rows.Count > 0), "the folder's documents were not listed")
+            Dim view = DirectCast(grid.MainView, DevExpress.XtraGrid.Views.Grid.GridView)
+            Dim names = (From i In Enumerable.Range(0, grid.Rows.Count) Select CType(view.GetDataRow(i)("BSDirNode"), BlueSkyDirectoryNode).Name).ToList
+            Assert.Contains("Orders", names)
+            f.Close()
+        End Using
+    End Sub
+
+End Class
