@@ -423,6 +423,7 @@ Public Class BlueSkyDirectory
 
         If FullPath Is Nothing Then Return ""
         If FullPath.Length = 0 Then Return ""
+        FullPath = FullPath.Replace(System.IO.Path.DirectorySeparatorChar, "\"c)
 
         If InStr(FullPath, "\") = 0 Then Return ""
 

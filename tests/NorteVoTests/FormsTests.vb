@@ -75,4 +75,53 @@ Public Class FormsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Favourites_AreKeptPerServerAndUser_AndTheTreeShowsThemByFolder()
+        Dim server As String = "srv" & Guid.NewGuid.ToString("N")
+        Dim f As New MyFavoriteReportsFile(server, "ann")
+        f.AddUpdateFavorite("Sales", "OWNER", "Q1", "/World/Q1.XML", "first", 0)
+        f.AddUpdateFavorite("Sales", "SHARED", "Q2", "/World/Q2.XML", "", 0)
+        f.AddUpdateFavorite("Sales", "OWNER", "Q1", "/world/q1.xml", "changed", 0)
+        f.Cleanup()
+        f = New MyFavoriteReportsFile(server, "ann")
+        Assert.Equal(2, f.Favorites.Count)
+        Assert.Equal("changed", f.Favorites(0).Comment)
+        Assert.NotEqual(f.Favorites(0).Ordinal, f.Favorites(1).Ordinal)
+        Assert.Equal(0, New MyFavoriteReportsFile(server, "bob").Favorites.Count)
+        f.RenameFolder("sales", "Regional")
+        f.MoveReport("/World/Q2.XML", "Other")
+        f.RemoveFavorite("/WORLD/Q1.XML")
+        Using tree As New FavoritesTree
+            tree.LoadTheTree(server, "ann", "Other", True)
+            Dim favTree = Find(Of DevExpress.XtraTreeList.TreeList)(tree, "FavTree")
+            Assert.Equal({"Other"}, (From n As DevExpress.XtraTreeList.Nodes.TreeListNode In favTree.Nodes Select CStr(n(0))).ToArray)
+            Dim report = favTree.Nodes(0).Nodes(0)
+            Assert.Equal("Q2", CStr(report(0)))
+            Assert.Equal("SHARED", CType(report.Tag, FavoriteReportObject).OwnershipType)
+        End Using
+        For Each file As String In Directory.GetFiles(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "ELDENIA"), "Favorites_" & server & "_*")
+            IO.File.Delete(file)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub LocalExplorer_ShowsTheWorkingFoldersAndTheirFiles()
+        Dim root As String = Path.Combine(Path.GetTempPath(), "local" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(Path.Combine(root, "Plans"))
+        IO.File.WriteAllText(Path.Combine(root, "Plans", "Budget.XML"), "<x/>")
+        Try
+            Using f As New LocalOpenSaveForm(root, LocalOpenSaveForm.DialogTypes.Explorer, "*.XML", ".XML")
+                f.Show()
+                Dim tree = Find(Of DevExpress.XtraTreeList.TreeList)(f, "DirTree")
+                Assert.True(PumpUntil(Function() tree.Nodes.Count > 0), "the folder tree did not load")
+                Dim plans = tree.Nodes(0).Nodes(0)
+                Assert.Equal("Plans", CStr(plans(0)))
+                Assert.Equal("Budget.XML", CType(plans.Tag, BlueSkyDirectoryNode).Nodes(0).FileName)
+                f.Close()
+            End Using
+        Finally
+            Directory.Delete(root, True)
+        End Try
+    End Sub
+
 End Class
