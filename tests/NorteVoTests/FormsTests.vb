@@ -27,22 +27,29 @@ Public Class FormsTests
         Return DirectCast(parent.Controls.Find(name, True)(0), T)
     End Function
 
+    ''' <summary>Hands the next form of type T that opens to answer, and gives back what answer returned.</summary>
+    Private Shared Function AnswerNext(Of T As Form)(ByVal answer As Func(Of T, String)) As Func(Of String)
+        Dim result As String = Nothing
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms
+                                    If TypeOf f Is T AndAlso f.Visible Then
+                                        tm.Stop()
+                                        result = answer(DirectCast(f, T))
+                                        Exit For
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
+        Return Function() result
+    End Function
+
     ''' <summary>Presses a button of the next message box that opens and gives back its text.</summary>
     Private Shared Function AnswerNextMessageBox(ByVal button As String) As Func(Of String)
-        Dim text As String = Nothing
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   If TypeOf f Is bsMsgBox AndAlso f.Visible Then
-                                       t.Stop()
-                                       text = DirectCast(f, bsMsgBox).Message
-                                       Find(Of Button)(f, button).PerformClick()
-                                       Exit For
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Return Function() text
+        Return AnswerNext(Of bsMsgBox)(Function(f)
+                                           Find(Of Button)(f, button).PerformClick()
+                                           Return f.Message
+                                       End Function)
     End Function
 
     <Fact>
@@ -122,6 +129,40 @@ Public Class FormsTests
         Finally
             Directory.Delete(root, True)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub SignOn_AcceptsTheAdministratorAndRefusesABadPassword()
+        Dim v As New ValidateUserHelper
+        Dim errs As String = ""
+        Assert.True(v.ValidateBlueSkyUser(S.Url, "admin", "admin", errs), errs)
+        Assert.Equal(S.AdminId, v.UserId)
+        Assert.True(v.IsUserASysAdmin)
+        Assert.Equal(S.Sep, v.AppSeparator)
+        Dim refused As New ValidateUserHelper
+        Assert.False(refused.ValidateBlueSkyUser(S.Url, "admin", "wrong", errs))
+        Assert.NotEqual("", errs)
+    End Sub
+
+    <Fact>
+    Public Sub Explorer_NewFolder_IsNamedInTheFolderDialogAndMadeOnTheServer()
+        Using f As New BlueSkyOpenSaveForm(BlueSkyOpenSaveForm.DialogTypes.Explorer, S.Url)
+            f.CurrentUserId = S.AdminId
+            f.Show()
+            Dim tree = Find(Of DevExpress.XtraTreeList.TreeList)(f, "DirTree")
+            Assert.True(PumpUntil(Function() tree.Nodes.Count > 0), "the world tree did not load")
+            tree.FocusedNode = tree.Nodes(0)
+            Dim asked = AnswerNext(Of EnterFolderName)(Function(d)
+                                                           Find(Of TextBox)(d, "txtName").Text = "Plant"
+                                                           Find(Of Button)(d, "btnOK").PerformClick()
+                                                           Return d.Text
+                                                       End Function)
+            Find(Of Button)(f, "btnNewFolder").PerformClick()
+            Assert.Equal("New Folder", asked())
+            Assert.Contains("Plant", From n As DevExpress.XtraTreeList.Nodes.TreeListNode In tree.Nodes(0).Nodes Select CStr(n(0)))
+            f.Close()
+        End Using
+        Assert.True(Directory.Exists(Path.Combine(S.Home.Replace("\", "/"), "World", "Plant")))
     End Sub
 
 End Class
