@@ -1,0 +1,431 @@
+' Stand-in for the DevExpress.XtraEditors list, memo, picture, spin, radio, progress and panel editors (no registry
+' serves DevExpress): each derives from the nearest Windows Forms control and holds and returns what the code puts in it.
+Imports System.ComponentModel
+Imports System.Drawing
+Imports System.Windows.Forms
+Imports DevExpress.Utils
+Imports DevExpress.XtraEditors.Controls
+Imports DevExpress.XtraEditors.Repository
+
+Namespace DevExpress.XtraEditors
+    Public Enum HighlightStyle
+        [Default]
+        Standard
+        Skinned
+    End Enum
+
+    Public Class ListBoxControl
+        Inherits ListBox
+
+        Public ReadOnly Property ItemCount As Integer
+            Get
+                Return Items.Count
+            End Get
+        End Property
+
+        Public Property SortOrder As System.Windows.Forms.SortOrder
+            Get
+                Return If(Sorted, System.Windows.Forms.SortOrder.Ascending, System.Windows.Forms.SortOrder.None)
+            End Get
+            Set(value As System.Windows.Forms.SortOrder)
+                Sorted = (value <> System.Windows.Forms.SortOrder.None)
+            End Set
+        End Property
+    End Class
+
+    ''' <summary>Items are ImageListBoxItem objects; each is drawn with its image from ImageList.</summary>
+    Public Class ImageListBoxControl
+        Inherits ListBox
+        Public Shadows ReadOnly Property Items As New ImageListBoxItemCollection(Me)
+        Public Property ImageList As ImageList
+        Public Property HighlightedItemStyle As HighlightStyle = HighlightStyle.Default
+
+        Public Shadows Property BorderStyle As BorderStyles
+            Get
+                Return m_BorderStyle
+            End Get
+            Set(value As BorderStyles)
+                m_BorderStyle = value
+                MyBase.BorderStyle = If(value = BorderStyles.NoBorder, System.Windows.Forms.BorderStyle.None, System.Windows.Forms.BorderStyle.Fixed3D)
+            End Set
+        End Property
+        Private m_BorderStyle As BorderStyles = BorderStyles.Default
+
+        Public Sub New()
+            DrawMode = DrawMode.OwnerDrawFixed
+        End Sub
+
+        Friend ReadOnly Property BaseItems As ListBox.ObjectCollection
+            Get
+                Return MyBase.Items
+            End Get
+        End Property
+
+        Protected Overrides Sub OnDrawItem(e As DrawItemEventArgs)
+            e.DrawBackground()
+            If e.Index < 0 OrElse e.Index >= MyBase.Items.Count Then Return
+            Dim it As ImageListBoxItem = TryCast(MyBase.Items(e.Index), ImageListBoxItem)
+            Dim left As Integer = e.Bounds.Left + 2
+            If it IsNot Nothing AndAlso ImageList IsNot Nothing AndAlso it.ImageIndex >= 0 AndAlso it.ImageIndex < ImageList.Images.Count Then
+                e.Graphics.DrawImage(ImageList.Images(it.ImageIndex), left, e.Bounds.Top + (e.Bounds.Height - ImageList.ImageSize.Height) \ 2)
+                left += ImageList.ImageSize.Width + 4
+            End If
+            TextRenderer.DrawText(e.Graphics, MyBase.Items(e.Index).ToString(), e.Font, New Rectangle(left, e.Bounds.Top, e.Bounds.Right - left, e.Bounds.Height), e.ForeColor, TextFormatFlags.VerticalCenter)
+            e.DrawFocusRectangle()
+        End Sub
+    End Class
+
+    Public Class MemoEdit
+        Inherits TextBox
+        Public ReadOnly Property Properties As RepositoryItemMemoEdit
+
+        Public Sub New()
+            Multiline = True
+            Properties = New RepositoryItemMemoEdit(Me)
+        End Sub
+
+        Public Property EditValue As Object
+            Get
+                Return Text
+            End Get
+            Set(value As Object)
+                Text = If(value Is Nothing, "", value.ToString())
+            End Set
+        End Property
+    End Class
+
+    Public Class PanelControl
+        Inherits Panel
+
+        Public Shadows Property BorderStyle As BorderStyles
+            Get
+                Return m_BorderStyle
+            End Get
+            Set(value As BorderStyles)
+                m_BorderStyle = value
+                MyBase.BorderStyle = If(value = BorderStyles.NoBorder, System.Windows.Forms.BorderStyle.None, System.Windows.Forms.BorderStyle.FixedSingle)
+            End Set
+        End Property
+        Private m_BorderStyle As BorderStyles = BorderStyles.Default
+    End Class
+
+    ''' <summary>Shows the image held in EditValue.</summary>
+    Public Class PictureEdit
+        Inherits PictureBox
+        Public ReadOnly Property Properties As New RepositoryItemPictureEdit
+        Public Property SuperTip As SuperToolTip
+
+        Public Sub New()
+            SizeMode = PictureBoxSizeMode.CenterImage
+        End Sub
+
+        Public Property EditValue As Object
+            Get
+                Return Image
+            End Get
+            Set(value As Object)
+                Image = TryCast(value, Image)
+            End Set
+        End Property
+    End Class
+
+    Public Class ProgressBarControl
+        Inherits ProgressBar
+        Public ReadOnly Property Properties As New RepositoryItemProgressBar
+        Public Property ShowToolTips As Boolean
+
+        Public Property Position As Integer
+            Get
+                Return Value
+            End Get
+            Set(v As Integer)
+                Value = Math.Max(Minimum, Math.Min(Maximum, v))
+            End Set
+        End Property
+
+        Public Property EditValue As Object
+            Get
+                Return Value
+            End Get
+            Set(v As Object)
+                If v IsNot Nothing AndAlso IsNumeric(v) Then Position = CInt(v)
+            End Set
+        End Property
+    End Class
+
+    ''' <summary>One radio button a RadioGroupItem; EditValue is the Value of the checked item.</summary>
+    Public Class RadioGroup
+        Inherits Panel
+        Public Event SelectedIndexChanged As EventHandler
+        Public ReadOnly Property Properties As RepositoryItemRadioGroup
+        Private m_SelectedIndex As Integer = -1
+        Private m_PendingValue As Object
+
+        Public Sub New()
+            Properties = New RepositoryItemRadioGroup(AddressOf BuildButtons)
+        End Sub
+
+        Private Sub BuildButtons()
+            Controls.Clear()
+            Dim top As Integer = 2
+            For i As Integer = 0 To Properties.Items.Count - 1
+                Dim idx As Integer = i
+                Dim rb As New RadioButton With {.Text = Properties.Items(i).Description, .Left = 4, .Top = top, .AutoSize = True, .Tag = i}
+                AddHandler rb.CheckedChanged, Sub(s, e) If rb.Checked Then SelectedIndex = idx
+                Controls.Add(rb)
+                top += 22
+            Next
+            If m_PendingValue IsNot Nothing Then EditValue = m_PendingValue
+        End Sub
+
+        Public Property SelectedIndex As Integer
+            Get
+                Return m_SelectedIndex
+            End Get
+            Set(value As Integer)
+                If value = m_SelectedIndex Then Return
+                m_SelectedIndex = value
+                For Each rb As RadioButton In Controls
+                    rb.Checked = (CInt(rb.Tag) = value)
+                Next
+                RaiseEvent SelectedIndexChanged(Me, EventArgs.Empty)
+            End Set
+        End Property
+
+        Public Property EditValue As Object
+            Get
+                If m_SelectedIndex < 0 OrElse m_SelectedIndex >= Properties.Items.Count Then Return m_PendingValue
+                Return Properties.Items(m_SelectedIndex).Value
+            End Get
+            Set(value As Object)
+                m_PendingValue = value
+                For i As Integer = 0 To Properties.Items.Count - 1
+                    If Object.Equals(Properties.Items(i).Value, value) Then SelectedIndex = i
+                Next
+            End Set
+        End Property
+    End Class
+
+    Public Class SpinEdit
+        Inherits NumericUpDown
+        Public ReadOnly Property Properties As RepositoryItemSpinEdit
+
+        Public Sub New()
+            Properties = New RepositoryItemSpinEdit(Me)
+        End Sub
+
+        Public Property EditValue As Object
+            Get
+                Return Value
+            End Get
+            Set(v As Object)
+                If v IsNot Nothing AndAlso IsNumeric(v) Then Value = Math.Max(Minimum, Math.Min(Maximum, CDec(v)))
+            End Set
+        End Property
+    End Class
+End Namespace
+
+Namespace DevExpress.XtraEditors.Controls
+    Public Class ImageListBoxItem
+        Public Sub New(value As Object, imageIndex As Integer)
+            Me.Value = value
+            Me.ImageIndex = imageIndex
+        End Sub
+        Public Property Value As Object
+        Public Property ImageIndex As Integer
+
+        Public Overrides Function ToString() As String
+            Return If(Value Is Nothing, "", Value.ToString())
+        End Function
+    End Class
+
+    Public Class ImageListBoxItemCollection
+        Private ReadOnly m_Owner As ImageListBoxControl
+        Friend Sub New(owner As ImageListBoxControl)
+            m_Owner = owner
+        End Sub
+        Public Sub Add(value As Object, imageIndex As Integer)
+            m_Owner.BaseItems.Add(New ImageListBoxItem(value, imageIndex))
+        End Sub
+        Public Sub AddRange(items() As ImageListBoxItem)
+            m_Owner.BaseItems.AddRange(items)
+        End Sub
+        Public Sub Clear()
+            m_Owner.BaseItems.Clear()
+        End Sub
+        Public Sub Remove(item As Object)
+            m_Owner.BaseItems.Remove(item)
+        End Sub
+        Public ReadOnly Property Count As Integer
+            Get
+                Return m_Owner.BaseItems.Count
+            End Get
+        End Property
+        Default Public ReadOnly Property Item(index As Integer) As ImageListBoxItem
+            Get
+                Return CType(m_Owner.BaseItems(index), ImageListBoxItem)
+            End Get
+        End Property
+    End Class
+
+    Public Class RadioGroupItem
+        Public Sub New(value As Object, description As String)
+            Me.Value = value
+            Me.Description = description
+        End Sub
+        Public Property Value As Object
+        Public Property Description As String
+    End Class
+
+    Public Class RadioGroupItemCollection
+        Inherits List(Of RadioGroupItem)
+        Private ReadOnly m_Changed As Action
+        Friend Sub New(changed As Action)
+            m_Changed = changed
+        End Sub
+        Public Shadows Sub AddRange(items() As RadioGroupItem)
+            MyBase.AddRange(items)
+            If m_Changed IsNot Nothing Then m_Changed()
+        End Sub
+    End Class
+
+    Public Class ButtonPressedEventArgs
+        Inherits EventArgs
+        Public Sub New(button As EditorButton)
+            Me.Button = button
+        End Sub
+        Public ReadOnly Property Button As EditorButton
+    End Class
+
+    Public Delegate Sub ButtonPressedEventHandler(sender As Object, e As ButtonPressedEventArgs)
+
+    Public Class SpinEventArgs
+        Inherits EventArgs
+        Public Sub New(isSpinUp As Boolean)
+            Me.IsSpinUp = isSpinUp
+        End Sub
+        Public ReadOnly Property IsSpinUp As Boolean
+        Public Property Handled As Boolean
+    End Class
+
+    Public Delegate Sub SpinEventHandler(sender As Object, e As SpinEventArgs)
+
+    Public Enum DateEditCalendarViewType
+        MonthInfo
+        YearInfo
+        YearsGroupInfo
+        CenturyInfo
+    End Enum
+End Namespace
+
+Namespace DevExpress.XtraEditors.Repository
+    Public Class RepositoryItemMemoEdit
+        Inherits RepositoryItem
+        Private ReadOnly m_Owner As TextBox
+        Public ReadOnly Property Appearance As New AppearanceObject
+
+        Public Sub New()
+        End Sub
+        Friend Sub New(owner As TextBox)
+            m_Owner = owner
+            AddHandler Appearance.Changed, Sub() Appearance.ApplyTo(m_Owner)
+        End Sub
+
+        Public Property [ReadOnly] As Boolean
+            Get
+                Return m_Owner IsNot Nothing AndAlso m_Owner.ReadOnly
+            End Get
+            Set(value As Boolean)
+                If m_Owner IsNot Nothing Then m_Owner.ReadOnly = value
+            End Set
+        End Property
+
+        Public Property AcceptsTab As Boolean
+            Get
+                Return m_Owner IsNot Nothing AndAlso m_Owner.AcceptsTab
+            End Get
+            Set(value As Boolean)
+                If m_Owner IsNot Nothing Then m_Owner.AcceptsTab = value
+            End Set
+        End Property
+
+        Public Property ScrollBars As ScrollBars
+            Get
+                Return If(m_Owner Is Nothing, ScrollBars.None, m_Owner.ScrollBars)
+            End Get
+            Set(value As ScrollBars)
+                If m_Owner IsNot Nothing Then m_Owner.ScrollBars = value
+            End Set
+        End Property
+
+        Public Property WordWrap As Boolean
+            Get
+                Return m_Owner Is Nothing OrElse m_Owner.WordWrap
+            End Get
+            Set(value As Boolean)
+                If m_Owner IsNot Nothing Then m_Owner.WordWrap = value
+            End Set
+        End Property
+    End Class
+
+    Public Class RepositoryItemPictureEdit
+        Inherits RepositoryItem
+        Public ReadOnly Property Appearance As New AppearanceObject
+        Public Property BorderStyle As BorderStyles = BorderStyles.Default
+    End Class
+
+    Public Class RepositoryItemRadioGroup
+        Inherits RepositoryItem
+        Public ReadOnly Property Items As RadioGroupItemCollection
+        Public Sub New()
+            Items = New RadioGroupItemCollection(Nothing)
+        End Sub
+        Friend Sub New(changed As Action)
+            Items = New RadioGroupItemCollection(changed)
+        End Sub
+    End Class
+
+    Public Class RepositoryItemSpinEdit
+        Inherits RepositoryItem
+        Private ReadOnly m_Owner As NumericUpDown
+        Public Sub New()
+        End Sub
+        Friend Sub New(owner As NumericUpDown)
+            m_Owner = owner
+        End Sub
+        Public Property MaxValue As Decimal
+            Get
+                Return If(m_Owner Is Nothing, 0D, m_Owner.Maximum)
+            End Get
+            Set(value As Decimal)
+                If m_Owner IsNot Nothing Then m_Owner.Maximum = value
+            End Set
+        End Property
+        Public Property MinValue As Decimal
+            Get
+                Return If(m_Owner Is Nothing, 0D, m_Owner.Minimum)
+            End Get
+            Set(value As Decimal)
+                If m_Owner IsNot Nothing Then m_Owner.Minimum = value
+            End Set
+        End Property
+    End Class
+
+    ''' <summary>A grid cell editor with buttons; ButtonClick is raised with the button pressed.</summary>
+    Public Class RepositoryItemButtonEdit
+        Inherits RepositoryItem
+        Public Event ButtonClick As ButtonPressedEventHandler
+        Friend Sub PerformClick(button As EditorButton)
+            RaiseEvent ButtonClick(Me, New ButtonPressedEventArgs(button))
+        End Sub
+    End Class
+
+    ''' <summary>A grid cell calculator editor; Spin is raised when its value is stepped up or down.</summary>
+    Public Class RepositoryItemCalcEdit
+        Inherits RepositoryItem
+        Public Event Spin As SpinEventHandler
+        Friend Sub PerformSpin(isSpinUp As Boolean)
+            RaiseEvent Spin(Me, New SpinEventArgs(isSpinUp))
+        End Sub
+    End Class
+End Namespace
