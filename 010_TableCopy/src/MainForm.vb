@@ -11,8 +11,8 @@ Public Class MainForm
     End Enum
 
 #Region "Private Class Data Members"
-    Private m_SourceCO As BrasaZa.DatabaseClasses.ConnectionObject
-    Private m_DestCO As BrasaZa.DatabaseClasses.ConnectionObject
+    Private m_SourceCO As ConnectionObject
+    Private m_DestCO As ConnectionObject
     Private m_SelectedTableList As ArrayList
     Private dbHelper As New BrasaZa.DatabaseClasses.DBInstance
     Private nl As String = vbCrLf
@@ -130,7 +130,7 @@ Public Class MainForm
     End Sub
 
     Private Sub TryMapDatabaseMapping(ByVal Loc As Locations)
-        Dim ct As BrasaZa.DatabaseClasses.ConnectionTypes
+        Dim ct As ConnectionTypes
         Dim mappingValue As String = ""
 
         Try
@@ -187,7 +187,7 @@ Public Class MainForm
         ' this also resets the other side's driver and Other Params.
         Select Case dbHelper.GetConnectionTypeFromDescriptiveName(cboSourceDatabaseType.EditValue)
 
-            Case BrasaZa.DatabaseClasses.ConnectionTypes.Access_MDB_ODBC
+            Case ConnectionTypes.Access
                 btnSourceGetFile.Visible = True
                 lblSourceServer.Text = "File: "
                 lblSourceDriver.Text = "Driver: "
@@ -202,7 +202,7 @@ Public Class MainForm
                 cboSourceDrivers.EditValue = "Microsoft Office 12.0 Access Database Engine OLE DB Provider"
                 txtSourceOtherParams.Text = ""
 
-            Case BrasaZa.DatabaseClasses.ConnectionTypes.Excel_ODBC
+            Case ConnectionTypes.Excel
                 btnSourceGetFile.Visible = True
                 lblSourceServer.Text = "File: "
                 lblSourceDriver.Text = "Driver: "
@@ -215,17 +215,17 @@ Public Class MainForm
                 cboSourceDrivers.EditValue = "Microsoft Office 12.0 Access Database Engine OLE DB Provider"
                 txtSourceOtherParams.Text = "Extended Properties=""Excel 12.0;HDR=YES"""
 
-            Case BrasaZa.DatabaseClasses.ConnectionTypes.OleDB_MsSQLNative
+            Case ConnectionTypes.MsSql
                 lblSourceDriver.Text = "Driver: "
                 lblSourceDriver.Visible = False
                 cboSourceDrivers.Visible = False
 
-            Case BrasaZa.DatabaseClasses.ConnectionTypes.OleDB_MySQLNative
+            Case ConnectionTypes.MySQL
                 lblSourceDriver.Text = "Driver: "
                 lblSourceDriver.Visible = False
                 cboSourceDrivers.Visible = False
 
-            Case BrasaZa.DatabaseClasses.ConnectionTypes.ODBC_DSN
+            Case ConnectionTypes.Odbc
                 lblSourceServer.Visible = False
                 txtSourceServer.Visible = False
                 lblSourceDriver.Text = "DSN: "
@@ -237,14 +237,14 @@ Public Class MainForm
                 btnGetSourceCatalogs.Visible = False
                 FillODBCList(Locations.Source)
 
-            Case BrasaZa.DatabaseClasses.ConnectionTypes.OleDBNative
+            Case ConnectionTypes.Oledb
                 lblSourceDriver.Text = "Driver: "
                 lblSourceDriver.Visible = True
                 cboSourceDrivers.Visible = True
 
                 FillOleDbList(Locations.Source)
 
-            Case BrasaZa.DatabaseClasses.ConnectionTypes.OracleClientNative
+            Case ConnectionTypes.Oracle
                 lblSourceServer.Text = "SID: "
                 lblSourceDriver.Text = "Driver: "
                 lblSourceDriver.Visible = False
@@ -254,7 +254,7 @@ Public Class MainForm
                 txtSourceCatalog.Visible = False
                 btnGetSourceCatalogs.Visible = False
 
-            Case BrasaZa.DatabaseClasses.ConnectionTypes.SqliteNative
+            Case ConnectionTypes.SqlLite
                 btnSourceGetFile.Visible = True
                 lblSourceServer.Text = "File: "
                 lblSourceDriver.Text = "Driver: "
@@ -269,7 +269,7 @@ Public Class MainForm
 
         Select Case dbHelper.GetConnectionTypeFromDescriptiveName(cboDestDatabaseType.EditValue)
 
-            Case BrasaZa.DatabaseClasses.ConnectionTypes.Access_MDB_ODBC
+            Case ConnectionTypes.Access
                 btnDestGetFile.Visible = True
                 lblDestServer.Text = "File: "
                 lblDestDriver.Text = "Driver: "
@@ -282,7 +282,7 @@ Public Class MainForm
                 cboDestDrivers.EditValue = "Microsoft Office 12.0 Access Database Engine OLE DB Provider"
                 txtDestOtherParams.Text = ""
 
-            Case BrasaZa.DatabaseClasses.ConnectionTypes.Excel_ODBC
+            Case ConnectionTypes.Excel
                 btnDestGetFile.Visible = True
                 lblDestServer.Text = "File: "
                 lblDestDriver.Text = "Driver: "
@@ -295,17 +295,17 @@ Public Class MainForm
                 cboDestDrivers.EditValue = "Microsoft Office 12.0 Access Database Engine OLE DB Provider"
                 txtDestOtherParams.Text = "Extended Properties=""Excel 12.0;HDR=YES"""
 
-            Case BrasaZa.DatabaseClasses.ConnectionTypes.OleDB_MsSQLNative
+            Case ConnectionTypes.MsSql
                 lblDestDriver.Text = "Driver: "
                 lblDestDriver.Visible = False
                 cboDestDrivers.Visible = False
 
-            Case BrasaZa.DatabaseClasses.ConnectionTypes.OleDB_MySQLNative
+            Case ConnectionTypes.MySQL
                 lblDestDriver.Text = "Driver: "
                 lblDestDriver.Visible = False
                 cboDestDrivers.Visible = False
 
-            Case BrasaZa.DatabaseClasses.ConnectionTypes.ODBC_DSN
+            Case ConnectionTypes.Odbc
                 lblDestServer.Visible = False
                 txtDestServer.Visible = False
                 lblDestDriver.Text = "DSN: "
@@ -317,13 +317,13 @@ Public Class MainForm
                 btnGetDestCatalogs.Visible = False
                 FillODBCList(Locations.Destination)
 
-            Case BrasaZa.DatabaseClasses.ConnectionTypes.OleDBNative
+            Case ConnectionTypes.Oledb
                 lblDestDriver.Text = "Driver: "
                 lblDestDriver.Visible = True
                 cboDestDrivers.Visible = True
                 FillOleDbList(Locations.Destination)
 
-            Case BrasaZa.DatabaseClasses.ConnectionTypes.OracleClientNative
+            Case ConnectionTypes.Oracle
                 lblDestServer.Text = "SID: "
                 lblDestDriver.Text = "Driver: "
                 lblDestDriver.Visible = False
@@ -333,7 +333,7 @@ Public Class MainForm
                 txtDestCatalog.Visible = False
                 btnGetDestCatalogs.Visible = False
 
-            Case BrasaZa.DatabaseClasses.ConnectionTypes.SqliteNative
+            Case ConnectionTypes.SqlLite
                 btnDestGetFile.Visible = True
                 lblDestServer.Text = "File: "
                 lblDestDriver.Text = "Driver: "
@@ -355,7 +355,7 @@ Public Class MainForm
     Private Sub FillSourceTablesList()
 
         Dim conn As System.Data.Common.DBConnection = Nothing
-        Dim sourceCo As BrasaZa.DatabaseClasses.ConnectionObject
+        Dim sourceCo As ConnectionObject
         Dim dbh As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim tableList As BrasaZa.DatabaseClasses.TableObject
         Dim listItem As String = ""
@@ -373,7 +373,7 @@ Public Class MainForm
 
             '-- Build connectionObject for source.
             sourceCo = BuildConnectionObject(Locations.Source)
-            If sourceCo.ConnectionType = DatabaseClasses.ConnectionTypes.Excel_ODBC Then
+            If sourceCo.ConnectionType = ConnectionTypes.Excel Then
                 isAccess = True
             Else
                 isAccess = False
@@ -544,7 +544,7 @@ Public Class MainForm
 
     End Sub
 
-    Private Sub TestConnection(ByVal co As BrasaZa.DatabaseClasses.ConnectionObject)
+    Private Sub TestConnection(ByVal co As ConnectionObject)
 
         Dim conn As System.Data.Common.DBConnection = Nothing
         Dim dbh As BrasaZa.DatabaseClasses.DBInstance = Nothing
@@ -587,9 +587,9 @@ Public Class MainForm
     ''' Builds a connection object from one side's controls as they stand now. Nothing is validated
     ''' here.
     ''' </summary>
-    Private Function BuildConnectionObject(ByVal Loc As Locations) As BrasaZa.DatabaseClasses.ConnectionObject
+    Private Function BuildConnectionObject(ByVal Loc As Locations) As ConnectionObject
 
-        Dim co As New BrasaZa.DatabaseClasses.ConnectionObject
+        Dim co As New ConnectionObject
 
         Select Case Loc
 
@@ -599,10 +599,10 @@ Public Class MainForm
 
                 Select Case co.ConnectionType
 
-                    Case BrasaZa.DatabaseClasses.ConnectionTypes.Access_MDB_ODBC, _
-                            BrasaZa.DatabaseClasses.ConnectionTypes.ODBC_DSN, _
-                            BrasaZa.DatabaseClasses.ConnectionTypes.OleDBNative, _
-                            BrasaZa.DatabaseClasses.ConnectionTypes.Excel_ODBC
+                    Case ConnectionTypes.Access, _
+                            ConnectionTypes.Odbc, _
+                            ConnectionTypes.Oledb, _
+                            ConnectionTypes.Excel
                         ' Only these types read the driver combo. For ODBC_DSN the combo holds DSN
                         ' names, so Driver carries the DSN. All other types get an empty driver,
                         ' so a value left in the hidden combo is ignored.
@@ -627,10 +627,10 @@ Public Class MainForm
 
                 Select Case co.ConnectionType
 
-                    Case BrasaZa.DatabaseClasses.ConnectionTypes.Access_MDB_ODBC, _
-                            BrasaZa.DatabaseClasses.ConnectionTypes.ODBC_DSN, _
-                            BrasaZa.DatabaseClasses.ConnectionTypes.OleDBNative, _
-                            BrasaZa.DatabaseClasses.ConnectionTypes.Excel_ODBC
+                    Case ConnectionTypes.Access, _
+                            ConnectionTypes.Odbc, _
+                            ConnectionTypes.Oledb, _
+                            ConnectionTypes.Excel
                         co.Driver = cboDestDrivers.EditValue
 
                     Case Else
@@ -666,18 +666,18 @@ Public Class MainForm
     End Sub
 
     Private Sub btnTestDestConnection_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles btnTestDestConnection.LinkClicked
-        Dim co As BrasaZa.DatabaseClasses.ConnectionObject
+        Dim co As ConnectionObject
         co = BuildConnectionObject(Locations.Destination)
         TestConnection(co)
     End Sub
     Private Sub btnTestSourceConnection_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles btnTestSourceConnection.LinkClicked
-        Dim co As BrasaZa.DatabaseClasses.ConnectionObject
+        Dim co As ConnectionObject
         co = BuildConnectionObject(Locations.Source)
         TestConnection(co)
     End Sub
 
     Private Sub btnSourceGetFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSourceGetFile.Click
-        Dim ct As BrasaZa.DatabaseClasses.ConnectionTypes
+        Dim ct As ConnectionTypes
         Dim dlog As New OpenFileDialog
         Dim result As String = ""
         Dim Filter As String = ""
@@ -685,13 +685,13 @@ Public Class MainForm
         Try
             ct = dbHelper.GetConnectionTypeFromDescriptiveName(cboSourceDatabaseType.EditValue)
 
-            If (ct = BrasaZa.DatabaseClasses.ConnectionTypes.Excel_ODBC) Then
+            If (ct = ConnectionTypes.Excel) Then
                 ' The file filter follows the selected type. Index 1 makes that type's own
                 ' extension the default choice.
                 Filter = "Excel 2007 Workbook|*.xlsx|Excel 97-2003 Workbook (*.xls)|*.xls|All files (*.*)|*.*"
-            ElseIf (ct = BrasaZa.DatabaseClasses.ConnectionTypes.Access_MDB_ODBC) Then
+            ElseIf (ct = ConnectionTypes.Access) Then
                 Filter = "Access 2007 Database|*.accdb|Access 97-2003 Database (*.mdb)|*.mdb|All files (*.*)|*.*"
-            ElseIf (ct = BrasaZa.DatabaseClasses.ConnectionTypes.SqliteNative) Then
+            ElseIf (ct = ConnectionTypes.SqlLite) Then
                 Filter = "SQLite Database File (*.db)|*.db|All files (*.*)|*.*"
             Else
                 Filter = "All files (*.*)|*.*"
@@ -717,7 +717,7 @@ Public Class MainForm
 
     End Sub
     Private Sub btnDestGetFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDestGetFile.Click
-        Dim ct As BrasaZa.DatabaseClasses.ConnectionTypes
+        Dim ct As ConnectionTypes
         Dim dlog As New OpenFileDialog
         Dim result As String = ""
         Dim Filter As String = ""
@@ -725,11 +725,11 @@ Public Class MainForm
         Try
             ct = dbHelper.GetConnectionTypeFromDescriptiveName(cboDestDatabaseType.EditValue)
 
-            If (ct = BrasaZa.DatabaseClasses.ConnectionTypes.Excel_ODBC) Then
+            If (ct = ConnectionTypes.Excel) Then
                 Filter = "Excel 2007 Workbook|*.xlsx|Excel 97-2003 Workbook (*.xls)|*.xls|All files (*.*)|*.*"
-            ElseIf (ct = BrasaZa.DatabaseClasses.ConnectionTypes.Access_MDB_ODBC) Then
+            ElseIf (ct = ConnectionTypes.Access) Then
                 Filter = "Access 2007 Database|*.accdb|Access 97-2003 Database (*.mdb)|*.mdb|All files (*.*)|*.*"
-            ElseIf (ct = BrasaZa.DatabaseClasses.ConnectionTypes.SqliteNative) Then
+            ElseIf (ct = ConnectionTypes.SqlLite) Then
                 Filter = "SQLite Database File (*.db)|*.db|All files (*.*)|*.*"
             Else
                 Filter = "All files (*.*)|*.*"
@@ -753,18 +753,18 @@ Public Class MainForm
 
     End Sub
     Private Sub btnViewDestConnectString_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles btnViewDestConnectString.LinkClicked
-        Dim co As BrasaZa.DatabaseClasses.ConnectionObject
+        Dim co As ConnectionObject
         co = BuildConnectionObject(Locations.Destination)
         NorteVo.Globals.bsMessageBox(co.BuildConnectString, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Connect String")
     End Sub
     Private Sub btnViewSourceConnectString_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles btnViewSourceConnectString.LinkClicked
-        Dim co As BrasaZa.DatabaseClasses.ConnectionObject
+        Dim co As ConnectionObject
         co = BuildConnectionObject(Locations.Source)
         NorteVo.Globals.bsMessageBox(co.BuildConnectString, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Connect String")
     End Sub
 
     Private Sub btnGetSourceCatalogs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetSourceCatalogs.Click
-        Dim co As BrasaZa.DatabaseClasses.ConnectionObject
+        Dim co As ConnectionObject
         Dim csl As BrasaZa.CatalogSelectionList
 
         Try
@@ -787,7 +787,7 @@ Public Class MainForm
         End Try
     End Sub
     Private Sub btnGetDestCatalogs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetDestCatalogs.Click
-        Dim co As BrasaZa.DatabaseClasses.ConnectionObject
+        Dim co As ConnectionObject
         Dim csl As BrasaZa.CatalogSelectionList
 
         Try
@@ -807,10 +807,10 @@ Public Class MainForm
     End Sub
 
     Private Sub cboSourceDrivers_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboSourceDrivers.EditValueChanged
-        Dim connectionType As BrasaZa.DatabaseClasses.ConnectionTypes
+        Dim connectionType As ConnectionTypes
         Try
             connectionType = dbHelper.GetConnectionTypeFromDescriptiveName(cboSourceDatabaseType.EditValue)
-            If connectionType = DatabaseClasses.ConnectionTypes.Excel_ODBC Then
+            If connectionType = ConnectionTypes.Excel Then
                 ' The Jet 4.0 provider gets Excel 8.0 properties and the ACE provider gets Excel
                 ' 12.0. Any other provider leaves Other Params as it is.
                 If cboSourceDrivers.EditValue = "Microsoft Jet 4.0 OLE DB Provider" Then
@@ -828,10 +828,10 @@ Public Class MainForm
         End Try
     End Sub
     Private Sub cboDestDrivers_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboDestDrivers.EditValueChanged
-        Dim connectionType As BrasaZa.DatabaseClasses.ConnectionTypes
+        Dim connectionType As ConnectionTypes
         Try
             connectionType = dbHelper.GetConnectionTypeFromDescriptiveName(cboDestDatabaseType.EditValue)
-            If connectionType = DatabaseClasses.ConnectionTypes.Excel_ODBC Then
+            If connectionType = ConnectionTypes.Excel Then
                 If cboDestDrivers.EditValue = "Microsoft Jet 4.0 OLE DB Provider" Then
                     txtDestOtherParams.Text = "Extended Properties=""Excel 8.0;HDR=YES"""
                 End If
@@ -876,7 +876,7 @@ Public Class MainForm
     ''' Checks that both mapping types are chosen, and the driver or DSN where the type needs one.
     ''' It stops at the first missing item.
     ''' </summary>
-    Public Function PreValidate(ByVal SourceConn As DatabaseClasses.ConnectionObject, ByVal DestConn As DatabaseClasses.ConnectionObject) As Boolean
+    Public Function PreValidate(ByVal SourceConn As ConnectionObject, ByVal DestConn As ConnectionObject) As Boolean
         Dim result As Boolean = True
         Dim driverName As String = ""
 
@@ -896,14 +896,14 @@ Public Class MainForm
 
         '-- validate source driver if applicable
         Select Case SourceConn.ConnectionType
-            Case BrasaZa.DatabaseClasses.ConnectionTypes.Access_MDB_ODBC, _
-                        BrasaZa.DatabaseClasses.ConnectionTypes.ODBC_DSN, _
-                        BrasaZa.DatabaseClasses.ConnectionTypes.OleDBNative, _
-                        BrasaZa.DatabaseClasses.ConnectionTypes.Excel_ODBC
+            Case ConnectionTypes.Access, _
+                        ConnectionTypes.Odbc, _
+                        ConnectionTypes.Oledb, _
+                        ConnectionTypes.Excel
                 ' The driver is required only for the types that BuildConnectionObject reads it
                 ' for. The message says "DSN" for ODBC_DSN.
                 If (cboSourceDrivers.EditValue = "") Then
-                    If (SourceConn.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.ODBC_DSN) Then
+                    If (SourceConn.ConnectionType = ConnectionTypes.Odbc) Then
                         driverName = "DSN"
                     Else
                         driverName = "Driver"
@@ -916,12 +916,12 @@ Public Class MainForm
 
         '-- Validate destination driver if applicable
         Select Case DestConn.ConnectionType
-            Case BrasaZa.DatabaseClasses.ConnectionTypes.Access_MDB_ODBC, _
-                        BrasaZa.DatabaseClasses.ConnectionTypes.ODBC_DSN, _
-                        BrasaZa.DatabaseClasses.ConnectionTypes.OleDBNative, _
-                        BrasaZa.DatabaseClasses.ConnectionTypes.Excel_ODBC
+            Case ConnectionTypes.Access, _
+                        ConnectionTypes.Odbc, _
+                        ConnectionTypes.Oledb, _
+                        ConnectionTypes.Excel
                 If (cboDestDrivers.EditValue = "") Then
-                    If (DestConn.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.ODBC_DSN) Then
+                    If (DestConn.ConnectionType = ConnectionTypes.Odbc) Then
                         driverName = "DSN"
                     Else
                         driverName = "Driver"
@@ -941,7 +941,7 @@ Public Class MainForm
     ''' and then starts the copy in the background.
     ''' </summary>
     Private Sub btnStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStart.Click
-        Dim SourceConn, DestConn As BrasaZa.DatabaseClasses.ConnectionObject
+        Dim SourceConn, DestConn As ConnectionObject
         Dim tbls As ArrayList
         Dim li As DevExpress.XtraEditors.Controls.CheckedListBoxItem
 
@@ -962,14 +962,14 @@ Public Class MainForm
                 End If
             Next
 
-            If (DestConn.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.Excel_ODBC) Or (DestConn.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.Access_MDB_ODBC) Then
+            If (DestConn.ConnectionType = ConnectionTypes.Excel) Or (DestConn.ConnectionType = ConnectionTypes.Access) Then
                 ' These limits are written into m_Options itself, so they stay in force for later
                 ' runs even after the connection types change. Only the Options dialog can raise
                 ' them again.
                 m_Options.RowsPerTransaction = 1
             End If
 
-            If (SourceConn.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.Excel_ODBC) Or (DestConn.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.Excel_ODBC) Then
+            If (SourceConn.ConnectionType = ConnectionTypes.Excel) Or (DestConn.ConnectionType = ConnectionTypes.Excel) Then
                 ' An Excel workbook on either side forces a single parallel process. The row limit
                 ' above applies only when Excel or Access is the destination.
                 m_Options.MaxNumberOfParallelProcesses = 1
@@ -1106,7 +1106,7 @@ Public Class MainForm
     End Sub
 
     Private Sub btnSourceFavorites_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSourceFavorites.Click
-        Dim co As DatabaseClasses.ConnectionObject
+        Dim co As ConnectionObject
         Dim fd As BrasaZa.FavoriteConnectionsDialog
         Dim dbt As String = ""
 
@@ -1146,7 +1146,7 @@ Public Class MainForm
     End Sub
 
     Private Sub btnDestFavorites_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDestFavorites.Click
-        Dim co As DatabaseClasses.ConnectionObject
+        Dim co As ConnectionObject
         Dim fd As BrasaZa.FavoriteConnectionsDialog
         Dim dbt As String = ""
 
@@ -1204,7 +1204,7 @@ Public Class MainForm
     ''' </summary>
     Private Sub SetDefaultOptionsForDbType(ByVal Loc As Locations)
         Try
-            Dim co As BrasaZa.DatabaseClasses.ConnectionObject
+            Dim co As ConnectionObject
 
             co = Me.BuildConnectionObject(Loc)
 
@@ -1220,9 +1220,9 @@ Public Class MainForm
 
                     Case Locations.Source
 
-                        If (co.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.OleDB_MsSQLNative) Or _
-                            (co.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.Access_MDB_ODBC) Or _
-                            (co.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.Excel_ODBC) Then
+                        If (co.ConnectionType = ConnectionTypes.MsSql) Or _
+                            (co.ConnectionType = ConnectionTypes.Access) Or _
+                            (co.ConnectionType = ConnectionTypes.Excel) Then
                             ' These quote characters overwrite any quoting the user set in the
                             ' Options dialog, whenever the database type changes. This includes
                             ' changes made while a favorite is being loaded. MySQL gets backticks,
@@ -1231,7 +1231,7 @@ Public Class MainForm
                             m_Options.SourceBeginQuotedIdentifier = "["
                             m_Options.SourceEndQuotedIdentifier = "]"
 
-                        ElseIf (co.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.OleDB_MySQLNative) Then
+                        ElseIf (co.ConnectionType = ConnectionTypes.MySQL) Then
                             m_Options.SourceBeginQuotedIdentifier = "`"
                             m_Options.SourceEndQuotedIdentifier = "`"
                         Else
@@ -1241,12 +1241,12 @@ Public Class MainForm
 
                     Case Locations.Destination
 
-                        If (co.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.OleDB_MsSQLNative) Or _
-                            (co.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.Access_MDB_ODBC) Or _
-                            (co.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.Excel_ODBC) Then
+                        If (co.ConnectionType = ConnectionTypes.MsSql) Or _
+                            (co.ConnectionType = ConnectionTypes.Access) Or _
+                            (co.ConnectionType = ConnectionTypes.Excel) Then
                             m_Options.DestBeginQuotedIdentifier = "["
                             m_Options.DestEndQuotedIdentifier = "]"
-                        ElseIf (co.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.OleDB_MySQLNative) Then
+                        ElseIf (co.ConnectionType = ConnectionTypes.MySQL) Then
                             m_Options.DestBeginQuotedIdentifier = "`"
                             m_Options.DestEndQuotedIdentifier = "`"
                         Else

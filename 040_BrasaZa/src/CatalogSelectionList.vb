@@ -43,7 +43,7 @@ Public Class CatalogSelectionList
     ''' Loads the catalog list
     ''' </summary>
     Private Sub LoadCatalogs()
-        Dim instance As DBInstance = Nothing
+        Dim instance As DatabaseClasses.DBInstance = Nothing
         Dim catalog As String = ""
         Dim catalogs As SortedList
 
@@ -54,7 +54,7 @@ Public Class CatalogSelectionList
             ' with an empty catalog.
             lstCatalogs.Items.Add("")
 
-            instance = New DBInstance(m_Conn.BuildConnectString(), m_Conn.ConnectionType)
+            instance = New DatabaseClasses.DBInstance(m_Conn.BuildConnectString(), m_Conn.ConnectionType)
             instance.Connect()
 
             'Get the databases on the server and add them to the collection.  First clear it out.

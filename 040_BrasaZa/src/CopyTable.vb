@@ -9,9 +9,9 @@ Public Class CopyTable
     Private m_SourceMapping As String
     Private m_DestMapping As String
 
-    Private m_SourceDBI As DBInstance
+    Private m_SourceDBI As DatabaseClasses.DBInstance
     Private m_SourceDB As DbConnection
-    Private m_DestDBI As DBInstance
+    Private m_DestDBI As DatabaseClasses.DBInstance
     Private m_DestDB As DbConnection
 
     Private m_TableName As String
@@ -211,8 +211,8 @@ Public Class CopyTable
     Private Sub DoCopyTable()
 
         Dim ac As String = ""
-        Dim FileStructureStr As DatabaseClasses.FileStructureCollection = Nothing
-        Dim ConvertedStruct As DatabaseClasses.FileStructureCollection = Nothing
+        Dim FileStructureStr As FileStructureCollection = Nothing
+        Dim ConvertedStruct As FileStructureCollection = Nothing
         Dim TableSql As String = ""
         Dim TableDropSql As String = ""
         Dim SelectSql As String = ""
@@ -221,7 +221,7 @@ Public Class CopyTable
         Dim h As String = ""
         Dim HoldVal As Object
         Dim dr As DbDataReader = Nothing
-        Dim Fs As DatabaseClasses.FileStructure = Nothing
+        Dim Fs As FileStructure = Nothing
         Dim IsFirstCol As Boolean = True
         Dim DelimCharStr As String = ""
         Dim FieldListSQL As String = ""

@@ -302,7 +302,7 @@ Public Class DBTreeView
         Dim Status As Boolean = True
         Dim ColumnsNode As TreeListNode = Nothing
         Dim ColumnNode As TreeListNode = Nothing
-        Dim Field As DatabaseClasses.FileStructure = Nothing
+        Dim Field As FileStructure = Nothing
         Dim NewNode As TreeListNode = Nothing
         Dim Key As String = ""
 
@@ -443,7 +443,7 @@ Public Class DBTreeView
             For Each Field In TableObj.FileStructure
                 ' The type column always shows the ODBC form of the definition, whatever the
                 ' connection type.
-                Values = New Object() {Field.SimpleColumnName, Field.GetCreateTableDefinition(DatabaseClasses.ConnectionTypes.Odbc)}
+                Values = New Object() {Field.SimpleColumnName, Field.GetCreateTableDefinition(ConnectionTypes.Odbc)}
                 ColumnNode = DBTree.AppendNode(Values, ColumnsNode)
                 ColumnNode.Tag = Field
                 ColumnNode.StateImageIndex = GetFieldImageIndex(Field.GetGenericDataType())
@@ -454,22 +454,22 @@ Public Class DBTreeView
 
         Return Status
     End Function
-    Private Function GetFieldImageIndex(ByVal FieldType As DatabaseClasses.FileStructure.GenericDataTypes) As Integer
+    Private Function GetFieldImageIndex(ByVal FieldType As FileStructure.GenericDataTypes) As Integer
 
         Select Case FieldType
-            Case DatabaseClasses.FileStructure.GenericDataTypes.Binary
+            Case FileStructure.GenericDataTypes.Binary
                 Return BINARY_FIELD
-            Case DatabaseClasses.FileStructure.GenericDataTypes.Bool
+            Case FileStructure.GenericDataTypes.Bool
                 Return BOOL_FIELD
-            Case DatabaseClasses.FileStructure.GenericDataTypes.DateTime
+            Case FileStructure.GenericDataTypes.DateTime
                 Return CALENDAR_FIELD
-            Case DatabaseClasses.FileStructure.GenericDataTypes.GenericField
+            Case FileStructure.GenericDataTypes.GenericField
                 Return GENERIC_FIELD
-            Case DatabaseClasses.FileStructure.GenericDataTypes.Image
+            Case FileStructure.GenericDataTypes.Image
                 Return IMAGE_FIELD
-            Case DatabaseClasses.FileStructure.GenericDataTypes.Number
+            Case FileStructure.GenericDataTypes.Number
                 Return NUMBER_FIELD
-            Case DatabaseClasses.FileStructure.GenericDataTypes.Text
+            Case FileStructure.GenericDataTypes.Text
                 Return TEXT_FIELD
             Case Else
                 Return GENERIC_FIELD
@@ -839,7 +839,7 @@ Public Class DBTreeView
 
             Dim stream As Object = New FileStream("C:\TEST.XML", FileMode.Create)
 
-            Dim writer As New XmlSerializer(GetType(DatabaseClasses.FileStructureCollection))
+            Dim writer As New XmlSerializer(GetType(FileStructureCollection))
 
             writer.Serialize(stream, CType(TableView.Tag, DatabaseClasses.TableObject).FileStructure)
             stream.Close()

@@ -19,7 +19,7 @@ Public Class DatabaseConnectionTypeWrapper
     Private ws As NorteVo.LanreVex.LanreVexWebServices
 
     Private m_WebServiceURL As String
-    Private DBI As DBInstance
+    Private DBI As DatabaseClasses.DBInstance
     Private DBConn As DbConnection
     Private DBConnectionObject As ConnectionObject
     Private m_CurrentConnectString As String
@@ -124,7 +124,7 @@ Public Class DatabaseConnectionTypeWrapper
 
             Select Case m_ConnectionMode
                 Case ConnectionModes.DatabaseDirect
-                    DBI = New DBInstance(m_CurrentConnectString, m_CurrentConnectionType)
+                    DBI = New DatabaseClasses.DBInstance(m_CurrentConnectString, m_CurrentConnectionType)
                     DBConn = DBI.Connect
                     ' Connecting is accepted as well as Open, so a connection still opening counts
                     ' as connected.

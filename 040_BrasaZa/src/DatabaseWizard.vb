@@ -5,7 +5,7 @@ Public Class DatabaseWizard
 #Region "Form Variables"
 
     Private m_ConnectString As String
-    Private m_ConnectionType As DatabaseClasses.ConnectionTypes
+    Private m_ConnectionType As ConnectionTypes
     Private m_Tables As DatabaseClasses.TableCollection
     Private m_Catalogs As ArrayList
     Private m_DisplayServer As String
@@ -82,11 +82,11 @@ Public Class DatabaseWizard
             End If
         End Set
     End Property
-    Public Property ConnectionType() As DatabaseClasses.ConnectionTypes
+    Public Property ConnectionType() As ConnectionTypes
         Get
             Return m_ConnectionType
         End Get
-        Set(ByVal Value As DatabaseClasses.ConnectionTypes)
+        Set(ByVal Value As ConnectionTypes)
             ' All radios are cleared before one is checked. Each change raises that radio's
             ' CheckedChanged and may fill an empty date format. An unknown type checks ODBC while
             ' m_ConnectionType keeps the given value.
@@ -97,15 +97,15 @@ Public Class DatabaseWizard
             rdoOracle.Checked = False
             rdoMySQL.Checked = False
             Select Case m_ConnectionType
-                Case DatabaseClasses.ConnectionTypes.Oledb
+                Case ConnectionTypes.Oledb
                     rdoOLEDB.Checked = True
-                Case DatabaseClasses.ConnectionTypes.Odbc
+                Case ConnectionTypes.Odbc
                     rdoODBC.Checked = True
-                Case DatabaseClasses.ConnectionTypes.MsSql
+                Case ConnectionTypes.MsSql
                     rdoMSSQL.Checked = True
-                Case DatabaseClasses.ConnectionTypes.Oracle
+                Case ConnectionTypes.Oracle
                     rdoOracle.Checked = True
-                Case DatabaseClasses.ConnectionTypes.MySQL
+                Case ConnectionTypes.MySQL
                     rdoMySQL.Checked = True
                 Case Else
                     rdoODBC.Checked = True
@@ -308,23 +308,23 @@ Public Class DatabaseWizard
             ConnectString = ""
             'Build a connect string based on what the user has selected
             If rdoOLEDB.Checked Then
-                m_ConnectionType = DatabaseClasses.ConnectionTypes.Oledb
+                m_ConnectionType = ConnectionTypes.Oledb
                 ConnectString = BuildOLEDBConnectString()
             End If
             If rdoODBC.Checked Then
-                m_ConnectionType = DatabaseClasses.ConnectionTypes.Odbc
+                m_ConnectionType = ConnectionTypes.Odbc
                 ConnectString = BuildODBCConnectString()
             End If
             If rdoMSSQL.Checked Then
-                m_ConnectionType = DatabaseClasses.ConnectionTypes.MsSql
+                m_ConnectionType = ConnectionTypes.MsSql
                 ConnectString = BuildMSSQLConnectString()
             End If
             If rdoOracle.Checked Then
-                m_ConnectionType = DatabaseClasses.ConnectionTypes.Oracle
+                m_ConnectionType = ConnectionTypes.Oracle
                 ConnectString = BuildOracleConnectString()
             End If
             If rdoMySQL.Checked Then
-                m_ConnectionType = DatabaseClasses.ConnectionTypes.MySQL
+                m_ConnectionType = ConnectionTypes.MySQL
                 ConnectString = BuildMySQLConnectString()
             End If
 
@@ -369,13 +369,13 @@ Public Class DatabaseWizard
             Me.Cursor = System.Windows.Forms.Cursors.Default
         End Try
     End Sub
-    Public Sub LoadFromConnectionObject(ByVal conn As DatabaseClasses.ConnectionObject)
+    Public Sub LoadFromConnectionObject(ByVal conn As ConnectionObject)
         m_ConnectionType = conn.ConnectionType
         ' The connect string is rebuilt from the form fields when Next is pressed on the
         ' connection page, so this value lasts only until then.
         m_ConnectString = conn.BuildConnectString
 
-        If m_ConnectionType = DatabaseClasses.ConnectionTypes.Odbc Or m_ConnectionType = DatabaseClasses.ConnectionTypes.Oledb Then
+        If m_ConnectionType = ConnectionTypes.Odbc Or m_ConnectionType = ConnectionTypes.Oledb Then
             ' Only ODBC and OLE DB use the driver box; for other types it is cleared.
             cboDrivers.Text = conn.Driver
         Else
@@ -567,7 +567,7 @@ Public Class DatabaseWizard
         If dbConn Is Nothing Then
         Else
             If dbConn.Connection Is Nothing Then
-                dbConn.Connection = New DatabaseClasses.ConnectionObject
+                dbConn.Connection = New ConnectionObject
             End If
             dbConn.Connection.ConnectionType = m_ConnectionType
             dbConn.Connection.Driver = cboDrivers.Text
@@ -584,8 +584,8 @@ Public Class DatabaseWizard
     ''' Returns a new object from the current form fields and m_ConnectionType. It does not connect
     ''' or check anything.
     ''' </summary>
-    Function ConnectionObject() As DatabaseClasses.ConnectionObject
-        Dim dbConn As New DatabaseClasses.ConnectionObject
+    Function ConnectionObject() As ConnectionObject
+        Dim dbConn As New ConnectionObject
         dbConn.ConnectionType = m_ConnectionType
         dbConn.Driver = cboDrivers.Text
         dbConn.Server = txtServer.Text
@@ -647,23 +647,23 @@ Public Class DatabaseWizard
 
             'Build a connect string based on what the user has selected
             If rdoOLEDB.Checked Then
-                m_ConnectionType = DatabaseClasses.ConnectionTypes.Oledb
+                m_ConnectionType = ConnectionTypes.Oledb
                 ConnectString = BuildOLEDBConnectString()
             End If
             If rdoODBC.Checked Then
-                m_ConnectionType = DatabaseClasses.ConnectionTypes.Odbc
+                m_ConnectionType = ConnectionTypes.Odbc
                 ConnectString = BuildODBCConnectString()
             End If
             If rdoMSSQL.Checked Then
-                m_ConnectionType = DatabaseClasses.ConnectionTypes.MsSql
+                m_ConnectionType = ConnectionTypes.MsSql
                 ConnectString = BuildMSSQLConnectString()
             End If
             If rdoOracle.Checked Then
-                m_ConnectionType = DatabaseClasses.ConnectionTypes.Oracle
+                m_ConnectionType = ConnectionTypes.Oracle
                 ConnectString = BuildOracleConnectString()
             End If
             If rdoMySQL.Checked Then
-                m_ConnectionType = DatabaseClasses.ConnectionTypes.MySQL
+                m_ConnectionType = ConnectionTypes.MySQL
                 ConnectString = BuildMySQLConnectString()
             End If
 
@@ -676,7 +676,7 @@ Public Class DatabaseWizard
                 m_Tables.Clear()
             End If
 
-            If m_ConnectionType = DatabaseClasses.ConnectionTypes.MsSql Or m_ConnectionType = DatabaseClasses.ConnectionTypes.Oledb Then
+            If m_ConnectionType = ConnectionTypes.MsSql Or m_ConnectionType = ConnectionTypes.Oledb Then
                 'Connection needs to be created on each catalog
 
                 Me.lstTables.Items.Clear()
@@ -692,10 +692,10 @@ Public Class DatabaseWizard
                     txtCatalog.Text = Catalog
 
                     'Create a new connect string for the current catalog
-                    If m_ConnectionType = DatabaseClasses.ConnectionTypes.MsSql Then
+                    If m_ConnectionType = ConnectionTypes.MsSql Then
                         ConnectString = BuildMSSQLConnectString()
                     End If
-                    If m_ConnectionType = DatabaseClasses.ConnectionTypes.Oledb Then
+                    If m_ConnectionType = ConnectionTypes.Oledb Then
                         ConnectString = BuildOLEDBConnectString()
                     End If
 
@@ -779,8 +779,8 @@ Public Class DatabaseWizard
         Dim TableCount As Integer
         Dim dbi As DatabaseClasses.DBInstance = Nothing
         Dim TableName As String = ""
-        Dim newConn As DatabaseClasses.ConnectionObject = Nothing
-        Dim [Structure] As DatabaseClasses.FileStructure = Nothing
+        Dim newConn As ConnectionObject = Nothing
+        Dim [Structure] As FileStructure = Nothing
         Dim x, TotalTableCount As Integer
         Dim CurrentPercentage As Integer = 0
 
@@ -822,7 +822,7 @@ Public Class DatabaseWizard
 
             TotalTableCount = m_SelectedTables.Count
 
-            If m_ConnectionType = DatabaseClasses.ConnectionTypes.MsSql Or m_ConnectionType = DatabaseClasses.ConnectionTypes.Oledb Then
+            If m_ConnectionType = ConnectionTypes.MsSql Or m_ConnectionType = ConnectionTypes.Oledb Then
                 'Connection needs to be created on each catalog
                 For Each x In lstCatalogs.SelectedIndices
 
@@ -830,10 +830,10 @@ Public Class DatabaseWizard
                     txtCatalog.Text = Catalog
 
                     'Build the ConnectString and Create the newConn for the current catalog
-                    If m_ConnectionType = DatabaseClasses.ConnectionTypes.MsSql Then
+                    If m_ConnectionType = ConnectionTypes.MsSql Then
                         ConnectString = BuildMSSQLConnectString()
                     End If
-                    If m_ConnectionType = DatabaseClasses.ConnectionTypes.Oledb Then
+                    If m_ConnectionType = ConnectionTypes.Oledb Then
                         ConnectString = BuildOLEDBConnectString()
                     End If
 
@@ -860,10 +860,10 @@ Public Class DatabaseWizard
                                 For Each [Structure] In tco.FileStructure
                                     ' Numeric columns default to SUM, and every other generic type
                                     ' defaults to GROUP.
-                                    If [Structure].GetGenericDataType = DatabaseClasses.FileStructure.GenericDataTypes.Number Then
-                                        [Structure].DefaultAggregation = DatabaseClasses.FileStructure.DefaultAggrFunctions.SUM
+                                    If [Structure].GetGenericDataType = FileStructure.GenericDataTypes.Number Then
+                                        [Structure].DefaultAggregation = FileStructure.DefaultAggrFunctions.SUM
                                     Else
-                                        [Structure].DefaultAggregation = DatabaseClasses.FileStructure.DefaultAggrFunctions.GROUP
+                                        [Structure].DefaultAggregation = FileStructure.DefaultAggrFunctions.GROUP
                                     End If
                                 Next [Structure]
                                 TableCount = TableCount + 1
@@ -922,10 +922,10 @@ Public Class DatabaseWizard
                         tco.OriginalConnection = newConn
                         tco.FileStructure = dbi.GetTableSchema(tco.CanonicalTableName)
                         For Each [Structure] In tco.FileStructure
-                            If [Structure].GetGenericDataType = DatabaseClasses.FileStructure.GenericDataTypes.Number Then
-                                [Structure].DefaultAggregation = DatabaseClasses.FileStructure.DefaultAggrFunctions.SUM
+                            If [Structure].GetGenericDataType = FileStructure.GenericDataTypes.Number Then
+                                [Structure].DefaultAggregation = FileStructure.DefaultAggrFunctions.SUM
                             Else
-                                [Structure].DefaultAggregation = DatabaseClasses.FileStructure.DefaultAggrFunctions.GROUP
+                                [Structure].DefaultAggregation = FileStructure.DefaultAggrFunctions.GROUP
                             End If
                         Next [Structure]
                         TableCount = TableCount + 1

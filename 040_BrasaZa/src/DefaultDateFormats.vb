@@ -205,27 +205,27 @@ Public Class DefaultDateFormats
     Public Sub GetObjectData(ByVal info As SerializationInfo, ByVal context As StreamingContext) Implements ISerializable.GetObjectData
     End Sub
 
-    Public Function GetDefaultDateFormat(ByVal ConnType As DatabaseClasses.ConnectionTypes) As String
+    Public Function GetDefaultDateFormat(ByVal ConnType As ConnectionTypes) As String
         Dim DefaultDateFormat As String
         ' Connection types without a case below, Teradata included, get this value whatever the
         ' fields hold.
         DefaultDateFormat = "MM/dd/yyyy"
         Select Case ConnType
-            Case DatabaseClasses.ConnectionTypes.Access
+            Case ConnectionTypes.Access
                 DefaultDateFormat = MSAccess
-            Case DatabaseClasses.ConnectionTypes.Excel
+            Case ConnectionTypes.Excel
                 DefaultDateFormat = MSExcel
-            Case DatabaseClasses.ConnectionTypes.MsSql
+            Case ConnectionTypes.MsSql
                 DefaultDateFormat = MSSql
-            Case DatabaseClasses.ConnectionTypes.MySQL
+            Case ConnectionTypes.MySQL
                 DefaultDateFormat = MySQL
-            Case DatabaseClasses.ConnectionTypes.Odbc
+            Case ConnectionTypes.Odbc
                 DefaultDateFormat = ODBC
-            Case DatabaseClasses.ConnectionTypes.Oledb
+            Case ConnectionTypes.Oledb
                 DefaultDateFormat = OLEDB
-            Case DatabaseClasses.ConnectionTypes.Oracle
+            Case ConnectionTypes.Oracle
                 DefaultDateFormat = Oracle
-            Case DatabaseClasses.ConnectionTypes.SqlLite
+            Case ConnectionTypes.SqlLite
                 DefaultDateFormat = SQLite
         End Select
 

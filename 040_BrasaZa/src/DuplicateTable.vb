@@ -22,7 +22,7 @@ Public Class DuplicateTable
     ''' holds the connection object to use to duplicate a table
     ''' </summary>
     ''' <remarks></remarks>
-    Private m_ConnObj As DatabaseClasses.ConnectionObject
+    Private m_ConnObj As ConnectionObject
 
     Private Dbi As DatabaseClasses.DBInstance
     Private Db As DbConnection
@@ -45,7 +45,7 @@ Public Class DuplicateTable
 #End Region
 
 #Region "Constructor/Destructor"
-    Public Sub New(ByVal ConnObj As DatabaseClasses.ConnectionObject, ByVal SrcTableName As String, ByVal DestTableName As String, ByVal RowsPerTrans As Integer, ByVal DbDateFormatMask As String)
+    Public Sub New(ByVal ConnObj As ConnectionObject, ByVal SrcTableName As String, ByVal DestTableName As String, ByVal RowsPerTrans As Integer, ByVal DbDateFormatMask As String)
         ' use this construct to duplicate tables on the same server but not on the same database
         m_ConnObj = ConnObj
         SourceTable = SrcTableName
@@ -91,8 +91,8 @@ Public Class DuplicateTable
         Dim tab As String = ControlChars.Tab
         Dim cr As String = ControlChars.NewLine
         Dim Value As String
-        Dim FileStructure As DatabaseClasses.FileStructure
-        Dim arrFileStructure As DatabaseClasses.FileStructureCollection = Nothing
+        Dim FileStructure As FileStructure
+        Dim arrFileStructure As FileStructureCollection = Nothing
         FileStructure = Nothing
         Dim ErrMsg As String
         Dim RowCount As Integer = 0
@@ -205,7 +205,7 @@ Public Class DuplicateTable
                             ' MySQL gets one multi-row INSERT per batch. With 2 rows per batch the
                             ' SQL reads INSERT INTO T(a, b) VALUES(1, 2), then a new line and (3,
                             ' 4).
-                            If m_ConnObj.ConnectionType = DatabaseClasses.ConnectionTypes.MySQL Then
+                            If m_ConnObj.ConnectionType = ConnectionTypes.MySQL Then
                                 If FirstInsert Then
                                     FirstInsert = False
                                     CurValueString = ""
@@ -253,7 +253,7 @@ Public Class DuplicateTable
                                         Sql = Sql.Substring(0, Sql.Length - 1)
                                     End If
 
-                                    If m_ConnObj.ConnectionType = DatabaseClasses.ConnectionTypes.Oracle Then
+                                    If m_ConnObj.ConnectionType = ConnectionTypes.Oracle Then
                                         ' For Oracle the batch is rewritten by
                                         ' FormatBatchSQLForOracle before it runs.
                                         Sql = Dbi.FormatBatchSQLForOracle(Sql)
@@ -273,7 +273,7 @@ Public Class DuplicateTable
                         ' Flushes the last partial batch. For example, 2500 rows at 1000 per batch
                         ' give two full batches and a final one of 500. An empty source table
                         ' sends no insert and raises no event.
-                        If m_ConnObj.ConnectionType = DatabaseClasses.ConnectionTypes.MySQL Then
+                        If m_ConnObj.ConnectionType = ConnectionTypes.MySQL Then
                             'any remaining values
                             If sqlBuilder.Length > 0 Then
                                 Sql = InsertSql & sqlBuilder.ToString
@@ -294,7 +294,7 @@ Public Class DuplicateTable
 
                                 sqlBuilder.Length = 0
 
-                                If m_ConnObj.ConnectionType = DatabaseClasses.ConnectionTypes.Oracle Then
+                                If m_ConnObj.ConnectionType = ConnectionTypes.Oracle Then
                                     Sql = Dbi.FormatBatchSQLForOracle(Sql)
                                 End If
                                 InsertCmd = DestDb.CreateCommand

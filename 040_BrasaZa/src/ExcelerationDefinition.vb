@@ -162,7 +162,7 @@ Public Class ExcelerationDefinition
     Private m_ExcelFile As String
     Private m_PromptForFile As Boolean
     Private m_PromptForCellUpdates As Boolean
-    Private m_ConnectionObject As DatabaseClasses.ConnectionObject
+    Private m_ConnectionObject As ConnectionObject
     Private m_Tables As ExcelerationTables
     Private m_LastRan As Date
     Private m_AutofitColumns As Boolean
@@ -182,7 +182,7 @@ Public Class ExcelerationDefinition
         m_PromptForFile = True
         m_PromptForCellUpdates = False
         m_OverwriteFile = True
-        m_ConnectionObject = New DatabaseClasses.ConnectionObject
+        m_ConnectionObject = New ConnectionObject
         m_Tables = New ExcelerationTables
         m_AutofitColumns = False
         m_UpdateSpreadsheets = New UpdateSpreadsheets
@@ -218,9 +218,9 @@ Public Class ExcelerationDefinition
             m_PromptForCellUpdates = False
         End Try
         Try
-            m_ConnectionObject = DirectCast(info.GetValue("m_ConnectionObject", GetType(DatabaseClasses.ConnectionObject)), DatabaseClasses.ConnectionObject)
+            m_ConnectionObject = DirectCast(info.GetValue("m_ConnectionObject", GetType(ConnectionObject)), ConnectionObject)
         Catch ex As Exception
-            m_ConnectionObject = New DatabaseClasses.ConnectionObject
+            m_ConnectionObject = New ConnectionObject
         End Try
         Try
             m_Tables = DirectCast(info.GetValue("m_Tables", GetType(ExcelerationTables)), ExcelerationTables)
@@ -335,11 +335,11 @@ Public Class ExcelerationDefinition
             m_OverwriteFile = value
         End Set
     End Property
-    Public Property ConnectionObject() As DatabaseClasses.ConnectionObject
+    Public Property ConnectionObject() As ConnectionObject
         Get
             Return m_ConnectionObject
         End Get
-        Set(ByVal value As DatabaseClasses.ConnectionObject)
+        Set(ByVal value As ConnectionObject)
             m_ConnectionObject = value
         End Set
     End Property

@@ -117,7 +117,7 @@ Partial Public Class GenericDataSourceWizard
         rdoOracle.Checked = False
         rdoMySQL.Checked = False
         Select Case m_LocalDataObject.ConnObject.ConnectionType
-            Case DatabaseClasses.ConnectionTypes.Excel
+            Case ConnectionTypes.Excel
                 rdoExcel.Checked = True
                 txtOfficeFileName.Text = m_LocalDataObject.OfficeFileName
                 chkExcelHasColumnHeaders.Checked = m_LocalDataObject.ExcelHeaders
@@ -133,7 +133,7 @@ Partial Public Class GenericDataSourceWizard
                 Else
                     cboOfficeVersion.SelectedIndex = 0
                 End If
-            Case DatabaseClasses.ConnectionTypes.Access
+            Case ConnectionTypes.Access
 
                 rdoAccess.Checked = True
                 txtOfficeFileName.Text = m_LocalDataObject.OfficeFileName
@@ -148,19 +148,19 @@ Partial Public Class GenericDataSourceWizard
                 End If
                 txtAccessDatabasePassword.Text = m_LocalDataObject.AccessPassword
 
-            Case DatabaseClasses.ConnectionTypes.Odbc
+            Case ConnectionTypes.Odbc
                 rdoODBC.Checked = True
                 LoadConnectionInfo()
-            Case DatabaseClasses.ConnectionTypes.Oledb
+            Case ConnectionTypes.Oledb
                 rdoOLEDB.Checked = True
                 LoadConnectionInfo()
-            Case DatabaseClasses.ConnectionTypes.MsSql
+            Case ConnectionTypes.MsSql
                 rdoMSSQL.Checked = True
                 LoadConnectionInfo()
-            Case DatabaseClasses.ConnectionTypes.MySQL
+            Case ConnectionTypes.MySQL
                 rdoMySQL.Checked = True
                 LoadConnectionInfo()
-            Case DatabaseClasses.ConnectionTypes.Oracle
+            Case ConnectionTypes.Oracle
                 rdoOracle.Checked = True
                 LoadConnectionInfo()
 
@@ -188,7 +188,7 @@ Partial Public Class GenericDataSourceWizard
 
         'Store the data from the rawdata screen
         If rdoExcel.Checked = True Then
-            m_LocalDataObject.ConnObject.ConnectionType = DatabaseClasses.ConnectionTypes.Excel
+            m_LocalDataObject.ConnObject.ConnectionType = ConnectionTypes.Excel
             ' Index 0 picks the Jet provider and any other index picks ACE. LoadLocalDataObject
             ' restores index 0 only when the saved combo text contains "2003".
             If cboOfficeVersion.SelectedIndex = 0 Then 'Office 2003
@@ -204,7 +204,7 @@ Partial Public Class GenericDataSourceWizard
         End If
 
         If rdoAccess.Checked = True Then
-            m_LocalDataObject.ConnObject.ConnectionType = DatabaseClasses.ConnectionTypes.Access
+            m_LocalDataObject.ConnObject.ConnectionType = ConnectionTypes.Access
             If cboOfficeVersion.SelectedIndex = 0 Then 'Office 2003
                 m_LocalDataObject.ConnObject.Driver = "Microsoft.Jet.OLEDB.4.0" 'Jet on 2003
             Else
@@ -218,47 +218,47 @@ Partial Public Class GenericDataSourceWizard
         End If
 
         If rdoODBC.Checked = True Then
-            m_LocalDataObject.ConnObject.ConnectionType = DatabaseClasses.ConnectionTypes.Odbc
+            m_LocalDataObject.ConnObject.ConnectionType = ConnectionTypes.Odbc
             m_LocalDataObject.ConnectionString = BuildODBCConnectString()
         End If
         If rdoOLEDB.Checked = True Then
-            m_LocalDataObject.ConnObject.ConnectionType = DatabaseClasses.ConnectionTypes.Oledb
+            m_LocalDataObject.ConnObject.ConnectionType = ConnectionTypes.Oledb
             m_LocalDataObject.ConnectionString = BuildOLEDBConnectString()
         End If
         If rdoMSSQL.Checked = True Then
-            m_LocalDataObject.ConnObject.ConnectionType = DatabaseClasses.ConnectionTypes.MsSql
+            m_LocalDataObject.ConnObject.ConnectionType = ConnectionTypes.MsSql
             m_LocalDataObject.ConnectionString = BuildMSSQLConnectString()
         End If
         If rdoOracle.Checked = True Then
-            m_LocalDataObject.ConnObject.ConnectionType = DatabaseClasses.ConnectionTypes.Oracle
+            m_LocalDataObject.ConnObject.ConnectionType = ConnectionTypes.Oracle
             m_LocalDataObject.ConnectionString = BuildOracleConnectString()
         End If
         If rdoMySQL.Checked = True Then
-            m_LocalDataObject.ConnObject.ConnectionType = DatabaseClasses.ConnectionTypes.MySQL
+            m_LocalDataObject.ConnObject.ConnectionType = ConnectionTypes.MySQL
             m_LocalDataObject.ConnectionString = BuildMySQLConnectString()
         End If
         ' This reads back the type set just above, so only the details of the chosen source type
         ' are stored.
         Select Case m_LocalDataObject.ConnObject.ConnectionType
-            Case DatabaseClasses.ConnectionTypes.Excel
+            Case ConnectionTypes.Excel
                 m_LocalDataObject.OfficeFileName = txtOfficeFileName.Text
                 m_LocalDataObject.ExcelHeaders = chkExcelHasColumnHeaders.Checked
                 m_LocalDataObject.ExcelReadIntermixedAsText = chkReadIntermixedColumnsAsText.Checked
                 m_LocalDataObject.OfficeVersion = cboOfficeVersion.Text
-            Case DatabaseClasses.ConnectionTypes.Access
+            Case ConnectionTypes.Access
 
                 m_LocalDataObject.OfficeFileName = txtOfficeFileName.Text
                 m_LocalDataObject.OfficeVersion = cboOfficeVersion.Text
                 m_LocalDataObject.AccessPassword = txtAccessDatabasePassword.Text
-            Case DatabaseClasses.ConnectionTypes.Odbc
+            Case ConnectionTypes.Odbc
                 SaveConnectionInfo()
-            Case DatabaseClasses.ConnectionTypes.Oledb
+            Case ConnectionTypes.Oledb
                 SaveConnectionInfo()
-            Case DatabaseClasses.ConnectionTypes.MsSql
+            Case ConnectionTypes.MsSql
                 SaveConnectionInfo()
-            Case DatabaseClasses.ConnectionTypes.MySQL
+            Case ConnectionTypes.MySQL
                 SaveConnectionInfo()
-            Case DatabaseClasses.ConnectionTypes.Oracle
+            Case ConnectionTypes.Oracle
                 SaveConnectionInfo()
         End Select
 
@@ -290,8 +290,8 @@ Partial Public Class GenericDataSourceWizard
 
     Public Sub GetQuerySchemaFields()
         Dim dbConn As DatabaseClasses.DBInstance = Nothing
-        Dim fieldsFound As DatabaseClasses.FileStructureCollection
-        Dim recFS As DatabaseClasses.FileStructure
+        Dim fieldsFound As FileStructureCollection
+        Dim recFS As FileStructure
         Dim qry As String = ""
         Try 'deal with no fresh DML entered
             ' Null or blank SQL returns quietly and leaves SelectedFields as it was.
@@ -367,7 +367,7 @@ Partial Public Class GenericDataSourceWizard
     ''' </summary>
     Private Sub CreateConnectionObject(ByRef dbConn As DatabaseClasses.DBInstance)
         If dbConn IsNot Nothing Then
-            If dbConn.Connection Is Nothing Then dbConn.Connection = New DatabaseClasses.ConnectionObject
+            If dbConn.Connection Is Nothing Then dbConn.Connection = New ConnectionObject
             dbConn.Connection.ConnectionType = m_ConnectionType
             dbConn.Connection.Driver = cboDrivers.Text
             dbConn.Connection.Server = txtServer.Text
@@ -399,23 +399,23 @@ Partial Public Class GenericDataSourceWizard
         Try
             Me.Cursor = Cursors.WaitCursor
             If rdoOLEDB.Checked = True Then
-                m_ConnectionType = DatabaseClasses.ConnectionTypes.Oledb
+                m_ConnectionType = ConnectionTypes.Oledb
                 s = BuildOLEDBConnectString()
             End If
             If rdoODBC.Checked = True Then
-                m_ConnectionType = DatabaseClasses.ConnectionTypes.Odbc
+                m_ConnectionType = ConnectionTypes.Odbc
                 s = BuildODBCConnectString()
             End If
             If rdoMSSQL.Checked = True Then
-                m_ConnectionType = DatabaseClasses.ConnectionTypes.MsSql
+                m_ConnectionType = ConnectionTypes.MsSql
                 s = BuildMSSQLConnectString()
             End If
             If rdoOracle.Checked = True Then
-                m_ConnectionType = DatabaseClasses.ConnectionTypes.Oracle
+                m_ConnectionType = ConnectionTypes.Oracle
                 s = BuildOracleConnectString()
             End If
             If rdoMySQL.Checked = True Then
-                m_ConnectionType = DatabaseClasses.ConnectionTypes.MySQL
+                m_ConnectionType = ConnectionTypes.MySQL
                 s = BuildMySQLConnectString()
             End If
             m_ConnectString = s
@@ -480,7 +480,7 @@ Partial Public Class GenericDataSourceWizard
         Dim indx2 As Integer = 0
         Dim indx3 As Integer = 0
         Dim selTbls As DatabaseClasses.TableCollection
-        Dim curCT As DatabaseClasses.ConnectionTypes
+        Dim curCT As ConnectionTypes
         Dim tbByTable As DatabaseClasses.TableObject
 
         Try
@@ -503,40 +503,40 @@ Partial Public Class GenericDataSourceWizard
             m_OrigTablesList.Clear()
 
             If rdoOLEDB.Checked = True Then
-                m_ConnectionType = DatabaseClasses.ConnectionTypes.Oledb
-                curCT = DatabaseClasses.ConnectionTypes.Oledb
+                m_ConnectionType = ConnectionTypes.Oledb
+                curCT = ConnectionTypes.Oledb
                 s = BuildOLEDBConnectString()
             End If
             If rdoODBC.Checked = True Then
-                m_ConnectionType = DatabaseClasses.ConnectionTypes.Odbc
-                curCT = DatabaseClasses.ConnectionTypes.Odbc
+                m_ConnectionType = ConnectionTypes.Odbc
+                curCT = ConnectionTypes.Odbc
                 s = BuildODBCConnectString()
             End If
             If rdoMSSQL.Checked = True Then
-                m_ConnectionType = DatabaseClasses.ConnectionTypes.MsSql
-                curCT = DatabaseClasses.ConnectionTypes.MsSql
+                m_ConnectionType = ConnectionTypes.MsSql
+                curCT = ConnectionTypes.MsSql
                 s = BuildMSSQLConnectString()
             End If
             If rdoOracle.Checked = True Then
-                m_ConnectionType = DatabaseClasses.ConnectionTypes.Oracle
-                curCT = DatabaseClasses.ConnectionTypes.Oracle
+                m_ConnectionType = ConnectionTypes.Oracle
+                curCT = ConnectionTypes.Oracle
                 s = BuildOracleConnectString()
             End If
             ' Excel and Access connect through OLE DB, but curCT keeps the file type so they take
             ' the generic branch below.
             If rdoExcel.Checked = True Then
-                m_ConnectionType = DatabaseClasses.ConnectionTypes.Oledb
-                curCT = DatabaseClasses.ConnectionTypes.Excel
+                m_ConnectionType = ConnectionTypes.Oledb
+                curCT = ConnectionTypes.Excel
                 s = BuildExcelConnectString()
             End If
             If rdoAccess.Checked = True Then
-                m_ConnectionType = DatabaseClasses.ConnectionTypes.Oledb
-                curCT = DatabaseClasses.ConnectionTypes.Access
+                m_ConnectionType = ConnectionTypes.Oledb
+                curCT = ConnectionTypes.Access
                 s = BuildAccessConnectString()
             End If
             If rdoMySQL.Checked = True Then
-                m_ConnectionType = DatabaseClasses.ConnectionTypes.MySQL
-                curCT = DatabaseClasses.ConnectionTypes.MySQL
+                m_ConnectionType = ConnectionTypes.MySQL
+                curCT = ConnectionTypes.MySQL
                 s = BuildMySQLConnectString()
             End If
 
@@ -547,15 +547,15 @@ Partial Public Class GenericDataSourceWizard
                 m_Tables.Clear()
             End If
 
-            If curCT = DatabaseClasses.ConnectionTypes.MsSql Or curCT = DatabaseClasses.ConnectionTypes.Oledb Then
+            If curCT = ConnectionTypes.MsSql Or curCT = ConnectionTypes.Oledb Then
                 lstTables.Items.Clear()
 
                 ' Picking the blank first catalog empties txtCatalog, so the rebuilt string omits
                 ' Initial Catalog, e.g. "Data Source=srv;User ID=u".
                 txtCatalog.Text = CStr(lstCatalogs.Items(lstCatalogs.SelectedIndex))
                 ' The string is rebuilt here because txtCatalog has just changed.
-                If m_ConnectionType = DatabaseClasses.ConnectionTypes.MsSql Then s = BuildMSSQLConnectString()
-                If m_ConnectionType = DatabaseClasses.ConnectionTypes.Oledb Then s = BuildOLEDBConnectString()
+                If m_ConnectionType = ConnectionTypes.MsSql Then s = BuildMSSQLConnectString()
+                If m_ConnectionType = ConnectionTypes.Oledb Then s = BuildOLEDBConnectString()
                 dbConn = New DatabaseClasses.DBInstance(s, m_ConnectionType)
                 dbConn.Connect()
                 CreateConnectionObject(dbConn)

@@ -11,7 +11,7 @@ Partial Public Class GenericDataSourceWizard
 
     Private Sub LoadAvailableFields()
         Dim tName As String = ""
-        Dim dbo As DBInstance = Nothing
+        Dim dbo As DatabaseClasses.DBInstance = Nothing
         Dim fld As FileStructure = Nothing
         Dim i As Integer = 0
         Dim hold() As String = Nothing
@@ -26,7 +26,7 @@ Partial Public Class GenericDataSourceWizard
             ' Excel sheet names are wrapped in brackets before the schema lookup. Other sources
             ' pass the table name unchanged.
             If rdoExcel.Checked Then tName = "[" & tName & "]"
-            dbo = New DBInstance(m_ConnectString, m_ConnectionType)
+            dbo = New DatabaseClasses.DBInstance(m_ConnectString, m_ConnectionType)
             dbo.Connect()
             m_AvailableFields = dbo.GetTableSchema(tName)
             alFields.Items.Clear()
@@ -469,7 +469,7 @@ Partial Public Class GenericDataSourceWizard
 
     Private Sub llPreviewTheData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles llPreviewTheData.Click
         Dim [cstr] As String = ""
-        Dim dbo As DBInstance = Nothing
+        Dim dbo As DatabaseClasses.DBInstance = Nothing
         Dim dt As DataTable
         Dim maxErrStr As String = ""
         Dim mpr As ParameterReplacement
@@ -530,7 +530,7 @@ Partial Public Class GenericDataSourceWizard
             End If
 
             '**** Create the DB instance
-            dbo = New DBInstance([cstr], m_ConnectionType)
+            dbo = New DatabaseClasses.DBInstance([cstr], m_ConnectionType)
             dbo.Connect()
 
             '**** Set the connection property

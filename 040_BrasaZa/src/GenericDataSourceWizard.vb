@@ -147,7 +147,7 @@ Partial Public Class GenericDataSourceWizard
     ''' This is a value-type field, so until it is assigned it holds the enum member whose value is
     ''' 0, not an empty value.
     ''' </summary>
-    Private m_ConnectionType As BrasaZa.DatabaseClasses.ConnectionTypes
+    Private m_ConnectionType As ConnectionTypes
     ''' <summary>
     ''' This and the other reference fields below start as Nothing until assigned, so any use before
     ''' assignment must expect Nothing.
@@ -169,7 +169,7 @@ Partial Public Class GenericDataSourceWizard
 
     '' this is a generic collection used to store the available fields so it can show information
     '' about the records...be it columns or attributes/elements, etc.
-    Private m_AvailableFields As BrasaZa.DatabaseClasses.FileStructureCollection
+    Private m_AvailableFields As FileStructureCollection
 
     Private m_LocalDataObject As BrasaZa.DatabaseClasses.LocalDataSourceObject
 

@@ -44,7 +44,7 @@ Public Class GenericTableDataEditor
     Private m_CurrentGroup As String
 
     'DB connection object
-    Private m_DbConn As BrasaZa.DatabaseClasses.ConnectionObject
+    Private m_DbConn As ConnectionObject
 
     Private m_DbDateFormat As String 'date format for saving...
 
@@ -150,7 +150,7 @@ Public Class GenericTableDataEditor
     ''' IncludeALLGroup and StartingGroupValue are read only in Load, so set them before the form is
     ''' shown.
     ''' </summary>
-    Public Sub New(ByVal DbConn As BrasaZa.DatabaseClasses.ConnectionObject, _
+    Public Sub New(ByVal DbConn As ConnectionObject, _
                    ByVal DbDateFormat As String, _
                    ByVal SourceType As SourceTypes, _
                    ByVal RecordSet As DataTable, _
@@ -809,7 +809,7 @@ Public Class GenericTableDataEditor
         Dim gridExpColumns As GridExpressionFields
         Dim gridFieldFormat As GridFieldFormat
         Dim strColumnName As String = ""
-        Dim f As BrasaZa.DatabaseClasses.FileStructure
+        Dim f As FileStructure
         Dim gc As DevExpress.XtraGrid.Columns.GridColumn
 
         Try

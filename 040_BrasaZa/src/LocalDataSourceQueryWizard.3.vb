@@ -85,11 +85,11 @@ Partial Public Class LocalDataSourceQueryWizard
     ''' Set or Get the connection type
     ''' </summary>
     ''' <returns>ConnectionTypes</returns>
-    Public Property ConnectionType() As DatabaseClasses.ConnectionTypes
+    Public Property ConnectionType() As ConnectionTypes
         Get
             Return m_ConnectionType
         End Get
-        Set(value As DatabaseClasses.ConnectionTypes)
+        Set(value As ConnectionTypes)
             m_ConnectionType = value
             rdoOLEDB.Checked = False
             rdoODBC.Checked = False
@@ -99,17 +99,17 @@ Partial Public Class LocalDataSourceQueryWizard
             rdoAccess.Checked = False
 
             Select Case m_ConnectionType
-                Case DatabaseClasses.ConnectionTypes.Oledb
+                Case ConnectionTypes.Oledb
                     rdoOLEDB.Checked = True
-                Case DatabaseClasses.ConnectionTypes.Odbc
+                Case ConnectionTypes.Odbc
                     rdoODBC.Checked = True
-                Case DatabaseClasses.ConnectionTypes.MsSql
+                Case ConnectionTypes.MsSql
                     rdoMSSQL.Checked = True
-                Case DatabaseClasses.ConnectionTypes.Oracle
+                Case ConnectionTypes.Oracle
                     rdoOracle.Checked = True
-                Case DatabaseClasses.ConnectionTypes.Excel
+                Case ConnectionTypes.Excel
                     rdoExcel.Checked = True
-                Case DatabaseClasses.ConnectionTypes.Access
+                Case ConnectionTypes.Access
                     rdoAccess.Checked = True
                 ' Any unlisted connection type shows Excel as checked, while m_ConnectionType
                 ' keeps the value that was passed in.
@@ -615,7 +615,7 @@ Partial Public Class LocalDataSourceQueryWizard
         rdoOracle.Checked = False
 
         Select Case m_LocalDataObject.ConnObject.ConnectionType
-            Case DatabaseClasses.ConnectionTypes.Excel
+            Case ConnectionTypes.Excel
                 rdoExcel.Checked = True
                 txtOfficeFileName.Text = m_LocalDataObject.OfficeFileName
                 chkExcelHasColumnHeaders.Checked = m_LocalDataObject.ExcelHeaders
@@ -632,7 +632,7 @@ Partial Public Class LocalDataSourceQueryWizard
                 Else
                     cboOfficeVersion.SelectedIndex = 0
                 End If
-            Case DatabaseClasses.ConnectionTypes.Access
+            Case ConnectionTypes.Access
                 rdoAccess.Checked = True
                 txtOfficeFileName.Text = m_LocalDataObject.OfficeFileName
                 If m_LocalDataObject.OfficeVersion IsNot Nothing Then
@@ -645,16 +645,16 @@ Partial Public Class LocalDataSourceQueryWizard
                     cboOfficeVersion.SelectedIndex = 0
                 End If
                 txtAccessDatabasePassword.Text = m_LocalDataObject.AccessPassword
-            Case DatabaseClasses.ConnectionTypes.Odbc
+            Case ConnectionTypes.Odbc
                 rdoODBC.Checked = True
                 LoadConnectionInfo()
-            Case DatabaseClasses.ConnectionTypes.Oledb
+            Case ConnectionTypes.Oledb
                 rdoOLEDB.Checked = True
                 LoadConnectionInfo()
-            Case DatabaseClasses.ConnectionTypes.MsSql
+            Case ConnectionTypes.MsSql
                 rdoMSSQL.Checked = True
                 LoadConnectionInfo()
-            Case DatabaseClasses.ConnectionTypes.Oracle
+            Case ConnectionTypes.Oracle
                 rdoOracle.Checked = True
                 LoadConnectionInfo()
         End Select

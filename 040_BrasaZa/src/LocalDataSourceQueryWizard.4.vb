@@ -143,7 +143,7 @@ Partial Public Class LocalDataSourceQueryWizard
         If dbConn Is Nothing = False Then
 
             If dbConn.Connection Is Nothing = True Then
-                dbConn.Connection = New DatabaseClasses.ConnectionObject()
+                dbConn.Connection = New ConnectionObject()
             End If
 
             ' m_ConnectionType comes from the caller's radio checks. For Excel and Access it is
@@ -284,7 +284,7 @@ Partial Public Class LocalDataSourceQueryWizard
         Dim tblColl As TableCollection
         Dim strConnect As String = ""
         Dim intCount As Integer
-        Dim DBConnection As DBInstance = Nothing
+        Dim DBConnection As DatabaseClasses.DBInstance = Nothing
         Dim strDB As String = ""
         Dim intIndex As Integer = 0
         Dim destType As ConnectionTypes
@@ -477,7 +477,7 @@ Partial Public Class LocalDataSourceQueryWizard
     End Sub
 
     Private Sub LoadAvailableFields()
-        Dim DBConnection As DBInstance = Nothing
+        Dim DBConnection As DatabaseClasses.DBInstance = Nothing
         Dim strTable As String = ""
         Dim arrFields As String()
         Dim intCount As Integer = 0
@@ -619,7 +619,7 @@ Partial Public Class LocalDataSourceQueryWizard
 
     Private Sub llPreviewTheData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles llPreviewTheData.Click
         Dim [cstr] As String = ""
-        Dim dbo As DBInstance = Nothing
+        Dim dbo As DatabaseClasses.DBInstance = Nothing
         Dim dt As DataTable
         Dim maxErrStr As String = ""
         Dim msx As Integer
@@ -667,7 +667,7 @@ Partial Public Class LocalDataSourceQueryWizard
                 msx = 120
             End If
 
-            dbo = New DBInstance(m_ConnectString, m_ConnectionType)
+            dbo = New DatabaseClasses.DBInstance(m_ConnectString, m_ConnectionType)
             dbo.Connect()
             CreateConnectionObject(dbo)
 

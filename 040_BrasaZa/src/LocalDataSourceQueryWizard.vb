@@ -107,7 +107,7 @@ Partial Public Class LocalDataSourceQueryWizard
     ''' <summary>
     ''' An enum field starts at the member whose value is zero until it is assigned.
     ''' </summary>
-    Dim m_ConnectionType As DatabaseClasses.ConnectionTypes
+    Dim m_ConnectionType As ConnectionTypes
     Dim m_Tables As DatabaseClasses.TableCollection
     Dim m_Catalogs As ArrayList
     Dim m_DisplayServer As String
@@ -117,7 +117,7 @@ Partial Public Class LocalDataSourceQueryWizard
     ''' </summary>
     Dim m_Status As Boolean
     Dim m_OrigTablesList As ArrayList
-    Dim m_AvailableFields As DatabaseClasses.FileStructureCollection
+    Dim m_AvailableFields As FileStructureCollection
 
     Dim m_LocalDataObject As DatabaseClasses.LocalDataSourceObject
     ''' <summary>

@@ -10,7 +10,7 @@ Imports BrasaZa.DatabaseClasses
 ''' </summary>
 Public Class SequenceGeneratorDB
 
-    Dim DBI As DBInstance
+    Dim DBI As DatabaseClasses.DBInstance
     Dim DBConn As System.Data.Common.DbConnection
     Dim DBConnectionObject As ConnectionObject
     Dim m_IsConnected As Boolean = False
@@ -22,11 +22,11 @@ Public Class SequenceGeneratorDB
         m_TableName = TableName
     End Sub
 
-    Public Property DBInstance() As DBInstance
+    Public Property DBInstance() As DatabaseClasses.DBInstance
         Get
             Return DBI
         End Get
-        Set(ByVal value As DBInstance)
+        Set(ByVal value As DatabaseClasses.DBInstance)
             DBI = value
         End Set
     End Property
@@ -75,7 +75,7 @@ Public Class SequenceGeneratorDB
     End Sub
 
     Public Sub Connect()
-        DBI = New DBInstance(DBConnectionObject.BuildConnectString, DBConnectionObject.ConnectionType)
+        DBI = New DatabaseClasses.DBInstance(DBConnectionObject.BuildConnectString, DBConnectionObject.ConnectionType)
         DBConn = DBI.Connect
         ' A connection that is still connecting counts as connected; only then is the table
         ' checked.

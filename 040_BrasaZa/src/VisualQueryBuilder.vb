@@ -12,7 +12,7 @@ Public Class VisualQueryBuilder
     Private m_SQL As String
     Private m_PreferredSQLSyntax As String
     Private m_Status As Boolean
-    Private m_Instance As DBInstance
+    Private m_Instance As DatabaseClasses.DBInstance
     Private m_Tables As TableCollection
     Friend WithEvents lstTables As New System.Windows.Forms.ListBox
     Friend WithEvents lstFields As New System.Windows.Forms.CheckedListBox
@@ -76,7 +76,7 @@ Public Class VisualQueryBuilder
         txtSQL.Text = m_SQL
         Try
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
-            m_Instance = New DBInstance(m_ConnObject.BuildConnectString(), m_ConnObject.ConnectionType)
+            m_Instance = New DatabaseClasses.DBInstance(m_ConnObject.BuildConnectString(), m_ConnObject.ConnectionType)
             m_Instance.Connect()
             m_Tables = m_Instance.GetTables("")
             If m_Tables IsNot Nothing Then
