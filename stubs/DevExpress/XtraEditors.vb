@@ -129,6 +129,11 @@ Namespace DevExpress.XtraEditors
 
     Public Class GroupControl
         Inherits GroupBox
+        Implements ISupportInitialize
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
     End Class
 
     Public Class SplitterControl
@@ -263,18 +268,77 @@ Namespace DevExpress.XtraEditors
     ''' <summary>Items are CheckedListBoxItem objects whose CheckState follows the check boxes.</summary>
     Public Class CheckedListBoxControl
         Inherits CheckedListBox
+        Implements ISupportInitialize
         Public Shadows Event ItemCheck As Controls.ItemCheckEventHandler
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
 
         Public Sub New()
             CheckOnClick = True
+            Items = New CheckedListBoxItemCollection(Me)
         End Sub
+
+        Public Shadows ReadOnly Property Items As CheckedListBoxItemCollection
+
+        Friend ReadOnly Property BaseItems As CheckedListBox.ObjectCollection
+            Get
+                Return MyBase.Items
+            End Get
+        End Property
 
         Protected Overrides Sub OnItemCheck(ice As System.Windows.Forms.ItemCheckEventArgs)
             MyBase.OnItemCheck(ice)
-            Dim item As CheckedListBoxItem = TryCast(Items(ice.Index), CheckedListBoxItem)
+            Dim item As CheckedListBoxItem = TryCast(MyBase.Items(ice.Index), CheckedListBoxItem)
             If item IsNot Nothing Then item.CheckState = ice.NewValue
             RaiseEvent ItemCheck(Me, New Controls.ItemCheckEventArgs(ice.Index, ice.NewValue))
         End Sub
+    End Class
+
+    Public Class CheckedListBoxItemCollection
+        Implements IEnumerable
+        Private ReadOnly m_Owner As CheckedListBoxControl
+        Friend Sub New(owner As CheckedListBoxControl)
+            m_Owner = owner
+        End Sub
+
+        Public ReadOnly Property Count As Integer
+            Get
+                Return m_Owner.BaseItems.Count
+            End Get
+        End Property
+
+        Default Public ReadOnly Property Item(index As Integer) As CheckedListBoxItem
+            Get
+                Return DirectCast(m_Owner.BaseItems(index), CheckedListBoxItem)
+            End Get
+        End Property
+
+        Public Function Add(item As CheckedListBoxItem) As Integer
+            Dim i As Integer = m_Owner.BaseItems.Add(item)
+            m_Owner.SetItemCheckState(i, item.CheckState)
+            Return i
+        End Function
+
+        Public Function Add(value As Object, isChecked As Boolean) As Integer
+            Return Add(New CheckedListBoxItem(value, isChecked))
+        End Function
+
+        Public Sub AddRange(items As CheckedListBoxItem())
+            For Each it As CheckedListBoxItem In items
+                Add(it)
+            Next
+        End Sub
+
+        Public Sub Clear()
+            m_Owner.BaseItems.Clear()
+        End Sub
+
+        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+            Return m_Owner.BaseItems.GetEnumerator()
+        End Function
     End Class
 End Namespace
 

@@ -165,4 +165,26 @@ Public Class FormsTests
         Assert.True(Directory.Exists(Path.Combine(S.Home.Replace("\", "/"), "World", "Plant")))
     End Sub
 
+    <Fact>
+    Public Sub Scheduler_BuildsTheScheduleChosenInTheForm()
+        Using f As New BlueSkyScheduler.SchedulerForm("Nightly", "/World/Orders.XML", "admin", Nothing)
+            f.Show()
+            Application.DoEvents()
+            Find(Of RadioButton)(f, "rdoEvery").Checked = True
+            Dim days = Find(Of DevExpress.XtraEditors.CheckedListBoxControl)(f, "lstWeekDays")
+            days.SetItemChecked(0, True)
+            days.SetItemChecked(4, True)
+            Find(Of DevExpress.XtraEditors.TimeEdit)(f, "txtRunAt").Time = New Date(2030, 1, 1, 6, 30, 0)
+            Find(Of Button)(f, "btnOK").PerformClick()
+            Assert.True(f.Status)
+            Dim s = f.SchedulerObject.SchedulerObj
+            Assert.Equal("Nightly", s.JobName)
+            Assert.Equal("/World/Orders.XML", s.JobPath)
+            Assert.True(s.rdoEvery)
+            Assert.Equal("Mon,Fri", s.lstDays)
+            Dim nextRun As Date = s.CalculateNextRun(New Date(2030, 1, 2, 12, 0, 0))
+            Assert.Equal(New Date(2030, 1, 4, 6, 30, 0), nextRun)
+        End Using
+    End Sub
+
 End Class
