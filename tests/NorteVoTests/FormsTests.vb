@@ -187,4 +187,35 @@ Public Class FormsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub KpiViewer_DownloadsTheUsersWorkbooksAndShowsEachInATab()
+        Dim book As New NPOI.HSSF.UserModel.HSSFWorkbook()
+        Dim summary = book.CreateSheet("Summary")
+        summary.CreateRow(0).CreateCell(0).SetCellValue("Revenue")
+        summary.GetRow(0).CreateCell(1).SetCellValue(42)
+        book.CreateSheet("ZENTAVIO_Data").CreateRow(0).CreateCell(0).SetCellValue("raw")
+        Dim folder As String = S.Home & "/KPISpreadsheets/admin"
+        Directory.CreateDirectory(folder)
+        Using fs As New FileStream(Path.Combine(folder, "Sales.xls"), FileMode.Create)
+            book.Write(fs)
+        End Using
+        Dim kpis As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "BlueSkyAnalytics", "KPIs")
+        Try
+            Using v As New KPISpreadsheetView(S.Url, S.AdminId, "admin")
+                v.Show()
+                Find(Of Button)(v, "btnDownload").PerformClick()
+                Dim tabs = Find(Of DevExpress.XtraTab.XtraTabControl)(v, "tabs")
+                Assert.True(PumpUntil(Function() v.Controls.Find("tpSales", True).Length > 0), "no tab for the workbook")
+                Dim view = DirectCast(v.Controls.Find("tpSales", True)(0).Controls(0), SpreadsheetGear.Windows.Forms.WorkbookView)
+                Assert.Equal("Summary", view.ActiveWorksheet.Name)
+                Assert.Equal("Revenue", CStr(view.Rows(0).Cells(0).Value))
+                Assert.Equal("42", CStr(view.Rows(0).Cells(1).Value))
+                Assert.Equal(SpreadsheetGear.SheetVisibility.VeryHidden, view.ActiveWorkbook.Worksheets(1).Visible)
+                v.Close()
+            End Using
+        Finally
+            If Directory.Exists(kpis) Then Directory.Delete(kpis, True)
+        End Try
+    End Sub
+
 End Class
