@@ -218,4 +218,24 @@ Public Class FormsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub RecentlyShared_ListsTheWorkbooksSharedWithTheUser_AndOpensOne()
+        Dim report As Integer = S.AddDocument("OLAPREPORT", "/OlapReports/admin/Margins.XML", "Margins", S.AdminId)
+        Dim carl As Integer = CInt(S.Exec("INSERT INTO USERS (USER_NAME, PASSWORD) VALUES ('carl', 'x'); SELECT last_insert_rowid()"))
+        S.Exec("INSERT INTO SHARES (OBJECT_ID, SHARED_WITH, SHARED_BY, SHARED_ON) VALUES (" & report & ", 'carl', 'admin', '2026-12-01T10:00:00')")
+        Using host As New Form, list As New RecentlySharedReports("carl", carl, S.Url, 60)
+            host.Controls.Add(list)
+            host.Show()
+            Dim opened As String = Nothing
+            AddHandler list.OpenWorkbook, Sub(location) opened = location
+            list.InitData()
+            Dim lv = Find(Of ListView)(list, "lvObjects")
+            Assert.True(PumpUntil(Function() lv.Items.Count > 0 AndAlso lv.Items(0).Text <> ""), "the shared workbooks were not listed")
+            Assert.Equal("Margins", lv.Items(0).Text)
+            lv.Items(0).Selected = True
+            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lv, {EventArgs.Empty})
+            Assert.EndsWith("Margins.XML", opened)
+        End Using
+    End Sub
+
 End Class
