@@ -238,4 +238,20 @@ Public Class FormsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Versions_ASnapshotIsMadeOnTheServerAndListed()
+        S.AddDocument("WORLD", "/World/Snap.XML", "Snap", S.AdminId)
+        Using f As New VersionManagement(S.Home & "/World/Snap.XML", "admin", "WORLD", S.Url, S.Sep)
+            f.Show()
+            Application.DoEvents()
+            Dim versions = Find(Of ListBox)(f, "lstVersions")
+            Assert.Equal(0, versions.Items.Count)
+            Dim said = AnswerNextMessageBox("btnOK")
+            Find(Of Button)(f, "btnCreateSnapshot").PerformClick()
+            Assert.Equal("New version snapshot has been created!", said())
+            Assert.Equal(1, versions.Items.Count)
+            f.Close()
+        End Using
+    End Sub
+
 End Class
