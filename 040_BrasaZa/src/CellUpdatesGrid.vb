@@ -170,7 +170,7 @@ Public Class CellUpdatesGrid
                 ' "MB".
                 If sizeKB > 10000000 Then
                     sizeKB = CLng(sizeKB / 1024000)
-                    If Globals.bsMessageBox("The workbook is " + sizeKB.ToString + "MB in size, it may take a moment to open" + vbNewLine + "Continue?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Continue?") = bsMsgBox.ReturnValues.No Then
+                    If NorteVo.Globals.bsMessageBox("The workbook is " + sizeKB.ToString + "MB in size, it may take a moment to open" + vbNewLine + "Continue?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Continue?") = bsMsgBox.ReturnValues.No Then
                         Exit Sub
                     End If
                 End If
@@ -182,7 +182,7 @@ Public Class CellUpdatesGrid
             If wb Is Nothing Then
                 If sizeKB > 10000000 Then
                     sizeKB = CLng(sizeKB / 1024000)
-                    If Globals.bsMessageBox("The workbook is " + sizeKB.ToString + "MB in size, it may take a moment to open" + vbNewLine + "Continue?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Continue?") = bsMsgBox.ReturnValues.No Then
+                    If NorteVo.Globals.bsMessageBox("The workbook is " + sizeKB.ToString + "MB in size, it may take a moment to open" + vbNewLine + "Continue?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Continue?") = bsMsgBox.ReturnValues.No Then
                         Exit Sub
                     End If
                 End If
@@ -207,7 +207,7 @@ Public Class CellUpdatesGrid
                 End If
             End If
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Error, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Error, "Error")
         Finally
 
         End Try
@@ -227,7 +227,7 @@ Public Class CellUpdatesGrid
                     sizeKB = FileInfo.Length
                     If sizeKB > 10000000 Then
                         sizeKB = CLng(sizeKB / 1024000)
-                        If Globals.bsMessageBox("The workbook is " + sizeKB.ToString + "MB in size, it may take a moment to open" + vbNewLine + "Continue?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Continue?") = bsMsgBox.ReturnValues.No Then
+                        If NorteVo.Globals.bsMessageBox("The workbook is " + sizeKB.ToString + "MB in size, it may take a moment to open" + vbNewLine + "Continue?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Continue?") = bsMsgBox.ReturnValues.No Then
                             Exit Sub
                         End If
                     End If
@@ -251,7 +251,7 @@ Public Class CellUpdatesGrid
             If selectedSheet Is Nothing Then selectedSheet = ""
             ' A sheet must be chosen first because the viewer opens on that sheet.
             If selectedSheet.Trim = "" Then
-                Globals.bsMessageBox("You must enter a worksheet name first", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Validation")
+                NorteVo.Globals.bsMessageBox("You must enter a worksheet name first", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Validation")
             Else
                 range_form = New ExcelSheetViewer(wb, m_WorkbookPath, selectedSheet, selectedRange, ExcelSheetViewer.SelectionTypes.SingleCell)
                 range_form.ShowDialog()
@@ -262,7 +262,7 @@ Public Class CellUpdatesGrid
             End If
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Error, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Error, "Error")
         End Try
 
     End Sub
@@ -300,12 +300,12 @@ Public Class CellUpdatesGrid
     Private Sub btnDeleteRow_Click(sender As Object, e As EventArgs) Handles btnDeleteRow.Click
         Dim retval As bsMsgBox.ReturnValues
         Try
-            retval = Globals.bsMessageBox("Delete Row?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Delete")
+            retval = NorteVo.Globals.bsMessageBox("Delete Row?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Delete")
             If retval = bsMsgBox.ReturnValues.Yes Then
                 Me.GridView1.DeleteRow(GridView1.FocusedRowHandle)
             End If
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Error, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Error, "Error")
         End Try
     End Sub
 
@@ -313,7 +313,7 @@ Public Class CellUpdatesGrid
         Dim retval As bsMsgBox.ReturnValues
         ' The Delete key asks for the same confirmation as the Delete Row button.
         If e.KeyCode = Keys.Delete Then
-            retval = Globals.bsMessageBox("Delete Row?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Delete")
+            retval = NorteVo.Globals.bsMessageBox("Delete Row?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Delete")
             If retval = bsMsgBox.ReturnValues.Yes Then
                 Dim View As DevExpress.XtraGrid.Views.Grid.GridView = DirectCast(sender, DevExpress.XtraGrid.Views.Grid.GridView)
                 View.DeleteRow(View.FocusedRowHandle)

@@ -67,7 +67,7 @@ Public Class ExportGridDataWizard
             End With
         Catch ex As Exception
             msg = Globals.ProcessException(ex, "Export Data")
-            Globals.bsMessageBox(msg, bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+            NorteVo.Globals.bsMessageBox(msg, bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
         End Try
     End Sub
 
@@ -153,11 +153,11 @@ Public Class ExportGridDataWizard
         Dim sDelimiter As String = ""
         Dim sTitle As String = ""
         If Me.txtFilename.Text.Trim = "" Then
-            Globals.bsMessageBox("Please enter a file name...", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+            NorteVo.Globals.bsMessageBox("Please enter a file name...", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
             Exit Sub
         End If
         If File.Exists(Me.txtFilename.Text) Then
-            If Globals.bsMessageBox("The specified file already exists.  Overwrite?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Overwrite?") = bsMsgBox.ReturnValues.No Then
+            If NorteVo.Globals.bsMessageBox("The specified file already exists.  Overwrite?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Overwrite?") = bsMsgBox.ReturnValues.No Then
                 Exit Sub
             End If
         End If
@@ -249,7 +249,7 @@ Public Class ExportGridDataWizard
 
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
         Finally
             ' Runs even after Close, so the cursor is restored on every path.
             Me.Cursor = Cursors.Default
@@ -260,7 +260,7 @@ Public Class ExportGridDataWizard
     Private Sub OpenExportedFile(ByVal FileName As String)
 
         ' Failures to launch the file are swallowed, so the export still counts as done.
-        If Globals.bsMessageBox("File created! " & vbNewLine & vbNewLine & "Would you like to open the file?" & vbNewLine, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.ExclamationQuestion, "Export") = bsMsgBox.ReturnValues.Yes Then
+        If NorteVo.Globals.bsMessageBox("File created! " & vbNewLine & vbNewLine & "Would you like to open the file?" & vbNewLine, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.ExclamationQuestion, "Export") = bsMsgBox.ReturnValues.Yes Then
             Try
                 Dim Process As NorteVo.IxviVio.RSIProcess
 

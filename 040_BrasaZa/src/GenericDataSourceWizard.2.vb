@@ -13,6 +13,49 @@ Partial Public Class GenericDataSourceWizard
         End If
     End Function
 
+    Private Function BuildExcelOtherParams() As String
+        ' Extended Properties holds its own semicolons, so its value is quoted.
+        Dim Params As String = "Extended Properties=""Excel " & If(cboOfficeVersion.SelectedIndex = 0, "8.0", "12.0 Xml") & ";"
+        Params &= If(chkExcelHasColumnHeaders.Checked, "HDR=Yes", "HDR=No")
+        If chkReadIntermixedColumnsAsText.Checked Then Params &= ";IMEX=1"
+        Return Params & Chr(34)
+    End Function
+
+    Private Function OfficeProvider() As String
+        ' Index 0 is Office 2003 (Jet); any other index is 2007 and up (ACE).
+        Return If(cboOfficeVersion.SelectedIndex = 0, "Microsoft.Jet.OLEDB.4.0", "Microsoft.ACE.OLEDB.12.0")
+    End Function
+
+    Private Function BuildExcelConnectString() As String
+        m_DisplayServer = txtOfficeFileName.Text
+        Return "Provider=" & OfficeProvider() & ";Data Source=" & txtOfficeFileName.Text & ";" & BuildExcelOtherParams()
+    End Function
+
+    Private Function BuildAccessConnectString() As String
+        m_DisplayServer = txtOfficeFileName.Text
+        Return "Provider=" & OfficeProvider() & ";Data Source=" & txtOfficeFileName.Text & ";" & BuildAccessOtherParams()
+    End Function
+
+    Private Function BuildODBCConnectString() As String
+        Dim ConnectString As String = "DSN=" & cboDrivers.Text
+        m_DisplayServer = cboDrivers.Text
+        If txtUserName.Text.Trim <> "" Then ConnectString &= ";uid=" & txtUserName.Text
+        If txtPassword.Text.Trim <> "" Then ConnectString &= ";pwd=" & txtPassword.Text
+        If txtOtherParams.Text.Trim <> "" Then ConnectString &= ";" & txtOtherParams.Text
+        Return ConnectString
+    End Function
+
+    Private Function BuildOLEDBConnectString() As String
+        ' Data Source is always written, even when the server box is blank.
+        Dim ConnectString As String = "Provider=" & cboDrivers.Text & ";Data Source=" & txtServer.Text
+        m_DisplayServer = txtServer.Text
+        If txtUserName.Text.Trim <> "" Then ConnectString &= ";User ID=" & txtUserName.Text
+        If txtPassword.Text.Trim <> "" Then ConnectString &= ";Password=" & txtPassword.Text
+        If txtCatalog.Text.Trim <> "" Then ConnectString &= ";Initial Catalog=" & txtCatalog.Text
+        If txtOtherParams.Text.Trim <> "" Then ConnectString &= ";" & txtOtherParams.Text
+        Return ConnectString
+    End Function
+
     Private Function BuildMSSQLConnectString() As String
         Dim result As String = ""
         result = "Data Source=" & txtServer.Text

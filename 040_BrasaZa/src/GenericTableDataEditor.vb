@@ -1773,10 +1773,10 @@ Public Class GenericTableDataEditor
 
     End Sub
     Private Sub OpenExportedFile(ByVal FileName As String)
-        Dim prc As NorteVo.IxviVio.ELDENIAProcess
+        Dim prc As NorteVo.IxviVio.RSIProcess
         If NorteVo.Globals.bsMessageBox("File created! " & vbCrLf & vbCrLf & "Would you like to open the file?" & vbCrLf, NorteVo.bsMsgBox.Buttons.YesNo, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Export") = NorteVo.bsMsgBox.ReturnValues.btn_Yes Then
             Try
-                prc = New NorteVo.IxviVio.ELDENIAProcess(FileName, "")
+                prc = New NorteVo.IxviVio.RSIProcess(FileName, "")
                 prc.RunNoWait()
                 prc = Nothing
             Catch ex As Exception

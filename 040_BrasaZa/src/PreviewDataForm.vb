@@ -38,7 +38,7 @@ Public Class PreviewDataForm
 
     Private Sub btnExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExport.Click
         If grd.DefaultView.RowCount = 0 Then
-            Globals.bsMessageBox("Nothing to export...", Nothing, bsMsgBox.MsgBoxStyle.Exclamation, "Warning")
+            NorteVo.Globals.bsMessageBox("Nothing to export...", Nothing, bsMsgBox.MsgBoxStyle.Exclamation, "Warning")
             Return
         End If
         Dim f As New BrasaZa.ExportGridDataWizard

@@ -58,7 +58,7 @@ Public Class SSUpdater
                 node1.Expanded = True
             End If
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Error")
         End Try
 
 
@@ -93,7 +93,7 @@ Public Class SSUpdater
                     ParentSheet.Expanded = True
                 End If
             Catch ex As Exception
-                Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Error")
+                NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Error")
             End Try
         End If
     End Sub
@@ -178,7 +178,7 @@ Public Class SSUpdater
             UpdateStatus(100, "Complete... Spreadsheets have been updated")
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Error")
             UpdateStatus(0, "Error occurred...")
 
         Finally

@@ -39,7 +39,29 @@ Namespace DevExpress.XtraGrid.Columns
     End Enum
 End Namespace
 
+Namespace DevExpress.XtraEditors.Controls
+    Public Enum TextEditStyles
+        Standard
+        DisableTextEditor
+        HideTextEditor
+    End Enum
+End Namespace
+
+Namespace DevExpress.XtraGrid.Views.Grid
+    Public Enum NewItemRowPosition
+        None
+        Top
+        Bottom
+    End Enum
+End Namespace
+
 Namespace DevExpress.XtraGrid.Views.Base
+    Public Enum ScrollVisibility
+        Never
+        Always
+        Auto
+    End Enum
+
     ''' <summary>Raised before a row's edits are kept; Valid False keeps the user on the row.</summary>
     Public Class ValidateRowEventArgs
         Inherits EventArgs

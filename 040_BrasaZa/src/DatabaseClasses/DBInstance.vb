@@ -3038,12 +3038,16 @@ Public Class DBInstance
 #End Region
 #Region "Miscellaneous"
     ''' <summary>
-    ''' This runs SQLite's CompressFile on the given path whatever the current connection type is;
-    ''' errors are rethrown.
+    ''' This compacts the SQLite file at the given path (VACUUM) whatever the current connection
+    ''' type is; errors are rethrown.
     ''' </summary>
     Public Sub CompressDatabase(ByVal sFile As String)
         Try
-            System.Data.SQLite.SQLiteConnection.CompressFile(sFile)
+            ' The served provider has no CompressFile; VACUUM does the compacting.
+            Using conn As New System.Data.SQLite.SQLiteConnection("Data Source=" & sFile), cmd As New System.Data.SQLite.SQLiteCommand("VACUUM", conn)
+                conn.Open()
+                cmd.ExecuteNonQuery()
+            End Using
         Catch ex As Exception
             Throw (ex)
         End Try

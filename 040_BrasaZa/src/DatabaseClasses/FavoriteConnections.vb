@@ -21,7 +21,7 @@ Namespace DatabaseClasses
                 sAppPath += "\"
             End If
 
-            AppPath = Globals.GetMyDocumentsPathELDENIA
+            AppPath = Globals.GetMyDocumentsPathRSI
 
             ' Migrates only when the program-folder copy exists and the documents copy does not.
             ' If the move fails, a copy is tried and the old file stays; a failed copy is ignored.

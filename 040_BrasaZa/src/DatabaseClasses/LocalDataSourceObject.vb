@@ -39,7 +39,7 @@ Namespace DatabaseClasses
         Public Sub New()
             Name = ""
             ConnObject = New ConnectionObject
-            ConnObject.ConnectionType = BrasaZa.ConnectionTypes.Excel
+            ConnObject.ConnectionType = ConnectionTypes.Excel
             ConnectionString = ""
             OfficeFileName = ""
             OfficeVersion = ""
