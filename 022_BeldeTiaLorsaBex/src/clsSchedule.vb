@@ -1,5 +1,4 @@
 Imports CRAdmin.CRAdmin
-Imports CRScheduler.CRScheduler
 
 Public Class SchedulerObject
     Public SchedulerPath As String = ""

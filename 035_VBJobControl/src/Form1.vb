@@ -46,18 +46,18 @@ Public Class Form1
             ' The below method can be used instead by passing in the servername, username, and password like below
             ConnectionTest = VIS.Connect(txtServer.Text, "7570", txtUsername.Text, txtPassword.Text)
 
-            If ConnectionTest = VISServer.ConnectionInfo.Connected_OK Then
+            If ConnectionTest = VISServer.ConnectionInfo.OK Then
                 lblStatus.Text = "Connected"
                 FillApplicationDomainsList()
             Else
                 ' Any ConnectionInfo value not listed here shows no message and leaves the status
                 ' label as it was.
                 Select Case ConnectionTest
-                    Case VISServer.ConnectionInfo.Invalid_UserName_Or_Password
+                    Case VISServer.ConnectionInfo.InvalidUserPassword
                         MsgBox("Invalid Username or Password", MsgBoxStyle.OkOnly, "Error")
-                    Case VISServer.ConnectionInfo.VIS_Server_Not_Running
+                    Case VISServer.ConnectionInfo.ServerDownOrBad
                         MsgBox("ZENTAVIO Server is not running or an invalid server name was given", MsgBoxStyle.OkOnly, "Error")
-                    Case VISServer.ConnectionInfo.Connected_But_No_AppDomains_Found
+                    Case VISServer.ConnectionInfo.UnableToObtainAppDomains
                         MsgBox("Connection OK, but was unable to obtain a list of Application Domains", MsgBoxStyle.OkOnly, "Error")
                 End Select
             End If
