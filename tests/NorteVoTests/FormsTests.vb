@@ -35,7 +35,12 @@ Public Class FormsTests
                                 For Each f As Form In Application.OpenForms
                                     If TypeOf f Is T AndAlso f.Visible Then
                                         tm.Stop()
-                                        result = answer(DirectCast(f, T))
+                                        Try
+                                            result = answer(DirectCast(f, T))
+                                        Catch ex As Exception
+                                            result = ex.Message
+                                            f.Close()
+                                        End Try
                                         Exit For
                                     End If
                                 Next
@@ -252,6 +257,32 @@ Public Class FormsTests
             Assert.Equal(1, versions.Items.Count)
             f.Close()
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub Explorer_DeletingAWorld_ListsTheQueriesBuiltOnItAndDeletesThemToo()
+        Dim world As Integer = S.AddDocument("WORLD", "/World/Doomed.XML", "Doomed", S.AdminId)
+        Dim query As Integer = S.AddDocument("QUERY", "/Queries/OnDoomed.XML", "OnDoomed", S.AdminId)
+        S.Exec("UPDATE OBJECTS SET SOURCE_ID = " & world & ", SOURCE_TYPE = 'WORLD' WHERE OBJECT_ID = " & query)
+        Using f As New BlueSkyOpenSaveForm(BlueSkyOpenSaveForm.DialogTypes.Explorer, S.Url)
+            f.CurrentUserId = S.AdminId
+            f.Show()
+            Dim tree = Find(Of DevExpress.XtraTreeList.TreeList)(f, "DirTree")
+            Dim grid = Find(Of DevExpress.XtraGrid.GridControl)(f, "grd")
+            Dim view = DirectCast(grid.MainView, DevExpress.XtraGrid.Views.Grid.GridView)
+            Assert.True(PumpUntil(Function() grid.Rows.Count > 0), "the world folder was not listed")
+            view.FocusedRowHandle = (From i In Enumerable.Range(0, grid.Rows.Count) Where CType(view.GetDataRow(i)("BSDirNode"), BlueSkyDirectoryNode).Name = "Doomed").Single
+            Dim listed = AnswerNext(Of QueriesAffected)(Function(d)
+                                                            Dim names As String = String.Join(",", From r As Data.DataRow In d.DataTable.Rows Select CStr(r("QUERY")))
+                                                            Find(Of Button)(d, "btnYes").PerformClick()
+                                                            Return names
+                                                        End Function)
+            Find(Of Button)(f, "btnDelete").PerformClick()
+            Assert.Equal("OnDoomed", listed())
+            f.Close()
+        End Using
+        Assert.False(IO.File.Exists(S.Home & "/World/Doomed.XML"))
+        Assert.False(IO.File.Exists(S.Home & "/Queries/OnDoomed.XML"))
     End Sub
 
 End Class
