@@ -220,4 +220,45 @@ Public Class TransportTests
         waitForm.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub CRServerDirectoryInfo_lists_a_folder_across_the_wire_and_nothing_for_a_missing_one()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Path.Combine(dir, "Sales"))
+        File.WriteAllText(Path.Combine(dir, "Daily.xml"), "<job/>")
+        Connect()
+        Dim cmd As New CRProcessCommand("SENDDIRECTORYINFO", CRProcessCommand.CRCommandState.Ask)
+        cmd.ObjectToProcess = New CRServerDirectoryInfo(dir)
+        m_Client.Send(cmd)
+        Dim info As CRServerDirectoryInfo = CType(CType(NextObject(m_ClientReceived), CRProcessCommand).ObjectToProcess, CRServerDirectoryInfo)
+        Assert.Equal("Sales", info.ServerDirectories.Single().Name)
+        Assert.Equal("Daily.xml", info.ServerFiles.Single().Name)
+        Directory.Delete(dir, True)
+
+        Dim missing As New CRServerDirectoryInfo(dir)
+        Assert.Null(missing.ServerDirectories)
+        Assert.Null(missing.ServerFiles)
+    End Sub
+
+    <Fact>
+    Public Sub BuildCollection_counts_compiler_errors_and_warnings_apart()
+        Dim errors As New System.CodeDom.Compiler.CompilerErrorCollection
+        Dim warning As New System.CodeDom.Compiler.CompilerError("Job.vb", 3, 5, "BC42024", "Unused local variable")
+        warning.IsWarning = True
+        errors.Add(warning)
+        Dim warnings As New CRCompilerErrorCollection
+        warnings.BuildCollection(errors)
+        Assert.True(warnings.HasWarnings)
+        Assert.False(warnings.HasErrors)
+
+        errors.Add(New System.CodeDom.Compiler.CompilerError("Job.vb", 7, 1, "BC30451", "'x' is not declared"))
+        Dim both As New CRCompilerErrorCollection
+        both.BuildCollection(errors)
+        Assert.True(both.HasErrors)
+        Assert.Equal(2, both.Count)
+        Dim second As CRCompilerError = both.Cast(Of CRCompilerError)().Last()
+        Assert.Equal(7, second.Line)
+        Assert.Equal("BC30451", second.ErrorNumber)
+        Assert.False(second.IsWarning)
+    End Sub
+
 End Class
