@@ -285,4 +285,59 @@ Public Class FormsTests
         Assert.False(IO.File.Exists(S.Home & "/Queries/OnDoomed.XML"))
     End Sub
 
+    <Fact>
+    Public Sub SaveDialog_GivesTheServerPathOfTheNameTypedInTheChosenFolder()
+        S.AddDocument("WORLD", "/World/Plans/Existing.XML", "Existing", S.AdminId)
+        Using f As New BlueSkyOpenSaveForm(BlueSkyOpenSaveForm.DialogTypes.Save, S.Url)
+            f.CurrentUserId = S.AdminId
+            f.Show()
+            Dim tree = Find(Of DevExpress.XtraTreeList.TreeList)(f, "DirTree")
+            Assert.True(PumpUntil(Function() tree.Nodes.Count > 0), "the world tree did not load")
+            tree.FocusedNode = (From n As DevExpress.XtraTreeList.Nodes.TreeListNode In tree.Nodes(0).Nodes Where CStr(n(0)) = "Plans").Single
+            Application.DoEvents()
+            Find(Of TextBox)(f, "txtFileName").Text = "Existing"
+            Dim refused = AnswerNextMessageBox("btnOK")
+            Find(Of Button)(f, "btnOK").PerformClick()
+            Assert.Equal("Existing already exists.  You cannot overwrite an existing file", refused())
+            Assert.False(f.Status)
+            Find(Of TextBox)(f, "txtFileName").Text = "Budget"
+            Find(Of Button)(f, "btnOK").PerformClick()
+            Assert.True(f.Status)
+            Assert.Equal("Budget.XML", f.FileName)
+            Assert.EndsWith("Plans\Budget.XML", f.FullPath.Replace("/", "\"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Explorer_AddToFavourites_SavesTheDocumentInTheUsersFavourites()
+        S.AddDocument("WORLD", "/World/Fav/Liked.XML", "Liked", S.AdminId)
+        Dim server As String = "fav" & Guid.NewGuid.ToString("N")
+        Using f As New BlueSkyOpenSaveForm(BlueSkyOpenSaveForm.DialogTypes.Explorer, S.Url)
+            f.CurrentUserId = S.AdminId
+            f.CurrentServerName = server
+            f.Show()
+            Dim tree = Find(Of DevExpress.XtraTreeList.TreeList)(f, "DirTree")
+            Assert.True(PumpUntil(Function() tree.Nodes.Count > 0), "the world tree did not load")
+            tree.FocusedNode = (From n As DevExpress.XtraTreeList.Nodes.TreeListNode In tree.Nodes(0).Nodes Where CStr(n(0)) = "Fav").Single
+            Dim grid = Find(Of DevExpress.XtraGrid.GridControl)(f, "grd")
+            Assert.True(PumpUntil(Function() grid.Rows.Count > 0), "the folder was not listed")
+            DirectCast(grid.MainView, DevExpress.XtraGrid.Views.Grid.GridView).FocusedRowHandle = 0
+            Dim asked = AnswerNext(Of FavoriteReportsForm)(Function(d)
+                                                               Find(Of DevExpress.XtraEditors.ComboBoxEdit)(d, "cboGroups").Text = "Plans"
+                                                               Find(Of Button)(d, "btnOK").PerformClick()
+                                                               Return d.Text
+                                                           End Function)
+            grid.ContextMenuStrip.Items.Find("AddToFavoritesToolStripMenuItem", True)(0).PerformClick()
+            Assert.NotNull(asked())
+        End Using
+        Dim favs = New MyFavoriteReportsFile(server, "admin").Favorites
+        Assert.Equal(1, favs.Count)
+        Assert.Equal("Plans", favs(0).GroupName)
+        Assert.Equal("OWNER", favs(0).OwnershipType)
+        Assert.EndsWith("Liked.XML", favs(0).ReportPath)
+        For Each file As String In Directory.GetFiles(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "ELDENIA"), "Favorites_" & server & "_*")
+            IO.File.Delete(file)
+        Next
+    End Sub
+
 End Class
