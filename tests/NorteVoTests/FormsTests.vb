@@ -340,4 +340,24 @@ Public Class FormsTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub FolderPicker_FocusesThePresetFolderAndReturnsTheOnePicked()
+        Dim root As New BlueSkyDirectoryNode With {.Name = "World", .FullPath = "H:\World", .Type = BlueSkyDirectoryNode.NodeTypes.Directory}
+        Dim sales As New BlueSkyDirectoryNode With {.Name = "Sales", .FullPath = "H:\World\Sales", .Type = BlueSkyDirectoryNode.NodeTypes.Directory}
+        Dim east As New BlueSkyDirectoryNode With {.Name = "East", .FullPath = "H:\World\Sales\East", .Type = BlueSkyDirectoryNode.NodeTypes.Directory}
+        root.Nodes.Add(sales)
+        sales.Nodes.Add(east)
+        Using f As New SelectFromDirectoryTree(root, "World")
+            f.SelectedNode = east
+            f.Show()
+            Application.DoEvents()
+            Dim tree = Find(Of DevExpress.XtraTreeList.TreeList)(f, "DirTree")
+            Assert.Equal("East", CStr(tree.FocusedNode(0)))
+            tree.FocusedNode = tree.FocusedNode.ParentNode
+            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tree, {EventArgs.Empty})
+            Assert.True(f.Status)
+            Assert.Same(sales, f.SelectedNode)
+        End Using
+    End Sub
+
 End Class
