@@ -71,7 +71,7 @@ Namespace DevExpress.XtraWizard
             m_Title.Font = New Font(Font.FontFamily, 12, FontStyle.Bold)
             m_Buttons.Dock = DockStyle.Bottom
             m_Buttons.Height = 40
-            For Each b As Button In New Button() {btnCancel, btnNext, btnBack}
+            For Each b As Button In New Button() {btnBack, btnNext, btnCancel}
                 b.Dock = DockStyle.Right
                 b.Width = 80
                 m_Buttons.Controls.Add(b)
