@@ -360,4 +360,31 @@ Public Class FormsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LocalSaveDialog_RefusesAnExistingFileAndGivesThePathOfANewOne()
+        Dim root As String = Path.Combine(Path.GetTempPath(), "local" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(Path.Combine(root, "Plans"))
+        IO.File.WriteAllText(Path.Combine(root, "Plans", "Budget.XML"), "<x/>")
+        Try
+            Using f As New LocalOpenSaveFormV2(root, LocalOpenSaveFormV2.DialogTypes.SaveAs, "*.XML", ".XML")
+                f.Show()
+                Dim tree = Find(Of DevExpress.XtraTreeList.TreeList)(f, "DirTree")
+                Assert.True(PumpUntil(Function() tree.Nodes.Count > 0), "the folder tree did not load")
+                tree.FocusedNode = tree.Nodes(0).Nodes(0)
+                Application.DoEvents()
+                Find(Of TextBox)(f, "txtFileName").Text = "Budget"
+                Dim refused = AnswerNextMessageBox("btnOK")
+                Find(Of Button)(f, "btnOK").PerformClick()
+                Assert.Equal("Budget already exists.  You cannot overwrite an existing file", refused())
+                Assert.False(f.Status)
+                Find(Of TextBox)(f, "txtFileName").Text = "Forecast"
+                Find(Of Button)(f, "btnOK").PerformClick()
+                Assert.True(f.Status)
+                Assert.EndsWith("Plans\Forecast.XML", f.FullPath.Replace("/", "\"))
+            End Using
+        Finally
+            Directory.Delete(root, True)
+        End Try
+    End Sub
+
 End Class
