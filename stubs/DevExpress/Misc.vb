@@ -129,6 +129,11 @@ Namespace DevExpress.XtraScheduler
     ''' <summary>A month calendar whose DateTime is the selected day.</summary>
     Public Class DateNavigator
         Inherits MonthCalendar
+        Implements ISupportInitialize
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
         Public Property View As DevExpress.XtraEditors.Controls.DateEditCalendarViewType
 
         Public Sub New()

@@ -16,6 +16,11 @@ Namespace DevExpress.XtraEditors
 
     Public Class ListBoxControl
         Inherits ListBox
+        Implements ISupportInitialize
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
 
         Public ReadOnly Property ItemCount As Integer
             Get
@@ -36,6 +41,11 @@ Namespace DevExpress.XtraEditors
     ''' <summary>Items are ImageListBoxItem objects; each is drawn with its image from ImageList.</summary>
     Public Class ImageListBoxControl
         Inherits ListBox
+        Implements ISupportInitialize
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
         Public Shadows ReadOnly Property Items As New ImageListBoxItemCollection(Me)
         Public Property ImageList As ImageList
         Public Property HighlightedItemStyle As HighlightStyle = HighlightStyle.Default
@@ -96,6 +106,11 @@ Namespace DevExpress.XtraEditors
 
     Public Class PanelControl
         Inherits Panel
+        Implements ISupportInitialize
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
 
         Public Shadows Property BorderStyle As BorderStyles
             Get

@@ -1,5 +1,6 @@
 ' Stand-in for DevExpress.XtraNavBar (no registry serves DevExpress): a side bar of groups whose items are link
 ' labels; clicking one raises the item's LinkClicked.
+Imports System.ComponentModel
 Imports System.Drawing
 Imports System.Windows.Forms
 Imports DevExpress.Utils
@@ -128,6 +129,11 @@ Namespace DevExpress.XtraNavBar
     ''' <summary>Lays out each visible group as a caption over link labels for its visible items.</summary>
     Public Class NavBarControl
         Inherits FlowLayoutPanel
+        Implements ISupportInitialize
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
         Public ReadOnly Property Groups As New NavBarGroupCollection
         Public ReadOnly Property Items As New NavBarItemCollection
         Public ReadOnly Property OptionsNavPane As New OptionsNavPane
