@@ -474,6 +474,7 @@ Public Class BlueSkyDirectory
     Public Function ExtractFileName(ByVal FullPathAndName As String) As String
         If FullPathAndName Is Nothing Then Return ""
         If FullPathAndName Is "" Then Return ""
+        FullPathAndName = FullPathAndName.Replace(System.IO.Path.DirectorySeparatorChar, "\"c)
 
         Dim iPlace As Integer
 

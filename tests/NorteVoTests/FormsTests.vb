@@ -387,4 +387,28 @@ Public Class FormsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub Explorer_DroppingAWorldOnAFolder_MovesItOnTheServer()
+        S.AddDocument("WORLD", "/World/From/Moving.XML", "Moving", S.AdminId)
+        Directory.CreateDirectory(S.Home & "/World/To")
+        Using f As New BlueSkyOpenSaveForm(BlueSkyOpenSaveForm.DialogTypes.Explorer, S.Url)
+            f.CurrentUserId = S.AdminId
+            f.Show()
+            Dim tree = Find(Of DevExpress.XtraTreeList.TreeList)(f, "DirTree")
+            Assert.True(PumpUntil(Function() tree.Nodes.Count > 0), "the world tree did not load")
+            Dim folder = Function(name As String) (From n As DevExpress.XtraTreeList.Nodes.TreeListNode In tree.Nodes(0).Nodes Where CStr(n(0)) = name).Single
+            tree.FocusedNode = folder("From")
+            Dim grid = Find(Of DevExpress.XtraGrid.GridControl)(f, "grd")
+            Assert.True(PumpUntil(Function() grid.Rows.Count > 0), "the folder was not listed")
+            Dim moving = CType(DirectCast(grid.MainView, DevExpress.XtraGrid.Views.Grid.GridView).GetDataRow(0)("BSDirNode"), BlueSkyDirectoryNode)
+            Dim target = folder("To").Bounds
+            Dim drop As Drawing.Point = tree.PointToScreen(New Drawing.Point(target.Left + 2, target.Top + target.Height \ 2))
+            Dim e As New DragEventArgs(New DataObject(moving), 0, drop.X, drop.Y, DragDropEffects.Move, DragDropEffects.Move)
+            GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tree, {e})
+            f.Close()
+        End Using
+        Assert.True(IO.File.Exists(S.Home & "/World/To/Moving.XML"))
+        Assert.False(IO.File.Exists(S.Home & "/World/From/Moving.XML"))
+    End Sub
+
 End Class
