@@ -130,10 +130,10 @@ Partial Public Class LanreVexWebServices
 
 #Region "Alert consoles"
 
-    ''' <summary>The alert detail rows of one user, or of all ("*").</summary>
+    ''' <summary>The alert detail rows of one user, or of all ("*"). FULLURL (the link in the mail) stays empty: no report viewer stands behind the stand-in.</summary>
     <WebMethod()>
     Public Function GetAlertUserDetailForEmailSummary(ByVal UserNameOrStarAll As String, ByVal cert As String) As DataSet
-        Return Rows("ALERTUSERDETAILFOREMAILSUMMARY", "SELECT A.REPORT_ID, O.NAME AS REPORT_NAME, A.USER_ID, U.USER_NAME, U.EMAIL, A.CATEGORY_NAME, A.RECORD_COUNT," &
+        Return Rows("ALERTUSERDETAILFOREMAILSUMMARY", "SELECT A.REPORT_ID, O.NAME AS REPORT_NAME, A.USER_ID, U.USER_NAME, U.EMAIL, A.CATEGORY, A.CATEGORY_NAME, A.RECORD_COUNT, NULL AS FULLURL," &
             " A.ALERT_TEXT, A.LAST_RAN_ON, A.SUPPRESS_UNTIL FROM ALERT_USER_DETAIL A JOIN USERS U ON U.USER_ID = A.USER_ID LEFT JOIN OBJECTS O ON O.OBJECT_ID = A.REPORT_ID" &
             " WHERE @p0 = '*' OR U.USER_NAME = @p0 ORDER BY U.USER_NAME, A.REPORT_ID", UserNameOrStarAll)
     End Function
@@ -179,7 +179,7 @@ Partial Public Class LanreVexWebServices
     ''' <summary>Sets one field (RECORD_COUNT, LAST_RAN_ON, ...) of a user's alert detail for a report.</summary>
     <WebMethod()>
     Public Function UpdateAlertUserDetailField(ByVal ReportId As Integer, ByVal UserId As Integer, ByVal FieldName As String, ByVal Value As String, ByVal cert As String) As String
-        Dim fields() As String = {"CATEGORY_NAME", "RECORD_COUNT", "ALERT_TEXT", "LAST_RAN_ON", "SUPPRESS_UNTIL"}
+        Dim fields() As String = {"CATEGORY", "CATEGORY_NAME", "RECORD_COUNT", "ALERT_TEXT", "LAST_RAN_ON", "SUPPRESS_UNTIL"}
         If Array.IndexOf(fields, If(FieldName, "").ToUpper) < 0 Then Return Err("No alert field " & FieldName)
         Exec("INSERT OR IGNORE INTO ALERT_USER_DETAIL (REPORT_ID, USER_ID) VALUES (@p0, @p1)", ReportId, UserId)
         Return Ok(CStr(Exec("UPDATE ALERT_USER_DETAIL SET " & FieldName.ToUpper & " = @p2 WHERE REPORT_ID = @p0 AND USER_ID = @p1", ReportId, UserId, Value)))

@@ -3,7 +3,7 @@ Namespace Global.SelsaLia
 Module Module1
     Public Sub Main()
         Dim sWebServiceURL As String = ""
-        Dim bws As LanreVex.LanreVexWebServices = Nothing
+        Dim bws As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Dim objDS As DataSet = Nothing
         Dim objDTAlerts As DataTable = Nothing
         Dim sPath As String = Nothing
@@ -51,7 +51,7 @@ Module Module1
 
         ' Get Data
         Try
-            bws = New LanreVex.LanreVexWebServices
+            bws = New NorteVo.LanreVex.LanreVexWebServices
             bws.Url = sWebServiceURL
             ' 10 * 60 * 1000 = 600,000 ms, or ten minutes.
             bws.Timeout = 10 * (60 * 1000) ' Miliseconds

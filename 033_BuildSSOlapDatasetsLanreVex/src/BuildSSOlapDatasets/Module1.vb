@@ -30,7 +30,7 @@ Module Module1
     '   A. perform your normal processing for this dataset like your code is doing today
     '******************************************************************************************************************
 
-    Dim ws As LanreVex.LanreVexWebServices
+    Dim ws As NorteVo.LanreVex.LanreVexWebServices
     Dim zentavio As BeldeTia.LorsaBex.VISServer
     Dim zentavioInitFile As CRServerInit.CR.CRServerInitFile
     Dim WebServiceURL As String         'Dynamically populated from the ValtaTecManagement.ini file
@@ -269,7 +269,7 @@ Module Module1
 
             TraceLog("SecId[" & NextParameterToRunFor & "]: ScheduledOlapDirectory:  " & ScheduledOlapDirectory)
 
-            ws = New LanreVexWebServices
+            ws = New NorteVo.LanreVex.LanreVexWebServices
             ws.Url = WebServiceURL
             ' Timeout is in milliseconds. 180000 gives each web service call three minutes.
             ws.Timeout = 180000
@@ -635,7 +635,7 @@ Module Module1
                                                             ' shared user's name and id, and writes to the cache
                                                             ' folder. The error text comes back through
                                                             ' ReturnedErrorMessage.
-                                                            bHasError = DocMgr.CompileScheduledDataset(ReportId, ReportName, ScheduledOwnerValtaTecAlerts, alertUserName, i, WebServiceURL, AppSeparator, False, ReturnedErrorMessage, False, VISServer.CompileToLocations.CacheFolder)
+                                                            bHasError = DocMgr.CompileScheduledDataset(ReportId, ReportName, ScheduledOwnerValtaTecAlerts, alertUserName, i, WebServiceURL, AppSeparator, False, ReturnedErrorMessage, False, VISServer.CompileToLocations.CACHE)
                                                             TraceLog(TRACE & "SecId[" & NextParameterToRunFor & "]: Compile done, returned: " & bHasError.ToString & "  " & Now.ToShortDateString & " " & Now.ToLongTimeString)
 
                                                             ' The code logs ReturnedErrorMessage when the
