@@ -3,6 +3,50 @@ Imports NorteVo
 Partial Public Class GenericDataSourceWizard
     Inherits DevExpress.XtraEditors.XtraForm
 
+#Region " Constructors / Properties "
+
+    Public Sub New()
+        InitializeComponent()
+        m_LocalDataObject = New DatabaseClasses.LocalDataSourceObject
+        m_Parameters = New ArrayList
+    End Sub
+
+    Private Sub GenericDataSourceWizard_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' True unless the wizard is cancelled (Wizard1_CloseFromCancel).
+        m_Status = True
+        m_Catalogs = New ArrayList
+        m_DisplayServer = ""
+        m_OrigTablesList = New ArrayList
+    End Sub
+
+    ''' <summary>Setting it loads the object into the controls.</summary>
+    Public Property LocalDataObject() As DatabaseClasses.LocalDataSourceObject
+        Get
+            Return m_LocalDataObject
+        End Get
+        Set(ByVal value As DatabaseClasses.LocalDataSourceObject)
+            m_LocalDataObject = value
+            LoadLocalDataObject()
+        End Set
+    End Property
+
+    Public ReadOnly Property Status() As Boolean
+        Get
+            Return m_Status
+        End Get
+    End Property
+
+    ''' <summary>The parameter values the preview puts in place of &lt;CRP&gt;name&lt;/CRP&gt;.</summary>
+    Public Sub ClearParameters()
+        m_Parameters.Clear()
+    End Sub
+
+    Public Sub AddParameter(ByVal pName As String, ByVal pValue As String)
+        m_Parameters.Add(New ParameterReplacement With {.pName = pName, .pValue = pValue})
+    End Sub
+
+#End Region
+
     Private Function BuildAccessOtherParams() As String
         ' A password that is only whitespace counts as none, but a real password is sent
         ' untrimmed.

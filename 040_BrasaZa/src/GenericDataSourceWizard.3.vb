@@ -437,8 +437,10 @@ Partial Public Class GenericDataSourceWizard
         '**** First Item, nothing to do
         If slFields.SelectedIndex = 0 Then Exit Sub
         newPos = slFields.SelectedIndex - 1
+        ' The original now sits one below the copy; its index is taken from newPos because Mono's
+        ' list box does not move the selection with an inserted item.
         slFields.Items.Insert(newPos, slFields.Items(slFields.SelectedIndex))
-        slFields.Items.RemoveAt(slFields.SelectedIndex)
+        slFields.Items.RemoveAt(newPos + 2)
         '**** Select this item again since it was inadvertantly
         '**** unselected
         slFields.SelectedIndex = newPos

@@ -599,8 +599,10 @@ Partial Public Class LocalDataSourceQueryWizard
         If slFields.SelectedIndices.Count <> 1 Then Exit Sub
         If slFields.SelectedIndex = 0 Then Exit Sub
         newPos = slFields.SelectedIndex - 1
+        ' The original now sits one below the copy; its index is taken from newPos because Mono's
+        ' list box does not move the selection with an inserted item.
         slFields.Items.Insert(newPos, slFields.Items(slFields.SelectedIndex))
-        slFields.Items.RemoveAt(slFields.SelectedIndex)
+        slFields.Items.RemoveAt(newPos + 2)
         slFields.SelectedIndex = newPos
     End Sub
 

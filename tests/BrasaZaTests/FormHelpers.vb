@@ -35,21 +35,49 @@ Friend Module FormHelpers
         Return Nothing
     End Function
 
-    ''' <summary>Presses OK on every message box that opens while the test runs, and keeps their texts.</summary>
-    Function AnswerMessageBoxes() As List(Of String)
-        Dim seen As New List(Of String)
+    ''' <summary>Hands the next form of type T that opens to answer (which closes it).</summary>
+    Sub AnswerNext(Of T As Form)(ByVal answer As Action(Of T))
         Dim tm As New Timer With {.Interval = 100}
         AddHandler tm.Tick, Sub()
                                 For Each f As Form In Application.OpenForms
-                                    Dim mb As NorteVo.bsMsgBox = TryCast(f, NorteVo.bsMsgBox)
-                                    If mb IsNot Nothing AndAlso mb.Visible Then
-                                        seen.Add(mb.Message)
-                                        mb.Close()
+                                    If TypeOf f Is T AndAlso f.Visible Then
+                                        tm.Stop()
+                                        answer(DirectCast(f, T))
                                         Exit For
                                     End If
                                 Next
                             End Sub
         tm.Start()
-        Return seen
+    End Sub
+
+    ''' <summary>Raises a control's protected event method (OnDoubleClick and the like), as a user's action does.</summary>
+    Sub Raise(ByVal c As Control, ByVal method As String)
+        c.GetType.GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, New Type() {GetType(EventArgs)}, Nothing).Invoke(c, New Object() {EventArgs.Empty})
+    End Sub
+
+    Private m_Seen As List(Of String)
+    Private m_Answerer As Timer
+
+    ''' <summary>
+    ''' Closes every message box that opens from now on and keeps its text in the list returned
+    ''' (one list at a time: a later call starts a new list).
+    ''' </summary>
+    Function AnswerMessageBoxes() As List(Of String)
+        m_Seen = New List(Of String)
+        If m_Answerer Is Nothing Then
+            m_Answerer = New Timer With {.Interval = 100}
+            AddHandler m_Answerer.Tick, Sub()
+                                            For Each f As Form In Application.OpenForms
+                                                Dim mb As NorteVo.bsMsgBox = TryCast(f, NorteVo.bsMsgBox)
+                                                If mb IsNot Nothing AndAlso mb.Visible Then
+                                                    m_Seen.Add(mb.Message)
+                                                    mb.Close()
+                                                    Exit For
+                                                End If
+                                            Next
+                                        End Sub
+            m_Answerer.Start()
+        End If
+        Return m_Seen
     End Function
 End Module

@@ -93,15 +93,18 @@ Public Class TableCopyTests
     Public Sub CopiesASQLiteTableIntoMariaDB()
         Dim table As String = "BZ" & Guid.NewGuid.ToString("N").Substring(0, 10).ToUpper
         Dim src As String = SourceFile(table)
-        RunWizard(src, table, Sub(f) Pick(f, "Dest", "MySQL", "127.0.0.1", "crtest", "crtest"))
         Using c As New MySqlConnection(MariaDB), da As New MySqlDataAdapter("SELECT ID, NAME, AMOUNT, NOTE FROM " & table & " ORDER BY ID", c)
-            Dim dt As New DataTable
-            da.Fill(dt)
-            AssertCopied(dt)
-            c.Open()
-            Using cmd As New MySqlCommand("DROP TABLE " & table, c)
-                cmd.ExecuteNonQuery()
-            End Using
+            Try
+                RunWizard(src, table, Sub(f) Pick(f, "Dest", "MySQL", "127.0.0.1", "crtest", "crtest"))
+                Dim dt As New DataTable
+                da.Fill(dt)
+                AssertCopied(dt)
+            Finally
+                c.Open()
+                Using cmd As New MySqlCommand("DROP TABLE IF EXISTS " & table, c)
+                    cmd.ExecuteNonQuery()
+                End Using
+            End Try
         End Using
     End Sub
 
