@@ -1,0 +1,178 @@
+Namespace DBFavoritesObjects
+
+    ''' <summary>
+    ''' One favourite database connection as it is kept in the favourites file (FavDbs.xml): its
+    ''' name, type and the fields a connect string is built from.
+    ''' </summary>
+    <Serializable()> Public Class ConnectionObject
+
+        ''' <summary>
+        ''' The first six follow the images of the favourites list (0 to 5).
+        ''' </summary>
+        Public Enum ConnectionTypes
+            Odbc
+            Oledb
+            MsSql
+            Oracle
+            Teradata
+            BlueSkyDatabase
+            SQLite
+            LocalFiles
+            Custom
+            MySQL
+        End Enum
+
+        Private m_ConnectionName As String
+        Private m_ConnectionType As ConnectionTypes
+        Private m_Driver As String
+        Private m_Server As String
+        Private m_Catalog As String
+        Private m_UserName As String
+        Private m_Password As String
+        Private m_OtherParams As String
+
+        Public Property ConnectionName() As String
+            Get
+                Return m_ConnectionName
+            End Get
+            Set(ByVal Value As String)
+                m_ConnectionName = Value
+            End Set
+        End Property
+
+        Public Property ConnectionType() As ConnectionTypes
+            Get
+                Return m_ConnectionType
+            End Get
+            Set(ByVal Value As ConnectionTypes)
+                m_ConnectionType = Value
+            End Set
+        End Property
+
+        Public Property Driver() As String
+            Get
+                Return m_Driver
+            End Get
+            Set(ByVal Value As String)
+                m_Driver = Value
+            End Set
+        End Property
+
+        Public Property Server() As String
+            Get
+                Return m_Server
+            End Get
+            Set(ByVal Value As String)
+                m_Server = Value
+            End Set
+        End Property
+
+        Public Property Catalog() As String
+            Get
+                Return m_Catalog
+            End Get
+            Set(ByVal Value As String)
+                m_Catalog = Value
+            End Set
+        End Property
+
+        Public Property UserName() As String
+            Get
+                Return m_UserName
+            End Get
+            Set(ByVal Value As String)
+                m_UserName = Value
+            End Set
+        End Property
+
+        Public Property Password() As String
+            Get
+                Return m_Password
+            End Get
+            Set(ByVal Value As String)
+                m_Password = Value
+            End Set
+        End Property
+
+        Public Property OtherParams() As String
+            Get
+                Return m_OtherParams
+            End Get
+            Set(ByVal Value As String)
+                m_OtherParams = Value
+            End Set
+        End Property
+
+        Public Function Clone() As ConnectionObject
+            Return CType(Me.MemberwiseClone(), ConnectionObject)
+        End Function
+
+        ''' <summary>
+        ''' The connect string of the database connection classes for the same type and fields.
+        ''' Types they have no builder for (Teradata, BlueSkyDatabase, LocalFiles, Custom) give
+        ''' Nothing.
+        ''' </summary>
+        Public Function BuildConnectString() As String
+            Dim co As New DBInstance.DatabaseClasses.ConnectionObject
+            Select Case m_ConnectionType
+                Case ConnectionTypes.Odbc
+                    co.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.Odbc
+                Case ConnectionTypes.Oledb
+                    co.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.Oledb
+                Case ConnectionTypes.MsSql
+                    co.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.MsSql
+                Case ConnectionTypes.Oracle
+                    co.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.Oracle
+                Case ConnectionTypes.SQLite
+                    co.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.SqlLite
+                Case ConnectionTypes.MySQL
+                    co.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.MySQL
+                Case Else
+                    Return Nothing
+            End Select
+            co.Driver = m_Driver
+            co.Server = m_Server
+            co.Catalog = m_Catalog
+            co.UserName = m_UserName
+            co.Password = m_Password
+            co.OtherParams = m_OtherParams
+            Return co.BuildConnectString()
+        End Function
+    End Class
+
+    ''' <summary>
+    ''' The favourites, in the order they were added; the favourites file serializes this list.
+    ''' </summary>
+    <Serializable()> Public Class ConnectionObjectCollection
+        Inherits CollectionBase
+
+        Public Function Add(ByVal Value As ConnectionObject) As ConnectionObject
+            Me.InnerList.Add(Value)
+            Return Value
+        End Function
+
+        Default Public Property Item(ByVal idx As Integer) As ConnectionObject
+            Get
+                Return CType(Me.InnerList(idx), ConnectionObject)
+            End Get
+            Set(ByVal Value As ConnectionObject)
+                Me.InnerList(idx) = Value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Removes the first favourite of that name (any case); False when there is none.
+        ''' </summary>
+        Public Function Remove(ByVal ConnectionName As String) As Boolean
+            Dim idx As Integer
+            For idx = 0 To Me.InnerList.Count - 1
+                If String.Compare(Me.Item(idx).ConnectionName, ConnectionName, True) = 0 Then
+                    Me.InnerList.RemoveAt(idx)
+                    Return True
+                End If
+            Next
+            Return False
+        End Function
+    End Class
+
+End Namespace
