@@ -240,7 +240,7 @@ Public Class ELDENIAMessages
 
 End Class
 ''' <summary>
-''' Copies a window, or the whole desktop, into a Bitmap through GDI, and scales bitmaps to fixed
+''' Copies a window, or the whole desktop, into a Bitmap from the screen, and scales bitmaps to fixed
 ''' sizes.
 ''' </summary>
 Public Class ScreenshotGenerator
@@ -288,68 +288,33 @@ Public Class ScreenshotGenerator
 
     End Sub
 
+    ''' <summary>
+    ''' Copies what the screen shows of the window, or of the whole desktop, with the Windows Forms
+    ''' screen copy (the GDI calls above cannot run here).
+    ''' </summary>
     Public Function Capture() As Bitmap
-        Dim _bitmapHDC As IntPtr
+        Dim _rect As Rectangle
 
-        Dim _graphics As Graphics
-
-        Dim _hdcDest As IntPtr
-
-        Dim _height As Integer
-
-        Dim _hWnd As IntPtr
+        Dim _ctrl As Control
 
         ' A zero handle means the whole desktop is captured.
         If Me.Window.Equals(IntPtr.Zero) Then
-            _hWnd = GetDesktopWindow()
+            _rect = Screen.PrimaryScreen.Bounds
         Else
-            _hWnd = Me.Window
+            ' Screen coordinates of the whole window, including its frame.
+            _ctrl = Control.FromHandle(Me.Window)
+            If _ctrl.Parent Is Nothing Then
+                _rect = _ctrl.Bounds
+            Else
+                _rect = _ctrl.Parent.RectangleToScreen(_ctrl.Bounds)
+            End If
         End If
 
-        Dim _rect As New RECT
+        Dim _returnBitmap As New Bitmap(_rect.Width, _rect.Height)
 
-        ' Screen coordinates of the whole window, including its frame. Left 100 and Right 740 give
-        ' a width of 640. If this call fails the rect stays zero, and the Bitmap constructor
-        ' throws ArgumentException.
-        GetWindowRect(_hWnd, _rect)
-
-        Dim _width As Integer = _rect.Right - _rect.Left
-
-        _height = _rect.Bottom - _rect.Top
-
-        Dim _client As New POINTAPI
-
-        With _client
-            .y = _rect.Top
-            .x = _rect.Left
-        End With
-
-        ' Converts the window's top-left corner into client coordinates. It becomes negative when
-        ' the window has a frame or title bar, and is unchanged for the desktop.
-        ScreenToClient(_hWnd, _client)
-
-        With _rect
-            .Left = _client.x
-            .Top = _client.y
-        End With
-
-        Dim _returnBitmap As New Bitmap(_width, _height)
-
-        _graphics = Graphics.FromImage(_returnBitmap)
-
-        _hdcDest = GetDC(_hWnd)
-
-        _bitmapHDC = _graphics.GetHdc
-
-        ' Source and destination sizes are equal, so nothing is scaled. CAPTUREBLT also includes
-        ' layered windows.
-        StretchBlt(_bitmapHDC, 0, 0, _width, _height, _hdcDest, _rect.Left, _rect.Top, _width, _height, SRCCOPY Or CAPTUREBLT)
-
-        ' A DC from GetDC must be released with the same hWnd.
-        ReleaseDC(_hWnd, _hdcDest)
-
-        ' The bitmap's Graphics cannot be used until its HDC is released.
-        _graphics.ReleaseHdc(_bitmapHDC)
+        Using _graphics As Graphics = Graphics.FromImage(_returnBitmap)
+            _graphics.CopyFromScreen(_rect.Location, Point.Empty, _rect.Size)
+        End Using
 
         Return _returnBitmap
 

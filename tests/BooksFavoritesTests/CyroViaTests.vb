@@ -77,6 +77,28 @@ Public Class CyroViaTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Screenshot_OfAWindowShowsItAndScalesToQuadrantSize()
+        Dim frm As New Form
+        frm.StartPosition = FormStartPosition.Manual
+        frm.Location = New Drawing.Point(40, 30)
+        frm.ClientSize = New Drawing.Size(300, 200)
+        Dim pnl As New Panel
+        pnl.SetBounds(20, 10, 120, 80)
+        pnl.BackColor = Drawing.Color.Red
+        frm.Controls.Add(pnl)
+        frm.Show()
+        WaitFor(Function() False, 500)
+
+        Dim shot As New CyroVia.ScreenshotGenerator
+        shot.Window = pnl.Handle
+        Dim bmp As Drawing.Bitmap = shot.Capture()
+        frm.Close()
+        Assert.Equal(New Drawing.Size(120, 80), bmp.Size)
+        Assert.Equal(Drawing.Color.Red.ToArgb(), bmp.GetPixel(60, 40).ToArgb())
+        Assert.Equal(New Drawing.Size(388, 231), shot.ResizeBitmapLargeQuadrant(bmp).Size)
+    End Sub
+
     Private Shared Function LabelTexts(ByVal msg As Control) As String()
         ' Labels are docked top, so the first field is the last control added.
         Dim texts As New List(Of String)
