@@ -120,4 +120,24 @@ Public Class DataSourceWizardTests
             Exec("DROP TABLE " & table)
         End Try
     End Sub
+    <Fact>
+    Public Sub AWrongLoginKeepsTheConnectionPageAndCancelLeavesNoResult()
+        Dim messages = AnswerMessageBoxes()
+        Using w As New GenericDataSourceWizard
+            w.LocalDataObject = New DatabaseClasses.LocalDataSourceObject
+            w.Show()
+            Dim wiz = Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1")
+            Field(Of RadioButton)(w, "rdoMySQL").Checked = True
+            wiz.Next()
+            wiz.Next()
+            Field(Of Control)(w, "txtServer").Text = "127.0.0.1"
+            Field(Of Control)(w, "txtUserName").Text = "nobody"
+            wiz.Next()
+            Assert.True(PumpUntil(Function() messages.Count > 0, 10), "no error was shown")
+            Assert.Equal("ConnectionInfoPage", wiz.Page.Name)
+            wiz.Cancel()
+            Assert.False(w.Status)
+            Assert.False(w.Visible)
+        End Using
+    End Sub
 End Class
