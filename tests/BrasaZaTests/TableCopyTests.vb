@@ -122,4 +122,36 @@ Public Class TableCopyTests
             Assert.True(f.Visible)
         End Using
     End Sub
+    <Fact>
+    Public Sub KeepsTheSourceConnectionAsAFavouriteAndPicksItBack()
+        Dim src As String = SourceFile("CUSTOMERS")
+        Dim name As String = "fav " & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim messages = AnswerMessageBoxes()
+        Using f As New TableCopy.MainForm
+            f.Show()
+            Application.DoEvents()
+            Pick(f, "Source", "SQLite", src)
+            AnswerNext(Of BrasaZa.GetFavoriteDBName)(Sub(g)
+                                                         Field(Of Control)(g, "txtName").Text = name
+                                                         Field(Of Button)(g, "btnOK").PerformClick()
+                                                     End Sub)
+            AnswerNext(Of BrasaZa.FavoriteConnectionsDialog)(Sub(d)
+                                                                 Field(Of Button)(d, "btnAdd").PerformClick()
+                                                                 Field(Of Button)(d, "btnClose").PerformClick()
+                                                             End Sub)
+            Field(Of Button)(f, "btnSourceFavorites").PerformClick()
+
+            Find(Of TextEdit)(f, "txtSourceServer").Text = "elsewhere.db"
+            AnswerNext(Of BrasaZa.FavoriteConnectionsDialog)(Sub(d)
+                                                                 Dim list = Field(Of ImageListBoxControl)(d, "lstConn")
+                                                                 For i As Integer = 0 To list.Items.Count - 1
+                                                                     If CStr(list.Items(i).Value) = name Then list.SelectedIndex = i
+                                                                 Next
+                                                                 Raise(list, "OnDoubleClick")
+                                                             End Sub)
+            Field(Of Button)(f, "btnSourceFavorites").PerformClick()
+            Assert.True(src = Find(Of TextEdit)(f, "txtSourceServer").Text, String.Join("; ", messages))
+            Assert.Equal("SQLite", CStr(Find(Of ComboBoxEdit)(f, "cboSourceDatabaseType").EditValue))
+        End Using
+    End Sub
 End Class
