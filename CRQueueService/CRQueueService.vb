@@ -9,7 +9,8 @@ Public Class CRQueueService
 
     Public Sub New()
         MyBase.New()
-        Me.ServiceName = "BlueSky Queue Mgmt"
+        ' The name 025's control panel starts and stops.
+        Me.ServiceName = If(IntPtr.Size = 8, "BlueSky Queue Mgmt 64-bit", "BlueSky Queue Mgmt 32-bit")
     End Sub
 
     <MTAThread()> _
