@@ -232,7 +232,7 @@ Public Class JobControlForm
     ''' disconnected first. On failure Timer1 stays off, so the handshake never starts.
     ''' </summary>
     Private Sub Connect()
-        Dim ClientInfo As New CRCurrentConnection
+        Dim ClientInfo As New CRClientInfo
         Dim CRGF As New CRGlobalFunctions
         Dim Index As Integer
         Dim Index2 As Integer

@@ -141,7 +141,7 @@ Public Class JobMonitorForm
     End Sub
     Private Sub Connect()
 
-        Dim CurrConn As New CRCurrentConnection
+        Dim CurrConn As New CRClientInfo
         Dim Item As Integer
         Dim IPAddress As IPAddress
         Dim Item2 As Integer
