@@ -22,8 +22,8 @@ Public Class DataSourceWizardTests
         Return table
     End Function
 
-    ''' <summary>Walks the wizard from the type page to the table-or-query page.</summary>
-    Private Shared Function OpenTableOrQuery(ByVal w As GenericDataSourceWizard, ByVal table As String, ByVal messages As List(Of String)) As VIS.Gui.Wizard.Wizard
+    ''' <summary>Opens the wizard, picks MySQL and fills the connection page with this login.</summary>
+    Private Shared Function ToConnectionPage(ByVal w As GenericDataSourceWizard, ByVal user As String) As VIS.Gui.Wizard.Wizard
         w.LocalDataObject = New DatabaseClasses.LocalDataSourceObject
         w.Show()
         Dim wiz = Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1")
@@ -32,9 +32,15 @@ Public Class DataSourceWizardTests
         wiz.Next()
         Assert.Equal("ConnectionInfoPage", wiz.Page.Name)
         Field(Of Control)(w, "txtServer").Text = "127.0.0.1"
-        Field(Of Control)(w, "txtUserName").Text = "crtest"
-        Field(Of Control)(w, "txtPassword").Text = "crtest"
+        Field(Of Control)(w, "txtUserName").Text = user
+        Field(Of Control)(w, "txtPassword").Text = user
         Field(Of Control)(w, "txtCatalog").Text = "crtest"
+        Return wiz
+    End Function
+
+    ''' <summary>Walks the wizard from the type page to the table-or-query page.</summary>
+    Private Shared Function OpenTableOrQuery(ByVal w As GenericDataSourceWizard, ByVal table As String, ByVal messages As List(Of String)) As VIS.Gui.Wizard.Wizard
+        Dim wiz = ToConnectionPage(w, "crtest")
         wiz.Next()
         Assert.True("SelectDBPage" = wiz.Page.Name, wiz.Page.Name & ": " & String.Join("; ", messages))
         Assert.Equal("crtest", CStr(Field(Of DevExpress.XtraEditors.ListBoxControl)(w, "lstCatalogs").SelectedItem))
@@ -124,14 +130,7 @@ Public Class DataSourceWizardTests
     Public Sub AWrongLoginKeepsTheConnectionPageAndCancelLeavesNoResult()
         Dim messages = AnswerMessageBoxes()
         Using w As New GenericDataSourceWizard
-            w.LocalDataObject = New DatabaseClasses.LocalDataSourceObject
-            w.Show()
-            Dim wiz = Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1")
-            Field(Of RadioButton)(w, "rdoMySQL").Checked = True
-            wiz.Next()
-            wiz.Next()
-            Field(Of Control)(w, "txtServer").Text = "127.0.0.1"
-            Field(Of Control)(w, "txtUserName").Text = "nobody"
+            Dim wiz = ToConnectionPage(w, "nobody")
             wiz.Next()
             Assert.True(PumpUntil(Function() messages.Count > 0, 10), "no error was shown")
             Assert.Equal("ConnectionInfoPage", wiz.Page.Name)
