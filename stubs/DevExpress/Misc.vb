@@ -53,6 +53,12 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Top
         Bottom
     End Enum
+
+    Public Class GridOptionsNavigation
+        Public Property AutoMoveRowFocus As Boolean = True
+        Public Property AutoFocusNewRow As Boolean
+        Public Property EnterMoveNextColumn As Boolean
+    End Class
 End Namespace
 
 Namespace DevExpress.XtraGrid.Views.Base
@@ -60,6 +66,12 @@ Namespace DevExpress.XtraGrid.Views.Base
         Never
         Always
         Auto
+    End Enum
+
+    Public Enum ShowFilterPanelMode
+        [Default]
+        ShowAlways
+        Never
     End Enum
 
     ''' <summary>Raised before a row's edits are kept; Valid False keeps the user on the row.</summary>
