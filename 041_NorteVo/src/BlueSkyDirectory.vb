@@ -290,7 +290,7 @@ Public Class BlueSkyDirectory
                         myRelativePath &= "\"
                     End If
 
-                    childNode.RelativePath = myRelativePath.Replace(StartingDirectory, "")
+                    childNode.RelativePath = myRelativePath.Replace(StartingDirectory, "").Replace(System.IO.Path.DirectorySeparatorChar, "\"c)
                     childNode.FileName = System.IO.Path.GetFileName(oFI(n).FullName)
                     childNode.Extension = System.IO.Path.GetExtension(oFI(n).FullName)
                     childNode.Name = System.IO.Path.GetFileNameWithoutExtension(oFI(n).FullName)
@@ -373,7 +373,7 @@ Public Class BlueSkyDirectory
             For n = 0 To sDirArray.Length - 1
                 childNode = New BlueSkyDirectoryNode
                 childNode.FullPath = sDirArray(n).FullName
-                childNode.RelativePath = sDirArray(n).FullName.Replace(OriginalStartingDirectory, "")
+                childNode.RelativePath = sDirArray(n).FullName.Replace(OriginalStartingDirectory, "").Replace(System.IO.Path.DirectorySeparatorChar, "\"c)
                 childNode.Type = BlueSkyDirectoryNode.NodeTypes.Directory
                 childNode.Name = ExtractDirectoryName(sDirArray(n).FullName)
                 childNode.DateStamp = sDirArray(n).LastWriteTime
@@ -395,7 +395,7 @@ Public Class BlueSkyDirectory
                             myRelativePath &= "\"
                         End If
 
-                        childNode2.RelativePath = myRelativePath.Replace(OriginalStartingDirectory, "")
+                        childNode2.RelativePath = myRelativePath.Replace(OriginalStartingDirectory, "").Replace(System.IO.Path.DirectorySeparatorChar, "\"c)
                         childNode2.FileName = System.IO.Path.GetFileName(oFI(i).FullName)
                         childNode2.Extension = System.IO.Path.GetExtension(oFI(i).FullName)
                         childNode2.Name = System.IO.Path.GetFileNameWithoutExtension(oFI(i).FullName)

@@ -1,47 +1,20 @@
 ' Stand-in for the LanreVex web service, the explorer's methods (041 BlueSkyOpenSaveForm and the designers): the
 ' document folders per area under the data folder (World, Queries, PerformanceBooks, Reports, Files, OlapReports\<owner>,
 ' MSOfficeQueries\<owner>, ...), the documents' ids, owners and sources in the store, worlds and queries, shares,
-' descriptions, world versions and the KPI spreadsheet package.
+' descriptions, world versions and the KPI spreadsheet package. The program's own code does its part of the work: 041's
+' BlueSkyDirectory builds the trees, 041's SolreVio compresses, 006's VersioningGroup keeps the versions.
 Imports System.IO.Compression
 Imports System.Web.Services
-Imports System.Xml.Serialization
 
 Partial Public Class LanreVexWebServices
 
 #Region "Directory trees and folders"
 
-    ''' <summary>The tree of folders and files under a folder, serialized as 041's BlueSkyDirectoryNode.</summary>
+    ''' <summary>The tree of folders and files under a folder, as 041's BlueSkyDirectory builds and serializes it.</summary>
     Private Function Tree(ByVal folder As String, ByVal Compressed As Boolean) As String
-        If Compressed Then Return Err("This server sends no compressed replies (Ping says FALSE)")
         Directory.CreateDirectory(folder)
-        Dim root As DirNode = Node(New DirectoryInfo(folder), folder)
-        root.RelativePath = "\"
-        Using ms As New MemoryStream, sw As New StreamWriter(ms, New Text.UTF8Encoding(False))
-            Dim ser As New XmlSerializer(GetType(DirNode))
-            ser.Serialize(sw, root)
-            Return Ok(Text.Encoding.UTF8.GetString(ms.ToArray))
-        End Using
-    End Function
-
-    Private Function Node(ByVal info As FileSystemInfo, ByVal root As String) As DirNode
-        Dim n As New DirNode With {.FullPath = info.FullName, .DateStamp = info.LastWriteTime}
-        If TypeOf info Is DirectoryInfo Then
-            n.Name = info.Name
-            n.RelativePath = info.FullName.Substring(root.Length).Replace("/", "\")
-            For Each d As DirectoryInfo In CType(info, DirectoryInfo).GetDirectories
-                n.Nodes.Add(Node(d, root))
-            Next
-            For Each f As FileInfo In CType(info, DirectoryInfo).GetFiles
-                n.Nodes.Add(Node(f, root))
-            Next
-        Else
-            n.Type = DirNode.NodeTypes.File
-            n.FileName = info.Name
-            n.Extension = info.Extension
-            n.Name = Path.GetFileNameWithoutExtension(info.Name)
-            n.RelativePath = CType(info, FileInfo).DirectoryName.Substring(root.Length).Replace("/", "\") & "\"
-        End If
-        Return n
+        Dim dir As New NorteVo.BlueSkyDirectory
+        Return Ok(dir.SerializeToXMLText(dir.GetDirectoryTreeNodesAndFiles(folder), Compressed))
     End Function
 
     <WebMethod()>
@@ -139,8 +112,8 @@ Partial Public Class LanreVexWebServices
     Private Function SaveDocument(ByVal objectType As String, ByVal id As Integer, ByVal docPath As String, ByVal xml As String, ByVal Compressed As Boolean,
                                   ByVal name As String, ByVal description As String, ByVal userId As Integer, ByVal createdDate As String,
                                   Optional ByVal sourceId As Integer = 0, Optional ByVal sourceType As String = Nothing) As String
-        If Compressed Then Return Err("This server takes no compressed documents (Ping says FALSE)")
         Try
+            If Compressed Then xml = New NorteVo.SolreVio(NorteVo.SolreVio.CompressionTypes.GZip).DecompressString(xml)
             Dim target As String = Full(docPath)
             Directory.CreateDirectory(Path.GetDirectoryName(target))
             File.WriteAllText(target, xml)
@@ -159,9 +132,9 @@ Partial Public Class LanreVexWebServices
     End Function
 
     Private Function ReadDocument(ByVal docPath As String, ByVal Compressed As Boolean) As String
-        If Compressed Then Return Err("This server sends no compressed replies (Ping says FALSE)")
         If Not File.Exists(Full(docPath)) Then Return Err("No document at " & docPath)
-        Return Ok(File.ReadAllText(Full(docPath)))
+        Dim xml As String = File.ReadAllText(Full(docPath))
+        Return Ok(If(Compressed, New NorteVo.SolreVio(NorteVo.SolreVio.CompressionTypes.GZip).CompressString(xml), xml))
     End Function
 
     Private Function IdReply(ByVal docPath As String) As String
@@ -394,96 +367,39 @@ Partial Public Class LanreVexWebServices
 
 #Region "World versions"
 
-    ''' <summary>The versions kept of a document: copies under Versions\<type>\<stamp>\ in the data folder, newest first.</summary>
+    ''' <summary>006's versioning group of a document type, under Versions\<type>\ in the data folder; a document's versions are the group named by its path.</summary>
+    Private Function Versions(ByVal ObjectFilePath As String, ByVal ObjectType As String) As VersionManager.Versioning.VersioningGroup
+        Return New VersionManager.Versioning.VersioningGroup(Rel(ObjectFilePath), Full("Versions/" & ObjectType.ToUpper), 30)
+    End Function
+
     <WebMethod()>
-    Public Function VersioningGetVersionList(ByVal ObjectFilePath As String, ByVal CurrentUserName As String, ByVal ObjectType As String, ByRef retString As String, ByVal cert As String) As VersionFile()
-        Dim list As New List(Of VersionFile)
-        Dim folder As String = Full("Versions/" & ObjectType.ToUpper)
+    Public Function VersioningGetVersionList(ByVal ObjectFilePath As String, ByVal CurrentUserName As String, ByVal ObjectType As String, ByRef retString As String, ByVal cert As String) As VersionManager.Versioning.VersionFile()
         retString = "[OK]"
-        If Not Directory.Exists(folder) Then Return list.ToArray
-        For Each stampDir As String In Directory.GetDirectories(folder).OrderByDescending(Function(d) d)
-            Dim copy As String = Path.Combine(stampDir, Path.GetFileName(Full(ObjectFilePath)))
-            Dim original As String = Path.Combine(stampDir, "original.txt")
-            If File.Exists(copy) AndAlso File.Exists(original) AndAlso Rel(File.ReadAllText(original)) = Rel(ObjectFilePath) Then
-                Dim stamp As String = Path.GetFileName(stampDir)
-                list.Add(New VersionFile With {.VersionGroupStamp = stamp, .VersionedStamp = stamp, .VersionGroupName = ObjectType.ToUpper,
-                    .VersionedStampFormatted = DateTime.ParseExact(stamp, "yyyyMMddHHmmssfff", Nothing).ToString("yyyy-MM-dd HH:mm:ss"),
-                    .OriginalFile = Path.GetFileName(copy), .OriginalFilePath = Path.GetDirectoryName(Full(ObjectFilePath)), .OriginalFullPath = Full(ObjectFilePath),
-                    .VersionedFile = Path.GetFileName(copy), .VersionedFilePath = stampDir, .VersionedFullPath = copy, .VersioningFolder = folder,
-                    .Comment = "Version by " & File.ReadAllText(Path.Combine(stampDir, "user.txt")), .LastError = ""})
-            End If
-        Next
-        Return list.ToArray
+        Return Versions(ObjectFilePath, ObjectType).GetVersions(Rel(ObjectFilePath)).Cast(Of VersionManager.Versioning.VersionFile).ToArray
     End Function
 
     ''' <summary>Copies the document as a new version, dropping the oldest past KeepXNumberOfVersions; returns the list.</summary>
     <WebMethod()>
-    Public Function VersioningCreateNewVersion(ByVal ObjectFilePath As String, ByVal CurrentUserName As String, ByVal ObjectType As String, ByRef retString As String, ByVal cert As String) As VersionFile()
-        If Not File.Exists(Full(ObjectFilePath)) Then
+    Public Function VersioningCreateNewVersion(ByVal ObjectFilePath As String, ByVal CurrentUserName As String, ByVal ObjectType As String, ByRef retString As String, ByVal cert As String) As VersionManager.Versioning.VersionFile()
+        Dim group As VersionManager.Versioning.VersioningGroup = Versions(ObjectFilePath, ObjectType)
+        If Not group.AddFile(Full(ObjectFilePath)) Then
             retString = Err("No document at " & ObjectFilePath)
             Return Nothing
         End If
-        Dim stampDir As String = Full("Versions/" & ObjectType.ToUpper & "/" & Now.ToString("yyyyMMddHHmmssfff"))
-        Directory.CreateDirectory(stampDir)
-        File.Copy(Full(ObjectFilePath), Path.Combine(stampDir, Path.GetFileName(Full(ObjectFilePath))))
-        File.WriteAllText(Path.Combine(stampDir, "original.txt"), Rel(ObjectFilePath))
-        File.WriteAllText(Path.Combine(stampDir, "user.txt"), CurrentUserName)
-        Dim versions() As VersionFile = VersioningGetVersionList(ObjectFilePath, CurrentUserName, ObjectType, retString, cert)
-        For Each old As VersionFile In versions.Skip(CInt(Setting("KeepXNumberOfVersions")))
-            Directory.Delete(old.VersionedFilePath, True)
-        Next
+        group.CopyVersionFiles()
+        group.CleanupVersions(Rel(ObjectFilePath), CInt(Setting("KeepXNumberOfVersions")))
         Return VersioningGetVersionList(ObjectFilePath, CurrentUserName, ObjectType, retString, cert)
     End Function
 
     ''' <summary>Puts a version back in its document's place; the reply lists the errors (none when it worked).</summary>
     <WebMethod()>
     Public Function VersioningRollbackVersion(ByVal VersionGroupStamp As String, ByVal CurrentUserName As String, ByVal ObjectType As String, ByRef retString As String, ByVal cert As String) As Object()
-        Dim stampDir As String = Full("Versions/" & ObjectType.ToUpper & "/" & VersionGroupStamp)
+        Dim errors As ArrayList = Nothing
+        Versions("", ObjectType).RollbackGroup(VersionGroupStamp, errors)
         retString = "[OK]"
-        If Not File.Exists(Path.Combine(stampDir, "original.txt")) Then Return New Object() {"No version " & VersionGroupStamp}
-        Dim original As String = Full(File.ReadAllText(Path.Combine(stampDir, "original.txt")))
-        File.Copy(Path.Combine(stampDir, Path.GetFileName(original)), original, True)
-        Return New Object() {}
+        Return errors.ToArray
     End Function
 
 #End Region
 
-End Class
-
-''' <summary>A folder or file of a directory tree, serialized as 041's NorteVo.BlueSkyDirectoryNode.</summary>
-<XmlRoot("BlueSkyDirectoryNode"), XmlType("BlueSkyDirectoryNode")>
-Public Class DirNode
-    Public Enum NodeTypes
-        Directory
-        File
-    End Enum
-    Public FullPath As String = ""
-    Public RelativePath As String = ""
-    Public Name As String = ""
-    Public FileName As String = ""
-    Public Extension As String = ""
-    Public Type As NodeTypes = NodeTypes.Directory
-    <XmlArrayItem("BlueSkyDirectoryNode")>
-    Public Nodes As New List(Of DirNode)
-    Public Tag As Object
-    Public DateStamp As DateTime
-End Class
-
-''' <summary>A kept version of a document, as the proxy's VersionFile reads it.</summary>
-<XmlType([Namespace]:="http://tempuri.org/")>
-Public Class VersionFile
-    Public LastError As String
-    Public Tag As Object
-    Public Comment As String
-    Public OriginalFile As String
-    Public OriginalFilePath As String
-    Public OriginalFullPath As String
-    Public VersionGroupName As String
-    Public VersionGroupStamp As String
-    Public VersionedFile As String
-    Public VersionedFilePath As String
-    Public VersionedFullPath As String
-    Public VersionedStamp As String
-    Public VersionedStampFormatted As String
-    Public VersioningFolder As String
 End Class

@@ -12,10 +12,10 @@ Partial Public Class LanreVexWebServices
 
 #Region "Connection"
 
-    ''' <summary>Split on "-" by Parsers.Ping: separator, server OS, compression, home.</summary>
+    ''' <summary>Split on "-" by Parsers.Ping: separator, server OS, compression (Web.config's UseCompression), home.</summary>
     <WebMethod()>
     Public Function Ping(ByVal cert As String) As String
-        Return "[OK]-" & Sep() & "-" & Environment.OSVersion.Platform.ToString & "-FALSE-" & Home()
+        Return "[OK]-" & Sep() & "-" & Environment.OSVersion.Platform.ToString & "-" & Setting("UseCompression") & "-" & Home()
     End Function
 
     <WebMethod()>

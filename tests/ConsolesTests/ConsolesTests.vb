@@ -73,7 +73,7 @@ Public Class SelsaLiaTests
     ''' <summary>A user of a name made unique (the service is shared by the tests), with the address name@example.com or none.</summary>
     Private Function User(ByRef name As String, ByVal withAddress As Boolean) As Integer
         name &= Guid.NewGuid.ToString("N").Substring(0, 6)
-        Return CInt(S.Exec("INSERT INTO USERS (USER_NAME, PASSWORD, EMAIL) VALUES ('" & name & "', 'x', " & If(withAddress, "'" & name & "@example.com'", "NULL") & "); SELECT last_insert_rowid()"))
+        Return CInt(S.Exec("INSERT INTO USERS (USER_NAME, PASSWORD, EMAIL) VALUES (@p0, 'x', @p1); SELECT last_insert_rowid()", name, If(withAddress, name & "@example.com", Nothing)))
     End Function
 
     ''' <summary>An alert detail row stored through the web method the consoles write it with.</summary>

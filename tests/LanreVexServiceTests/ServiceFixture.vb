@@ -61,10 +61,13 @@ Public Class ServiceFixture
     End Function
 
     ''' <summary>Test data the slice has no web method to write (roles, shares, profiles, reports): straight into the store.</summary>
-    Public Function Exec(ByVal sql As String) As Object
+    Public Function Exec(ByVal sql As String, ByVal ParamArray args() As Object) As Object
         Using cn As New SqliteConnection("Data Source=" & Path.Combine(Folder, "App_Data", "LanreVex.db"))
             cn.Open()
             Using cmd As New SqliteCommand(sql, cn)
+                For i As Integer = 0 To args.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, If(args(i), DBNull.Value))
+                Next
                 Return cmd.ExecuteScalar()
             End Using
         End Using
@@ -75,7 +78,7 @@ Public Class ServiceFixture
         Dim id As Integer = CInt(Fields(Proxy().GetUniqueId("c"))(1))
         Directory.CreateDirectory(Path.GetDirectoryName(Home & relPath))
         File.WriteAllText(Home & relPath, "<" & type & "/>")
-        Exec("INSERT INTO OBJECTS (OBJECT_ID, OBJECT_TYPE, PATH, NAME, OWNER_ID) VALUES (" & id & ", '" & type & "', '" & relPath & "', '" & name & "', " & ownerId & ")")
+        Exec("INSERT INTO OBJECTS (OBJECT_ID, OBJECT_TYPE, PATH, NAME, OWNER_ID) VALUES (@p0, @p1, @p2, @p3, @p4)", id, type, relPath, name, ownerId)
         Return id
     End Function
 

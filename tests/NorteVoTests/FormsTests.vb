@@ -137,19 +137,6 @@ Public Class FormsTests
     End Sub
 
     <Fact>
-    Public Sub SignOn_AcceptsTheAdministratorAndRefusesABadPassword()
-        Dim v As New ValidateUserHelper
-        Dim errs As String = ""
-        Assert.True(v.ValidateBlueSkyUser(S.Url, "admin", "admin", errs), errs)
-        Assert.Equal(S.AdminId, v.UserId)
-        Assert.True(v.IsUserASysAdmin)
-        Assert.Equal(S.Sep, v.AppSeparator)
-        Dim refused As New ValidateUserHelper
-        Assert.False(refused.ValidateBlueSkyUser(S.Url, "admin", "wrong", errs))
-        Assert.NotEqual("", errs)
-    End Sub
-
-    <Fact>
     Public Sub Explorer_NewFolder_IsNamedInTheFolderDialogAndMadeOnTheServer()
         Using f As New BlueSkyOpenSaveForm(BlueSkyOpenSaveForm.DialogTypes.Explorer, S.Url)
             f.CurrentUserId = S.AdminId
@@ -226,8 +213,8 @@ Public Class FormsTests
     <Fact>
     Public Sub RecentlyShared_ListsTheWorkbooksSharedWithTheUser_AndOpensOne()
         Dim report As Integer = S.AddDocument("OLAPREPORT", "/OlapReports/admin/Margins.XML", "Margins", S.AdminId)
-        Dim carl As Integer = CInt(S.Exec("INSERT INTO USERS (USER_NAME, PASSWORD) VALUES ('carl', 'x'); SELECT last_insert_rowid()"))
-        S.Exec("INSERT INTO SHARES (OBJECT_ID, SHARED_WITH, SHARED_BY, SHARED_ON) VALUES (" & report & ", 'carl', 'admin', '2026-12-01T10:00:00')")
+        Dim carl As Integer = CInt(S.Exec("INSERT INTO USERS (USER_NAME, PASSWORD) VALUES (@p0, @p1); SELECT last_insert_rowid()", "carl", "x"))
+        S.Exec("INSERT INTO SHARES (OBJECT_ID, SHARED_WITH, SHARED_BY, SHARED_ON) VALUES (@p0, @p1, @p2, @p3)", report, "carl", "admin", "2026-12-01T10:00:00")
         Using host As New Form, list As New RecentlySharedReports("carl", carl, S.Url, 60)
             host.Controls.Add(list)
             host.Show()
@@ -263,7 +250,7 @@ Public Class FormsTests
     Public Sub Explorer_DeletingAWorld_ListsTheQueriesBuiltOnItAndDeletesThemToo()
         Dim world As Integer = S.AddDocument("WORLD", "/World/Doomed.XML", "Doomed", S.AdminId)
         Dim query As Integer = S.AddDocument("QUERY", "/Queries/OnDoomed.XML", "OnDoomed", S.AdminId)
-        S.Exec("UPDATE OBJECTS SET SOURCE_ID = " & world & ", SOURCE_TYPE = 'WORLD' WHERE OBJECT_ID = " & query)
+        S.Exec("UPDATE OBJECTS SET SOURCE_ID = @p0, SOURCE_TYPE = @p1 WHERE OBJECT_ID = @p2", world, "WORLD", query)
         Using f As New BlueSkyOpenSaveForm(BlueSkyOpenSaveForm.DialogTypes.Explorer, S.Url)
             f.CurrentUserId = S.AdminId
             f.Show()

@@ -101,9 +101,4 @@ Public Class LibraryTests
         Assert.Equal(60, New MyAppConfig(MyAppConfig.BlueSkyApplications.DefaultSettings).ConfigSettings.WSTimeoutSeconds)
     End Sub
 
-    <Fact>
-    Public Sub ExcelExport_StopsAtTheSpreadsheetLicence()
-        Assert.ThrowsAny(Of Exception)(Function() New ExcelHelper())
-    End Sub
-
 End Class

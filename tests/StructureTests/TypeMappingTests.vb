@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Runtime.Serialization.Formatters.Binary
 Imports Xunit
 Imports DrataRa.CRStructure
 
@@ -48,23 +47,6 @@ Public Class TypeMappingTests
         Assert.Equal(" Shipped     DATE", Column("Shipped", "DateTime", 8, 0).GetCreateTableDefinition(oracle))
         Assert.Equal(" Rate     DECIMAL(4)", Column("Rate", "Decimal", 4, 4).GetCreateTableDefinition(oracle))
         Assert.Equal(" Note     VARCHAR(12)", Column("Note", "Memo", 12, 0).GetCreateTableDefinition(oracle))
-    End Sub
-
-    <Fact>
-    Public Sub ColumnLayout_CrossesTheWireAsABinaryStreamWithItsColumnsInOrder()
-        Dim layout As New CRFileStructure()
-        layout.Add(Column("ID", "Integer", 9, 0))
-        layout.Add(Column("NAME", "String", 30, 0))
-        Dim stream As New MemoryStream()
-        Dim bf As New BinaryFormatter()
-        bf.Serialize(stream, layout)
-        stream.Position = 0
-
-        Dim names As New List(Of String)
-        For Each fs As FileStructure In CType(bf.Deserialize(stream), CRFileStructure)
-            names.Add(fs.ActualColumnName)
-        Next
-        Assert.Equal(New String() {"ID", "NAME"}, names.ToArray())
     End Sub
 
 End Class

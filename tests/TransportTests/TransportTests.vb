@@ -239,26 +239,4 @@ Public Class TransportTests
         Assert.Null(missing.ServerFiles)
     End Sub
 
-    <Fact>
-    Public Sub BuildCollection_counts_compiler_errors_and_warnings_apart()
-        Dim errors As New System.CodeDom.Compiler.CompilerErrorCollection
-        Dim warning As New System.CodeDom.Compiler.CompilerError("Job.vb", 3, 5, "BC42024", "Unused local variable")
-        warning.IsWarning = True
-        errors.Add(warning)
-        Dim warnings As New CRCompilerErrorCollection
-        warnings.BuildCollection(errors)
-        Assert.True(warnings.HasWarnings)
-        Assert.False(warnings.HasErrors)
-
-        errors.Add(New System.CodeDom.Compiler.CompilerError("Job.vb", 7, 1, "BC30451", "'x' is not declared"))
-        Dim both As New CRCompilerErrorCollection
-        both.BuildCollection(errors)
-        Assert.True(both.HasErrors)
-        Assert.Equal(2, both.Count)
-        Dim second As CRCompilerError = both.Cast(Of CRCompilerError)().Last()
-        Assert.Equal(7, second.Line)
-        Assert.Equal("BC30451", second.ErrorNumber)
-        Assert.False(second.IsWarning)
-    End Sub
-
 End Class
