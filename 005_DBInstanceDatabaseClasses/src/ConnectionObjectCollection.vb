@@ -330,6 +330,8 @@ Public Class ConnectionObject
                 m_ConnectString = Me.BuildSqlLiteConnectString(HidePassword)
             Case ConnectionTypes.MySQL
                 m_ConnectString = Me.BuildMySQLConnectString(RunningDirect, HidePassword)
+            Case ConnectionTypes.PostgreSQL
+                m_ConnectString = Me.BuildPostgreSQLConnectString(RunningDirect, HidePassword)
         End Select
 
         Return m_ConnectString
@@ -355,6 +357,8 @@ Public Class ConnectionObject
                 m_ConnectString = Me.BuildSqlLiteConnectString(False)
             Case ConnectionTypes.MySQL
                 m_ConnectString = Me.BuildMySQLConnectString(RunningDirect, False)
+            Case ConnectionTypes.PostgreSQL
+                m_ConnectString = Me.BuildPostgreSQLConnectString(RunningDirect, False)
         End Select
 
         Return m_ConnectString
@@ -380,6 +384,8 @@ Public Class ConnectionObject
                 m_ConnectString = Me.BuildSqlLiteConnectString(False)
             Case ConnectionTypes.MySQL
                 m_ConnectString = Me.BuildMySQLConnectString(False, False)
+            Case ConnectionTypes.PostgreSQL
+                m_ConnectString = Me.BuildPostgreSQLConnectString(False, False)
         End Select
 
         Return m_ConnectString
@@ -618,6 +624,46 @@ Public Class ConnectionObject
                 lsParams = Me.m_OtherParams
                 lsConnectString = lsConnectString & ";" & lsParams
             End If
+        End If
+
+        Return lsConnectString
+
+    End Function
+
+    ''' <summary>
+    ''' The MySQL builder's layout in the keys the Npgsql provider reads: Server, User ID, Password, Database.
+    ''' </summary>
+    Private Function BuildPostgreSQLConnectString(ByVal RunningDirect As Boolean, ByVal HidePassword As Boolean) As String
+
+        Dim lsConnectString As String = ""
+
+        If Me.m_ServerForRunDirect Is Nothing Then
+            Me.m_ServerForRunDirect = ""
+        End If
+        If RunningDirect And Me.m_UseAlternateServerForRunDirect And Me.m_ServerForRunDirect.Trim <> "" Then
+            lsConnectString = "Server=" & Me.m_ServerForRunDirect
+        Else
+            lsConnectString = "Server=" & Me.m_Server
+        End If
+
+        If Me.m_UserName IsNot Nothing AndAlso Me.m_UserName.Trim <> "" Then
+            lsConnectString = lsConnectString & ";User ID=" & Me.m_UserName
+        End If
+
+        If Me.m_Password IsNot Nothing AndAlso Me.m_Password.Trim <> "" Then
+            If HidePassword Then
+                lsConnectString += ";Password=*****"
+            Else
+                lsConnectString = lsConnectString & ";Password=" & Me.m_Password
+            End If
+        End If
+
+        If Me.m_Catalog IsNot Nothing AndAlso Me.m_Catalog.Trim <> "" Then
+            lsConnectString = lsConnectString & ";Database=" & Me.m_Catalog
+        End If
+
+        If Me.m_OtherParams IsNot Nothing AndAlso Me.m_OtherParams.Trim <> "" Then
+            lsConnectString = lsConnectString & ";" & Me.m_OtherParams
         End If
 
         Return lsConnectString

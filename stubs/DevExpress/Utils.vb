@@ -45,6 +45,7 @@ Namespace DevExpress.Utils
 
     Public Class TextOptions
         Public Property WordWrap As WordWrap = WordWrap.Default
+        Public Property HAlignment As HorzAlignment = HorzAlignment.Default
     End Class
 
     ''' <summary>Colours, font and image of one element; a control that owns it applies it to itself.</summary>
@@ -95,6 +96,7 @@ Namespace DevExpress.Utils
             If m_ForeColor <> Color.Empty Then c.ForeColor = m_ForeColor
             If m_Font IsNot Nothing Then c.Font = m_Font
         End Sub
+        Public Property GradientMode As Drawing2D.LinearGradientMode
     End Class
 
     ''' <summary>Named appearances of a grid or tree (FocusedRow, SelectedRow, ...).</summary>
@@ -105,6 +107,7 @@ Namespace DevExpress.Utils
         Public ReadOnly Property HideSelectionRow As New AppearanceObject
         Public ReadOnly Property Row As New AppearanceObject
         Public ReadOnly Property SelectedRow As New AppearanceObject
+        Public ReadOnly Property TreeLine As New AppearanceObject
     End Class
 
     Public MustInherit Class BaseToolTipItem
@@ -224,6 +227,7 @@ Namespace DevExpress.Utils
             If disposing Then m_Tip.Dispose()
             MyBase.Dispose(disposing)
         End Sub
+        Public Property Rounded As Boolean
     End Class
 
     Public Class DXMouseEventArgs

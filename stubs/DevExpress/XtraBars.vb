@@ -76,6 +76,10 @@ Namespace DevExpress.XtraBars
             AddHandler b.Click, Sub() PerformClick()
             Return b
         End Function
+        Public Property ImageIndexDisabled As Integer = -1
+        Public Property LargeImageIndex As Integer = -1
+        Public Property LargeImageIndexDisabled As Integer = -1
+        Public Property SuperTip As DevExpress.Utils.SuperToolTip
     End Class
 
     Public Class BarEditItem
@@ -131,6 +135,9 @@ Namespace DevExpress.XtraBars
         Public Property AllowRename As Boolean
         Public Property MultiLine As Boolean
         Public Property UseWholeRow As Boolean
+        Public Property AllowQuickCustomization As Boolean = True
+        Public Property DisableClose As Boolean
+        Public Property DisableCustomization As Boolean
     End Class
 
     Public Class Bar
@@ -148,6 +155,7 @@ Namespace DevExpress.XtraBars
         Public Property Visible As Boolean = True
         Public ReadOnly Property OptionsBar As New BarOptions
         Public ReadOnly Property LinksPersistInfo As New List(Of LinkPersistInfo)
+        Public ReadOnly Property Appearance As New DevExpress.Utils.AppearanceObject
     End Class
 
     Public Class BarDockControl
@@ -210,5 +218,6 @@ Namespace DevExpress.XtraBars
                 host.Controls.Add(ts)
             Next
         End Sub
+        Public Property LargeImages As Object
     End Class
 End Namespace

@@ -335,25 +335,15 @@ End Namespace
 
 Namespace DevExpress.XtraEditors.Repository
     Public Class RepositoryItemMemoEdit
-        Inherits RepositoryItem
-        Private ReadOnly m_Owner As TextBox
+        Inherits RepositoryItemTextEdit
         Public ReadOnly Property Appearance As New AppearanceObject
 
         Public Sub New()
         End Sub
         Friend Sub New(owner As TextBox)
-            m_Owner = owner
+            MyBase.New(owner)
             AddHandler Appearance.Changed, Sub() Appearance.ApplyTo(m_Owner)
         End Sub
-
-        Public Property [ReadOnly] As Boolean
-            Get
-                Return m_Owner IsNot Nothing AndAlso m_Owner.ReadOnly
-            End Get
-            Set(value As Boolean)
-                If m_Owner IsNot Nothing Then m_Owner.ReadOnly = value
-            End Set
-        End Property
 
         Public Property AcceptsTab As Boolean
             Get

@@ -46,6 +46,7 @@ Namespace DevExpress.XtraEditors
 
     Public Class XtraForm
         Inherits Form
+        Public ReadOnly Property LookAndFeel As New DevExpress.LookAndFeel.UserLookAndFeel
     End Class
 
     Public Class XtraUserControl
@@ -89,6 +90,17 @@ Namespace DevExpress.XtraEditors
                 m_Tip.SetToolTip(Me, value)
             End Set
         End Property
+
+        Public Property SuperTip As SuperToolTip
+            Get
+                Return m_SuperTip
+            End Get
+            Set(value As SuperToolTip)
+                m_SuperTip = value
+                ToolTip = If(value Is Nothing, "", value.ToString())
+            End Set
+        End Property
+        Private m_SuperTip As SuperToolTip
     End Class
 
     Public Class LabelControl
@@ -142,7 +154,7 @@ Namespace DevExpress.XtraEditors
 
     Public Class TextEdit
         Inherits TextBox
-        Public ReadOnly Property Properties As New RepositoryItemTextEdit
+        Public ReadOnly Property Properties As RepositoryItemTextEdit
 
         Public Property EditValue As Object
             Get
@@ -152,6 +164,33 @@ Namespace DevExpress.XtraEditors
                 Text = If(value Is Nothing, "", value.ToString())
             End Set
         End Property
+        Private ReadOnly m_Tip As New ToolTip
+        Private m_ToolTip As String = ""
+
+        Public Sub New()
+            Properties = New RepositoryItemTextEdit(Me)
+        End Sub
+
+        Public Property ToolTip As String
+            Get
+                Return m_ToolTip
+            End Get
+            Set(value As String)
+                m_ToolTip = value
+                m_Tip.SetToolTip(Me, value)
+            End Set
+        End Property
+
+        Public Property SuperTip As SuperToolTip
+            Get
+                Return m_SuperTip
+            End Get
+            Set(value As SuperToolTip)
+                m_SuperTip = value
+                ToolTip = If(value Is Nothing, "", value.ToString())
+            End Set
+        End Property
+        Private m_SuperTip As SuperToolTip
     End Class
 
     Public Class CheckEdit
@@ -182,6 +221,17 @@ Namespace DevExpress.XtraEditors
                 Checked = CBool(value)
             End Set
         End Property
+
+        Public Property SuperTip As SuperToolTip
+            Get
+                Return m_SuperTip
+            End Get
+            Set(value As SuperToolTip)
+                m_SuperTip = value
+                ToolTip = If(value Is Nothing, "", value.ToString())
+            End Set
+        End Property
+        Private m_SuperTip As SuperToolTip
     End Class
 
     Public Class ComboBoxEdit
@@ -199,6 +249,29 @@ Namespace DevExpress.XtraEditors
                 Text = If(value Is Nothing, "", value.ToString())
             End Set
         End Property
+        Private ReadOnly m_Tip As New ToolTip
+        Private m_ToolTip As String = ""
+        Public Event EditValueChanged As EventHandler
+
+        Public Property ToolTip As String
+            Get
+                Return m_ToolTip
+            End Get
+            Set(value As String)
+                m_ToolTip = value
+                m_Tip.SetToolTip(Me, value)
+            End Set
+        End Property
+
+        Protected Overrides Sub OnTextChanged(e As EventArgs)
+            MyBase.OnTextChanged(e)
+            RaiseEvent EditValueChanged(Me, e)
+        End Sub
+
+        Protected Overrides Sub OnKeyPress(e As KeyPressEventArgs)
+            If Properties.TextEditStyle <> TextEditStyles.Standard Then e.Handled = True
+            MyBase.OnKeyPress(e)
+        End Sub
     End Class
 
     Public Class DateEdit
@@ -463,6 +536,32 @@ Namespace DevExpress.XtraEditors.Repository
 
     Public Class RepositoryItemTextEdit
         Inherits RepositoryItem
+        Protected ReadOnly m_Owner As TextBox
+        Public ReadOnly Property AppearanceReadOnly As New AppearanceObject
+
+        Public Sub New()
+        End Sub
+        Friend Sub New(owner As TextBox)
+            m_Owner = owner
+        End Sub
+
+        Public Property PasswordChar As Char
+            Get
+                Return If(m_Owner Is Nothing, ChrW(0), m_Owner.PasswordChar)
+            End Get
+            Set(value As Char)
+                If m_Owner IsNot Nothing Then m_Owner.PasswordChar = value
+            End Set
+        End Property
+
+        Public Property [ReadOnly] As Boolean
+            Get
+                Return m_Owner IsNot Nothing AndAlso m_Owner.ReadOnly
+            End Get
+            Set(value As Boolean)
+                If m_Owner IsNot Nothing Then m_Owner.ReadOnly = value
+            End Set
+        End Property
     End Class
 
     Public Class RepositoryItemCheckEdit
@@ -499,11 +598,22 @@ Namespace DevExpress.XtraEditors.Repository
                 Return m_Items
             End Get
         End Property
+        Public Property ImmediatePopup As Boolean
+        Public ReadOnly Property AppearanceDisabled As New AppearanceObject
+        Public ReadOnly Property AppearanceReadOnly As New AppearanceObject
+        Public Event MouseWheel As MouseEventHandler
+
+        ''' <summary>HideTextEditor and DisableTextEditor leave the user the list only (the code may still set any text).</summary>
+        Public Property TextEditStyle As TextEditStyles = TextEditStyles.Standard
     End Class
 
     Public Class RepositoryItemDateEdit
         Inherits RepositoryItem
         Public ReadOnly Property VistaTimeProperties As New RepositoryItemTimeEdit
+        Public Event Spin As SpinEventHandler
+        Friend Sub PerformSpin(isSpinUp As Boolean)
+            RaiseEvent Spin(Me, New SpinEventArgs(isSpinUp))
+        End Sub
     End Class
 
     Public Class RepositoryItemTimeEdit

@@ -82,6 +82,14 @@ Namespace DevExpress.XtraTab
         End Sub
         Public Sub EndInit() Implements ISupportInitialize.EndInit
         End Sub
+        Public Property SelectedTabPageIndex As Integer
+            Get
+                Return SelectedIndex
+            End Get
+            Set(value As Integer)
+                SelectedIndex = value
+            End Set
+        End Property
     End Class
 
     Public Class XtraTabPageCollection

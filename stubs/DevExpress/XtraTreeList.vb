@@ -13,6 +13,12 @@ Namespace DevExpress.XtraTreeList
         Public Property DragNodes As Boolean
         Public Property Editable As Boolean = True
         Public Property ImmediateEditor As Boolean = True
+        Public Property AllowIncrementalSearch As Boolean
+        Public Property KeepSelectedOnClick As Boolean
+        Public Property PopulateServiceColumns As Boolean
+        Public Property ResizeNodes As Boolean = True
+        Public Property ShowToolTips As Boolean = True
+        Public Property UseTabKey As Boolean
     End Class
     Public Class TreeListOptionsMenu
         Public Property EnableColumnMenu As Boolean = True
@@ -147,13 +153,15 @@ Namespace DevExpress.XtraTreeList
         Protected Overrides Sub OnAfterSelect(e As TreeViewEventArgs)
             MyBase.OnAfterSelect(e)
             RaiseEvent FocusedNodeChanged(Me, New FocusedNodeChangedEventArgs(Nothing, TryCast(e.Node, TreeListNode)))
+            RaiseEvent AfterFocusNode(Me, New NodeEventArgs(TryCast(e.Node, TreeListNode)))
         End Sub
 
-        ''' <summary>Adds a node holding one value per column under parentNode (a TreeListNode, or Nothing for the root).</summary>
+        ''' <summary>Adds a node holding one value per column under parentNode (a TreeListNode, the Id of one, or Nothing
+        ''' or -1 for the root). Ids count from 0 in the order the nodes were added.</summary>
         Public Function AppendNode(nodeData As Object, parentNode As Object) As TreeListNode
-            m_NextId += 1
             Dim node As New TreeListNode(m_NextId, Me, TryCast(nodeData, Object()))
-            Dim parent As TreeListNode = TryCast(parentNode, TreeListNode)
+            m_NextId += 1
+            Dim parent As TreeListNode = If(TypeOf parentNode Is Integer, FindById(MyBase.Nodes, CInt(parentNode)), TryCast(parentNode, TreeListNode))
             If parent Is Nothing Then
                 MyBase.Nodes.Add(node)
             Else
@@ -246,6 +254,41 @@ Namespace DevExpress.XtraTreeList
         End Sub
         Public Sub EndInit() Implements ISupportInitialize.EndInit
         End Sub
+        Public Event AfterFocusNode As NodeEventHandler
+
+        Public Property TreeLevelWidth As Integer
+            Get
+                Return Indent
+            End Get
+            Set(value As Integer)
+                Indent = value
+            End Set
+        End Property
+
+        Public Sub BeginUnboundLoad()
+            BeginUpdate()
+        End Sub
+        Public Sub EndUnboundLoad()
+            EndUpdate()
+        End Sub
+
+        ''' <summary>Adds a node under the node whose Id is parentNodeId (-1: the root) with the images given.</summary>
+        Public Function AppendNode(nodeData As Object, parentNodeId As Integer, imageIndex As Integer, selectImageIndex As Integer, stateImageIndex As Integer) As TreeListNode
+            Dim node As TreeListNode = AppendNode(nodeData, parentNodeId)
+            node.ImageIndex = imageIndex
+            node.SelectedImageIndex = selectImageIndex
+            If stateImageIndex >= 0 Then node.StateImageIndex = stateImageIndex
+            Return node
+        End Function
+
+        Private Function FindById(nodes As TreeNodeCollection, id As Integer) As TreeListNode
+            For Each n As TreeListNode In nodes
+                If n.Id = id Then Return n
+                Dim f As TreeListNode = FindById(n.BaseNodes, id)
+                If f IsNot Nothing Then Return f
+            Next
+            Return Nothing
+        End Function
     End Class
 End Namespace
 
@@ -272,6 +315,9 @@ Namespace DevExpress.XtraTreeList.Nodes
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
             Return m_Nodes.GetEnumerator()
         End Function
+        Public Sub Remove(node As TreeListNode)
+            m_Nodes.Remove(node)
+        End Sub
     End Class
 
     Public Class TreeListNode
@@ -347,6 +393,18 @@ Namespace DevExpress.XtraTreeList.Nodes
                 SelectedImageIndex = value
             End Set
         End Property
+        Public Property SelectImageIndex As Integer
+            Get
+                Return SelectedImageIndex
+            End Get
+            Set(value As Integer)
+                SelectedImageIndex = value
+            End Set
+        End Property
+
+        Public Function GetDisplayText(column As Object) As String
+            Return Item(column) & ""
+        End Function
     End Class
 End Namespace
 
@@ -358,6 +416,7 @@ Namespace DevExpress.XtraTreeList.Columns
         Public Property AllowSort As Boolean = True
         Public Property [ReadOnly] As Boolean
         Public Property ShowInCustomizationForm As Boolean = True
+        Public Property AllowFocus As Boolean = True
     End Class
 
     Public Class TreeListColumn
