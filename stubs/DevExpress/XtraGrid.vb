@@ -57,9 +57,13 @@ Namespace DevExpress.XtraGrid
             Return m_MainView
         End Function
 
-        ''' <summary>Shows the view's visible columns, in VisibleIndex order, with their captions.</summary>
         Protected Overrides Sub OnDataBindingComplete(e As DataGridViewBindingCompleteEventArgs)
             MyBase.OnDataBindingComplete(e)
+            ApplyColumns()
+        End Sub
+
+        ''' <summary>Shows the view's visible columns, in VisibleIndex order, with their captions.</summary>
+        Private Sub ApplyColumns()
             Dim view As GridView = TryCast(m_MainView, GridView)
             If view Is Nothing OrElse view.Columns.Count = 0 Then Return
             For i As Integer = Columns.Count - 1 To 0 Step -1
@@ -167,6 +171,7 @@ Namespace DevExpress.XtraGrid
         Public Sub RefreshDataSource()
             Dim cm As CurrencyManager = TryCast(BindingContext(DataSource, DataMember), CurrencyManager)
             If DataSource IsNot Nothing AndAlso cm IsNot Nothing Then cm.Refresh()
+            ApplyColumns()
             Refresh()
         End Sub
 
@@ -201,10 +206,11 @@ Namespace DevExpress.XtraGrid
         Protected Overrides Sub OnCellPainting(e As DataGridViewCellPaintingEventArgs)
             Dim view As GridView = TryCast(m_MainView, GridView)
             If view IsNot Nothing AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
-                Dim ap As New AppearanceObject
+                Dim ap As New AppearanceObject With {.Font = If(e.CellStyle.Font, Font)}
                 view.RaiseCustomDrawCell(New RowCellCustomDrawEventArgs(e.RowIndex, view.Columns.ColumnByFieldName(Columns(e.ColumnIndex).DataPropertyName), e.Value, ap))
                 If ap.BackColor <> Color.Empty Then e.CellStyle.BackColor = ap.BackColor
                 If ap.ForeColor <> Color.Empty Then e.CellStyle.ForeColor = ap.ForeColor
+                If ap.Font IsNot Nothing Then e.CellStyle.Font = ap.Font
             End If
             MyBase.OnCellPainting(e)
         End Sub
@@ -220,7 +226,7 @@ Namespace DevExpress.XtraGrid
             table.Add(cols.ConvertAll(Function(c) c.HeaderText).ToArray())
             For Each r As DataGridViewRow In Rows
                 If r.IsNewRow Then Continue For
-                table.Add(cols.ConvertAll(Function(c) r.Cells(c.Index).FormattedValue & "").ToArray())
+                table.Add(cols.ConvertAll(Function(c) CStr(r.Cells(c.Index).FormattedValue & "")).ToArray())
             Next
             Return table
         End Function
@@ -270,9 +276,10 @@ Namespace DevExpress.XtraGrid
         ''' <summary>The table on landscape pages, the header row first on each page, the columns of equal width.</summary>
         Public Sub ExportToPdf(fileName As String)
             Dim table As List(Of String()) = ExportTable()
+            If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New FontFileResolver
             Using doc As New PdfSharp.Pdf.PdfDocument
-                Dim font As New PdfSharp.Drawing.XFont(Font.FontFamily.Name, 8)
-                Dim bold As New PdfSharp.Drawing.XFont(Font.FontFamily.Name, 8, PdfSharp.Drawing.XFontStyle.Bold)
+                Dim cellFont As New PdfSharp.Drawing.XFont(Font.FontFamily.Name, 8)
+                Dim headerFont As New PdfSharp.Drawing.XFont(Font.FontFamily.Name, 8, PdfSharp.Drawing.XFontStyle.Bold)
                 Dim gfx As PdfSharp.Drawing.XGraphics = Nothing
                 Dim y As Double = 0
                 Const lineHeight As Double = 12, margin As Double = 36
@@ -283,16 +290,37 @@ Namespace DevExpress.XtraGrid
                         page.Orientation = PdfSharp.PageOrientation.Landscape
                         gfx = PdfSharp.Drawing.XGraphics.FromPdfPage(page)
                         y = margin
-                        DrawPdfRow(gfx, table(0), bold, y)
+                        DrawPdfRow(gfx, table(0), headerFont, y)
                         y += lineHeight
                     End If
-                    If r < table.Count Then DrawPdfRow(gfx, table(r), font, y)
+                    If r < table.Count Then DrawPdfRow(gfx, table(r), cellFont, y)
                     y += lineHeight
                 Next
                 gfx.Dispose()
                 doc.Save(fileName)
             End Using
         End Sub
+
+        ''' <summary>Gives PDFsharp the font's TrueType file (its own lookup calls Windows' GDI, which Mono has not): the file
+        ''' under the system's font folders named as the family, else the first sans-serif one.</summary>
+        Private Class FontFileResolver
+            Implements PdfSharp.Fonts.IFontResolver
+
+            Public Function ResolveTypeface(familyName As String, isBold As Boolean, isItalic As Boolean) As PdfSharp.Fonts.FontResolverInfo Implements PdfSharp.Fonts.IFontResolver.ResolveTypeface
+                Return New PdfSharp.Fonts.FontResolverInfo(familyName.Replace(" ", "") & If(isBold, "-Bold", ""))
+            End Function
+
+            Public Function GetFont(faceName As String) As Byte() Implements PdfSharp.Fonts.IFontResolver.GetFont
+                Dim files As New List(Of String)
+                For Each dir As String In {Environment.GetFolderPath(Environment.SpecialFolder.Fonts), "/usr/share/fonts"}
+                    If dir <> "" AndAlso IO.Directory.Exists(dir) Then files.AddRange(IO.Directory.GetFiles(dir, "*.ttf", IO.SearchOption.AllDirectories))
+                Next
+                Dim bold As Boolean = faceName.EndsWith("-Bold")
+                Dim f As String = files.Find(Function(n) String.Equals(IO.Path.GetFileNameWithoutExtension(n), faceName, StringComparison.OrdinalIgnoreCase))
+                If f Is Nothing Then f = files.Find(Function(n) IO.Path.GetFileNameWithoutExtension(n).EndsWith(If(bold, "Sans-Bold", "Sans")))
+                Return IO.File.ReadAllBytes(If(f, files(0)))
+            End Function
+        End Class
 
         Private Sub DrawPdfRow(gfx As PdfSharp.Drawing.XGraphics, cells As String(), font As PdfSharp.Drawing.XFont, y As Double)
             Dim x As Double = 36

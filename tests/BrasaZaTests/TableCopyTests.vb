@@ -8,6 +8,7 @@ Imports Xunit
 Public Class TableCopyTests
 
     Private Const MariaDB As String = "Server=127.0.0.1;Database=crtest;Uid=crtest;Pwd=crtest"
+    Private Const PostgreSQL As String = "Host=127.0.0.1;Database=crtest;Username=crtest;Password=crtest"
 
     Private Shared Function NewDbFile(ByVal name As String) As String
         Dim dir As String = Path.Combine(Path.GetTempPath(), "BrasaZaTests_" & Guid.NewGuid.ToString("N"))
@@ -70,6 +71,12 @@ Public Class TableCopyTests
             FindButton(f, "Next >").PerformClick()
             Find(Of SimpleButton)(f, "btnStart").PerformClick()
             Assert.True(PumpUntil(Function() messages.Exists(Function(m) m.StartsWith("Process has completed"))), "the copy did not complete: " & String.Join("; ", messages) & " LOG " & CStr(Field(Of BrasaZa.CopyTables)(f, "m_CopyTables").LastRunLog))
+            ' The status grid shows the finished table, drawn as the program styles it.
+            Dim grd = Field(Of DevExpress.XtraGrid.GridControl)(f, "grd")
+            Assert.Contains(grd.Rows.Cast(Of DataGridViewRow), Function(r) r.Cells.Cast(Of DataGridViewCell).Any(Function(c) CStr(c.FormattedValue).ToUpper.Contains("FINISHED")))
+            Using bmp As New Drawing.Bitmap(grd.Width, grd.Height)
+                grd.DrawToBitmap(bmp, New Drawing.Rectangle(0, 0, grd.Width, grd.Height))
+            End Using
         End Using
     End Sub
 
@@ -102,6 +109,25 @@ Public Class TableCopyTests
             Finally
                 c.Open()
                 Using cmd As New MySqlCommand("DROP TABLE IF EXISTS " & table, c)
+                    cmd.ExecuteNonQuery()
+                End Using
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CopiesASQLiteTableIntoPostgreSQL()
+        Dim table As String = "bz" & Guid.NewGuid.ToString("N").Substring(0, 10)
+        Dim src As String = SourceFile(table)
+        Using c As New Npgsql.NpgsqlConnection(PostgreSQL), da As New Npgsql.NpgsqlDataAdapter("SELECT id AS ""ID"", name AS ""NAME"", amount AS ""AMOUNT"", note AS ""NOTE"" FROM " & table & " ORDER BY id", c)
+            Try
+                RunWizard(src, table, Sub(f) Pick(f, "Dest", "PostgreSQL", "127.0.0.1", "crtest", "crtest"))
+                Dim dt As New DataTable
+                da.Fill(dt)
+                AssertCopied(dt)
+            Finally
+                c.Open()
+                Using cmd As New Npgsql.NpgsqlCommand("DROP TABLE IF EXISTS " & table, c)
                     cmd.ExecuteNonQuery()
                 End Using
             End Try
