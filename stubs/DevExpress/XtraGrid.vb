@@ -63,7 +63,7 @@ Namespace DevExpress.XtraGrid
         End Sub
 
         ''' <summary>Shows the view's visible columns, in VisibleIndex order, with their captions.</summary>
-        Private Sub ApplyColumns()
+        Friend Sub ApplyColumns()
             Dim view As GridView = TryCast(m_MainView, GridView)
             If view Is Nothing OrElse view.Columns.Count = 0 Then Return
             For i As Integer = Columns.Count - 1 To 0 Step -1
@@ -648,8 +648,11 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Next
         End Sub
 
+        ''' <summary>Shows the columns as the view now sets them (captions, visibility) and sizes them to their contents.</summary>
         Public Sub BestFitColumns()
-            If GridControl IsNot Nothing Then GridControl.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
+            If GridControl Is Nothing Then Return
+            GridControl.ApplyColumns()
+            GridControl.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
         End Sub
 
         Public Sub BeginSort()
