@@ -242,6 +242,15 @@ Public Class GenericTableEditorFunctions
         Try
             Dim total As Integer = changes.Rows.Count
             Dim done As Integer = 0
+            ' Defaults and sequence numbers are filled before the transaction: the sequence table
+            ' is written on its own connection, which the transaction's lock would keep waiting.
+            Dim added As New Dictionary(Of DataRow, Dictionary(Of String, Object))
+            For Each r As DataRow In changes.Rows
+                If r.RowState = DataRowState.Added Then
+                    added(r) = RowValues(r)
+                    FillDefaults(added(r), DefaultValues, Sequences)
+                End If
+            Next
             ExecuteInTransaction(Sub(tx)
                                      For Each r As DataRow In changes.Rows
                                          Select Case r.RowState
@@ -261,9 +270,7 @@ Public Class GenericTableEditorFunctions
                                                  Execute("UPDATE " & m_TableName & " SET " & String.Join(", ", sets.ToArray) & where, prms.ToArray, tx)
                                                  updated += 1
                                              Case DataRowState.Added
-                                                 Dim values As Dictionary(Of String, Object) = RowValues(r)
-                                                 FillDefaults(values, DefaultValues, Sequences, tx)
-                                                 Insert(values, tx)
+                                                 Insert(added(r), tx)
                                                  inserted += 1
                                          End Select
                                          done += 1
@@ -296,7 +303,7 @@ Public Class GenericTableEditorFunctions
     End Function
 
     ''' <summary>Empty fields of a new row take their default; sequence fields with no or a temporary negative value take the next number.</summary>
-    Private Sub FillDefaults(ByVal values As Dictionary(Of String, Object), ByVal DefaultValues As GridFieldDefaultValueCollection, ByVal Sequences As GridFieldSequenceCodeCollection, ByVal tx As DbTransaction)
+    Private Sub FillDefaults(ByVal values As Dictionary(Of String, Object), ByVal DefaultValues As GridFieldDefaultValueCollection, ByVal Sequences As GridFieldSequenceCodeCollection)
         If DefaultValues IsNot Nothing Then
             For Each dv As GridFieldDefaultValue In DefaultValues
                 If Not values.ContainsKey(dv.FieldName) OrElse IsDBNull(values(dv.FieldName)) OrElse values(dv.FieldName) Is Nothing Then values(dv.FieldName) = dv.DefaultValue

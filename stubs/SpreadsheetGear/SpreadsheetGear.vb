@@ -280,7 +280,7 @@ Namespace SpreadsheetGear
                 Select Case If(cell.CellType = CellType.Formula, cell.CachedFormulaResultType, cell.CellType)
                     Case CellType.Numeric : Return cell.NumericCellValue
                     Case CellType.Boolean : Return cell.BooleanCellValue
-                    Case CellType.Blank : Return Nothing
+                    Case CellType.Blank, CellType.Error : Return Nothing
                     Case Else : Return cell.StringCellValue
                 End Select
             End Get

@@ -43,6 +43,8 @@ Public Class TableEditorTests
         Dim file As String = NewDb()
         Dim messages = AnswerMessageBoxes()
         Using f = Editor(file, "")
+            f.Sequences = New GridFieldSequenceCodeCollection
+            f.Sequences.Add(New GridFieldSequenceCode("ID", "ITEM_SEQ"))
             f.Show()
             Assert.True(PumpUntil(Function() f.GridData IsNot Nothing), "the table was not loaded: " & String.Join("; ", messages))
             Dim dt As DataTable = f.GridData
@@ -51,15 +53,20 @@ Public Class TableEditorTests
             dt.Rows(0)("NAME") = "bolt M8"
             dt.Rows(1).Delete()
             Dim r = dt.NewRow
-            r("ID") = 4 : r("PK__ID") = 4 : r("GRP") = "B" : r("NAME") = "screw" : r("QTY") = 1
+            r("ID") = f.GetNextNegativeSequence() : r("GRP") = "B" : r("NAME") = "screw" : r("QTY") = 1
             dt.Rows.Add(r)
+            AnswerNext(Of TextViewer)(Sub(t)
+                                          messages.Add(Field(Of Control)(t, "txtText").Text)
+                                          t.Close()
+                                      End Sub)
             Assert.True(f.Save(), String.Join("; ", messages))
             f.CloseHard()
         End Using
         Dim db = Rows(file)
         Assert.Equal(3, db.Rows.Count)
-        Assert.Equal("washer", db.Rows(0)("NAME"))
-        Assert.Equal("screw", db.Rows(1)("NAME"))
+        Assert.Equal(2L, db.Rows(0)("ID"))
+        Assert.Equal("screw", db.Rows(0)("NAME"))
+        Assert.Equal("washer", db.Rows(1)("NAME"))
         Assert.Equal(10L, db.Rows(2)("ID"))
         Assert.Equal("bolt M8", db.Rows(2)("NAME"))
     End Sub
