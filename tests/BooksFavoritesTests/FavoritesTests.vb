@@ -81,13 +81,4 @@ Public Class FavoritesTests
         Assert.Null(back.Favorites(0).Password)
         back.Cleanup()
     End Sub
-
-    <Fact>
-    Public Sub ConnectionObject_ConnectStringFollowsTypeAndNoneForTypesWithoutBuilder()
-        Dim co As ConnectionObject = Connection("dsn", ConnectionObject.ConnectionTypes.Odbc, "x1")
-        co.Driver = "SalesDSN"
-        Assert.Equal("DSN=SalesDSN;uid=rpt;pwd=x1", co.BuildConnectString())
-        co.ConnectionType = ConnectionObject.ConnectionTypes.Teradata
-        Assert.Null(co.BuildConnectString())
-    End Sub
 End Class

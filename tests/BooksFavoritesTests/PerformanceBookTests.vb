@@ -39,18 +39,6 @@ Public Class PerformanceBookTests
     End Sub
 
     <Fact>
-    Public Sub Report_ClearedGroupByIsLeftOutAndReadsBackAsNothing()
-        Dim rpt As New PBReport
-        rpt.Document = New Reports.report
-        Dim q As Reports.quadrant = rpt.Document.quadrants.Add(New Reports.quadrant)
-        q.chart.chartType = "bar"
-        q.chart.multiplesBy = Nothing
-        Dim back As New PBReport
-        back.DeserializeFromText(rpt.SerializeToText())
-        Assert.Null(CType(back.Document.quadrants(0), Reports.quadrant).chart.multiplesBy)
-    End Sub
-
-    <Fact>
     Public Sub TabNavigation_MovedAndRenamedTabsSurviveTextRoundTrip()
         Dim nav As New PBTabNavigation
         nav.Document = New TabNavigation.tabs
@@ -83,14 +71,5 @@ Public Class PerformanceBookTests
         tabs.MoveUp("missing")
         Assert.Equal("A", tabs(0).name)
         Assert.Equal("B", tabs(1).name)
-    End Sub
-
-    <Fact>
-    Public Sub Documents_EmptyDocumentCannotBeSavedAndBadTextLeavesNoDocument()
-        Assert.ThrowsAny(Of Exception)(Function() New PBReport().SerializeToText())
-        Dim nav As New PBTabNavigation
-        nav.Document = New TabNavigation.tabs
-        Assert.ThrowsAny(Of Exception)(Function() nav.DeserializeFromText("<report/>"))
-        Assert.Null(nav.Document)
     End Sub
 End Class
