@@ -1,5 +1,5 @@
 Partial Class DorbeToControl
-    Inherits VIS.CodingWindow.TextEditorControl
+    Inherits MIVEZO.CodingWindow.TextEditorControl
 
     'DorbeToControl overrides dispose to clean up the component list.
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)

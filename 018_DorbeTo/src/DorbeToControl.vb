@@ -2,7 +2,7 @@ Imports DorbeTo.CREditors
 
 Public Class DorbeToControl
 
-    Private WithEvents tac As VIS.CodingWindow.TextArea
+    Private WithEvents tac As MIVEZO.CodingWindow.TextArea
     Private corlib As CRReflection.CRCorLibMethods
     Private WithEvents pu As PopUpTypesList
     Private m_PopupListEnabled As Boolean = True
@@ -194,7 +194,7 @@ Public Class DorbeToControl
             tac.SelectionManager.ClearSelection()
             Dim startP As Point = tac.Document.OffsetToPosition(StartPos)
             Dim endP As Point = tac.Document.OffsetToPosition(StartPos + Length)
-            tac.SelectionManager.SetSelection(New VIS.CodingWindow.Document.DefaultSelection(tac.Document, startP, endP))
+            tac.SelectionManager.SetSelection(New MIVEZO.CodingWindow.Document.DefaultSelection(tac.Document, startP, endP))
         Catch ex As Exception
             Throw ex
         End Try
@@ -236,11 +236,11 @@ Public Class DorbeToControl
             ' doing.
             Dim fullCode As String = Me.Text
             Dim lineNumber As Integer = tac.Caret.Line
-            Dim tu As New VIS.CodingWindow.Document.TextUtilities
+            Dim tu As New MIVEZO.CodingWindow.Document.TextUtilities
             Dim line As String
             lineNumber = tac.Caret.Line
             If (lineNumber - 1 >= 0 And lineNumber - 1 <= tac.Document.TotalNumberOfLines) Then
-                line = VIS.CodingWindow.Document.TextUtilities.GetLineAsString(tac.Document, tac.Caret.Line - 1)
+                line = MIVEZO.CodingWindow.Document.TextUtilities.GetLineAsString(tac.Document, tac.Caret.Line - 1)
                 ' The line is upper-cased because InStr is case-sensitive by default. A keyword
                 ' anywhere in the line counts, even inside a longer word.
                 If InStr(line.ToUpper, "DIM") > 0 Or InStr(line.ToUpper, "PUBLIC") > 0 Or InStr(line.ToUpper, "PRIVATE") > 0 And Not (corlib Is Nothing) Then
@@ -324,12 +324,12 @@ Public Class DorbeToControl
                 If Not put Is Nothing Then
                     If corlib Is Nothing Then Exit Sub 'mt4477 alhtough corlib should avbe set already but for old forms it was not
                     If Not corlib.DoneLoading Then Exit Sub
-                    Dim tu As New VIS.CodingWindow.Document.TextUtilities
+                    Dim tu As New MIVEZO.CodingWindow.Document.TextUtilities
                     Dim lineNumber As Integer = tac.Caret.Line
                     Dim line As String
                     Dim methodName As String
                     Dim a As ArrayList
-                    line = VIS.CodingWindow.Document.TextUtilities.GetLineAsString(tac.Document, tac.Caret.Line)
+                    line = MIVEZO.CodingWindow.Document.TextUtilities.GetLineAsString(tac.Document, tac.Caret.Line)
                     Dim startPos As Integer
                     Dim totlength As Integer
                     Dim prevStartPos As Integer
