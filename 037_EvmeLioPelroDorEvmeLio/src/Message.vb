@@ -26,18 +26,12 @@ Public Class Message
     End Function
 
     ''' <summary>
-    ''' Sets seg to the first segment, top level first and then depth-first below it, whose startTag
-    ''' is startTag, or to Nothing when none has it.
+    ''' Sets seg to the first segment, depth-first, whose startTag is startTag, or to Nothing when
+    ''' none has it: Segment's own search, run over the top-level segments.
     ''' </summary>
     Public Sub GetSegmentByStartTag(ByVal startTag As String, ByRef seg As Segment)
-        seg = Nothing
-        For Each xseg As Segment In Segments
-            If xseg.startTag = startTag Then
-                seg = xseg
-            Else
-                seg = xseg.GetSegmentByStartTag(startTag)
-            End If
-            If seg IsNot Nothing Then Exit For
-        Next
+        Dim root As New Segment()
+        root.Segments = Segments
+        seg = root.GetSegmentByStartTag(startTag)
     End Sub
 End Class
