@@ -22,86 +22,14 @@ Namespace DBFavoritesObjects
             MySQL
         End Enum
 
-        Private m_ConnectionName As String
-        Private m_ConnectionType As ConnectionTypes
-        Private m_Driver As String
-        Private m_Server As String
-        Private m_Catalog As String
-        Private m_UserName As String
-        Private m_Password As String
-        Private m_OtherParams As String
-
-        Public Property ConnectionName() As String
-            Get
-                Return m_ConnectionName
-            End Get
-            Set(ByVal Value As String)
-                m_ConnectionName = Value
-            End Set
-        End Property
-
-        Public Property ConnectionType() As ConnectionTypes
-            Get
-                Return m_ConnectionType
-            End Get
-            Set(ByVal Value As ConnectionTypes)
-                m_ConnectionType = Value
-            End Set
-        End Property
-
-        Public Property Driver() As String
-            Get
-                Return m_Driver
-            End Get
-            Set(ByVal Value As String)
-                m_Driver = Value
-            End Set
-        End Property
-
-        Public Property Server() As String
-            Get
-                Return m_Server
-            End Get
-            Set(ByVal Value As String)
-                m_Server = Value
-            End Set
-        End Property
-
-        Public Property Catalog() As String
-            Get
-                Return m_Catalog
-            End Get
-            Set(ByVal Value As String)
-                m_Catalog = Value
-            End Set
-        End Property
-
-        Public Property UserName() As String
-            Get
-                Return m_UserName
-            End Get
-            Set(ByVal Value As String)
-                m_UserName = Value
-            End Set
-        End Property
-
-        Public Property Password() As String
-            Get
-                Return m_Password
-            End Get
-            Set(ByVal Value As String)
-                m_Password = Value
-            End Set
-        End Property
-
-        Public Property OtherParams() As String
-            Get
-                Return m_OtherParams
-            End Get
-            Set(ByVal Value As String)
-                m_OtherParams = Value
-            End Set
-        End Property
+        Public Property ConnectionName As String
+        Public Property ConnectionType As ConnectionTypes
+        Public Property Driver As String
+        Public Property Server As String
+        Public Property Catalog As String
+        Public Property UserName As String
+        Public Property Password As String
+        Public Property OtherParams As String
 
         Public Function Clone() As ConnectionObject
             Return CType(Me.MemberwiseClone(), ConnectionObject)
@@ -114,7 +42,7 @@ Namespace DBFavoritesObjects
         ''' </summary>
         Public Function BuildConnectString() As String
             Dim co As New DBInstance.DatabaseClasses.ConnectionObject
-            Select Case m_ConnectionType
+            Select Case ConnectionType
                 Case ConnectionTypes.Odbc
                     co.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.Odbc
                 Case ConnectionTypes.Oledb
@@ -130,12 +58,12 @@ Namespace DBFavoritesObjects
                 Case Else
                     Return Nothing
             End Select
-            co.Driver = m_Driver
-            co.Server = m_Server
-            co.Catalog = m_Catalog
-            co.UserName = m_UserName
-            co.Password = m_Password
-            co.OtherParams = m_OtherParams
+            co.Driver = Driver
+            co.Server = Server
+            co.Catalog = Catalog
+            co.UserName = UserName
+            co.Password = Password
+            co.OtherParams = OtherParams
             Return co.BuildConnectString()
         End Function
     End Class
@@ -151,13 +79,10 @@ Namespace DBFavoritesObjects
             Return Value
         End Function
 
-        Default Public Property Item(ByVal idx As Integer) As ConnectionObject
+        Default Public ReadOnly Property Item(ByVal idx As Integer) As ConnectionObject
             Get
                 Return CType(Me.InnerList(idx), ConnectionObject)
             End Get
-            Set(ByVal Value As ConnectionObject)
-                Me.InnerList(idx) = Value
-            End Set
         End Property
 
         ''' <summary>
