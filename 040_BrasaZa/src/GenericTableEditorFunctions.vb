@@ -255,7 +255,7 @@ Public Class GenericTableEditorFunctions
                                      For Each r As DataRow In changes.Rows
                                          Select Case r.RowState
                                              Case DataRowState.Deleted
-                                                 Execute("DELETE FROM " & m_TableName & KeyWhere(r, DataRowVersion.Original, 0), KeyValues(r, DataRowVersion.Original), tx)
+                                                 Execute("DELETE FROM " & m_TableName & KeyWhere(0), KeyValues(r), tx)
                                                  deleted += 1
                                              Case DataRowState.Modified
                                                  Dim values As Dictionary(Of String, Object) = RowValues(r)
@@ -265,8 +265,8 @@ Public Class GenericTableEditorFunctions
                                                      sets.Add(kv.Key & " = " & ParamName(prms.Count))
                                                      prms.Add(kv.Value)
                                                  Next
-                                                 Dim where As String = KeyWhere(r, DataRowVersion.Current, prms.Count)
-                                                 prms.AddRange(KeyValues(r, DataRowVersion.Current))
+                                                 Dim where As String = KeyWhere(prms.Count)
+                                                 prms.AddRange(KeyValues(r))
                                                  Execute("UPDATE " & m_TableName & " SET " & String.Join(", ", sets.ToArray) & where, prms.ToArray, tx)
                                                  updated += 1
                                              Case DataRowState.Added
@@ -338,7 +338,7 @@ Public Class GenericTableEditorFunctions
         Execute("INSERT INTO " & m_TableName & " (" & String.Join(", ", names.ToArray) & ") VALUES (" & String.Join(", ", marks.ToArray) & ")", prms.ToArray, tx)
     End Sub
 
-    Private Function KeyWhere(ByVal r As DataRow, ByVal version As DataRowVersion, ByVal firstParam As Integer) As String
+    Private Function KeyWhere(ByVal firstParam As Integer) As String
         Dim parts As New List(Of String)
         For Each key As String In m_KeyFields
             parts.Add(key & " = " & ParamName(firstParam + parts.Count))
@@ -348,13 +348,15 @@ Public Class GenericTableEditorFunctions
     End Function
 
     ''' <summary>The key a row was read with: its PK__ copy where there is one, else the key column itself.</summary>
-    Private Function KeyValues(ByVal r As DataRow, ByVal version As DataRowVersion) As Object()
+    Private Function KeyValues(ByVal r As DataRow) As Object()
         Dim vals As New List(Of Object)
+        ' A deleted row holds only its original values.
+        Dim version As DataRowVersion = If(r.RowState = DataRowState.Deleted, DataRowVersion.Original, DataRowVersion.Current)
         For Each key As String In m_KeyFields
-            If r.Table.Columns.Contains("PK__" & key) AndAlso Not IsDBNull(r("PK__" & key, If(r.RowState = DataRowState.Deleted, DataRowVersion.Original, DataRowVersion.Current))) Then
-                vals.Add(r("PK__" & key, If(r.RowState = DataRowState.Deleted, DataRowVersion.Original, DataRowVersion.Current)))
+            If r.Table.Columns.Contains("PK__" & key) AndAlso Not IsDBNull(r("PK__" & key, version)) Then
+                vals.Add(r("PK__" & key, version))
             Else
-                vals.Add(r(GridColumnName(key), If(r.RowState = DataRowState.Deleted, DataRowVersion.Original, version)))
+                vals.Add(r(GridColumnName(key), version))
             End If
         Next
         Return vals.ToArray
