@@ -117,8 +117,9 @@ Partial Public Class LanreVexWebServices
             Dim target As String = Full(docPath)
             Directory.CreateDirectory(Path.GetDirectoryName(target))
             File.WriteAllText(target, xml)
-            If ObjectId(docPath) >= 0 Then
-                id = ObjectId(docPath)
+            Dim known As Integer = ObjectId(docPath)
+            If known >= 0 Then
+                id = known
             Else
                 If id <= 0 OrElse Scalar("SELECT COUNT(*) FROM OBJECTS WHERE OBJECT_ID = @p0", id) > 0 Then id = NewId()
                 Exec("INSERT INTO OBJECTS (OBJECT_ID, OBJECT_TYPE, PATH, OWNER_ID, CREATED_DATE) VALUES (@p0, @p1, @p2, @p3, @p4)", id, objectType, Rel(docPath), userId, createdDate)

@@ -85,17 +85,17 @@ Partial Public Class LanreVexWebServices
     ''' <summary>Read with Parsers.GetObjectId.</summary>
     <WebMethod()>
     Public Function GetUserId(ByVal UserName As String, ByVal cert As String) As String
-        Dim id As Integer = Store.UserId(UserName)
-        If id < 0 Then Return Err("No user " & UserName)
+        Dim id As Object = Scalar("SELECT USER_ID FROM USERS WHERE USER_NAME = @p0", UserName)
+        If id Is Nothing Then Return Err("No user " & UserName)
         Return Ok(CStr(id))
     End Function
 
     ''' <summary>The plain name; the consoles test for a leading "[ERROR]".</summary>
     <WebMethod()>
     Public Function GetUserName(ByVal UserId As Integer, ByVal cert As String) As String
-        Dim name As String = Store.UserName(UserId)
+        Dim name As Object = Scalar("SELECT USER_NAME FROM USERS WHERE USER_ID = @p0", UserId)
         If name Is Nothing Then Return Err("No user with id " & UserId)
-        Return name
+        Return CStr(name)
     End Function
 
     <WebMethod()>

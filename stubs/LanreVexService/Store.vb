@@ -136,13 +136,4 @@ Friend Module Store
         Return If(o Is Nothing, -1, CInt(o))
     End Function
 
-    Public Function UserName(ByVal userId As Integer) As String
-        Return CStr(Scalar("SELECT USER_NAME FROM USERS WHERE USER_ID = @p0", userId))
-    End Function
-
-    Public Function UserId(ByVal name As String) As Integer
-        Dim o As Object = Scalar("SELECT USER_ID FROM USERS WHERE USER_NAME = @p0", name)
-        Return If(o Is Nothing, -1, CInt(o))
-    End Function
-
 End Module
