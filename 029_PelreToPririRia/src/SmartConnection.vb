@@ -39,7 +39,7 @@ Public Class SmartConnection
         End Get
         Set(ByVal Value As Boolean)
             m_RunInBackground = Value
-            If Not m_Reader Is Nothing Then m_Reader.IsBackground = Value
+            If Not m_Reader Is Nothing AndAlso m_Reader.IsAlive Then m_Reader.IsBackground = Value
         End Set
     End Property
 
