@@ -42,29 +42,16 @@ Namespace Aspose.Cells
     End Class
 
     Public Class WorksheetCollection
-        Implements IEnumerable
         Private ReadOnly m_Wb As Workbook
         Friend Sub New(wb As Workbook)
             m_Wb = wb
         End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return m_Wb.Book.NumberOfSheets
-            End Get
-        End Property
 
         ''' <summary>The sheet with this name, or Nothing.</summary>
         Default Public ReadOnly Property Item(name As String) As Worksheet
             Get
                 Dim i As Integer = m_Wb.Book.GetSheetIndex(name)
                 Return If(i < 0, Nothing, New Worksheet(m_Wb, i))
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(index As Integer) As Worksheet
-            Get
-                Return New Worksheet(m_Wb, index)
             End Get
         End Property
 
@@ -78,23 +65,12 @@ Namespace Aspose.Cells
             If i >= 0 Then m_Wb.Book.RemoveSheetAt(i)
         End Sub
 
-        Public Property ActiveSheetIndex As Integer
-            Get
-                Return m_Wb.Book.ActiveSheetIndex
-            End Get
+        Public WriteOnly Property ActiveSheetIndex As Integer
             Set(value As Integer)
                 m_Wb.Book.SetActiveSheet(value)
                 m_Wb.Book.SetSelectedTab(value)
             End Set
         End Property
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Dim l As New List(Of Worksheet)
-            For i As Integer = 0 To Count - 1
-                l.Add(New Worksheet(m_Wb, i))
-            Next
-            Return l.GetEnumerator()
-        End Function
     End Class
 
     Public Class Worksheet
@@ -108,12 +84,6 @@ Namespace Aspose.Cells
         Public ReadOnly Property Index As Integer
             Get
                 Return Wb.Book.GetSheetIndex(Sheet)
-            End Get
-        End Property
-
-        Public ReadOnly Property Name As String
-            Get
-                Return Sheet.SheetName
             End Get
         End Property
 
@@ -212,12 +182,6 @@ Namespace Aspose.Cells
             m_Ws = ws
             m_Cell = cell
         End Sub
-
-        Public ReadOnly Property StringValue As String
-            Get
-                Return m_Cell.ToString()
-            End Get
-        End Property
 
         Public Function GetStyle() As Style
             Dim f As IFont = m_Cell.CellStyle.GetFont(m_Ws.Wb.Book)

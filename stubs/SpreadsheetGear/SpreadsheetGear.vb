@@ -40,7 +40,6 @@ Namespace SpreadsheetGear
 
     Public Interface IWorkbook
         ReadOnly Property Worksheets As IWorksheets
-        ReadOnly Property Name As String
         Sub Save()
     End Interface
 
@@ -63,12 +62,12 @@ Namespace SpreadsheetGear
     Public Interface IRange
         Default ReadOnly Property Item(address As String) As IRange
         ReadOnly Property Address As String
-        Property Value As Object
+        WriteOnly Property Value As Object
         Sub [Select]()
     End Interface
 
     Friend Class WorkbookSet
-        Implements IWorkbookSet, IWorkbooks, IDisposable
+        Implements IWorkbookSet, IWorkbooks
         Private ReadOnly m_Books As New List(Of Workbook)
 
         Public ReadOnly Property Workbooks As IWorkbooks Implements IWorkbookSet.Workbooks
@@ -114,10 +113,6 @@ Namespace SpreadsheetGear
                 wb.Book.Close()
             Next
             m_Books.Clear()
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Close()
         End Sub
     End Class
 
@@ -165,7 +160,7 @@ Namespace SpreadsheetGear
         End Property
 
         ''' <summary>The file name, without its folder.</summary>
-        Public ReadOnly Property Name As String Implements IWorkbook.Name
+        Friend ReadOnly Property Name As String
             Get
                 Return Path.GetFileName(m_FileName)
             End Get
@@ -271,19 +266,8 @@ Namespace SpreadsheetGear
             End Get
         End Property
 
-        ''' <summary>The top-left cell's value; setting it writes every cell of the range (numbers, dates and texts).</summary>
-        Public Property Value As Object Implements IRange.Value
-            Get
-                Dim row As IRow = m_Sheet.Sheet.GetRow(Area.FirstRow)
-                Dim cell As ICell = If(row Is Nothing, Nothing, row.GetCell(Area.FirstColumn))
-                If cell Is Nothing Then Return Nothing
-                Select Case If(cell.CellType = CellType.Formula, cell.CachedFormulaResultType, cell.CellType)
-                    Case CellType.Numeric : Return cell.NumericCellValue
-                    Case CellType.Boolean : Return cell.BooleanCellValue
-                    Case CellType.Blank, CellType.Error : Return Nothing
-                    Case Else : Return cell.StringCellValue
-                End Select
-            End Get
+        ''' <summary>Writes every cell of the range (numbers, dates and texts).</summary>
+        Public WriteOnly Property Value As Object Implements IRange.Value
             Set(value As Object)
                 For r As Integer = Area.FirstRow To Area.LastRow
                     Dim row As IRow = If(m_Sheet.Sheet.GetRow(r), m_Sheet.Sheet.CreateRow(r))
@@ -346,10 +330,6 @@ End Namespace
 Namespace SpreadsheetGear.Windows.Forms
     Public Class RangeSelectionChangedEventArgs
         Inherits EventArgs
-        Public Sub New(rangeSelection As IRange)
-            Me.RangeSelection = rangeSelection
-        End Sub
-        Public ReadOnly Property RangeSelection As IRange
     End Class
 
     Public Class ShapeSelectionChangedEventArgs
@@ -418,7 +398,7 @@ Namespace SpreadsheetGear.Windows.Forms
 
         Protected Overrides Sub OnSelectionChanged(e As EventArgs)
             MyBase.OnSelectionChanged(e)
-            If m_Active IsNot Nothing Then RaiseEvent RangeSelectionChanged(Me, New RangeSelectionChangedEventArgs(RangeSelection))
+            If m_Active IsNot Nothing Then RaiseEvent RangeSelectionChanged(Me, New RangeSelectionChangedEventArgs)
         End Sub
 
         Private Sub Sheet_RangeSelected(area As NPOI.SS.Util.CellRangeAddress)
@@ -472,7 +452,7 @@ Namespace SpreadsheetGear.Windows.Forms
                 If row IsNot Nothing Then lastCol = Math.Max(lastCol, CInt(row.LastCellNum))
             Next
             For c As Integer = 0 To lastCol - 1
-                Columns.Add("C" & c, CellReferenceColumn(c))
+                Columns.Add("C" & c, NPOI.SS.Util.CellReference.ConvertNumToColString(c))
             Next
             If lastCol = 0 Then Return
             For r As Integer = 0 To ws.Sheet.LastRowNum
@@ -490,9 +470,5 @@ Namespace SpreadsheetGear.Windows.Forms
             ColumnHeadersVisible = ws.DisplayHeadings
             RowHeadersVisible = ws.DisplayHeadings
         End Sub
-
-        Private Shared Function CellReferenceColumn(c As Integer) As String
-            Return NPOI.SS.Util.CellReference.ConvertNumToColString(c)
-        End Function
     End Class
 End Namespace
