@@ -177,13 +177,10 @@ Namespace DevExpress.XtraPrinting
         Public Property QuoteStringsWithSeparators As Boolean
     End Class
 
+    ''' <summary>The export writes cell texts as the grid shows them; the mode and grid lines are not kept.</summary>
     Public Class XlsExportOptions
         Public Sub New(mode As TextExportMode, showGridLines As Boolean)
-            Me.TextExportMode = mode
-            Me.ShowGridLines = showGridLines
         End Sub
-        Public Property TextExportMode As TextExportMode
-        Public Property ShowGridLines As Boolean
     End Class
 
     Public Class XlsxExportOptions

@@ -246,8 +246,6 @@ End Namespace
 
 Namespace DevExpress.LookAndFeel
     Public Class UserLookAndFeel
-        Public Property SkinName As String = "Default"
-        Public Property UseDefaultLookAndFeel As Boolean = True
     End Class
 End Namespace
 

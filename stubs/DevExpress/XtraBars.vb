@@ -17,12 +17,10 @@ Namespace DevExpress.XtraBars
 
     Public Class ItemClickEventArgs
         Inherits EventArgs
-        Public Sub New(item As BarItem, link As Object)
+        Public Sub New(item As BarItem)
             Me.Item = item
-            Me.Link = link
         End Sub
         Public ReadOnly Property Item As BarItem
-        Public ReadOnly Property Link As Object
     End Class
 
     Public Delegate Sub ItemClickEventHandler(sender As Object, e As ItemClickEventArgs)
@@ -62,7 +60,7 @@ Namespace DevExpress.XtraBars
         End Property
 
         Public Sub PerformClick()
-            RaiseEvent ItemClick(Me, New ItemClickEventArgs(Me, Nothing))
+            RaiseEvent ItemClick(Me, New ItemClickEventArgs(Me))
         End Sub
 
         Friend MustOverride Function MakeToolItem(images As ImageList) As ToolStripItem
@@ -184,7 +182,6 @@ Namespace DevExpress.XtraBars
         Public Property Form As Control
         Public Property Images As Object
         Public Property MainMenu As Bar
-        Public Property StatusBar As Bar
         Public Property MaxItemId As Integer
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit

@@ -306,20 +306,12 @@ Namespace DevExpress.XtraEditors.Controls
 
     Public Class ButtonPressedEventArgs
         Inherits EventArgs
-        Public Sub New(button As EditorButton)
-            Me.Button = button
-        End Sub
-        Public ReadOnly Property Button As EditorButton
     End Class
 
     Public Delegate Sub ButtonPressedEventHandler(sender As Object, e As ButtonPressedEventArgs)
 
     Public Class SpinEventArgs
         Inherits EventArgs
-        Public Sub New(isSpinUp As Boolean)
-            Me.IsSpinUp = isSpinUp
-        End Sub
-        Public ReadOnly Property IsSpinUp As Boolean
         Public Property Handled As Boolean
     End Class
 
@@ -416,21 +408,15 @@ Namespace DevExpress.XtraEditors.Repository
         End Property
     End Class
 
-    ''' <summary>A grid cell editor with buttons; ButtonClick is raised with the button pressed.</summary>
+    ''' <summary>A grid cell editor with buttons (the grid's cells are plain text cells, so ButtonClick is not raised).</summary>
     Public Class RepositoryItemButtonEdit
         Inherits RepositoryItem
         Public Event ButtonClick As ButtonPressedEventHandler
-        Friend Sub PerformClick(button As EditorButton)
-            RaiseEvent ButtonClick(Me, New ButtonPressedEventArgs(button))
-        End Sub
     End Class
 
-    ''' <summary>A grid cell calculator editor; Spin is raised when its value is stepped up or down.</summary>
+    ''' <summary>A grid cell calculator editor (the grid's cells are plain text cells, so Spin is not raised).</summary>
     Public Class RepositoryItemCalcEdit
         Inherits RepositoryItem
         Public Event Spin As SpinEventHandler
-        Friend Sub PerformSpin(isSpinUp As Boolean)
-            RaiseEvent Spin(Me, New SpinEventArgs(isSpinUp))
-        End Sub
     End Class
 End Namespace

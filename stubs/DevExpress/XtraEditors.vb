@@ -366,7 +366,7 @@ Namespace DevExpress.XtraEditors
             MyBase.OnItemCheck(ice)
             Dim item As CheckedListBoxItem = TryCast(MyBase.Items(ice.Index), CheckedListBoxItem)
             If item IsNot Nothing Then item.CheckState = ice.NewValue
-            RaiseEvent ItemCheck(Me, New Controls.ItemCheckEventArgs(ice.Index, ice.NewValue))
+            RaiseEvent ItemCheck(Me, New Controls.ItemCheckEventArgs(ice.NewValue))
         End Sub
     End Class
 
@@ -509,11 +509,9 @@ Namespace DevExpress.XtraEditors.Controls
 
     Public Class ItemCheckEventArgs
         Inherits EventArgs
-        Public Sub New(index As Integer, state As System.Windows.Forms.CheckState)
-            Me.Index = index
+        Public Sub New(state As System.Windows.Forms.CheckState)
             Me.State = state
         End Sub
-        Public ReadOnly Property Index As Integer
         Public ReadOnly Property State As System.Windows.Forms.CheckState
     End Class
 
@@ -611,9 +609,6 @@ Namespace DevExpress.XtraEditors.Repository
         Inherits RepositoryItem
         Public ReadOnly Property VistaTimeProperties As New RepositoryItemTimeEdit
         Public Event Spin As SpinEventHandler
-        Friend Sub PerformSpin(isSpinUp As Boolean)
-            RaiseEvent Spin(Me, New SpinEventArgs(isSpinUp))
-        End Sub
     End Class
 
     Public Class RepositoryItemTimeEdit

@@ -390,12 +390,6 @@ End Namespace
 Namespace DevExpress.XtraGrid.Views.Base
     Public Class FocusedRowChangedEventArgs
         Inherits EventArgs
-        Public Sub New(prevFocusedRowHandle As Integer, focusedRowHandle As Integer)
-            Me.PrevFocusedRowHandle = prevFocusedRowHandle
-            Me.FocusedRowHandle = focusedRowHandle
-        End Sub
-        Public ReadOnly Property PrevFocusedRowHandle As Integer
-        Public ReadOnly Property FocusedRowHandle As Integer
     End Class
 
     Public Delegate Sub FocusedRowChangedEventHandler(sender As Object, e As FocusedRowChangedEventArgs)
@@ -459,9 +453,8 @@ Namespace DevExpress.XtraGrid.Views.Base
         Friend Sub OnFocusedRowMoved()
             Dim now As Integer = FocusedRowHandle
             If now = m_LastFocused Then Return
-            Dim prev As Integer = m_LastFocused
             m_LastFocused = now
-            RaiseEvent FocusedRowChanged(Me, New FocusedRowChangedEventArgs(prev, now))
+            RaiseEvent FocusedRowChanged(Me, New FocusedRowChangedEventArgs)
         End Sub
 
         Friend Sub RaiseClick(e As EventArgs)
@@ -719,15 +712,5 @@ Namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
         Public Property RowHandle As Integer
         Public Property Column As GridColumn
         Public Property HitTest As GridHitTest = GridHitTest.None
-        Public ReadOnly Property InRow As Boolean
-            Get
-                Return RowHandle >= 0
-            End Get
-        End Property
-        Public ReadOnly Property InRowCell As Boolean
-            Get
-                Return HitTest = GridHitTest.RowCell
-            End Get
-        End Property
     End Class
 End Namespace

@@ -23,10 +23,6 @@ Namespace DevExpress.XtraNavBar
 
     Public Class NavBarLinkEventArgs
         Inherits EventArgs
-        Public Sub New(link As NavBarItemLink)
-            Me.Link = link
-        End Sub
-        Public ReadOnly Property Link As NavBarItemLink
     End Class
 
     Public Delegate Sub NavBarLinkEventHandler(sender As Object, e As NavBarLinkEventArgs)
@@ -61,8 +57,8 @@ Namespace DevExpress.XtraNavBar
             End Set
         End Property
 
-        Friend Sub OnLinkClicked(link As NavBarItemLink)
-            RaiseEvent LinkClicked(Me, New NavBarLinkEventArgs(link))
+        Friend Sub OnLinkClicked()
+            RaiseEvent LinkClicked(Me, New NavBarLinkEventArgs)
         End Sub
     End Class
 
@@ -162,7 +158,7 @@ Namespace DevExpress.XtraNavBar
                     AddHandler link.Item.Changed, AddressOf GroupChanged
                     If Not link.Item.Visible Then Continue For
                     Dim ll As New LinkLabel With {.Text = link.Item.Caption, .AutoSize = True, .Name = link.Item.Name}
-                    AddHandler ll.LinkClicked, Sub() link.Item.OnLinkClicked(link)
+                    AddHandler ll.LinkClicked, Sub() link.Item.OnLinkClicked()
                     Controls.Add(ll)
                 Next
             Next

@@ -27,11 +27,9 @@ Namespace DevExpress.XtraTab
 
     Public Class TabPageChangedEventArgs
         Inherits EventArgs
-        Public Sub New(prevPage As XtraTabPage, page As XtraTabPage)
-            Me.PrevPage = prevPage
+        Public Sub New(page As XtraTabPage)
             Me.Page = page
         End Sub
-        Public ReadOnly Property PrevPage As XtraTabPage
         Public ReadOnly Property Page As XtraTabPage
     End Class
 
@@ -40,7 +38,6 @@ Namespace DevExpress.XtraTab
     Public Class XtraTabControl
         Inherits TabControl
         Implements ISupportInitialize
-        Private m_Prev As XtraTabPage
         Public Event SelectedPageChanged As TabPageChangedEventHandler
         Public Property HeaderAutoFill As DefaultBoolean = DefaultBoolean.Default
         Public Property HeaderButtonsShowMode As TabButtonShowMode = TabButtonShowMode.Default
@@ -73,9 +70,7 @@ Namespace DevExpress.XtraTab
 
         Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)
             MyBase.OnSelectedIndexChanged(e)
-            Dim now As XtraTabPage = SelectedTabPage
-            RaiseEvent SelectedPageChanged(Me, New TabPageChangedEventArgs(m_Prev, now))
-            m_Prev = now
+            RaiseEvent SelectedPageChanged(Me, New TabPageChangedEventArgs(SelectedTabPage))
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit

@@ -37,11 +37,9 @@ Namespace DevExpress.XtraTreeList
 
     Public Class FocusedNodeChangedEventArgs
         Inherits EventArgs
-        Public Sub New(oldNode As TreeListNode, node As TreeListNode)
-            Me.OldNode = oldNode
+        Public Sub New(node As TreeListNode)
             Me.Node = node
         End Sub
-        Public ReadOnly Property OldNode As TreeListNode
         Public ReadOnly Property Node As TreeListNode
     End Class
 
@@ -152,7 +150,7 @@ Namespace DevExpress.XtraTreeList
 
         Protected Overrides Sub OnAfterSelect(e As TreeViewEventArgs)
             MyBase.OnAfterSelect(e)
-            RaiseEvent FocusedNodeChanged(Me, New FocusedNodeChangedEventArgs(Nothing, TryCast(e.Node, TreeListNode)))
+            RaiseEvent FocusedNodeChanged(Me, New FocusedNodeChangedEventArgs(TryCast(e.Node, TreeListNode)))
             RaiseEvent AfterFocusNode(Me, New NodeEventArgs(TryCast(e.Node, TreeListNode)))
         End Sub
 

@@ -88,7 +88,7 @@ Namespace DevExpress.XtraWizard
         End Sub
 
         ''' <summary>The page now shown.</summary>
-        Public Property SelectedPage As BaseWizardPage
+        Private Property SelectedPage As BaseWizardPage
             Get
                 Return m_Selected
             End Get
