@@ -60,7 +60,7 @@ Public Class AlertWizard
         Dim strError As String
 
         'declare a web service object
-        Dim BlueSkyService As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim BlueSkyService As NorteVo.LanreVex.LanreVexWebServices = Nothing
 
         Dim strPingRet As String = ""
         Dim ping As NorteVo.Parsers.Ping
@@ -83,7 +83,7 @@ Public Class AlertWizard
             Me.Cursor = Cursors.WaitCursor
 
             'create a new instance of web services
-            BlueSkyService = New QueryDesigner.LanreVex.LanreVexWebServices
+            BlueSkyService = New NorteVo.LanreVex.LanreVexWebServices
 
             'get URL for the web services reference
             BlueSkyService.Url = m_WebServiceURL
@@ -551,7 +551,7 @@ Public Class AlertWizard
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim blnError As Boolean = False
         'declare a web service object
-        Dim BlueSkyService As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim BlueSkyService As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Dim UserOrRole As String = ""
         Dim i As Integer = -1
         Dim OwnerFlag As Boolean = False
@@ -594,7 +594,7 @@ Public Class AlertWizard
             Me.Cursor = Cursors.WaitCursor
 
             'create a new instance of web services
-            BlueSkyService = New QueryDesigner.LanreVex.LanreVexWebServices
+            BlueSkyService = New NorteVo.LanreVex.LanreVexWebServices
 
             'get URL for the web services reference
             BlueSkyService.Url = m_WebServiceURL

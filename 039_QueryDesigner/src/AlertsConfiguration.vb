@@ -3,7 +3,7 @@ Imports DevExpress.XtraWizard
 Imports DevExpress.LookAndFeel
 Imports DevExpress.Skins
 Imports NorteVo
-Imports QueryDesigner.LanreVex
+Imports NorteVo.LanreVex
 
 ''' <summary>
 ''' Settings form for the alert e-mails. All server work goes through a new LanreVexWebServices
@@ -517,24 +517,24 @@ Public Class AlertsConfiguration
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        Dim emailalertconfiguration As QueryDesigner.LanreVex.AlertEmailConfiguration
+        Dim emailalertconfiguration As NorteVo.LanreVex.AlertEmailConfiguration
         Dim ShowStatus As Boolean = True
         Dim Err_Number As String = ""
         Dim Err_Msg As String = ""
         Dim Err_Desc As String = ""
         Dim Status As String = ""
         Dim ShowError As Boolean = False
-        Dim ws As QueryDesigner.LanreVex.LanreVexWebServices
+        Dim ws As NorteVo.LanreVex.LanreVexWebServices
 
         Try
             lblStatus.Text = "Saving..."
             pnlLoading.Visible = True
             Me.Cursor = Cursors.WaitCursor
             Application.DoEvents()
-            ws = New QueryDesigner.LanreVex.LanreVexWebServices
+            ws = New NorteVo.LanreVex.LanreVexWebServices
             ws.Url = m_WebServiceURL
             ws.Timeout = Globals.GetWebServiceTimeoutMilliSeconds
-            emailalertconfiguration = New QueryDesigner.LanreVex.AlertEmailConfiguration
+            emailalertconfiguration = New NorteVo.LanreVex.AlertEmailConfiguration
             emailalertconfiguration.SMTPServer = Me.txtSMTPServer.Text
             emailalertconfiguration.UserName = Me.txtUserName.Text
             emailalertconfiguration.Password = Me.txtPassword.Text
@@ -676,13 +676,13 @@ Public Class AlertsConfiguration
     End Sub
 
     Private Sub LoadCurrentSchedule()
-        Dim CRScheduler As QueryDesigner.LanreVex.SchedulerObject
+        Dim CRScheduler As NorteVo.LanreVex.SchedulerObject
         Dim SchedulerObject As NorteVo.BlueSkyScheduler.BSSchedulerObject = Nothing
         Dim ShowStatus As Boolean = True
         Dim Status As String = ""
         Dim Bin As String = ""
         Dim SchedulerPath As String
-        Dim ws As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim ws As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Dim ErrMsg As String = ""
 
         CRScheduler = Nothing
@@ -691,7 +691,7 @@ Public Class AlertsConfiguration
 
         Try
             Me.Cursor = Cursors.WaitCursor
-            ws = New QueryDesigner.LanreVex.LanreVexWebServices
+            ws = New NorteVo.LanreVex.LanreVexWebServices
             ws.Url = m_WebServiceURL
             ws.Timeout = Globals.GetWebServiceTimeoutMilliSeconds
 
@@ -800,13 +800,13 @@ Public Class AlertsConfiguration
     End Sub
 
     Private Sub SaveCurrentSchedule()
-        Dim CRScheduler As QueryDesigner.LanreVex.SchedulerObject
+        Dim CRScheduler As NorteVo.LanreVex.SchedulerObject
         Dim SchedulerObject As NorteVo.BlueSkyScheduler.BSSchedulerObject = Nothing
         Dim ShowStatus As Boolean = True
         Dim Status As String = ""
         Dim Bin As String = ""
         Dim SchedulerPath As String
-        Dim ws As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim ws As NorteVo.LanreVex.LanreVexWebServices = Nothing
 
         CRScheduler = Nothing
         Status = ""
@@ -814,7 +814,7 @@ Public Class AlertsConfiguration
 
         Try
             Me.Cursor = Cursors.WaitCursor
-            ws = New QueryDesigner.LanreVex.LanreVexWebServices
+            ws = New NorteVo.LanreVex.LanreVexWebServices
             ws.Url = m_WebServiceURL
             ws.Timeout = Globals.GetWebServiceTimeoutMilliSeconds
             SchedulerObject = New NorteVo.BlueSkyScheduler.BSSchedulerObject
@@ -844,10 +844,10 @@ Public Class AlertsConfiguration
             End Try
 
             CRScheduler = Nothing
-            CRScheduler = New QueryDesigner.LanreVex.SchedulerObject
+            CRScheduler = New NorteVo.LanreVex.SchedulerObject
             CRScheduler.JobName = "AlertEmailBlaster"
             CRScheduler.SchedulerPath = SchedulerPath
-            CRScheduler.SchedulerObj = New QueryDesigner.LanreVex.Schedule()
+            CRScheduler.SchedulerObj = New NorteVo.LanreVex.Schedule()
 
             CRScheduler.SchedulerObj.JobName = "AlertEmailBlaster"
             ' With an empty Bin the job path is the bare program name.
@@ -906,13 +906,13 @@ Public Class AlertsConfiguration
     End Sub
 
     Private Sub ClearCurrentSchedule()
-        Dim CRScheduler As QueryDesigner.LanreVex.SchedulerObject
+        Dim CRScheduler As NorteVo.LanreVex.SchedulerObject
         Dim SchedulerObject As NorteVo.BlueSkyScheduler.BSSchedulerObject = Nothing
         Dim ShowStatus As Boolean = True
         Dim Status As String = ""
         Dim Bin As String = ""
         Dim SchedulerPath As String
-        Dim ws As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim ws As NorteVo.LanreVex.LanreVexWebServices = Nothing
 
         CRScheduler = Nothing
         Status = ""
@@ -920,7 +920,7 @@ Public Class AlertsConfiguration
 
         Try
             Me.Cursor = Cursors.WaitCursor
-            ws = New QueryDesigner.LanreVex.LanreVexWebServices
+            ws = New NorteVo.LanreVex.LanreVexWebServices
             ws.Url = m_WebServiceURL
             ws.Timeout = Globals.GetWebServiceTimeoutMilliSeconds
 
@@ -982,7 +982,7 @@ Public Class AlertsConfiguration
     End Sub
 
     Private Sub RunEmailBlasterNow()
-        Dim CRScheduler As QueryDesigner.LanreVex.SchedulerObject
+        Dim CRScheduler As NorteVo.LanreVex.SchedulerObject
         Dim SchedulerObject As NorteVo.BlueSkyScheduler.BSSchedulerObject = Nothing
         Dim ShowStatus As Boolean = True
         Dim Status As String = ""
@@ -990,7 +990,7 @@ Public Class AlertsConfiguration
         Dim LF As String = Chr(10).ToString
         Dim Bin As String = ""
         Dim Message As String = ""
-        Dim ws As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim ws As NorteVo.LanreVex.LanreVexWebServices = Nothing
 
         CRScheduler = Nothing
         Status = ""
@@ -1005,7 +1005,7 @@ Public Class AlertsConfiguration
 
         Try
             Me.Cursor = Cursors.WaitCursor
-            ws = New QueryDesigner.LanreVex.LanreVexWebServices
+            ws = New NorteVo.LanreVex.LanreVexWebServices
             ws.Url = m_WebServiceURL
             ws.Timeout = Globals.GetWebServiceTimeoutMilliSeconds
 
@@ -1044,12 +1044,12 @@ Public Class AlertsConfiguration
     ''' the same in both.
     ''' </summary>
     Private Sub LoadLastEmailLog()
-        Dim CRScheduler As QueryDesigner.LanreVex.SchedulerObject
+        Dim CRScheduler As NorteVo.LanreVex.SchedulerObject
         Dim SchedulerObject As NorteVo.BlueSkyScheduler.BSSchedulerObject = Nothing
         Dim ShowStatus As Boolean = True
         Dim Status As String = ""
         Dim Bin As String = ""
-        Dim ws As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim ws As NorteVo.LanreVex.LanreVexWebServices = Nothing
 
         CRScheduler = Nothing
         Status = ""
@@ -1057,7 +1057,7 @@ Public Class AlertsConfiguration
 
         Try
             Me.Cursor = Cursors.WaitCursor
-            ws = New QueryDesigner.LanreVex.LanreVexWebServices
+            ws = New NorteVo.LanreVex.LanreVexWebServices
             ws.Url = m_WebServiceURL
             ws.Timeout = Globals.GetWebServiceTimeoutMilliSeconds
 

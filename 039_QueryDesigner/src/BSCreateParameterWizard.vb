@@ -606,11 +606,11 @@ Public Class BSCreateParameterWizard
 
     'Ok to Public - For use by other Content Manager Objects
     Public Function GetLOV(ByVal ParameterName As String, ByVal FormatMask As String) As String
-        Dim dsConnection As QueryDesigner.LanreVex.ConnectionObject
+        Dim dsConnection As NorteVo.LanreVex.ConnectionObject
         Dim dbConnection As BrasaZa.DatabaseClasses.DBInstance
         Dim dsLOV As DataSet
         Dim returnValue As String
-        Dim queryDesignWS As QueryDesigner.LanreVex.LanreVexWebServices
+        Dim queryDesignWS As NorteVo.LanreVex.LanreVexWebServices
         Dim returnString As String
         Dim tmpReturnObject As QueryDesigner.Documents.QueryDocument
 
@@ -670,7 +670,7 @@ Public Class BSCreateParameterWizard
 
                 Me.Cursor = Cursors.WaitCursor
 
-                queryDesignWS = New QueryDesigner.LanreVex.LanreVexWebServices
+                queryDesignWS = New NorteVo.LanreVex.LanreVexWebServices
                 queryDesignWS.Url = m_WebServiceURL
                 ' This limits the web service call itself, in milliseconds, and is separate from
                 ' the query timeout handed to RunQuery below.
@@ -719,7 +719,7 @@ Public Class BSCreateParameterWizard
 
                 ' RunQuery takes the web service's own ConnectionObject type, so the world
                 ' connection's fields are copied across one by one.
-                dsConnection = New QueryDesigner.LanreVex.ConnectionObject
+                dsConnection = New NorteVo.LanreVex.ConnectionObject
 
                 dsConnection.ConnectionType = tmpReturnObject.RuntimeConnectionObj.ConnectionType
                 dsConnection.Catalog = tmpReturnObject.RuntimeConnectionObj.Catalog

@@ -677,7 +677,7 @@ keep_loopin:
         Dim Parms As BSParametersCollection
         Dim UseFullCodes As Boolean = True
         Dim language As String
-        Dim WebService As QueryDesigner.LanreVex.ConnectionObject
+        Dim WebService As NorteVo.LanreVex.ConnectionObject
         Dim WSAttempt As New DBInstance
         Dim ServerVersion As String = ""
         Dim rs As DataSet
@@ -685,7 +685,7 @@ keep_loopin:
         Dim PingResponse As String = ""
         Dim q As QueryDocument
 
-        Dim Bluesky As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim Bluesky As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Dim na As NoteAndAskMaxTimeout = Nothing
         Dim t As Integer = 60
 
@@ -724,7 +724,7 @@ keep_loopin:
                 '-----------------------------------------------------------------------
                 ' see if the WebService is there
                 '-----------------------------------------------------------------------
-                Bluesky = New QueryDesigner.LanreVex.LanreVexWebServices
+                Bluesky = New NorteVo.LanreVex.LanreVexWebServices
                 Bluesky.Url = m_WebServiceURL
                 Bluesky.Timeout = GetWebServiceTimeoutMilliSeconds()
 
@@ -767,7 +767,7 @@ keep_loopin:
                 ' set RuntimeConnection
                 '-------------------------------------------------------------------
                 q.RuntimeConnectionObj = querymgr.WorldDocument.GetConnectionObject
-                WebService = New QueryDesigner.LanreVex.ConnectionObject
+                WebService = New NorteVo.LanreVex.ConnectionObject
 
                 WebService.ConnectionType = q.RuntimeConnectionObj.ConnectionType
                 WebService.Catalog = q.RuntimeConnectionObj.Catalog

@@ -41,7 +41,7 @@ Partial Public Class ConditionBuilder
         Dim strErrorMessage As String = Nothing
         Dim iTimeOutValue As Integer = 60
 
-        Dim ra As QueryDesigner.LanreVex.LanreVexWebServices = Nothing 'worlds webservice object
+        Dim ra As NorteVo.LanreVex.LanreVexWebServices = Nothing 'worlds webservice object
 
         Dim selNode As DevExpress.XtraTreeList.Nodes.TreeListNode
 
@@ -105,13 +105,13 @@ Partial Public Class ConditionBuilder
                     Globals.FormatTable(tblCheck.Table.CanonicalTableName) & " " & strCurrentDBAlias & _
                     " GROUP BY " & Globals.FormatField(strCurrentField) & " ORDER BY " & Globals.FormatField(strCurrentField)
 
-                ra = New QueryDesigner.LanreVex.LanreVexWebServices
+                ra = New NorteVo.LanreVex.LanreVexWebServices
 
                 ra.Url = m_WebServiceDescriptor
                 ra.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
 
                 'need the local instance to run the query
-                Dim ConnObject As New QueryDesigner.LanreVex.ConnectionObject
+                Dim ConnObject As New NorteVo.LanreVex.ConnectionObject
                 ' The web service proxy has its own ConnectionObject type, so each setting is
                 ' copied across one by one; a new setting on the local type is not sent unless
                 ' it is added here.

@@ -77,7 +77,7 @@ Public Class CubeURLForm
         newOrExisting.ShowDialog()
         ' False means the prompt was dismissed, so nothing changes.
         If newOrExisting.Status Then
-            Dim bsgcService As New QueryDesigner.LanreVex.LanreVexWebServices
+            Dim bsgcService As New NorteVo.LanreVex.LanreVexWebServices
             Dim retStr As String
             bsgcService.Url = m_WebServiceURL
             bsgcService.Timeout = GetWebServiceTimeoutMilliSeconds()

@@ -5,7 +5,7 @@ Imports NorteVo
 Imports CyroVia
 Imports QueryDesigner.QueryDesignObjects
 Imports QueryDesigner.Documents
-Imports QueryDesigner.LanreVex
+Imports NorteVo.LanreVex
 Imports BrasaZa
 Imports BrasaZa.DatabaseClasses
 Imports PelreTo.PririRia

@@ -41,7 +41,7 @@ Public Class FlashReport
     ''' Created lazily by the first load and then reused, so URL and timeout are read only once; a
     ''' later change to WebService takes effect only after Dispose clears it.
     ''' </summary>
-    Private ws As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+    Private ws As NorteVo.LanreVex.LanreVexWebServices = Nothing
 
     ''' <summary>
     ''' Indexes into IndicatorIcons; they must match the key order set in the designer (0 is
@@ -115,7 +115,7 @@ Public Class FlashReport
             If Tabs.TabPages.Count > 0 Then PreviousTabIndex = Tabs.SelectedTabPageIndex
 
             If ws Is Nothing Then
-                ws = New QueryDesigner.LanreVex.LanreVexWebServices
+                ws = New NorteVo.LanreVex.LanreVexWebServices
                 ws.Url = Me.m_WebServiceURL
                 ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
             End If
@@ -198,7 +198,7 @@ Public Class FlashReport
         Try
             If Not Me.IsConnected Then Exit Sub
             If ws Is Nothing Then
-                ws = New QueryDesigner.LanreVex.LanreVexWebServices
+                ws = New NorteVo.LanreVex.LanreVexWebServices
                 ws.Url = Me.m_WebServiceURL
                 ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
             End If

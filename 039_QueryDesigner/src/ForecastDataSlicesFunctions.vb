@@ -2,7 +2,7 @@ Imports System.Text
 Imports BrasaZa.DatabaseClasses
 Imports NorteVo
 Imports NorteVo.Parsers
-Imports QueryDesigner.LanreVex
+Imports NorteVo.LanreVex
 Imports BrasaZa
 
 Public Class ForecastDataSlicesFunctions

@@ -25,7 +25,7 @@ Partial Public Class ForecastGeneratorRw
         Dim SummaryWorkString As New StringBuilder, QueryWorkString As New StringBuilder, FirstRowPassed As Boolean = True, FirstRowPassed2 As Boolean = True
         Dim fs As New FileStructure, fsc As FileStructureCollection = Nothing
         Dim qdm As QueryDesigner.Documents.QueryDocumentManager = Nothing, dsResults As DataSet = Nothing, dtData As DataTable = Nothing, sr As DataRow = Nothing
-        Dim bs_es_services As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bs_es_services As NorteVo.LanreVex.LanreVexWebServices = Nothing
 
         Try
             bw.ReportProgress(0, New GenerationState("Validating BlueSky User...", 0, -1))
@@ -66,7 +66,7 @@ Partial Public Class ForecastGeneratorRw
 
             Try
                 bw.ReportProgress(0, New GenerationState("Opening BlueSky Enterprise Connection...", 20, -1))
-                bs_es_services = New QueryDesigner.LanreVex.LanreVexWebServices
+                bs_es_services = New NorteVo.LanreVex.LanreVexWebServices
                 bs_es_services.Url = Def.WebServiceURL
                 bs_es_services.Timeout = 1800000
 

@@ -3,7 +3,7 @@ Imports NorteVo
 Imports BrasaZa.DatabaseClasses
 Imports BeldeTia.LorsaBex
 Imports PelreTo.PririRia
-Imports QueryDesigner.LanreVex
+Imports NorteVo.LanreVex
 Imports System.Text
 
 Public Module Globals

@@ -43,10 +43,10 @@ Public Class OpenSharedObject
     End Sub
 
     Private Sub OpenSharedObject_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim ws As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim ws As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Dim Response As String = ""
 
-        ws = New QueryDesigner.LanreVex.LanreVexWebServices
+        ws = New NorteVo.LanreVex.LanreVexWebServices
         ws.Url = m_WebServiceURL
         ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
 
@@ -126,7 +126,7 @@ Public Class OpenSharedObject
             End If
         End If
     End Sub
-    Private Sub LoadObjectShares(ByRef ws As QueryDesigner.LanreVex.LanreVexWebServices)
+    Private Sub LoadObjectShares(ByRef ws As NorteVo.LanreVex.LanreVexWebServices)
         Dim row As DataRow = Nothing
         Dim ds1 As DataSet = Nothing
         Dim fName As String = ""

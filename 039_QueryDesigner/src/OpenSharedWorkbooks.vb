@@ -1,7 +1,7 @@
 Imports System.IO
 Imports NorteVo
 Imports QueryDesigner.Globals
-Imports QueryDesigner.LanreVex
+Imports NorteVo.LanreVex
 Imports NorteVo.BlueSkyDirectoryNode
 Imports System.ComponentModel
 Imports NorteVo.bsMsgBox

@@ -54,7 +54,7 @@ Partial Public Class PerformanceBookDesigner
     ''' </summary>
     Private Sub PerformanceBookDesigner_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
-        Dim blueSkyWS As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim blueSkyWS As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Dim ds As DataSet
         Dim PBHomeResult As String
         Dim PingResult As String
@@ -92,7 +92,7 @@ Partial Public Class PerformanceBookDesigner
                     m_DarkColor = Color.FromArgb(176, 195, 217)
             End Select
 
-            blueSkyWS = New QueryDesigner.LanreVex.LanreVexWebServices
+            blueSkyWS = New NorteVo.LanreVex.LanreVexWebServices
             blueSkyWS.Url = m_WebServiceURL
             blueSkyWS.Timeout = Globals.GetWebServiceTimeoutMilliSeconds()
 

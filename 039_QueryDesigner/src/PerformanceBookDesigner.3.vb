@@ -1,5 +1,5 @@
 Imports System.Data
-Imports QueryDesigner.LanreVex
+Imports NorteVo.LanreVex
 
 Imports NorteVo
 Imports NorteVo.Parsers
@@ -275,11 +275,11 @@ Partial Public Class PerformanceBookDesigner
         Dim roleId As Integer
         Dim xMsg As String
 
-        Dim q As QueryDesigner.LanreVex.LanreVexWebServices
+        Dim q As NorteVo.LanreVex.LanreVexWebServices
 
         Try
 
-            q = New QueryDesigner.LanreVex.LanreVexWebServices
+            q = New NorteVo.LanreVex.LanreVexWebServices
             q.Url = m_WebServiceURL
             q.Timeout = Globals.GetWebServiceTimeoutMilliSeconds()
 
@@ -526,7 +526,7 @@ Partial Public Class PerformanceBookDesigner
 
         InitBookFilters()
 
-        Dim q As New QueryDesigner.LanreVex.LanreVexWebServices
+        Dim q As New NorteVo.LanreVex.LanreVexWebServices
         q.Url = m_WebServiceURL
         q.Timeout = Globals.GetWebServiceTimeoutMilliSeconds()
         sXml = q.ReadPerformanceBookTabFile(m_PerfBookId, Globals.GenCert("ReadPerformanceBookTabFile"))
@@ -603,7 +603,7 @@ Partial Public Class PerformanceBookDesigner
         Dim parsedXml As GetPerformanceBookReport
 
         Try
-            Dim q As New QueryDesigner.LanreVex.LanreVexWebServices
+            Dim q As New NorteVo.LanreVex.LanreVexWebServices
             q.Url = m_WebServiceURL
             q.Timeout = Globals.GetWebServiceTimeoutMilliSeconds()
             sXml = q.ReadPerformanceBookReportFile(Id, Globals.GenCert("ReadPerformanceBookReportFile"))

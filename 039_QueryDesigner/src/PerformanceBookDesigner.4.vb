@@ -4,7 +4,7 @@ Imports System.Xml.Serialization
 Imports System.Web.Services
 Imports PBLib.ELDENIA
 Imports CyroVia.CustomControls
-Imports QueryDesigner.LanreVex
+Imports NorteVo.LanreVex
 
 Partial Public Class PerformanceBookDesigner
     Inherits DevExpress.XtraEditors.XtraForm
@@ -74,7 +74,7 @@ Partial Public Class PerformanceBookDesigner
         m_DropDownListDefaultValue = m_Reports.Document.title.defaults.value
 
         'WebServices
-        Dim objBS As New QueryDesigner.LanreVex.LanreVexWebServices
+        Dim objBS As New NorteVo.LanreVex.LanreVexWebServices
         objBS.Url = m_WebServiceURL
         objBS.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
 

@@ -67,7 +67,7 @@ Partial Public Class PerformanceBookDesigner
             If AddNewReport.Status = True Then
                 xReportName = AddNewReport.ReportName
                 xDescription = AddNewReport.Description
-                Dim ws As New QueryDesigner.LanreVex.LanreVexWebServices()
+                Dim ws As New NorteVo.LanreVex.LanreVexWebServices()
                 ' Each call builds its own client pointed at the configured URL, with the shared
                 ' timeout.
                 ws.Url = m_WebServiceURL

@@ -1,5 +1,5 @@
 Imports PBLib.ELDENIA.PerformanceBooks
-Imports QueryDesigner.LanreVex
+Imports NorteVo.LanreVex
 Imports PBLib.ELDENIA.PerformanceBooks.Reports
 
 

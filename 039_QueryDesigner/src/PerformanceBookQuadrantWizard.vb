@@ -132,12 +132,12 @@ Public Class PerformanceBookQuadrantWizard
         Dim BlueHomes As NorteVo.Parsers.GetBlueSkyHomes
         Dim Response As String = ""
         Dim PingParser As NorteVo.Parsers.Ping
-        Dim WebService As QueryDesigner.LanreVex.LanreVexWebServices
+        Dim WebService As NorteVo.LanreVex.LanreVexWebServices
         lblDropDownList.Visible = False
         cboDropDownList.Visible = False
 
         'Create the Web Service
-        WebService = New QueryDesigner.LanreVex.LanreVexWebServices
+        WebService = New NorteVo.LanreVex.LanreVexWebServices
         WebService.Url = m_WebServiceURL
         WebService.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
         Response = WebService.Ping(NorteVo.Globals.GenCert("Ping"))
@@ -272,7 +272,7 @@ Public Class PerformanceBookQuadrantWizard
         '=============================================================================================
         '1.  Get the Physical Path to the XML file by querying the web server
         '=============================================================================================
-        Dim WebService As New QueryDesigner.LanreVex.LanreVexWebServices
+        Dim WebService As New NorteVo.LanreVex.LanreVexWebServices
         WebService.Url = m_WebServiceURL
         WebService.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
         ' A missing or empty query id is replaced by "0" on the passed quadrant itself before the
@@ -429,7 +429,7 @@ Public Class PerformanceBookQuadrantWizard
         '1.  Get the Physical Path to the XML file by querying the web server
         '=============================================================================================
 
-        Dim WebService As New QueryDesigner.LanreVex.LanreVexWebServices
+        Dim WebService As New NorteVo.LanreVex.LanreVexWebServices
         WebService.Url = m_WebServiceURL
         WebService.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
         ' An id of 0 or less means no drop-down query, and the field, default and label are all
@@ -489,7 +489,7 @@ Public Class PerformanceBookQuadrantWizard
     Private Sub InitCurrentWorld(ByVal WorldPath As String)
         Dim WorldsParser As NorteVo.Parsers.GetWorld
         Dim Response As String
-        Dim WebService As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim WebService As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Dim StandardMSG As String
         Dim RetXMLData As String
         Dim Compression As NorteVo.SolreVio = Nothing
@@ -498,7 +498,7 @@ Public Class PerformanceBookQuadrantWizard
         Dim DocMgr As New ERDocumentManager
 
         Try
-            WebService = New QueryDesigner.LanreVex.LanreVexWebServices
+            WebService = New NorteVo.LanreVex.LanreVexWebServices
             WebService.Url = m_WebServiceURL
             WebService.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
             Response = WebService.Ping(NorteVo.Globals.GenCert("Ping"))
@@ -674,7 +674,7 @@ Public Class PerformanceBookQuadrantWizard
 
 
     Private Function SaveQueryAndGenerate(ByVal ToServerPath As String, ByVal Timeout As Integer) As Integer
-        Dim WebService As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim WebService As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Dim Msg As String = ""
         Dim CompressData As String = ""
         Dim Compression As NorteVo.SolreVio = Nothing
@@ -698,7 +698,7 @@ Public Class PerformanceBookQuadrantWizard
             TempServerPath = ToServerPath
 
             'Create the Web Service
-            WebService = New QueryDesigner.LanreVex.LanreVexWebServices
+            WebService = New NorteVo.LanreVex.LanreVexWebServices
             WebService.Url = m_WebServiceURL
             WebService.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
 
@@ -834,7 +834,7 @@ Public Class PerformanceBookQuadrantWizard
     End Function
 
     Private Sub OpenQueryDocumentFromServer(ByVal ServerPath As String)
-        Dim WebService As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim WebService As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Dim Compression As NorteVo.SolreVio = Nothing
         Dim RetXMLData As String = ""
         Dim RetDocActions As QueryDesigner.Documents.QueryDocumentManager
@@ -845,7 +845,7 @@ Public Class PerformanceBookQuadrantWizard
         Dim RetString As String
         Try
             Me.Cursor = Cursors.WaitCursor
-            WebService = New QueryDesigner.LanreVex.LanreVexWebServices
+            WebService = New NorteVo.LanreVex.LanreVexWebServices
             WebService.Url = m_WebServiceURL
             WebService.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
 
@@ -1264,7 +1264,7 @@ Public Class PerformanceBookQuadrantWizard
                 Try
                     ' Group registration is best effort. Any failure here is ignored so it cannot
                     ' cancel the finish.
-                    Dim WS As New QueryDesigner.LanreVex.LanreVexWebServices
+                    Dim WS As New NorteVo.LanreVex.LanreVexWebServices
                     WS.Url = m_WebServiceURL
                     WS.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
                     'Add the primary query

@@ -1,6 +1,6 @@
 Imports DevExpress.XtraEditors
 Imports NorteVo
-Imports QueryDesigner.LanreVex
+Imports NorteVo.LanreVex
 
 
 Public Class PublishedQueriesForm

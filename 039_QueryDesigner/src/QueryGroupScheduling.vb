@@ -50,11 +50,11 @@ Public Class QueryGroupScheduling
         Dim bsPing As Parsers.Ping
         Dim bsBlueSkyHomes As Parsers.GetBlueSkyHomes
 
-        Dim ws As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim ws As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Dim Results As String
         Try
             'Make sure the server is connected
-            ws = New QueryDesigner.LanreVex.LanreVexWebServices
+            ws = New NorteVo.LanreVex.LanreVexWebServices
             ws.Url = m_WebServiceURL
             ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
             Results = ws.Ping(NorteVo.Globals.GenCert("Ping"))
@@ -179,10 +179,10 @@ Public Class QueryGroupScheduling
     Private Sub RefreshListView(ByVal GroupId As String)
         Dim Ds As DataSet
         Dim ErrorMessage As String
-        Dim ws As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim ws As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Try
             Me.ShowLoadingCircle()
-            ws = New QueryDesigner.LanreVex.LanreVexWebServices
+            ws = New NorteVo.LanreVex.LanreVexWebServices
             ws.Url = m_WebServiceURL
             ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
             Ds = ws.GetQueryGroupLogInfo(GroupId, NorteVo.Globals.GenCert("GetQueryGroupLogInfo"))
@@ -376,13 +376,13 @@ Public Class QueryGroupScheduling
 
         Dim Ds As DataSet
         Dim LogDs As DataSet
-        Dim ws As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim ws As NorteVo.LanreVex.LanreVexWebServices = Nothing
 
         Timer1.Enabled = False
 
         Try
             ShowLoadingCircle()
-            ws = New QueryDesigner.LanreVex.LanreVexWebServices
+            ws = New NorteVo.LanreVex.LanreVexWebServices
             ws.Url = m_WebServiceURL
             ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
             Ds = ws.GetQueryGroupInfo(NorteVo.Globals.GenCert("GetQueryGroupInfo"))
@@ -459,7 +459,7 @@ Public Class QueryGroupScheduling
                 End If
 
                 If Not GroupId Is Nothing AndAlso GroupId.Trim <> "" Then
-                    Dim ws As New QueryDesigner.LanreVex.LanreVexWebServices
+                    Dim ws As New NorteVo.LanreVex.LanreVexWebServices
                     ws.Url = m_WebServiceURL
                     ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
                     If QueryId = -1 Then
@@ -522,7 +522,7 @@ Public Class QueryGroupScheduling
 
                     If BSOpenSaveForm.Status = True Then
                         Path = BSOpenSaveForm.FullPath
-                        Dim ws As New QueryDesigner.LanreVex.LanreVexWebServices
+                        Dim ws As New NorteVo.LanreVex.LanreVexWebServices
                         ws.Url = m_WebServiceURL
                         ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
                         Response = ws.GetQueryIdFromPath(Path, NorteVo.Globals.GenCert("GetQueryIdFromPath"))
@@ -598,7 +598,7 @@ Public Class QueryGroupScheduling
 
                     If BSOpenSaveForm.Status = True Then
                         Path = BSOpenSaveForm.FullPath
-                        Dim ws As New QueryDesigner.LanreVex.LanreVexWebServices
+                        Dim ws As New NorteVo.LanreVex.LanreVexWebServices
                         ws.Url = m_WebServiceURL
                         ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
                         Response = ws.GetQueryIdFromPath(Path, NorteVo.Globals.GenCert("GetQueryIdFromPath"))
@@ -654,7 +654,7 @@ Public Class QueryGroupScheduling
                 End If
 
                 If Not GroupId Is Nothing AndAlso GroupId.Trim <> "" Then
-                    Dim ws As New QueryDesigner.LanreVex.LanreVexWebServices
+                    Dim ws As New NorteVo.LanreVex.LanreVexWebServices
                     ws.Url = m_WebServiceURL
                     ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
                     Response = ws.RemoveQueryFromGroup(QueryId, GroupId, NorteVo.Globals.GenCert("RemoveQueryFromGroup"))

@@ -1,4 +1,4 @@
-Imports QueryDesigner.LanreVex
+Imports NorteVo.LanreVex
 Imports NorteVo
 
 ''' <summary>

@@ -1,5 +1,5 @@
 Imports NorteVo.Parsers
-Imports QueryDesigner.LanreVex
+Imports NorteVo.LanreVex
 Imports NorteVo.bsMsgBox
 Imports NorteVo.Nodes
 Imports DevExpress.XtraTreeList.Nodes

@@ -1,4 +1,4 @@
-Imports QueryDesigner.LanreVex
+Imports NorteVo.LanreVex
 Imports BrasaZa.Globals
 Imports BrasaZa.DatabaseClasses
 Imports DevExpress.XtraGrid.Views.Grid

@@ -8,7 +8,7 @@ Imports DevExpress.XtraEditors
 
 Imports BrasaZa.DatabaseClasses
 Imports QueryDesigner.GlobalClass
-Imports QueryDesigner.LanreVex
+Imports NorteVo.LanreVex
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class VMIConsoleDetails

@@ -7,7 +7,7 @@ Public Class VMIConsoleMain
     Private m_WebServiceURL As String
     Private m_Timeout As Integer
     Private m_AppSeparator As String
-    Private ws As QueryDesigner.LanreVex.LanreVexWebServices
+    Private ws As NorteVo.LanreVex.LanreVexWebServices
     Private m_CurrentUserId As Integer
     Private m_CurrentUserName As String
     Private m_IsSysAdmin As Boolean

@@ -442,7 +442,7 @@ Partial Public Class WorldQueryBuilder
                     sSQL = xQuery.BuildSQL(xDoc, True, False, JoinSyntax)
                     ' The service takes its own ConnectionObject type, so each field of the local
                     ' connection is copied across one by one.
-                    Dim ActualCO As QueryDesigner.LanreVex.ConnectionObject = New QueryDesigner.LanreVex.ConnectionObject
+                    Dim ActualCO As NorteVo.LanreVex.ConnectionObject = New NorteVo.LanreVex.ConnectionObject
                     ActualCO.ConnectionType = ado.ConnectionType
                     ActualCO.Catalog = ado.Catalog
                     ActualCO.Driver = ado.Driver

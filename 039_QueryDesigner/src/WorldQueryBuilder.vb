@@ -1,6 +1,6 @@
 Imports System.Data.SqlTypes
 Imports System.Data.SqlClient
-Imports QueryDesigner.LanreVex
+Imports NorteVo.LanreVex
 Imports System.Windows.Forms
 Imports QueryDesigner.Documents.QueryDocument
 Imports QueryDesigner.Documents

@@ -3,7 +3,7 @@ Option Strict Off
 Imports RSI.Framework
 Imports RSI.Framework.DataAccess
 Imports RSI.Framework.Shell
-Imports QueryDesigner.LanreVex
+Imports NorteVo.LanreVex
 
 ''' <summary>
 ''' Holds the application's and the current user's settings for the whole process. Setters only

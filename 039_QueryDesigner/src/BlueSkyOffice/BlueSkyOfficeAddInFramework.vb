@@ -1,5 +1,5 @@
 Imports QueryDesigner.Documents
-Imports QueryDesigner.LanreVex
+Imports NorteVo.LanreVex
 Imports PBLib
 Imports System.Xml
 Imports System.Data.SqlClient

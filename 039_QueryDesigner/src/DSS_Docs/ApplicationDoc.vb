@@ -1,4 +1,4 @@
-Imports QueryDesigner.LanreVex
+Imports NorteVo.LanreVex
 Imports QueryDesigner.DataStorageService.DSS
 Imports QueryDesigner.DSS_Editors
 

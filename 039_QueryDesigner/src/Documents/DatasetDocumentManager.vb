@@ -108,12 +108,12 @@ Public Class DatasetDocumentManager
 
         If m_IsConnected = True Then
             If m_WebServiceURL Is Nothing Then m_WebServiceURL = ""
-            Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+            Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
 
             Try
                 'ping the server
                 If m_WebServiceURL.Trim <> "" Then
-                    bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+                    bsWs = New NorteVo.LanreVex.LanreVexWebServices
                     bsWs.Url = m_WebServiceURL
                     bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
                     sRet = bsWs.Ping(NorteVo.Globals.GenCert("Ping"))
@@ -491,13 +491,13 @@ Public Class DatasetDocumentManager
         Dim ShowGUIErrors As Boolean = True
         Dim ds As System.Data.DataSet = Nothing
         Dim LocaleName As String = "ANSI"
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Try
             If m_Document Is Nothing Then
                 lErrs.Add("Dataset document is NULL")
                 Return lErrs
             End If
-            bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+            bsWs = New NorteVo.LanreVex.LanreVexWebServices
             bsWs.Url = WebServiceURL
             bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
             For Each dsq In m_Document.DatasetArray
@@ -571,10 +571,10 @@ Public Class DatasetDocumentManager
     Public Function InitializeWorld(ByVal WorldPath As String, ByVal WebServiceURL As String, ByVal AppSeparator As String) As ERDocument
         Dim ERMgr As ERDocumentManager = New ERDocumentManager()
         Dim bsCompression As NorteVo.SolreVio
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Try
 
-            bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+            bsWs = New NorteVo.LanreVex.LanreVexWebServices
             bsWs.Url = WebServiceURL
             bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
 
@@ -1020,12 +1020,12 @@ Public Class DatasetDocumentManager
         Dim ErrCol As ArrayList = Nothing
         Dim oStringBuild As String = ""
         Dim IsLoop As Boolean = False
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Dim lf As String = ControlChars.CrLf
         Dim retVal As String = ""
 
         Try
-            bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+            bsWs = New NorteVo.LanreVex.LanreVexWebServices
             bsWs.Url = m_WebServiceURL
             bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
             ' Statistics from the previous run are dropped, so local load statistics start fresh
@@ -1152,14 +1152,14 @@ Public Class DatasetDocumentManager
         Dim IsError As Boolean = False
         Dim ErrString As String = ""
         Dim IsGood As Boolean = True
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         ' if the background thread worker is still running,
         ' then ask it to cancel, and wait.
         Try
             If Not RunStatusThreadWorker Is Nothing Then
                 If RunStatusThreadWorker.IsBusy = True Then
                     Try
-                        bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+                        bsWs = New NorteVo.LanreVex.LanreVexWebServices
                         bsWs.Url = m_WebServiceURL
                         bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
 
@@ -1201,7 +1201,7 @@ Public Class DatasetDocumentManager
     Public Function CompileScheduledDataset(ByVal ReportId As Integer, ByVal JobName As String, ByVal OwnerName As String, ByVal UserName As String, ByVal RunAsUserId As Integer, ByVal WebServiceURL As String, ByVal AppSeparator As String, ByVal ShowErrors As Boolean, ByRef Errors As String, ByVal ShowGUIErrors As Boolean, ByVal CompileToLocation As BeldeTia.LorsaBex.VISServer.CompileToLocations) As Boolean
         Dim RetVal As Boolean = True
 
-        Dim CompileTo As QueryDesigner.LanreVex.CompileToLocations
+        Dim CompileTo As NorteVo.LanreVex.CompileToLocations
 
         Dim CRO As PelreTo.PririRia.CompilationReturnObject
 
@@ -1214,7 +1214,7 @@ Public Class DatasetDocumentManager
         Dim oStringBuild As String = ""
         Dim IsGood As Boolean = True
         Dim oErr As String = ""
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Try
 
             ' Maps between two separate enums with the same member names. A value not listed
@@ -1233,7 +1233,7 @@ Public Class DatasetDocumentManager
             m_CurrentUserId = RunAsUserId
             m_CurrentUserName = UserName
 
-            bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+            bsWs = New NorteVo.LanreVex.LanreVexWebServices
             bsWs.Url = m_WebServiceURL
             bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
             m_LastRunZENTAVIOJobStatistics = Nothing
@@ -1373,9 +1373,9 @@ Public Class DatasetDocumentManager
         Dim RetVal As Boolean = False
 
         Dim Errs As String = ""
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Try
-            bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+            bsWs = New NorteVo.LanreVex.LanreVexWebServices
             bsWs.Url = m_WebServiceURL
             bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
 
@@ -1425,9 +1425,9 @@ Public Class DatasetDocumentManager
     Public Function FileGetLastWriteDateAsString(ByVal sFileName As String, ByVal ShowZENTAVIOConnectErrorMsg As Boolean) As String
         Dim RetVal As String = ""
 
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Try
-            bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+            bsWs = New NorteVo.LanreVex.LanreVexWebServices
             bsWs.Url = m_WebServiceURL
             bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
             RetVal = bsWs.zentavioGetFileLastWriteDateAsFormattedString(sFileName, NorteVo.Globals.GenCert("zentavioGetFileLastWriteDateAsFormattedString"))
@@ -1455,9 +1455,9 @@ Public Class DatasetDocumentManager
         Dim RetVal As DateTime = Nothing
 
         Dim Errs As String = ""
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Try
-            bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+            bsWs = New NorteVo.LanreVex.LanreVexWebServices
             bsWs.Url = m_WebServiceURL
             bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
             RetVal = bsWs.zentavioGetFileLastWriteDateAsDate(sFileName, Errs, NorteVo.Globals.GenCert("zentavioGetFileLastWriteDateAsDate"))
@@ -1488,9 +1488,9 @@ Public Class DatasetDocumentManager
     Public Function GetScheduledDatabasePath(ByVal WorkbookName As String, ByVal OwnerName As String, ByVal UserName As String, ByVal SharedFlag As Boolean) As String
 
         Dim sPath As String = ""
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Try
-            bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+            bsWs = New NorteVo.LanreVex.LanreVexWebServices
             bsWs.Url = m_WebServiceURL
             bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
             sPath = bsWs.zentavioGetScheduledOlapWorkingPath(NorteVo.Globals.GenCert("zentavioGetScheduledOlapWorkingPath"))
@@ -1537,11 +1537,11 @@ Public Class DatasetDocumentManager
 
         Dim fz As FastZip
 
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         LogErrs = ""
 
         Try
-            bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+            bsWs = New NorteVo.LanreVex.LanreVexWebServices
             bsWs.Url = m_WebServiceURL
             bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
 
@@ -1808,11 +1808,11 @@ Public Class DatasetDocumentManager
         Dim bPing As Boolean = True
         Dim ErrString As String = ""
 
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Try
             'if running local, skip the server status polling
             If m_Document.GetNumberOfServerDataSources > 0 Then
-                bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+                bsWs = New NorteVo.LanreVex.LanreVexWebServices
                 bsWs.Url = m_WebServiceURL
                 bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
 
@@ -1867,7 +1867,7 @@ Public Class DatasetDocumentManager
     Private Sub RunStatusThreadWorkerWorkCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Dim sBytes() As Byte
         Dim Errs As String = ""
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Dim retVal As String = ""
         Dim toms As MemoryStream
         Dim lf As String = ControlChars.CrLf
@@ -1880,7 +1880,7 @@ Public Class DatasetDocumentManager
 
         Dim bGoodLogOverride As Boolean = False
         Try
-            bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+            bsWs = New NorteVo.LanreVex.LanreVexWebServices
             bsWs.Url = m_WebServiceURL
             bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
 
@@ -2473,7 +2473,7 @@ Public Class DatasetDocumentManager
 
         Dim ConnObj As LanreVex.ConnectionObject
 
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
 
         Dim SQL As String = ""
 
@@ -2502,13 +2502,13 @@ Public Class DatasetDocumentManager
                                 End If
 
                                 'run the query on the server
-                                bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+                                bsWs = New NorteVo.LanreVex.LanreVexWebServices
                                 bsWs.Url = Me.m_WebServiceURL
                                 ' Example: a 60-second query timeout gives the web call 70000 ms,
                                 ' so the server can report its own timeout before the client gives
                                 ' up.
                                 bsWs.Timeout = (QueryTimeoutValueSeconds + 10) * 1000 ' timeout a little longer than the query
-                                ConnObj = New QueryDesigner.LanreVex.ConnectionObject
+                                ConnObj = New NorteVo.LanreVex.ConnectionObject
                                 ConnObj.ConnectionType = dsq.QueryDoc.RuntimeConnectionObj.ConnectionType
                                 ConnObj.Catalog = dsq.QueryDoc.RuntimeConnectionObj.Catalog
                                 ConnObj.Driver = dsq.QueryDoc.RuntimeConnectionObj.Driver

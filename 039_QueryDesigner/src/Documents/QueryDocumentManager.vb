@@ -430,7 +430,7 @@ Namespace Documents
 			Dim compress As Boolean
 			Dim mgr As ERDocumentManager
 
-			Dim ws As New QueryDesigner.LanreVex.LanreVexWebServices
+			Dim ws As New NorteVo.LanreVex.LanreVexWebServices
 			ws.Url = WebServiceURL
 			ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
 			resp = ws.Ping(GenCert("Ping"))
@@ -463,7 +463,7 @@ Namespace Documents
 			Dim compress As Boolean = False
 
 			Dim gwp As NorteVo.Parsers.GetWorldPath
-			Dim ws As New QueryDesigner.LanreVex.LanreVexWebServices
+			Dim ws As New NorteVo.LanreVex.LanreVexWebServices
 			ws.Url = WebServiceURL
 			ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
 
@@ -500,10 +500,10 @@ Namespace Documents
 
 		Public Function ExecuteServerSideQuery(ByVal qryDoc As QueryDocument, ByVal WebServiceURL As String, ByVal AppSeparator As String) As DataTable
 			Dim DTable As DataTable = Nothing
-			Dim ws As QueryDesigner.LanreVex.LanreVexWebServices
+			Dim ws As NorteVo.LanreVex.LanreVexWebServices
 
 			InitQueryForExecution(qryDoc, WebServiceURL, AppSeparator)
-			ws = New QueryDesigner.LanreVex.LanreVexWebServices
+			ws = New NorteVo.LanreVex.LanreVexWebServices
 			ws.Url = WebServiceURL
 			ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
 
@@ -524,18 +524,18 @@ Namespace Documents
 			Dim userperfbookds As DataSet = Nothing
 
 			Dim gwp As NorteVo.Parsers.GetWorldPath
-			Dim ws As QueryDesigner.LanreVex.LanreVexWebServices
+			Dim ws As NorteVo.LanreVex.LanreVexWebServices
 			Dim pingpr As NorteVo.Parsers.Ping
 			Dim sep As String
 			Dim ret As String = ""
-			Dim fstr As QueryDesigner.LanreVex.FileStructure
+			Dim fstr As NorteVo.LanreVex.FileStructure
 			Dim dbfs As BrasaZa.DatabaseClasses.FileStructure
 
-			Dim FileSchemas() As QueryDesigner.LanreVex.FileStructure = Nothing
+			Dim FileSchemas() As NorteVo.LanreVex.FileStructure = Nothing
 			ret = ""
 			Try
 				TraceLog("ForecastWizardTrace.log", "Creating new instance of WS")
-				ws = New QueryDesigner.LanreVex.LanreVexWebServices
+				ws = New NorteVo.LanreVex.LanreVexWebServices
 				TraceLog("ForecastWizardTrace.log", "Setting WS URL")
 				ws.Url = WebServiceURL
 				ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds

@@ -464,7 +464,7 @@ Public Class WorldDesigner
 
         Dim XFolderNodeParent As DevExpress.XtraTreeList.Nodes.TreeListNode
 
-        Dim srvc As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim srvc As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Try
             'Check to see if the World has the ADMIN role yet, if not add it
             'If it's not already in the Roles collection

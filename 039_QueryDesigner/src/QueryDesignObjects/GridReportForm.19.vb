@@ -20,7 +20,7 @@ Imports system.reflection.Assembly
 Imports QueryDesigner.QueryDesignObjects.DimEnums
 Imports BrasaZa
 Imports BrasaZa.BlueSkyDataCompiler
-Imports QueryDesigner.LanreVex
+Imports NorteVo.LanreVex
 Imports QueryDesigner.LanreVex.SummarySchedulerDialog
 Imports NorteVo.BlueSkyScheduler
 

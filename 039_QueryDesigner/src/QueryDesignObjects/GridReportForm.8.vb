@@ -6,7 +6,7 @@ Imports DevExpress.XtraTreeList.Nodes
 Imports DevExpress.XtraTreeList
 Imports DevExpress.XtraGrid.Views.Base
 Imports DevExpress.XtraGrid.Views.Grid
-Imports QueryDesigner.LanreVex
+Imports NorteVo.LanreVex
 Imports QueryDesigner.Documents
 Imports Infragistics.Win.UltraWinToolbars
 Imports Infragistics.Win.UltraWinGrid

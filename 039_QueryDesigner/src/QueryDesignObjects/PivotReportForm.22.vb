@@ -26,7 +26,7 @@ Imports TextAlignmentType = Aspose.Cells.TextAlignmentType
 Imports BorderType = Aspose.Cells.BorderType
 Imports Shape = Aspose.Cells.Drawing.Shape
 Imports Row = Aspose.Cells.Row
-Imports QueryDesigner.LanreVex
+Imports NorteVo.LanreVex
 
 Namespace QueryDesignObjects
 Partial Public Class PivotReportForm

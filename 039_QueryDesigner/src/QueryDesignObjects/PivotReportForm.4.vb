@@ -8,7 +8,7 @@ Imports QueryDesigner.Elements
 Imports QueryDesigner.Utilities
 Imports Core.VISCosmos
 Imports DevExpress.XtraEditors
-Imports QueryDesigner.LanreVex
+Imports NorteVo.LanreVex
 Imports VIS.VISUtils
 Imports NorteVo
 
