@@ -513,37 +513,37 @@ Public Class BSCreateParameterWizard
                     ' Each connection type maps to its own DatasetQuery type; any other type is
                     ' created as MSSQL.
                     Select Case gdsWizard.LocalDataObject.ConnObject.ConnectionType
-                        Case BrasaZa.DatabaseClasses.ConnectionTypes.Access
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.Access
                             tmpDatasetQuery = New QueryDesigner.QueryDesignObjects.DatasetQuery( _
                              m_DatasetDocument, _
                              Nothing, _
                              QueryDesigner.QueryDesignObjects.DatasetQuery.DatasetQueryTypes.Access)
-                        Case BrasaZa.DatabaseClasses.ConnectionTypes.Excel
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.Excel
                             tmpDatasetQuery = New QueryDesigner.QueryDesignObjects.DatasetQuery( _
                              m_DatasetDocument, _
                              Nothing, _
                              QueryDesigner.QueryDesignObjects.DatasetQuery.DatasetQueryTypes.Excel)
-                        Case BrasaZa.DatabaseClasses.ConnectionTypes.MicrosoftSQLServer
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.MicrosoftSQLServer
                             tmpDatasetQuery = New QueryDesigner.QueryDesignObjects.DatasetQuery( _
                              m_DatasetDocument, _
                              Nothing, _
                              QueryDesigner.QueryDesignObjects.DatasetQuery.DatasetQueryTypes.MSSQL)
-                        Case BrasaZa.DatabaseClasses.ConnectionTypes.MySql
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.MySql
                             tmpDatasetQuery = New QueryDesigner.QueryDesignObjects.DatasetQuery( _
                              m_DatasetDocument, _
                              Nothing, _
                              QueryDesigner.QueryDesignObjects.DatasetQuery.DatasetQueryTypes.MYSQL)
-                        Case BrasaZa.DatabaseClasses.ConnectionTypes.ODBC
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.ODBC
                             tmpDatasetQuery = New QueryDesigner.QueryDesignObjects.DatasetQuery( _
                              m_DatasetDocument, _
                              Nothing, _
                              QueryDesigner.QueryDesignObjects.DatasetQuery.DatasetQueryTypes.ODBC)
-                        Case BrasaZa.DatabaseClasses.ConnectionTypes.OLEDB
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.OLEDB
                             tmpDatasetQuery = New QueryDesigner.QueryDesignObjects.DatasetQuery( _
                              m_DatasetDocument, _
                              Nothing, _
                              QueryDesigner.QueryDesignObjects.DatasetQuery.DatasetQueryTypes.OLEDB)
-                        Case BrasaZa.DatabaseClasses.ConnectionTypes.Oracle
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.Oracle
                             tmpDatasetQuery = New QueryDesigner.QueryDesignObjects.DatasetQuery( _
                              m_DatasetDocument, _
                              Nothing, _

@@ -678,7 +678,7 @@ keep_loopin:
         Dim UseFullCodes As Boolean = True
         Dim language As String
         Dim WebService As NorteVo.LanreVex.ConnectionObject
-        Dim WSAttempt As New DBInstance
+        Dim WSAttempt As New BrasaZa.DatabaseClasses.DBInstance
         Dim ServerVersion As String = ""
         Dim rs As DataSet
         Dim rtnval As String = Nothing
@@ -862,7 +862,7 @@ keep_loopin:
                 '----------------------------------------------------------------------------------------
                 ' spin up db
                 '----------------------------------------------------------------------------------------
-                newdb = New DBInstance(q.LocalDataObject.ConnObject.BuildConnectString, _
+                newdb = New BrasaZa.DatabaseClasses.DBInstance(q.LocalDataObject.ConnObject.BuildConnectString, _
                                         q.LocalDataObject.ConnObject.ConnectionType)
                 '-----------------------------------------------------------------------------------------
                 ' connect

@@ -13,7 +13,7 @@ Public Class CellAttributes
     ''' connection.
     ''' </summary>
     Private DB As Common.DbConnection
-    Private DBConnectionObject As BrasaZa.DatabaseClasses.ConnectionObject
+    Private DBConnectionObject As DBInstance.DatabaseClasses.ConnectionObject
     Private m_IsConnected As Boolean = False
     Private m_CommentsTableName As String
     Private m_HighlightsTableName As String
@@ -43,7 +43,7 @@ Public Class CellAttributes
     ''' The constructor connects at once, and connecting also creates or upgrades both tables, so
     ''' constructing an instance can issue DDL.
     ''' </summary>
-    Public Sub New(ByVal ConnObject As BrasaZa.DatabaseClasses.ConnectionObject, ByVal CommentsTableName As String, ByVal HighlightsTableName As String, ByVal UserName As String)
+    Public Sub New(ByVal ConnObject As DBInstance.DatabaseClasses.ConnectionObject, ByVal CommentsTableName As String, ByVal HighlightsTableName As String, ByVal UserName As String)
         DBConnectionObject = ConnObject
         m_CommentsTableName = CommentsTableName
         m_HighlightsTableName = HighlightsTableName
@@ -100,11 +100,11 @@ Public Class CellAttributes
         End Set
     End Property
 
-    Public Property ConnectionObject() As BrasaZa.DatabaseClasses.ConnectionObject
+    Public Property ConnectionObject() As DBInstance.DatabaseClasses.ConnectionObject
         Get
             Return DBConnectionObject
         End Get
-        Set(ByVal Value As BrasaZa.DatabaseClasses.ConnectionObject)
+        Set(ByVal Value As DBInstance.DatabaseClasses.ConnectionObject)
             DBConnectionObject = Value
         End Set
     End Property
@@ -214,16 +214,16 @@ Public Class CellAttributes
     End Sub
 
     Public Sub BuildCommentsTable()
-        Dim tbl As BrasaZa.DatabaseClasses.FileStructureCollection
-        Dim fld As BrasaZa.DatabaseClasses.FileStructure
+        Dim tbl As DBInstance.DatabaseClasses.FileStructureCollection
+        Dim fld As DBInstance.DatabaseClasses.FileStructure
         Dim SQL As String = ""
         Dim Errors As String = ""
         Dim Errs As String = ""
 
         Try
-            tbl = New BrasaZa.DatabaseClasses.FileStructureCollection
+            tbl = New DBInstance.DatabaseClasses.FileStructureCollection
 
-            fld = New BrasaZa.DatabaseClasses.FileStructure
+            fld = New DBInstance.DatabaseClasses.FileStructure
             fld.ActualColumnName = "KEYID"
             fld.AliasColumnName = "KEYID"
             fld.SimpleColumnName = "KEYID"
@@ -233,7 +233,7 @@ Public Class CellAttributes
             fld.Datatype = "VARCHAR"
             tbl.Add(fld)
 
-            fld = New BrasaZa.DatabaseClasses.FileStructure
+            fld = New DBInstance.DatabaseClasses.FileStructure
             fld.ActualColumnName = "ORDINAL"
             fld.AliasColumnName = "ORDINAL"
             fld.SimpleColumnName = "ORDINAL"
@@ -243,7 +243,7 @@ Public Class CellAttributes
             fld.Datatype = "INTEGER"
             tbl.Add(fld)
 
-            fld = New BrasaZa.DatabaseClasses.FileStructure
+            fld = New DBInstance.DatabaseClasses.FileStructure
             fld.ActualColumnName = "MCOMMENT"
             fld.AliasColumnName = "MCOMMENT"
             fld.SimpleColumnName = "MCOMMENT"
@@ -252,7 +252,7 @@ Public Class CellAttributes
             tbl.Add(fld)
 
 
-            fld = New BrasaZa.DatabaseClasses.FileStructure
+            fld = New DBInstance.DatabaseClasses.FileStructure
             fld.ActualColumnName = "DATESTAMP"
             fld.AliasColumnName = "DATESTAMP"
             fld.SimpleColumnName = "DATESTAMP"
@@ -260,7 +260,7 @@ Public Class CellAttributes
             fld.Datatype = "DATETIME"
             tbl.Add(fld)
 
-            fld = New BrasaZa.DatabaseClasses.FileStructure
+            fld = New DBInstance.DatabaseClasses.FileStructure
             fld.ActualColumnName = "USERNAME"
             fld.AliasColumnName = "USERNAME"
             fld.SimpleColumnName = "USERNAME"
@@ -312,8 +312,8 @@ Public Class CellAttributes
     Public Sub ValidateCommentsColumns()
         Dim CommentExists As Boolean = False
         Dim MCommentExists As Boolean = False
-        Dim schema As BrasaZa.DatabaseClasses.FileStructureCollection
-        Dim fld As BrasaZa.DatabaseClasses.FileStructure
+        Dim schema As DBInstance.DatabaseClasses.FileStructureCollection
+        Dim fld As DBInstance.DatabaseClasses.FileStructure
         Dim SQL As String = ""
         Dim Errs As String = ""
 
@@ -342,7 +342,7 @@ Public Class CellAttributes
 
                     ' Oracle needs VARCHAR2. Every other connection type gets VARCHAR, with the
                     ' same 2000 length that BuildCommentsTable uses.
-                    If DBConnectionObject.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.RSIConnectionTypeOracleOleDB Then
+                    If DBConnectionObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.RSIConnectionTypeOracleOleDB Then
                         SQL = "ALTER TABLE " & m_CommentsTableName & " ADD MCOMMENT VARCHAR2(2000)"
                     Else
                         SQL = "ALTER TABLE " & m_CommentsTableName & " ADD MCOMMENT VARCHAR(2000)"
@@ -423,16 +423,16 @@ Public Class CellAttributes
     End Sub
 
     Public Sub BuildHighlightsTable()
-        Dim tbl As BrasaZa.DatabaseClasses.FileStructureCollection
-        Dim fld As BrasaZa.DatabaseClasses.FileStructure
+        Dim tbl As DBInstance.DatabaseClasses.FileStructureCollection
+        Dim fld As DBInstance.DatabaseClasses.FileStructure
         Dim SQL As String = ""
         Dim Errors As String = ""
         Dim Errs As String = ""
 
         Try
-            tbl = New BrasaZa.DatabaseClasses.FileStructureCollection
+            tbl = New DBInstance.DatabaseClasses.FileStructureCollection
 
-            fld = New BrasaZa.DatabaseClasses.FileStructure
+            fld = New DBInstance.DatabaseClasses.FileStructure
             fld.ActualColumnName = "KEYID"
             fld.AliasColumnName = "KEYID"
             fld.SimpleColumnName = "KEYID"
@@ -440,7 +440,7 @@ Public Class CellAttributes
             fld.Datatype = "VARCHAR"
             tbl.Add(fld)
 
-            fld = New BrasaZa.DatabaseClasses.FileStructure
+            fld = New DBInstance.DatabaseClasses.FileStructure
             fld.ActualColumnName = "HIGHLIGHT"
             fld.AliasColumnName = "HIGHLIGHT"
             fld.SimpleColumnName = "HIGHLIGHT"

@@ -12,7 +12,7 @@ Partial Public Class ConditionBuilder
     ''' <summary>
     ''' Starts from a new, empty Conditions object that carries only the given name.
     ''' </summary>
-    Public Sub New(ByVal n As QueryDesigner.Documents.WorldTreeObject, ByVal ConditionName As String, ByRef ParentDocument As QueryDesigner.Documents.ERDocument, ByVal ConnObj As BrasaZa.DatabaseClasses.ConnectionObject, ByVal WebServiceURL As String, ByRef ParentQuery As QueryDesigner.Documents.QueryDocument)
+    Public Sub New(ByVal n As QueryDesigner.Documents.WorldTreeObject, ByVal ConditionName As String, ByRef ParentDocument As QueryDesigner.Documents.ERDocument, ByVal ConnObj As DBInstance.DatabaseClasses.ConnectionObject, ByVal WebServiceURL As String, ByRef ParentQuery As QueryDesigner.Documents.QueryDocument)
         Me.InitializeComponent()
         m_ParentQuery = ParentQuery
         WorldObject = n
@@ -49,7 +49,7 @@ Partial Public Class ConditionBuilder
     ''' <summary>
     ''' Keeps the caller's Conditions reference rather than creating a new one.
     ''' </summary>
-    Public Sub New(ByVal n As QueryDesigner.Documents.WorldTreeObject, ByVal ConditionsObject As QueryDesigner.Documents.Conditions, ByRef ParentDocument As QueryDesigner.Documents.ERDocument, ByVal ConnObj As BrasaZa.DatabaseClasses.ConnectionObject, ByVal WebServiceURL As String, ByRef ParentQuery As QueryDesigner.Documents.QueryDocument)
+    Public Sub New(ByVal n As QueryDesigner.Documents.WorldTreeObject, ByVal ConditionsObject As QueryDesigner.Documents.Conditions, ByRef ParentDocument As QueryDesigner.Documents.ERDocument, ByVal ConnObj As DBInstance.DatabaseClasses.ConnectionObject, ByVal WebServiceURL As String, ByRef ParentQuery As QueryDesigner.Documents.QueryDocument)
         Me.InitializeComponent()
         m_ParentQuery = ParentQuery
         WorldObject = n
@@ -297,7 +297,7 @@ NextWorldNode:
         Dim m_QueryId As String = ""
         Dim m_AliasValue As String = ""
         Dim m_TableObj As QueryDesigner.QueryDesignObjects.TableDesignObject = Nothing
-        Dim DEField As BrasaZa.DatabaseClasses.FileStructure = Nothing
+        Dim DEField As DBInstance.DatabaseClasses.FileStructure = Nothing
         Dim FieldName As String = ""
 
         Dim pNode As String = ""

@@ -31,7 +31,7 @@ Partial Public Class ConditionBuilder
         Dim strOperator As String = ""
 
         Dim tblCheck As QueryDesigner.QueryDesignObjects.TableDesignObject = Nothing 'for comparing tables added to query
-        Dim connCheck As BrasaZa.DatabaseClasses.ConnectionObject = Nothing 'for verifying which db connection the table belongs to
+        Dim connCheck As DBInstance.DatabaseClasses.ConnectionObject = Nothing 'for verifying which db connection the table belongs to
         Dim GoodTable As Boolean = False 'for determining if table has been added to query or not
         Dim oFields As DatabaseClasses.DBInstance = New BrasaZa.DatabaseClasses.DBInstance()
         Dim dtResults As DataTable = Nothing

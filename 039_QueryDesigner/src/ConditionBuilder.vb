@@ -30,7 +30,7 @@ Partial Public Class ConditionBuilder
     ''' Dim at class level declares a Private field.
     ''' </summary>
     Dim WorldObject As Documents.WorldTreeObject
-    Dim WorldConnectionObject As BrasaZa.DatabaseClasses.ConnectionObject
+    Dim WorldConnectionObject As DBInstance.DatabaseClasses.ConnectionObject
     Dim m_WebServiceDescriptor As String
     ''' <summary>
     ''' Hashtable keys and values are typed Object, so readers must cast what they take out. A

@@ -427,7 +427,7 @@ Partial Public Class DatabaseConnectionInfo
     ''' </summary>
     Private Sub btnTest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTest.Click
 
-        Dim dbObj As DBInstance = Nothing
+        Dim dbObj As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim Err As Boolean = False
         Dim connObj As New ConnectionObject
 
@@ -436,7 +436,7 @@ Partial Public Class DatabaseConnectionInfo
 
             connObj = BuildConnectionObject()
 
-            dbObj = New DBInstance(connObj.BuildConnectString, connObj.ConnectionType)
+            dbObj = New BrasaZa.DatabaseClasses.DBInstance(connObj.BuildConnectString, connObj.ConnectionType)
             dbObj.Connect()
 
         Catch ex As Exception

@@ -635,8 +635,8 @@ Public Class DataSetBuilder
     ''' captioned "Name [Alias]". With exactly one query they become the dataset result instead.
     ''' </summary>
     Private Sub ExecuteSingleQuery(ByVal obj As DatasetQuery, ByVal originator As Object)
-        Dim dbInstance As DBInstance
-        Dim dbInstanceLocalQuery As DBInstance
+        Dim dbInstance As BrasaZa.DatabaseClasses.DBInstance
+        Dim dbInstanceLocalQuery As BrasaZa.DatabaseClasses.DBInstance
 
         Dim dbCmd As DbCommand
         Dim dbConn As DbConnection
@@ -662,7 +662,7 @@ Public Class DataSetBuilder
 
         lastError = ""
 
-        dbInstance = New DBInstance
+        dbInstance = New BrasaZa.DatabaseClasses.DBInstance
         cws = Nothing
         dbInstanceLocalQuery = Nothing
         dbConn = Nothing
@@ -1186,19 +1186,19 @@ Public Class DataSetBuilder
                     ' The query type follows the connection type chosen in the wizard, so the icon
                     ' matches. Any other connection type leaves the type unchanged.
                     Select Case dbisw.LocalDataObject.ConnObject.ConnectionType
-                        Case BrasaZa.DatabaseClasses.ConnectionTypes.ctExcel
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.ctExcel
                             CType(sender, DatasetQuery).DatasetQueryType = DatasetQuery.DatasetQueryTypes.Excel
-                        Case BrasaZa.DatabaseClasses.ConnectionTypes.ctAccess
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.ctAccess
                             CType(sender, DatasetQuery).DatasetQueryType = DatasetQuery.DatasetQueryTypes.Access
-                        Case BrasaZa.DatabaseClasses.ConnectionTypes.ctODBC
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.ctODBC
                             CType(sender, DatasetQuery).DatasetQueryType = DatasetQuery.DatasetQueryTypes.ODBC
-                        Case BrasaZa.DatabaseClasses.ConnectionTypes.ctOLEDB
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.ctOLEDB
                             CType(sender, DatasetQuery).DatasetQueryType = DatasetQuery.DatasetQueryTypes.OLEDB
-                        Case BrasaZa.DatabaseClasses.ConnectionTypes.ctSQLServer
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.ctSQLServer
                             CType(sender, DatasetQuery).DatasetQueryType = DatasetQuery.DatasetQueryTypes.MSSQL
-                        Case BrasaZa.DatabaseClasses.ConnectionTypes.ctOracle
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.ctOracle
                             CType(sender, DatasetQuery).DatasetQueryType = DatasetQuery.DatasetQueryTypes.ORACLE
-                        Case BrasaZa.DatabaseClasses.ConnectionTypes.ctMySql
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.ctMySql
                             CType(sender, DatasetQuery).DatasetQueryType = DatasetQuery.DatasetQueryTypes.MYSQL
                     End Select
 

@@ -5,12 +5,12 @@
 Public Class EventsSetupForm
     Inherits BrasaZa.GenericTableDataEditor
     Private m_SaveClicked As Boolean = False
-    Private m_ConnectionObject As BrasaZa.DatabaseClasses.ConnectionObject
+    Private m_ConnectionObject As DBInstance.DatabaseClasses.ConnectionObject
     Private m_UserName As String
     '-----------------------------------------------------------------------------------------------------------
     'CONSTRUCTOR
     '-----------------------------------------------------------------------------------------------------------
-    Public Sub New(ByVal DbConn As BrasaZa.DatabaseClasses.ConnectionObject,
+    Public Sub New(ByVal DbConn As DBInstance.DatabaseClasses.ConnectionObject,
                    ByVal DbDateFormat As String,
                    ByVal SourceType As SourceTypes,
                    ByVal RecordSet As DataTable,

@@ -10,7 +10,7 @@ Imports System.Text
 
 Public Class ForecastAddItems
 
-    Private ForecastDBI As DBInstance
+    Private ForecastDBI As BrasaZa.DatabaseClasses.DBInstance
     Private ForecastDB As Common.DbConnection
     Private m_IsConnected As Boolean
     Private m_RowsPerTransaction As Integer
@@ -282,7 +282,7 @@ Public Class ForecastAddItems
     ''' m_IsConnected stays False and Load skips the grid setup.
     ''' </summary>
     Public Sub Connect()
-        ForecastDBI = New DBInstance(Me.m_ConnObject.BuildConnectString, Me.m_ConnObject.ConnectionType)
+        ForecastDBI = New BrasaZa.DatabaseClasses.DBInstance(Me.m_ConnObject.BuildConnectString, Me.m_ConnObject.ConnectionType)
         ForecastDB = ForecastDBI.Connect
         If ForecastDB.State = ConnectionState.Connecting Or ForecastDB.State = ConnectionState.Open Then
             m_IsConnected = True

@@ -9,7 +9,7 @@ Public Class ForecastBuilderUIrw
     Private m_RunType As ForecastGlobals.RunTypes
 
     Private m_Definition As ForecastDefinition
-    Private m_ForecastDbConnectionObject As BrasaZa.DatabaseClasses.ConnectionObject
+    Private m_ForecastDbConnectionObject As DBInstance.DatabaseClasses.ConnectionObject
     Private m_Log As String
     Private nl As String = vbNewLine
     Private m_CancelFlag As Boolean
@@ -22,7 +22,7 @@ Public Class ForecastBuilderUIrw
 
     Event RefreshInterfaceEvent(ByVal Def As ForecastDefinition, ByVal FromForm As Object)
     '-------------------------------------------------------------------------------------------------------
-    Public Sub New(ByVal Definition As ForecastDefinition, ByVal ForecastDbConnObj As BrasaZa.DatabaseClasses.ConnectionObject, ByVal RunType As ForecastGlobals.RunTypes)
+    Public Sub New(ByVal Definition As ForecastDefinition, ByVal ForecastDbConnObj As DBInstance.DatabaseClasses.ConnectionObject, ByVal RunType As ForecastGlobals.RunTypes)
 
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
@@ -38,7 +38,7 @@ Public Class ForecastBuilderUIrw
     End Sub
 
     Public Sub New(ByVal Definition As ForecastDefinition, _
-    ByVal ForecastDbConnObj As BrasaZa.DatabaseClasses.ConnectionObject, _
+    ByVal ForecastDbConnObj As DBInstance.DatabaseClasses.ConnectionObject, _
     ByVal RunType As ForecastGlobals.RunTypes, _
     ByVal ReGenerateWHEREClause As String)
 

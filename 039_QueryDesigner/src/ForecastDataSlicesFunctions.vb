@@ -9,7 +9,7 @@ Public Class ForecastDataSlicesFunctions
   Private m_WebServiceURL As String
   Private m_AppSeparator As String
   
-  Private DBI As DBInstance
+  Private DBI As BrasaZa.DatabaseClasses.DBInstance
   Private DB As Data.Common.DbConnection
   Private m_ConnObject As ConnectionObject
   Private m_IsConnected As Boolean
@@ -86,11 +86,11 @@ Public Class ForecastDataSlicesFunctions
     End Set
   End Property
 
-  Public Property DBInstance() As DBInstance
+  Public Property DBInstance() As BrasaZa.DatabaseClasses.DBInstance
     Get
       Return DBI
     End Get
-    Set(ByVal value As DBInstance)
+    Set(ByVal value As BrasaZa.DatabaseClasses.DBInstance)
       DBI = value
     End Set
   End Property
@@ -145,7 +145,7 @@ Public Class ForecastDataSlicesFunctions
   End Property
 
   Public Sub Connect()
-    DBI = New DBInstance(m_ConnObject.BuildConnectString, m_ConnObject.ConnectionType)
+    DBI = New BrasaZa.DatabaseClasses.DBInstance(m_ConnObject.BuildConnectString, m_ConnObject.ConnectionType)
     DB = DBI.Connect
     ' A connection that is still Connecting counts as connected. The table check runs only in that
     ' case or when the connection is Open.

@@ -513,7 +513,7 @@ Partial Public Class ForecastDocumentUI
         sTemp = val
         sTemp = sTemp.Replace("'", "''")
 
-        If m_ConnObject.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.OleDb Then
+        If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.OleDb Then
             sTemp = sTemp.Replace("\", "\\")
         End If
 

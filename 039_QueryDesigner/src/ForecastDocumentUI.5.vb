@@ -32,7 +32,7 @@ Partial Public Class ForecastDocumentUI
         Dim FirstCustomer As Boolean
         Dim key2() As DataColumn
         Dim EnforcePK As Boolean
-        Dim fstruct As New BrasaZa.DatabaseClasses.FileStructure
+        Dim fstruct As New DBInstance.DatabaseClasses.FileStructure
         Dim LastSelectedCustomerFound As Boolean = False
         Dim tempWhereClauseDataFilter As String = ""
 

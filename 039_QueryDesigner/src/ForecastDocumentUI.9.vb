@@ -126,7 +126,7 @@ Partial Public Class ForecastDocumentUI
 
         Dim where As String = ""
         Dim FieldName As String = ""
-        Dim cvt As New BrasaZa.DatabaseClasses.FileStructure
+        Dim cvt As New DBInstance.DatabaseClasses.FileStructure
         Dim wrapped As String
         Dim i As Integer = 0
         Dim val As Object

@@ -105,7 +105,7 @@ Partial Public Class ForecastDocumentUI
     Friend WithEvents btnSubtractDecimals As DevExpress.XtraBars.BarButtonItem
 
     'this will be the document holder of business rules
-    Private m_ConnObject As BrasaZa.DatabaseClasses.ConnectionObject
+    Private m_ConnObject As DBInstance.DatabaseClasses.ConnectionObject
     ''' <summary>
     ''' String fields start as Nothing. VB's = operator treats Nothing as equal to "", but calling a
     ''' member such as Length on it throws NullReferenceException.

@@ -18,7 +18,7 @@ Imports NorteVo
 
 Public Class ForecastErrorReport
     Private m_ConnObject As ConnectionObject
-    Private DBI As DBInstance
+    Private DBI As BrasaZa.DatabaseClasses.DBInstance
     Private DB As DbConnection
     Private m_AppSeparator As String
     Private m_IsOwner As Boolean
@@ -158,7 +158,7 @@ Public Class ForecastErrorReport
 
             ' The connection is kept open after the query. It is released by the next refresh or
             ' when the form closes.
-            Me.DBI = New DBInstance(Me.m_ConnObject.BuildConnectString, Me.m_ConnObject.ConnectionType)
+            Me.DBI = New BrasaZa.DatabaseClasses.DBInstance(Me.m_ConnObject.BuildConnectString, Me.m_ConnObject.ConnectionType)
             Me.DBI.Connect()
             Me.DB = Me.DBI.DBConnectionObject
 

@@ -19,7 +19,7 @@ Public Class ForecastEventManagement
 #Region "Private Member Variables"
 
     Private m_Definition As ForecastDefinition
-    Private m_ConnectionObject As BrasaZa.DatabaseClasses.ConnectionObject
+    Private m_ConnectionObject As DBInstance.DatabaseClasses.ConnectionObject
     Private m_WHERE As String
     Private fgen As ForecastGenerator
     Private m_UsageScope As Scope
@@ -76,7 +76,7 @@ Public Class ForecastEventManagement
 
 #Region "Public Functions"
 
-    Public Sub Initialize(ByVal Definition As ForecastDefinition, ByVal ConnObj As BrasaZa.DatabaseClasses.ConnectionObject, ByVal WHEREClause As String, ByVal UsageScope As Scope, ByVal HistoryRecordId As Integer)
+    Public Sub Initialize(ByVal Definition As ForecastDefinition, ByVal ConnObj As DBInstance.DatabaseClasses.ConnectionObject, ByVal WHEREClause As String, ByVal UsageScope As Scope, ByVal HistoryRecordId As Integer)
         m_Definition = Definition
         m_ConnectionObject = ConnObj
         m_WHERE = WHEREClause

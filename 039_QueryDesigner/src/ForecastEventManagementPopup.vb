@@ -1,6 +1,6 @@
 Public Class ForecastEventManagementPopup
     Private m_Definition As ForecastDefinition
-    Private m_ConnectionObject As BrasaZa.DatabaseClasses.ConnectionObject
+    Private m_ConnectionObject As DBInstance.DatabaseClasses.ConnectionObject
     Private m_WHERE As String
     Private fgen As ForecastGenerator
     Private m_UsageScope As ForecastEventManagement.Scope
@@ -10,7 +10,7 @@ Public Class ForecastEventManagementPopup
     ''' Values are only kept here and handed to the event control on Load.
     ''' </summary>
     Public Sub New(ByVal Definition As ForecastDefinition, _
-                   ByVal ConnObj As BrasaZa.DatabaseClasses.ConnectionObject, _
+                   ByVal ConnObj As DBInstance.DatabaseClasses.ConnectionObject, _
                    ByVal WHEREClause As String, _
                    ByVal UsageScope As ForecastEventManagement.Scope, _
                    ByVal HistoryRecordId As Integer)

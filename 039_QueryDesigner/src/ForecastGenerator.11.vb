@@ -502,7 +502,7 @@ Partial Public Class ForecastGenerator
 
                     'Build Insert Statements inside the loop, then
                     'Execute Commands outside loop
-                    If ForecastDbConnectionObject.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.SQLLite Then
+                    If ForecastDbConnectionObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.SQLLite Then
 
                         If FIRSTInsertStatement Then
                             FIRSTInsertStatement = False

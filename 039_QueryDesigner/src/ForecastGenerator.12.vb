@@ -43,7 +43,7 @@ Partial Public Class ForecastGenerator
         Dim CodeFile As DefaultDateFormatsFile = Nothing
         Dim Proceed As Boolean = True
         Dim Rows_Per_Trans As Integer
-        Dim DBI As DBInstance = Nothing
+        Dim DBI As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim DbConn As DbConnection = Nothing
         Dim SQLString As String = ""
         Dim SQLResult As String = ""
@@ -78,7 +78,7 @@ Partial Public Class ForecastGenerator
             '***************************************************************************
             ' Make the Forecast Connection
             '***************************************************************************
-            DBI = New DBInstance(lds.ConnectionString, lds.ConnObject.ConnectionType)
+            DBI = New BrasaZa.DatabaseClasses.DBInstance(lds.ConnectionString, lds.ConnObject.ConnectionType)
             DbConn = DBI.Connect()
 
             ' Without a connection, table creation and the name list are skipped, and the name
@@ -296,7 +296,7 @@ Partial Public Class ForecastGenerator
                             , ByVal RowsPerTransaction As Integer)
 
         Dim ConnDb As DbConnection = Nothing
-        Dim DBI As DBInstance = Nothing
+        Dim DBI As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim SQLString As String = ""
         Dim ErrorMessage As String = ""
         Dim NumRows As Integer = 0
@@ -339,7 +339,7 @@ Partial Public Class ForecastGenerator
         Dim bMultipleRowsMultiTransactions As Boolean = True
 
         Try
-            DBI = New DBInstance(OutputDataSource.ConnectionString, OutputDataSource.ConnObject.ConnectionType)
+            DBI = New BrasaZa.DatabaseClasses.DBInstance(OutputDataSource.ConnectionString, OutputDataSource.ConnObject.ConnectionType)
             ConnDb = DBI.Connect()
             ' On Oracle, the date format passed in is replaced by the configured default, right
             ' after the session date format is set.

@@ -26,8 +26,8 @@ Partial Public Class ForecastGenerator
         Dim PercentDone As Integer = 0
         Dim ErrorString As String = ""
 
-        Dim FS As BrasaZa.DatabaseClasses.FileStructure = Nothing
-        Dim FSC As BrasaZa.DatabaseClasses.FileStructureCollection = Nothing
+        Dim FS As DBInstance.DatabaseClasses.FileStructure = Nothing
+        Dim FSC As DBInstance.DatabaseClasses.FileStructureCollection = Nothing
         Dim FieldValue As String = ""
         Dim DateValue As Date = Nothing
         Dim SourceRowCount As Integer = 0
@@ -193,7 +193,7 @@ Partial Public Class ForecastGenerator
                         ' "VALUES(...)," for the first row, then "(...)," for each later row.
                         ' Other connection types get one full INSERT per row ending in ";", and
                         ' the whole batch is sent in a single call.
-                        If Me.ForecastDbConnectionObject.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.SQLite Then
+                        If Me.ForecastDbConnectionObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.SQLite Then
                             If FirstTime Then
                                 FirstTime = False
 
@@ -340,8 +340,8 @@ far2:
         Dim PercentDone As Integer = 0
         Dim ErrorString As String = ""
 
-        Dim FS As BrasaZa.DatabaseClasses.FileStructure = Nothing
-        Dim FSC As BrasaZa.DatabaseClasses.FileStructureCollection = Nothing
+        Dim FS As DBInstance.DatabaseClasses.FileStructure = Nothing
+        Dim FSC As DBInstance.DatabaseClasses.FileStructureCollection = Nothing
         Dim FieldValue As String = ""
         Dim DateValue As Date = Nothing
         Dim SourceRowCount As Integer = 0
@@ -540,7 +540,7 @@ far2:
 
                         ' Batching rules are the same as in LoadStagingFromLocal: one multi-row
                         ' INSERT for SQLite, one statement per row otherwise.
-                        If Me.ForecastDbConnectionObject.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.SQLite Then
+                        If Me.ForecastDbConnectionObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.SQLite Then
                             If FirstTime Then
                                 FirstTime = False
 

@@ -517,8 +517,8 @@ Partial Public Class ForecastGenerator
 
         Dim SQL As String = ""
         Dim fld As String = ""
-        Dim fs As BrasaZa.DatabaseClasses.FileStructure
-        Dim fsc As BrasaZa.DatabaseClasses.FileStructureCollection
+        Dim fs As DBInstance.DatabaseClasses.FileStructure
+        Dim fsc As DBInstance.DatabaseClasses.FileStructureCollection
         Dim BlockID As Integer = 0
         Dim NumGroupFields As Integer = 0
 
@@ -635,8 +635,8 @@ Partial Public Class ForecastGenerator
     Function BuildHistoryInsertStatementTemplate() As String
         Dim SQL As String = ""
         Dim fld As String = ""
-        Dim fs As BrasaZa.DatabaseClasses.FileStructure
-        Dim fsc As BrasaZa.DatabaseClasses.FileStructureCollection
+        Dim fs As DBInstance.DatabaseClasses.FileStructure
+        Dim fsc As DBInstance.DatabaseClasses.FileStructureCollection
         Dim BlockID As Integer = 0
         Dim NumGroupFields As Integer = 0
 

@@ -9,9 +9,9 @@ Partial Public Class ForecastGenerator
     Private Def As ForecastDefinition
 
     Private ForecastDbConnectionObject As ConnectionObject
-    Public ForecastDBI As DBInstance   'Common Foundation's database instance
+    Public ForecastDBI As BrasaZa.DatabaseClasses.DBInstance   'Common Foundation's database instance
     Private ForecastDB As Common.DbConnection   'The RSIData DbConnection object
-    Private ForecastDBIReader As DBInstance   'Common Foundation's database instance
+    Private ForecastDBIReader As BrasaZa.DatabaseClasses.DBInstance   'Common Foundation's database instance
     Private ForecastDBReader As Common.DbConnection   'The RSIData DbConnection object
 
     ''' <summary>
@@ -36,11 +36,11 @@ Partial Public Class ForecastGenerator
         Def = Definition
         ForecastDbConnectionObject = ForecastDbConnObj
 
-        ForecastDBI = New DBInstance(ForecastDbConnectionObject.BuildConnectString, ForecastDbConnectionObject.ConnectionType)
+        ForecastDBI = New BrasaZa.DatabaseClasses.DBInstance(ForecastDbConnectionObject.BuildConnectString, ForecastDbConnectionObject.ConnectionType)
         ForecastDBI.Connect()
         ForecastDB = ForecastDBI.DBConnectionObject
 
-        ForecastDBIReader = New DBInstance(ForecastDbConnectionObject.BuildConnectString, ForecastDbConnectionObject.ConnectionType)
+        ForecastDBIReader = New BrasaZa.DatabaseClasses.DBInstance(ForecastDbConnectionObject.BuildConnectString, ForecastDbConnectionObject.ConnectionType)
         ForecastDBIReader.Connect()
         ForecastDBReader = ForecastDBIReader.DBConnectionObject
 
@@ -287,7 +287,7 @@ Partial Public Class ForecastGenerator
         Dim sSql As String = ""
         Dim SourceConnectString As String = ""
         Dim stagingSql As String = ""
-        Dim SourceDB As DBInstance = Nothing
+        Dim SourceDB As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim DbMapping As String = ""
         Dim QSC As FileStructureCollection = Nothing
 
@@ -310,7 +310,7 @@ Partial Public Class ForecastGenerator
                     Log += mNL & "Source Connect String in BuildStagingTable(): = " & MaskConnectStringForLog(SourceConnectString) & mNL
 
                     Try
-                        SourceDB = New DBInstance(SourceConnectString, Def.LDS.ConnObject.ConnectionType)
+                        SourceDB = New BrasaZa.DatabaseClasses.DBInstance(SourceConnectString, Def.LDS.ConnObject.ConnectionType)
                         SourceDB.Connect()
 
                         ' For SQL Server the mapping comes from the database named in the connect

@@ -233,7 +233,7 @@ Partial Public Class ForecastGeneratorRw
 		Dim DupeCount As Integer = 0
 		Dim DupeCheckTable As Hashtable = New Hashtable
 		Dim DupeString As String = ""
-		Dim Fields As BrasaZa.DatabaseClasses.FileStructure = New BrasaZa.DatabaseClasses.FileStructure()
+		Dim Fields As DBInstance.DatabaseClasses.FileStructure = New DBInstance.DatabaseClasses.FileStructure()
 
 		Log = Log & mNL & "----------------------------------------------------------" & mNL
 
@@ -517,7 +517,7 @@ Partial Public Class ForecastGeneratorRw
 		Dim SalesUnitsString As String
 		Dim SalesDollarsString As String
 		Dim SalesCostString As String
-		Dim Fields As BrasaZa.DatabaseClasses.FileStructure = New BrasaZa.DatabaseClasses.FileStructure
+		Dim Fields As DBInstance.DatabaseClasses.FileStructure = New DBInstance.DatabaseClasses.FileStructure
 		Dim NL As String = mNL
 		Dim GroupFieldsList As String
 		Dim RecordCount As Integer = 0
@@ -539,7 +539,7 @@ Partial Public Class ForecastGeneratorRw
 
 			SampleSize = Results.Count
 
-			If m_ConnObject.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.MSSQLServer Then
+			If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.MSSQLServer Then
 				NL = " "
 			End If
 
@@ -619,7 +619,7 @@ Partial Public Class ForecastGeneratorRw
 			StmtInsert = ""
 
 			' build the create table DDL (data definition statement)
-			Dim Schema As BrasaZa.DatabaseClasses.FileStructureCollection = ForecastDBI.GetQuerySchema(str, m_ConnObject.ConnectionType.ToString)
+			Dim Schema As DBInstance.DatabaseClasses.FileStructureCollection = ForecastDBI.GetQuerySchema(str, m_ConnObject.ConnectionType.ToString)
 
 			StmtDropTable = "DROP TABLE " & TableName
 			Log = Log & vbNewLine & "Generated in WriteHistoryPivotData()" & mNL & StmtDropTable

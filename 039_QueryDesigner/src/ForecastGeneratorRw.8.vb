@@ -400,7 +400,7 @@ Partial Public Class ForecastGeneratorRw
                     ModelLogInsertValues.Append(prep(ModelLog))
 
                     ' Build the string for writing into Model Log Table
-                    If m_ConnObject.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.MySQL Then
+                    If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.MySQL Then
 
                         If UpdateFlag Then
                             UpdateFlag = False
@@ -485,7 +485,7 @@ Partial Public Class ForecastGeneratorRw
                         PessimisticValues.Append(MajorStr & prep(Format(Now, m_ConnObject.DefaultDateFormat)))
 
                         'Build the string for writing
-                        If m_ConnObject.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.MySQL Then
+                        If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.MySQL Then
 
                             If Started Then
                                 Started = False
@@ -563,7 +563,7 @@ Partial Public Class ForecastGeneratorRw
                         If RunType <> ForecastGlobals.RunTypes.HistoryOnly Then
                             ' Insert the Data into the Forecast table
                             '--------------------------------------------------------
-                            If m_ConnObject.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.Oracle Then
+                            If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.Oracle Then
                                 ForecastInsertBatchQuery = ForecastDBI.FormatBatchSQLForOracle(ForecastInsertBatchQuery)
                             End If
                             ReturnId = ForecastDBI.RunNonQuery(ForecastDB, ForecastInsertBatchQuery, 1800, ErrMsg)
@@ -572,7 +572,7 @@ Partial Public Class ForecastGeneratorRw
                                 Log &= LineBreak & "ERROR: Writing Forecast Data:" & LineBreak & ErrMsg
                             End If
 
-                            If m_ConnObject.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.Oracle Then
+                            If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.Oracle Then
                                 LogInsertBatchQuery = "BEGIN " & LogInsertBatchQuery & " END;"
                             End If
                             'Now Do the LogInsert
@@ -637,7 +637,7 @@ Partial Public Class ForecastGeneratorRw
                         End If
 
                         If ForecastInsertBatchQuery.Trim <> "" Then
-                            If m_ConnObject.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.Oracle Then
+                            If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.Oracle Then
                                 ForecastInsertBatchQuery = ForecastDBI.FormatBatchSQLForOracle(ForecastInsertBatchQuery)
                             End If
                             ReturnId = ForecastDBI.RunNonQuery(ForecastDB, ForecastInsertBatchQuery, 1800, ErrMsg)
@@ -665,7 +665,7 @@ Partial Public Class ForecastGeneratorRw
                             End If
                         End If
 
-                        If m_ConnObject.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.Oracle Then
+                        If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.Oracle Then
                             LogInsertBatchQuery = "BEGIN " & LogInsertBatchQuery & " END;"
                         End If
 

@@ -665,32 +665,32 @@ Partial Public Class ForecastGeneratorRw
 
            'Check max length for SqlServer
            Select Case m_ConnObject.ConnectionType
-               Case BrasaZa.DatabaseClasses.ConnectionTypes.SQLServer 'SqlServer
+               Case DBInstance.DatabaseClasses.ConnectionTypes.SQLServer 'SqlServer
                    If strReturn.Length > 128 Then
                        strReturn = strReturn.Substring(0, 128)
                    End If
 
-               Case BrasaZa.DatabaseClasses.ConnectionTypes.SQLite 'SQLite
+               Case DBInstance.DatabaseClasses.ConnectionTypes.SQLite 'SQLite
                    If strReturn.Length > 64 Then
                        strReturn = strReturn.Substring(0, 64)
                    End If
 
-               Case BrasaZa.DatabaseClasses.ConnectionTypes.Oracle 'Oracle
+               Case DBInstance.DatabaseClasses.ConnectionTypes.Oracle 'Oracle
                    If strReturn.Length > 30 Then
                        strReturn = strReturn.Substring(0, 30)
                    End If
 
-               Case BrasaZa.DatabaseClasses.ConnectionTypes.Unknown 'Unknown
+               Case DBInstance.DatabaseClasses.ConnectionTypes.Unknown 'Unknown
                    If strReturn.Length > 30 Then
                        strReturn = strReturn.Substring(0, 30)
                    End If
 
-               Case BrasaZa.DatabaseClasses.ConnectionTypes.DB2 'DB2
+               Case DBInstance.DatabaseClasses.ConnectionTypes.DB2 'DB2
                    If strReturn.Length > 30 Then
                        strReturn = strReturn.Substring(0, 30)
                    End If
 
-               Case BrasaZa.DatabaseClasses.ConnectionTypes.Informix 'Informix
+               Case DBInstance.DatabaseClasses.ConnectionTypes.Informix 'Informix
                    If strReturn.Length > 64 Then
                        strReturn = strReturn.Substring(0, 64)
                    End If

@@ -69,7 +69,7 @@ Partial Public Class ForecastGeneratorRw
 
                 ' SQL Server gets one INSERT with a multi-row VALUES list per batch. Every other
                 ' connection type gets a separate INSERT statement per row, joined with "; ".
-                If m_ConnObject.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.MicrosoftSQLServer Then
+                If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.MicrosoftSQLServer Then
                     'Use the new version of insert for SQL Server, will allow batching
                     If FirstInLoop Then
                         FirstInLoop = False
@@ -96,7 +96,7 @@ Partial Public Class ForecastGeneratorRw
                     If buf.Chars(buf.Length - 1) = "," Then
                         buf = buf.Substring(0, buf.Length - 1)
                     End If
-                    If m_ConnObject.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.Oracle Then
+                    If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.Oracle Then
                         ' Oracle batches are passed through FormatBatchSQLForOracle before
                         ' running.
                         buf = Me.ForecastDBI.FormatBatchSQLForOracle(buf)
@@ -129,7 +129,7 @@ Partial Public Class ForecastGeneratorRw
             If buf.Length > 0 AndAlso buf.Chars(buf.Length - 1) = "," Then
                 buf = buf.Substring(0, buf.Length - 1)
             End If
-            If m_ConnObject.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.Oracle Then
+            If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.Oracle Then
                 buf = Me.ForecastDBI.FormatBatchSQLForOracle(buf)
             End If
             SqlCount = ForecastDBI.RunNonQuery(Me.m_ConnObject, buf, 1800, Errs)
@@ -308,7 +308,7 @@ Partial Public Class ForecastGeneratorRw
         Dim ErrBuf As String = ""
         Dim sql As String = ""
         Dim Errs As String = ""
-        Dim fld As BrasaZa.DatabaseClasses.FileStructure
+        Dim fld As DBInstance.DatabaseClasses.FileStructure
 
         If Me.Def Is Nothing Then Exit Sub
         If Me.IsForecastDatabaseOpen = False Then
@@ -316,8 +316,8 @@ Partial Public Class ForecastGeneratorRw
             Throw New System.Exception("Forecast database is not open")
         End If
         Try
-            Dim fs As New BrasaZa.DatabaseClasses.FileStructureCollection
-            fld = New BrasaZa.DatabaseClasses.FileStructure
+            Dim fs As New DBInstance.DatabaseClasses.FileStructureCollection
+            fld = New DBInstance.DatabaseClasses.FileStructure
             ' The columns are declared in the same order as BuildModelFieldListForSQL, which
             ' INSERT and SELECT also use.
             fld.ActualColumnName = "KEYID"
@@ -328,7 +328,7 @@ Partial Public Class ForecastGeneratorRw
             fld.Datatype = "VARCHAR"
             fs.Add(fld)
 
-            fld = New BrasaZa.DatabaseClasses.FileStructure
+            fld = New DBInstance.DatabaseClasses.FileStructure
             fld.ActualColumnName = "MODEL_TYPE"
             fld.AliasColumnName = "MODEL_TYPE"
             fld.SimpleColumnName = "MODEL_TYPE"
@@ -337,7 +337,7 @@ Partial Public Class ForecastGeneratorRw
             fld.Datatype = "INTEGER"
             fs.Add(fld)
 
-            fld = New BrasaZa.DatabaseClasses.FileStructure
+            fld = New DBInstance.DatabaseClasses.FileStructure
             fld.ActualColumnName = "EXSM_TYPE"
             fld.AliasColumnName = "EXSM_TYPE"
             fld.SimpleColumnName = "EXSM_TYPE"
@@ -346,7 +346,7 @@ Partial Public Class ForecastGeneratorRw
             fld.Datatype = "INTEGER"
             fs.Add(fld)
 
-            fld = New BrasaZa.DatabaseClasses.FileStructure
+            fld = New DBInstance.DatabaseClasses.FileStructure
             fld.ActualColumnName = "VSM_TYPE"
             fld.AliasColumnName = "VSM_TYPE"
             fld.SimpleColumnName = "VSM_TYPE"
@@ -355,7 +355,7 @@ Partial Public Class ForecastGeneratorRw
             fld.Datatype = "INTEGER"
             fs.Add(fld)
 
-            fld = New BrasaZa.DatabaseClasses.FileStructure
+            fld = New DBInstance.DatabaseClasses.FileStructure
             fld.ActualColumnName = "VSM_SALYP_VALUE"
             fld.AliasColumnName = "VSM_SALYP_VALUE"
             fld.SimpleColumnName = "VSM_SALYP_VALUE"
@@ -366,7 +366,7 @@ Partial Public Class ForecastGeneratorRw
             fld.Datatype = "DECIMAL"
             fs.Add(fld)
 
-            fld = New BrasaZa.DatabaseClasses.FileStructure
+            fld = New DBInstance.DatabaseClasses.FileStructure
             fld.ActualColumnName = "VSM_SALYI_VALUE"
             fld.AliasColumnName = "VSM_SALYI_VALUE"
             fld.SimpleColumnName = "VSM_SALYI_VALUE"
@@ -377,7 +377,7 @@ Partial Public Class ForecastGeneratorRw
             fld.Datatype = "DECIMAL"
             fs.Add(fld)
 
-            fld = New BrasaZa.DatabaseClasses.FileStructure
+            fld = New DBInstance.DatabaseClasses.FileStructure
             fld.ActualColumnName = "VSM_FIXED_VALUE"
             fld.AliasColumnName = "VSM_FIXED_VALUE"
             fld.SimpleColumnName = "VSM_FIXED_VALUE"
@@ -388,7 +388,7 @@ Partial Public Class ForecastGeneratorRw
             fld.Datatype = "DECIMAL"
             fs.Add(fld)
 
-            fld = New BrasaZa.DatabaseClasses.FileStructure
+            fld = New DBInstance.DatabaseClasses.FileStructure
             fld.ActualColumnName = "CFIT_TYPE"
             fld.AliasColumnName = "CFIT_TYPE"
             fld.SimpleColumnName = "CFIT_TYPE"

@@ -21,10 +21,10 @@ Partial Public Class ForecastGeneratorRw
     Private Def As ForecastDefinition
     Private m_ConnObject As ConnectionObject
 
-    Public ForecastDBI As DBInstance
+    Public ForecastDBI As BrasaZa.DatabaseClasses.DBInstance
     Private ForecastDB As System.Data.Common.DbConnection
 
-    Private ForecastDBIReader As DBInstance
+    Private ForecastDBIReader As BrasaZa.DatabaseClasses.DBInstance
     Private ForecastDBReader As System.Data.Common.DbConnection
 
     Public Sequence As SequenceGeneratorDB
@@ -95,11 +95,11 @@ Partial Public Class ForecastGeneratorRw
 
         ' Two separate connections are opened on the same connect string. Commands run through
         ' ForecastDB, and ForecastDBReader is kept apart for reads.
-        ForecastDBI = New DBInstance(m_ConnObject.BuildConnectString, m_ConnObject.ConnectionType)
+        ForecastDBI = New BrasaZa.DatabaseClasses.DBInstance(m_ConnObject.BuildConnectString, m_ConnObject.ConnectionType)
         ForecastDBI.Connect()
         ForecastDB = ForecastDBI.DBConnectionObject
 
-        ForecastDBIReader = New DBInstance(m_ConnObject.BuildConnectString, m_ConnObject.ConnectionType)
+        ForecastDBIReader = New BrasaZa.DatabaseClasses.DBInstance(m_ConnObject.BuildConnectString, m_ConnObject.ConnectionType)
         ForecastDBIReader.Connect()
         ForecastDBReader = ForecastDBIReader.DBConnectionObject
 

@@ -56,7 +56,7 @@ Partial Public Class ForecastGeneratorRw
         Dim CurrentJulianDateIdx As Integer = 0
         Dim RecordsRead As Integer = 0
 
-        Dim fs As BrasaZa.DatabaseClasses.FileStructure = New BrasaZa.DatabaseClasses.FileStructure()
+        Dim fs As DBInstance.DatabaseClasses.FileStructure = New DBInstance.DatabaseClasses.FileStructure()
 
         Try
             JulianDates = GetJulianDateArrayBasedOnDateGroup(FromDate, ToDate)
@@ -171,7 +171,7 @@ Partial Public Class ForecastGeneratorRw
         Dim ret As DataTable = Nothing
         Dim CurrentRowCount As Integer = 0
 
-        Dim fs As BrasaZa.DatabaseClasses.FileStructure = New BrasaZa.DatabaseClasses.FileStructure()
+        Dim fs As DBInstance.DatabaseClasses.FileStructure = New DBInstance.DatabaseClasses.FileStructure()
 
         Try
             'Fix for the TOTALLY unforgivable situation we've got where there are multiple
@@ -510,8 +510,8 @@ Partial Public Class ForecastGeneratorRw
         Dim SQL As String = ""
         Dim Errors As String = ""
         Dim ProgramErrors As String = ""
-        Dim fs As BrasaZa.DatabaseClasses.FileStructure = Nothing
-        Dim fsC As BrasaZa.DatabaseClasses.FileStructureCollection = Nothing
+        Dim fs As DBInstance.DatabaseClasses.FileStructure = Nothing
+        Dim fsC As DBInstance.DatabaseClasses.FileStructureCollection = Nothing
 
         If IsForecastDatabaseOpen() = False Then
             Log = Log & mNL & "Forecast database is not open in " & _
@@ -521,9 +521,9 @@ Partial Public Class ForecastGeneratorRw
 
         Try
 
-            fsC = New BrasaZa.DatabaseClasses.FileStructureCollection
+            fsC = New DBInstance.DatabaseClasses.FileStructureCollection
 
-            fs = New BrasaZa.DatabaseClasses.FileStructure
+            fs = New DBInstance.DatabaseClasses.FileStructure
             fs.ActualColumnName = "EVENT_ID"
             fs.AliasColumnName = "EVENT_ID"
             fs.SimpleColumnName = "EVENT_ID"
@@ -532,7 +532,7 @@ Partial Public Class ForecastGeneratorRw
             fs.Datatype = "INTEGER"
             fsC.Add(fs)
 
-            fs = New BrasaZa.DatabaseClasses.FileStructure
+            fs = New DBInstance.DatabaseClasses.FileStructure
             fs.ActualColumnName = "EVENT_NAME"
             fs.AliasColumnName = "EVENT_NAME"
             fs.SimpleColumnName = "EVENT_NAME"
@@ -540,7 +540,7 @@ Partial Public Class ForecastGeneratorRw
             fs.Datatype = "VARCHAR"
             fsC.Add(fs)
 
-            fs = New BrasaZa.DatabaseClasses.FileStructure
+            fs = New DBInstance.DatabaseClasses.FileStructure
             fs.ActualColumnName = "EVENT_DESC"
             fs.AliasColumnName = "EVENT_DESC"
             fs.SimpleColumnName = "EVENT_DESC"

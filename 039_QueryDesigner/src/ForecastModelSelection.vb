@@ -20,7 +20,7 @@ Public Class ForecastModelSelection
     Private m_Status As Boolean
     Private m_IsLoading As Boolean
     Private m_Definition As ForecastDefinition
-    Private m_ConnectionObject As BrasaZa.DatabaseClasses.ConnectionObject
+    Private m_ConnectionObject As DBInstance.DatabaseClasses.ConnectionObject
     Private m_WHERE As String
     Private fgen As ForecastGenerator
     Private m_UsageScope As Scope
@@ -49,7 +49,7 @@ Public Class ForecastModelSelection
     ''' can be initialized again.
     ''' </summary>
     Public Sub Initialize(ByVal Definition As ForecastDefinition, _
-                          ByVal ConnObj As BrasaZa.DatabaseClasses.ConnectionObject, _
+                          ByVal ConnObj As DBInstance.DatabaseClasses.ConnectionObject, _
                           ByVal WHEREClause As String, _
                           ByVal UsageScope As Scope, _
                           ByVal HistoryRecordId As Integer)

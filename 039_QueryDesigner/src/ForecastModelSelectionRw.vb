@@ -17,7 +17,7 @@ Public Class ForecastModelSelectionRw
     Private m_Status As Boolean
     Private m_IsLoading As Boolean
     Private m_Definition As ForecastDefinition
-    Private m_ConnectionObject As BrasaZa.DatabaseClasses.ConnectionObject
+    Private m_ConnectionObject As DBInstance.DatabaseClasses.ConnectionObject
     Private fgen As ForecastGeneratorRw
     Private m_KeysCollection As ModelLogInfoCollection 'ModelLogInfoCollections
     Private m_Keys As ArrayList 'dim key values
@@ -111,7 +111,7 @@ Public Class ForecastModelSelectionRw
     ''' Must be called before the form is shown, because Load uses fgen. Definition must not be
     ''' Nothing because its UserName is read below.
     ''' </summary>
-    Public Sub Initialize(ByVal Definition As ForecastDefinition, ByVal ConnObj As BrasaZa.DatabaseClasses.ConnectionObject, _
+    Public Sub Initialize(ByVal Definition As ForecastDefinition, ByVal ConnObj As DBInstance.DatabaseClasses.ConnectionObject, _
                          ByVal Keys As ModelLogInfoCollection)
 
         Dim ModelData As ModelLogInfo

@@ -23,7 +23,7 @@ Public Class ForecastPriceListManagement
     Dim m_CurrentPriceList As String
     Dim ForecastDbConnectionObject As DatabaseClasses.ConnectionObject
 
-    Public Sub New(ByVal ForecastDef As ForecastDefinition, ByVal ConnObject As BrasaZa.DatabaseClasses.ConnectionObject)
+    Public Sub New(ByVal ForecastDef As ForecastDefinition, ByVal ConnObject As DBInstance.DatabaseClasses.ConnectionObject)
 
         ' Dieser Aufruf ist für Windows Form-Designer erforderlich.
         InitializeComponent()

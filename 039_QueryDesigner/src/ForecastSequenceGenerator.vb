@@ -6,7 +6,7 @@ Imports BrasaZa.DatabaseClasses
 Public Class ForecastSequenceGenerator
 
 #Region ""
-    Dim ForecastDBI As DBInstance
+    Dim ForecastDBI As BrasaZa.DatabaseClasses.DBInstance
     Dim ForecastDB As Common.DbConnection
 
 
@@ -65,7 +65,7 @@ Public Class ForecastSequenceGenerator
         Try
             If Not ForecastDbConnectionObject Is Nothing Then
 
-                ForecastDBI = New DBInstance(ForecastDbConnectionObject.BuildConnectString(), ForecastDbConnectionObject.ConnectionType)
+                ForecastDBI = New BrasaZa.DatabaseClasses.DBInstance(ForecastDbConnectionObject.BuildConnectString(), ForecastDbConnectionObject.ConnectionType)
                 ForecastDB = ForecastDBI.Connect()
 
                 updSQL = "UPDATE FCST_SEQUENCE SET ID = ID + 1"
@@ -118,7 +118,7 @@ Public Class ForecastSequenceGenerator
         Try
             If Not ForecastDbConnectionObject Is Nothing Then
 
-                ForecastDBI = New DBInstance(ForecastDbConnectionObject.BuildConnectString(), ForecastDbConnectionObject.ConnectionType)
+                ForecastDBI = New BrasaZa.DatabaseClasses.DBInstance(ForecastDbConnectionObject.BuildConnectString(), ForecastDbConnectionObject.ConnectionType)
                 ForecastDB = ForecastDBI.Connect()
 
                 ' Any table whose simple name matches case-insensitively counts, whatever its
@@ -163,7 +163,7 @@ Public Class ForecastSequenceGenerator
             If Not ForecastDbConnectionObject Is Nothing Then
 
 
-                ForecastDBI = New DBInstance(ForecastDbConnectionObject.BuildConnectString(), ForecastDbConnectionObject.ConnectionType)
+                ForecastDBI = New BrasaZa.DatabaseClasses.DBInstance(ForecastDbConnectionObject.BuildConnectString(), ForecastDbConnectionObject.ConnectionType)
                 ForecastDB = ForecastDBI.Connect()
 
                 ' A failed CREATE, such as when the table already exists, is ignored so the
@@ -212,7 +212,7 @@ Public Class ForecastSequenceGenerator
         Try
             If Not ForecastDbConnectionObject Is Nothing Then
 
-                ForecastDBI = New DBInstance(ForecastDbConnectionObject.BuildConnectString(), ForecastDbConnectionObject.ConnectionType)
+                ForecastDBI = New BrasaZa.DatabaseClasses.DBInstance(ForecastDbConnectionObject.BuildConnectString(), ForecastDbConnectionObject.ConnectionType)
                 ForecastDB = ForecastDBI.Connect()
 
 

@@ -27,7 +27,7 @@ Public Class ForecastStartPage
     Inherits DevExpress.XtraEditors.XtraForm
 
     Private m_SkinDarkColor As System.Drawing.Color
-    Private m_ConnObject As BrasaZa.DatabaseClasses.ConnectionObject
+    Private m_ConnObject As DBInstance.DatabaseClasses.ConnectionObject
     Private m_WebServiceURL As String
     Private m_UserId As Integer
     Private m_UserName As String
@@ -76,7 +76,7 @@ Public Class ForecastStartPage
     ''' </summary>
     Private IsLoading As Boolean = True
 
-    Public Sub New(ByVal ConnObject As BrasaZa.DatabaseClasses.ConnectionObject, ByVal WebServiceURL As String, ByVal UserId As Integer, _
+    Public Sub New(ByVal ConnObject As DBInstance.DatabaseClasses.ConnectionObject, ByVal WebServiceURL As String, ByVal UserId As Integer, _
                    ByVal UserName As String, ByVal Password As String, ByVal SystemAppId As String, _
                    ByVal AppSeparator As String, ByVal AdjustmentPrefix As String)
 
@@ -343,7 +343,7 @@ Public Class ForecastStartPage
 
     Private Sub FillLists()
 
-        Dim dbi As DBInstance = Nothing
+        Dim dbi As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim sqlString As String = ""
         Dim errString As String = ""
         Dim dt As DataTable = Nothing
@@ -365,7 +365,7 @@ Public Class ForecastStartPage
             ' "All" sits at index 0 and is selected below, so the bottom chart starts unfiltered.
             cboCustomer.Properties.Items.Add("All")
 
-            dbi = New DBInstance(m_ConnObject.BuildConnectString, m_ConnObject.ConnectionType)
+            dbi = New BrasaZa.DatabaseClasses.DBInstance(m_ConnObject.BuildConnectString, m_ConnObject.ConnectionType)
             dbi.Connect()
 
             'Build Sql
@@ -711,7 +711,7 @@ Public Class ForecastStartPage
 
     Private Sub bwPercentConsumedGrid_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwPercentConsumedGrid.DoWork
 
-        Dim dbi As DBInstance = Nothing
+        Dim dbi As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim sqlString As String = ""
         Dim errString As String = ""
         Dim periodStart As String = ""
@@ -734,7 +734,7 @@ Public Class ForecastStartPage
 
         Try
 
-            dbi = New DBInstance(m_ConnObject.BuildConnectString, m_ConnObject.ConnectionType)
+            dbi = New BrasaZa.DatabaseClasses.DBInstance(m_ConnObject.BuildConnectString, m_ConnObject.ConnectionType)
             dbi.Connect()
 
             salesUnitsField = m_Definition.SalesUnitsField
@@ -771,7 +771,7 @@ Public Class ForecastStartPage
             'Build Sql
 
             tempString = tempString & "SELECT CUSTOMER, SUM(Forecast) As FORECAST, SUM(History) As HISTORY, " & Me.nl
-            If m_ConnObject.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.mySQL Then
+            If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.mySQL Then
                 ' CONSUMED is actuals divided by forecast, and 0 when the forecast sum is 0. For
                 ' example 750 / 1000 = 0.75, which the grid's "%" format shows as 75.00%. On MySQL
                 ' the ratio is rounded to 4 places.
@@ -871,7 +871,7 @@ Public Class ForecastStartPage
 
     Private Sub bwBottomChart_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwBottomChart.DoWork
 
-        Dim dbi As DBInstance = Nothing
+        Dim dbi As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim sqlString As String = ""
         Dim errString As String = ""
         Dim periodStart As String = ""
@@ -901,7 +901,7 @@ Public Class ForecastStartPage
             m_BottomForecast = Nothing
             m_BottomHistory = Nothing
 
-            dbi = New DBInstance(m_ConnObject.BuildConnectString, m_ConnObject.ConnectionType)
+            dbi = New BrasaZa.DatabaseClasses.DBInstance(m_ConnObject.BuildConnectString, m_ConnObject.ConnectionType)
             dbi.Connect()
 
             salesUnitsField = m_Definition.SalesUnitsField
@@ -1157,7 +1157,7 @@ Public Class ForecastStartPage
 
     Private Sub bwPieChart_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwPieChart.DoWork
 
-        Dim dbi As DBInstance = Nothing
+        Dim dbi As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim errString As String = ""
         Dim periodStart As String = ""
         Dim periodEnd As String = ""
@@ -1187,7 +1187,7 @@ Public Class ForecastStartPage
 
         Try
 
-            dbi = New DBInstance(m_ConnObject.BuildConnectString, m_ConnObject.ConnectionType)
+            dbi = New BrasaZa.DatabaseClasses.DBInstance(m_ConnObject.BuildConnectString, m_ConnObject.ConnectionType)
             dbi.Connect()
 
             salesUnitsField = m_Definition.SalesUnitsField

@@ -52,7 +52,7 @@ Public Class GenericEditorConfiguration
         ' SaveEditorToServer fetch an id and makes btnSharing save before sharing.
         If Config Is Nothing Then
             m_EditorConfig = New BrasaZa.GenericTableEditorConfig
-            m_CurrentConnection = New BrasaZa.DatabaseClasses.ConnectionObject
+            m_CurrentConnection = New DBInstance.DatabaseClasses.ConnectionObject
             m_CurrentConnection.DefaultDateFormat = "MM/dd/yyyy"
             Me.lblDateFormat.Text = ""
             m_CurrentID = -1
@@ -355,7 +355,7 @@ Public Class GenericEditorConfiguration
     ''' shown by then. The database instance is closed in every case.
     ''' </summary>
     Private Function SyncFieldsBasedOnSQL() As Boolean
-        Dim dbi As DBInstance = Nothing
+        Dim dbi As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim cn As Data.Common.DbConnection = Nothing
         Dim fsc As FileStructureCollection
         Dim retValue As Boolean = True

@@ -10,7 +10,7 @@ Imports BrasaZa.DatabaseClasses
 Public Class ForecastPriceListTableGenerator
 
 #Region "Private variables"
-    Private ForecastDBI As DBInstance = Nothing
+    Private ForecastDBI As BrasaZa.DatabaseClasses.DBInstance = Nothing
     Private ForecastDB As DbConnection = Nothing
 
 #End Region
@@ -62,7 +62,7 @@ Public Class ForecastPriceListTableGenerator
             ' With no connection settings, the check returns False and the create step does
             ' nothing either.
             If (ForecastDbConnectionObject IsNot Nothing) Then
-                ForecastDBI = New DBInstance(ForecastDbConnectionObject.BuildConnectString, ForecastDbConnectionObject.ConnectionType)
+                ForecastDBI = New BrasaZa.DatabaseClasses.DBInstance(ForecastDbConnectionObject.BuildConnectString, ForecastDbConnectionObject.ConnectionType)
                 ForecastDB = ForecastDBI.Connect()
 
 
@@ -110,7 +110,7 @@ Public Class ForecastPriceListTableGenerator
             If (ForecastDbConnectionObject IsNot Nothing) Then
                 ' A new connection is needed because DoesPriceListTableExist closed its own in
                 ' Cleanup.
-                ForecastDBI = New DBInstance(ForecastDbConnectionObject.BuildConnectString, ForecastDbConnectionObject.ConnectionType)
+                ForecastDBI = New BrasaZa.DatabaseClasses.DBInstance(ForecastDbConnectionObject.BuildConnectString, ForecastDbConnectionObject.ConnectionType)
                 ForecastDB = ForecastDBI.Connect()
 
                 SQL = BuildPriceListTableCreateSQL()

@@ -19,25 +19,25 @@ Imports BrasaZa.FormElements
 Imports BrasaZa
 
 Public Class PriceListFunctions
-    Private ForecastDBI As DBInstance
+    Private ForecastDBI As BrasaZa.DatabaseClasses.DBInstance
     Private ForecastDB As DbConnection
     Private ForecastDbConnectionObject As ConnectionObject
-    Private MemDBI As DBInstance
+    Private MemDBI As BrasaZa.DatabaseClasses.DBInstance
     Private MemDB As DbConnection
     Private m_IsConnected As Boolean
     Private m_MemConnected As Boolean
     Private m_RowsPerTransaction As Integer = 1000
     Private m_SQLTemplate As String
     Public Event UpdateStatus(ByVal msg As String, ByVal perc As Integer)
-    Public Sub New(ByVal ConnObject As BrasaZa.DatabaseClasses.ConnectionObject)
+    Public Sub New(ByVal ConnObject As DBInstance.DatabaseClasses.ConnectionObject)
         m_IsConnected = False
         ForecastDbConnectionObject = ConnObject
     End Sub
-    Public Property DBInstance() As DBInstance
+    Public Property DBInstance() As BrasaZa.DatabaseClasses.DBInstance
         Get
             Return ForecastDBI
         End Get
-        Set(ByVal Value As DBInstance)
+        Set(ByVal Value As BrasaZa.DatabaseClasses.DBInstance)
             ForecastDBI = Value
         End Set
     End Property
@@ -101,7 +101,7 @@ Public Class PriceListFunctions
 
     End Sub
     Public Sub Connect()
-        ForecastDBI = New DBInstance(ForecastDbConnectionObject.BuildConnectString, ForecastDbConnectionObject.ConnectionType)
+        ForecastDBI = New BrasaZa.DatabaseClasses.DBInstance(ForecastDbConnectionObject.BuildConnectString, ForecastDbConnectionObject.ConnectionType)
         ForecastDB = ForecastDBI.Connect
         ' A connection still in the Connecting state is also counted as connected.
         If ForecastDB.State = ConnectionState.Connecting Or ForecastDB.State = ConnectionState.Open Then
@@ -110,7 +110,7 @@ Public Class PriceListFunctions
 
         ' Each SQLite :memory: connection has its own private database. The price cache lives only
         ' while MemDB stays open and is lost on Cleanup.
-        MemDBI = New DBInstance("Data Source=:memory:;Cache Size=10240000;Page Size=1024;Synchronous=Off", ConnectionTypes.SQLite)
+        MemDBI = New BrasaZa.DatabaseClasses.DBInstance("Data Source=:memory:;Cache Size=10240000;Page Size=1024;Synchronous=Off", ConnectionTypes.SQLite)
         MemDB = MemDBI.Connect
         If MemDB.State = ConnectionState.Connecting Or MemDB.State = ConnectionState.Open Then
             m_MemConnected = True

@@ -146,7 +146,7 @@ Public Class QuickQueryConditionObject
         Dim parsedFieldName As String = ""
         Dim theTable As QueryDesignObjects.TableDesignObject = Nothing
         Dim tod As QueryDesignObjects.TableDesignObject
-        Dim conn As BrasaZa.DatabaseClasses.ConnectionObject = Nothing
+        Dim conn As DBInstance.DatabaseClasses.ConnectionObject = Nothing
         Dim foundTable As Boolean = False
         Dim newSQL As String = ""
         Dim connObject As LanreVex.ConnectionObject

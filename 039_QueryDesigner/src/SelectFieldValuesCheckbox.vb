@@ -15,10 +15,10 @@ Public Class SelectFieldValuesCheckbox
 
     Private m_InitSelectedValues As System.Collections.ArrayList
 
-    Private m_ConnType As BrasaZa.DatabaseClasses.ConnectionTypes
+    Private m_ConnType As DBInstance.DatabaseClasses.ConnectionTypes
 
 
-    Public Sub New(ByVal ConnectionType As BrasaZa.DatabaseClasses.ConnectionTypes)
+    Public Sub New(ByVal ConnectionType As DBInstance.DatabaseClasses.ConnectionTypes)
 
         ' This call is required by the designer.
         InitializeComponent()
@@ -250,7 +250,7 @@ Public Class SelectFieldValuesCheckbox
 
             '---- for ms access, we have to replace all backslashes with two backslashes....
             '---- but only for flat paths where the backslash is in the middle of the text (yeah, doing more than we should here...)
-            If (m_ConnType = BrasaZa.DatabaseClasses.ConnectionTypes.chcJET) Then
+            If (m_ConnType = DBInstance.DatabaseClasses.ConnectionTypes.chcJET) Then
                 ' Example: C:\data becomes C:\\data for JET connections.
                 rVal = rVal.Replace("\", "\\")
             End If

@@ -555,23 +555,23 @@ Partial Public Class VMIConsoleDetails
     ''' Matching ignores case, and any unrecognised type falls back to Internal. The argument must
     ''' not be Nothing, because ToUpper is called on it.
     ''' </summary>
-    Private Function GetNorteNixDBType(ByVal dbTypeString As String) As BrasaZa.DatabaseClasses.ConnectionTypes
-        Dim result As BrasaZa.DatabaseClasses.ConnectionTypes = BrasaZa.DatabaseClasses.ConnectionTypes.Internal
+    Private Function GetNorteNixDBType(ByVal dbTypeString As String) As DBInstance.DatabaseClasses.ConnectionTypes
+        Dim result As DBInstance.DatabaseClasses.ConnectionTypes = DBInstance.DatabaseClasses.ConnectionTypes.Internal
         Dim typeString As String = dbTypeString.ToUpper()
 
         Select Case typeString
             Case "INTERNAL"
-                result = BrasaZa.DatabaseClasses.ConnectionTypes.Internal
+                result = DBInstance.DatabaseClasses.ConnectionTypes.Internal
             Case "MSSQL"
-                result = BrasaZa.DatabaseClasses.ConnectionTypes.MSSQL
+                result = DBInstance.DatabaseClasses.ConnectionTypes.MSSQL
             Case "ORACLE"
-                result = BrasaZa.DatabaseClasses.ConnectionTypes.Oracle
+                result = DBInstance.DatabaseClasses.ConnectionTypes.Oracle
             Case "OLEDB"
-                result = BrasaZa.DatabaseClasses.ConnectionTypes.OLEDB
+                result = DBInstance.DatabaseClasses.ConnectionTypes.OLEDB
             Case "ODBC"
-                result = BrasaZa.DatabaseClasses.ConnectionTypes.ODBC
+                result = DBInstance.DatabaseClasses.ConnectionTypes.ODBC
             Case "MYSQL"
-                result = BrasaZa.DatabaseClasses.ConnectionTypes.MySQL
+                result = DBInstance.DatabaseClasses.ConnectionTypes.MySQL
         End Select
 
         Return result

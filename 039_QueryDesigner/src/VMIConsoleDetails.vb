@@ -83,7 +83,7 @@ Partial Public Class VMIConsoleDetails
     Private m_DBDateFormat As String
 
     'connections
-    Private dbi As DBInstance
+    Private dbi As BrasaZa.DatabaseClasses.DBInstance
     ''' <summary>
     ''' Typed as the ADO.NET base class, so this field can hold a connection from any provider.
     ''' </summary>

@@ -796,22 +796,22 @@ Public Class VMIConsoleMain
     ''' Matching ignores case. Unrecognised names fall back to Internal, and ORACLE maps to
     ''' OracleNative. dbTypeString must not be Nothing, because ToUpper is called on it.
     ''' </summary>
-    Private Function GetNorteNixDBType(ByVal dbTypeString As String) As BrasaZa.DatabaseClasses.ConnectionTypes
-        Dim retVal As BrasaZa.DatabaseClasses.ConnectionTypes = BrasaZa.DatabaseClasses.ConnectionTypes.Internal
+    Private Function GetNorteNixDBType(ByVal dbTypeString As String) As DBInstance.DatabaseClasses.ConnectionTypes
+        Dim retVal As DBInstance.DatabaseClasses.ConnectionTypes = DBInstance.DatabaseClasses.ConnectionTypes.Internal
         Dim strNorteNixDBType As String = dbTypeString.ToUpper()
 
         If strNorteNixDBType = "INTERNAL" Then
-            retVal = BrasaZa.DatabaseClasses.ConnectionTypes.Internal
+            retVal = DBInstance.DatabaseClasses.ConnectionTypes.Internal
         ElseIf strNorteNixDBType = "MSSQL" Then
-            retVal = BrasaZa.DatabaseClasses.ConnectionTypes.MSSQL
+            retVal = DBInstance.DatabaseClasses.ConnectionTypes.MSSQL
         ElseIf strNorteNixDBType = "ORACLE" Then
-            retVal = BrasaZa.DatabaseClasses.ConnectionTypes.OracleNative
+            retVal = DBInstance.DatabaseClasses.ConnectionTypes.OracleNative
         ElseIf strNorteNixDBType = "OLEDB" Then
-            retVal = BrasaZa.DatabaseClasses.ConnectionTypes.OLEDB
+            retVal = DBInstance.DatabaseClasses.ConnectionTypes.OLEDB
         ElseIf strNorteNixDBType = "ODBC" Then
-            retVal = BrasaZa.DatabaseClasses.ConnectionTypes.ODBC
+            retVal = DBInstance.DatabaseClasses.ConnectionTypes.ODBC
         ElseIf strNorteNixDBType = "MYSQL" Then
-            retVal = BrasaZa.DatabaseClasses.ConnectionTypes.MySQL
+            retVal = DBInstance.DatabaseClasses.ConnectionTypes.MySQL
         End If
 
         Return retVal

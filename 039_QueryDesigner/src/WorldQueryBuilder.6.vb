@@ -27,7 +27,7 @@ Partial Public Class WorldQueryBuilder
       Dim TableAlias As String = ""
       Dim FileNo As Integer = 0
       Dim ColumnName As String = ""
-      Dim xField As BrasaZa.DatabaseClasses.FileStructure = Nothing
+      Dim xField As DBInstance.DatabaseClasses.FileStructure = Nothing
       Dim DefaultAggr As Integer = 0     ' AGGR_NOAGGR
       Dim SelectType As String = ""
 

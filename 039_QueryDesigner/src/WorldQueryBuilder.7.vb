@@ -392,7 +392,7 @@ Partial Public Class WorldQueryBuilder
         Dim ado As ConnectionObject = Nothing
         Dim TableObject As TableDesignObject = Nothing
         Dim sSQL As String = ""
-        Dim dbi As New DBInstance
+        Dim dbi As New BrasaZa.DatabaseClasses.DBInstance
         Dim ds As DataSet = Nothing
         Dim dt As DataTable = Nothing
 

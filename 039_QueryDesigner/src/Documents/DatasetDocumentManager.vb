@@ -2160,7 +2160,7 @@ Public Class DatasetDocumentManager
 
         Dim dsq As QueryDesignObjects.DatasetQuery = Nothing
 
-        Dim dbi As DBInstance = Nothing
+        Dim dbi As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim ErrString As String = ""
         Dim DBConnection As System.Data.Common.DbConnection = Nothing
         Dim DBCommand As System.Data.Common.DbCommand = Nothing
@@ -2183,7 +2183,7 @@ Public Class DatasetDocumentManager
                             'as datarecords get asssigned
                             AddOrUpdateStatistics("DatasetJob", dsq.Alias & ": " & dsq.Name, "Local", JobStatus.JobStatusTypes.STARTED, 0, Now, True)
 
-                            dbi = New DBInstance(dsq.LocalDataObject.ConnectionString, dsq.LocalDataObject.ConnObject.ConnectionType)
+                            dbi = New BrasaZa.DatabaseClasses.DBInstance(dsq.LocalDataObject.ConnectionString, dsq.LocalDataObject.ConnObject.ConnectionType)
                             DBConnection = dbi.Connect
 
                             LocalErrors = dsq.LocalDataObject.SQLStatement
@@ -2291,7 +2291,7 @@ Public Class DatasetDocumentManager
 
         Dim dsq As QueryDesignObjects.DatasetQuery = Nothing
 
-        Dim dbi As DBInstance = Nothing
+        Dim dbi As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim ErrString As String = ""
         Dim DBConnection As System.Data.Common.DbConnection = Nothing
         Dim dsRet As System.Data.DataTable = Nothing
@@ -2310,7 +2310,7 @@ Public Class DatasetDocumentManager
                             'get the QueryStartTime
                             m_JobStartTime = Now
 
-                            dbi = New DBInstance(dsq.LocalDataObject.ConnObject.BuildConnectString, _
+                            dbi = New BrasaZa.DatabaseClasses.DBInstance(dsq.LocalDataObject.ConnObject.BuildConnectString, _
                                                  dsq.LocalDataObject.ConnObject.ConnectionType)
                             DBConnection = dbi.Connect
 
@@ -2371,7 +2371,7 @@ Public Class DatasetDocumentManager
 
         Dim dsq As QueryDesignObjects.DatasetQuery = Nothing
 
-        Dim dbi As DBInstance = Nothing
+        Dim dbi As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim ErrString As String = ""
         Dim DBConnection As System.Data.Common.DbConnection = Nothing
         Dim dsRet As System.Data.DataTable = Nothing
@@ -2391,7 +2391,7 @@ Public Class DatasetDocumentManager
                                 'get the QueryStartTime
                                 m_JobStartTime = Now
 
-                                dbi = New DBInstance(dsq.QueryDoc.RuntimeConnectionObj.BuildConnectString(True), _
+                                dbi = New BrasaZa.DatabaseClasses.DBInstance(dsq.QueryDoc.RuntimeConnectionObj.BuildConnectString(True), _
                                                      dsq.QueryDoc.RuntimeConnectionObj.ConnectionType)
                                 DBConnection = dbi.Connect
 
@@ -3003,7 +3003,7 @@ Public Class DatasetDocumentManager
     ''' fails, it falls back to the current time in MM/dd/yyyy hh:mm:ss tt, a 12-hour format.
     ''' </summary>
     Public Function GetCacheDatabaseLastUpdated() As String
-        Dim DBI As DBInstance = Nothing
+        Dim DBI As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim dtData As System.Data.DataTable
         Dim ErrString As String = ""
         Dim sql1 As String = ""
@@ -3023,7 +3023,7 @@ Public Class DatasetDocumentManager
 
         Try
             'create a DBInstance Object
-            DBI = New DBInstance("Data Source=" & m_LocalCacheFilePath & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqLite)
+            DBI = New BrasaZa.DatabaseClasses.DBInstance("Data Source=" & m_LocalCacheFilePath & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqLite)
             DBI.Connect()
 
             m_Log = ""
@@ -3060,7 +3060,7 @@ Public Class DatasetDocumentManager
     ''' </summary>
     Public Function UpdateCacheDbLastUpdated() As String
         Dim SQLConn As System.Data.Common.DbConnection
-        Dim DBI As DBInstance = Nothing
+        Dim DBI As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim ErrString As String = ""
         Dim DropSql As String = ""
         Dim CreateSql As String = ""
@@ -3079,7 +3079,7 @@ Public Class DatasetDocumentManager
 
         Try
             'create a DBInstance Object
-            DBI = New DBInstance("Data Source=" & m_LocalCacheFilePath & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqLite)
+            DBI = New BrasaZa.DatabaseClasses.DBInstance("Data Source=" & m_LocalCacheFilePath & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqLite)
             SQLConn = DBI.Connect()
 
 
@@ -3122,7 +3122,7 @@ Public Class DatasetDocumentManager
     ''' the file, so this read writes to it.
     ''' </summary>
     Public Function ReadCacheDatabase(ByVal CacheDBPathOnly As String, ByVal ShowGUIErrors As Boolean, ByRef Errs As String) As System.Data.DataTable
-        Dim DBI As DBInstance = Nothing
+        Dim DBI As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim dtData As System.Data.DataTable
 
         Dim ErrString As String = ""
@@ -3146,7 +3146,7 @@ Public Class DatasetDocumentManager
 
 
             'create a DBInstance Object
-            DBI = New DBInstance("Data Source=" & CacheDBPathOnly & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqLite)
+            DBI = New BrasaZa.DatabaseClasses.DBInstance("Data Source=" & CacheDBPathOnly & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqLite)
             DBI.Connect()
 
             m_Log = ""
@@ -3244,7 +3244,7 @@ Public Class DatasetDocumentManager
     ''' memory. A missing file, an empty result or a non-numeric value gives 0.
     ''' </summary>
     Public Function ReadCacheDatabaseRecordCount(ByVal CacheDbPathOnly As String, ByVal ShowGUIErrors As Boolean, ByRef Errs As String) As Integer
-        Dim DBI As DBInstance = Nothing
+        Dim DBI As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim dtData As System.Data.DataTable
 
         Dim ErrString As String = ""
@@ -3266,7 +3266,7 @@ Public Class DatasetDocumentManager
         Try
 
             'create a DBInstance Object
-            DBI = New DBInstance("Data Source=" & CacheDbPathOnly & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqLite)
+            DBI = New BrasaZa.DatabaseClasses.DBInstance("Data Source=" & CacheDbPathOnly & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqLite)
             DBI.Connect()
 
             m_Log = ""
@@ -3377,8 +3377,8 @@ Public Class DatasetDocumentManager
         Dim SQLStatement As String = ""
         Dim iIndx As Integer
 
-        Dim fs As BrasaZa.DatabaseClasses.FileStructure
-        Dim fsc As BrasaZa.DatabaseClasses.FileStructureCollection
+        Dim fs As DBInstance.DatabaseClasses.FileStructure
+        Dim fsc As DBInstance.DatabaseClasses.FileStructureCollection
         Dim strCln As String
         Dim ClnName As String
 
@@ -3707,13 +3707,13 @@ Public Class DatasetDocumentManager
     ''' TORIGHT treat it as the target and match against ToField. The FROM and TO prefixes choose
     ''' which table's field and alias the value is read from. Any other flag pads every column.
     ''' </summary>
-    Private Function BuildEXCEPTFieldsList(ByVal EmulateTableAlias As String, ByVal FromToFlag As String, ByVal fsc As BrasaZa.DatabaseClasses.FileStructureCollection, ByVal jo As JoinObject) As String
+    Private Function BuildEXCEPTFieldsList(ByVal EmulateTableAlias As String, ByVal FromToFlag As String, ByVal fsc As DBInstance.DatabaseClasses.FileStructureCollection, ByVal jo As JoinObject) As String
         'returns a list of columns, either for the fromtable for the left join or the totable of the inner join
         Dim sList As New System.Text.StringBuilder
         Dim sReturn As String = ""
         Dim Separator As String = ""
         Dim FromTableFld As DataSetQueryJoin = Nothing
-        Dim fs1 As BrasaZa.DatabaseClasses.FileStructure = Nothing
+        Dim fs1 As DBInstance.DatabaseClasses.FileStructure = Nothing
         Dim FieldFound As Boolean = False
         Dim FromField As String = ""
         Dim FromTableAlias As String = ""
@@ -4082,14 +4082,14 @@ Public Class DatasetDocumentManager
     ''' Emulates a full outer join as two LEFT OUTER JOINs, one from each side, combined with UNION.
     ''' UNION also drops duplicate rows.
     ''' </summary>
-    Private Function BuildFullOuterJoinQuery(ByVal dbi As DBInstance, ByVal jo As JoinObject, ByVal InclNewLines As Boolean) As String
+    Private Function BuildFullOuterJoinQuery(ByVal dbi As BrasaZa.DatabaseClasses.DBInstance, ByVal jo As JoinObject, ByVal InclNewLines As Boolean) As String
         Dim sRet As String = ""
         Dim sb As New System.Text.StringBuilder
         Dim joinField As DataSetQueryJoin
         Dim IsFirstTime As Boolean = True
         Dim Separator As String = ""
-        Dim fs As BrasaZa.DatabaseClasses.FileStructure
-        Dim fsc As BrasaZa.DatabaseClasses.FileStructureCollection
+        Dim fs As DBInstance.DatabaseClasses.FileStructure
+        Dim fsc As DBInstance.DatabaseClasses.FileStructureCollection
 
         Dim LeftJoined1 As String = ""
         Dim LeftJoined2 As String = ""

@@ -41,7 +41,7 @@ Public Class ERDocument
     Private m_Tables As TableDesignObjects
     Public TablesXML As xmlTableDesignObjects
     Private m_Joins As JoinObjects
-    Private m_Calcs As BrasaZa.DatabaseClasses.FileStructureCollection
+    Private m_Calcs As DBInstance.DatabaseClasses.FileStructureCollection
     Private m_Conditions As ConditionsCollection
     Private m_WorldTree As WorldTreeObject
     Private m_AliasesList As System.Collections.ArrayList
@@ -83,7 +83,7 @@ Public Class ERDocument
         m_Tables = New TableDesignObjects
         TablesXML = New xmlTableDesignObjects
         m_Joins = New JoinObjects
-        m_Calcs = New BrasaZa.DatabaseClasses.FileStructureCollection
+        m_Calcs = New DBInstance.DatabaseClasses.FileStructureCollection
         m_Conditions = New ConditionsCollection
         m_FieldIds = 0
         m_DesignerPanel = Nothing
@@ -97,7 +97,7 @@ Public Class ERDocument
         m_Tables = New TableDesignObjects
         TablesXML = New xmlTableDesignObjects
         m_Joins = New JoinObjects
-        m_Calcs = New BrasaZa.DatabaseClasses.FileStructureCollection
+        m_Calcs = New DBInstance.DatabaseClasses.FileStructureCollection
         m_Conditions = New ConditionsCollection
         m_FieldIds = 0
         m_DesignerPanel = DrawingBoardContainer
@@ -958,11 +958,11 @@ Public Class ERDocument
     End Property
 
     <BrowsableAttribute(False)> _
-    Public Property Calculations() As BrasaZa.DatabaseClasses.FileStructureCollection
+    Public Property Calculations() As DBInstance.DatabaseClasses.FileStructureCollection
         Get
             Return m_Calcs
         End Get
-        Set(ByVal Value As BrasaZa.DatabaseClasses.FileStructureCollection)
+        Set(ByVal Value As DBInstance.DatabaseClasses.FileStructureCollection)
             m_Calcs = Value
         End Set
     End Property

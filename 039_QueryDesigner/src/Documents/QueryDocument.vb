@@ -13,7 +13,7 @@ Public Class QueryDocument
         If m_SelectedFieldsTree.Nodes Is Nothing Then
             m_SelectedFieldsTree.Nodes = New WorldTreeNodes
         End If
-        m_Calcs = New BrasaZa.DatabaseClasses.FileStructureCollection
+        m_Calcs = New DBInstance.DatabaseClasses.FileStructureCollection
         m_Conditions = New ConditionsCollection
         m_Sorts = New SortObjects
         m_FieldIds = 0
@@ -44,7 +44,7 @@ Public Class QueryDocument
         If m_SelectedFieldsTree.Nodes Is Nothing Then
             m_SelectedFieldsTree.Nodes = New WorldTreeNodes
         End If
-        m_Calcs = New BrasaZa.DatabaseClasses.FileStructureCollection
+        m_Calcs = New DBInstance.DatabaseClasses.FileStructureCollection
         m_Conditions = New ConditionsCollection
         m_Sorts = New SortObjects
         m_FieldIds = 0
@@ -89,10 +89,10 @@ Public Class QueryDocument
         End Try
 
         Try
-            m_Calcs = New BrasaZa.DatabaseClasses.FileStructureCollection
-            m_Calcs = info.GetValue("m_Calcs", GetType(BrasaZa.DatabaseClasses.FileStructureCollection))
+            m_Calcs = New DBInstance.DatabaseClasses.FileStructureCollection
+            m_Calcs = info.GetValue("m_Calcs", GetType(DBInstance.DatabaseClasses.FileStructureCollection))
         Catch ex As Exception
-            m_Calcs = New BrasaZa.DatabaseClasses.FileStructureCollection
+            m_Calcs = New DBInstance.DatabaseClasses.FileStructureCollection
         End Try
 
 
@@ -168,7 +168,7 @@ Public Class QueryDocument
         End Try
 
         Try
-            m_RuntimeConnectionObj = info.GetValue("m_RuntimeConnectionObj", GetType(BrasaZa.DatabaseClasses.ConnectionObject))
+            m_RuntimeConnectionObj = info.GetValue("m_RuntimeConnectionObj", GetType(DBInstance.DatabaseClasses.ConnectionObject))
         Catch ex As Exception
             m_RuntimeConnectionObj = Nothing
         End Try
@@ -278,7 +278,7 @@ Public Class QueryDocument
 
     Private m_Id As Integer
     Private m_SelectedFieldsTree As WorldTreeObject
-    Private m_Calcs As BrasaZa.DatabaseClasses.FileStructureCollection
+    Private m_Calcs As DBInstance.DatabaseClasses.FileStructureCollection
     Private m_Conditions As ConditionsCollection
     Private m_ProfileConditions As ConditionsCollection
     Private m_Sorts As SortObjects
@@ -297,7 +297,7 @@ Public Class QueryDocument
     Private m_IsPublished As Boolean
     Private m_LOVSelectionType As LOVSelectionTypes
 
-    Private m_RuntimeConnectionObj As BrasaZa.DatabaseClasses.ConnectionObject
+    Private m_RuntimeConnectionObj As DBInstance.DatabaseClasses.ConnectionObject
     Private m_RuntimeSQL As String
     Private m_RuntimeParameters As BSParametersCollection
 
@@ -409,11 +409,11 @@ Public Class QueryDocument
     End Property
 
     <System.ComponentModel.Browsable(False)> _
-    Public Property Calculations() As BrasaZa.DatabaseClasses.FileStructureCollection
+    Public Property Calculations() As DBInstance.DatabaseClasses.FileStructureCollection
         Get
             Return m_Calcs
         End Get
-        Set(ByVal Value As BrasaZa.DatabaseClasses.FileStructureCollection)
+        Set(ByVal Value As DBInstance.DatabaseClasses.FileStructureCollection)
             m_Calcs = Value
         End Set
     End Property
@@ -509,11 +509,11 @@ Public Class QueryDocument
     End Property
 
     <System.ComponentModel.Browsable(False)> _
-    Public Property RuntimeConnectionObj() As BrasaZa.DatabaseClasses.ConnectionObject
+    Public Property RuntimeConnectionObj() As DBInstance.DatabaseClasses.ConnectionObject
         Get
             Return (m_RuntimeConnectionObj)
         End Get
-        Set(ByVal Value As BrasaZa.DatabaseClasses.ConnectionObject)
+        Set(ByVal Value As DBInstance.DatabaseClasses.ConnectionObject)
             m_RuntimeConnectionObj = Value
         End Set
     End Property
@@ -789,7 +789,7 @@ Public Class QueryDocument
         Dim SharedCondition As Conditions = Nothing
         Dim prefix As String = ""
         Dim JoinString As String = ""
-        Dim fs As BrasaZa.DatabaseClasses.FileStructure
+        Dim fs As DBInstance.DatabaseClasses.FileStructure
         Dim entityAlias As String = ""
         Dim fieldname As String = ""
         Dim tblarr As ArrayList
@@ -876,7 +876,7 @@ Public Class QueryDocument
                         'this is an ordinary function using a temporary name
                         curCriteria = curCriteria & prefix & JoinString & ClearOutTrailingNewlines(fs.Calculation) & " as """ & aliasName & """"
                         m_AliasFieldsList.Add(aliasName)
-                        m_PivotFieldsLastBestGuess.Add(aliasName, IIf(fs.DefaultAggregation = BrasaZa.DatabaseClasses.FileStructure.DefaultAggrFunctions.NONE_, PivotField.PivotTypes.Key, PivotField.PivotTypes.Measure))
+                        m_PivotFieldsLastBestGuess.Add(aliasName, IIf(fs.DefaultAggregation = DBInstance.DatabaseClasses.FileStructure.DefaultAggrFunctions.NONE_, PivotField.PivotTypes.Key, PivotField.PivotTypes.Measure))
 
                     Else
                         'this must be an sql aggregate function field 
@@ -1095,7 +1095,7 @@ Public Class QueryDocument
         For Each fs In m_Calcs
             If fs.SelectedForQuery AndAlso Not fs.Calculation Is Nothing Then
                 If ClearOutTrailingNewlines(fs.Calculation).Trim <> "" Then
-                    If fs.DefaultAggregation = BrasaZa.DatabaseClasses.FileStructure.DefaultAggrFunctions.NONE_ Then
+                    If fs.DefaultAggregation = DBInstance.DatabaseClasses.FileStructure.DefaultAggrFunctions.NONE_ Then
                         groupbystr = groupbystr & prefix & JoinString & ClearOutTrailingNewlines(fs.Calculation)
                         'If this is the last field then we don't want to add a new line
                         If InclNewLines Then JoinString = vbCrLf

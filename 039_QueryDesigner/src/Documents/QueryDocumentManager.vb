@@ -33,7 +33,7 @@ Namespace Documents
 		Private m_Encoding As String = "ISO-8859-1"
 		Private m_Document As QueryDocument
 		Private m_WorldDoc As ERDocument = Nothing
-		Private m_QuerySchema As BrasaZa.DatabaseClasses.FileStructureCollection = Nothing
+		Private m_QuerySchema As DBInstance.DatabaseClasses.FileStructureCollection = Nothing
 #End Region
 
 #Region "Public Properties"
@@ -77,7 +77,7 @@ Namespace Documents
 		''' <summary>
 		''' Filled only by `BuildSQL` with `GenerateSchema` True.
 		''' </summary>
-		Public ReadOnly Property QuerySchema() As BrasaZa.DatabaseClasses.FileStructureCollection
+		Public ReadOnly Property QuerySchema() As DBInstance.DatabaseClasses.FileStructureCollection
 			Get
 				Return m_QuerySchema
 			End Get
@@ -529,7 +529,7 @@ Namespace Documents
 			Dim sep As String
 			Dim ret As String = ""
 			Dim fstr As NorteVo.LanreVex.FileStructure
-			Dim dbfs As BrasaZa.DatabaseClasses.FileStructure
+			Dim dbfs As DBInstance.DatabaseClasses.FileStructure
 
 			Dim FileSchemas() As NorteVo.LanreVex.FileStructure = Nothing
 			ret = ""
@@ -605,13 +605,13 @@ Namespace Documents
 									FileSchemas = ws.GetQuerySchemaViaWorld(m_Document.SourceId, ret, GenCert("GetQuerySchemaViaWorld"))
 									' `m_QuerySchema` is replaced only when `GenerateSchema` is
 									' True. Otherwise it keeps whatever an earlier call left.
-									m_QuerySchema = New BrasaZa.DatabaseClasses.FileStructureCollection
+									m_QuerySchema = New DBInstance.DatabaseClasses.FileStructureCollection
 									If FileSchemas Is Nothing Then
 										TraceLog("ForecastWizardTrace.log", "Object returned is nothing")
 									Else
 										TraceLog("ForecastWizardTrace.log", "Object is NOT nothing, it has a value")
 										For Each fstr In FileSchemas
-											dbfs = New BrasaZa.DatabaseClasses.FileStructure
+											dbfs = New DBInstance.DatabaseClasses.FileStructure
 											dbfs.Id = fstr.Id
 											If fstr.SimpleColumnName Is Nothing Then fstr.SimpleColumnName = ""
 											' A blank simple column name falls back to the alias
@@ -652,7 +652,7 @@ Namespace Documents
 		Private Function RunQuery(ByVal iTimeout As Integer, ByRef QryErrors As String) As DataTable
 			Dim dtresults As DataTable
 			Dim qtd As TableDesignObject = Nothing
-			Dim dbcon As BrasaZa.DatabaseClasses.ConnectionObject = Nothing
+			Dim dbcon As DBInstance.DatabaseClasses.ConnectionObject = Nothing
 			Dim sql As String = ""
 			Dim DBInst As New BrasaZa.DatabaseClasses.DBInstance
 			Dim timeout As Integer

@@ -1731,7 +1731,7 @@ Public Class WorldDesigner
         Dim strTagInfo As String
         Dim theTagInfo() As String
         Dim fieldnum As Integer
-        Dim ThefieldDataType As BrasaZa.DatabaseClasses.FileStructure.GenericDataTypes = BrasaZa.DatabaseClasses.FileStructure.GenericDataTypes.Generic
+        Dim ThefieldDataType As DBInstance.DatabaseClasses.FileStructure.GenericDataTypes = DBInstance.DatabaseClasses.FileStructure.GenericDataTypes.Generic
         Dim tbl As TableDesignObject
         Dim DescColName As String
         Dim XLocation As Integer
@@ -1862,11 +1862,11 @@ Public Class WorldDesigner
                             ' Dropping also writes the title-cased caption into the table's
                             ' descriptive column name.
                             tbl.Table.FileStructure.UpdateDescriptiveName(fieldnum, NodeText)
-                            Dim fs As BrasaZa.DatabaseClasses.FileStructure = tbl.Table.FileStructure.ItemData(fieldnum)
+                            Dim fs As DBInstance.DatabaseClasses.FileStructure = tbl.Table.FileStructure.ItemData(fieldnum)
                             If Not fs Is Nothing Then
                                 ThefieldDataType = fs.GetGenericDataType
                             Else
-                                ThefieldDataType = BrasaZa.DatabaseClasses.FileStructure.GenericDataTypes.Generic
+                                ThefieldDataType = DBInstance.DatabaseClasses.FileStructure.GenericDataTypes.Generic
                             End If
                         End If
 
@@ -1895,23 +1895,23 @@ Public Class WorldDesigner
     ''' <summary>
     ''' Unknown types fall back to the generic field icon.
     ''' </summary>
-    Private Function GetFieldImageIndex(ByVal FieldType As BrasaZa.DatabaseClasses.FileStructure.GenericDataTypes) As Integer
+    Private Function GetFieldImageIndex(ByVal FieldType As DBInstance.DatabaseClasses.FileStructure.GenericDataTypes) As Integer
         Select Case FieldType
-            Case BrasaZa.DatabaseClasses.FileStructure.GenericDataTypes.Binary
+            Case DBInstance.DatabaseClasses.FileStructure.GenericDataTypes.Binary
                 Return BINARY_FIELD
-            Case BrasaZa.DatabaseClasses.FileStructure.GenericDataTypes.Bool
+            Case DBInstance.DatabaseClasses.FileStructure.GenericDataTypes.Bool
                 Return BOOL_FIELD
-            Case BrasaZa.DatabaseClasses.FileStructure.GenericDataTypes.Calendar
+            Case DBInstance.DatabaseClasses.FileStructure.GenericDataTypes.Calendar
                 Return CALENDAR_FIELD
-            Case BrasaZa.DatabaseClasses.FileStructure.GenericDataTypes.Generic
+            Case DBInstance.DatabaseClasses.FileStructure.GenericDataTypes.Generic
                 Return GENERIC_FIELD
-            Case BrasaZa.DatabaseClasses.FileStructure.GenericDataTypes.Image
+            Case DBInstance.DatabaseClasses.FileStructure.GenericDataTypes.Image
                 Return IMAGE_FIELD
-            Case BrasaZa.DatabaseClasses.FileStructure.GenericDataTypes.Number
+            Case DBInstance.DatabaseClasses.FileStructure.GenericDataTypes.Number
                 Return NUMBER_FIELD
-            Case BrasaZa.DatabaseClasses.FileStructure.GenericDataTypes.Text
+            Case DBInstance.DatabaseClasses.FileStructure.GenericDataTypes.Text
                 Return TEXT_FIELD
-            Case BrasaZa.DatabaseClasses.FileStructure.GenericDataTypes.Calc
+            Case DBInstance.DatabaseClasses.FileStructure.GenericDataTypes.Calc
                 Return CALC_FIELD
             Case Else
                 Return GENERIC_FIELD
@@ -1973,7 +1973,7 @@ Public Class WorldDesigner
         Dim newnm As String
         Dim ndParent As DevExpress.XtraTreeList.Nodes.TreeListNode
         Dim ndParent2 As DevExpress.XtraTreeList.Nodes.TreeListNode
-        Dim fs As BrasaZa.DatabaseClasses.FileStructure
+        Dim fs As DBInstance.DatabaseClasses.FileStructure
         Dim xnode As DevExpress.XtraTreeList.Nodes.TreeListNode
         Dim tbl As TableDesignObject
         Dim wto As WorldTreeObject
@@ -2013,7 +2013,7 @@ Public Class WorldDesigner
                 Else
                     xnode = WorldTree.AppendNode(New Object() {newnm}, ndParent)
                 End If
-                fs = New BrasaZa.DatabaseClasses.FileStructure
+                fs = New DBInstance.DatabaseClasses.FileStructure
                 ' Calculation ids and condition keys both come from xDoc.GetNextFieldId.
                 fs.Id = xDoc.GetNextFieldId
                 fs.IsCalcColumn = True
@@ -2021,9 +2021,9 @@ Public Class WorldDesigner
                 fs.AliasColumnName = f.GetAliasName
                 fs.DescriptiveColumnName = f.GetName
                 fs.Calculation = f.CalculatedColumnSQL
-                fs.DefaultAggregation = BrasaZa.DatabaseClasses.FileStructure.DefaultAggrFunctions.None
+                fs.DefaultAggregation = DBInstance.DatabaseClasses.FileStructure.DefaultAggrFunctions.None
                 xDoc.Calculations.Add(fs)
-                xnode.StateImageIndex = GetFieldImageIndex(BrasaZa.DatabaseClasses.FileStructure.GenericDataTypes.Calc)
+                xnode.StateImageIndex = GetFieldImageIndex(DBInstance.DatabaseClasses.FileStructure.GenericDataTypes.Calc)
                 ' Tag is "id<delim>SQL". Delete, rename and the editors read the id from the first
                 ' part.
                 xnode.Tag = CStr(fs.Id) & BrasaZa.Globals.MyTagDelimiter(0) & f.CalculatedColumnSQL
@@ -2177,7 +2177,7 @@ SkipRest:
         Dim UpdatingDescColName As Boolean = False
         Dim i As Integer
         Dim cx As CalculatedColumnEditor
-        Dim fs As BrasaZa.DatabaseClasses.FileStructure
+        Dim fs As DBInstance.DatabaseClasses.FileStructure
         Dim oFrm As GetNameForm
         Dim sMsg As String = ""
         Dim tbl As TableDesignObject
@@ -2433,7 +2433,7 @@ SkipRest:
         Dim AliasText As String = ""
         Dim i As Integer
         Dim cx As Conditions = Nothing
-        Dim fs As BrasaZa.DatabaseClasses.FileStructure
+        Dim fs As DBInstance.DatabaseClasses.FileStructure
         Dim oFrm As GetNameForm
         Dim nd As DevExpress.XtraTreeList.Nodes.TreeListNode = Me.GetSelectedFieldIds(i, QueryText, AliasText)
         If BrasaZa.Globals.IsNodeAFieldNode(nd) Then

@@ -115,7 +115,7 @@ Partial Public Class GridReportForm
     Private m_AlreadyAskedToSaveFlag As Boolean
     Private SkinColor As System.Drawing.Color
     Private lockChanges As Boolean
-    Private m_OverrideLocalConnection As BrasaZa.DatabaseClasses.ConnectionObject
+    Private m_OverrideLocalConnection As DBInstance.DatabaseClasses.ConnectionObject
     Private m_Scope As GridReportForm.ScopeTypes
     Private m_StopWatch As System.Diagnostics.Stopwatch
     Private m_GridLinesColor As System.Drawing.Color

@@ -428,7 +428,7 @@ Namespace QueryDesignObjects
     ''' </summary>
     Public Sub InitTableData()
         'Set up the fields collection.
-        Dim sfs As BrasaZa.DatabaseClasses.FileStructure
+        Dim sfs As DBInstance.DatabaseClasses.FileStructure
         Dim SelectedValue As Integer = 0
 
         If Not m_TableObject Is Nothing Then
@@ -940,7 +940,7 @@ Namespace QueryDesignObjects
 
         Dim AddValues As Boolean = True, b2 As String, pt As Point, m2 As String, f2 As Integer = 0
         Dim m As String = "", sc As String = "", idx2 As Integer
-        Dim fs As BrasaZa.DatabaseClasses.FileStructure = Nothing, idx As Integer
+        Dim fs As DBInstance.DatabaseClasses.FileStructure = Nothing, idx As Integer
         Dim rect As Rectangle, LastValue As Integer
 
         LastValue = lastMouseDownItemIndex
@@ -1289,7 +1289,7 @@ Namespace QueryDesignObjects
     ''' </summary>
     Private Sub lbFields_DrawItem(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles lbFields.DrawItem
         Dim Value As String
-        Dim fs As BrasaZa.DatabaseClasses.FileStructure = Nothing
+        Dim fs As DBInstance.DatabaseClasses.FileStructure = Nothing
 
 
         Dim rect As Rectangle = e.Bounds
@@ -1344,7 +1344,7 @@ Namespace QueryDesignObjects
         Dim result As String = ""
         Dim CRLF As String = vbCrLf
 
-        Dim db As BrasaZa.DatabaseClasses.DBInstance, sfs As BrasaZa.DatabaseClasses.FileStructure = Nothing
+        Dim db As BrasaZa.DatabaseClasses.DBInstance, sfs As DBInstance.DatabaseClasses.FileStructure = Nothing
         Dim NewCount As Integer
         Dim OrigCount As Integer
 

@@ -23,9 +23,9 @@ Public Class UITypePreJobCode
     ''' Returns the fixed text "Code..." for any context or incoming value.
     ''' </summary>
     Public Overrides Function EditValue(context As System.ComponentModel.ITypeDescriptorContext, provider As System.IServiceProvider, value As Object) As Object
-        Dim fs As BrasaZa.DatabaseClasses.FileStructure
-        If TypeOf context.Instance Is BrasaZa.DatabaseClasses.FileStructure Then
-            fs = CType(context.Instance, BrasaZa.DatabaseClasses.FileStructure)
+        Dim fs As DBInstance.DatabaseClasses.FileStructure
+        If TypeOf context.Instance Is DBInstance.DatabaseClasses.FileStructure Then
+            fs = CType(context.Instance, DBInstance.DatabaseClasses.FileStructure)
             Dim pjc As String = fs.Calculation
             Try
                 Exit Try
