@@ -381,8 +381,8 @@ Public Class AlertsConfiguration
             Me.Cursor = Cursors.WaitCursor
             ws = New LanreVex.LanreVexWebServices
             ws.Url = m_WebServiceURL
-            ws.Timeout = Globals.GetWebServiceTimeoutMilliSeconds
-            ds = ws.GetAlertUserDetailForEmailSummary("*", Globals.GenCert("GetAlertUserDetailForEmailSummary"))
+            ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
+            ds = ws.GetAlertUserDetailForEmailSummary("*", NorteVo.Globals.GenCert("GetAlertUserDetailForEmailSummary"))
             ' Only a single table named ALERTUSERDETAILFOREMAILSUMMARY is accepted. Anything else
             ' leaves m_AlertsTable Nothing, which disables the preview and triggers the note after
             ' the Try.
@@ -402,12 +402,12 @@ Public Class AlertsConfiguration
                 End If
             End If
             ' The configuration is fetched even when no alert data came back.
-            Configuration = ws.zentavioGetBlueSkyEmailAlertConfigData(Err_Number, Err_Msg, Err_Desc, Status, Globals.GenCert("zentavioGetBlueSkyEmailAlertConfigData"))
+            Configuration = ws.zentavioGetBlueSkyEmailAlertConfigData(Err_Number, Err_Msg, Err_Desc, Status, NorteVo.Globals.GenCert("zentavioGetBlueSkyEmailAlertConfigData"))
             If Status Is Nothing Then Status = ""
             ' A non-blank Status is shown as an error, but the fields are still filled if a
             ' Configuration was returned.
             If Status.Trim <> "" Then
-                Call Globals.bsMessageBox(Status, , , "Error")
+                Call NorteVo.Globals.bsMessageBox(Status, , , "Error")
             End If
             If Not Configuration Is Nothing Then
                 ' Header, body and footer HTML come back in the Err_Number, Err_Msg and Err_Desc
@@ -431,7 +431,7 @@ Public Class AlertsConfiguration
             Me.Cursor = Cursors.Default
             Me.pnlLoading.Visible = False
             Application.DoEvents()
-            Call Globals.bsMessageBox(ex.Message, , , "Error")
+            Call NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         Finally
             Me.Cursor = Cursors.Default
             Me.pnlLoading.Visible = False
@@ -444,9 +444,9 @@ Public Class AlertsConfiguration
         ' This runs after the Try, so the note also appears when an exception left m_AlertsTable
         ' unset. A missing table and an empty one get the same message.
         If m_AlertsTable Is Nothing Then
-            Call Globals.bsMessageBox("Note: There are currently no Alerts that have been generated in the system. Until an Alert is generated, you won't be able to view any Alert samples", , NorteVo.bsMsgBox.MsgBoxStyle.bsInformation, "Information")
+            Call NorteVo.Globals.bsMessageBox("Note: There are currently no Alerts that have been generated in the system. Until an Alert is generated, you won't be able to view any Alert samples", , NorteVo.bsMsgBox.MsgBoxStyle.bsInformation, "Information")
         ElseIf m_AlertsTable.Rows.Count = 0 Then
-            Call Globals.bsMessageBox("Note: There are currently no Alerts that have been generated in the system. Until an Alert is generated, you won't be able to view any Alert samples", , NorteVo.bsMsgBox.MsgBoxStyle.bsInformation, "Information")
+            Call NorteVo.Globals.bsMessageBox("Note: There are currently no Alerts that have been generated in the system. Until an Alert is generated, you won't be able to view any Alert samples", , NorteVo.bsMsgBox.MsgBoxStyle.bsInformation, "Information")
         End If
 
     End Sub
@@ -494,7 +494,7 @@ Public Class AlertsConfiguration
         ' This also fires when the View tab is opened with no user listed, for example when no
         ' alerts were loaded.
         If Me.cboUsers.Text = "" Then
-            Call Globals.bsMessageBox("Please enter or select a user", , NorteVo.bsMsgBox.MsgBoxStyle.bsInformation, "Validation")
+            Call NorteVo.Globals.bsMessageBox("Please enter or select a user", , NorteVo.bsMsgBox.MsgBoxStyle.bsInformation, "Validation")
             Exit Sub
         End If
 
@@ -533,7 +533,7 @@ Public Class AlertsConfiguration
             Application.DoEvents()
             ws = New NorteVo.LanreVex.LanreVexWebServices
             ws.Url = m_WebServiceURL
-            ws.Timeout = Globals.GetWebServiceTimeoutMilliSeconds
+            ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
             emailalertconfiguration = New NorteVo.LanreVex.AlertEmailConfiguration
             emailalertconfiguration.SMTPServer = Me.txtSMTPServer.Text
             emailalertconfiguration.UserName = Me.txtUserName.Text
@@ -547,15 +547,15 @@ Public Class AlertsConfiguration
             Err_Number = Me.txtHeaderHTML.Text
             Err_Msg = Me.txtBodyHTML.Text
             Err_Desc = Me.txtFooterHTML.Text
-            Status = ws.zentavioSaveBlueSkyEmailAlertConfigData(emailalertconfiguration, Err_Number, Err_Msg, Err_Desc, Globals.GenCert("zentavioSaveBlueSkyEmailAlertConfigData"))
+            Status = ws.zentavioSaveBlueSkyEmailAlertConfigData(emailalertconfiguration, Err_Number, Err_Msg, Err_Desc, NorteVo.Globals.GenCert("zentavioSaveBlueSkyEmailAlertConfigData"))
             ' Only a status starting with "[ERROR]" is reported. Any other text counts as saved.
             If Status.StartsWith("[ERROR]") Then
-                Call Globals.bsMessageBox(Status, , , "Error")
+                Call NorteVo.Globals.bsMessageBox(Status, , , "Error")
             End If
         Catch ex As Exception
             Me.Cursor = Cursors.Default
             ShowError = True
-            Call Globals.bsMessageBox(ex.Message, , , "Error")
+            Call NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         Finally
             Me.Cursor = Cursors.Default
             Me.pnlLoading.Visible = False
@@ -608,7 +608,7 @@ Public Class AlertsConfiguration
                 m_LastEmailToTest = gnf.Value
                 If ResultLabel Is Nothing Then ResultLabel = ""
                 If ResultLabel.Trim = "" Then
-                    Call Globals.bsMessageBox("No email address was entered", , , "Error")
+                    Call NorteVo.Globals.bsMessageBox("No email address was entered", , , "Error")
                     Exit Sub
                 Else
                     lblStatus2.Text = "Sending Email..."
@@ -617,7 +617,7 @@ Public Class AlertsConfiguration
                     Application.DoEvents()
                     ws = New LanreVex.LanreVexWebServices
                     ws.Url = m_WebServiceURL
-                    ws.Timeout = Globals.GetWebServiceTimeoutMilliSeconds
+                    ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
                     ' The test mail uses the unsaved values in the text boxes, not the stored
                     ' configuration.
                     AlertEmailConfiguration = New LanreVex.AlertEmailConfiguration
@@ -638,7 +638,7 @@ Public Class AlertsConfiguration
                     Subject = Me.txtSubject.Text.Replace("<CRP>SYSTEMDATE</CRP>", Now.ToShortDateString)
                     ' Only the SYSTEMDATE placeholder is replaced in the subject, using this
                     ' machine's short date format.
-                    Status = ws.zentavioSendAlertEmail(AlertEmailConfiguration, ResultLabel, Subject, HTML, Globals.GenCert("zentavioSendAlertEmail"))
+                    Status = ws.zentavioSendAlertEmail(AlertEmailConfiguration, ResultLabel, Subject, HTML, NorteVo.Globals.GenCert("zentavioSendAlertEmail"))
                     If Status Is Nothing Then Status = ""
                     ' "ERROR" anywhere in the status, in any case, counts as failure. InStr
                     ' returns a position, and any nonzero position is True. Success shows no
@@ -647,7 +647,7 @@ Public Class AlertsConfiguration
                         Me.Cursor = Cursors.Default
                         pnlLoading2.Visible = False
                         Application.DoEvents()
-                        Call Globals.bsMessageBox(Status, , , "Error")
+                        Call NorteVo.Globals.bsMessageBox(Status, , , "Error")
                         Exit Sub
                     End If
                 End If
@@ -655,14 +655,14 @@ Public Class AlertsConfiguration
                 Me.Cursor = Cursors.Default
                 pnlLoading2.Visible = False
                 Application.DoEvents()
-                Call Globals.bsMessageBox("Unable to connect to the BlueSky Integration Studio Server", , , "Error")
+                Call NorteVo.Globals.bsMessageBox("Unable to connect to the BlueSky Integration Studio Server", , , "Error")
                 Exit Sub
             End If
         Catch ex As Exception
             Me.Cursor = Cursors.Default
             pnlLoading2.Visible = False
             Application.DoEvents()
-            Call Globals.bsMessageBox(ex.Message, , , "Error")
+            Call NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         Finally
             Me.Cursor = Cursors.Default
             pnlLoading2.Visible = False
@@ -693,7 +693,7 @@ Public Class AlertsConfiguration
             Me.Cursor = Cursors.WaitCursor
             ws = New NorteVo.LanreVex.LanreVexWebServices
             ws.Url = m_WebServiceURL
-            ws.Timeout = Globals.GetWebServiceTimeoutMilliSeconds
+            ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
 
             'first get the bin
             Try
@@ -701,7 +701,7 @@ Public Class AlertsConfiguration
                 ' name is then passed with no folder.
                 Bin = ""
                 ' Bin ends in "\" unless it is empty, so file names can be appended.
-                Bin = ws.zentavioGetZENTAVIOServerPath(Globals.GenCert("zentavioGetZENTAVIOServerPath"))
+                Bin = ws.zentavioGetZENTAVIOServerPath(NorteVo.Globals.GenCert("zentavioGetZENTAVIOServerPath"))
                 If Bin Is Nothing Then Bin = ""
                 If Bin.Length > 0 Then
                     If Bin.Chars(Bin.Length - 1) <> "\" Then
@@ -714,7 +714,7 @@ Public Class AlertsConfiguration
 
             'get the last email log
             Try
-                Status = ws.zentavioReadTextFile(Bin & "SelsaLia.log", Globals.GenCert("zentavioReadTextFile"))
+                Status = ws.zentavioReadTextFile(Bin & "SelsaLia.log", NorteVo.Globals.GenCert("zentavioReadTextFile"))
                 If Status Is Nothing Then Status = ""
                 ' A reply starting with "ERROR" is taken as a read failure and shown as an empty
                 ' log.
@@ -727,7 +727,7 @@ Public Class AlertsConfiguration
             Try
                 ' A Nothing or empty path throws on Chars and lands in this inner Catch, which
                 ' shows the message. The schedule is then not loaded.
-                SchedulerPath = ws.zentavioGetScheduledOlapWorkingPath(Globals.GenCert("zentavioGetScheduledOlapWorkingPath"))
+                SchedulerPath = ws.zentavioGetScheduledOlapWorkingPath(NorteVo.Globals.GenCert("zentavioGetScheduledOlapWorkingPath"))
                 If SchedulerPath.Chars(SchedulerPath.Length - 1) <> "\" Then
                     SchedulerPath = SchedulerPath & "\"
                 End If
@@ -735,10 +735,10 @@ Public Class AlertsConfiguration
                 ' The job is identified by "AlertEmailBlaster", "JOB" and "administrator".
                 ' SaveCurrentSchedule and ClearCurrentSchedule use the same values, so change them
                 ' together.
-                CRScheduler = ws.zentavioGetSchedule("AlertEmailBlaster", "JOB", "administrator", SchedulerPath, ErrMsg, Globals.GenCert("zentavioGetSchedule"))
+                CRScheduler = ws.zentavioGetSchedule("AlertEmailBlaster", "JOB", "administrator", SchedulerPath, ErrMsg, NorteVo.Globals.GenCert("zentavioGetSchedule"))
                 If ErrMsg Is Nothing Then ErrMsg = ""
                 If ErrMsg.Trim <> "" Then
-                    Call Globals.bsMessageBox(ErrMsg, , , "Error")
+                    Call NorteVo.Globals.bsMessageBox(ErrMsg, , , "Error")
                 End If
 
                 SchedulerObject = Nothing
@@ -784,11 +784,11 @@ Public Class AlertsConfiguration
                 End If
             Catch ex As Exception
                 Me.Cursor = Cursors.Default
-                Call Globals.bsMessageBox(ex.Message, , , "Error")
+                Call NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
             End Try
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            Call Globals.bsMessageBox(ex.Message, , , "Error")
+            Call NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         Finally
             Me.Cursor = Cursors.Default
             If Not ws Is Nothing Then
@@ -816,13 +816,13 @@ Public Class AlertsConfiguration
             Me.Cursor = Cursors.WaitCursor
             ws = New NorteVo.LanreVex.LanreVexWebServices
             ws.Url = m_WebServiceURL
-            ws.Timeout = Globals.GetWebServiceTimeoutMilliSeconds
+            ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
             SchedulerObject = New NorteVo.BlueSkyScheduler.BSSchedulerObject
             ' The schedule is read from the UI before any server call.
             SchedulerObject.SchedulerObj = SchedulerInterface1.BuildSchedulerObject
 
             'save the schedule
-            SchedulerPath = ws.zentavioGetScheduledOlapWorkingPath(Globals.GenCert("zentavioGetScheduledOlapWorkingPath"))
+            SchedulerPath = ws.zentavioGetScheduledOlapWorkingPath(NorteVo.Globals.GenCert("zentavioGetScheduledOlapWorkingPath"))
             ' A failure to get the scheduler path aborts the whole save through the outer Catch.
             ' The bin lookup below is allowed to fail.
             If SchedulerPath.Chars(SchedulerPath.Length - 1) <> "\" Then
@@ -833,7 +833,7 @@ Public Class AlertsConfiguration
             'first get the bin
             Try
                 Bin = ""
-                Bin = ws.zentavioGetZENTAVIOServerPath(Globals.GenCert("zentavioGetZENTAVIOServerPath"))
+                Bin = ws.zentavioGetZENTAVIOServerPath(NorteVo.Globals.GenCert("zentavioGetZENTAVIOServerPath"))
                 If Bin Is Nothing Then Bin = ""
                 If Bin.Length > 0 Then
                     If Bin.Chars(Bin.Length - 1) <> "\" Then
@@ -881,20 +881,20 @@ Public Class AlertsConfiguration
             CRScheduler.SchedulerObj.IsAlert = CStr(True)
 
             Status = ""
-            Status = ws.zentavioSaveSchedule(CRScheduler, Globals.GenCert("zentavioSaveSchedule"))
+            Status = ws.zentavioSaveSchedule(CRScheduler, NorteVo.Globals.GenCert("zentavioSaveSchedule"))
             ' Only the exact text "OK" counts as success. Exit Sub still runs the Finally, which
             ' disposes ws.
             If Status = "OK" Then
                 Me.Cursor = Cursors.Default
-                Call Globals.bsMessageBox("Schedule saved successfully", , NorteVo.bsMsgBox.MsgBoxStyle.bsInformation, "Information")
+                Call NorteVo.Globals.bsMessageBox("Schedule saved successfully", , NorteVo.bsMsgBox.MsgBoxStyle.bsInformation, "Information")
                 Exit Sub
             Else
                 Me.Cursor = Cursors.Default
-                Call Globals.bsMessageBox(Status, , , "Error")
+                Call NorteVo.Globals.bsMessageBox(Status, , , "Error")
             End If
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            Call Globals.bsMessageBox(ex.Message, , , "Error")
+            Call NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         Finally
             Me.Cursor = Cursors.Default
             If Not ws Is Nothing Then
@@ -922,28 +922,28 @@ Public Class AlertsConfiguration
             Me.Cursor = Cursors.WaitCursor
             ws = New NorteVo.LanreVex.LanreVexWebServices
             ws.Url = m_WebServiceURL
-            ws.Timeout = Globals.GetWebServiceTimeoutMilliSeconds
+            ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
 
             'get the path
-            SchedulerPath = ws.zentavioGetScheduledOlapWorkingPath(Globals.GenCert("zentavioGetScheduledOlapWorkingPath"))
+            SchedulerPath = ws.zentavioGetScheduledOlapWorkingPath(NorteVo.Globals.GenCert("zentavioGetScheduledOlapWorkingPath"))
             If SchedulerPath.Chars(SchedulerPath.Length - 1) <> "\" Then
                 SchedulerPath = SchedulerPath & "\"
             End If
             SchedulerPath = SchedulerPath & "CRScheduler.xml"
 
             Status = ""
-            Status = ws.zentavioClearSchedule("AlertEmailBlaster", "JOB", "administrator", SchedulerPath, Globals.GenCert("zentavioClearSchedule"))
+            Status = ws.zentavioClearSchedule("AlertEmailBlaster", "JOB", "administrator", SchedulerPath, NorteVo.Globals.GenCert("zentavioClearSchedule"))
             ' Any reply other than "OK" is shown as an error.
             If Not Status = "OK" Then
                 Me.Cursor = Cursors.Default
-                Call Globals.bsMessageBox(Status, , , "Error")
+                Call NorteVo.Globals.bsMessageBox(Status, , , "Error")
             Else
                 Me.Cursor = Cursors.Default
-                Call Globals.bsMessageBox("The email router has been removed from the scheduler", , NorteVo.bsMsgBox.MsgBoxStyle.bsInformation, "Information")
+                Call NorteVo.Globals.bsMessageBox("The email router has been removed from the scheduler", , NorteVo.bsMsgBox.MsgBoxStyle.bsInformation, "Information")
             End If
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            Call Globals.bsMessageBox(ex.Message, , , "Error")
+            Call NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         Finally
             Me.Cursor = Cursors.Default
             If Not ws Is Nothing Then
@@ -961,7 +961,7 @@ Public Class AlertsConfiguration
 
         Message = RN & LF
         ' Only an explicit No cancels. Any other return value goes on to unschedule.
-        If Globals.bsMessageBox("This will remove the Alerts email router from the schedule completely." & Message & Message & "Do you want to unschedule the email router?", NorteVo.bsMsgBox.Buttons.bsYesNo, NorteVo.bsMsgBox.MsgBoxStyle.bsQuestion, "Run") = NorteVo.bsMsgBox.ReturnValues.bsNO Then
+        If NorteVo.Globals.bsMessageBox("This will remove the Alerts email router from the schedule completely." & Message & Message & "Do you want to unschedule the email router?", NorteVo.bsMsgBox.Buttons.bsYesNo, NorteVo.bsMsgBox.MsgBoxStyle.bsQuestion, "Run") = NorteVo.bsMsgBox.ReturnValues.bsNO Then
             Exit Sub
         End If
 
@@ -999,7 +999,7 @@ Public Class AlertsConfiguration
         Message = RN & LF
 
         ' Only an explicit No cancels the run.
-        If Globals.bsMessageBox("This will run the automated email router on the BlueSky Server and re-send all of the Alert e-mails" & Message & Message & "Run the email router?", NorteVo.bsMsgBox.Buttons.bsYesNo, NorteVo.bsMsgBox.MsgBoxStyle.bsQuestion, "Run") = NorteVo.bsMsgBox.ReturnValues.bsNO Then
+        If NorteVo.Globals.bsMessageBox("This will run the automated email router on the BlueSky Server and re-send all of the Alert e-mails" & Message & Message & "Run the email router?", NorteVo.bsMsgBox.Buttons.bsYesNo, NorteVo.bsMsgBox.MsgBoxStyle.bsQuestion, "Run") = NorteVo.bsMsgBox.ReturnValues.bsNO Then
             Exit Sub
         End If
 
@@ -1007,12 +1007,12 @@ Public Class AlertsConfiguration
             Me.Cursor = Cursors.WaitCursor
             ws = New NorteVo.LanreVex.LanreVexWebServices
             ws.Url = m_WebServiceURL
-            ws.Timeout = Globals.GetWebServiceTimeoutMilliSeconds
+            ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
 
             'first get the bin
             Try
                 Bin = ""
-                Bin = ws.zentavioGetZENTAVIOServerPath(Globals.GenCert("zentavioGetZENTAVIOServerPath"))
+                Bin = ws.zentavioGetZENTAVIOServerPath(NorteVo.Globals.GenCert("zentavioGetZENTAVIOServerPath"))
                 If Bin Is Nothing Then Bin = ""
                 If Bin.Length > 0 Then
                     If Bin.Chars(Bin.Length - 1) <> "\" Then
@@ -1024,11 +1024,11 @@ Public Class AlertsConfiguration
 
             ' Starts the program without waiting for it. The message below only means it was
             ' submitted, and its log shows up after Refresh once the run writes it.
-            Call ws.zentavioRunProgramAndNoWait(Bin & "SelsaLia.exe", "", Globals.GenCert("zentavioRunProgramAndNoWait"))
-            Call Globals.bsMessageBox("Email Router has been submitted to the BlueSky Server", , NorteVo.bsMsgBox.MsgBoxStyle.bsInformation, "Information")
+            Call ws.zentavioRunProgramAndNoWait(Bin & "SelsaLia.exe", "", NorteVo.Globals.GenCert("zentavioRunProgramAndNoWait"))
+            Call NorteVo.Globals.bsMessageBox("Email Router has been submitted to the BlueSky Server", , NorteVo.bsMsgBox.MsgBoxStyle.bsInformation, "Information")
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            Call Globals.bsMessageBox(ex.Message, , , "Error")
+            Call NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         Finally
             Me.Cursor = Cursors.Default
             If Not ws Is Nothing Then
@@ -1059,12 +1059,12 @@ Public Class AlertsConfiguration
             Me.Cursor = Cursors.WaitCursor
             ws = New NorteVo.LanreVex.LanreVexWebServices
             ws.Url = m_WebServiceURL
-            ws.Timeout = Globals.GetWebServiceTimeoutMilliSeconds
+            ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
 
             'first get the bin
             Try
                 Bin = ""
-                Bin = ws.zentavioGetZENTAVIOServerPath(Globals.GenCert("zentavioGetZENTAVIOServerPath"))
+                Bin = ws.zentavioGetZENTAVIOServerPath(NorteVo.Globals.GenCert("zentavioGetZENTAVIOServerPath"))
                 If Bin Is Nothing Then Bin = ""
                 If Bin.Length > 0 Then
                     If Bin.Chars(Bin.Length - 1) <> "\" Then
@@ -1076,7 +1076,7 @@ Public Class AlertsConfiguration
 
             'now read the last email log
             Try
-                Status = ws.zentavioReadTextFile(Bin & "SelsaLia.log", Globals.GenCert("zentavioReadTextFile"))
+                Status = ws.zentavioReadTextFile(Bin & "SelsaLia.log", NorteVo.Globals.GenCert("zentavioReadTextFile"))
                 If Status Is Nothing Then Status = ""
                 If Status.ToUpper.StartsWith("ERROR") = True Then Status = ""
                 Me.txtLastEmailLog.Text = Status
@@ -1084,7 +1084,7 @@ Public Class AlertsConfiguration
             End Try
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            Call Globals.bsMessageBox(ex.Message, , , "Error")
+            Call NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         Finally
             Me.Cursor = Cursors.Default
             If Not ws Is Nothing Then

@@ -92,7 +92,7 @@ Public Class BlueSkyOlapReportSummaryVariation
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         ' Whitespace-only captions are rejected too, and the dialog stays open.
         If Me.txtHeaderCaption.Text.Trim = "" Then
-            Globals.bsMessageBox("Please enter a Header Caption", NorteVo.bsMsgBox.Buttons.bsOKOnly, NorteVo.bsMsgBox.MsgBoxStyle.Exclamation, "Validation")
+            NorteVo.Globals.bsMessageBox("Please enter a Header Caption", NorteVo.bsMsgBox.Buttons.bsOKOnly, NorteVo.bsMsgBox.MsgBoxStyle.Exclamation, "Validation")
         Else
             m_Status = True
             Me.Close()

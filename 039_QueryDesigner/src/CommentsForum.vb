@@ -82,7 +82,7 @@ Public Class CommentsForum
         Dim NextOrdinal As Integer = 0
         Try
             If txtComment.Text.Trim = "" Then
-                Globals.bsMessageBox("Please enter some text in the comments box", , 2, "Validation")
+                NorteVo.Globals.bsMessageBox("Please enter some text in the comments box", , 2, "Validation")
                 Exit Sub
             End If
             NextOrdinal = m_Seq.NextVal(1)
@@ -90,7 +90,7 @@ Public Class CommentsForum
             txtComment.Text = ""
             RefreshGrid()
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         End Try
     End Sub
     Private Sub RefreshGrid()
@@ -100,7 +100,7 @@ Public Class CommentsForum
             GridView1.OptionsView.RowAutoHeight = True
             nRow = RefreshGridData()
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         Finally
             grd.RefreshDataSource()
             grd.EndUpdate()
@@ -159,7 +159,7 @@ Public Class CommentsForum
         Try
             RefreshGrid()
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         End Try
     End Sub
     Private Sub txtComment_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtComment.KeyUp
@@ -247,7 +247,7 @@ Public Class CommentsForum
         ' Delete works only in the plain grid view, and not while a cell editor is open, so the
         ' key still edits text there.
         If (e.KeyCode = Keys.Delete) And (grd.MainView Is GridView1) AndAlso GridView1.ActiveEditor Is Nothing Then
-            If Globals.bsMessageBox("Delete the selected rows?", 2, 1, "Delete?") = NorteVo.bsMsgBox.ReturnValues.IDOK Then
+            If NorteVo.Globals.bsMessageBox("Delete the selected rows?", 2, 1, "Delete?") = NorteVo.bsMsgBox.ReturnValues.IDOK Then
                 RowHandle = GridView1.FocusedRowHandle
                 Row = CType(GridView1.GetDataRow(RowHandle), DataRow)
                 If Not Row Is Nothing Then
@@ -271,7 +271,7 @@ Public Class CommentsForum
                                         m_CellAttr.DeleteRecordFromComments(KeyID, Ordinal)
                                         GridView1.DeleteSelectedRows()
                                     Else
-                                        Globals.bsMessageBox("You cannot delete a comment that you did not post", , 2, "Validation")
+                                        NorteVo.Globals.bsMessageBox("You cannot delete a comment that you did not post", , 2, "Validation")
                                     End If
                                 End If
                             End If

@@ -256,7 +256,7 @@ Public Class ExceptionHighlightForm
 	Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
 
 		If txtName.Text.Trim = "" Then
-			Globals.bsMessageBox("Please enter a name for this Exception Highlight", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Validation")
+			NorteVo.Globals.bsMessageBox("Please enter a name for this Exception Highlight", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Validation")
 			txtName.Focus()
 			Exit Sub
 		End If
@@ -270,7 +270,7 @@ Public Class ExceptionHighlightForm
 				' renaming "Sales" to "SALES" passes, but a new rule named "sales" is refused.
 				If Name.ToUpper = m_OrigName.ToUpper = False Then
 					If Name.ToUpper = txtName.Text.ToUpper = True Then
-						Globals.bsMessageBox("There is already Exception Highlight by this name, please enter a unique name", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Validation")
+						NorteVo.Globals.bsMessageBox("There is already Exception Highlight by this name, please enter a unique name", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Validation")
 						Exit Sub
 					End If
 				End If

@@ -428,7 +428,7 @@ Public Class ForecastBuilderUI
                             msg = msg & "for this functionality to be enabled" & NewLine & NewLine
                             msg = msg & "Would you like to view the Pricing errors now?"
 
-                            If Globals.bsMessageBox(msg, bsMsgBox.Buttons.OK_NO, bsMsgBox.MsgBoxStyle.Question, "Pricing Errors") = bsMsgBox.ReturnValues.YES Then
+                            If NorteVo.Globals.bsMessageBox(msg, bsMsgBox.Buttons.OK_NO, bsMsgBox.MsgBoxStyle.Question, "Pricing Errors") = bsMsgBox.ReturnValues.YES Then
 
                                 arrColumnNames.Add("CUSTOMER_ID")
                                 arrColumnNames.Add("PRODUCT_ID")

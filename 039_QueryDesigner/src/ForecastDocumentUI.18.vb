@@ -414,7 +414,7 @@ Partial Public Class ForecastDocumentUI
             If fRM.Status = True Then
                 ' Lets the closed wizard repaint before the message box appears.
                 Application.DoEvents()
-                If Globals.bsMessageBox("Export has completed!" & vbCrLf & vbCrLf & "Would you like to open the file?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Information, "Export") = bsMsgBox.ReturnValues.Yes Then
+                If NorteVo.Globals.bsMessageBox("Export has completed!" & vbCrLf & vbCrLf & "Would you like to open the file?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Information, "Export") = bsMsgBox.ReturnValues.Yes Then
                     Try
                         ' A failure to open the file is ignored; the export has already finished.
                         With New NorteVo.IxviVio.RSIProcess(fRM.FileName, "") : .RunNoWait() : End With
@@ -424,7 +424,7 @@ Partial Public Class ForecastDocumentUI
                 End If
             End If
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.btnOK, bsMsgBox.MsgBoxStyle.OKOnlyRedX, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.btnOK, bsMsgBox.MsgBoxStyle.OKOnlyRedX, "Error")
         End Try
         fRM = Nothing
     End Sub
@@ -485,7 +485,7 @@ Partial Public Class ForecastDocumentUI
                 grd.CustomizationForm.Size = New Size(400, 400)
             End If
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.btnOK, bsMsgBox.MsgBoxStyle.OKOnlyRedX, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.btnOK, bsMsgBox.MsgBoxStyle.OKOnlyRedX, "Error")
         End Try
 
     End Sub
@@ -527,7 +527,7 @@ Partial Public Class ForecastDocumentUI
                             End If
                         End If
                     Catch ex As Exception
-                        Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.btnOK, bsMsgBox.MsgBoxStyle.OKOnlyRedX, "Error")
+                        NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.btnOK, bsMsgBox.MsgBoxStyle.OKOnlyRedX, "Error")
                     Finally
                         ms = Nothing
                         If p1 IsNot Nothing Then p1.Dispose()
@@ -543,7 +543,7 @@ Partial Public Class ForecastDocumentUI
                         p1 = Image.FromStream(ms)
                         If p1 IsNot Nothing Then Clipboard.SetImage(p1)
                     Catch ex As Exception
-                        Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.btnOK, bsMsgBox.MsgBoxStyle.OKOnlyRedX, "Error")
+                        NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.btnOK, bsMsgBox.MsgBoxStyle.OKOnlyRedX, "Error")
                     Finally
                         ms = Nothing
                         If p1 IsNot Nothing Then p1.Dispose()
@@ -609,7 +609,7 @@ Partial Public Class ForecastDocumentUI
                         End If
 
                     Catch ex As Exception
-                        Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.btnOK, bsMsgBox.MsgBoxStyle.OKOnlyRedX, "Error")
+                        NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.btnOK, bsMsgBox.MsgBoxStyle.OKOnlyRedX, "Error")
                     Finally
                         ms = Nothing
                         If p1 IsNot Nothing Then p1.Dispose()

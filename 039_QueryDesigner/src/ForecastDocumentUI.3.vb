@@ -85,7 +85,7 @@ Partial Public Class ForecastDocumentUI
             m_AdjustmentLookup = New Hashtable
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         End Try
 
     End Sub
@@ -126,7 +126,7 @@ Partial Public Class ForecastDocumentUI
             Try
                 LoadPriceList()
             Catch ex As Exception
-                Globals.bsMessageBox(ex.Message, , , "Error loading price list")
+                NorteVo.Globals.bsMessageBox(ex.Message, , , "Error loading price list")
             End Try
 
             If (m_IsOwner = True) Then
@@ -152,7 +152,7 @@ Partial Public Class ForecastDocumentUI
 
         Catch ex As Exception
             SetCursor(Cursors.Default)
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         Finally
             SetCursor(Cursors.Default)
             ' Runs whether loading worked or failed, so the main progress display is always reset.
@@ -173,7 +173,7 @@ Partial Public Class ForecastDocumentUI
                 ' The prompt is skipped when a caller has already asked, through
                 ' AlreadyAskedToSaveFlag. Only a Yes answer saves.
                 If (Not m_AlreadyAskedToSaveFlag) Then
-                    If (Globals.bsMessageBox("Save Changes?", bsMsgBox.Buttons.YesNoCancel, _
+                    If (NorteVo.Globals.bsMessageBox("Save Changes?", bsMsgBox.Buttons.YesNoCancel, _
                         bsMsgBox.MsgBoxStyle.Question, _
                         "Save?") = bsMsgBox.ReturnValues.Yes) Then
                         IsSaved = Save(False)
@@ -207,7 +207,7 @@ Partial Public Class ForecastDocumentUI
             End If
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
             ' Any error while closing keeps the window open.
             e.Cancel = True
         End Try
@@ -390,7 +390,7 @@ Partial Public Class ForecastDocumentUI
         Catch ex As Exception
             SetCursor(Cursors.Default)
             UpdateStatus("", 0)
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         Finally
             SetCursor(Cursors.Default)
             grd.EndUpdate()
@@ -405,7 +405,7 @@ Partial Public Class ForecastDocumentUI
         Try
             grd.RefreshData()
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         End Try
     End Sub
 

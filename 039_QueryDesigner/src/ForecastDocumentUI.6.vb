@@ -316,7 +316,7 @@ Partial Public Class ForecastDocumentUI
             If Me.m_Busy = True Then Exit Sub
             UpdateChart(e)
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.OkOnly, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.OkOnly, "Error")
         End Try
     End Sub
 

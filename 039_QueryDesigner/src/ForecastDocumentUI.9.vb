@@ -401,7 +401,7 @@ Partial Public Class ForecastDocumentUI
                                 If lastname = Me.Def.UserName Then
                                     TypeOfRowToAdjust = USER_TYPE
                                 Else
-                                    Globals.bsMessageBox("You cannot edit this line, only the person who created it can edit it.  Please edit a different adjustment line, or create a new line.", , NorteVo.bsMsgBox.MsgBoxStyle.Exclamation, "Validation")
+                                    NorteVo.Globals.bsMessageBox("You cannot edit this line, only the person who created it can edit it.  Please edit a different adjustment line, or create a new line.", , NorteVo.bsMsgBox.MsgBoxStyle.Exclamation, "Validation")
                                     TypeOfRowToAdjust = SYSTEM_TYPE
                                 End If
                             End If
@@ -522,7 +522,7 @@ Partial Public Class ForecastDocumentUI
 
             End If
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message)
+            NorteVo.Globals.bsMessageBox(ex.Message)
         Finally
             grd.EndUpdate()
             grd.RefreshData()
@@ -665,7 +665,7 @@ Partial Public Class ForecastDocumentUI
             ' ShowMessages is passed by reference and set False after the first message, so a
             ' caller looping over groups shows one error per run.
             If ShowMessages Then
-                Globals.bsMessageBox(ex.Message)
+                NorteVo.Globals.bsMessageBox(ex.Message)
                 ShowMessages = False
             End If
 

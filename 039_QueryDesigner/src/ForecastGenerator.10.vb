@@ -80,7 +80,7 @@ Partial Public Class ForecastGenerator
                 End If
             End If
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Errors")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Errors")
         End Try
         Return RetVal
     End Function
@@ -187,7 +187,7 @@ Partial Public Class ForecastGenerator
                         RetVal = ForecastDBI.RunNonQuery(Me.ForecastDbConnectionObject, sqlPre, 10, Message)
                         If Message Is Nothing Then Message = ""
                         If Message.Trim <> "" Then
-                            Globals.bsMessageBox(Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Errors")
+                            NorteVo.Globals.bsMessageBox(Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Errors")
                         End If
                     End If
                 End If
@@ -195,7 +195,7 @@ Partial Public Class ForecastGenerator
 
         Catch ex As Exception
             'execution will continue
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Errors")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Errors")
         End Try
         Return RetVal
     End Function

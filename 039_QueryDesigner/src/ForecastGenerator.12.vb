@@ -62,11 +62,11 @@ Partial Public Class ForecastGenerator
 
                 ' Answering No, or a failed delete, leaves before any connection is opened.
                 If IO.File.Exists(CStr(lds.OfficeFileName)) Then
-                    If Globals.bsMessageBox(lds.OfficeFileName & " already exists..." & Buffer & Buffer & "Overwrite?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "File Exists") = bsMsgBox.ReturnValues.Yes Then
+                    If NorteVo.Globals.bsMessageBox(lds.OfficeFileName & " already exists..." & Buffer & Buffer & "Overwrite?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "File Exists") = bsMsgBox.ReturnValues.Yes Then
                         Try
                             IO.File.Delete(CStr(lds.OfficeFileName))
                         Catch ex As Exception
-                            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+                            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
                             Exit Sub
                         End Try
                     Else
@@ -207,7 +207,7 @@ Partial Public Class ForecastGenerator
                     If dt.Rows.Count > 0 Then
                         If CInt(dt.Rows(0)(0)) > 0 Then                                                       'Get Record count 
                             NoForecastName = "The forecast: " & NewName.SelectedValue & " already exists." & Buffer & "Would you like to overwrite it?"
-                            If Globals.bsMessageBox(NoForecastName, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Forecast Exists") = bsMsgBox.ReturnValues.No Then      'If No then get New name from the user
+                            If NorteVo.Globals.bsMessageBox(NoForecastName, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Forecast Exists") = bsMsgBox.ReturnValues.No Then      'If No then get New name from the user
                                 Proceed = False
                             Else
                                 ' An exception thrown inside this block is caught without setting
@@ -226,7 +226,7 @@ Partial Public Class ForecastGenerator
                                     If SQLResult.Trim <> "" Then
                                         RaiseEvent ShowCursor(Cursors.Default)
                                         Application.DoEvents()
-                                        Globals.bsMessageBox(SQLResult, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+                                        NorteVo.Globals.bsMessageBox(SQLResult, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
                                         Proceed = False
                                     End If
                                 Catch ex As Exception
@@ -266,7 +266,7 @@ Partial Public Class ForecastGenerator
             End If
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             RaiseEvent ShowCursor(Cursors.Default)
             RaiseEvent ProgressEvent(0, "")
@@ -644,11 +644,11 @@ Partial Public Class ForecastGenerator
                 CompletionString = CompletionString & "Data published to table: " & ExportTableName & Buffer
                 ' This format shows 0 as "0" and 1234567 as "1,234,567".
                 CompletionString = CompletionString & "Rows written: " & Format(TotalRowsPublished, "###,###,##0")
-                Globals.bsMessageBox(CompletionString, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Information")
+                NorteVo.Globals.bsMessageBox(CompletionString, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Information")
             End If
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             InsertSql = ""
             sInsertSingleRecString.Length = 0

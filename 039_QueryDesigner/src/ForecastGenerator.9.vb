@@ -155,7 +155,7 @@ Partial Public Class ForecastGenerator
                     End If
 
                     If StatusMsg.Trim <> "" Then
-                        Globals.bsMessageBox("[CreateModelRecord:]" & ControlChars.CrLf & StatusMsg,
+                        NorteVo.Globals.bsMessageBox("[CreateModelRecord:]" & ControlChars.CrLf & StatusMsg,
                                              NorteVo.bsMsgBox.Buttons.OK,
                                              NorteVo.bsMsgBox.MsgBoxStyle.MsgError,
                                              "Errors")
@@ -163,7 +163,7 @@ Partial Public Class ForecastGenerator
                 End If
             End If
         Catch ex As Exception
-            Globals.bsMessageBox("[CreateModelRecord:]" & ControlChars.CrLf & _
+            NorteVo.Globals.bsMessageBox("[CreateModelRecord:]" & ControlChars.CrLf & _
                                    ex.Message & _
                                    ControlChars.CrLf & ControlChars.CrLf & _
                                    StatusMsg, _
@@ -222,7 +222,7 @@ Partial Public Class ForecastGenerator
                 If Status Is Nothing Then Status = ""
                 If Status.Trim <> "" Then
                     Log &= mNL & "Errors: " & Status & mNL
-                    Globals.bsMessageBox(Status, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.MsgError, "Errors")
+                    NorteVo.Globals.bsMessageBox(Status, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.MsgError, "Errors")
                 End If
             End If
 
@@ -232,7 +232,7 @@ Partial Public Class ForecastGenerator
         Catch ex As Exception
             Log &= mNL & "Exception in RebuildUpperLowerForecastTable()" & mNL & _
                         "     " & ex.Message
-            Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.MsgError, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.MsgError, "Error")
         End Try
         Log &= mNL & "----------------------------------------------------------" & mNL
 
@@ -268,7 +268,7 @@ Partial Public Class ForecastGenerator
                 If Status Is Nothing Then Status = ""
                 If Status.Trim <> "" Then
                     Log &= mNL & "Errors: " & Status & mNL
-                    Globals.bsMessageBox(Status, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.MsgError, "Errors")
+                    NorteVo.Globals.bsMessageBox(Status, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.MsgError, "Errors")
                 End If
             End If
 
@@ -278,7 +278,7 @@ Partial Public Class ForecastGenerator
         Catch ex As Exception
             Log &= mNL & "Exception in RebuildUpperLowerForecastTempTable()" & mNL & _
                         "     " & ex.Message
-            Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.MsgError, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.MsgError, "Error")
         End Try
         Log &= mNL & "----------------------------------------------------------" & mNL
 
@@ -310,7 +310,7 @@ Partial Public Class ForecastGenerator
                 ForecastDBI.RunNonQuery(ForecastDB, SQL, 30, Status)
                 If Status Is Nothing Then Status = ""
                 If Status.Trim <> "" Then
-                    Globals.bsMessageBox(Status, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.MsgError, "Errors")
+                    NorteVo.Globals.bsMessageBox(Status, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.MsgError, "Errors")
                 End If
             End If
 
@@ -324,14 +324,14 @@ Partial Public Class ForecastGenerator
                 ForecastDBI.RunNonQuery(ForecastDB, SQL, 30, Status)
                 If Status Is Nothing Then Status = ""
                 If Status.Trim <> "" Then
-                    Globals.bsMessageBox(Status, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.MsgError, "Errors")
+                    NorteVo.Globals.bsMessageBox(Status, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.MsgError, "Errors")
                 End If
             End If
 
         Catch ex As Exception
             Log &= mNL & "Exception in DropUpLowForecastTables: " & mNL & _
                         ex.Message & mNL
-            Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.MsgError, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.MsgError, "Error")
         End Try
         Log &= mNL & "----------------------------------------------------------" & mNL
 
@@ -451,7 +451,7 @@ Partial Public Class ForecastGenerator
         Catch ex As Exception
             Log &= mNL & "Exception in BuildUpperLowerForecastTable: " & mNL & _
                         ex.Message
-            Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.MsgError, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.MsgError, "Error")
         End Try
         Log &= mNL & "----------------------------------------------------------" & mNL
 
@@ -550,7 +550,7 @@ Partial Public Class ForecastGenerator
         Catch ex As Exception
             Log &= mNL & "Exception in BuildUpperLowerForecastInsertStatementTemplate()" & mNL & _
                         "     " & ex.Message & mNL
-            Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.MsgError, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.MsgError, "Error")
         End Try
         Log &= mNL & "----------------------------------------------------------" & mNL
 
@@ -802,7 +802,7 @@ Partial Public Class ForecastGenerator
                 End If
             End If
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.MsgError, "Errors")
+            NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.MsgError, "Errors")
         End Try
         Return sql
     End Function

@@ -40,7 +40,7 @@ Partial Public Class ForecastGeneratorRw
                     ' in place.
                     If Errors.Trim <> "" Then
                         Me.Log = Me.Log & mNL & "[RebuildModelLogTable]: " & Errors
-                        Globals.bsMessageBox(Errors, , , "Errors")
+                        NorteVo.Globals.bsMessageBox(Errors, , , "Errors")
                     Else
                         Me.BuildModelLogTable()
                     End If
@@ -51,7 +51,7 @@ Partial Public Class ForecastGeneratorRw
 
         Catch ex As System.Exception
             Me.Log = Me.Log & mNL & "Exception in RebuildModelLogTable: " & mNL & ex.Message & mNL
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         End Try
         Me.Log = Me.Log & mNL & "----------------------------------------------------------" & mNL
     End Sub
@@ -75,12 +75,12 @@ Partial Public Class ForecastGeneratorRw
                 If Errors Is Nothing Then Errors = ""
                 If Errors.Trim <> "" Then
                     Me.Log = Me.Log & mNL & "[DropModelLogTable]: " & Errors
-                    Globals.bsMessageBox(Errors, , , "Errors")
+                    NorteVo.Globals.bsMessageBox(Errors, , , "Errors")
                 End If
             End If
         Catch ex As System.Exception
             Me.Log = Me.Log & mNL & "Exception in DropModelLogTable: " & mNL & ex.Message & mNL
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         End Try
         Me.Log = Me.Log & mNL & "----------------------------------------------------------" & mNL
     End Sub
@@ -135,7 +135,7 @@ Partial Public Class ForecastGeneratorRw
             If Errors Is Nothing Then Errors = ""
             If Errors.Trim <> "" Then
                 Me.Log = Me.Log & mNL & "Errors: " & mNL & Errors & mNL
-                Globals.bsMessageBox(Errors, , , "Errors")
+                NorteVo.Globals.bsMessageBox(Errors, , , "Errors")
             End If
 
             ' The index step runs even if the create step reported errors. With Def.Id "F1" the
@@ -147,12 +147,12 @@ Partial Public Class ForecastGeneratorRw
             If Errors Is Nothing Then Errors = ""
             If Errors.Trim <> "" Then
                 Me.Log = Me.Log & mNL & "Errors: " & mNL & Errors & mNL
-                Globals.bsMessageBox(Errors, , , "Errors")
+                NorteVo.Globals.bsMessageBox(Errors, , , "Errors")
             End If
 
         Catch ex As System.Exception
             Me.Log = Me.Log & mNL & "Exception in BuildModelLogTable: " & mNL & ex.Message & mNL
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         Finally
         End Try
         Me.Log = Me.Log & mNL & "----------------------------------------------------------" & mNL

@@ -502,7 +502,7 @@ Public Class FormatData
 
         sID = lstHighlights.SelectedItem.Value
 
-        msgResult = Globals.bsMessageBox _
+        msgResult = NorteVo.Globals.bsMessageBox _
         ("Delete " & sID & "?", _
         bsMsgBox.Buttons.VBYesNo, _
         bsMsgBox.MsgBoxStyle.VBExclamation, _
@@ -712,7 +712,7 @@ Public Class FormatData
             End If
 
         Catch ex As Exception
-            Globals.bsMessageBox _
+            NorteVo.Globals.bsMessageBox _
             (ex.Message, _
              bsMsgBox.Buttons.VBOKOnly, _
              bsMsgBox.MsgBoxStyle.VBInformation, "Error")
@@ -986,7 +986,7 @@ Public Class FormatData
             End If
 
         Catch ex As Exception
-            Globals.bsMessageBox _
+            NorteVo.Globals.bsMessageBox _
             (ex.Message, _
              bsMsgBox.Buttons.VBOKOnly, _
              bsMsgBox.MsgBoxStyle.VBInformation, "Error")
@@ -1109,7 +1109,7 @@ Public Class FormatData
             End Select
 
         Catch ex As Exception
-            Globals.bsMessageBox _
+            NorteVo.Globals.bsMessageBox _
             (ex.Message, _
              bsMsgBox.Buttons.VBOKOnly, _
              bsMsgBox.MsgBoxStyle.VBInformation, "Error")
@@ -1192,7 +1192,7 @@ Public Class FormatData
         Catch ex As Exception
             ' Runs on every edit, so a format that fails while still being typed shows a message
             ' each time.
-            Globals.bsMessageBox _
+            NorteVo.Globals.bsMessageBox _
             (ex.Message, _
              bsMsgBox.Buttons.VBOKOnly, _
              bsMsgBox.MsgBoxStyle.VBInformation, "Error")

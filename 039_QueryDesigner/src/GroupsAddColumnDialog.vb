@@ -164,7 +164,7 @@ Public Class GroupsAddColumnDialog
         ' A name made only of spaces is rejected. An accepted name is stored with its surrounding
         ' spaces kept.
         If txtColumnName.Text.Trim = "" Then
-            Globals.bsMessageBox("Column Name cannot be blank", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Validation")
+            NorteVo.Globals.bsMessageBox("Column Name cannot be blank", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Validation")
             Exit Sub
         Else
             ' These values are stored before the duplicate check. After a rejection, ColumnName
@@ -178,7 +178,7 @@ Public Class GroupsAddColumnDialog
                     ' The match ignores case and surrounding spaces, so " Region" duplicates
                     ' "REGION". Entries that are Nothing or blank are skipped.
                     If Not tempColumnName Is Nothing AndAlso tempColumnName.Trim <> "" AndAlso tempColumnName.ToUpper.Trim = m_ColumnName.ToUpper.Trim Then
-                        Globals.bsMessageBox("The column name entered already exists.  Please enter a unique column name", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Validation")
+                        NorteVo.Globals.bsMessageBox("The column name entered already exists.  Please enter a unique column name", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Validation")
                         Exit Sub
                     End If
                 Next

@@ -94,16 +94,16 @@ Partial Public Class PerformanceBookDesigner
 
             blueSkyWS = New NorteVo.LanreVex.LanreVexWebServices
             blueSkyWS.Url = m_WebServiceURL
-            blueSkyWS.Timeout = Globals.GetWebServiceTimeoutMilliSeconds()
+            blueSkyWS.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
 
             'Test the connection
-            PingResult = blueSkyWS.Ping(Globals.GenCert("Ping"))
+            PingResult = blueSkyWS.Ping(NorteVo.Globals.GenCert("Ping"))
 
             oPing = New Parsers.Ping(PingResult)
             ' On a failed ping the form closes without loading the book. The Finally block still
             ' resets the cursor and disposes the web service.
             If oPing.ReturnType = Parsers.ReturnTypes.Failure Then
-                Globals.bsMessageBox("Server is currently not available", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Warning, "Ping")
+                NorteVo.Globals.bsMessageBox("Server is currently not available", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Warning, "Ping")
                 Me.Close()
                 Exit Sub
             End If
@@ -111,14 +111,14 @@ Partial Public Class PerformanceBookDesigner
             ' which split their replies with it.
             m_AppSeparator = oPing.AppSeparator
 
-            PBHomeResult = blueSkyWS.GetBlueSkyHomes(Globals.GenCert("GetBlueSkyHomes"))
+            PBHomeResult = blueSkyWS.GetBlueSkyHomes(NorteVo.Globals.GenCert("GetBlueSkyHomes"))
             oPBHomes = New Parsers.GetBlueSkyHomes(PBHomeResult, m_AppSeparator)
             m_PerformanceBookHome = oPBHomes.PerformanceBookHome
             m_BlueSkyHome = oPBHomes.BlueSkyHome
 
             'Retrieve and load the users
             m_Users = New Hashtable()
-            ds = blueSkyWS.GetUsers(Globals.GenCert("GetUsers"))
+            ds = blueSkyWS.GetUsers(NorteVo.Globals.GenCert("GetUsers"))
             ' Users are read only when the first table is named "USERS". Any other result leaves
             ' the run-as list empty.
             If Not ds Is Nothing AndAlso ds.Tables.Count > 0 AndAlso ds.Tables(0).TableName = "USERS" Then
@@ -149,7 +149,7 @@ Partial Public Class PerformanceBookDesigner
 
 
             'Get the performance book name
-            Dim result As String = blueSkyWS.GetPerformanceBookName(m_PerfBookId, Globals.GenCert("GetPerformanceBookName"))
+            Dim result As String = blueSkyWS.GetPerformanceBookName(m_PerfBookId, NorteVo.Globals.GenCert("GetPerformanceBookName"))
             Dim pb As New Parsers.GetPerformanceBookName(result, m_AppSeparator)
             ' The name stays empty when the lookup does not succeed, and loading continues anyway.
             m_PerfBookName = ""
@@ -167,7 +167,7 @@ Partial Public Class PerformanceBookDesigner
             ' The cursor is reset before the message box so the wait cursor is not shown while the
             ' error is on screen.
             Me.Cursor = Cursors.Default
-            Globals.bsMessageBox(ex.Message & vbCrLf & "Load", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message & vbCrLf & "Load", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             Me.Cursor = Cursors.Default
             If Not blueSkyWS Is Nothing Then

@@ -37,13 +37,13 @@ Partial Public Class PerformanceBookDesigner
             sXml = m_Tabs.SerializeToText()
             q = New LanreVex.LanreVexWebServices
             q.Url = m_WebServiceURL
-            q.Timeout = Globals.GetWebServiceTimeoutMilliSeconds()
+            q.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
 
-            errMsg = q.WritePerformanceBookTabFile(m_PerfBookId, sXml, Globals.GenCert("WritePerformanceBookTabFile"))
+            errMsg = q.WritePerformanceBookTabFile(m_PerfBookId, sXml, NorteVo.Globals.GenCert("WritePerformanceBookTabFile"))
 
             wXml = New WritePerformanceBookFile(errMsg, m_AppSeparator)
             If wXml.ReturnType = ReturnTypes.Failure Then
-                Globals.bsMessageBox(wXml.ErrorMessage & vbNewLine + "Save", , bsMsgBox.MsgBoxStyle.Exclamation, "Ping")
+                NorteVo.Globals.bsMessageBox(wXml.ErrorMessage & vbNewLine + "Save", , bsMsgBox.MsgBoxStyle.Exclamation, "Ping")
                 Exit Sub
             End If
 
@@ -203,11 +203,11 @@ Partial Public Class PerformanceBookDesigner
 
                 sXml2 = m_Reports.SerializeToText()
 
-                errMsg = q.WritePerformanceBookReportFile(m_CurReportId, sXml2, Globals.GenCert("WritePerformanceBookReportFile"))
+                errMsg = q.WritePerformanceBookReportFile(m_CurReportId, sXml2, NorteVo.Globals.GenCert("WritePerformanceBookReportFile"))
 
                 wXml2 = New WritePerformanceBookFile(errMsg, m_AppSeparator)
                 If wXml2.ReturnType = ReturnTypes.Failure Then
-                    Globals.bsMessageBox(wXml2.ErrorMessage & vbNewLine + "Save", , bsMsgBox.MsgBoxStyle.Exclamation, "Ping")
+                    NorteVo.Globals.bsMessageBox(wXml2.ErrorMessage & vbNewLine + "Save", , bsMsgBox.MsgBoxStyle.Exclamation, "Ping")
                     Exit Sub
                 End If
             End If
@@ -224,7 +224,7 @@ Partial Public Class PerformanceBookDesigner
         Catch ex As Exception
             ' Any exception from serializing or from a web call lands here. The tabs may already
             ' be written while the report is not.
-            Globals.bsMessageBox(ex.Message & vbNewLine + "Save", , bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message & vbNewLine + "Save", , bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             Me.Cursor = Cursors.Default
             sXml = Nothing
@@ -281,10 +281,10 @@ Partial Public Class PerformanceBookDesigner
 
             q = New NorteVo.LanreVex.LanreVexWebServices
             q.Url = m_WebServiceURL
-            q.Timeout = Globals.GetWebServiceTimeoutMilliSeconds()
+            q.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
 
             ' A failed ping ends the method quietly, and nothing is checked or added.
-            xPing = q.Ping(Globals.GenCert("Ping"))
+            xPing = q.Ping(NorteVo.Globals.GenCert("Ping"))
             pingResult = New Ping(xPing)
 
             If pingResult.ReturnType = ReturnTypes.Failure Then
@@ -296,7 +296,7 @@ Partial Public Class PerformanceBookDesigner
             ' first, check if the book is visible to ADMINISTRATOR
 
 
-            ds = q.GetRolesForPerformanceBook(m_PerfBookId, Globals.GenCert("GetRolesForPerformanceBook"))
+            ds = q.GetRolesForPerformanceBook(m_PerfBookId, NorteVo.Globals.GenCert("GetRolesForPerformanceBook"))
 
             If Not ds Is Nothing Then
                 If Not ds.Tables Is Nothing Then
@@ -329,7 +329,7 @@ Partial Public Class PerformanceBookDesigner
 
             ' now, get "ADMINISTRATOR" roleid
             ds = Nothing
-            ds = q.GetRoleByName("ADMINISTRATOR", Globals.GenCert("GetRoleByName"))
+            ds = q.GetRoleByName("ADMINISTRATOR", NorteVo.Globals.GenCert("GetRoleByName"))
             If Not ds Is Nothing Then
                 ' Indexing Tables by a name that is not present returns Nothing, so a missing
                 ' "ROLES" table skips the add.
@@ -347,7 +347,7 @@ Partial Public Class PerformanceBookDesigner
 
                             If roleId >= 0 Then
                                 ' add the book to this role
-                                xMsg = q.AddPerformanceBookToRole(m_PerfBookId, roleId, Globals.GenCert("AddPerformanceBookToRole"))
+                                xMsg = q.AddPerformanceBookToRole(m_PerfBookId, roleId, NorteVo.Globals.GenCert("AddPerformanceBookToRole"))
                             End If
 
                         Next
@@ -528,8 +528,8 @@ Partial Public Class PerformanceBookDesigner
 
         Dim q As New NorteVo.LanreVex.LanreVexWebServices
         q.Url = m_WebServiceURL
-        q.Timeout = Globals.GetWebServiceTimeoutMilliSeconds()
-        sXml = q.ReadPerformanceBookTabFile(m_PerfBookId, Globals.GenCert("ReadPerformanceBookTabFile"))
+        q.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
+        sXml = q.ReadPerformanceBookTabFile(m_PerfBookId, NorteVo.Globals.GenCert("ReadPerformanceBookTabFile"))
         Dim parsedXml As New GetPerformanceBooksTabs(sXml, m_AppSeparator)
         ' Failures are thrown, not shown, so the caller must catch them. LoadReport instead shows
         ' its own message and returns.
@@ -605,13 +605,13 @@ Partial Public Class PerformanceBookDesigner
         Try
             Dim q As New NorteVo.LanreVex.LanreVexWebServices
             q.Url = m_WebServiceURL
-            q.Timeout = Globals.GetWebServiceTimeoutMilliSeconds()
-            sXml = q.ReadPerformanceBookReportFile(Id, Globals.GenCert("ReadPerformanceBookReportFile"))
+            q.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
+            sXml = q.ReadPerformanceBookReportFile(Id, NorteVo.Globals.GenCert("ReadPerformanceBookReportFile"))
             parsedXml = New GetPerformanceBookReport(sXml, m_AppSeparator)
 
             ' On failure m_Reports keeps the previous report's document.
             If parsedXml.ReturnType = ReturnTypes.Failure Then
-                Globals.bsMessageBox(parsedXml.ErrorMessage & vbNewLine + "Load Report", , bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+                NorteVo.Globals.bsMessageBox(parsedXml.ErrorMessage & vbNewLine + "Load Report", , bsMsgBox.MsgBoxStyle.Exclamation, "Error")
                 Exit Sub
             End If
 
@@ -629,7 +629,7 @@ Partial Public Class PerformanceBookDesigner
             m_IsLoading = False
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message & vbNewLine + "Load Report", , bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message & vbNewLine + "Load Report", , bsMsgBox.MsgBoxStyle.Exclamation, "Error")
         Finally
             m_IsLoading = False
 

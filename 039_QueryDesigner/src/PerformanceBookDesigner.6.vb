@@ -254,7 +254,7 @@ Partial Public Class PerformanceBookDesigner
             Me.m_CurTabReport = objReport
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message & vbCrLf & "Move Report Up", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.DefaultYes, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message & vbCrLf & "Move Report Up", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.DefaultYes, "Error")
         End Try
 
     End Sub
@@ -300,7 +300,7 @@ Partial Public Class PerformanceBookDesigner
             Me.m_CurTabReport = objReport
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message & vbCrLf & "Move Report Down", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.DefaultYes, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message & vbCrLf & "Move Report Down", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.DefaultYes, "Error")
         End Try
 
     End Sub
@@ -310,7 +310,7 @@ Partial Public Class PerformanceBookDesigner
 
         Try
             ' The default answer is No, and No leaves the book untouched.
-            If Globals.bsMessageBox("Remove the current report from this book?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.DefaultNo, "Remove?") = bsMsgBox.ReturnValues.No Then Exit Sub
+            If NorteVo.Globals.bsMessageBox("Remove the current report from this book?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.DefaultNo, "Remove?") = bsMsgBox.ReturnValues.No Then Exit Sub
 
             strTabName = Me.GetSelectedTabName
             Dim objTab As PBLib.ELDENIA.PerformanceBooks.TabNavigation.tab = Me.m_Tabs.Document.tabCollection.GetTabByName(strTabName)
@@ -379,7 +379,7 @@ Partial Public Class PerformanceBookDesigner
             End If
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message & vbCrLf & "Remove Report", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.DefaultYes, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message & vbCrLf & "Remove Report", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.DefaultYes, "Error")
         End Try
     End Sub
 #End Region
@@ -449,7 +449,7 @@ Partial Public Class PerformanceBookDesigner
             strMessage = "Delete tab: " & Me.m_RightClickedTabPage.Text & "?" & strNewLine & strNewLine
             strMessage &= "Note: This will remove all of the reports under this tab as well"
 
-            If Globals.bsMessageBox(strMessage, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.DefaultNo, "Delete Tab?") = bsMsgBox.ReturnValues.Yes Then
+            If NorteVo.Globals.bsMessageBox(strMessage, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.DefaultNo, "Delete Tab?") = bsMsgBox.ReturnValues.Yes Then
 
                 ' Removing the tab from the model also drops its reports, as the prompt warns.
                 ' This runs before the page goes, while its text can still be read.
@@ -620,7 +620,7 @@ Partial Public Class PerformanceBookDesigner
             Me.Cursor = Cursors.Default
             ' Errors whose message contains "OBJECT REFERENCE" are not shown to the user.
             If InStr(ex.Message.ToUpper, "OBJECT REFERENCE") = 0 Then
-                Globals.bsMessageBox(ex.Message & vbCrLf & "Timer Load", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.DefaultYes, "Error")
+                NorteVo.Globals.bsMessageBox(ex.Message & vbCrLf & "Timer Load", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.DefaultYes, "Error")
             End If
 
         Finally

@@ -54,12 +54,12 @@ Public Class PerformanceBookProperties
         WebService = New LanreVex.LanreVexWebServices
         WebService.Url = m_WebServiceURL
         ' The timeout applies to every call made through this proxy in Load.
-        WebService.Timeout = Globals.GetWebServiceTimeoutMilliSeconds()
-        strReturn = WebService.Ping(Globals.GenCert("Ping"))
+        WebService.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
+        strReturn = WebService.Ping(NorteVo.Globals.GenCert("Ping"))
         ping = New Parsers.Ping(strReturn)
         ' A failed ping closes the form before any field is filled, so Status stays False.
         If ping.ReturnType = Parsers.ReturnTypes.ReturnTypeError Then
-            Globals.bsMessageBox("Server is currently not available", , bsMsgBox.MsgBoxStyle.Critical, "Ping")
+            NorteVo.Globals.bsMessageBox("Server is currently not available", , bsMsgBox.MsgBoxStyle.Critical, "Ping")
             Me.Close()
             Exit Sub
         End If
@@ -68,7 +68,7 @@ Public Class PerformanceBookProperties
         m_AppSeparator = ping.AppSeparator
 
 
-        strReturn = WebService.GetBlueSkyHomes(Globals.GenCert("GetBlueSkyHomes"))
+        strReturn = WebService.GetBlueSkyHomes(NorteVo.Globals.GenCert("GetBlueSkyHomes"))
         GetBlueSkyHomes = New Parsers.GetBlueSkyHomes(strReturn, m_AppSeparator)
         m_BlueSkyHome = GetBlueSkyHomes.BlueSkyHome
 
@@ -81,7 +81,7 @@ Public Class PerformanceBookProperties
 
         ' Every book is fetched and scanned for the requested id. If no row matches, the text
         ' boxes and labels stay blank, but the internal id label still shows m_PerfBookId.
-        ds_retrieved = WebService.GetPerformanceBooks(Globals.GenCert("GetPerformanceBooks"))
+        ds_retrieved = WebService.GetPerformanceBooks(NorteVo.Globals.GenCert("GetPerformanceBooks"))
         If Not ds_retrieved Is Nothing Then
             If Not ds_retrieved.Tables Is Nothing Then
                 ' The service result must hold exactly one table. Its name decides whether it
@@ -113,7 +113,7 @@ Public Class PerformanceBookProperties
                                     ' The creator's name is looked up only for a positive user id.
                                     ' Otherwise "Created by" stays blank.
                                     If CreatedBy_User_ID > 0 Then
-                                        ds_user = WebService.GetUserById(CreatedBy_User_ID, Globals.GenCert("GetUserById"))
+                                        ds_user = WebService.GetUserById(CreatedBy_User_ID, NorteVo.Globals.GenCert("GetUserById"))
                                         If Not ds_user Is Nothing Then
                                             If Not ds_user.Tables Is Nothing Then
                                                 If ds_user.Tables.Count = 1 Then
@@ -143,7 +143,7 @@ Public Class PerformanceBookProperties
                                 strErrMsg = ""
                             End If
                             If strErrMsg.Trim() <> "" Then
-                                Globals.bsMessageBox(strErrMsg, , bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+                                NorteVo.Globals.bsMessageBox(strErrMsg, , bsMsgBox.MsgBoxStyle.Exclamation, "Error")
                             End If
                         End If
 
@@ -172,13 +172,13 @@ Public Class PerformanceBookProperties
         Try
             webService = New LanreVex.LanreVexWebServices
             webService.Url = m_WebServiceURL
-            webService.Timeout = Globals.GetWebServiceTimeoutMilliSeconds()
+            webService.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
 
             ' Both values are capped at 60 characters by the text boxes' MaxLength.
             strRet = webService.UpdatePerformanceBookAttributes(m_PerfBookId, _
                                                                 txtName.Text, _
                                                                 txtDescription.Text, _
-                                                                Globals.GenCert("UpdatePerformanceBookAttributes"))
+                                                                NorteVo.Globals.GenCert("UpdatePerformanceBookAttributes"))
             UpdatePerformanceBookAttributes = New Parsers.UpdatePerformanceBookAttributes(strRet, m_AppSeparator)
 
 
@@ -186,11 +186,11 @@ Public Class PerformanceBookProperties
             ' whether the update succeeded.
             If UpdatePerformanceBookAttributes.ReturnType = Parsers.ReturnTypes.ReturnTypeError Then
 
-                Globals.bsMessageBox(UpdatePerformanceBookAttributes.ErrorMessage, , bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+                NorteVo.Globals.bsMessageBox(UpdatePerformanceBookAttributes.ErrorMessage, , bsMsgBox.MsgBoxStyle.Exclamation, "Error")
             End If
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, , bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , bsMsgBox.MsgBoxStyle.Exclamation, "Error")
         End Try
 
     End Sub

@@ -947,7 +947,7 @@ Public Class PivotGridFunctionBuilder
 
         ' A whitespace-only formula is rejected before anything is written to the bound field.
         If Me.txtCode.Text.Trim = "" Then
-            Globals.bsMessageBox("No function has been defined. Please enter a valid formula", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Validation")
+            NorteVo.Globals.bsMessageBox("No function has been defined. Please enter a valid formula", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Validation")
             Exit Sub
         End If
 
@@ -1047,14 +1047,14 @@ Public Class PivotGridFunctionBuilder
             ' A Nothing result counts as success. It is turned into "" so Trim cannot throw.
             If Result Is Nothing Then Result = ""
             If Result.Trim <> "" Then
-                Globals.bsMessageBox(Result, bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Critical, "Compile Error")
+                NorteVo.Globals.bsMessageBox(Result, bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Critical, "Compile Error")
                 Exit Sub
             End If
         ElseIf m_GridReportForm IsNot Nothing Then
             Result = m_GridReportForm.LoadFunctionClass(CF)
             If Result Is Nothing Then Result = ""
             If Result.Trim <> "" Then
-                Globals.bsMessageBox(Result, bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Critical, "Compile Error")
+                NorteVo.Globals.bsMessageBox(Result, bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Critical, "Compile Error")
                 Exit Sub
             End If
         End If
@@ -1142,9 +1142,9 @@ Public Class PivotGridFunctionBuilder
         ' Nothing is treated as no error.
         If m_LastRuntimeError Is Nothing Then m_LastRuntimeError = ""
         If m_LastRuntimeError.Trim <> "" Then
-            Globals.bsMessageBox(m_LastRuntimeError, bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(m_LastRuntimeError, bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Else
-            Globals.bsMessageBox("No errors to report", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Information")
+            NorteVo.Globals.bsMessageBox("No errors to report", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Information")
         End If
     End Sub
 

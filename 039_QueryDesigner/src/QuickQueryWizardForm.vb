@@ -110,22 +110,22 @@ Public Class QuickQueryWizardForm
 
 
         ws.Url = m_WebServiceURL
-        ws.Timeout = Globals.GetWebServiceTimeoutMilliSeconds()
+        ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
         ' Ping comes first because its reply supplies the separator needed to parse the
         ' GetBlueSkyHomes reply.
-        Returned = ws.Ping(Globals.GenCert("Ping"))
+        Returned = ws.Ping(NorteVo.Globals.GenCert("Ping"))
 
         ping = New Parsers.Ping(Returned)
 
         If ping.ReturnType = Parsers.ReturnTypes.Failure Then
-            Globals.bsMessageBox("Server is currently not available", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Exclamation, "Ping")
+            NorteVo.Globals.bsMessageBox("Server is currently not available", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Exclamation, "Ping")
             Me.Close()
         End If
 
         m_AppSeparator = ping.AppSeparator
         m_UseCompression = ping.UseCompression
 
-        Returned = ws.GetBlueSkyHomes(Globals.GenCert("GetBlueSkyHomes"))
+        Returned = ws.GetBlueSkyHomes(NorteVo.Globals.GenCert("GetBlueSkyHomes"))
         gbsh = New Parsers.GetBlueSkyHomes(Returned, m_AppSeparator)
         m_BlueSkyHome = gbsh.BlueSkyHome
     End Sub
@@ -207,11 +207,11 @@ Public Class QuickQueryWizardForm
 
             ws = New LanreVexWebServices
             ws.Url = m_WebServiceURL
-            ws.Timeout = Globals.GetWebServiceTimeoutMilliSeconds()
+            ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
 
             Dim Watch As New Stopwatch
             Watch.Start()
-            Returned = ws.GetWorldPath(QueryDoc.SourceId, Globals.GenCert("GetWorldPath"))
+            Returned = ws.GetWorldPath(QueryDoc.SourceId, NorteVo.Globals.GenCert("GetWorldPath"))
             Watch.Stop()
 
             parser = New Parsers.GetWorldPath(Returned, m_AppSeparator)
@@ -219,7 +219,7 @@ Public Class QuickQueryWizardForm
             If parser.ReturnType = Parsers.ReturnTypes.Success Then
                 WorldPath = parser.WorldPath
             Else
-                Globals.bsMessageBox(parser.ErrorMessage, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
+                NorteVo.Globals.bsMessageBox(parser.ErrorMessage, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
                 Exit Try
             End If
 
@@ -258,7 +258,7 @@ Public Class QuickQueryWizardForm
             Exit Try
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             Me.Cursor = Cursors.Default
         End Try
@@ -297,7 +297,7 @@ Public Class QuickQueryWizardForm
             Created = True
         Catch ex As Exception
             Created = False
-            Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
         End Try
 
         Return Created
@@ -361,7 +361,7 @@ Public Class QuickQueryWizardForm
                 'Dont let them move back from the world tab if they have ALREADY selected fields
                 If NewTab = 0 Then
                     If qb.GetNumberOfFieldsSelected() > 0 Then
-                        Globals.bsMessageBox("Warning: You can't change the World selection when there are already fields selected.  If you want to change the World, please remove the selected fields first.", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Exclamation, "Warning")
+                        NorteVo.Globals.bsMessageBox("Warning: You can't change the World selection when there are already fields selected.  If you want to change the World, please remove the selected fields first.", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Exclamation, "Warning")
                         Exit Sub
                     End If
                 End If
@@ -452,7 +452,7 @@ Public Class QuickQueryWizardForm
 
         ' The form closes only on Yes. The caller then hands the query to the Dataset Builder and
         ' cannot bring it back into this wizard.
-        If Globals.bsMessageBox(Ret, NorteVo.bsMsgBox.Buttons.YesNo, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Please Note") = NorteVo.bsMsgBox.ReturnValues.YES Then
+        If NorteVo.Globals.bsMessageBox(Ret, NorteVo.bsMsgBox.Buttons.YesNo, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Please Note") = NorteVo.bsMsgBox.ReturnValues.YES Then
             m_ReturnType = ReturnTypes.SwitchToDatasetBuilder
             Me.Close()
         End If

@@ -140,13 +140,13 @@ Public Class ShareObjectForm
 
             ws = New LanreVex.LanreVexWebServices
             ws.Url = m_WebServiceURL
-            ws.Timeout = Globals.GetWebServiceTimeoutMilliSeconds
+            ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
             ' Ping must run first: its AppSeparator is needed later to split "[ERROR]" replies in
             ' btnOK_Click.
-            res = ws.Ping(Globals.GenCert("Ping"))
+            res = ws.Ping(NorteVo.Globals.GenCert("Ping"))
             Dim oPing As New NorteVo.Parsers.Ping(res)
             If oPing.ReturnType = NorteVo.Parsers.ReturnTypes.Errors Then
-                Globals.bsMessageBox("Server is currently not available", , bsMsgBox.MsgBoxStyle.Critical, "Ping")
+                NorteVo.Globals.bsMessageBox("Server is currently not available", , bsMsgBox.MsgBoxStyle.Critical, "Ping")
                 Me.Close()
             End If
 
@@ -194,7 +194,7 @@ Public Class ShareObjectForm
                     Me.Text = "Publish"
             End Select
 
-            ds = ws.GetUsers(Globals.GenCert("GetUsers"))
+            ds = ws.GetUsers(NorteVo.Globals.GenCert("GetUsers"))
             ' Each reply is one table whose name gives its kind: data, ERRORS (first cell is the
             ' message) or EMPTYDATASET.
             If Not ds Is Nothing AndAlso ds.Tables.Count = 1 Then
@@ -234,7 +234,7 @@ Public Class ShareObjectForm
                                 ErrMessage = ds.Tables(0).Rows(0)(0)
                                 If Not ErrMessage Is Nothing AndAlso ErrMessage.Trim <> "" Then
                                     Me.Cursor = Cursors.Default
-                                    Globals.bsMessageBox(ErrMessage, , , "Error")
+                                    NorteVo.Globals.bsMessageBox(ErrMessage, , , "Error")
                                 End If
                             End If
                         End If
@@ -247,12 +247,12 @@ Public Class ShareObjectForm
                 End If
                 If ds.Tables(0).TableName = "EMPTYDATASET" Then
                     Me.Cursor = Cursors.Default
-                    Globals.bsMessageBox("No Users found.  Empty Dataset returned", , , "Error")
+                    NorteVo.Globals.bsMessageBox("No Users found.  Empty Dataset returned", , , "Error")
                     Me.Close()
                 End If
             End If
 
-            ds = ws.GetRoles(Globals.GenCert("GetRoles"))
+            ds = ws.GetRoles(NorteVo.Globals.GenCert("GetRoles"))
             If Not ds Is Nothing AndAlso ds.Tables.Count = 1 Then
                 If ds.Tables(0).TableName = "ROLES" Then
                     Try
@@ -286,7 +286,7 @@ Public Class ShareObjectForm
                                 ErrMessage = ds.Tables(0).Rows(0)(0)
                                 If Not ErrMessage Is Nothing AndAlso ErrMessage.Trim <> "" Then
                                     Me.Cursor = Cursors.Default
-                                    Globals.bsMessageBox(ErrMessage, , , "Error")
+                                    NorteVo.Globals.bsMessageBox(ErrMessage, , , "Error")
                                 End If
                             End If
                         End If
@@ -299,7 +299,7 @@ Public Class ShareObjectForm
                 End If
                 If ds.Tables(0).TableName = "EMPTYDATASET" Then
                     Me.Cursor = Cursors.Default
-                    Globals.bsMessageBox("No Users found.  Empty Dataset returned", , , "Error")
+                    NorteVo.Globals.bsMessageBox("No Users found.  Empty Dataset returned", , , "Error")
                     Me.Close()
                 End If
             End If
@@ -311,7 +311,7 @@ Public Class ShareObjectForm
             ' pass the application name.
             If m_ObjectType = SharedObjectTypes.Workbook Then
                 ds = Nothing
-                ds = ws.GetUserRolesSharedWithAlert(m_ObjectId, Globals.GenCert("GetUserRolesSharedWithAlert"))
+                ds = ws.GetUserRolesSharedWithAlert(m_ObjectId, NorteVo.Globals.GenCert("GetUserRolesSharedWithAlert"))
                 If Not ds Is Nothing AndAlso ds.Tables.Count = 1 Then
                     If ds.Tables(0).TableName = "ALERTSHARES" Then
                         Try
@@ -331,7 +331,7 @@ Public Class ShareObjectForm
                                     ErrMessage = ds.Tables(0).Rows(0)(0)
                                     If Not ErrMessage Is Nothing AndAlso ErrMessage.Trim <> "" Then
                                         Me.Cursor = Cursors.Default
-                                        Globals.bsMessageBox(ErrMessage, , , "Error")
+                                        NorteVo.Globals.bsMessageBox(ErrMessage, , , "Error")
                                     End If
                                 End If
                             End If
@@ -351,7 +351,7 @@ Public Class ShareObjectForm
 
             If m_ObjectType = SharedObjectTypes.ExcelAddInDataset Then
                 ds = Nothing
-                ds = ws.GetUserRolesSharedWithDataset(m_ObjectId, Globals.GenCert("GetUserRolesSharedWithDataset"))
+                ds = ws.GetUserRolesSharedWithDataset(m_ObjectId, NorteVo.Globals.GenCert("GetUserRolesSharedWithDataset"))
                 If Not ds Is Nothing AndAlso ds.Tables.Count = 1 Then
                     If ds.Tables(0).TableName = "DATASETSHARES" Then
                         Try
@@ -371,7 +371,7 @@ Public Class ShareObjectForm
                                     ErrMessage = ds.Tables(0).Rows(0)(0)
                                     If Not ErrMessage Is Nothing AndAlso ErrMessage.Trim <> "" Then
                                         Me.Cursor = Cursors.Default
-                                        Globals.bsMessageBox(ErrMessage, , , "Error")
+                                        NorteVo.Globals.bsMessageBox(ErrMessage, , , "Error")
                                     End If
                                 End If
                             End If
@@ -390,7 +390,7 @@ Public Class ShareObjectForm
 
             If m_ObjectType = SharedObjectTypes.Application Then
                 ds = Nothing
-                ds = ws.GetUserRolesSharedWithApplicationDoc(m_ObjectId, m_ApplicationName, Globals.GenCert("GetUserRolesSharedWithApplicationDoc"))
+                ds = ws.GetUserRolesSharedWithApplicationDoc(m_ObjectId, m_ApplicationName, NorteVo.Globals.GenCert("GetUserRolesSharedWithApplicationDoc"))
                 If Not ds Is Nothing AndAlso ds.Tables.Count = 1 Then
                     If ds.Tables(0).TableName = "APPLICATIONDOCSHARES" Then
                         Try
@@ -410,7 +410,7 @@ Public Class ShareObjectForm
                                     ErrMessage = ds.Tables(0).Rows(0)(0)
                                     If Not ErrMessage Is Nothing AndAlso ErrMessage.Trim <> "" Then
                                         Me.Cursor = Cursors.Default
-                                        Globals.bsMessageBox(ErrMessage, , , "Error")
+                                        NorteVo.Globals.bsMessageBox(ErrMessage, , , "Error")
                                     End If
                                 End If
                             End If
@@ -428,7 +428,7 @@ Public Class ShareObjectForm
             End If
             If m_ObjectType = SharedObjectTypes.Editor Then
                 ds = Nothing
-                ds = ws.GetUserRolesSharedWithEditor(m_ObjectId, Globals.GenCert("GetUserRolesSharedWithEditor"))
+                ds = ws.GetUserRolesSharedWithEditor(m_ObjectId, NorteVo.Globals.GenCert("GetUserRolesSharedWithEditor"))
                 If Not ds Is Nothing AndAlso ds.Tables.Count = 1 Then
                     If ds.Tables(0).TableName = "EDITORSHARES" Then
                         Try
@@ -448,7 +448,7 @@ Public Class ShareObjectForm
                                     ErrMessage = ds.Tables(0).Rows(0)(0)
                                     If Not ErrMessage Is Nothing AndAlso ErrMessage.Trim <> "" Then
                                         Me.Cursor = Cursors.Default
-                                        Globals.bsMessageBox(ErrMessage, , , "Error")
+                                        NorteVo.Globals.bsMessageBox(ErrMessage, , , "Error")
                                     End If
                                 End If
                             End If
@@ -467,7 +467,7 @@ Public Class ShareObjectForm
 
             If m_ObjectType = SharedObjectTypes.Dashboard Then
                 ds = Nothing
-                ds = ws.GetUserRolesSharedWithDashboard(m_ObjectId, Globals.GenCert("GetUserRolesSharedWithDashboard"))
+                ds = ws.GetUserRolesSharedWithDashboard(m_ObjectId, NorteVo.Globals.GenCert("GetUserRolesSharedWithDashboard"))
                 If Not ds Is Nothing AndAlso ds.Tables.Count = 1 Then
                     If ds.Tables(0).TableName = "DASHBOARDSHARES" Then
                         Try
@@ -487,7 +487,7 @@ Public Class ShareObjectForm
                                     ErrMessage = ds.Tables(0).Rows(0)(0)
                                     If Not ErrMessage Is Nothing AndAlso ErrMessage.Trim <> "" Then
                                         Me.Cursor = Cursors.Default
-                                        Globals.bsMessageBox(ErrMessage, , , "Error")
+                                        NorteVo.Globals.bsMessageBox(ErrMessage, , , "Error")
                                     End If
                                 End If
                             End If
@@ -505,7 +505,7 @@ Public Class ShareObjectForm
             End If
             If m_ObjectType = SharedObjectTypes.WidgetSet Then
                 ds = Nothing
-                ds = ws.GetUserRolesSharedWithWidget(m_ObjectId, Globals.GenCert("GetUserRolesSharedWithWidget"))
+                ds = ws.GetUserRolesSharedWithWidget(m_ObjectId, NorteVo.Globals.GenCert("GetUserRolesSharedWithWidget"))
                 If Not ds Is Nothing AndAlso ds.Tables.Count = 1 Then
                     If ds.Tables(0).TableName = "WIDGETSHARES" Then
                         Try
@@ -525,7 +525,7 @@ Public Class ShareObjectForm
                                     ErrMessage = ds.Tables(0).Rows(0)(0)
                                     If Not ErrMessage Is Nothing AndAlso ErrMessage.Trim <> "" Then
                                         Me.Cursor = Cursors.Default
-                                        Globals.bsMessageBox(ErrMessage, , , "Error")
+                                        NorteVo.Globals.bsMessageBox(ErrMessage, , , "Error")
                                     End If
                                 End If
                             End If
@@ -556,7 +556,7 @@ Public Class ShareObjectForm
 
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
 
         Finally
             Me.Cursor = Cursors.Default
@@ -713,7 +713,7 @@ Public Class ShareObjectForm
             Me.Cursor = Cursors.WaitCursor
             ws = New LanreVex.LanreVexWebServices
             ws.Url = m_WebServiceURL
-            ws.Timeout = Globals.GetWebServiceTimeoutMilliSeconds
+            ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
             For Each Str In slSelected.Items
                 If Str = m_Owner Then
                     OwnerSelectedFlag = True
@@ -735,27 +735,27 @@ Public Class ShareObjectForm
             Next
             If m_ObjectType = SharedObjectTypes.Workbook Then
                 ObjectDesc = "BlueSky Workbook"
-                res = ws.SetAlertSharesForUsers(m_ObjectId, AllUserRoleIds.ToArray, Globals.GenCert("SetAlertSharesForUsers"))
+                res = ws.SetAlertSharesForUsers(m_ObjectId, AllUserRoleIds.ToArray, NorteVo.Globals.GenCert("SetAlertSharesForUsers"))
             End If
             If m_ObjectType = SharedObjectTypes.ExcelAddInDataset Then
                 ObjectDesc = "Bluesky Excel Builder Query"
-                res = ws.SetDatasetSharesForUsers(m_ObjectId, AllUserRoleIds.ToArray, Globals.GenCert("SetDatasetSharesForUsers"))
+                res = ws.SetDatasetSharesForUsers(m_ObjectId, AllUserRoleIds.ToArray, NorteVo.Globals.GenCert("SetDatasetSharesForUsers"))
             End If
             If m_ObjectType = SharedObjectTypes.Application Then
                 ObjectDesc = "BlueSky Application Document"
-                res = ws.SetApplicationDocSharesForUsers(m_ObjectId, AllUserRoleIds.ToArray, Globals.GenCert("SetApplicationDocSharesForUsers"))
+                res = ws.SetApplicationDocSharesForUsers(m_ObjectId, AllUserRoleIds.ToArray, NorteVo.Globals.GenCert("SetApplicationDocSharesForUsers"))
             End If
             If m_ObjectType = SharedObjectTypes.Editor Then
                 ObjectDesc = "Bluesky Editor"
-                res = ws.SetEditorSharesForUsers(m_ObjectId, AllUserRoleIds.ToArray, Globals.GenCert("SetEditorSharesForUsers"))
+                res = ws.SetEditorSharesForUsers(m_ObjectId, AllUserRoleIds.ToArray, NorteVo.Globals.GenCert("SetEditorSharesForUsers"))
             End If
             If m_ObjectType = SharedObjectTypes.Dashboard Then
                 ObjectDesc = "Bluesky Dashboard"
-                res = ws.SetDashboardSharesForUsers(m_ObjectId, AllUserRoleIds.ToArray, Globals.GenCert("SetDashboardSharesForUsers"))
+                res = ws.SetDashboardSharesForUsers(m_ObjectId, AllUserRoleIds.ToArray, NorteVo.Globals.GenCert("SetDashboardSharesForUsers"))
             End If
             If m_ObjectType = SharedObjectTypes.WidgetSet Then
                 ObjectDesc = "Bluesky Widget Set"
-                res = ws.SetWidgetSharesForUsers(m_ObjectId, AllUserRoleIds.ToArray, Globals.GenCert("SetWidgetSharesForUsers"))
+                res = ws.SetWidgetSharesForUsers(m_ObjectId, AllUserRoleIds.ToArray, NorteVo.Globals.GenCert("SetWidgetSharesForUsers"))
             End If
 
             ' A null reply counts as success.
@@ -766,7 +766,7 @@ Public Class ShareObjectForm
                 ' Any other shape is not treated as an error.
                 a = res.Split(delim, StringSplitOptions.RemoveEmptyEntries)
                 If Not a Is Nothing AndAlso a.GetUpperBound(0) = 1 Then
-                    Globals.bsMessageBox(a(1), , , "Error")
+                    NorteVo.Globals.bsMessageBox(a(1), , , "Error")
                     errFlag = True
                 End If
             End If
@@ -778,7 +778,7 @@ Public Class ShareObjectForm
         Catch exp As Exception
             Me.Cursor = Cursors.Default
             errFlag = True
-            Globals.bsMessageBox(exp.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(exp.Message, , , "Error")
         Finally
             Me.Cursor = Cursors.Default
             If Not ws Is Nothing Then
@@ -842,11 +842,11 @@ Public Class ShareObjectForm
                     ' single user, not as a role.
                     If m_UsersHT(itm) Is Nothing = False Then
                         UserId = m_UsersHT(itm)
-                        ds = ws.GetUserById(UserId, Globals.GenCert("GetUserById"))
+                        ds = ws.GetUserById(UserId, NorteVo.Globals.GenCert("GetUserById"))
                         AddEmailAddresses(ds, EmailsHT, UsersHT)
                     ElseIf m_RolesHT(itm) Is Nothing = False Then
                         UserId = m_RolesHT(itm)
-                        ds = ws.GetUsersInRole(UserId, Globals.GenCert("GetUsersInRole"))
+                        ds = ws.GetUsersInRole(UserId, NorteVo.Globals.GenCert("GetUsersInRole"))
                         AddEmailAddresses(ds, EmailsHT, UsersHT)
                     End If
                 End If
@@ -875,8 +875,8 @@ Public Class ShareObjectForm
                             indx += 1
                         Next
                         ' Cleanup runs before the add. Neither result is checked.
-                        confirm = ws.CleanUpLatestShares(Globals.GenCert("CleanUpLatestShares"))
-                        AddShareRes = ws.AddLatestSharedWorkbook(m_ObjectId, vals, Globals.GenCert("AddLatestSharedWorkbook"))
+                        confirm = ws.CleanUpLatestShares(NorteVo.Globals.GenCert("CleanUpLatestShares"))
+                        AddShareRes = ws.AddLatestSharedWorkbook(m_ObjectId, vals, NorteVo.Globals.GenCert("AddLatestSharedWorkbook"))
                     End If
                 Catch ex As Exception
                 Finally
@@ -901,7 +901,7 @@ Public Class ShareObjectForm
             If EmailsHT.Count > 0 Then
                 msg = ""
                 msg &= "Would you like to send a notification e-mail to the new user's that you've shared this " & ObjectType & " with?"
-                If Globals.bsMessageBox(msg, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Notify Users?") = bsMsgBox.ReturnValues.Yes Then
+                If NorteVo.Globals.bsMessageBox(msg, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Notify Users?") = bsMsgBox.ReturnValues.Yes Then
                     lblStatus.Text = "Sending Emails..."
                     Application.DoEvents()
                     For Each em In EmailsHT.Values
@@ -920,12 +920,12 @@ Public Class ShareObjectForm
                             firstItem = True
                             s1 = ""
                             count = 0
-                            res = ws.sysSendEmail(AllEmails, "", "", sub1, body, False, Globals.GenCert("sysSendEmail"))
+                            res = ws.sysSendEmail(AllEmails, "", "", sub1, body, False, NorteVo.Globals.GenCert("sysSendEmail"))
                             ' Stops at the first failed batch. Batches already sent are not
                             ' recalled.
                             If res.StartsWith("[ERROR]") Then
                                 res = "Error occurred. Unable to send emails" & NL & NL & res
-                                Globals.bsMessageBox(res, , , "Error")
+                                NorteVo.Globals.bsMessageBox(res, , , "Error")
                                 Exit Sub
                             End If
                             AllEmails = ""
@@ -947,10 +947,10 @@ Public Class ShareObjectForm
                     Else
                         pg.EditValue = 100
                         Application.DoEvents()
-                        res = ws.sysSendEmail(AllEmails, "", "", sub1, body, False, Globals.GenCert("sysSendEmail"))
+                        res = ws.sysSendEmail(AllEmails, "", "", sub1, body, False, NorteVo.Globals.GenCert("sysSendEmail"))
                         If res.StartsWith("[ERROR]") Then
                             res = "Error occurred. Unable to send emails" & NL & NL & res
-                            Globals.bsMessageBox(res, , , "Error")
+                            NorteVo.Globals.bsMessageBox(res, , , "Error")
                             Exit Sub
                         End If
                     End If
@@ -958,7 +958,7 @@ Public Class ShareObjectForm
             End If
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         Finally
             ' Runs on every path, including the early Exit Sub after a failed batch, so the status
             ' label and bar never stay visible.

@@ -41,18 +41,18 @@ Public Class ShareWorkbook
             Cursor = Cursors.WaitCursor
             Dim sac As New LanreVex.LanreVexWebServices
             sac.Url = m_WebServiceURL
-            sac.Timeout = Globals.GetWebServiceTimeoutMilliSeconds()
-            xmlSacramento = sac.Ping(Globals.GenCert("Ping"))
+            sac.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
+            xmlSacramento = sac.Ping(NorteVo.Globals.GenCert("Ping"))
             Dim prsPing As New NorteVo.Parsers.Ping(xmlSacramento)
             If prsPing.ReturnType = Parsers.ReturnTypes.ERRORS Then
-                Globals.bsMessageBox("Server is currently not available", Nothing, bsMsgBox.MsgBoxStyle.Exclamation, "Ping")
+                NorteVo.Globals.bsMessageBox("Server is currently not available", Nothing, bsMsgBox.MsgBoxStyle.Exclamation, "Ping")
                 Call Me.Close()
             End If
             m_AppSeparator = prsPing.AppSeparator
 
             ' The reply is read only when it holds exactly one table. That table is USERS, ERRORS
             ' or EMPTYDATASET; anything else leaves the list empty.
-            ds = sac.GetUsers(Globals.GenCert("GetUsers"))
+            ds = sac.GetUsers(NorteVo.Globals.GenCert("GetUsers"))
 
             If Not ds Is Nothing Then
                 'If we have a user table then get them into the list box
@@ -80,7 +80,7 @@ Public Class ShareWorkbook
                                     sErrMsg = CStr(ds.Tables(0).Rows(0).Item(0))
                                     If Not sErrMsg Is Nothing AndAlso sErrMsg.Trim() <> "" Then
                                         Cursor = Cursors.Default
-                                        Globals.bsMessageBox(sErrMsg, Nothing, bsMsgBox.MsgBoxStyle.Critical, "Error")
+                                        NorteVo.Globals.bsMessageBox(sErrMsg, Nothing, bsMsgBox.MsgBoxStyle.Critical, "Error")
                                     End If
                                 End If
                             End If
@@ -94,7 +94,7 @@ Public Class ShareWorkbook
 
                     If ds.Tables(0).TableName = "EMPTYDATASET" Then
                         Cursor = Cursors.Default
-                        Globals.bsMessageBox("No Users found.  Empty Dataset returned", Nothing, bsMsgBox.MsgBoxStyle.Critical, "Error")
+                        NorteVo.Globals.bsMessageBox("No Users found.  Empty Dataset returned", Nothing, bsMsgBox.MsgBoxStyle.Critical, "Error")
                         Call Me.Close()
                     End If
 
@@ -103,7 +103,7 @@ Public Class ShareWorkbook
 
             ' Shared names are added as returned. They are not checked against the available list
             ' or the owner, so they may appear only on the right.
-            ds = sac.GetOlapReportSharedWithUsers(m_ObjectId, m_Owner, Globals.GenCert("GetOlapReportSharedWithUsers"))
+            ds = sac.GetOlapReportSharedWithUsers(m_ObjectId, m_Owner, NorteVo.Globals.GenCert("GetOlapReportSharedWithUsers"))
 
             If Not ds Is Nothing Then
                 'If we have a shared users table then get them into the list box
@@ -126,7 +126,7 @@ Public Class ShareWorkbook
                                     sErrMsg = CStr(ds.Tables(0).Rows(0).Item(0))
                                     If Not sErrMsg Is Nothing AndAlso sErrMsg.Trim() <> "" Then
                                         Cursor = Cursors.Default
-                                        Globals.bsMessageBox(sErrMsg, Nothing, bsMsgBox.MsgBoxStyle.Critical, "Error")
+                                        NorteVo.Globals.bsMessageBox(sErrMsg, Nothing, bsMsgBox.MsgBoxStyle.Critical, "Error")
                                     End If
                                 End If
                             End If
@@ -142,7 +142,7 @@ Public Class ShareWorkbook
             End If
         Catch ex As System.Exception
             Cursor = Cursors.Default
-            Globals.bsMessageBox(ex.Message, Nothing, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, Nothing, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             Cursor = Cursors.Default
         End Try
@@ -237,7 +237,7 @@ Public Class ShareWorkbook
             Cursor = Cursors.WaitCursor
             Dim sac As New LanreVex.LanreVexWebServices
             sac.Url = m_WebServiceURL
-            sac.Timeout = Globals.GetWebServiceTimeoutMilliSeconds()
+            sac.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
             ' With no selected users this gives an empty array, which is still sent to the server.
             ReDim objUserNames(slUsers.Items.Count - 1)
 
@@ -249,7 +249,7 @@ Public Class ShareWorkbook
             Next
 
             ' The complete selected list is sent on every save, not just the changes.
-            ds = sac.SetShareForUsers(m_ObjectId, m_Owner, objUserNames, Globals.GenCert("SetShareForUsers"))
+            ds = sac.SetShareForUsers(m_ObjectId, m_Owner, objUserNames, NorteVo.Globals.GenCert("SetShareForUsers"))
             ' A Nothing result or one with no tables throws here. The outer Catch handles it, and
             ' the dialog stays open.
             If ds.Tables(0).TableName = "ERRORS" Then
@@ -261,14 +261,14 @@ Public Class ShareWorkbook
                             If Not sErrMsg Is Nothing AndAlso sErrMsg.Trim() <> "" Then
                                 Cursor = Cursors.Default
                                 bHasErrors = True
-                                Globals.bsMessageBox(sErrMsg, Nothing, bsMsgBox.MsgBoxStyle.Critical, "Error")
+                                NorteVo.Globals.bsMessageBox(sErrMsg, Nothing, bsMsgBox.MsgBoxStyle.Critical, "Error")
                             End If
                         End If
                     End If
                 Catch ex As Exception
                     Cursor = Cursors.Default
                     bHasErrors = True
-                    Globals.bsMessageBox(ex.Message, Nothing, bsMsgBox.MsgBoxStyle.Critical, "Error")
+                    NorteVo.Globals.bsMessageBox(ex.Message, Nothing, bsMsgBox.MsgBoxStyle.Critical, "Error")
                 Finally
                     Cursor = Cursors.Default
                 End Try
@@ -287,7 +287,7 @@ Public Class ShareWorkbook
             m_Status = True
             Call Me.Close()
         Catch ex As System.Exception
-            Globals.bsMessageBox(ex.Message, Nothing, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, Nothing, bsMsgBox.MsgBoxStyle.Critical, "Error")
         End Try
     End Sub
 

@@ -71,7 +71,7 @@ Partial Public Class VMIConsoleDetails
             End If
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             ' This is cleared in Finally so a failed load does not leave the form marked as
             ' loading.
@@ -85,7 +85,7 @@ Partial Public Class VMIConsoleDetails
             ' The user can save or discard changes here, but the close itself always proceeds
             ' because e.Cancel is never set.
             If IsDataDirty() Then
-                If Globals.bsMessageBox("You have uncommitted changes in the data, would you like to save these changes before refreshing from the database?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Save Changes?") = bsMsgBox.ReturnValues.Yes Then
+                If NorteVo.Globals.bsMessageBox("You have uncommitted changes in the data, would you like to save these changes before refreshing from the database?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Save Changes?") = bsMsgBox.ReturnValues.Yes Then
                     Me.Save()
                 End If
             End If
@@ -137,7 +137,7 @@ Partial Public Class VMIConsoleDetails
             ' The prompt comes before the new customer and date are stored. A Yes answer therefore
             ' saves the tables still loaded for the previous selection.
             If IsDataDirty() Then
-                Response = Globals.bsMessageBox("You have uncommitted changes in the data, would you like to save these changes before refreshing from the database?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Save Changes?")
+                Response = NorteVo.Globals.bsMessageBox("You have uncommitted changes in the data, would you like to save these changes before refreshing from the database?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Save Changes?")
                 If Response = bsMsgBox.ReturnValues.Yes Then
                     Call Me.Save()
                 End If
@@ -181,7 +181,7 @@ Partial Public Class VMIConsoleDetails
             TriggerReFilter()
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             ' The status is reset even when a load step throws.
             UpdateStatus("", 0)
@@ -265,7 +265,7 @@ Partial Public Class VMIConsoleDetails
                     ' The cursor is reset before the dialog so the wait cursor does not show
                     ' during the message.
                     Me.Cursor = Cursors.Default
-                    Globals.bsMessageBox("Unable to obtain a list of customers from VMI_SUMMARY." & _
+                    NorteVo.Globals.bsMessageBox("Unable to obtain a list of customers from VMI_SUMMARY." & _
                                             "  No data has been loaded yet." & NL & NL & Results, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
                 End If
 
@@ -297,7 +297,7 @@ Partial Public Class VMIConsoleDetails
                 End If
                 If Results.Trim <> "" Then
                     Me.Cursor = Cursors.Default
-                    Globals.bsMessageBox("Unable to obtain a list of Duns Numbers" & NL & NL & Results, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+                    NorteVo.Globals.bsMessageBox("Unable to obtain a list of Duns Numbers" & NL & NL & Results, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
                 End If
 
                 If Not DT Is Nothing Then
@@ -326,7 +326,7 @@ Partial Public Class VMIConsoleDetails
                 End If
                 If Results.Trim <> "" Then
                     Me.Cursor = Cursors.Default
-                    Globals.bsMessageBox("Unable to obtain a list of VMI Locations" & NL & NL & Results, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+                    NorteVo.Globals.bsMessageBox("Unable to obtain a list of VMI Locations" & NL & NL & Results, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
                 End If
 
                 If Not DT Is Nothing Then
@@ -353,7 +353,7 @@ Partial Public Class VMIConsoleDetails
                 End If
                 If Results.Trim <> "" Then
                     Me.Cursor = Cursors.Default
-                    Globals.bsMessageBox("Unable to obtain a list of Item Numbers" & NL & NL & Results, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+                    NorteVo.Globals.bsMessageBox("Unable to obtain a list of Item Numbers" & NL & NL & Results, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
                 End If
 
                 If Not DT Is Nothing Then
@@ -371,7 +371,7 @@ Partial Public Class VMIConsoleDetails
 
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             Me.Cursor = Cursors.Default
         End Try
@@ -427,7 +427,7 @@ Partial Public Class VMIConsoleDetails
         Catch ex As Exception
             UpdateStatus("", 0)
             Me.Cursor = Cursors.Default
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             UpdateStatus("", 0)
             Me.Cursor = Cursors.Default

@@ -151,7 +151,7 @@ Partial Public Class WorldQueryBuilder
 
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message & vbCrLf & "[LoadConditions]", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message & vbCrLf & "[LoadConditions]", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Critical, "Error")
         End Try
     End Sub
 
@@ -196,7 +196,7 @@ Partial Public Class WorldQueryBuilder
             If txtSelectedWorldPath.Text.Trim <> "" Then
                 LoadWorld(txtSelectedWorldPath.Text, QueryDocument.SourceLocale.WebService)
             Else
-                Globals.bsMessageBox("Please select a World to query...", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Critical, "Error")
+                NorteVo.Globals.bsMessageBox("Please select a World to query...", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Critical, "Error")
                 XtraTabControl1.SelectedTabPage = tpSelectWorld
                 Application.DoEvents()
                 Exit Sub
@@ -351,7 +351,7 @@ Partial Public Class WorldQueryBuilder
             End If
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             MyPivotGrid = Nothing
         End Try
@@ -427,7 +427,7 @@ Partial Public Class WorldQueryBuilder
     Private Sub mnuExportPivotData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExportPivotData.Click
         Dim VExportFrm As ExportGridDataWizard
         If ViewGrid.DefaultView.RowCount = 0 Then
-            Globals.bsMessageBox("Nothing to export...", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Warning")
+            NorteVo.Globals.bsMessageBox("Nothing to export...", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Warning")
             Exit Sub
         End If
         VExportFrm = New ExportGridDataWizard
@@ -442,7 +442,7 @@ Partial Public Class WorldQueryBuilder
             gvPivotData.CopyToClipboard()
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Critical, "Error")
 
         Finally
             ' Finally restores the cursor whether or not copying succeeded.
@@ -518,7 +518,7 @@ Partial Public Class WorldQueryBuilder
             End If
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
 
 

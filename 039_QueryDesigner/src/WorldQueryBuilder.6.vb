@@ -261,7 +261,7 @@ Partial Public Class WorldQueryBuilder
       If Not lstCalculatedColumns.SelectedItem Is Nothing Then
          Dim CalcName As String = lstCalculatedColumns.SelectedItem.Value
          Dim style As bsMsgBox.MsgBoxStyle = bsMsgBox.MsgBoxStyle.Question
-         If Globals.bsMessageBox("Delete: " & CStr(lstCalculatedColumns.SelectedItem.Value) & "?", bsMsgBox.Buttons.YesNo, style, "Question") = bsMsgBox.ReturnValues.Yes Then
+         If NorteVo.Globals.bsMessageBox("Delete: " & CStr(lstCalculatedColumns.SelectedItem.Value) & "?", bsMsgBox.Buttons.YesNo, style, "Question") = bsMsgBox.ReturnValues.Yes Then
             ' Delete is selected. Remove from the query object.
             xQuery.Calculations.RemoveByActualColumnName(lstCalculatedColumns.SelectedItem.Value)
 
@@ -292,7 +292,7 @@ Partial Public Class WorldQueryBuilder
          ' builder opens.
          If xQuery.Conditions.ItemData(strTemp) IsNot Nothing Then
             ' That condition name already exists. Display error message and exit
-            Globals.bsMessageBox("Unable to create condition, that condition name already exists", bsMsgBox.Buttons.Ok, bsMsgBox.MsgBoxStyle.OKOnly, "Error")
+            NorteVo.Globals.bsMessageBox("Unable to create condition, that condition name already exists", bsMsgBox.Buttons.Ok, bsMsgBox.MsgBoxStyle.OKOnly, "Error")
             namefrm = Nothing
             Exit Sub
          End If
@@ -338,7 +338,7 @@ Partial Public Class WorldQueryBuilder
       If lstConditions.SelectedItem Is Nothing Then
          ' Nothing has been selected
          Dim s As String = "Please select a condition to Save As..."
-         Globals.bsMessageBox(s, bsMsgBox.Buttons.Ok, bsMsgBox.MsgBoxStyle.Exclamation, "Nothing selected...")
+         NorteVo.Globals.bsMessageBox(s, bsMsgBox.Buttons.Ok, bsMsgBox.MsgBoxStyle.Exclamation, "Nothing selected...")
       Else
          Dim nameform As New GetNameForm
          nameform.Setup("Condition name", "New condition name:")
@@ -352,7 +352,7 @@ Partial Public Class WorldQueryBuilder
             If Not xOrigConditions Is Nothing Then
                ' That condition already exists; dont save it
                Dim s As String = "That condition name already exists, please use a different condition name"
-               Globals.bsMessageBox(s, bsMsgBox.Buttons.Ok, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+               NorteVo.Globals.bsMessageBox(s, bsMsgBox.Buttons.Ok, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
                Exit Sub
             Else
                ' Create new condition
@@ -387,7 +387,7 @@ Partial Public Class WorldQueryBuilder
       If lstConditions.SelectedItem Is Nothing Then
          ' Nothing has been selected
          Dim s As String = "Select a condition to edit in the list"
-         Globals.bsMessageBox(s, bsMsgBox.Buttons.Ok, bsMsgBox.MsgBoxStyle.Exclamation, "Nothing selected...")
+         NorteVo.Globals.bsMessageBox(s, bsMsgBox.Buttons.Ok, bsMsgBox.MsgBoxStyle.Exclamation, "Nothing selected...")
          Exit Sub
       End If
       xConditionDefinition = xQuery.Conditions.ItemData(CStr(lstConditions.SelectedItem.Value))
@@ -420,7 +420,7 @@ Partial Public Class WorldQueryBuilder
       If Not lstConditions.SelectedItem Is Nothing Then
          Dim SelectedCondition As String = lstConditions.SelectedItem.Value
          Dim style As bsMsgBox.MsgBoxStyle = bsMsgBox.MsgBoxStyle.Question
-         If Globals.bsMessageBox("Delete: " & CStr(lstConditions.SelectedItem.Value) & "?", bsMsgBox.Buttons.YesNo, style, "Question") = bsMsgBox.ReturnValues.Yes Then
+         If NorteVo.Globals.bsMessageBox("Delete: " & CStr(lstConditions.SelectedItem.Value) & "?", bsMsgBox.Buttons.YesNo, style, "Question") = bsMsgBox.ReturnValues.Yes Then
             ' Delete is selected. Remove from the query object.
             xQuery.Conditions.Remove(CStr(lstConditions.SelectedItem.Value))
 

@@ -351,7 +351,7 @@ Namespace Documents
 
                 End If
             Catch f As Exception
-                Globals.bsMessageBox(BrasaZa.Globals.ProcessException(f, "Import Report"), , , "Error")
+                NorteVo.Globals.bsMessageBox(BrasaZa.Globals.ProcessException(f, "Import Report"), , , "Error")
             End Try
         End Sub
 
@@ -381,7 +381,7 @@ Namespace Documents
             Catch f As Exception
                 bReturn = False
                 sErr = BrasaZa.Globals.ProcessException(f, "FileExport")
-                Globals.bsMessageBox(sErr, , , "Error")
+                NorteVo.Globals.bsMessageBox(sErr, , , "Error")
             End Try
             Return bReturn
         End Function
@@ -416,7 +416,7 @@ Namespace Documents
                 ' A package can only be built from a workbook that has already run, because its
                 ' cache database is copied into the package.
                 If System.IO.File.Exists(sCacheFile) = False Then
-                    Globals.bsMessageBox("No cached data found. Please run this Workbook first, then try again",
+                    NorteVo.Globals.bsMessageBox("No cached data found. Please run this Workbook first, then try again",
                                          , , "Information")
                     Return False
                 End If
@@ -467,7 +467,7 @@ Namespace Documents
                     sDSSFileName = fd.FileName
                     If sDSSFileName Is Nothing Then sDSSFileName = ""
                     If sDSSFileName.Trim = "" Then
-                        Globals.bsMessageBox("Please enter a .DSS file name",
+                        NorteVo.Globals.bsMessageBox("Please enter a .DSS file name",
                                               , bsMsgBox.MsgBoxStyle.Critical, "Validation")
                         Return False
                     End If
@@ -501,7 +501,7 @@ Namespace Documents
             Catch f As Exception
                 bRetVal = False
                 sErr = BrasaZa.Globals.ProcessException(f, "CreateWorkbookPackage")
-                Globals.bsMessageBox(sErr, , , "Error")
+                NorteVo.Globals.bsMessageBox(sErr, , , "Error")
             End Try
             Return bRetVal
         End Function
@@ -645,7 +645,7 @@ Namespace Documents
 
             Catch f As Exception
                 sErr = BrasaZa.Globals.ProcessException(f, "Open Workbook Package")
-                Globals.bsMessageBox(sErr, , , "Error")
+                NorteVo.Globals.bsMessageBox(sErr, , , "Error")
             End Try
             Return sTempDir
         End Function
@@ -770,7 +770,7 @@ Namespace Documents
 
             Catch f As Exception
 
-                Globals.bsMessageBox(BrasaZa.Globals.ProcessException(f, "Open Workbook Package"), , , "Error")
+                NorteVo.Globals.bsMessageBox(BrasaZa.Globals.ProcessException(f, "Open Workbook Package"), , , "Error")
             End Try
             Return sTempDir
         End Function

@@ -271,10 +271,10 @@ Public Class WorldDesigner
                 If Not Cancelled Then
                     If DbConnectionChangedOK Then
                         Me.Cursor = Cursors.Default
-                        Globals.bsMessageBox("Connection information has been updated." & crlf & crlf & "Please validate before saving the World", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Information")
+                        NorteVo.Globals.bsMessageBox("Connection information has been updated." & crlf & crlf & "Please validate before saving the World", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Information")
                     Else
                         Me.Cursor = Cursors.Default
-                        Globals.bsMessageBox("There were errors in changing the connection information." & crlf & crlf & "DO NOT save the World, just close it without saving and attempt to determine the underlying issue.", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Information")
+                        NorteVo.Globals.bsMessageBox("There were errors in changing the connection information." & crlf & crlf & "DO NOT save the World, just close it without saving and attempt to determine the underlying issue.", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Information")
 
                     End If
                 End If
@@ -283,7 +283,7 @@ Public Class WorldDesigner
 
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             Me.Cursor = Cursors.Default
             HidePercentBar()
@@ -367,20 +367,20 @@ Public Class WorldDesigner
 
             srvc = New LanreVex.LanreVexWebServices()
             srvc.Url = WebServiceURL
-            srvc.Timeout = Globals.GetWebServiceTimeoutMilliSeconds
+            srvc.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
 
             ' Every service call here is preceded by a Ping, whose parser also supplies the
             ' separator.
-            sRtn = srvc.Ping(Globals.GenCert("Ping"))
+            sRtn = srvc.Ping(NorteVo.Globals.GenCert("Ping"))
 
             ping = New NorteVo.Parsers.Ping(sRtn)
             If ping.ReturnType = Parsers.ReturnTypes.NoGood Then
-                Globals.bsMessageBox("Server is currently not available", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Ping")
+                NorteVo.Globals.bsMessageBox("Server is currently not available", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Ping")
                 Me.Close()
             End If
             sSeparator = ping.AppSeparator
 
-            ds = srvc.GetRolesForWorld(xDoc.Id, Globals.GenCert("GetRolesForWorld"))
+            ds = srvc.GetRolesForWorld(xDoc.Id, NorteVo.Globals.GenCert("GetRolesForWorld"))
 
             If Not ds Is Nothing Then
                 If Not ds.Tables("ROLES") Is Nothing Then
@@ -434,7 +434,7 @@ Public Class WorldDesigner
             End If
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             srvc = Nothing
         End Try
@@ -483,19 +483,19 @@ Public Class WorldDesigner
 
             srvc = New LanreVex.LanreVexWebServices()
             srvc.Url = WebServiceURL
-            srvc.Timeout = Globals.GetWebServiceTimeoutMilliSeconds
+            srvc.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
 
-            sRtn = srvc.Ping(Globals.GenCert("Ping"))
+            sRtn = srvc.Ping(NorteVo.Globals.GenCert("Ping"))
 
             pingParser = New NorteVo.Parsers.Ping(sRtn)
             If pingParser.ReturnType = Parsers.ReturnTypes.NoGood Then
-                Globals.bsMessageBox("Server is currently not available", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Ping")
+                NorteVo.Globals.bsMessageBox("Server is currently not available", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Ping")
                 Me.Close()
             End If
             sSeparator = pingParser.AppSeparator
 
             ' Each returned row with an id and a non-blank name is appended under Roles.
-            ds = srvc.GetRoleByName("ADMINISTRATOR", Globals.GenCert("GetRoleByName"))
+            ds = srvc.GetRoleByName("ADMINISTRATOR", NorteVo.Globals.GenCert("GetRoleByName"))
 
             If Not ds Is Nothing Then
                 If Not ds.Tables("ROLES") Is Nothing Then
@@ -543,7 +543,7 @@ Public Class WorldDesigner
             End If
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             srvc = Nothing
         End Try
@@ -818,7 +818,7 @@ Public Class WorldDesigner
                 Next
             End If
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
         End Try
     End Sub
@@ -1300,7 +1300,7 @@ Public Class WorldDesigner
         Dim tNumerator As Integer
         Dim tDenominator As Integer
         Try
-            If Globals.bsMessageBox("Syncronize all tables from the database?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Syncronize") = bsMsgBox.ReturnValues.Yes Then
+            If NorteVo.Globals.bsMessageBox("Syncronize all tables from the database?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Syncronize") = bsMsgBox.ReturnValues.Yes Then
                 Me.Cursor = Cursors.WaitCursor
                 Progress.Position = 0
                 Progress.Visible = True
@@ -1321,7 +1321,7 @@ Public Class WorldDesigner
                 Progress.Position = 100
 
                 Me.Cursor = Cursors.Default
-                Globals.bsMessageBox(sMsg, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Information")
+                NorteVo.Globals.bsMessageBox(sMsg, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Information")
 
                 Progress.Visible = False
                 Application.DoEvents()
@@ -1329,7 +1329,7 @@ Public Class WorldDesigner
             End If
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             Me.Cursor = Cursors.Default
             Progress.Visible = False
@@ -1420,7 +1420,7 @@ Public Class WorldDesigner
             Else
                 sMsg = "Delete: " & itemNode.Item(0) & "?"
             End If
-            If Globals.bsMessageBox(sMsg, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Delete?") = bsMsgBox.ReturnValues.Yes Then
+            If NorteVo.Globals.bsMessageBox(sMsg, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Delete?") = bsMsgBox.ReturnValues.Yes Then
                 ' 16 is CALC_FIELD. The tag's first part is the calculation id and must be
                 ' numeric.
                 If itemNode.StateImageIndex = 16 Then
@@ -1445,7 +1445,7 @@ Public Class WorldDesigner
                                 If secObject.ObjectName Is Nothing Then secObject.ObjectName = ""
                                 ' Case-insensitive check; the ADMINISTRATOR role always stays.
                                 If secObject.ObjectName.ToUpper = "ADMINISTRATOR" Then
-                                    Globals.bsMessageBox("You cannot remove the ADMINISTRATOR role", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+                                    NorteVo.Globals.bsMessageBox("You cannot remove the ADMINISTRATOR role", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
                                     Return
                                 End If
                             End If
@@ -1456,31 +1456,31 @@ Public Class WorldDesigner
                             Dim sSeparator As String
                             srvc = New LanreVex.LanreVexWebServices()
                             srvc.Url = WebServiceURL
-                            srvc.Timeout = Globals.GetWebServiceTimeoutMilliSeconds
-                            rtnval = srvc.Ping(Globals.GenCert("Ping"))
+                            srvc.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
+                            rtnval = srvc.Ping(NorteVo.Globals.GenCert("Ping"))
                             ping = New NorteVo.Parsers.Ping(rtnval)
                             If ping.ReturnType = Parsers.ReturnTypes.NoGood Then
-                                Globals.bsMessageBox("Server is currently not available", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Ping")
+                                NorteVo.Globals.bsMessageBox("Server is currently not available", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Ping")
                                 Me.Close()
                             End If
                             sSeparator = ping.AppSeparator
 
                             ' The server call uses the saved World id and the role id held in the
                             ' node's SecurityObject tag.
-                            rtnval = srvc.RemoveWorldFromRole(xDoc.Id, secObject.ObjectId, Globals.GenCert("RemoveWorldFromRole"))
+                            rtnval = srvc.RemoveWorldFromRole(xDoc.Id, secObject.ObjectId, NorteVo.Globals.GenCert("RemoveWorldFromRole"))
 
                             parser = New NorteVo.Parsers.DeleteSecurityObject(rtnval, sSeparator)
                             ' The tree node is removed only when the server reports success, so
                             ' tree and server stay in step.
                             If parser.ReturnType = Parsers.ReturnTypes.NoGood Then
-                                Globals.bsMessageBox(parser.ErrorMessage, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+                                NorteVo.Globals.bsMessageBox(parser.ErrorMessage, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
                             Else
                                 parentNode.Nodes.Remove(itemNode)
                             End If
 
                         End If
                     Catch ex As Exception
-                        Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+                        NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
                     Finally
                         srvc = Nothing
                     End Try
@@ -2221,7 +2221,7 @@ SkipRest:
                             joinMessage = joinMessage & "This feature will only be active during this session"
                             ' Only Yes turns on alias renaming; No and Cancel leave it off for the
                             ' session.
-                            If Globals.bsMessageBox(joinMessage, bsMsgBox.Buttons.YesNoCancel, bsMsgBox.MsgBoxStyle.Question, "Question") = bsMsgBox.ReturnValues.Yes Then
+                            If NorteVo.Globals.bsMessageBox(joinMessage, bsMsgBox.Buttons.YesNoCancel, bsMsgBox.MsgBoxStyle.Question, "Question") = bsMsgBox.ReturnValues.Yes Then
                                 AlsoChangeAliasFieldName = True
                             Else
                                 AlsoChangeAliasFieldName = False
@@ -2318,7 +2318,7 @@ SkipRest:
             'Look up existing conditions for this world and see that it doesn't already exist
             If xDoc.Conditions.ItemData(newnm) Is Nothing Then
             Else
-                Globals.bsMessageBox("Unable to create condition, that condition name already exists", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+                NorteVo.Globals.bsMessageBox("Unable to create condition, that condition name already exists", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
                 frm1 = Nothing
                 Return
             End If
@@ -2548,7 +2548,7 @@ SkipRest:
 
         If m_WebServiceURL Is Nothing Then m_WebServiceURL = ""
         If m_WebServiceURL.Trim = "" Then
-            Globals.bsMessageBox("Web Service URL not provided, please contact Contoso Analytics", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox("Web Service URL not provided, please contact Contoso Analytics", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
         End If
 
         Dim SecurityObjectSelector As New SelectSecurityObject(m_WebServiceURL)
@@ -2566,8 +2566,8 @@ SkipRest:
                     Dim pingParser As NorteVo.Parsers.Ping
                     srvc = New LanreVex.LanreVexWebServices()
                     srvc.Url = WebServiceURL
-                    srvc.Timeout = Globals.GetWebServiceTimeoutMilliSeconds
-                    rtnval = srvc.Ping(Globals.GenCert("Ping"))
+                    srvc.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
+                    rtnval = srvc.Ping(NorteVo.Globals.GenCert("Ping"))
                     pingParser = New NorteVo.Parsers.Ping(rtnval)
                     If pingParser.ReturnType = Parsers.ReturnTypes.NoGood Then
                         NorteVo.Globals.bsMessageBox("Server is currently not available", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Ping")
@@ -2577,7 +2577,7 @@ SkipRest:
 
                     'Loop through all objects, add each world as a role
                     For Each o In objCollection
-                        rtnval = srvc.AddWorldToRole(xDoc.Id, o.ObjectId, Globals.GenCert("AddWorldToRole"))
+                        rtnval = srvc.AddWorldToRole(xDoc.Id, o.ObjectId, NorteVo.Globals.GenCert("AddWorldToRole"))
                         Dim parse As New NorteVo.Parsers.AddWorldToRole(rtnval, sSeperator)
                         ' One failure does not stop the loop; its message is kept for the summary.
                         If parse.ReturnType = Parsers.ReturnTypes.NoGood Then
@@ -2598,11 +2598,11 @@ SkipRest:
                     Next
                     If strError Is Nothing Then strError = ""
                     If strError.Trim <> "" Then
-                        Globals.bsMessageBox(strError, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+                        NorteVo.Globals.bsMessageBox(strError, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
                     End If
 
                 Catch ex As Exception
-                    Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+                    NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
                 Finally
                     srvc = Nothing
                 End Try

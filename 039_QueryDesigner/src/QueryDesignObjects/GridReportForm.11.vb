@@ -273,7 +273,7 @@ Namespace QueryDesignObjects
                 Me.Cursor = Cursors.Default
                 ' The Finally block still runs after this message, so the cursor is reset and the
                 ' loading panel hidden.
-                Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Error")
+                NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Error")
             Finally
                 'Reset the run state vars
                 Me.Cursor = Cursors.Default
@@ -385,7 +385,7 @@ Namespace QueryDesignObjects
                 vwRpt = m_Report.Views.ItemData(sCurView)
                 If Not vwRpt Is Nothing Then vwRpt.StickyNoteArray.Add(sn)
             Catch ex As Exception
-                Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Error")
+                NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Error")
             End Try
         End Sub
 
@@ -555,7 +555,7 @@ Namespace QueryDesignObjects
                     If Not sMissingFields Is Nothing Then
                         If sMissingFields.Trim <> "" Then
                             sMissingFields = sMissingFields & sNewLine & sNewLine & "Do you want to remove the fields from this report?"
-                            If Globals.bsMessageBox(sMissingFields, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Question") = bsMsgBox.ReturnValues.Yes Then
+                            If NorteVo.Globals.bsMessageBox(sMissingFields, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Question") = bsMsgBox.ReturnValues.Yes Then
                                 RemoveMissingFields(arrUpdatedFields)
                             End If
                         End If
@@ -609,13 +609,13 @@ Namespace QueryDesignObjects
             ' A report must keep at least one view. This path exits before the ordinals are
             ' re-synced.
             If ViewTabs.TabPages.Count = 1 Then
-                Globals.bsMessageBox("Unable to remove this view, you must have at least one view in the report", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Validation")
+                NorteVo.Globals.bsMessageBox("Unable to remove this view, you must have at least one view in the report", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Validation")
                 Exit Sub
             Else
                 sMessage = "Remove the view: " & page.Text & "?" & sCRLF & sCRLF
                 sMessage = sMessage & "Note: this will permanently remove this view from the report"
 
-                If Globals.bsMessageBox(sMessage, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Exclamation, "Remove?") = bsMsgBox.ReturnValues.Yes Then
+                If NorteVo.Globals.bsMessageBox(sMessage, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Exclamation, "Remove?") = bsMsgBox.ReturnValues.Yes Then
                     Try
                         ' Highlights are keyed by view name and removed first. A failure there
                         ' does not stop the view and its tab from being removed.

@@ -44,7 +44,7 @@ Partial Public Class GridReportForm
             If getname.Status Then
                 'Verify uniqueness
                 If Not m_Report.Views.ItemData(getname.NewName) Is Nothing Then
-                    Globals.bsMessageBox("There is already a report (tab) with this name, please enter a name that is unique to this report", , bsMsgBox.MsgBoxStyle.Exclamation, "Validation")
+                    NorteVo.Globals.bsMessageBox("There is already a report (tab) with this name, please enter a name that is unique to this report", , bsMsgBox.MsgBoxStyle.Exclamation, "Validation")
                     Exit Sub
                 End If
                 ' If the current view has a Sticky Notes collection, make a copy of it.
@@ -112,7 +112,7 @@ Partial Public Class GridReportForm
                 getname = Nothing
             End If
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         End Try
     End Sub
 
@@ -129,7 +129,7 @@ Partial Public Class GridReportForm
         If getname.Status Then
             'Verify uniqueness
             If Not m_Report.Views.ItemData(getname.NewName) Is Nothing Then
-                Globals.bsMessageBox("There is already a view with this name, please enter a name that is unique to this report", , bsMsgBox.MsgBoxStyle.Exclamation, "Validation")
+                NorteVo.Globals.bsMessageBox("There is already a view with this name, please enter a name that is unique to this report", , bsMsgBox.MsgBoxStyle.Exclamation, "Validation")
                 Exit Sub
             End If
 
@@ -336,7 +336,7 @@ Partial Public Class GridReportForm
                     ' report.
                     If msg IsNot Nothing AndAlso msg.Trim <> "" Then
                         msg = msg & nl & nl & "Do you want to remove the fields from this report?"
-                        rev = Globals.bsMessageBox(msg, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Exclamation, "Question")
+                        rev = NorteVo.Globals.bsMessageBox(msg, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Exclamation, "Question")
                         If rev = bsMsgBox.ReturnValues.Yes Then 'YES
                             RemoveMissingFields(missingUFs)
                         End If
@@ -510,7 +510,7 @@ Partial Public Class GridReportForm
             End If
         Catch Ex As Exception
             Me.Cursor = Cursors.Default
-            Globals.bsMessageBox(Ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(Ex.Message, , , "Error")
         Finally
             ' The status text is built even when an error occurred above. Example: "Total report
             ' load time: 120 ms (Record count: 5000)".

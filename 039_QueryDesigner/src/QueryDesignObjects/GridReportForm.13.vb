@@ -515,7 +515,7 @@ Partial Public Class GridReportForm
             If MyWizard.Status = True Then
                 ' Pending window messages are processed before the message box is shown.
                 Application.DoEvents()
-                If Globals.bsMessageBox("Export has completed!" & ControlChars.NewLine & ControlChars.NewLine & _
+                If NorteVo.Globals.bsMessageBox("Export has completed!" & ControlChars.NewLine & ControlChars.NewLine & _
                                         "Would you like to open the file?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Information, "Export") = bsMsgBox.ReturnValues.Yes Then
                     ' A failure to open the exported file is ignored. The export itself has
                     ' already succeeded at this point.
@@ -530,7 +530,7 @@ Partial Public Class GridReportForm
             End If
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
         End Try
         MyWizard = Nothing
     End Sub
@@ -550,7 +550,7 @@ Partial Public Class GridReportForm
                     If Not (m_Report.DSSConfig Is Nothing) Then
                         If Not (m_Report.DSSConfig.CanPrint) Then
 
-                            Globals.bsMessageBox("The sender of this Workbook has disabled the Print functionality", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Not Available")
+                            NorteVo.Globals.bsMessageBox("The sender of this Workbook has disabled the Print functionality", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Not Available")
 
                             Exit Try
                         End If
@@ -606,7 +606,7 @@ Partial Public Class GridReportForm
 
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
         Finally
 
         End Try

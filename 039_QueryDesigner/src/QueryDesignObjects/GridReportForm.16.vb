@@ -663,7 +663,7 @@ Partial Public Class GridReportForm
             End If
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, , bsMsgBox.MsgBoxStyle.Information, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , bsMsgBox.MsgBoxStyle.Information, "Error")
         End Try
 
 
@@ -688,7 +688,7 @@ Partial Public Class GridReportForm
         If e.Button = Windows.Forms.MouseButtons.Left Then
 
             If CanPPT = False Then
-                Globals.bsMessageBox("The sender of this Workbook has disabled the PowerPoint functionality", , bsMsgBox.MsgBoxStyle.Exclamation, "Disabled")
+                NorteVo.Globals.bsMessageBox("The sender of this Workbook has disabled the PowerPoint functionality", , bsMsgBox.MsgBoxStyle.Exclamation, "Disabled")
                 Return
             End If
 

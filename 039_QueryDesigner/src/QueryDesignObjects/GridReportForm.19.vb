@@ -145,7 +145,7 @@ Partial Public Class GridReportForm
                 End If
                 ' Non-owners leave before any web service object is created.
                 If m_Report.OwnerId <> m_Report.CurrentUserId Then
-                    Globals.bsMessageBox("Only the owner of a Workbook can modify the Alert properties", , bsMsgBox.MsgBoxStyle.OkOnly, "Security")
+                    NorteVo.Globals.bsMessageBox("Only the owner of a Workbook can modify the Alert properties", , bsMsgBox.MsgBoxStyle.OkOnly, "Security")
                     Exit Sub
                 End If
                 Dim ti As BlueSkyOlapReport.InitModes
@@ -154,7 +154,7 @@ Partial Public Class GridReportForm
 
                 ' Workbook packages are refused before any server call.
                 If ti = BlueSkyOlapReport.InitModes.DSSReportFile Then
-                    Globals.bsMessageBox("Workbook Packages cannot be modified", , bsMsgBox.MsgBoxStyle.OkOnly, "Information")
+                    NorteVo.Globals.bsMessageBox("Workbook Packages cannot be modified", , bsMsgBox.MsgBoxStyle.OkOnly, "Information")
                     Exit Sub
                 End If
             End If
@@ -165,12 +165,12 @@ Partial Public Class GridReportForm
                     If m_Report.WebServiceURL.Trim <> "" Then
                         bs = New LanreVexWebServices
                         bs.Url = m_Report.WebServiceURL
-                        bs.Timeout = Globals.GetWebServiceTimeoutMilliSeconds
+                        bs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
                     End If
                 Catch ex As Exception
                     ' A failure building the service client skips the wizard entirely.
                     bConvertLinkError = True
-                    Globals.bsMessageBox(ex.Message, , , "Error")
+                    NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
 
                 End Try
 
@@ -182,13 +182,13 @@ Partial Public Class GridReportForm
 
                         'Get the folder where summary scheduler stores it's default file
                         '2696265
-                        SchedulerPath = bs.zentavioGetScheduledOlapWorkingPath(Globals.GenCert("zentavioGetScheduledOlapWorkingPath"))
+                        SchedulerPath = bs.zentavioGetScheduledOlapWorkingPath(NorteVo.Globals.GenCert("zentavioGetScheduledOlapWorkingPath"))
 
                         ' The service reports errors in-band, as a returned string starting with
                         ' "[ERROR]", rather than by throwing.
                         If SchedulerPath.StartsWith("[ERROR]") Then
 
-                            Globals.bsMessageBox(SchedulerPath, , , "Error")
+                            NorteVo.Globals.bsMessageBox(SchedulerPath, , , "Error")
 
                             If bs IsNot Nothing Then
                                 bs.Dispose()
@@ -208,12 +208,12 @@ Partial Public Class GridReportForm
 
                         SchedulerPath = SchedulerPath & "CRScheduler.xml"
 
-                        Scheduler = bs.zentavioGetSchedule(m_Report.ReportName, "DATASET", m_Report.Owner, SchedulerPath, StoredSchedulerErr, Globals.GenCert("zentavioGetSchedule"))
+                        Scheduler = bs.zentavioGetSchedule(m_Report.ReportName, "DATASET", m_Report.Owner, SchedulerPath, StoredSchedulerErr, NorteVo.Globals.GenCert("zentavioGetSchedule"))
 
                         If StoredSchedulerErr Is Nothing Then StoredSchedulerErr = ""
 
                         If StoredSchedulerErr.Trim <> "" Then
-                            Globals.bsMessageBox(StoredSchedulerErr, , , "Error")
+                            NorteVo.Globals.bsMessageBox(StoredSchedulerErr, , , "Error")
                         End If
 
                         StoredSchedulerObject = Nothing
@@ -324,13 +324,13 @@ Partial Public Class GridReportForm
 
                             schedulerErrors = ""
 
-                            schedulerErrors = bs.zentavioClearSchedule(m_Report.ReportName, "DATASET", m_Report.Owner, SchedulerPath, Globals.GenCert("zentavioClearSchedule"))
+                            schedulerErrors = bs.zentavioClearSchedule(m_Report.ReportName, "DATASET", m_Report.Owner, SchedulerPath, NorteVo.Globals.GenCert("zentavioClearSchedule"))
                             ' The service returns the literal "OK" on success; any other text is
                             ' the error to show.
                             If schedulerErrors <> "OK" Then
-                                Globals.bsMessageBox(schedulerErrors, , , "Error")
+                                NorteVo.Globals.bsMessageBox(schedulerErrors, , , "Error")
                             Else
-                                Globals.bsMessageBox("The Workbook has been removed from the scheduler", , bsMsgBox.MsgBoxStyle.OkOnly, "Information")
+                                NorteVo.Globals.bsMessageBox("The Workbook has been removed from the scheduler", , bsMsgBox.MsgBoxStyle.OkOnly, "Information")
                             End If
                         Else 'Save the Schedule to the DimensionsWorkbook database
 
@@ -426,7 +426,7 @@ Partial Public Class GridReportForm
                                 Catch ex As Exception
                                     ' Errors in the parameter step are shown, but flow continues
                                     ' to compile with whatever parameters the dataset now holds.
-                                    Globals.bsMessageBox(ex.Message, , , "Error")
+                                    NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
                                 Finally
                                     m = Nothing
                                 End Try
@@ -455,7 +455,7 @@ Partial Public Class GridReportForm
                                     If schedulerErrors.Trim = "" Then
                                         'Do nothing
                                     Else
-                                        Globals.bsMessageBox(schedulerErrors, , , "Errors")
+                                        NorteVo.Globals.bsMessageBox(schedulerErrors, , , "Errors")
                                     End If
                                 End If
 
@@ -477,7 +477,7 @@ Partial Public Class GridReportForm
                                 Try
                                     ' A failure or empty result leaves SDPath as "", so JobPath
                                     ' becomes the bare "BuildSSOlapDatasets.exe".
-                                    SDPath = bs.zentavioGetZENTAVIOServerPath(Globals.GenCert("zentavioGetZENTAVIOServerPath"))
+                                    SDPath = bs.zentavioGetZENTAVIOServerPath(NorteVo.Globals.GenCert("zentavioGetZENTAVIOServerPath"))
                                     If SDPath Is Nothing Then SDPath = ""
                                     If SDPath.Length > 0 Then
                                         If SDPath(SDPath.Length - 1) <> "\" Then
@@ -532,15 +532,15 @@ Partial Public Class GridReportForm
 
                                 schedulerErrors = ""
 
-                                schedulerErrors = bs.zentavioSaveSchedule(SInfo, Globals.GenCert("zentavioSaveSchedule"))
+                                schedulerErrors = bs.zentavioSaveSchedule(SInfo, NorteVo.Globals.GenCert("zentavioSaveSchedule"))
                                 If schedulerErrors = "OK" Then
-                                    Globals.bsMessageBox("Schedule saved successfully", , bsMsgBox.MsgBoxStyle.OkOnly, "Information")
+                                    NorteVo.Globals.bsMessageBox("Schedule saved successfully", , bsMsgBox.MsgBoxStyle.OkOnly, "Information")
                                 Else
-                                    Globals.bsMessageBox(schedulerErrors, , , "Error")
+                                    NorteVo.Globals.bsMessageBox(schedulerErrors, , , "Error")
                                 End If
 
                             Else
-                                Globals.bsMessageBox("An error occurred during the compilation phase, this job has not been scheduled.  Please resolve the errors and try again.", , bsMsgBox.MsgBoxStyle.OkOnly, "Error")
+                                NorteVo.Globals.bsMessageBox("An error occurred during the compilation phase, this job has not been scheduled.  Please resolve the errors and try again.", , bsMsgBox.MsgBoxStyle.OkOnly, "Error")
                             End If
                         End If
                     End If
@@ -552,7 +552,7 @@ Partial Public Class GridReportForm
                         If SDPath Is Nothing Then SDPath = ""
                         If SDPath.Trim = "" Then
 
-                            SDPath = bs.zentavioGetZENTAVIOServerPath(Globals.GenCert("zentavioGetZENTAVIOServerPath"))
+                            SDPath = bs.zentavioGetZENTAVIOServerPath(NorteVo.Globals.GenCert("zentavioGetZENTAVIOServerPath"))
                             If SDPath Is Nothing Then SDPath = ""
                             If SDPath.Trim <> "" Then
                                 If SDPath(SDPath.Length - 1) <> "\"c Then
@@ -561,7 +561,7 @@ Partial Public Class GridReportForm
                             End If
                         End If
 
-                        bs.zentavioRunProgramAndNoWait(SDPath & "BuildSSOlapDatasets.exe", Alert.RunAlertParameters, Globals.GenCert("zentavioRunProgramAndNoWait"))
+                        bs.zentavioRunProgramAndNoWait(SDPath & "BuildSSOlapDatasets.exe", Alert.RunAlertParameters, NorteVo.Globals.GenCert("zentavioRunProgramAndNoWait"))
 
                     End If
                 End If
@@ -569,7 +569,7 @@ Partial Public Class GridReportForm
             Return
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         Finally
             ' This Finally disposes the wizard and the service client on every exit path,
             ' including the early Exit Sub and Return above.
@@ -615,7 +615,7 @@ Partial Public Class GridReportForm
 
             FavItemMgr.ShowDialog()
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         Finally
             FavItemMgr = Nothing
         End Try

@@ -86,7 +86,7 @@ Partial Public Class GridReportForm
         Me.cboPriceLists.Visibility = Bars.BarItemVisibility.Never
         Me.cboShowForecastIn.Visibility = Bars.BarItemVisibility.Never
 
-        Globals.ValidateMyDocumentsPath("BlueSkyAnalytics")
+        NorteVo.Globals.ValidateMyDocumentsPath("BlueSkyAnalytics")
         Me.cboRunModes.EditValue = "Run & Save Cube"
         Me.cboRunModes.Visibility = Bars.BarItemVisibility.Always
 
@@ -135,7 +135,7 @@ Partial Public Class GridReportForm
 
         m_OpenType = OpenType
 
-        Globals.ValidateMyDocumentsPath("BlueSkyAnalytics")
+        NorteVo.Globals.ValidateMyDocumentsPath("BlueSkyAnalytics")
 
         Me.lblHeader1.Text = ""
         Me.lblHeader2.Text = ""
@@ -205,7 +205,7 @@ Partial Public Class GridReportForm
                     If m_ConfigureForDemandPlanning = False Then
                         If m_Report.Connectivity = BlueSkyOlapReport.ConnectivityTypes.Online Then
                             If m_Report.OwnerId = m_Report.CurrentUserId Then
-                                Result = Globals.bsMessageBox("Save Workbook: " & Me.ReportDoc.ReportName & "?", _
+                                Result = NorteVo.Globals.bsMessageBox("Save Workbook: " & Me.ReportDoc.ReportName & "?", _
                                                      NorteVo.bsMsgBox.Buttons.Yes_No_Cancel, _
                                                      bsMsgBox.MsgBoxStyle.DefaultButton1, _
                                                      "Save?")

@@ -250,7 +250,7 @@ Partial Public Class GridReportForm
             End If
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         End Try
     End Sub
 
@@ -327,7 +327,7 @@ Partial Public Class GridReportForm
 
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         End Try
 
     End Sub
@@ -439,7 +439,7 @@ Partial Public Class GridReportForm
             End If
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         End Try
     End Sub
 
@@ -520,7 +520,7 @@ Partial Public Class GridReportForm
             ' The cursor is restored before the message box so the error is not shown with the
             ' wait cursor. Finally restores it again on every path.
             Me.Cursor = Cursors.Default
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
 
         Finally
             Me.Cursor = Cursors.Default

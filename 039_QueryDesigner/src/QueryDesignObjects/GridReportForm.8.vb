@@ -69,7 +69,7 @@ Partial Public Class GridReportForm
         ' the end.
         If ThePath.ToUpper.StartsWith("ERROR") Then
             UpdateStatus("")
-            Globals.bsMessageBox(ThePath, , , "Error")
+            NorteVo.Globals.bsMessageBox(ThePath, , , "Error")
             TheGrid.DataSource = Nothing
             Exit Sub
         End If
@@ -149,7 +149,7 @@ Partial Public Class GridReportForm
                             m_BsPro = New LanreVexWebServices
 
                             m_BsPro.Url = m_Report.WebServiceURL
-                            m_BsPro.Timeout = Globals.GetWebServiceTimeoutMilliSeconds()
+                            m_BsPro.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
 
 
                             If m_ConfigureForDataSet = True Then
@@ -198,7 +198,7 @@ Partial Public Class GridReportForm
 
                             m_BsPro.UpdateOlapWorkbookStatsPostRun(m_Report.ReportId, m_Report.ReportName, m_Report.CurrentUserId, m_CurUserName, _
                                                                    RecordCnt, m_RunTimeSeconds, BsSize, DbSize, _
-                                                                   Globals.GenCert("UpdateOlapWorkbookStatsPostRun"))
+                                                                   NorteVo.Globals.GenCert("UpdateOlapWorkbookStatsPostRun"))
 
                         End If
 
@@ -235,7 +235,7 @@ Partial Public Class GridReportForm
             If MissingFieldsMsg IsNot Nothing Then
                 If MissingFieldsMsg.Trim <> "" Then
                     MissingFieldsMsg = MissingFieldsMsg & BoxChar & BoxChar & "Do you want to remove the fields from this report?"
-                    If Globals.bsMessageBox(MissingFieldsMsg, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Information, "Question") = bsMsgBox.ReturnValues.Yes Then
+                    If NorteVo.Globals.bsMessageBox(MissingFieldsMsg, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Information, "Question") = bsMsgBox.ReturnValues.Yes Then
                         RemoveMissingFields(arrLst)
                     End If
                 End If
@@ -243,7 +243,7 @@ Partial Public Class GridReportForm
             End If
 
             If HasError = True Then
-                Globals.bsMessageBox("An error occured in the execution of the Dataset, please see the log for details" & BoxChar & BoxChar & LogMessage, , , "Error")
+                NorteVo.Globals.bsMessageBox("An error occured in the execution of the Dataset, please see the log for details" & BoxChar & BoxChar & LogMessage, , , "Error")
             End If
 
             Exit Sub
@@ -418,7 +418,7 @@ Partial Public Class GridReportForm
     End Sub
 
     Private Sub lblStatus_ItemDoubleClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles lblStatus.ItemDoubleClick
-        Globals.bsMessageBox(Me.m_LastLoadOverview, , bsMsgBox.MsgBoxStyle.Information, "Load Time Breakdown")
+        NorteVo.Globals.bsMessageBox(Me.m_LastLoadOverview, , bsMsgBox.MsgBoxStyle.Information, "Load Time Breakdown")
     End Sub
 
     Public Function GetCurrentViewName() As String
@@ -551,7 +551,7 @@ Partial Public Class GridReportForm
             Next
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         Finally
             Me.Grid.EndUpdate()
         End Try
@@ -720,7 +720,7 @@ Partial Public Class GridReportForm
                 End If
             End If
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         End Try
 
 

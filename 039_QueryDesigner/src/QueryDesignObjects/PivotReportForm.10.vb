@@ -125,7 +125,7 @@ Partial Public Class PivotReportForm
             ' The cursor is reset here too, because the error message box would otherwise show
             ' under a wait cursor. The Finally block skips the reset during a workbook load.
             Me.Cursor = Cursors.Default
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Error")
         Finally
             If sw3 IsNot Nothing Then
                 sw3.Stop()
@@ -328,7 +328,7 @@ Partial Public Class PivotReportForm
 
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Error")
         Finally
             grd.EndUpdate()
             Me.Cursor = Cursors.Default

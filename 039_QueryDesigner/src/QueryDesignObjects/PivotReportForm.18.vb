@@ -405,7 +405,7 @@ Partial Public Class PivotReportForm
                             fieldName = aPivotField.Caption
                         End If
                     End If
-                    If Globals.bsMessageBox("Remove the field """ & fieldName & """ permanently from the report?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Remove?  [" & fieldCaption & "]") = bsMsgBox.ReturnValues.Yes Then
+                    If NorteVo.Globals.bsMessageBox("Remove the field """ & fieldName & """ permanently from the report?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Remove?  [" & fieldCaption & "]") = bsMsgBox.ReturnValues.Yes Then
                         ' The field is taken out of the grid before its function is looked up. A
                         ' failure in the lookup below is swallowed and does not put the field
                         ' back.
