@@ -16,8 +16,6 @@ Partial Public Class ForecastDocumentUI
 
 #Region "events"
 
-    Public Const HideChartImage As Integer = 25
-    Public Const ShowChartImage As Integer = 26
 
 
     ''' <summary>

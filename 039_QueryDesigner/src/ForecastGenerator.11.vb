@@ -7,7 +7,6 @@ Imports BrasaZa.DatabaseClasses
 
 Partial Public Class ForecastGenerator
 
-    Private Const mNL As String = vbNewLine
 
 #Region " FORECAST GENERATION AREA "
 

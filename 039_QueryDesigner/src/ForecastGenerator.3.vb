@@ -7,7 +7,6 @@ Imports System.Data.SqlClient
 Partial Public Class ForecastGenerator
     ' Forecast definition object
 
-    Private Const mNL As String = Chr(13) & Chr(10)
 
 #Region "Methods - History Table ----------------------------------------------------------------------"
 

@@ -4,11 +4,6 @@ Imports BrasaZa
 
 Partial Public Class ForecastGenerator
 
-   Private Const mNL As String = ControlChars.NewLine
-   ''' <summary>
-   ''' Width of the MODEL_LOG column in the forecast tables.
-   ''' </summary>
-   Public Const MODEL_LOG_SIZE As Int32 = 2048
 
    ''' <summary>
    ''' Selects every column of the history table in schema order, followed by WHEREClause, which

@@ -10,7 +10,6 @@ Imports NorteVo.Globals
 
 Partial Public Class ForecastGenerator
 
-    Const mNL As String = vbNewLine
 
 
     '##############################################################################

@@ -29,7 +29,6 @@ Partial Public Class ForecastGenerator
 
 #Region "MODELS PROCESSING"
 
-	Private Const mNL As String = vbNewLine
 
 	''' <summary>
 	''' Replaces the model settings of every history record matched by ModelWHERE with one set of

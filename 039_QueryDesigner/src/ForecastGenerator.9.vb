@@ -24,7 +24,6 @@ Partial Public Class ForecastGenerator
 
 #Region "    Forecast Local Variables "
     'Other
-    Private Const mNL As String = ControlChars.NewLine
 #End Region
 
 #Region "    Methods To Update or Create Model Record "

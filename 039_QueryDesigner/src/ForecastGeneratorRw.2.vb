@@ -21,7 +21,6 @@ Partial Public Class ForecastGeneratorRw
 
 #Region "Variables etc..."
 
-    Private Const mNL As String = vbCrLf
 #End Region
 
 #Region " Forecast Database Functions "

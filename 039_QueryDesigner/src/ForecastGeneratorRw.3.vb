@@ -10,8 +10,6 @@ Partial Public Class ForecastGeneratorRw
 
     'The 'Log' member accumulates SQL debugging info as the Generator executes its functions
 
-    'The new line to use when writing out stuff to the log
-    Private Const mNL As String = vbNewLine
 
 #End Region
 

@@ -10,7 +10,6 @@ Imports System.Text
 
 Partial Public Class ForecastGeneratorRw
 
-    Private Const mNL As String = ControlChars.NewLine
 
 #Region " Forecast Data Retrieval Functions "
     Public Function GetForecastCustomerList(ByVal WHEREClause As String) As ArrayList

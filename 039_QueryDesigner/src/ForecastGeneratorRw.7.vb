@@ -9,7 +9,6 @@ Imports BrasaZa
 Imports NorteVo
 
 Partial Public Class ForecastGeneratorRw
-    Private Const mNL As String = ControlChars.CrLf
 
 #Region "Log Table"
 

@@ -8,7 +8,6 @@ Partial Public Class ForecastGeneratorRw
     'Everything here is on the ForecastDBI object
     'Holds a pointer to a generic Sequence Generator object
 
-    Private Const mNL As String = vbNewLine
 
     'Constants
 

@@ -16,7 +16,6 @@ Partial Public Class ForecastGeneratorRw
 
 #Region "Variable Declaration"
 
-       Private Const mNL As String = ControlChars.NewLine
 
 #End Region
 

@@ -5,7 +5,6 @@ Partial Public Class ForecastGeneratorRw
 
 #Region "Variables - Classwide"
 
-	Private Const mNL As String = ControlChars.NewLine
 
 
 #End Region

@@ -14,7 +14,6 @@ Partial Public Class GridReportForm
 
 #Region " Class Variables "
 
-    Public Property Grid As DevExpress.XtraGrid.GridControl
 #End Region
 
 #Region " Report Manipulation Methods "

@@ -33,7 +33,6 @@ Partial Public Class GridReportForm
 #End Region
 
 #Region "Properties"
-    Public Property CurrentUserName As String
 
 #End Region
 

@@ -17,7 +17,6 @@ Namespace QueryDesignObjects
 Partial Public Class GridReportForm
    Inherits DevExpress.XtraEditors.XtraForm
 
-   Public Property Grid As DevExpress.XtraGrid.GridControl
 
 #Region " Price List logic "
 

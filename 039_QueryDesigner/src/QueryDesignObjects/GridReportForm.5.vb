@@ -6,8 +6,6 @@ Namespace QueryDesignObjects
 Partial Public Class GridReportForm
     Inherits DevExpress.XtraEditors.XtraForm
 
-    Public Property Grid As DevExpress.XtraGrid.GridControl
-    Public Property GridView As DevExpress.XtraGrid.Views.Grid.GridView
 
     ''' <summary>
     ''' This adjusts the focused cell, or the whole row when a group, FORECASTYEAR or INFO column is

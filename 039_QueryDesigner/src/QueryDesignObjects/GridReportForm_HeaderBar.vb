@@ -19,8 +19,6 @@ Namespace QueryDesignObjects
 Partial Public Class GridReportForm
     Inherits DevExpress.XtraEditors.XtraForm
 
-    Public Property Grid As DevExpress.XtraGrid.GridControl
-    Public Property GridView As DevExpress.XtraGrid.Views.Grid.GridView
 
     ''' <summary>
     ''' Selected cells are painted in SkinColor with black text. BackColor2 is set as well so that
