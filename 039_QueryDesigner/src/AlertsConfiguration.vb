@@ -677,7 +677,7 @@ Public Class AlertsConfiguration
 
     Private Sub LoadCurrentSchedule()
         Dim CRScheduler As NorteVo.LanreVex.SchedulerObject
-        Dim SchedulerObject As NorteVo.BlueSkyScheduler.BSSchedulerObject = Nothing
+        Dim SchedulerObject As CRScheduler.CRServerObjects.CRSchedulerObject = Nothing
         Dim ShowStatus As Boolean = True
         Dim Status As String = ""
         Dim Bin As String = ""
@@ -748,10 +748,10 @@ Public Class AlertsConfiguration
                         ' The proxy type and the NorteVo type are distinct, so the schedule is
                         ' copied field by field. A new schedule field needs a line here and in
                         ' SaveCurrentSchedule.
-                        SchedulerObject = New NorteVo.BlueSkyScheduler.BSSchedulerObject
+                        SchedulerObject = New CRScheduler.CRServerObjects.CRSchedulerObject
                         SchedulerObject.JobName = CRScheduler.JobName
                         SchedulerObject.SchedulerPath = SchedulerPath
-                        SchedulerObject.SchedulerObj = New NorteVo.BlueSkyScheduler.BSScheduler
+                        SchedulerObject.SchedulerObj = New CRScheduler.CRServerObjects.CRScheduler
                         SchedulerObject.SchedulerObj.JobName = CRScheduler.SchedulerObj.JobName
                         SchedulerObject.SchedulerObj.JobPath = CRScheduler.SchedulerObj.JobPath
                         SchedulerObject.SchedulerObj.JobParameters = CRScheduler.SchedulerObj.JobParameters
@@ -801,7 +801,7 @@ Public Class AlertsConfiguration
 
     Private Sub SaveCurrentSchedule()
         Dim CRScheduler As NorteVo.LanreVex.SchedulerObject
-        Dim SchedulerObject As NorteVo.BlueSkyScheduler.BSSchedulerObject = Nothing
+        Dim SchedulerObject As CRScheduler.CRServerObjects.CRSchedulerObject = Nothing
         Dim ShowStatus As Boolean = True
         Dim Status As String = ""
         Dim Bin As String = ""
@@ -817,7 +817,7 @@ Public Class AlertsConfiguration
             ws = New NorteVo.LanreVex.LanreVexWebServices
             ws.Url = m_WebServiceURL
             ws.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
-            SchedulerObject = New NorteVo.BlueSkyScheduler.BSSchedulerObject
+            SchedulerObject = New CRScheduler.CRServerObjects.CRSchedulerObject
             ' The schedule is read from the UI before any server call.
             SchedulerObject.SchedulerObj = SchedulerInterface1.BuildSchedulerObject
 
@@ -907,7 +907,7 @@ Public Class AlertsConfiguration
 
     Private Sub ClearCurrentSchedule()
         Dim CRScheduler As NorteVo.LanreVex.SchedulerObject
-        Dim SchedulerObject As NorteVo.BlueSkyScheduler.BSSchedulerObject = Nothing
+        Dim SchedulerObject As CRScheduler.CRServerObjects.CRSchedulerObject = Nothing
         Dim ShowStatus As Boolean = True
         Dim Status As String = ""
         Dim Bin As String = ""
@@ -983,7 +983,7 @@ Public Class AlertsConfiguration
 
     Private Sub RunEmailBlasterNow()
         Dim CRScheduler As NorteVo.LanreVex.SchedulerObject
-        Dim SchedulerObject As NorteVo.BlueSkyScheduler.BSSchedulerObject = Nothing
+        Dim SchedulerObject As CRScheduler.CRServerObjects.CRSchedulerObject = Nothing
         Dim ShowStatus As Boolean = True
         Dim Status As String = ""
         Dim RN As String = Chr(13).ToString
@@ -1045,7 +1045,7 @@ Public Class AlertsConfiguration
     ''' </summary>
     Private Sub LoadLastEmailLog()
         Dim CRScheduler As NorteVo.LanreVex.SchedulerObject
-        Dim SchedulerObject As NorteVo.BlueSkyScheduler.BSSchedulerObject = Nothing
+        Dim SchedulerObject As CRScheduler.CRServerObjects.CRSchedulerObject = Nothing
         Dim ShowStatus As Boolean = True
         Dim Status As String = ""
         Dim Bin As String = ""

@@ -33,7 +33,7 @@ Partial Public Class ForecastDocumentUI
 
             ' ItemData gives Nothing when there is no default view, and then the command does
             ' nothing.
-            Dim itm As Documents.ValtaTecOlapReportView = Def.Views.ItemData(ViewName)
+            Dim itm As Documents.BlueSkyOlapReportView = Def.Views.ItemData(ViewName)
             If itm Is Nothing = False Then
                 ' The live chart height is stored in the view before the dialog opens, so it is
                 ' updated even when the user cancels.

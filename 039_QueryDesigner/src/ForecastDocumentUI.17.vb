@@ -22,7 +22,7 @@ Partial Public Class ForecastDocumentUI
     ''' </summary>
     Private Sub SetReportAndChartOptions(ByVal UpdateChartCache As Boolean, ByVal CalledFrom As String)
         Dim sDefViewName As String = ""
-        Dim BagOfProps As QueryDesigner.Documents.ValtaTecOlapReportView = Nothing
+        Dim BagOfProps As QueryDesigner.Documents.BlueSkyOlapReportView = Nothing
         Dim CustomXAxisLabel As QueryDesigner.Documents.CustomAxisLabel = Nothing
         Dim CustomX As Object = Nothing
         Dim ChartTitle As DevExpress.XtraCharts.ChartTitle = Nothing
@@ -60,9 +60,9 @@ Partial Public Class ForecastDocumentUI
             ' Any value not listed falls back to scrolling only the cells area, the same as
             ' DataArea.
             Select Case BagOfProps.HorizontalScrolling
-                Case Documents.ValtaTecOlapReportView.HorizontalScrollingOptions.DataArea
+                Case Documents.BlueSkyOlapReportView.HorizontalScrollingOptions.DataArea
                     grd.OptionsBehavior.HorizontalScrolling = PivotGridScrolling.CellsArea
-                Case Documents.ValtaTecOlapReportView.HorizontalScrollingOptions.All
+                Case Documents.BlueSkyOlapReportView.HorizontalScrollingOptions.All
                     grd.OptionsBehavior.HorizontalScrolling = PivotGridScrolling.Control
                 Case Else
                     grd.OptionsBehavior.HorizontalScrolling = PivotGridScrolling.CellsArea

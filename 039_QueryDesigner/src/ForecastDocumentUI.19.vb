@@ -283,7 +283,7 @@ Partial Public Class ForecastDocumentUI
         Dim sticky As QueryDesigner.Controls.StickyNote
         Dim Counter As Int32
         Dim sView As String
-        Dim cView As Documents.ValtaTecOlapReportView
+        Dim cView As Documents.BlueSkyOlapReportView
         Try
             ' Marks the definition dirty so IsSaveNecessary reports true even when no grid rows
             ' changed.
@@ -328,7 +328,7 @@ Partial Public Class ForecastDocumentUI
 
     Public Sub ShowStickyNotes(ByVal CurrentViewName As String)
         Dim sticky As Controls.StickyNote
-        Dim cView As Documents.ValtaTecOlapReportView
+        Dim cView As Documents.BlueSkyOlapReportView
         Try
             ' Detaches every note first so notes from the previously shown view do not stay on
             ' screen.
@@ -368,7 +368,7 @@ Partial Public Class ForecastDocumentUI
 
     Private Sub StickyNoteSelected(ByVal tag As Object)
         Dim sView As String
-        Dim cView As Documents.ValtaTecOlapReportView
+        Dim cView As Documents.BlueSkyOlapReportView
         Dim sticky As Controls.StickyNote
         Try
             sView = DefaultViewName
@@ -392,7 +392,7 @@ Partial Public Class ForecastDocumentUI
         Dim i As Int32 = 0
         Dim sticky As Controls.StickyNote
         Dim xmlsticky As Controls.xmlStickyNoteObject
-        Dim cView As Documents.ValtaTecOlapReportView
+        Dim cView As Documents.BlueSkyOlapReportView
 
         Try
             If Def.Views IsNot Nothing Then
@@ -432,7 +432,7 @@ Partial Public Class ForecastDocumentUI
 
     Public Sub SyncronizeStickyNotes()
         Dim sticky As Controls.StickyNote
-        Dim cView As Documents.ValtaTecOlapReportView
+        Dim cView As Documents.BlueSkyOlapReportView
 
         If Def.Views IsNot Nothing Then
             For Each cView In Def.Views
@@ -457,7 +457,7 @@ Partial Public Class ForecastDocumentUI
     End Sub
     Private Sub StickyNoteClosedEvent(ByVal sAlias As String)
         Dim sView As String
-        Dim cView As Documents.ValtaTecOlapReportView
+        Dim cView As Documents.BlueSkyOlapReportView
         Dim sticky As Controls.StickyNote
 
         sView = DefaultViewName

@@ -41,7 +41,7 @@ Partial Public Class ForecastDocumentUI
 
             ' Views(0) is used as the default view throughout, so at least one view must exist.
             If Def.Views.Count = 0 Then
-                Def.Views.Add(New Documents.ValtaTecOlapReportView(DefaultViewName))
+                Def.Views.Add(New Documents.BlueSkyOlapReportView(DefaultViewName))
                 Def.Views(0).cChartLegendAlignmentHorizontal = "RightOutside"
             End If
 

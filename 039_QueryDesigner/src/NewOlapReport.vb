@@ -74,30 +74,30 @@ Public Class NewOlapReport
     ''' <summary>
     ''' Gets and sets the value of the rdoReportType.SelectedIndex property
     ''' </summary>
-    ''' <value>ValtaTecOlapReport.ValtaTecOlapReportTypes</value>
+    ''' <value>ValtaTecOlapReport.BlueSkyOlapReportTypes</value>
     ''' <returns>Olap report type</returns>
-    Public Property ReportType() As QueryDesigner.Documents.ValtaTecOlapReport.ValtaTecOlapReportTypes
+    Public Property ReportType() As QueryDesigner.Documents.BlueSkyOlapReport.BlueSkyOlapReportTypes
         Get
             ' Any index other than 0 or 1 falls through and returns the enum's default value.
             Select Case rdoReportType.SelectedIndex
                 Case 0
-                    Return ValtaTecOlapReport.ValtaTecOlapReportTypes.User
+                    Return ValtaTecOlapReport.BlueSkyOlapReportTypes.User
                 Case 1
-                    Return ValtaTecOlapReport.ValtaTecOlapReportTypes.Group
+                    Return ValtaTecOlapReport.BlueSkyOlapReportTypes.Group
             End Select
         End Get
-        Set(ByVal value As QueryDesigner.Documents.ValtaTecOlapReport.ValtaTecOlapReportTypes)
+        Set(ByVal value As QueryDesigner.Documents.BlueSkyOlapReport.BlueSkyOlapReportTypes)
             ' Any other value leaves the current selection unchanged.
             Select Case value
-                Case ValtaTecOlapReport.ValtaTecOlapReportTypes.User
+                Case ValtaTecOlapReport.BlueSkyOlapReportTypes.User
                     rdoReportType.SelectedIndex = 0
-                Case ValtaTecOlapReport.ValtaTecOlapReportTypes.Group
+                Case ValtaTecOlapReport.BlueSkyOlapReportTypes.Group
                     rdoReportType.SelectedIndex = 1
             End Select
         End Set
     End Property
 
-    Public Property LayoutType() As QueryDesigner.Documents.ValtaTecOlapReport.LayoutTypes
+    Public Property LayoutType() As QueryDesigner.Documents.BlueSkyOlapReport.LayoutTypes
         Get
             Select Case rdoLayoutTypes.SelectedIndex
                 Case 0
@@ -106,7 +106,7 @@ Public Class NewOlapReport
                     Return ValtaTecOlapReport.LayoutTypes.GRID
             End Select
         End Get
-        Set(ByVal value As QueryDesigner.Documents.ValtaTecOlapReport.LayoutTypes)
+        Set(ByVal value As QueryDesigner.Documents.BlueSkyOlapReport.LayoutTypes)
             Select Case value
                 Case ValtaTecOlapReport.LayoutTypes.OLAP
                     rdoLayoutTypes.SelectedIndex = 0

@@ -233,7 +233,7 @@ Public Class BlueSkyOfficeAddInFramework
                 System.Windows.Forms.Application.DoEvents()
 
                 m_DatasetDoc = New DatasetDocument
-                m_DatasetDoc.BlueSkyOfficeQueryType = DatasetDocument.BlueSkyOfficeQueryTypes.QuickQuery
+                m_DatasetDoc.ValtaTecOfficeQueryType = DatasetDocument.ValtaTecOfficeQueryTypes.QuickQuery
                 m_DatasetDoc.BuildPivotTable = MyQQWizard.QueryBuilder.ExcelOptionsBuildPivotTable
                 m_DatasetDoc.RunViaZENTAVIO = MyQQWizard.QueryBuilder.ExcelOptionsRunViaZENTAVIO
                 m_DatasetDoc.DownloadZENTAVIOLog = MyQQWizard.QueryBuilder.ExcelOptionsDownloadZENTAVIOLog
@@ -260,7 +260,7 @@ Public Class BlueSkyOfficeAddInFramework
                 ' prompt.
                 If MyQQWizard.ReturnType = QuickQueryWizardForm.ReturnTypes.SwitchToDatasetBuilder Then
 
-                    m_DatasetDoc.BlueSkyOfficeQueryType = DatasetDocument.BlueSkyOfficeQueryTypes.Dataset
+                    m_DatasetDoc.ValtaTecOfficeQueryType = DatasetDocument.ValtaTecOfficeQueryTypes.Dataset
                     MyResult = ShowDatasetBuilder()
                     If MyResult.ReturnType = DatasetResult.ReturnTypes.Cancelled Then
                         Return MyResult
@@ -528,7 +528,7 @@ Public Class BlueSkyOfficeAddInFramework
                     m_DatasetDoc.Id = DatasetId
                     MyResult.DatasetId = m_DatasetDoc.Id
                     MyResult.DatasetPath = MyOpenSavePath
-                    MyResult.QueryType = m_DatasetDoc.BlueSkyOfficeQueryType
+                    MyResult.QueryType = m_DatasetDoc.ValtaTecOfficeQueryType
 
                     ' A failed description lookup is ignored, and the description stored in the
                     ' XML is kept.
@@ -614,7 +614,7 @@ Public Class BlueSkyOfficeAddInFramework
 
                         ' The wizard is seeded only from the first entry, and only when it is a
                         ' World query with a QueryDoc. Otherwise the wizard starts empty.
-                        If m_DatasetDoc.BlueSkyOfficeQueryType = Documents.DatasetDocument.BlueSkyOfficeQueryTypes.QuickQuery Then
+                        If m_DatasetDoc.ValtaTecOfficeQueryType = Documents.DatasetDocument.ValtaTecOfficeQueryTypes.QuickQuery Then
 
                             If m_DatasetDoc.DatasetArray.Count > 0 AndAlso Not m_DatasetDoc.DatasetArray(0).QueryDoc Is Nothing AndAlso m_DatasetDoc.DatasetArray(0).DatasetQueryType = QueryDesignObjects.DatasetQuery.DatasetQueryTypes.World Then
                                 MyQueryDoc = m_DatasetDoc.DatasetArray(0).QueryDoc
@@ -633,7 +633,7 @@ Public Class BlueSkyOfficeAddInFramework
                                 System.Windows.Forms.Application.DoEvents()
 
 
-                                m_DatasetDoc.BlueSkyOfficeQueryType = DatasetDocument.BlueSkyOfficeQueryTypes.QuickQuery
+                                m_DatasetDoc.ValtaTecOfficeQueryType = DatasetDocument.ValtaTecOfficeQueryTypes.QuickQuery
                                 m_DatasetDoc.BuildPivotTable = MyQQWizard.QueryBuilder.ExcelOptionsBuildPivotTable
                                 m_DatasetDoc.RunViaZENTAVIO = MyQQWizard.QueryBuilder.ExcelOptionsRunViaZENTAVIO
                                 m_DatasetDoc.DownloadZENTAVIOLog = MyQQWizard.QueryBuilder.ExcelOptionsDownloadZENTAVIOLog
@@ -657,7 +657,7 @@ Public Class BlueSkyOfficeAddInFramework
 
                                 If MyQQWizard.ReturnType = QuickQueryWizardForm.ReturnTypes.SwitchToDatasetBuilder Then
 
-                                    m_DatasetDoc.BlueSkyOfficeQueryType = DatasetDocument.BlueSkyOfficeQueryTypes.Dataset
+                                    m_DatasetDoc.ValtaTecOfficeQueryType = DatasetDocument.ValtaTecOfficeQueryTypes.Dataset
                                     MyResult = ShowDatasetBuilder()
                                     If (MyResult.ReturnType <> DatasetResult.ReturnTypes.Cancelled) And _
                                         (MyResult.ReturnType <> DatasetResult.ReturnTypes.HasErrors) Then
@@ -722,7 +722,7 @@ Public Class BlueSkyOfficeAddInFramework
 
                         ' Full datasets reopen in the builder. Changes are saved back to the same
                         ' path and Id before offering to run.
-                        If m_DatasetDoc.BlueSkyOfficeQueryType = Documents.DatasetDocument.BlueSkyOfficeQueryTypes.Dataset Then
+                        If m_DatasetDoc.ValtaTecOfficeQueryType = Documents.DatasetDocument.ValtaTecOfficeQueryTypes.Dataset Then
                             MyResult = ShowDatasetBuilder()
                             If (MyResult.ReturnType <> DatasetResult.ReturnTypes.Cancelled) And _
                                 (MyResult.ReturnType <> DatasetResult.ReturnTypes.HasErrors) Then
@@ -818,7 +818,7 @@ Public Class BlueSkyOfficeAddInFramework
                 ' The Id comes from the stored XML, not from the DatasetId argument.
                 MyResult.DatasetId = m_DatasetDoc.Id
                 MyResult.DatasetPath = ThePath
-                MyResult.QueryType = m_DatasetDoc.BlueSkyOfficeQueryType
+                MyResult.QueryType = m_DatasetDoc.ValtaTecOfficeQueryType
                 ' Filename is set from the server path so that ExecuteDataset names the report
                 ' after the file.
                 m_DatasetDoc.Filename = ThePath
@@ -1009,7 +1009,7 @@ Public Class BlueSkyOfficeAddInFramework
                 ' The builder may hand back a different document instance, so m_DatasetDoc is
                 ' replaced rather than assumed to be edited in place.
                 m_DatasetDoc = MyForm.DatasetDoc
-                Result.QueryType = Documents.DatasetDocument.BlueSkyOfficeQueryTypes.Dataset
+                Result.QueryType = Documents.DatasetDocument.ValtaTecOfficeQueryTypes.Dataset
 
                 If MyForm.LastResultsDataTable IsNot Nothing Then
                     ' The returned table is named "Results" before the caller receives it.

@@ -21,7 +21,7 @@ Public Class DatasetResult
     Public DatasetPath As String = ""
     Public RowsReturned As Integer = -1
     Public ResultsTable As DataTable = Nothing
-    Public QueryType As QueryDesigner.Documents.DatasetDocument.BlueSkyOfficeQueryTypes = QueryDesigner.Documents.DatasetDocument.BlueSkyOfficeQueryTypes.QuickQuery
+    Public QueryType As QueryDesigner.Documents.DatasetDocument.ValtaTecOfficeQueryTypes = QueryDesigner.Documents.DatasetDocument.ValtaTecOfficeQueryTypes.QuickQuery
     ''' <summary>
     ''' The default is Cancelled, so a result that is never filled in reads as cancelled.
     ''' </summary>

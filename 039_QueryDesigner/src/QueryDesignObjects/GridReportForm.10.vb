@@ -419,12 +419,12 @@ Partial Public Class GridReportForm
 
 #Region "Menu Functions"
     Public Sub [Export]()
-        Dim oMgr As Documents.BlueSkyOlapReportManager
+        Dim oMgr As Documents.ValtaTecOlapReportManager
 
 
         Try
             'gather pivot view changes
-            oMgr = New Documents.BlueSkyOlapReportManager
+            oMgr = New Documents.ValtaTecOlapReportManager
 
             ' The selected tab's layout is written into the report first, so the exported file
             ' holds the view changes made on screen.
@@ -442,11 +442,11 @@ Partial Public Class GridReportForm
     End Sub
 
     Public Sub Import()
-        Dim oMgr As Documents.BlueSkyOlapReportManager
+        Dim oMgr As Documents.ValtaTecOlapReportManager
 
 
         Try
-            oMgr = New Documents.BlueSkyOlapReportManager
+            oMgr = New Documents.ValtaTecOlapReportManager
 
             oMgr.FileImport()
             ' The imported document replaces the open one before handlers and view tabs are
@@ -480,7 +480,7 @@ Partial Public Class GridReportForm
 
         Dim overview As String = ""
         Dim crlf As String = Chr(13) & Chr(10)
-        Dim oMgr As Documents.BlueSkyOlapReportManager
+        Dim oMgr As Documents.ValtaTecOlapReportManager
         Dim rowsMessage As String
 
         Dim StartView As QueryDesigner.Documents.BlueSkyOlapReportView
@@ -514,7 +514,7 @@ Partial Public Class GridReportForm
             UpdateStatusWithDoEvents("Opening Workbook...", False)
 
             'Get the xml string
-            oMgr = New Documents.BlueSkyOlapReportManager()
+            oMgr = New Documents.ValtaTecOlapReportManager()
             m_Report = oMgr.DeserializeFromText(ReportXML)
 
             If m_Report IsNot Nothing Then

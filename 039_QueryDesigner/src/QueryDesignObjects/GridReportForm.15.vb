@@ -39,7 +39,7 @@ Partial Public Class GridReportForm
         Dim aLabels As QueryDesigner.Documents.CustomAxisLabel = Nothing
         Dim TitleResults As Object = Nothing
         Dim nFvSelectedItemValue As Integer
-        Dim NewView As QueryDesigner.Documents.ValtaTecOlapReportView
+        Dim NewView As QueryDesigner.Documents.BlueSkyOlapReportView
         Dim LineMarkerKind As DevExpress.XtraCharts.MarkerKind
         nFvSelectedItemValue = 0
 
@@ -513,7 +513,7 @@ Partial Public Class GridReportForm
                 ''''''''''''''''''''''''''''''''''''''''''''''''''''''' 
                 Try
                     If NewView.FieldOptions IsNot Nothing Then
-                        Dim fo As Documents.ValtaTecOlapReportFieldOption
+                        Dim fo As Documents.BlueSkyOlapReportFieldOption
                         For Each fo In NewView.FieldOptions
                             ' Option rows with no field name, or naming a column not in the grid,
                             ' are skipped.
@@ -550,7 +550,7 @@ Partial Public Class GridReportForm
                     Else
                         ' A missing collection is replaced with an empty one, so later code can
                         ' loop over FieldOptions without a null check.
-                        NewView.FieldOptions = New Documents.ValtaTecOlapReportFieldOptions
+                        NewView.FieldOptions = New Documents.BlueSkyOlapReportFieldOptions
                     End If
                 Catch ex As Exception
                     ' allow errors

@@ -432,7 +432,7 @@ Partial Public Class GridReportForm
     Public Sub CreateWorkbookPackage(ByVal CurrentUserName As String)
         If Not m_Report Is Nothing Then
             Try
-                Dim bopm As New Documents.BlueSkyOlapReportManager
+                Dim bopm As New Documents.ValtaTecOlapReportManager
 
                 ' The visible tab's layout is saved first so its on-screen state goes into the
                 ' package along with the report document.
@@ -457,7 +457,7 @@ Partial Public Class GridReportForm
         Dim DSSConfig As New DSSConfiguration()
         Dim bNoDatasetWorldAccess As Boolean = False
         Try
-            Dim bopm As New Documents.BlueSkyOlapReportManager
+            Dim bopm As New Documents.ValtaTecOlapReportManager
 
             TempPath = bopm.OpenWorkbookPackage(EncryptedFilename, DecryptedFilename, DSSConfig)
             If EncryptedFilename Is Nothing Then EncryptedFilename = "CLOSE"
@@ -499,7 +499,7 @@ Partial Public Class GridReportForm
         Dim DSSConfig As New DSSConfiguration()
         Dim bNoDatasetWorldAccess As Boolean = False
         Try
-            Dim bopm As New Documents.BlueSkyOlapReportManager
+            Dim bopm As New Documents.ValtaTecOlapReportManager
 
             TempPath = bopm.OpenWorkbookPackage(DSSFile, EncryptedFilename, DecryptedFilename, DSSConfig, True)
             If EncryptedFilename Is Nothing Then EncryptedFilename = "CLOSE"

@@ -88,7 +88,7 @@ Partial Public Class GridReportForm
 
         Dim bConvertLinkError As Boolean
 
-        Dim StoredSchedulerObject As NorteVo.BlueSkyScheduler.BSSchedulerObject
+        Dim StoredSchedulerObject As CRScheduler.CRServerObjects.CRSchedulerObject
 
         Dim bResults As Boolean
         Dim errString As String
@@ -287,7 +287,7 @@ Partial Public Class GridReportForm
                         Application.DoEvents()
                         StoredSchedulerObject = Nothing
 
-                        StoredSchedulerObject = New NorteVo.BlueSkyScheduler.BSSchedulerObject
+                        StoredSchedulerObject = New CRScheduler.CRServerObjects.CRSchedulerObject
                         ' JobName is the report name, the same key zentavioGetSchedule and
                         ' zentavioClearSchedule look the job up by.
                         StoredSchedulerObject.JobName = m_Report.ReportName
@@ -298,7 +298,7 @@ Partial Public Class GridReportForm
 
 
                         'Build Schedule String
-                        Dim sf As New NorteVo.BlueSkyScheduler.BSSchedulerFunctions
+                        Dim sf As New CRScheduler.CRServerObjects.CRSchedulerFunctions
 
                         errMessage = sf.BuildScheduleString(StoredSchedulerObject.SchedulerObj)
 

@@ -32,7 +32,7 @@ Partial Public Class PivotReportForm
         Try
 
             Dim v As String = GetCurrentViewName()
-            Dim vo As QueryDesigner.Documents.ValtaTecOlapReportView = m_Report.Views.ItemData(v)
+            Dim vo As QueryDesigner.Documents.BlueSkyOlapReportView = m_Report.Views.ItemData(v)
 
             'remove any sticky notes that might be selected before capturing image
             For Each oNote As QueryDesigner.Controls.StickyNote In vo.StickyNoteArray
@@ -73,7 +73,7 @@ Partial Public Class PivotReportForm
     Private Sub Chart_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Chart.MouseMove
         'drag/drop of chart, call DoDragDrop for Drop to other applications
         Dim bPPTExportAllowed As Boolean = True
-        If m_Report IsNot Nothing AndAlso m_Report.InitMode = QueryDesigner.Documents.ValtaTecOlapReport.InitModes.DSSReportFile Then
+        If m_Report IsNot Nothing AndAlso m_Report.InitMode = QueryDesigner.Documents.BlueSkyOlapReport.InitModes.DSSReportFile Then
             If m_Report.DSSConfig IsNot Nothing Then
                 bPPTExportAllowed = m_Report.DSSConfig.CanPPT
             End If

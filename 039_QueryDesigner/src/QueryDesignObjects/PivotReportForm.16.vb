@@ -6,7 +6,7 @@ Imports System.Runtime.InteropServices
 Imports System.Reflection
 Imports System.CodeDom.Compiler
 
-Imports ValtaTecOlap = QueryDesigner.Documents.ValtaTecOlapReport
+Imports ValtaTecOlap = QueryDesigner.Documents.BlueSkyOlapReport
 
 Namespace QueryDesignObjects
 

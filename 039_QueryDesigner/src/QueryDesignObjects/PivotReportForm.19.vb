@@ -164,11 +164,11 @@ Partial Public Class PivotReportForm
     End Function
 
     Public Sub CreateWorkbookPackage(ByVal CurrentUserName As String)
-        Dim Mgr As Documents.BlueSkyOlapReportManager
+        Dim Mgr As Documents.ValtaTecOlapReportManager
 
         If m_Report IsNot Nothing Then
             Try
-                Mgr = New Documents.BlueSkyOlapReportManager
+                Mgr = New Documents.ValtaTecOlapReportManager
                 ' The selected tab's layout is saved first so the package holds its current state.
                 If ViewTabs.SelectedTabPage IsNot Nothing Then
                     SaveViewLayout(ViewTabs.SelectedTabPage)
@@ -183,7 +183,7 @@ Partial Public Class PivotReportForm
     End Sub
 
     Public Function OpenWorkbookPackage() As Boolean
-        Dim Mgr As Documents.BlueSkyOlapReportManager
+        Dim Mgr As Documents.ValtaTecOlapReportManager
         Dim Status As String = ""
         Dim File As String = ""
         Dim FolderPath As String = ""
@@ -193,7 +193,7 @@ Partial Public Class PivotReportForm
         Dim bPause As Boolean = False
 
         Try
-            Mgr = New Documents.BlueSkyOlapReportManager
+            Mgr = New Documents.ValtaTecOlapReportManager
             Status = Mgr.OpenWorkbookPackage(FolderPath, File, DSSC)
             ' A FolderPath of Nothing is treated the same as "CLOSE": nothing was opened, so the
             ' method returns False without loading anything.
@@ -222,7 +222,7 @@ Get_Out:
     End Function
 
     Public Function OpenWorkbookPackage(ByVal DSSFile As String) As Boolean
-        Dim Mgr As Documents.BlueSkyOlapReportManager
+        Dim Mgr As Documents.ValtaTecOlapReportManager
         Dim Status As String = ""
         Dim File As String = ""
         Dim FolderPath As String = ""
@@ -232,7 +232,7 @@ Get_Out:
         Dim bPause As Boolean = False
 
         Try
-            Mgr = New Documents.BlueSkyOlapReportManager
+            Mgr = New Documents.ValtaTecOlapReportManager
             ' This overload opens the given DSS file instead of asking for one; the rest matches
             ' the parameterless version.
             Status = Mgr.OpenWorkbookPackage(DSSFile, FolderPath, File, DSSC, True)

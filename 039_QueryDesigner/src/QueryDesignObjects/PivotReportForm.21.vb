@@ -321,13 +321,13 @@ Partial Public Class PivotReportForm
         ' The text must match the item captions added in LoadRunModeCombo exactly. Any other text
         ' falls back to EnterpriseWithCache.
         If sel = "Run Direct" Then
-            m_Report.QueryExecutionType = QueryDesigner.Documents.ValtaTecOlapReport.QueryExecutionTypes.EnterpriseLocal
+            m_Report.QueryExecutionType = QueryDesigner.Documents.BlueSkyOlapReport.QueryExecutionTypes.EnterpriseLocal
         ElseIf sel = "Run via Web Service" Then
-            m_Report.QueryExecutionType = QueryDesigner.Documents.ValtaTecOlapReport.QueryExecutionTypes.EnterpriseViaWebService
+            m_Report.QueryExecutionType = QueryDesigner.Documents.BlueSkyOlapReport.QueryExecutionTypes.EnterpriseViaWebService
         ElseIf sel = "Run & Save Cube" Then
-            m_Report.QueryExecutionType = QueryDesigner.Documents.ValtaTecOlapReport.QueryExecutionTypes.EnterpriseWithCache
+            m_Report.QueryExecutionType = QueryDesigner.Documents.BlueSkyOlapReport.QueryExecutionTypes.EnterpriseWithCache
         Else
-            m_Report.QueryExecutionType = QueryDesigner.Documents.ValtaTecOlapReport.QueryExecutionTypes.EnterpriseWithCache
+            m_Report.QueryExecutionType = QueryDesigner.Documents.BlueSkyOlapReport.QueryExecutionTypes.EnterpriseWithCache
         End If
 
     End Sub

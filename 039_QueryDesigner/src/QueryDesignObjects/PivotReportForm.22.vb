@@ -255,7 +255,7 @@ Public Class ChartDragObject
     Public JpgImage As IO.MemoryStream
     Public GridImage As IO.MemoryStream
     Public Selection As ImageSnapshotQuestion.Selections
-    Public PowerPointDragOption As QueryDesigner.Documents.ValtaTecOlapReport.PowerPointDragOptions
+    Public PowerPointDragOption As QueryDesigner.Documents.BlueSkyOlapReport.PowerPointDragOptions
 End Class
 Public Class SortColumns
     Public PivotColumn As PivotGridField

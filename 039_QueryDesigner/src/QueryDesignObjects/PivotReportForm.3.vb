@@ -11,7 +11,7 @@ Partial Public Class PivotReportForm
     Inherits DevExpress.XtraEditors.XtraForm
 
 #Region "Contructors and Fields"
-    Public Sub New(ByVal WebServiceURL As String, ByVal CurrentUserId As Integer, ByVal ConnectType As Documents.ValtaTecOlapReport.ConnectivityTypes, ByVal InitAs As Documents.ValtaTecOlapReport.InitModes, ByVal ReportType As Documents.ValtaTecOlapReport.ValtaTecOlapReportTypes)
+    Public Sub New(ByVal WebServiceURL As String, ByVal CurrentUserId As Integer, ByVal ConnectType As Documents.BlueSkyOlapReport.ConnectivityTypes, ByVal InitAs As Documents.BlueSkyOlapReport.InitModes, ByVal ReportType As Documents.BlueSkyOlapReport.BlueSkyOlapReportTypes)
         MyBase.New()
         InitializeComponent()
         ' Comma-separated list of run modes. Every EditValue assigned to cboRunModes must match
@@ -23,7 +23,7 @@ Partial Public Class PivotReportForm
         m_AlreadyAskedToSaveFlag = False
         LOAD_KEY = ""
         m_ErroredFunctions = New Collections.Hashtable
-        m_Report = New Documents.ValtaTecOlapReport(WebServiceURL, CurrentUserId, CurrentUserName, ConnectType, InitAs, ReportType)
+        m_Report = New Documents.BlueSkyOlapReport(WebServiceURL, CurrentUserId, CurrentUserName, ConnectType, InitAs, ReportType)
         SetupEventHandlers()
 
         m_IsToolbarVisible = True
@@ -39,7 +39,7 @@ Partial Public Class PivotReportForm
         cboRunModes.Visibility = DevExpress.XtraBars.BarItemVisibility.Always
     End Sub
 
-    Public Sub New(ByVal ReportObject As Documents.ValtaTecOlapReport, ByVal CurrentUserId As Integer, ByVal CurrentUserName As String, ByVal WebServiceURL As String)
+    Public Sub New(ByVal ReportObject As Documents.BlueSkyOlapReport, ByVal CurrentUserId As Integer, ByVal CurrentUserName As String, ByVal WebServiceURL As String)
         MyBase.New()
         InitializeComponent()
         RunModeOptions = "Run Direct,Run via Web Service,Run & Save Cube"
@@ -55,7 +55,7 @@ Partial Public Class PivotReportForm
         m_Report.CurrentUserId = CurrentUserId
         m_Report.CurrentUserName = CurrentUserName
         ' A supplied report is always treated as an existing report, whatever mode it carried.
-        m_Report.InitMode = Documents.ValtaTecOlapReport.InitModes.ExistingReport
+        m_Report.InitMode = Documents.BlueSkyOlapReport.InitModes.ExistingReport
         m_Report.WebServiceURL = WebServiceURL
 
         SetupEventHandlers()
@@ -76,7 +76,7 @@ Partial Public Class PivotReportForm
     ''' Whatever Scope is passed, this constructor opens the workbook as Local. The report is forced
     ''' Offline with no user (-1 and an empty name), so closing never asks to save.
     ''' </summary>
-    Public Sub New(ByVal ReportObject As Documents.ValtaTecOlapReport, ByVal Scope As Globals.Scopes, ByVal OpenType As OpenTypes)
+    Public Sub New(ByVal ReportObject As Documents.BlueSkyOlapReport, ByVal Scope As Globals.Scopes, ByVal OpenType As OpenTypes)
         MyBase.New()
         InitializeComponent()
         RunModeOptions = "Run Direct,Run via Web Service,Run & Save Cube"
@@ -91,7 +91,7 @@ Partial Public Class PivotReportForm
         'its always "yours"
         m_Report.CurrentUserId = -1
         m_Report.CurrentUserName = ""
-        m_Report.InitMode = Documents.ValtaTecOlapReport.InitModes.ExistingReport
+        m_Report.InitMode = Documents.BlueSkyOlapReport.InitModes.ExistingReport
         m_Report.WebServiceURL = ""
         SetupEventHandlers()
         m_IsToolbarVisible = True
@@ -103,7 +103,7 @@ Partial Public Class PivotReportForm
         ' Local scope always wins here, which makes the check below always true.
         m_Scope = Scopes.Local
         If m_Scope = Scopes.Local AndAlso m_Report IsNot Nothing Then
-            m_Report.Connectivity = Documents.ValtaTecOlapReport.ConnectivityTypes.Offline
+            m_Report.Connectivity = Documents.BlueSkyOlapReport.ConnectivityTypes.Offline
             m_Report.CurrentUserId = -1
             m_Report.CurrentUserName = ""
         End If
@@ -162,11 +162,11 @@ Partial Public Class PivotReportForm
 
 
             If Not m_Report Is Nothing Then
-                If m_Report.InitMode <> Documents.ValtaTecOlapReport.InitModes.DSSReportFile Then
+                If m_Report.InitMode <> Documents.BlueSkyOlapReport.InitModes.DSSReportFile Then
                     ' Only the owner of an online workbook is asked. Offline and local workbooks,
                     ' DSS report files, and other users' workbooks close with no prompt and no
                     ' CleanUp.
-                    If m_Report.Connectivity = Documents.ValtaTecOlapReport.ConnectivityTypes.Online AndAlso m_Report.OwnerId = m_Report.CurrentUserId Then
+                    If m_Report.Connectivity = Documents.BlueSkyOlapReport.ConnectivityTypes.Online AndAlso m_Report.OwnerId = m_Report.CurrentUserId Then
                         'save before closing
                         SaveRpt = NorteVo.Globals.bsMessageBox("Save Workbook: " & Me.ReportDoc.ReportName & "?", NorteVo.bsMsgBox.Buttons.YesNoCancel, NorteVo.bsMsgBox.MsgBoxStyle.BSIInformation, "Save?")
 
@@ -176,7 +176,7 @@ Partial Public Class PivotReportForm
                             m_AlreadyAskedToSaveFlag = True
                             FireWorkbookInfoEventToClearIt()
                             If Not m_Report Is Nothing Then
-                                m_Report.LayoutType = Documents.ValtaTecOlapReport.LayoutTypes.OLAP
+                                m_Report.LayoutType = Documents.BlueSkyOlapReport.LayoutTypes.OLAP
                             End If
                             m_CloseMe = True
                             ' CleanUp is not run on Yes, so the grid and result datasets stay
@@ -315,11 +315,11 @@ Partial Public Class PivotReportForm
     End Property
 
 #Region "Tool Events"
-    Public Property ReportDoc() As Documents.ValtaTecOlapReport
+    Public Property ReportDoc() As Documents.BlueSkyOlapReport
         Get
             Return m_Report
         End Get
-        Set(ByVal value As Documents.ValtaTecOlapReport)
+        Set(ByVal value As Documents.BlueSkyOlapReport)
             m_Report = value
         End Set
     End Property

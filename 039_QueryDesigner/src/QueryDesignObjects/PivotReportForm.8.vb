@@ -28,7 +28,7 @@ Namespace QueryDesignObjects
         ''' only when no results exist after loading. Errors are shown in a message box, not
         ''' rethrown.
         ''' </summary>
-        Public Function LoadDocument(ByVal ReportXML As String, ByVal WebServiceURL As String, ByVal CurrentUserName As String, ByVal CurrentUserId As Integer, ByVal cacheDBFileName As String, ByVal IsDSSFile As Boolean, ByVal ConnectType As Documents.ValtaTecOlapReport.ConnectivityTypes, ByRef AskToRun As Boolean) As String
+        Public Function LoadDocument(ByVal ReportXML As String, ByVal WebServiceURL As String, ByVal CurrentUserName As String, ByVal CurrentUserId As Integer, ByVal cacheDBFileName As String, ByVal IsDSSFile As Boolean, ByVal ConnectType As Documents.BlueSkyOlapReport.ConnectivityTypes, ByRef AskToRun As Boolean) As String
             Dim Message As String = ""
             Dim bSavedFormatRB As Boolean = False
 
@@ -88,11 +88,11 @@ Namespace QueryDesignObjects
                     ' overwrites InitMode with LocalOnlyReport, so local scope wins.
                     If IsDSSFile = True Then
                         m_Report.DSSCacheDatabasePath = cacheDBFileName
-                        m_Report.InitMode = Documents.ValtaTecOlapReport.InitModes.DSSReportFile
+                        m_Report.InitMode = Documents.BlueSkyOlapReport.InitModes.DSSReportFile
                     End If
 
                     If m_Scope = Globals.Scopes.Local Then
-                        m_Report.InitMode = Documents.ValtaTecOlapReport.InitModes.LocalOnlyReport
+                        m_Report.InitMode = Documents.BlueSkyOlapReport.InitModes.LocalOnlyReport
                     End If
 
                     m_CurUserName = CurrentUserName
@@ -145,10 +145,10 @@ Namespace QueryDesignObjects
 
                     'CHECK FOR SCHEDULE DATA
                     'Set the scheduled cache path...
-                    If m_Report.Connectivity = Documents.ValtaTecOlapReport.ConnectivityTypes.Online Then
+                    If m_Report.Connectivity = Documents.BlueSkyOlapReport.ConnectivityTypes.Online Then
                         ' DSS files read the cache file passed in, so the schedule lookup and
                         ' download are skipped for them.
-                        If m_Report.InitMode <> Documents.ValtaTecOlapReport.InitModes.DSSReportFile Then
+                        If m_Report.InitMode <> Documents.BlueSkyOlapReport.InitModes.DSSReportFile Then
                             Try
 
                                 UpdateStatusWithDoEvents("Checking for scheduled data...", False)
@@ -245,7 +245,7 @@ Namespace QueryDesignObjects
 
                     If m_Report.DatasetResults IsNot Nothing Then
 
-                        Dim view As Documents.ValtaTecOlapReportView
+                        Dim view As Documents.BlueSkyOlapReportView
 
 
                         UpdateStatusWithDoEvents("Loading Workbook...", False)
@@ -482,7 +482,7 @@ Namespace QueryDesignObjects
 
             Try
                 viewName = GetCurrentViewName()
-                Dim view As Documents.ValtaTecOlapReportView = Me.m_Report.Views.ItemData(viewName)
+                Dim view As Documents.BlueSkyOlapReportView = Me.m_Report.Views.ItemData(viewName)
 
                 If view IsNot Nothing Then
                     For Each sny As QueryDesigner.Controls.StickyNote In view.StickyNoteArray
@@ -510,7 +510,7 @@ Namespace QueryDesignObjects
                 HideStickyNotes()
 
                 viewName = GetCurrentViewName()
-                Dim view As Documents.ValtaTecOlapReportView = Me.m_Report.Views.ItemData(viewName)
+                Dim view As Documents.BlueSkyOlapReportView = Me.m_Report.Views.ItemData(viewName)
 
                 If view IsNot Nothing Then
                     For Each sny As QueryDesigner.Controls.StickyNote In view.StickyNoteArray
@@ -565,7 +565,7 @@ Namespace QueryDesignObjects
                 sny.BringToFront()
 
                 Dim viewName As String = Me.GetCurrentViewName
-                Dim view As Documents.ValtaTecOlapReportView = Me.m_Report.Views.ItemData(viewName)
+                Dim view As Documents.BlueSkyOlapReportView = Me.m_Report.Views.ItemData(viewName)
 
                 ' If no view matches, the note is shown but stored in no view, so
                 ' SyncronizeStickyNotes will not save it.
@@ -583,7 +583,7 @@ Namespace QueryDesignObjects
             ' Any error here silently stops note creation for this view and all later views.
             Try
                 If m_Report.Views IsNot Nothing Then
-                    For Each view As Documents.ValtaTecOlapReportView In m_Report.Views
+                    For Each view As Documents.BlueSkyOlapReportView In m_Report.Views
                         If IsNothing(view.StickyNoteArray) Then
                             view.StickyNoteArray = New QueryDesigner.Controls.CRCollectionStickyNotes
                         End If
@@ -618,7 +618,7 @@ Namespace QueryDesignObjects
 
         Public Sub SyncronizeStickyNotes()
             If m_Report.Views IsNot Nothing Then
-                For Each view As Documents.ValtaTecOlapReportView In m_Report.Views
+                For Each view As Documents.BlueSkyOlapReportView In m_Report.Views
                     If IsNothing(view.StickyNoteArray) Then
                         view.StickyNoteArray = New QueryDesigner.Controls.CRCollectionStickyNotes
                     End If
@@ -643,7 +643,7 @@ Namespace QueryDesignObjects
             'hide the sticky note in the current view; if this is the report owner,
             ' also remove it from the view's sticky notes...
             Dim sCurrentView As String
-            Dim view As Documents.ValtaTecOlapReportView
+            Dim view As Documents.BlueSkyOlapReportView
 
             sCurrentView = GetCurrentViewName()
             view = m_Report.Views.ItemData(sCurrentView)
