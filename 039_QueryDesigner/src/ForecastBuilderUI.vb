@@ -18,7 +18,7 @@ Public Class ForecastBuilderUI
 
     Private m_RunType As ForecastGlobals.RunTypes
     Private m_Definition As ForecastDefinition
-    Private m_ForecastDbConnectionObject As DatabaseClasses.ConnectionObject
+    Private m_ForecastDbConnectionObject As DBInstance.DatabaseClasses.ConnectionObject
     Private m_Log As String
     Private nl As String = ControlChars.NewLine
 
@@ -51,7 +51,7 @@ Public Class ForecastBuilderUI
     ''' ReGenerate run.
     ''' </summary>
     Public Sub New(ByVal Definition As ForecastDefinition, _
-                   ByVal ForecastDbConnObj As DatabaseClasses.ConnectionObject, _
+                   ByVal ForecastDbConnObj As DBInstance.DatabaseClasses.ConnectionObject, _
                    ByVal RunType As ForecastGlobals.RunTypes)
 
         InitializeComponent()
@@ -70,7 +70,7 @@ Public Class ForecastBuilderUI
     ''' ReGenerateWHEREClause is passed to GenerateForecast only when RunType is ReGenerate.
     ''' </summary>
     Public Sub New(ByVal Definition As ForecastDefinition, _
-                   ByVal ForecastDbConnObj As DatabaseClasses.ConnectionObject, _
+                   ByVal ForecastDbConnObj As DBInstance.DatabaseClasses.ConnectionObject, _
                    ByVal RunType As ForecastGlobals.RunTypes, _
                    ByVal ReGenerateWHEREClause As String)
 

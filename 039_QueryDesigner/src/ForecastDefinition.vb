@@ -148,7 +148,7 @@ Public Class ForecastDefinition
         Init(m_ForecastConnectionObject)
     End Sub
 
-    Public Sub New(ByVal connObj As DatabaseClasses.ConnectionObject)
+    Public Sub New(ByVal connObj As DBInstance.DatabaseClasses.ConnectionObject)
         Init(connObj)
     End Sub
     ''' <summary>
@@ -156,7 +156,7 @@ Public Class ForecastDefinition
     ''' sequence generator. Calling it on a loaded definition therefore replaces its id and all its
     ''' settings.
     ''' </summary>
-    Public Sub Init(ByVal connObj As DatabaseClasses.ConnectionObject)
+    Public Sub Init(ByVal connObj As DBInstance.DatabaseClasses.ConnectionObject)
         Dim objSequenceGen As ForecastSequenceGenerator
         Dim iNextId As Integer
         objSequenceGen = New ForecastSequenceGenerator(connObj)
@@ -598,13 +598,13 @@ Public Class ForecastDefinition
     ''' <summary>
     ''' Not persisted by either serializer, so after a load it is Nothing until assigned.
     ''' </summary>
-    Private m_ForecastConnectionObject As DatabaseClasses.ConnectionObject
+    Private m_ForecastConnectionObject As DBInstance.DatabaseClasses.ConnectionObject
     <Xml.Serialization.XmlIgnore()> _
-    Public Property ForecastConnectionObject() As DatabaseClasses.ConnectionObject
+    Public Property ForecastConnectionObject() As DBInstance.DatabaseClasses.ConnectionObject
         Get
             Return m_ForecastConnectionObject
         End Get
-        Set(ByVal value As DatabaseClasses.ConnectionObject)
+        Set(ByVal value As DBInstance.DatabaseClasses.ConnectionObject)
             m_ForecastConnectionObject = value
         End Set
     End Property

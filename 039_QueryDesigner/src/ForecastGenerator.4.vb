@@ -26,8 +26,8 @@ Partial Public Class ForecastGenerator
       Dim commaStr As String = ""
       Dim SelectFieldListArray As New ArrayList
       Dim attrsStr As String = ""                                 'stores additional non-pivot fields
-      Dim fld As DatabaseClasses.FileStructure
-      Dim Fields As DatabaseClasses.FileStructureCollection
+      Dim fld As DBInstance.DatabaseClasses.FileStructure
+      Dim Fields As DBInstance.DatabaseClasses.FileStructureCollection
 
       ' set the object for the current model
       If Def Is Nothing Then
@@ -630,8 +630,8 @@ Partial Public Class ForecastGenerator
       Dim SourceFieldName As String = ""
       Dim FieldList As String = ""
       Dim PeriodList As ArrayList = Nothing
-      Dim fld As DatabaseClasses.FileStructure
-      Dim Fields As DatabaseClasses.FileStructureCollection
+      Dim fld As DBInstance.DatabaseClasses.FileStructure
+      Dim Fields As DBInstance.DatabaseClasses.FileStructureCollection
 
       If Def Is Nothing Then
          Return
@@ -674,7 +674,7 @@ Partial Public Class ForecastGenerator
             sqlCommand = sqlCommand + "     RECORD_ID      INTEGER," + cr
             ' Oracle ODP connections use VARCHAR2. Other providers get VARCHAR of the same
             ' MODEL_LOG_SIZE width.
-            If ForecastDbConnectionObject.ConnectionType = DatabaseClasses.ConnectionTypes.OracleODP Then
+            If ForecastDbConnectionObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.OracleODP Then
                sqlCommand = sqlCommand + "     MODEL_LOG   VARCHAR2(" + MODEL_LOG_SIZE.ToString + ")" + cr
             Else
                sqlCommand = sqlCommand + "     MODEL_LOG   VARCHAR(" + MODEL_LOG_SIZE.ToString + ")" + cr
@@ -739,8 +739,8 @@ Partial Public Class ForecastGenerator
       Dim FfieldList As String = ""
       Dim FVfieldList As String = ""
       Dim PeriodList As ArrayList = New ArrayList
-      Dim fld As DatabaseClasses.FileStructure
-      Dim Fields As DatabaseClasses.FileStructureCollection
+      Dim fld As DBInstance.DatabaseClasses.FileStructure
+      Dim Fields As DBInstance.DatabaseClasses.FileStructureCollection
 
       ' builds the template INSERT statement for inserting data into the forecast table:
       ' the group fields, one FCST column per forecast period, RECORD_ID and MODEL_LOG

@@ -42,8 +42,8 @@ Partial Public Class ForecastGeneratorRw
         Dim SourceSQL As String = ""
         Dim dbType As String = ""
 
-        Dim fsc As DatabaseClasses.FileStructureCollection
-        Dim fs As DatabaseClasses.FileStructure
+        Dim fsc As DBInstance.DatabaseClasses.FileStructureCollection
+        Dim fs As DBInstance.DatabaseClasses.FileStructure
         Dim qdm As New QueryDesigner.Documents.QueryDocumentManager
         Dim qd As QueryDesigner.Documents.QueryDocument
 
@@ -76,7 +76,7 @@ Partial Public Class ForecastGeneratorRw
                     SourceDBI.Connect()
 
                     '10/28/2013
-                    If Def.LDS.ConnObject.ConnectionType = DatabaseClasses.ConnectionTypes.Oracle Or Def.LDS.ConnObject.ConnectionType = DatabaseClasses.ConnectionTypes.Oracle_ODBC Then
+                    If Def.LDS.ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.Oracle Or Def.LDS.ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.Oracle_ODBC Then
                         dbType = SourceDBI.GetBestGuessDatabaseForDbMapping
                     Else
                         dbType = Def.LDS.ConnObject.GetDBTypeMappingName
@@ -84,7 +84,7 @@ Partial Public Class ForecastGeneratorRw
 
                     fsc = SourceDBI.GetQuerySchema(SourceSQL, dbType)
 
-                    fs = New DatabaseClasses.FileStructure
+                    fs = New DBInstance.DatabaseClasses.FileStructure
                     ' These seven fixed columns, with their types and sizes, must stay in step
                     ' with ValidateForecastTable, which adds USERNAME, DATE_MODIFIED and EVENT_ID
                     ' to older tables using the same definitions. They must also match the column
@@ -96,7 +96,7 @@ Partial Public Class ForecastGeneratorRw
                     fs.Datatype = "INTEGER"
                     fsc.Add(fs)
 
-                    fs = New DatabaseClasses.FileStructure
+                    fs = New DBInstance.DatabaseClasses.FileStructure
                     fs.ActualColumnName = "BSDP_DATE_GROUPING"
                     fs.AliasColumnName = "BSDP_DATE_GROUPING"
                     fs.SimpleColumnName = "BSDP_DATE_GROUPING"
@@ -104,7 +104,7 @@ Partial Public Class ForecastGeneratorRw
                     fs.Datatype = "DATETIME"
                     fsc.Add(fs)
 
-                    fs = New DatabaseClasses.FileStructure
+                    fs = New DBInstance.DatabaseClasses.FileStructure
                     fs.ActualColumnName = "DATA_TYPE"
                     fs.AliasColumnName = "DATA_TYPE"
                     fs.SimpleColumnName = "DATA_TYPE"
@@ -112,7 +112,7 @@ Partial Public Class ForecastGeneratorRw
                     fs.Datatype = "VARCHAR"
                     fsc.Add(fs)
 
-                    fs = New DatabaseClasses.FileStructure
+                    fs = New DBInstance.DatabaseClasses.FileStructure
                     fs.ActualColumnName = "RECORD_ID"
                     fs.AliasColumnName = "RECORD_ID"
                     fs.SimpleColumnName = "RECORD_ID"
@@ -120,7 +120,7 @@ Partial Public Class ForecastGeneratorRw
                     fs.Datatype = "INTEGER"
                     fsc.Add(fs)
 
-                    fs = New DatabaseClasses.FileStructure
+                    fs = New DBInstance.DatabaseClasses.FileStructure
                     fs.ActualColumnName = "USERNAME"
                     fs.AliasColumnName = "USERNAME"
                     fs.SimpleColumnName = "USERNAME"
@@ -129,7 +129,7 @@ Partial Public Class ForecastGeneratorRw
                     fs.Datatype = "VARCHAR"
                     fsc.Add(fs)
 
-                    fs = New DatabaseClasses.FileStructure
+                    fs = New DBInstance.DatabaseClasses.FileStructure
                     fs.ActualColumnName = "DATE_MODIFIED"
                     fs.AliasColumnName = "DATE_MODIFIED"
                     fs.SimpleColumnName = "DATE_MODIFIED"
@@ -138,7 +138,7 @@ Partial Public Class ForecastGeneratorRw
                     fs.Datatype = "DATETIME"
                     fsc.Add(fs)
 
-                    fs = New DatabaseClasses.FileStructure
+                    fs = New DBInstance.DatabaseClasses.FileStructure
                     fs.ActualColumnName = "EVENT_ID"
                     fs.AliasColumnName = "EVENT_ID"
                     fs.SimpleColumnName = "EVENT_ID"
@@ -238,7 +238,7 @@ Partial Public Class ForecastGeneratorRw
                         NorteVo.Globals.bsMessageBox(ErrMsg, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Error, "Errors")
                     End If
 
-                    Dim dtsfs As New DatabaseClasses.FileStructure
+                    Dim dtsfs As New DBInstance.DatabaseClasses.FileStructure
                     ' The date field is a source column name, so it is wrapped for the forecast
                     ' dialect. DATA_TYPE is a fixed name and is left bare. The composite index is
                     ' ordered date first, then data type.
@@ -290,7 +290,7 @@ Partial Public Class ForecastGeneratorRw
 
                         fsc = qdm.QuerySchema
 
-                        fs = New DatabaseClasses.FileStructure
+                        fs = New DBInstance.DatabaseClasses.FileStructure
                         fs.ActualColumnName = "BSDP_JUL_DATE_GROUPING"
                         fs.AliasColumnName = "BSDP_JUL_DATE_GROUPING"
                         fs.SimpleColumnName = "BSDP_JUL_DATE_GROUPING"
@@ -298,7 +298,7 @@ Partial Public Class ForecastGeneratorRw
                         fs.Datatype = "INTEGER"
                         fsc.Add(fs)
 
-                        fs = New DatabaseClasses.FileStructure
+                        fs = New DBInstance.DatabaseClasses.FileStructure
                         fs.ActualColumnName = "BSDP_DATE_GROUPING"
                         fs.AliasColumnName = "BSDP_DATE_GROUPING"
                         fs.SimpleColumnName = "BSDP_DATE_GROUPING"
@@ -306,7 +306,7 @@ Partial Public Class ForecastGeneratorRw
                         fs.Datatype = "DATETIME"
                         fsc.Add(fs)
 
-                        fs = New DatabaseClasses.FileStructure
+                        fs = New DBInstance.DatabaseClasses.FileStructure
                         fs.ActualColumnName = "DATA_TYPE"
                         fs.AliasColumnName = "DATA_TYPE"
                         fs.SimpleColumnName = "DATA_TYPE"
@@ -314,7 +314,7 @@ Partial Public Class ForecastGeneratorRw
                         fs.Datatype = "VARCHAR"
                         fsc.Add(fs)
 
-                        fs = New DatabaseClasses.FileStructure
+                        fs = New DBInstance.DatabaseClasses.FileStructure
                         fs.ActualColumnName = "RECORD_ID"
                         fs.AliasColumnName = "RECORD_ID"
                         fs.SimpleColumnName = "RECORD_ID"
@@ -322,7 +322,7 @@ Partial Public Class ForecastGeneratorRw
                         fs.Datatype = "INTEGER"
                         fsc.Add(fs)
 
-                        fs = New DatabaseClasses.FileStructure
+                        fs = New DBInstance.DatabaseClasses.FileStructure
                         fs.ActualColumnName = "USERNAME"
                         fs.AliasColumnName = "USERNAME"
                         fs.SimpleColumnName = "USERNAME"
@@ -331,7 +331,7 @@ Partial Public Class ForecastGeneratorRw
                         fs.Datatype = "VARCHAR"
                         fsc.Add(fs)
 
-                        fs = New DatabaseClasses.FileStructure
+                        fs = New DBInstance.DatabaseClasses.FileStructure
                         fs.ActualColumnName = "DATE_MODIFIED"
                         fs.AliasColumnName = "DATE_MODIFIED"
                         fs.SimpleColumnName = "DATE_MODIFIED"
@@ -340,7 +340,7 @@ Partial Public Class ForecastGeneratorRw
                         fs.Datatype = "DATETIME"
                         fsc.Add(fs)
 
-                        fs = New DatabaseClasses.FileStructure
+                        fs = New DBInstance.DatabaseClasses.FileStructure
                         fs.ActualColumnName = "EVENT_ID"
                         fs.AliasColumnName = "EVENT_ID"
                         fs.SimpleColumnName = "EVENT_ID"
@@ -432,7 +432,7 @@ Partial Public Class ForecastGeneratorRw
                             NorteVo.Globals.bsMessageBox(ErrMsg, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Error, "Errors")
                         End If
 
-                        Dim dtsfs As New DatabaseClasses.FileStructure
+                        Dim dtsfs As New DBInstance.DatabaseClasses.FileStructure
                         IndexStatement = "CREATE INDEX " & Def.Id & "_TYPEDATE_IDX ON " & Def.Id & "_FORECAST(" & dtsfs.WrapColumnNameForSQL(Def.DateField, m_ConnObject.ConnectionType) & ", DATA_TYPE)"
 
                         Log &= vbCrLf & "Create Index: " & vbCrLf & IndexStatement & mNL
@@ -485,19 +485,19 @@ Partial Public Class ForecastGeneratorRw
                 Catch ex As Exception
                 End Try
             End If
-            Dim dbTypeMapper As New DatabaseClasses.DBTypeMappingFunctions()
+            Dim dbTypeMapper As New DrataRa.CRStructure.DBTypeMappingFunctions()
             ' Column names are matched case-insensitively, so existing columns in any case are not
             ' added a second time.
-            Dim forecastSchema As DatabaseClasses.FileStructureCollection = ForecastDBI.GetTableSchema(Def.Id & "_FORECAST")
+            Dim forecastSchema As DBInstance.DatabaseClasses.FileStructureCollection = ForecastDBI.GetTableSchema(Def.Id & "_FORECAST")
             If Not forecastSchema Is Nothing Then
-                For Each header As DatabaseClasses.FileStructure In forecastSchema
+                For Each header As DBInstance.DatabaseClasses.FileStructure In forecastSchema
                     If header.SimpleColumnName.ToUpper() = "USERNAME" Then UsernameExists = True
                     If header.SimpleColumnName.ToUpper() = "DATE_MODIFIED" Then DateModifiedExists = True
                     If header.SimpleColumnName.ToUpper() = "EVENT_ID" Then EventIdExists = True
                 Next
                 'If the username field does not already exist yet, create it and initialize the values to 'System'. 
                 If UsernameExists = False Then
-                    Dim userNameField As New DatabaseClasses.FileStructure()
+                    Dim userNameField As New DBInstance.DatabaseClasses.FileStructure()
                     userNameField.ActualColumnName = "USERNAME"
                     userNameField.AliasColumnName = "USERNAME"
                     userNameField.SimpleColumnName = "USERNAME"
@@ -522,7 +522,7 @@ Partial Public Class ForecastGeneratorRw
                 If DateModifiedExists = False Then
                     ' Adds DATE_MODIFIED with the same type and size that BuildForecastTable uses
                     ' for new tables.
-                    Dim dateModified As New DatabaseClasses.FileStructure()
+                    Dim dateModified As New DBInstance.DatabaseClasses.FileStructure()
                     dateModified.ActualColumnName = "DATE_MODIFIED"
                     dateModified.AliasColumnName = "DATE_MODIFIED"
                     dateModified.SimpleColumnName = "DATE_MODIFIED"
@@ -546,7 +546,7 @@ Partial Public Class ForecastGeneratorRw
                 'Existing forecast values, because it's not consistent before version history was implemented 
                 If EventIdExists = False Then
                     ' EVENT_ID is added without an error check and without filling existing rows.
-                    Dim eventId As New DatabaseClasses.FileStructure()
+                    Dim eventId As New DBInstance.DatabaseClasses.FileStructure()
                     eventId.ActualColumnName = "EVENT_ID"
                     eventId.AliasColumnName = "EVENT_ID"
                     eventId.SimpleColumnName = "EVENT_ID"
@@ -571,7 +571,7 @@ Partial Public Class ForecastGeneratorRw
     ''' ValidateForecastTable only if that ran first. Returns an empty string when the schema cannot
     ''' be read.
     ''' </summary>
-    Public Function BuildForecastInsertTemplate(ByRef fsc As DatabaseClasses.FileStructureCollection) As String
+    Public Function BuildForecastInsertTemplate(ByRef fsc As DBInstance.DatabaseClasses.FileStructureCollection) As String
         ' return value is the insert template
         Dim sqlInsertTemplate As String = ""
         Dim IndexStatement As String = ""
@@ -595,7 +595,7 @@ Partial Public Class ForecastGeneratorRw
     Public Function BuildForecastInsertTemplate() As String
         ' return value is the insert template
         Dim sqlInsertTemplate As String = ""
-        Dim fsc As DatabaseClasses.FileStructureCollection
+        Dim fsc As DBInstance.DatabaseClasses.FileStructureCollection
         Dim IndexStatement As String = ""
 
         fsc = ForecastDBI.GetTableSchema(Def.Id & "_FORECAST")
@@ -624,7 +624,7 @@ Partial Public Class ForecastGeneratorRw
         Dim template As String = ""
         Dim First As Boolean = True
         Dim Comma As String = ""
-        Dim dtsfs As New DatabaseClasses.FileStructure
+        Dim dtsfs As New DBInstance.DatabaseClasses.FileStructure
         Dim i As Integer
 
         template = "INSERT INTO " & Def.Id & "_FORECAST("

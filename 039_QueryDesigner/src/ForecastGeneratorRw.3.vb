@@ -32,8 +32,8 @@ Partial Public Class ForecastGeneratorRw
         Dim ConnString As String = ""
         Dim SQL As String = ""
         Dim InsertSQLTemplate As String = ""
-        Dim Attributes As DatabaseClasses.FileStructureCollection = Nothing
-        Dim FS As New DatabaseClasses.FileStructure
+        Dim Attributes As DBInstance.DatabaseClasses.FileStructureCollection = Nothing
+        Dim FS As New DBInstance.DatabaseClasses.FileStructure
         Dim PercentDone As Integer = 0
         Dim rowcounter As Integer = 0
         Dim SQLString As New StringBuilder
@@ -248,7 +248,7 @@ Partial Public Class ForecastGeneratorRw
                             sbRecord.Append(", NULL")
 
                             'Add the values to the overall insert string
-                            If m_ConnObject.ConnectionType = DatabaseClasses.ConnectionTypes.MYSQL Then
+                            If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.MYSQL Then
                                 If FirstRecord Then
                                     FirstRecord = False
                                     SQLString.Append(InsertSQLTemplate & " VALUES(" & sbRecord.ToString & "),")
@@ -277,7 +277,7 @@ Partial Public Class ForecastGeneratorRw
                                     SQL = SQL.Substring(0, SQL.Length - 1)
                                 End If
 
-                                If m_ConnObject.ConnectionType = DatabaseClasses.ConnectionTypes.ORACLE Then
+                                If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.ORACLE Then
                                     SQL = ForecastDBI.FormatBatchSQLForOracle(SQL)
                                 End If
                                 RowsInserted = ForecastDBI.RunNonQuery(ForecastDB, SQL, 1800, ErrorString)
@@ -306,7 +306,7 @@ Partial Public Class ForecastGeneratorRw
                                 SQL = SQL.Substring(0, SQL.Length - 1)
                             End If
 
-                            If m_ConnObject.ConnectionType = DatabaseClasses.ConnectionTypes.ORACLE Then
+                            If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.ORACLE Then
                                 SQL = ForecastDBI.FormatBatchSQLForOracle(SQL)
                             End If
                             RowsInserted = ForecastDBI.RunNonQuery(ForecastDB, SQL, 1800, ErrorString)

@@ -330,7 +330,7 @@ Partial Public Class ForecastGeneratorRw
 
                                            InsertCommand = InsertString.ToString
 
-                                           If m_ConnObject.ConnectionType = DatabaseClasses.ConnectionTypes.SQLite Then
+                                           If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.SQLite Then
                                                'Building an insert statement for SQLite that takes advantage of a multi-row VALUES clause
 
                                                If FirstInsert Then
@@ -354,7 +354,7 @@ Partial Public Class ForecastGeneratorRw
                                        If InsertCommand.Length > 0 AndAlso InsertCommand(InsertCommand.Length - 1) = "," Then
                                            InsertCommand = InsertCommand.Substring(0, InsertCommand.Length - 1)
                                        End If
-                                       If m_ConnObject.ConnectionType = DatabaseClasses.ConnectionTypes.DB2 Then
+                                       If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.DB2 Then
                                            InsertCommand = "BEGIN " & InsertCommand & " END;"
                                        End If
 
@@ -555,7 +555,7 @@ Partial Public Class ForecastGeneratorRw
 
            SB.Append(val)
            SB = SB.Replace("'".ToString, "''".ToString)
-           If m_ConnObject.ConnectionType = DatabaseClasses.ConnectionTypes.SQLite Then
+           If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.SQLite Then
                SB = SB.Replace("\", "\\")
            End If
 

@@ -21,7 +21,7 @@ Public Class ForecastPriceListManagement
     ''' selection after a failed save.
     ''' </summary>
     Dim m_CurrentPriceList As String
-    Dim ForecastDbConnectionObject As DatabaseClasses.ConnectionObject
+    Dim ForecastDbConnectionObject As DBInstance.DatabaseClasses.ConnectionObject
 
     Public Sub New(ByVal ForecastDef As ForecastDefinition, ByVal ConnObject As DBInstance.DatabaseClasses.ConnectionObject)
 

@@ -605,7 +605,7 @@ Public Class GenericEditorConfiguration
             txtConfigDesc.Text = m_EditorConfig.ConfigDesc
             cboGroupName.EditValue = m_EditorConfig.GroupName
             If m_EditorConfig.Connection Is Nothing Then
-                m_EditorConfig.Connection = New DatabaseClasses.ConnectionObject
+                m_EditorConfig.Connection = New DBInstance.DatabaseClasses.ConnectionObject
                 llDatabaseConnection.Text = "{none}"
             Else
                 llDatabaseConnection.Text = m_EditorConfig.Connection.BuildConnectString(False, True)

@@ -394,19 +394,19 @@ Public Class VMIItemLocMatchAnalysis
 
     End Sub
 
-    Private Function GetNorteNixDBType(ByVal dbTypeString As String) As DatabaseClasses.ConnectionTypes
+    Private Function GetNorteNixDBType(ByVal dbTypeString As String) As DBInstance.DatabaseClasses.ConnectionTypes
 
         ' An unrecognized type string falls back to INTERNAL; a Nothing string throws on ToUpper,
         ' and the caller's handler reports it.
-        Dim p As DatabaseClasses.ConnectionTypes = DatabaseClasses.ConnectionTypes.NORNELIA_INTERNAL
+        Dim p As DBInstance.DatabaseClasses.ConnectionTypes = DBInstance.DatabaseClasses.ConnectionTypes.NORNELIA_INTERNAL
 
         Select Case dbTypeString.ToUpper
-            Case "INTERNAL" : p = DatabaseClasses.ConnectionTypes.NORNELIA_INTERNAL
-            Case "MSSQL" : p = DatabaseClasses.ConnectionTypes.SQLSERVER
-            Case "ORACLE" : p = DatabaseClasses.ConnectionTypes.ORACLE
-            Case "OLEDB" : p = DatabaseClasses.ConnectionTypes.OLEDB
-            Case "ODBC" : p = DatabaseClasses.ConnectionTypes.ODBC
-            Case "MYSQL" : p = DatabaseClasses.ConnectionTypes.MYSQL
+            Case "INTERNAL" : p = DBInstance.DatabaseClasses.ConnectionTypes.NORNELIA_INTERNAL
+            Case "MSSQL" : p = DBInstance.DatabaseClasses.ConnectionTypes.SQLSERVER
+            Case "ORACLE" : p = DBInstance.DatabaseClasses.ConnectionTypes.ORACLE
+            Case "OLEDB" : p = DBInstance.DatabaseClasses.ConnectionTypes.OLEDB
+            Case "ODBC" : p = DBInstance.DatabaseClasses.ConnectionTypes.ODBC
+            Case "MYSQL" : p = DBInstance.DatabaseClasses.ConnectionTypes.MYSQL
         End Select
 
         Return p
