@@ -398,4 +398,11 @@ Public Enum ConnectionTypes
     PostgreSQL
     Excel
     Access
+    ' Kinds the query designer (039) names and no provider here serves: DBInstance treats them as any
+    ' other unlisted type.
+    Internal
+    BpcwDb
+    Informix
+    Unknown
+    CommaDelimitedFile
 End Enum

@@ -523,7 +523,7 @@ Public Class BSCreateParameterWizard
                              m_DatasetDocument, _
                              Nothing, _
                              QueryDesigner.QueryDesignObjects.DatasetQuery.DatasetQueryTypes.Excel)
-                        Case DBInstance.DatabaseClasses.ConnectionTypes.MicrosoftSQLServer
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.MsSql
                             tmpDatasetQuery = New QueryDesigner.QueryDesignObjects.DatasetQuery( _
                              m_DatasetDocument, _
                              Nothing, _

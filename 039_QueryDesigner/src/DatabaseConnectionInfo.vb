@@ -68,7 +68,7 @@ Partial Public Class DatabaseConnectionInfo
             Case ORACLE_IDX
                 m_ConnObject.ConnectionType = ConnectionTypes.Oracle
             Case MSSQL_IDX
-                m_ConnObject.ConnectionType = ConnectionTypes.MSSQLServer
+                m_ConnObject.ConnectionType = ConnectionTypes.MsSql
             Case MYSQL_IDX
                 m_ConnObject.ConnectionType = ConnectionTypes.MySQL
             Case ODBC_IDX
@@ -77,7 +77,7 @@ Partial Public Class DatabaseConnectionInfo
                 m_ConnObject.ConnectionType = ConnectionTypes.OLEDB
         End Select
 
-        If m_ConnObject.ConnectionType = ConnectionTypes.MSSQLServer Then
+        If m_ConnObject.ConnectionType = ConnectionTypes.MsSql Then
             m_ConnObject.Server = txtServer.Text
             m_ConnObject.UseAlternateServerForRunDirect = chkUseAlternateServerForRunDirect.Checked
             ' An unchecked box stores an empty alternate server even if text was typed earlier.
@@ -300,7 +300,7 @@ Partial Public Class DatabaseConnectionInfo
     ''' </summary>
     Private Sub LoadScreenElements()
 
-        If m_ConnObject.ConnectionType = ConnectionTypes.MSSQLServer Then
+        If m_ConnObject.ConnectionType = ConnectionTypes.MsSql Then
             cboConnTypes.SelectedIndex = MSSQL_IDX
             txtServer.Text = m_ConnObject.Server
             ' Set before the text. Checking raises CheckedChanged, which enables the box; left
@@ -379,7 +379,7 @@ Partial Public Class DatabaseConnectionInfo
         lblCatalog.Visible = True
         txtCatalog.Visible = True
 
-        If m_ConnObject.ConnectionType = ConnectionTypes.MSSQLServer Then
+        If m_ConnObject.ConnectionType = ConnectionTypes.MsSql Then
             lblDriver.Visible = False
             cboDrivers.Visible = False
             ' Clearing the text as well as hiding the box keeps a stale driver out of the screen
@@ -476,7 +476,7 @@ Partial Public Class DatabaseConnectionInfo
                 Case ORACLE_IDX
                     connObj.ConnectionType = ConnectionTypes.Oracle
                 Case MSSQL_IDX
-                    connObj.ConnectionType = ConnectionTypes.MSSQLServer
+                    connObj.ConnectionType = ConnectionTypes.MsSql
                 Case MYSQL_IDX
                     connObj.ConnectionType = ConnectionTypes.MySQL
                 Case ODBC_IDX
@@ -485,7 +485,7 @@ Partial Public Class DatabaseConnectionInfo
                     connObj.ConnectionType = ConnectionTypes.OLEDB
             End Select
 
-            If connObj.ConnectionType = ConnectionTypes.MSSQLServer Then
+            If connObj.ConnectionType = ConnectionTypes.MsSql Then
                 connObj.Server = txtServer.Text
                 connObj.UseAlternateServerForRunDirect = chkUseAlternateServerForRunDirect.Checked
                 connObj.ServerForRunDirect = txtAlternateServerForRunDirect.Text
@@ -604,7 +604,7 @@ Partial Public Class DatabaseConnectionInfo
         ElseIf connTypeStr = "ORACLE" Then
             m_ConnObject.ConnectionType = ConnectionTypes.Oracle
         ElseIf connTypeStr = "MS SQL SERVER" Then
-            m_ConnObject.ConnectionType = ConnectionTypes.MSSQLServer
+            m_ConnObject.ConnectionType = ConnectionTypes.MsSql
         ElseIf connTypeStr = "MYSQL" Then
             m_ConnObject.ConnectionType = ConnectionTypes.MySQL
         End If

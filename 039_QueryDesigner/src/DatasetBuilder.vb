@@ -1186,19 +1186,19 @@ Public Class DataSetBuilder
                     ' The query type follows the connection type chosen in the wizard, so the icon
                     ' matches. Any other connection type leaves the type unchanged.
                     Select Case dbisw.LocalDataObject.ConnObject.ConnectionType
-                        Case DBInstance.DatabaseClasses.ConnectionTypes.ctExcel
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.Excel
                             CType(sender, DatasetQuery).DatasetQueryType = DatasetQuery.DatasetQueryTypes.Excel
-                        Case DBInstance.DatabaseClasses.ConnectionTypes.ctAccess
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.Access
                             CType(sender, DatasetQuery).DatasetQueryType = DatasetQuery.DatasetQueryTypes.Access
-                        Case DBInstance.DatabaseClasses.ConnectionTypes.ctODBC
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.Odbc
                             CType(sender, DatasetQuery).DatasetQueryType = DatasetQuery.DatasetQueryTypes.ODBC
-                        Case DBInstance.DatabaseClasses.ConnectionTypes.ctOLEDB
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.Oledb
                             CType(sender, DatasetQuery).DatasetQueryType = DatasetQuery.DatasetQueryTypes.OLEDB
-                        Case DBInstance.DatabaseClasses.ConnectionTypes.ctSQLServer
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.MsSql
                             CType(sender, DatasetQuery).DatasetQueryType = DatasetQuery.DatasetQueryTypes.MSSQL
-                        Case DBInstance.DatabaseClasses.ConnectionTypes.ctOracle
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.Oracle
                             CType(sender, DatasetQuery).DatasetQueryType = DatasetQuery.DatasetQueryTypes.ORACLE
-                        Case DBInstance.DatabaseClasses.ConnectionTypes.ctMySql
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.MySQL
                             CType(sender, DatasetQuery).DatasetQueryType = DatasetQuery.DatasetQueryTypes.MYSQL
                     End Select
 

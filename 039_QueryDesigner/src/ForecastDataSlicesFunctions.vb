@@ -442,7 +442,7 @@ Public Class ForecastDataSlicesFunctions
     Dim Stuff As String = val
     SB.Append(val)
     SB = SB.Replace("'".ToString, "''".ToString)
-    If m_ConnObject.ConnectionType = ConnectionTypes.SQLNCli10 Then
+    If m_ConnObject.ConnectionType = ConnectionTypes.MsSql Then
       SB = SB.Replace("\", "\\")
     End If
     SB2.Append("'".ToString)

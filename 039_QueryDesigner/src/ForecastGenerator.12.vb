@@ -58,7 +58,7 @@ Partial Public Class ForecastGenerator
 
         Try
             'If the Access file already exists, ask before overwriting it
-            If (lds.ConnObject.ConnectionType = ConnectionTypes.MSAccess) Then
+            If (lds.ConnObject.ConnectionType = ConnectionTypes.Access) Then
 
                 ' Answering No, or a failed delete, leaves before any connection is opened.
                 If IO.File.Exists(CStr(lds.OfficeFileName)) Then
@@ -145,20 +145,20 @@ Partial Public Class ForecastGenerator
                 ' afterwards, so the user can change it.
                 Select Case lds.ConnObject.ConnectionType
 
-                    Case ConnectionTypes.MSAccess
+                    Case ConnectionTypes.Access
                         NewName.RowsPerTransaction = 1
 
                     Case ConnectionTypes.Excel
                         NewName.RowsPerTransaction = 1
 
-                    Case ConnectionTypes.Sql
+                    Case ConnectionTypes.MsSql
                         'Update default to 500 for sql
                         NewName.RowsPerTransaction = ROWS_PER_TRANS_DEFAULT
 
                     Case ConnectionTypes.BpcwDb
                         NewName.RowsPerTransaction = 1
 
-                    Case ConnectionTypes.DB2x8000
+                    Case ConnectionTypes.DB2
                         NewName.RowsPerTransaction = 1
 
                     Case ConnectionTypes.Oracle
@@ -168,7 +168,7 @@ Partial Public Class ForecastGenerator
                     Case ConnectionTypes.MySql
                         NewName.RowsPerTransaction = 1
 
-                    Case ConnectionTypes.UnknownType
+                    Case ConnectionTypes.Unknown
                         NewName.RowsPerTransaction = 1
                     Case Else
                         NewName.RowsPerTransaction = 1
@@ -418,7 +418,7 @@ Partial Public Class ForecastGenerator
                         Case ConnectionTypes.BpcwDb
                             RowsPerTransaction = 1              'This Connection Type has a bug if more than 1 sql statemtent is ran
                             bMultipleRowsMultiTransactions = False
-                        Case ConnectionTypes.MSAccess
+                        Case ConnectionTypes.Access
                             RowsPerTransaction = 1              'Not supported as of (11/20/07)
                             bMultipleRowsMultiTransactions = False
 

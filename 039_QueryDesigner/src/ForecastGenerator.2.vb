@@ -193,7 +193,7 @@ Partial Public Class ForecastGenerator
                         ' "VALUES(...)," for the first row, then "(...)," for each later row.
                         ' Other connection types get one full INSERT per row ending in ";", and
                         ' the whole batch is sent in a single call.
-                        If Me.ForecastDbConnectionObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.SQLite Then
+                        If Me.ForecastDbConnectionObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.SqlLite Then
                             If FirstTime Then
                                 FirstTime = False
 
@@ -540,7 +540,7 @@ far2:
 
                         ' Batching rules are the same as in LoadStagingFromLocal: one multi-row
                         ' INSERT for SQLite, one statement per row otherwise.
-                        If Me.ForecastDbConnectionObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.SQLite Then
+                        If Me.ForecastDbConnectionObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.SqlLite Then
                             If FirstTime Then
                                 FirstTime = False
 

@@ -674,7 +674,7 @@ Partial Public Class ForecastGenerator
             sqlCommand = sqlCommand + "     RECORD_ID      INTEGER," + cr
             ' Oracle ODP connections use VARCHAR2. Other providers get VARCHAR of the same
             ' MODEL_LOG_SIZE width.
-            If ForecastDbConnectionObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.OracleODP Then
+            If ForecastDbConnectionObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.Oracle Then
                sqlCommand = sqlCommand + "     MODEL_LOG   VARCHAR2(" + MODEL_LOG_SIZE.ToString + ")" + cr
             Else
                sqlCommand = sqlCommand + "     MODEL_LOG   VARCHAR(" + MODEL_LOG_SIZE.ToString + ")" + cr

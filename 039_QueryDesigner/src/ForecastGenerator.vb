@@ -315,8 +315,8 @@ Partial Public Class ForecastGenerator
 
                         ' For SQL Server the mapping comes from the database named in the connect
                         ' string. Every other type uses the connection's type-mapping name.
-                        If Def.LDS.ConnObject.ConnectionType = ConnectionTypes.MicrosoftSqlServerLocal _
-                                Or Def.LDS.ConnObject.ConnectionType = ConnectionTypes.MicrosoftSqlServerRemote Then
+                        If Def.LDS.ConnObject.ConnectionType = ConnectionTypes.MsSql _
+                                Or Def.LDS.ConnObject.ConnectionType = ConnectionTypes.MsSql Then
                             'the database name is in the connect string, whether the database is local or remote
                             DbMapping = SourceDB.GetBestGuessDatabaseForDbMapping()
                         Else

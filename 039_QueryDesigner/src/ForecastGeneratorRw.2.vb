@@ -76,7 +76,7 @@ Partial Public Class ForecastGeneratorRw
                     SourceDBI.Connect()
 
                     '10/28/2013
-                    If Def.LDS.ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.Oracle Or Def.LDS.ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.Oracle_ODBC Then
+                    If Def.LDS.ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.Oracle Or Def.LDS.ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.Oracle Then
                         dbType = SourceDBI.GetBestGuessDatabaseForDbMapping
                     Else
                         dbType = Def.LDS.ConnObject.GetDBTypeMappingName

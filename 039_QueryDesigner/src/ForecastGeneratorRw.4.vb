@@ -199,7 +199,7 @@ Partial Public Class ForecastGeneratorRw
                             SummaryWorkString.Append("," & prep(Format(Now(), m_ConnObject.DefaultDateFormat)))
                             SummaryWorkString.Append(", NULL") 'Event ID
 
-                            If m_ConnObject.ConnectionType = ConnectionTypes.DB_MYSQL Then
+                            If m_ConnObject.ConnectionType = ConnectionTypes.MySQL Then
                                 If FirstRowPassed2 = True Then
                                     FirstRowPassed2 = False
                                     QueryWorkString.Append(sql1 & " VALUES(" & SummaryWorkString.ToString & "),")
@@ -219,7 +219,7 @@ Partial Public Class ForecastGeneratorRw
                                 sql = QueryWorkString.ToString
                                 QueryWorkString.Length = 0
                                 If sql.Chars(sql.Length - 1) = "," Then sql = sql.Substring(0, sql.Length - 1)
-                                If m_ConnObject.ConnectionType = ConnectionTypes.DB_ORA Then sql = ForecastDBI.FormatBatchSQLForOracle(sql)
+                                If m_ConnObject.ConnectionType = ConnectionTypes.Oracle Then sql = ForecastDBI.FormatBatchSQLForOracle(sql)
                                 transcount = ForecastDBI.RunNonQuery(ForecastDB, sql, 1800, msg2)
                                 If msg2 Is Nothing Then msg2 = ""
                                 If msg2.Trim <> "" Then
@@ -241,7 +241,7 @@ Partial Public Class ForecastGeneratorRw
                         QueryWorkString.Length = 0
                         If Not sql Is Nothing AndAlso sql.Trim <> "" Then
                             If sql.Chars(sql.Length - 1) = "," Then sql = sql.Substring(0, sql.Length - 1)
-                            If m_ConnObject.ConnectionType = ConnectionTypes.DB_ORA Then sql = ForecastDBI.FormatBatchSQLForOracle(sql)
+                            If m_ConnObject.ConnectionType = ConnectionTypes.Oracle Then sql = ForecastDBI.FormatBatchSQLForOracle(sql)
                             transcount = ForecastDBI.RunNonQuery(ForecastDB, sql, 1800, msg2)
                             If msg2 Is Nothing Then msg2 = ""
                             If msg2.Trim <> "" Then

@@ -539,7 +539,7 @@ Partial Public Class ForecastGeneratorRw
 
 			SampleSize = Results.Count
 
-			If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.MSSQLServer Then
+			If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.MsSql Then
 				NL = " "
 			End If
 

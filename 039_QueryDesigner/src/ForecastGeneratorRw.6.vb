@@ -484,7 +484,7 @@ Partial Public Class ForecastGeneratorRw
                             InsertValuesSql.Append(prep(Format(Now(), m_ConnObject.DefaultDateFormat)))
                             InsertValuesSql.Append(LeadComma)
                             InsertValuesSql.Append("0")
-                            If m_ConnObject.ConnectionType = ConnectionTypes.MSSQLServer Then
+                            If m_ConnObject.ConnectionType = ConnectionTypes.MsSql Then
                                 If IsFirstValueRow Then
                                     IsFirstValueRow = False
                                     InsertAllRowsSql.Append(InsertSqlFirst & " VALUES(" & InsertValuesSql.ToString & ")")

@@ -330,7 +330,7 @@ Partial Public Class ForecastGeneratorRw
 
                                            InsertCommand = InsertString.ToString
 
-                                           If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.SQLite Then
+                                           If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.SqlLite Then
                                                'Building an insert statement for SQLite that takes advantage of a multi-row VALUES clause
 
                                                If FirstInsert Then
@@ -555,7 +555,7 @@ Partial Public Class ForecastGeneratorRw
 
            SB.Append(val)
            SB = SB.Replace("'".ToString, "''".ToString)
-           If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.SQLite Then
+           If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.SqlLite Then
                SB = SB.Replace("\", "\\")
            End If
 
@@ -664,12 +664,12 @@ Partial Public Class ForecastGeneratorRw
 
            'Check max length for SqlServer
            Select Case m_ConnObject.ConnectionType
-               Case DBInstance.DatabaseClasses.ConnectionTypes.SQLServer 'SqlServer
+               Case DBInstance.DatabaseClasses.ConnectionTypes.MsSql 'SqlServer
                    If strReturn.Length > 128 Then
                        strReturn = strReturn.Substring(0, 128)
                    End If
 
-               Case DBInstance.DatabaseClasses.ConnectionTypes.SQLite 'SQLite
+               Case DBInstance.DatabaseClasses.ConnectionTypes.SqlLite 'SQLite
                    If strReturn.Length > 64 Then
                        strReturn = strReturn.Substring(0, 64)
                    End If

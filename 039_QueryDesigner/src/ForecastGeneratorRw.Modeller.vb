@@ -69,7 +69,7 @@ Partial Public Class ForecastGeneratorRw
 
                 ' SQL Server gets one INSERT with a multi-row VALUES list per batch. Every other
                 ' connection type gets a separate INSERT statement per row, joined with "; ".
-                If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.MicrosoftSQLServer Then
+                If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.MsSql Then
                     'Use the new version of insert for SQL Server, will allow batching
                     If FirstInLoop Then
                         FirstInLoop = False

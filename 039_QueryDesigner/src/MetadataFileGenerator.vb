@@ -522,7 +522,7 @@ Public Class ForecastServerConfig
                 DbConn.ConnectionType = ConnectionTypes.MySql
                 DbConn.Driver = "" 'ISSUE: 3618
             Case "SQLITE"
-                DbConn.ConnectionType = ConnectionTypes.SQLite
+                DbConn.ConnectionType = ConnectionTypes.SqlLite
                 DbConn.Driver = "" 'ISSUE: 3618
             Case "ODBC"
                 DbConn.ConnectionType = ConnectionTypes.ODBC

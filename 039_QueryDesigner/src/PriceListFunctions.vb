@@ -110,7 +110,7 @@ Public Class PriceListFunctions
 
         ' Each SQLite :memory: connection has its own private database. The price cache lives only
         ' while MemDB stays open and is lost on Cleanup.
-        MemDBI = New BrasaZa.DatabaseClasses.DBInstance("Data Source=:memory:;Cache Size=10240000;Page Size=1024;Synchronous=Off", ConnectionTypes.SQLite)
+        MemDBI = New BrasaZa.DatabaseClasses.DBInstance("Data Source=:memory:;Cache Size=10240000;Page Size=1024;Synchronous=Off", ConnectionTypes.SqlLite)
         MemDB = MemDBI.Connect
         If MemDB.State = ConnectionState.Connecting Or MemDB.State = ConnectionState.Open Then
             m_MemConnected = True
@@ -149,7 +149,7 @@ Public Class PriceListFunctions
             If PriceListId IsNot Nothing Then dt = Load(PriceListId)
 
             ConnObj = New ConnectionObject
-            ConnObj.ConnectionType = ConnectionTypes.SQLite
+            ConnObj.ConnectionType = ConnectionTypes.SqlLite
             ConnObj.Server = ":memory:"
 
             cr = New ForecastPriceListTableGenerator(ConnObj)

@@ -250,7 +250,7 @@ Public Class SelectFieldValuesCheckbox
 
             '---- for ms access, we have to replace all backslashes with two backslashes....
             '---- but only for flat paths where the backslash is in the middle of the text (yeah, doing more than we should here...)
-            If (m_ConnType = DBInstance.DatabaseClasses.ConnectionTypes.chcJET) Then
+            If (m_ConnType = DBInstance.DatabaseClasses.ConnectionTypes.Access) Then
                 ' Example: C:\data becomes C:\\data for JET connections.
                 rVal = rVal.Replace("\", "\\")
             End If

@@ -805,7 +805,7 @@ Public Class VMIConsoleMain
         ElseIf strNorteNixDBType = "MSSQL" Then
             retVal = DBInstance.DatabaseClasses.ConnectionTypes.MSSQL
         ElseIf strNorteNixDBType = "ORACLE" Then
-            retVal = DBInstance.DatabaseClasses.ConnectionTypes.OracleNative
+            retVal = DBInstance.DatabaseClasses.ConnectionTypes.Oracle
         ElseIf strNorteNixDBType = "OLEDB" Then
             retVal = DBInstance.DatabaseClasses.ConnectionTypes.OLEDB
         ElseIf strNorteNixDBType = "ODBC" Then

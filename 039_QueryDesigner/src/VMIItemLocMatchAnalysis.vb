@@ -398,11 +398,11 @@ Public Class VMIItemLocMatchAnalysis
 
         ' An unrecognized type string falls back to INTERNAL; a Nothing string throws on ToUpper,
         ' and the caller's handler reports it.
-        Dim p As DBInstance.DatabaseClasses.ConnectionTypes = DBInstance.DatabaseClasses.ConnectionTypes.NORNELIA_INTERNAL
+        Dim p As DBInstance.DatabaseClasses.ConnectionTypes = DBInstance.DatabaseClasses.ConnectionTypes.Internal
 
         Select Case dbTypeString.ToUpper
-            Case "INTERNAL" : p = DBInstance.DatabaseClasses.ConnectionTypes.NORNELIA_INTERNAL
-            Case "MSSQL" : p = DBInstance.DatabaseClasses.ConnectionTypes.SQLSERVER
+            Case "INTERNAL" : p = DBInstance.DatabaseClasses.ConnectionTypes.Internal
+            Case "MSSQL" : p = DBInstance.DatabaseClasses.ConnectionTypes.MsSql
             Case "ORACLE" : p = DBInstance.DatabaseClasses.ConnectionTypes.ORACLE
             Case "OLEDB" : p = DBInstance.DatabaseClasses.ConnectionTypes.OLEDB
             Case "ODBC" : p = DBInstance.DatabaseClasses.ConnectionTypes.ODBC

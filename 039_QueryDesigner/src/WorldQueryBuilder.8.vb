@@ -97,7 +97,7 @@ Partial Public Class WorldQueryBuilder
 
             ' Synchronous=Off stops SQLite waiting for each write to reach the disk. This
             ' speeds the bulk insert, but a power loss can corrupt the file.
-            db = New BrasaZa.DatabaseClasses.DBInstance("Data Source=c:\TEST.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SQLite)
+            db = New BrasaZa.DatabaseClasses.DBInstance("Data Source=c:\TEST.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqlLite)
             conn = db.Connect()
 
             SQL = "CREATE TABLE OUTTABLE ("

@@ -3023,7 +3023,7 @@ Public Class DatasetDocumentManager
 
         Try
             'create a DBInstance Object
-            DBI = New BrasaZa.DatabaseClasses.DBInstance("Data Source=" & m_LocalCacheFilePath & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqLite)
+            DBI = New BrasaZa.DatabaseClasses.DBInstance("Data Source=" & m_LocalCacheFilePath & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqlLite)
             DBI.Connect()
 
             m_Log = ""
@@ -3079,7 +3079,7 @@ Public Class DatasetDocumentManager
 
         Try
             'create a DBInstance Object
-            DBI = New BrasaZa.DatabaseClasses.DBInstance("Data Source=" & m_LocalCacheFilePath & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqLite)
+            DBI = New BrasaZa.DatabaseClasses.DBInstance("Data Source=" & m_LocalCacheFilePath & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqlLite)
             SQLConn = DBI.Connect()
 
 
@@ -3146,7 +3146,7 @@ Public Class DatasetDocumentManager
 
 
             'create a DBInstance Object
-            DBI = New BrasaZa.DatabaseClasses.DBInstance("Data Source=" & CacheDBPathOnly & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqLite)
+            DBI = New BrasaZa.DatabaseClasses.DBInstance("Data Source=" & CacheDBPathOnly & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqlLite)
             DBI.Connect()
 
             m_Log = ""
@@ -3266,7 +3266,7 @@ Public Class DatasetDocumentManager
         Try
 
             'create a DBInstance Object
-            DBI = New BrasaZa.DatabaseClasses.DBInstance("Data Source=" & CacheDbPathOnly & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqLite)
+            DBI = New BrasaZa.DatabaseClasses.DBInstance("Data Source=" & CacheDbPathOnly & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqlLite)
             DBI.Connect()
 
             m_Log = ""
