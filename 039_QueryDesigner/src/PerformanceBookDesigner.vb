@@ -78,8 +78,8 @@ Partial Class PerformanceBookDesigner
     Dim m_CurrentBookFilterProfile As Integer
 
     'Colors
-    Dim m_CurrentBackColor As Color
-    Dim m_DarkColor As Color
+    Dim m_CurrentBackColor As System.Drawing.Color
+    Dim m_DarkColor As System.Drawing.Color
 
     Dim m_RightClickedTabPage As XtraTabPage
 
