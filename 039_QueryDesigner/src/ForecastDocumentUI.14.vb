@@ -18,7 +18,6 @@ Imports QueryDesigner.MyPivotGridControl
 Imports QueryDesigner.ForecastDefControl
 Imports QueryDesigner.clsPivotGridHelper
 
-Imports RSI = NorteVo.bsDateFunctions.RSIDateFunctionDateTypes
 
 #End Region
 

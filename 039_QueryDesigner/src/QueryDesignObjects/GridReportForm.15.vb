@@ -10,7 +10,6 @@ Imports DevExpress.XtraGrid.Views.Grid
 Imports DevExpress.XtraPivotGrid
 Imports DevExpress.XtraPivotGrid.Data
 Imports FP = FarPoint.Win.Spread
-Imports VIS = VIS.Controls
 Imports System.IO.Packaging
 Imports DevExpress.XtraPivotGrid.Localization
 Imports DevExpress.XtraReports.UI
