@@ -11,7 +11,7 @@ Public Class ForecastDataSlicesFunctions
   
   Private DBI As BrasaZa.DatabaseClasses.DBInstance
   Private DB As Data.Common.DbConnection
-  Private m_ConnObject As ConnectionObject
+  Private m_ConnObject As DBInstance.DatabaseClasses.ConnectionObject
   Private m_IsConnected As Boolean
   Private NL As String = vbCrLf
   Private Log As String
@@ -33,7 +33,7 @@ Public Class ForecastDataSlicesFunctions
   ''' <summary>
   ''' Connects at once and creates FCST_DATA_SLICES if it is missing.
   ''' </summary>
-  Public Sub New(ByVal WebServiceURL As String, ByVal AppSeparator As String, ByVal ConnObject As ConnectionObject, _
+  Public Sub New(ByVal WebServiceURL As String, ByVal AppSeparator As String, ByVal ConnObject As DBInstance.DatabaseClasses.ConnectionObject, _
                  ByVal UserName As String, ByVal UserId As Integer)
     m_IsConnected = False
     m_ConnObject = ConnObject
@@ -114,11 +114,11 @@ Public Class ForecastDataSlicesFunctions
     End Set
   End Property
 
-  Public Property ConnectionObject() As ConnectionObject
+  Public Property ConnectionObject() As DBInstance.DatabaseClasses.ConnectionObject
     Get
       Return m_ConnObject
     End Get
-    Set(ByVal value As ConnectionObject)
+    Set(ByVal value As DBInstance.DatabaseClasses.ConnectionObject)
       m_ConnObject = value
     End Set
   End Property
@@ -226,15 +226,15 @@ Public Class ForecastDataSlicesFunctions
   End Sub
 
   Public Sub BuildDataSlicesTable()
-    Dim FS As FileStructure
-    Dim FSC As FileStructureCollection
+    Dim FS As DBInstance.DatabaseClasses.FileStructure
+    Dim FSC As DBInstance.DatabaseClasses.FileStructureCollection
     Dim sSQL As String = ""
     Dim sIdxSQL As String
     Dim sError As String = ""
     Try
-      FSC = New FileStructureCollection
+      FSC = New DBInstance.DatabaseClasses.FileStructureCollection
 
-      FS = New FileStructure
+      FS = New DBInstance.DatabaseClasses.FileStructure
       FS.ActualColumnName = "FID"
       FS.AliasColumnName = "FID"
       FS.SimpleColumnName = "FID"
@@ -242,7 +242,7 @@ Public Class ForecastDataSlicesFunctions
       FS.Datatype = "VARCHAR"
       FSC.Add(FS)
 
-      FS = New FileStructure
+      FS = New DBInstance.DatabaseClasses.FileStructure
       FS.ActualColumnName = "USER_ID"
       FS.AliasColumnName = "USER_ID"
       FS.SimpleColumnName = "USER_ID"
@@ -250,7 +250,7 @@ Public Class ForecastDataSlicesFunctions
       FS.Datatype = "INTEGER"
       FSC.Add(FS)
 
-      FS = New FileStructure
+      FS = New DBInstance.DatabaseClasses.FileStructure
       FS.ActualColumnName = "USER_NAME"
       FS.AliasColumnName = "USER_NAME"
       FS.SimpleColumnName = "USER_NAME"
@@ -258,7 +258,7 @@ Public Class ForecastDataSlicesFunctions
       FS.Datatype = "VARCHAR"
       FSC.Add(FS)
 
-      FS = New FileStructure
+      FS = New DBInstance.DatabaseClasses.FileStructure
       FS.ActualColumnName = "GROUP_FIELD"
       FS.AliasColumnName = "GROUP_FIELD"
       FS.SimpleColumnName = "GROUP_FIELD"
@@ -266,7 +266,7 @@ Public Class ForecastDataSlicesFunctions
       FS.Datatype = "VARCHAR"
       FSC.Add(FS)
 
-      FS = New FileStructure
+      FS = New DBInstance.DatabaseClasses.FileStructure
       FS.ActualColumnName = "SEL_VALUE"
       FS.AliasColumnName = "SEL_VALUE"
       FS.SimpleColumnName = "SEL_VALUE"
@@ -323,8 +323,8 @@ Public Class ForecastDataSlicesFunctions
     Dim NewVarName As String
     Dim Delimeter As String = ", "
     Dim DataSlice As ForecastDataSlices
-    Dim NewFS As FileStructure = Nothing
-    Dim Schema As FileStructureCollection = Nothing
+    Dim NewFS As DBInstance.DatabaseClasses.FileStructure = Nothing
+    Dim Schema As DBInstance.DatabaseClasses.FileStructureCollection = Nothing
     Dim FilterValStr As String
     Dim FilterVal As String = ""
     Dim SortMe As Integer = 1
@@ -442,7 +442,7 @@ Public Class ForecastDataSlicesFunctions
     Dim Stuff As String = val
     SB.Append(val)
     SB = SB.Replace("'".ToString, "''".ToString)
-    If m_ConnObject.ConnectionType = ConnectionTypes.MsSql Then
+    If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.MsSql Then
       SB = SB.Replace("\", "\\")
     End If
     SB2.Append("'".ToString)
@@ -458,7 +458,7 @@ Public Class ForecastDataSlicesFunctions
   Public Function DeleteRecords(ByVal ForecastId As String, ByVal UserId As Integer) As Integer
     Dim sSQL As String = ""
     Dim sError As String = ""
-    Dim tryFS As FileStructure = New FileStructure
+    Dim tryFS As DBInstance.DatabaseClasses.FileStructure = New DBInstance.DatabaseClasses.FileStructure
     Dim cnt As Integer = 0
     If m_IsConnected Then
       sSQL = ""
@@ -534,7 +534,7 @@ Public Class ForecastDataSlicesFunctions
     Dim sSQL As String = ""
     Dim sError As String = ""
     Dim DR As Data.Common.DbDataReader = Nothing
-    Dim tryFS As FileStructure = New FileStructure
+    Dim tryFS As DBInstance.DatabaseClasses.FileStructure = New DBInstance.DatabaseClasses.FileStructure
     Dim alist As ArrayList = New ArrayList
 
     Try
@@ -583,7 +583,7 @@ Public Class ForecastDataSlicesFunctions
     Dim TmpUserName As String
     Dim GroupField As String
     Dim SelValue As String
-    Dim tryFS As FileStructure = New FileStructure
+    Dim tryFS As DBInstance.DatabaseClasses.FileStructure = New DBInstance.DatabaseClasses.FileStructure
 
     If m_IsConnected Then
       sSQL = ""
