@@ -18,6 +18,15 @@ Public Class BSParametersMgmtForm
     Enum Modes
         ManageParameters = 0
         GetValues = 1
+        ' The other names callers use for these modes.
+        ParameterMaintenance = ManageParameters
+        Modify = ManageParameters
+        ParameterEntryOnly = GetValues
+        Parameters = GetValues
+        Runtime = GetValues
+        RUN_REPORT = GetValues
+        ExecuteSingleModule = GetValues
+        ShowValues = GetValues
     End Enum
 
     '-------------------------------------------------------------------------------------------

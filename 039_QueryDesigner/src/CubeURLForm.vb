@@ -133,7 +133,7 @@ Public Class CubeURLForm
                 ' Set CurrentUserId before the user clicks the ellipsis, or the open dialog gets
                 ' 0.
                 dlg.CurrentUserId = m_CurUserId
-                dlg.SelectedArea = BlueSkyOpenSaveForm.ServerAreas.UploadedFiles
+                dlg.SelectedArea = BlueSkyOpenSaveForm.ServerAreas.Files
                 dlg.ShowDialog()
                 If dlg.Status = True Then
                     ' Turns the server path into a relative web path. With home "D:\Books\",

@@ -218,7 +218,7 @@ Public Class DatasetQueryWizard
         bsform.CurrentUserId = m_CurUserId
         bsform.CurrentUserName = m_CurUserName
         bsform.WorldsUserCanAccess = m_WorldsUserCanAccess
-        bsform.SelectedArea = BlueSkyOpenSaveForm.ServerAreas.Worlds
+        bsform.SelectedArea = BlueSkyOpenSaveForm.ServerAreas.World
         bsform.ShowDialog()
 
 
@@ -280,7 +280,7 @@ Public Class DatasetQueryWizard
             ' The returned XML is compressed only when the request asked for compression.
             ' Decompression must therefore follow the same flag that was passed to GetWorld.
             If usecompression Then 'Then call decompress
-                Dim wks As New SolreVio(SolreVio.CompressionTypes.ZIP)
+                Dim wks As New SolreVio(SolreVio.CompressionTypes.GZip)
                 Dim decwks As String = wks.DecompressString(parser.WorldXML)
                 WorldXML = decwks
             Else
@@ -424,7 +424,7 @@ Public Class DatasetQueryWizard
             Dim parser2 As New Parsers.GetQuery(listResults, m_AppSeparator)
             If parser2.ReturnType = Parsers.ReturnTypes.Success Then
                 If m_UseCompression = True Then
-                    rs = New SolreVio(SolreVio.CompressionTypes.ZIP)
+                    rs = New SolreVio(SolreVio.CompressionTypes.GZip)
                     retstr = rs.DecompressString(parser2.QueryXML)
                     querystr = retstr
                 Else

@@ -72,13 +72,13 @@ Public Class ForecastAddItems
                 schemaColumn = m_Schema.GetBySimpleColumnName(ss)
                 If schemaColumn IsNot Nothing Then
                     Select Case schemaColumn.GetGenericDataType
-                        Case FileStructure.GenericDataTypes.gdtBoolean
+                        Case FileStructure.GenericDataTypes.Bool
                             ' Boolean group fields are held as Decimal and shown in numeric format
                             ' below.
                             dc = New DataColumn(ss, GetType(Decimal))
-                        Case FileStructure.GenericDataTypes.gdtOLESTRING
+                        Case FileStructure.GenericDataTypes.Text
                             dc = New DataColumn(ss, GetType(String))
-                        Case FileStructure.GenericDataTypes.gdtTIMESTAMP
+                        Case FileStructure.GenericDataTypes.DateTime
                             dc = New DataColumn(ss, GetType(DateTime))
                         Case Else
                             dc = New DataColumn(ss, GetType(String))
@@ -170,11 +170,11 @@ Public Class ForecastAddItems
 
                         'setup the column
                         Select Case vartype
-                            Case FileStructure.GenericDataTypes.gdtBoolean
+                            Case FileStructure.GenericDataTypes.Bool
                                 GridC.DisplayFormat.FormatType = DevExpress.Utils.FormatType.Numeric
-                            Case FileStructure.GenericDataTypes.gdtOLESTRING
+                            Case FileStructure.GenericDataTypes.Text
                                 GridC.DisplayFormat.FormatType = DevExpress.Utils.FormatType.None
-                            Case FileStructure.GenericDataTypes.gdtTIMESTAMP
+                            Case FileStructure.GenericDataTypes.DateTime
                                 GridC.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
                                 GridC.DisplayFormat.FormatString = m_ConnObject.DefaultDateFormat
                             Case Else

@@ -438,7 +438,7 @@ Public Class ForecastBuilderUI
                                 arrFormats.Add(New GridFieldFormat("DATEBUCKET", FormatType.None, "", False, "Date Bucket", False, 100))
                                 arrFormats.Add(New GridFieldFormat("ERROR", FormatType.None, "", False, "Error", False, 370))
 
-                                Dim dg As New GenericTableDataEditor(m_ForecastDbConnectionObject, m_ForecastDbConnectionObject.DefaultDateFormat, GenericTableDataEditor.SourceTypes.IsDataTable, m_PricingErrors, "", "", True, "Pricing Errors", "Pricing errors detected in the matching algorithm", arrColumnNames, Nothing, Nothing, arrFormats, DisplayFormatsHash, "", "", False, False, False, True, "")
+                                Dim dg As New GenericTableDataEditor(m_ForecastDbConnectionObject, m_ForecastDbConnectionObject.DefaultDateFormat, GenericTableDataEditor.SourceTypes.DataTable, m_PricingErrors, "", "", True, "Pricing Errors", "Pricing errors detected in the matching algorithm", arrColumnNames, Nothing, Nothing, arrFormats, DisplayFormatsHash, "", "", False, False, False, True, "")
                                 dg.Text = "Pricing Errors"
                                 dg.ShowDialog()
 

@@ -231,8 +231,8 @@ Public Class ForecastLogic
         SettingsEx.szExsm(1) = "*"c
         SettingsEx.szExsm(2) = "\"c
         SettingsEx.bManualTransform = 0
-        SettingsEx.eDefaultXSeas = FpLib.EnumSeasonal.SEAS_ADD
-        SettingsEx.eModelMode = FpLib.EnumModelMode.MODE_XPT
+        SettingsEx.eDefaultXSeas = FpLib.EnumSeasonal.additive
+        SettingsEx.eModelMode = FpLib.EnumModelMode.MODE_AUTO
         SettingsEx.eSeasSimp = FpLib.EnumModelMode.MODE_XSZL
         SettingsEx.nSeasSimpBucketSize = 1
         ' This copies the series' current nPpc, not m_PeriodsPerCycle. Before RunTheForecast it is
@@ -321,27 +321,27 @@ Public Class ForecastLogic
                 Case ExponentialSmoothingTypes.Automatic
                     Me.m_SettingsEx.szExsm(0) = CChar("*")
                     Me.m_SettingsEx.szExsm(1) = CChar("*")
-                    Me.m_SettingsEx.eModelMode = FpLib.EnumModelMode.MODE_XPT
+                    Me.m_SettingsEx.eModelMode = FpLib.EnumModelMode.MODE_AUTO
                     Exit Select
                 Case ExponentialSmoothingTypes.Simple
                     Me.m_SettingsEx.szExsm(0) = CChar("N")
                     Me.m_SettingsEx.szExsm(1) = CChar("N")
-                    Me.m_SettingsEx.eModelMode = FpLib.EnumModelMode.MODE_NN
+                    Me.m_SettingsEx.eModelMode = FpLib.EnumModelMode.MODE_SIMPLE
                     Exit Select
                 Case ExponentialSmoothingTypes.Holt
                     Me.m_SettingsEx.szExsm(0) = CChar("L")
                     Me.m_SettingsEx.szExsm(1) = CChar("N")
-                    Me.m_SettingsEx.eModelMode = FpLib.EnumModelMode.MODE_LN
+                    Me.m_SettingsEx.eModelMode = FpLib.EnumModelMode.MODE_HOLT
                     Exit Select
                 Case ExponentialSmoothingTypes.Winters
                     Me.m_SettingsEx.szExsm(0) = CChar("L")
                     Me.m_SettingsEx.szExsm(1) = CChar("M")
-                    Me.m_SettingsEx.eModelMode = FpLib.EnumModelMode.MODE_LM
+                    Me.m_SettingsEx.eModelMode = FpLib.EnumModelMode.MODE_WINTERS
                     Exit Select
                 Case ExponentialSmoothingTypes.WintersAdditive
                     Me.m_SettingsEx.szExsm(0) = CChar("L")
                     Me.m_SettingsEx.szExsm(1) = CChar("A")
-                    Me.m_SettingsEx.eModelMode = FpLib.EnumModelMode.MODE_XPT 'XPT is auto
+                    Me.m_SettingsEx.eModelMode = FpLib.EnumModelMode.MODE_AUTO
                     Exit Select
                 Case Else
                     Exit Select
@@ -664,13 +664,13 @@ Public Class ForecastLogic
                 If (Not Exsm Is Nothing) Then
                     ' The tests run in order. A seasonal, untrended fit that is not additive
                     ' reaches the CUSTOM line.
-                    If (Exsm.seasonal = FpLib.EnumSeasonal.SEAS_NONE And Exsm.trend = FpLib.EnumTrend.TREND_NONE) Then
+                    If (Exsm.seasonal = FpLib.EnumSeasonal.nonseasonal And Exsm.trend = FpLib.EnumTrend.untrended) Then
                         sbStringBuilder.Append("   Mode: SIMPLE  (Untrended and Nonseasonal)" + vbCrLf)
-                    ElseIf (Exsm.seasonal = FpLib.EnumSeasonal.SEAS_NONE And Exsm.trend <> FpLib.EnumTrend.TREND_NONE) Then
+                    ElseIf (Exsm.seasonal = FpLib.EnumSeasonal.nonseasonal And Exsm.trend <> FpLib.EnumTrend.untrended) Then
                         sbStringBuilder.Append("   Mode: HOLT  (Trended but Nonseasonal)" + vbCrLf)
-                    ElseIf (Exsm.seasonal <> FpLib.EnumSeasonal.SEAS_NONE And Exsm.trend <> FpLib.EnumTrend.TREND_NONE) Then
+                    ElseIf (Exsm.seasonal <> FpLib.EnumSeasonal.nonseasonal And Exsm.trend <> FpLib.EnumTrend.untrended) Then
                         sbStringBuilder.Append("   Mode: WINTERS  (Trended and Seasonal)" + vbCrLf)
-                    ElseIf (Exsm.seasonal = FpLib.EnumSeasonal.SEAS_ADD And Exsm.trend = FpLib.EnumTrend.TREND_NONE) Then
+                    ElseIf (Exsm.seasonal = FpLib.EnumSeasonal.additive And Exsm.trend = FpLib.EnumTrend.untrended) Then
                         sbStringBuilder.Append("   Mode: WINTERS  (Additive)" + vbCrLf)
                     Else
                         sbStringBuilder.Append("   Mode: CUSTOM" + vbCrLf)

@@ -628,18 +628,18 @@ Public Class ForecastStartPage
 
         form.CurrentUserId = m_UserId
         form.CurrentUserName = m_UserName
-        form.SelectedArea = NorteVo.BlueSkyOpenSaveForm.ServerAreas.UserSpaces
+        form.SelectedArea = NorteVo.BlueSkyOpenSaveForm.ServerAreas.Application
         form.ApplicationArea = NorteVo.BlueSkyOpenSaveForm.ApplicationAreas.Forecast
         form.ApplicationName = m_SystemAppId
         form.ApplicationIsUserSpecific = True
         form.ApplicationAllowSharing = True
 
         Select Case DialogType
-            Case DialogTypes.SaveDialog, DialogTypes.SaveCopyDialog
+            Case DialogTypes.SaveDialog, DialogTypes.Save
                 form.Text = form.Text & " - Save"
-            Case DialogTypes.SaveAsDialog
+            Case DialogTypes.SaveAs
                 form.Text = form.Text & " - Save As"
-            Case DialogTypes.OpenDialog, DialogTypes.OpenAsNew
+            Case DialogTypes.OpenDialog, DialogTypes.Open
                 form.Text = form.Text & " - Open"
         End Select
 

@@ -335,9 +335,9 @@ Public Class GenericEditorConfiguration
                     ' A blank SQL is filled without asking. An existing one is replaced only after
                     ' the user confirms.
                     If llSourceSQL.Text.Trim = "" Then
-                        llSourceSQL.Text = dbw.Tables(0).BuildSQLSelect(DatabaseClasses.TableObject.SQLFormattingTypes.CommaSeparatedColumnNames)
+                        llSourceSQL.Text = dbw.Tables(0).BuildSQLSelect(DatabaseClasses.TableObject.SQLFormattingTypes.None)
                     ElseIf NorteVo.Globals.bsMessageBox("Overwrite SQL Select Statement to reflect any changes?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Overwrite?") = bsMsgBox.ReturnValues.Yes Then
-                        llSourceSQL.Text = dbw.Tables(0).BuildSQLSelect(DatabaseClasses.TableObject.SQLFormattingTypes.CommaSeparatedColumnNames)
+                        llSourceSQL.Text = dbw.Tables(0).BuildSQLSelect(DatabaseClasses.TableObject.SQLFormattingTypes.None)
                     End If
                     If Me.SyncFieldsBasedOnSQL() Then
                         If newTable Then
@@ -419,11 +419,11 @@ Public Class GenericEditorConfiguration
                 newRow.Item("FIELDNAME") = fs.SimpleColumnName
                 newRow.Item("ISKEYFIELD") = False
                 Select Case fs.GetGenericDataType
-                    Case FileStructure.GenericDataTypes.NumberType
+                    Case FileStructure.GenericDataTypes.Number
                         newRow.Item("FORMATTYPE") = NUMBER_TYPE
-                    Case FileStructure.GenericDataTypes.DateType
+                    Case FileStructure.GenericDataTypes.DateTime
                         newRow.Item("FORMATTYPE") = DATE_TYPE
-                    Case FileStructure.GenericDataTypes.Integer
+                    Case FileStructure.GenericDataTypes.Number
                         newRow.Item("FORMATTYPE") = NUMBER_TYPE
                     Case Else
                         newRow.Item("FORMATTYPE") = STRING_TYPE
@@ -717,11 +717,11 @@ Public Class GenericEditorConfiguration
             ' A format type outside these three leaves FORMATTYPE as DBNull, and
             ' SaveFieldsDataTable saves that back as StringType.
             Select Case f.FormatType
-                Case GenericTableEditorField.FormatTypes.StringType
+                Case GenericTableEditorField.FormatTypes.AsString
                     r.Item("FORMATTYPE") = STRING_TYPE
-                Case GenericTableEditorField.FormatTypes.NumberType
+                Case GenericTableEditorField.FormatTypes.AsNumeric
                     r.Item("FORMATTYPE") = NUMBER_TYPE
-                Case GenericTableEditorField.FormatTypes.DateType
+                Case GenericTableEditorField.FormatTypes.AsDate
                     r.Item("FORMATTYPE") = DATE_TYPE
             End Select
             r.Item("FORMATMASK") = f.FormatMask
@@ -901,14 +901,14 @@ Public Class GenericEditorConfiguration
                 If Not IsDBNull(r.Item("FORMATTYPE")) Then
                     Select Case r.Item("FORMATTYPE")
                         Case STRING_TYPE
-                            f.FormatType = GenericTableEditorField.FormatTypes.StringType
+                            f.FormatType = GenericTableEditorField.FormatTypes.AsString
                         Case NUMBER_TYPE
-                            f.FormatType = GenericTableEditorField.FormatTypes.NumberType
+                            f.FormatType = GenericTableEditorField.FormatTypes.AsNumeric
                         Case DATE_TYPE
-                            f.FormatType = GenericTableEditorField.FormatTypes.DateType
+                            f.FormatType = GenericTableEditorField.FormatTypes.AsDate
                     End Select
                 Else
-                    f.FormatType = GenericTableEditorField.FormatTypes.StringType
+                    f.FormatType = GenericTableEditorField.FormatTypes.AsString
                 End If
 
                 If Not IsDBNull(r.Item("FORMATMASK")) Then

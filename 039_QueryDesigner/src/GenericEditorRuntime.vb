@@ -369,15 +369,15 @@ Public Class GenericEditorRuntime
 
                     Select Case pub_defField.FormatType
 
-                        Case BrasaZa.GenericTableEditorField.FormatTypes.SqlString
+                        Case BrasaZa.GenericTableEditorField.FormatTypes.AsString
                             pub_defValColl.Add(New BrasaZa.GridFieldDefaultValue(pub_defField.FieldName, pub_defField.DefaultValue))
 
-                        Case BrasaZa.GenericTableEditorField.FormatTypes.SqlNumeric
+                        Case BrasaZa.GenericTableEditorField.FormatTypes.AsNumeric
                             ' CDec and CDate use the current culture and throw on text they cannot
                             ' convert. Format types other than these three add no default value.
                             pub_defValColl.Add(New BrasaZa.GridFieldDefaultValue(pub_defField.FieldName, CDec(pub_defField.DefaultValue)))
 
-                        Case BrasaZa.GenericTableEditorField.FormatTypes.SqlDate
+                        Case BrasaZa.GenericTableEditorField.FormatTypes.AsDate
                             pub_defValDate = Nothing
                             pub_defValDate = CDate(pub_defField.DefaultValue)
                             pub_defValColl.Add(New BrasaZa.GridFieldDefaultValue(pub_defField.FieldName, pub_defValDate))
@@ -414,11 +414,11 @@ Public Class GenericEditorRuntime
             End Select
 
             Select Case pub_defField.FormatType
-                Case BrasaZa.GenericTableEditorField.FormatTypes.SqlString
+                Case BrasaZa.GenericTableEditorField.FormatTypes.AsString
                     fmtTypeVar = DevExpress.Utils.FormatType.None
-                Case BrasaZa.GenericTableEditorField.FormatTypes.SqlNumeric
+                Case BrasaZa.GenericTableEditorField.FormatTypes.AsNumeric
                     fmtTypeVar = DevExpress.Utils.FormatType.Numeric
-                Case BrasaZa.GenericTableEditorField.FormatTypes.SqlDate
+                Case BrasaZa.GenericTableEditorField.FormatTypes.AsDate
                     fmtTypeVar = DevExpress.Utils.FormatType.DateTime
             End Select
 
@@ -499,10 +499,10 @@ Public Class GenericEditorRuntime
         ' The comparison is exact and case-sensitive. Any other value, including Nothing, selects
         ' SQL Server, and the web service URL is passed only in web-service mode.
         If ed.ConnectionType = "WEBSERVICE" Then
-            genTableEditor.ConnectionType = DatabaseConnectionTypeWrapper.ConnectionModes.WebService
+            genTableEditor.ConnectionType = DatabaseConnectionTypeWrapper.ConnectionModes.WebServices
             genTableEditor.WebServiceURL = m_WebServiceURL
         Else
-            genTableEditor.ConnectionType = DatabaseConnectionTypeWrapper.ConnectionModes.SQLServer
+            genTableEditor.ConnectionType = DatabaseConnectionTypeWrapper.ConnectionModes.DatabaseDirect
         End If
 
         'timeout

@@ -95,7 +95,7 @@ Public Class OpenLocalCacheReport
         ' AddTreeNodeFromBSN and LoadTreeFromBSN.
         sdFilePath = CType(wTreeNode.Tag, BlueSkyDirectoryNode)
         ' Only file nodes close the dialog. Double-clicking a folder leaves it open.
-        If sdFilePath.Type = BlueSkyDirectoryNode.NodeTypes.GFile Then
+        If sdFilePath.Type = BlueSkyDirectoryNode.NodeTypes.File Then
             m_SelectedValue = sdFilePath.FullPath
             m_Status = True
 
@@ -111,7 +111,7 @@ Public Class OpenLocalCacheReport
 
         wTreeNode = GetSelectedDirectoryNode()
         sdFilePath = CType(wTreeNode.Tag, BlueSkyDirectoryNode)
-        If sdFilePath.Type = BlueSkyDirectoryNode.NodeTypes.GFile Then
+        If sdFilePath.Type = BlueSkyDirectoryNode.NodeTypes.File Then
             m_SelectedValue = sdFilePath.FullPath
         Else
             ' Status and the selected file stay unchanged, and the dialog stays open.
@@ -169,7 +169,7 @@ Public Class OpenLocalCacheReport
         For Each DirNode In DirTree.Nodes
 
             If FoldersOnly Then
-                If DirNode.Type = BlueSkyDirectoryNode.NodeTypes.GFolder Then
+                If DirNode.Type = BlueSkyDirectoryNode.NodeTypes.Directory Then
                     'Add this parent node
                     TreeNode = AddTreeNodeFromBSN(wTree, DirNode, TreeParentNode, HeaderNodeName)
                     TreeNode.Expanded = False
@@ -209,7 +209,7 @@ Public Class OpenLocalCacheReport
         For Each DirNode In WorldNode.Nodes
 
             If FoldersOnly Then
-                If DirNode.Type = BlueSkyDirectoryNode.NodeTypes.GFolder Then
+                If DirNode.Type = BlueSkyDirectoryNode.NodeTypes.Directory Then
 
                     'Add this parent node
                     TreeNode = AddTreeNodeFromBSN(wTree, DirNode, StartingNode, HeaderNodeName)
@@ -237,7 +237,7 @@ Public Class OpenLocalCacheReport
 
         Dim TreeNode As DevExpress.XtraTreeList.Nodes.TreeListNode
 
-        If DirNode.Type = BlueSkyDirectoryNode.NodeTypes.GFolder Then
+        If DirNode.Type = BlueSkyDirectoryNode.NodeTypes.Directory Then
             ' Folders show Name and files show FileName. Both keep the source node in Tag.
             TreeNode = wTree.AppendNode(New Object() {DirNode.Name}, ParentNode)
             TreeNode.Tag = DirNode

@@ -223,7 +223,7 @@ Public Class OpenSharedObject
                     If InStr(FilePath.ToUpper, ".XML") > 0 Then
                         bwn.Type = BlueSkyDirectoryNode.NodeTypes.File
                     Else
-                        bwn.Type = BlueSkyDirectoryNode.NodeTypes.Folder
+                        bwn.Type = BlueSkyDirectoryNode.NodeTypes.Directory
                     End If
 
                     ' The key accumulates the path from the root, giving "\Sales" and then

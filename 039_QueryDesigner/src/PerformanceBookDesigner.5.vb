@@ -47,7 +47,7 @@ Partial Public Class PerformanceBookDesigner
         Dim dlg As New NorteVo.BlueSkyOpenSaveForm(NorteVo.BlueSkyOpenSaveForm.DialogTypes.OpenDialog, m_WebServiceURL)
         ' The dialog opens on the current user's folders on the server.
         dlg.CurrentUserId = m_CurUserId
-        dlg.SelectedArea = NorteVo.BlueSkyOpenSaveForm.ServerAreas.ActiveUserFolders
+        dlg.SelectedArea = NorteVo.BlueSkyOpenSaveForm.ServerAreas.PerformanceBookReports
         dlg.ShowDialog()
         ' Status is False when the user cancels, and nothing else happens.
         If dlg.Status = True Then
@@ -156,7 +156,7 @@ Partial Public Class PerformanceBookDesigner
 
         Dim dlg As New NorteVo.BlueSkyOpenSaveForm(NorteVo.BlueSkyOpenSaveForm.DialogTypes.ImportDialog, m_WebServiceURL)
         dlg.CurrentUserId = m_CurUserId
-        dlg.SelectedArea = NorteVo.BlueSkyOpenSaveForm.ServerAreas.ActiveUserFolders
+        dlg.SelectedArea = NorteVo.BlueSkyOpenSaveForm.ServerAreas.PerformanceBookReports
         dlg.ShowDialog()
         If dlg.Status = True Then
             FullFileName = dlg.FullPath

@@ -553,7 +553,7 @@ Public Class PerformanceBookQuadrantWizard
         Dim FullPath As String = ""
         fd = New NorteVo.BlueSkyOpenSaveForm(NorteVo.BlueSkyOpenSaveForm.DialogTypes.DOUBLESAVE, m_WebServiceURL)
         fd.CurrentUserId = m_DesignerUserId
-        fd.SelectedArea = NorteVo.BlueSkyOpenSaveForm.ServerAreas.QUERY  'Queries
+        fd.SelectedArea = NorteVo.BlueSkyOpenSaveForm.ServerAreas.Queries  'Queries
         fd.ShowDialog()
         If fd.Status Then
             FullPath = fd.FullPath
@@ -891,7 +891,7 @@ Public Class PerformanceBookQuadrantWizard
                 ' qb is replaced on each pass through the first page, and each new builder is
                 ' added to the build page. BringToFront keeps the newest one on top of any earlier
                 ' one.
-                qb = New WorldQueryBuilder(m_CurrentWorldPath, QueryDocument.SourceLocale.World, Nothing)
+                qb = New WorldQueryBuilder(m_CurrentWorldPath, QueryDocument.SourceLocale.WebService, Nothing)
                 qb.HideSortingTab = False
                 ' The world tree takes 45% of the form's outer width, so a form 700 pixels wide
                 ' gives 315.
@@ -942,7 +942,7 @@ Public Class PerformanceBookQuadrantWizard
         Dim FullPath As String = ""
         fd = New NorteVo.BlueSkyOpenSaveForm(NorteVo.BlueSkyOpenSaveForm.DialogTypes.DOUBLEOPEN, m_WebServiceURL)
         fd.CurrentUserId = m_DesignerUserId
-        fd.SelectedArea = NorteVo.BlueSkyOpenSaveForm.ServerAreas.QUERY
+        fd.SelectedArea = NorteVo.BlueSkyOpenSaveForm.ServerAreas.Queries
         fd.ShowDialog()
         If fd.Status Then
             FullPath = fd.FullPath
@@ -1321,7 +1321,7 @@ Public Class PerformanceBookQuadrantWizard
 
             ' The builder is added to the build page here and becomes visible when the wizard
             ' moves to that page.
-            qb = New WorldQueryBuilder(m_CurrentWorldPath, QueryDocument.SourceLocale.World, Nothing)
+            qb = New WorldQueryBuilder(m_CurrentWorldPath, QueryDocument.SourceLocale.WebService, Nothing)
 
             qb.HideSortingTab = False
             qb.WorldTreeWidth = CType(Me.Size.Width * 0.45, Integer)

@@ -429,7 +429,7 @@ Public Class PublishedQueriesForm
         Try
 
             dlg = New BlueSkyOpenSaveForm(BlueSkyOpenSaveForm.DialogTypes.OpenQuery, Me.m_WebServiceURL)
-            dlg.SelectedArea = BlueSkyOpenSaveForm.ServerAreas.PortalArea
+            dlg.SelectedArea = BlueSkyOpenSaveForm.ServerAreas.Queries
             dlg.CurrentUserId = Me.m_CurrentUserId
             dlg.CurrentUserName = Me.m_CurrentUserName
             dlg.ShowDialog()
@@ -682,7 +682,7 @@ Public Class PublishedQueriesForm
 
         If Document.Id = -1 Then
             'new
-            If Me.GetServerPathInfo(BlueSkyOpenSaveForm.DialogTypes.SaveQuery, BlueSkyOpenSaveForm.ServerAreas.PortalArea, sPath) = True Then
+            If Me.GetServerPathInfo(BlueSkyOpenSaveForm.DialogTypes.SaveQuery, BlueSkyOpenSaveForm.ServerAreas.Queries, sPath) = True Then
                 SaveQuery(Document, sPath, True)
             End If
         Else
@@ -764,7 +764,7 @@ Public Class PublishedQueriesForm
                 End If
 
                 If sServerPath.Trim = "" Then
-                    If Me.GetServerPathInfo(BlueSkyOpenSaveForm.DialogTypes.SaveQuery, BlueSkyOpenSaveForm.ServerAreas.PortalArea, sServerPath) = False Then
+                    If Me.GetServerPathInfo(BlueSkyOpenSaveForm.DialogTypes.SaveQuery, BlueSkyOpenSaveForm.ServerAreas.Queries, sServerPath) = False Then
                         Exit Sub
                     End If
                 End If

@@ -515,7 +515,7 @@ Public Class QueryGroupScheduling
 
                 If Not GroupId Is Nothing AndAlso GroupId.Trim <> "" Then
                     BSOpenSaveForm = New NorteVo.BlueSkyOpenSaveForm(NorteVo.BlueSkyOpenSaveForm.DialogTypes.SaveDialog, m_WebServiceURL)
-                    BSOpenSaveForm.SelectedArea = NorteVo.BlueSkyOpenSaveForm.ServerAreas.PublicArea
+                    BSOpenSaveForm.SelectedArea = NorteVo.BlueSkyOpenSaveForm.ServerAreas.Queries
                     BSOpenSaveForm.CurrentUserId = m_CurUserId
                     BSOpenSaveForm.CurrentUserName = m_CurUserName
                     BSOpenSaveForm.ShowDialog()
@@ -591,7 +591,7 @@ Public Class QueryGroupScheduling
 
                 If Not GroupId Is Nothing AndAlso GroupId.Trim <> "" Then
                     BSOpenSaveForm = New NorteVo.BlueSkyOpenSaveForm(NorteVo.BlueSkyOpenSaveForm.DialogTypes.SaveDialog, m_WebServiceURL)
-                    BSOpenSaveForm.SelectedArea = NorteVo.BlueSkyOpenSaveForm.ServerAreas.PublicArea
+                    BSOpenSaveForm.SelectedArea = NorteVo.BlueSkyOpenSaveForm.ServerAreas.Queries
                     BSOpenSaveForm.CurrentUserId = m_CurUserId
                     BSOpenSaveForm.CurrentUserName = m_CurUserName
                     BSOpenSaveForm.ShowDialog()

@@ -466,11 +466,11 @@ Partial Public Class WorldQueryBuilder
                 pc = Nothing
 
                 For Each tn In WorldsDirTree.Nodes
-                    ' A world is hidden only when its Tag is a BlueSkyDirectoryNode of type World
+                    ' A world is hidden only when its Tag is a BlueSkyDirectoryNode of type File (a world)
                     ' and the Hashtable lookup returns Nothing for its path. Entries whose value
                     ' is Nothing count as no access.
                     If tn.Tag Is Nothing = False AndAlso TypeOf (tn.Tag) Is BlueSkyDirectoryNode AndAlso _
-                       CType(tn.Tag, BlueSkyDirectoryNode).Type = BlueSkyDirectoryNode.NodeTypes.World AndAlso _
+                       CType(tn.Tag, BlueSkyDirectoryNode).Type = BlueSkyDirectoryNode.NodeTypes.File AndAlso _
                        m_WorldsUserCanAccess.Item(CType(tn.Tag, BlueSkyDirectoryNode).FullPath.ToUpper) Is Nothing Then
                         pc = New ParentChildNode(tn.ParentNode, tn)
                         ar.Add(pc)
@@ -497,7 +497,7 @@ Partial Public Class WorldQueryBuilder
 
                 For Each tn In ParentNode.Nodes
                     If tn.Tag Is Nothing = False AndAlso TypeOf (tn.Tag) Is BlueSkyDirectoryNode AndAlso _
-                       CType(tn.Tag, BlueSkyDirectoryNode).Type = BlueSkyDirectoryNode.NodeTypes.World AndAlso _
+                       CType(tn.Tag, BlueSkyDirectoryNode).Type = BlueSkyDirectoryNode.NodeTypes.File AndAlso _
                        m_WorldsUserCanAccess.Item(CType(tn.Tag, BlueSkyDirectoryNode).FullPath.ToUpper) Is Nothing Then
                         pc = New ParentChildNode(tn.ParentNode, tn)
                         ar.Add(pc)
@@ -542,7 +542,7 @@ Partial Public Class WorldQueryBuilder
 
                 For Each tn In WorldsDirTree.Nodes
                     If tn.Tag Is Nothing = False AndAlso TypeOf (tn.Tag) Is BlueSkyDirectoryNode AndAlso _
-                       CType(tn.Tag, BlueSkyDirectoryNode).Type = BlueSkyDirectoryNode.NodeTypes.Folder AndAlso _
+                       CType(tn.Tag, BlueSkyDirectoryNode).Type = BlueSkyDirectoryNode.NodeTypes.Directory AndAlso _
                        tn.Nodes.Count = 0 Then
                         pc = New ParentChildNode(tn.ParentNode, tn)
                         ar.Add(pc)
@@ -566,7 +566,7 @@ Partial Public Class WorldQueryBuilder
 
                 For Each tn In ParentNode.Nodes
                     If tn.Tag Is Nothing = False AndAlso TypeOf (tn.Tag) Is BlueSkyDirectoryNode AndAlso _
-                       CType(tn.Tag, BlueSkyDirectoryNode).Type = BlueSkyDirectoryNode.NodeTypes.Folder AndAlso _
+                       CType(tn.Tag, BlueSkyDirectoryNode).Type = BlueSkyDirectoryNode.NodeTypes.Directory AndAlso _
                        tn.Nodes.Count = 0 Then
                         pc = New ParentChildNode(tn.ParentNode, tn)
                         ar.Add(pc)
@@ -674,7 +674,7 @@ Partial Public Class WorldQueryBuilder
                     ' The reply is decompressed only when m_UseCompression is set. The same flag
                     ' was sent to GetWorld, so both sides must agree.
                     If m_UseCompression Then
-                        rc = New SolreVio(SolreVio.CompressionTypes.Unknown_None)
+                        rc = New SolreVio(SolreVio.CompressionTypes.GZip)
                         Decomp = rc.DecompressString(dwn.WorldXML)
                         strCompressedXML = Decomp
                     Else

@@ -174,11 +174,11 @@ Partial Public Class WorldQueryBuilder
             xCalcField.DescriptiveColumnName = frm.GetName()
             xCalcField.Calculation = frm.CalculatedColumnSQL
             ' GroupByFlag maps onto two values only. Any other aggregation previously set on a
-            ' calculation becomes AGGR_NOAGGR once it is saved through the editor.
+            ' calculation becomes AsDefined once it is saved through the editor.
             If (frm.GroupByFlag = True) Then
-               xCalcfield.DefaultAggregation = FileStructure.DefaultAggrFunctions.AGGR_GROUPBY
+               xCalcfield.DefaultAggregation = FileStructure.DefaultAggrFunctions.GROUP
             Else
-               xCalcfield.DefaultAggregation = FileStructure.DefaultAggrFunctions.AGGR_NOAGGR
+               xCalcfield.DefaultAggregation = FileStructure.DefaultAggrFunctions.AsDefined
             End If
 
             ' A new calculation is selected for the query, matching the checked item added to the
@@ -233,7 +233,7 @@ Partial Public Class WorldQueryBuilder
          frm.Text = "Calculated Column: " & CStr(lstCalculatedColumns.SelectedItem.Value)
          frm.CalculatedColumnSQL = xCalcField.Calculation
          frm.SetNameAndAlias(xCalcField.ActualColumnName, xCalcField.AliasColumnName)
-         If xCalcField.DefaultAggregation = FileStructure.DefaultAggrFunctions.AGGR_GROUPBY Then
+         If xCalcField.DefaultAggregation = FileStructure.DefaultAggrFunctions.GROUP Then
             frm.GroupByFlag = True
          Else
             frm.GroupByFlag = False
@@ -246,9 +246,9 @@ Partial Public Class WorldQueryBuilder
             xCalcField.AliasColumnName = frm.GetAliasName()
             xCalcField.DescriptiveColumnName = frm.GetName()
             If (frm.GroupByFlag = True) Then
-               xCalcfield.DefaultAggregation = FileStructure.DefaultAggrFunctions.AGGR_GROUPBY
+               xCalcfield.DefaultAggregation = FileStructure.DefaultAggrFunctions.GROUP
             Else
-               xCalcfield.DefaultAggregation = FileStructure.DefaultAggrFunctions.AGGR_NOAGGR
+               xCalcfield.DefaultAggregation = FileStructure.DefaultAggrFunctions.AsDefined
             End If
             ' The list text must follow a rename, since later edits, deletes and check changes
             ' look the calculation up by this value.

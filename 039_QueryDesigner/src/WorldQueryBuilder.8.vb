@@ -257,7 +257,7 @@ Partial Public Class WorldQueryBuilder
         Dim node As DevExpress.XtraTreeList.Nodes.TreeListNode = GetSelectedWorldsDirNode()
         ' Only World nodes update the two text boxes. Focusing a folder leaves the previously
         ' chosen world shown.
-        If node IsNot Nothing AndAlso node.Tag IsNot Nothing AndAlso TypeOf node.Tag Is BlueSkyDirectoryNode AndAlso CType(node.Tag, BlueSkyDirectoryNode).Type = BlueSkyDirectoryNode.NodeTypes.World Then
+        If node IsNot Nothing AndAlso node.Tag IsNot Nothing AndAlso TypeOf node.Tag Is BlueSkyDirectoryNode AndAlso CType(node.Tag, BlueSkyDirectoryNode).Type = BlueSkyDirectoryNode.NodeTypes.File Then
             txtSelectedWorld.Text = CType(node.Tag, BlueSkyDirectoryNode).Name
             txtSelectedWorldPath.Text = CType(node.Tag, BlueSkyDirectoryNode).FullPath
         End If
