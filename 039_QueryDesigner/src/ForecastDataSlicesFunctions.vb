@@ -858,7 +858,6 @@ Public Class ForecastDataSlicesFunctions
   ''' Returns False when the service call fails.
   ''' </summary>
   Public Function IsForecastSharedWithUserOrRole(ByVal ForecastId As String, ByVal UserId As Integer) As Boolean
-    Dim Parse As IsApplicationDocShared
     Dim TmpUserId As Integer
     Dim TmpForecastId As Integer
     Dim zentaVioShared As Boolean = False

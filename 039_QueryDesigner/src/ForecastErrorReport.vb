@@ -34,7 +34,7 @@ Public Class ForecastErrorReport
     Private m_LastEndDate As DateTime
 
 #Region " Form Events "
-    Private Sub ErrorReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ErrorReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.m_SkinDarkColor = DevExpress.Skins.CommonSkins.GetSkin(Me.LookAndFeel).TranslateColor(System.Drawing.SystemColors.ControlDark)
 
         InitializeDataSlices()
@@ -44,7 +44,7 @@ Public Class ForecastErrorReport
         Me.Timer1.Interval = 300
         Me.Timer1.Enabled = True
     End Sub
-    Private Sub ForecastErrorReport_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub ForecastErrorReport_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' The database connection is closed before the layout and the date range are written.
         CleanUp()
 

@@ -13,3 +13,17 @@ End Structure
 
 Public Delegate Sub PopupCancelEventHandler(ByVal sender As Object, ByVal e As PopupCancelEventArgs)
 Public Delegate Sub PopupClosedEventHandler(ByVal sender As Object, ByVal e As PopupClosedEventArgs)
+
+''' <summary>
+''' Passed to a PopupCancelEventHandler before a popup closes; setting Cancel keeps it open.
+''' </summary>
+Public Class PopupCancelEventArgs
+    Inherits System.ComponentModel.CancelEventArgs
+End Class
+
+''' <summary>
+''' Passed to a PopupClosedEventHandler once a popup has closed.
+''' </summary>
+Public Class PopupClosedEventArgs
+    Inherits System.EventArgs
+End Class

@@ -239,7 +239,7 @@ Public Class QuickQueryConditionObject
 
                         If dtFieldValues.Rows.Count > 0 Then
                             If Me.m_FieldType = FieldTypes.DateTimeValue Then
-                                Dim gdr As New GetDateRangeFreeForm
+                                Dim gdr As New GetDateRange
                                 gdr.SetDateFormat(GetFavoriteDateFormat)
                                 If Me.m_SelectedValues.Count = 2 Then
                                     gdr.Setup(CType(m_SelectedValues(0), String), CType(m_SelectedValues(1), String))
