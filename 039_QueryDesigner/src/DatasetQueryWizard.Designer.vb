@@ -46,7 +46,7 @@ Partial Class DatasetQueryWizard
         Me.LabelControl3 = New DevExpress.XtraEditors.LabelControl
         Me.wpChartConfig = New VIS.Gui.Wizard.WizardPage
         Me.ToolTipController1 = New DevExpress.Utils.ToolTipController(Me.components)
-        Me.Header1 = New ELDENIA.Gui.Wizard.Header
+        Me.Header1 = New VIS.Gui.Wizard.Header
         CType(Me.ImageCollection1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.Wizard1.SuspendLayout()
         Me.wpSelectWorldorQuery.SuspendLayout()
@@ -322,6 +322,6 @@ Partial Class DatasetQueryWizard
     Friend WithEvents wpFinish As VIS.Gui.Wizard.WizardPage
     Friend WithEvents LabelControl3 As DevExpress.XtraEditors.LabelControl
     Friend WithEvents wpBuildQuery As VIS.Gui.Wizard.WizardPage
-    Friend WithEvents Header1 As ELDENIA.Gui.Wizard.Header
+    Friend WithEvents Header1 As VIS.Gui.Wizard.Header
     Friend WithEvents wpChartConfig As VIS.Gui.Wizard.WizardPage
 End Class

@@ -605,7 +605,7 @@ Public Class ExportGridDataWizard
     ''' is ignored.
     ''' </summary>
     Private Sub OpenExportedFile(ByVal FileName As String)
-        Dim proc As NorteVo.IxviVio.ELDENIAProcess
+        Dim proc As NorteVo.IxviVio.RSIProcess
 
         If Not (AskToOpenExportedFile) Then Exit Sub
 
@@ -615,7 +615,7 @@ Public Class ExportGridDataWizard
 
         If resp = NorteVo.bsMsgBox.ReturnValues.bsYes Then
             Try
-                proc = New NorteVo.IxviVio.ELDENIAProcess(FileName, "")
+                proc = New NorteVo.IxviVio.RSIProcess(FileName, "")
                 proc.RunNoWait()
                 proc = Nothing
 

@@ -892,7 +892,7 @@ Public Class ForecastErrorReport
                 Application.DoEvents()
                 If bsMessageBox("Export has completed!" & vbCrLf & vbCrLf & "Would you like to open the file?", NorteVo.bsMsgBox.Buttons.YesNo, NorteVo.bsMsgBox.MsgBoxStyle.Question, "Export") = NorteVo.bsMsgBox.ReturnValues.Yes Then
                     Try
-                        Dim Process As New NorteVo.IxviVio.ELDENIAProcess(F.FileName, "")
+                        Dim Process As New NorteVo.IxviVio.RSIProcess(F.FileName, "")
                         Process.RunNoWait()
                         Process = Nothing
                     Catch ex As Exception

@@ -486,7 +486,7 @@ Partial Public Class ForecastGeneratorRw
                 Catch ex As Exception
                 End Try
             End If
-            Dim dbTypeMapper As New DatabaseClasses.DBTypeMappingFunctions()
+            Dim dbTypeMapper As New DrataRa.CRStructure.DBTypeMappingFunctions()
             ' Column names are matched case-insensitively, so existing columns in any case are not
             ' added a second time.
             Dim forecastSchema As DatabaseClasses.FileStructureCollection = ForecastDBI.GetTableSchema(Def.Id & "_FORECAST")

@@ -199,7 +199,7 @@ Partial Public Class PerformanceBookDesigner
 #Region " Add/Delete/Modify Performance Book "
     Private Sub btnRoles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRoles.Click
         ' Roles are assigned to the whole book, identified by m_PerfBookId.
-        Dim objForm As RoleAssignment = New RoleAssignment(Me.m_WebServiceURL, Me.m_PerfBookId, QueryDesigner.RoleAssignment.ObjectTypes.PerformanceBook)
+        Dim objForm As RoleAssignment = New RoleAssignment(Me.m_WebServiceURL, Me.m_PerfBookId, NorteVo.RoleAssignment.ObjectTypes.PerformanceBook)
         objForm.ShowDialog()
     End Sub
 #End Region

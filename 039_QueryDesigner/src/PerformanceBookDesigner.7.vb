@@ -142,9 +142,9 @@ Partial Public Class PerformanceBookDesigner
         DDWizard.CurrentUserId = m_CurUserId
         DDWizard.DesignerUserId = m_CurUserId
         Dim ddRow As DataRow = Nothing
-        Dim repQuad As RSI.PerformanceBooks.Reports.quadrant = Nothing
-        Dim repConsumers As RSI.PerformanceBooks.Reports.consumers = Nothing
-        Dim repConsumersColumn As RSI.PerformanceBooks.Reports.consumerscolumn = Nothing
+        Dim repQuad As PBLib.ELDENIA.PerformanceBooks.Reports.quadrant = Nothing
+        Dim repConsumers As PBLib.ELDENIA.PerformanceBooks.Reports.consumers = Nothing
+        Dim repConsumersColumn As PBLib.ELDENIA.PerformanceBooks.Reports.consumerscolumn = Nothing
         Dim quadObject As New QuadrantObject(m_WebServiceURL, m_WebServerBase, m_WebProviderBase, m_AppSeparator)
 
         quadObject.CurrentUserId = m_CurUserId
@@ -323,7 +323,7 @@ Partial Public Class PerformanceBookDesigner
 
     Private Sub btnClearPageFilterList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearPageFilterList.Click
         Dim PageFilterCat As String
-        Dim repConsumersColumn As RSI.PerformanceBooks.Reports.consumerscolumn
+        Dim repConsumersColumn As PBLib.ELDENIA.PerformanceBooks.Reports.consumerscolumn
         Dim bFound As Boolean = False
         Dim iQuadrant As Integer
         Dim quadObject As QuadrantObject = Nothing

@@ -26,7 +26,7 @@ Partial Class PerformanceBookQuadrantWizard
         Dim ToolTipItem1 As DevExpress.Utils.ToolTipItem = New DevExpress.Utils.ToolTipItem
         Dim ToolTipSeparatorItem1 As DevExpress.Utils.ToolTipSeparatorItem = New DevExpress.Utils.ToolTipSeparatorItem
         Dim ToolTipTitleItem2 As DevExpress.Utils.ToolTipTitleItem = New DevExpress.Utils.ToolTipTitleItem
-        Me.Header1 = New RSI.Gui.Wizard.Header
+        Me.Header1 = New VIS.Gui.Wizard.Header
         Me.Wizard1 = New VIS.Gui.Wizard.Wizard
         Me.wpSelectWorldorQuery = New VIS.Gui.Wizard.WizardPage
         Me.pnlSelectQuery = New DevExpress.XtraEditors.PanelControl
@@ -868,7 +868,7 @@ Partial Class PerformanceBookQuadrantWizard
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents Header1 As RSI.Gui.Wizard.Header
+    Friend WithEvents Header1 As VIS.Gui.Wizard.Header
     Friend WithEvents Wizard1 As VIS.Gui.Wizard.Wizard
     Friend WithEvents wpSelectWorldorQuery As VIS.Gui.Wizard.WizardPage
     Friend WithEvents wpFinish As VIS.Gui.Wizard.WizardPage

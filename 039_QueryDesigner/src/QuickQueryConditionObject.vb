@@ -355,7 +355,7 @@ Public Class QuickQueryConditionObject
         GetFavoriteDateFormat = "MM/dd/yyyy"
 
         Try
-            fileName = Globals.GetMyDocumentsValtaTecAnalyticsPath
+            fileName = Globals.GetMyDocumentsBlueSkyAnalyticsPath
             fileName &= "QQFavDateFormat.txt"
             If System.IO.File.Exists(fileName) Then
                 DefaultDateFormat = Globals.ReadTextFile(fileName)
@@ -370,7 +370,7 @@ Public Class QuickQueryConditionObject
         Dim fileName As String = ""
         Try
 
-            fileName = Globals.GetMyDocumentsValtaTecAnalyticsPath
+            fileName = Globals.GetMyDocumentsBlueSkyAnalyticsPath
             fileName &= "QQFavDateFormat.txt"
             Globals.DumpToTextFile(fileName, DateFormat)
 

@@ -726,7 +726,7 @@ Public Class VMIItemLocMatchAnalysis
             Try
                 ' The exported file is started without waiting; a failure to open it is ignored
                 ' because the file is already saved.
-                Dim p As New IxviVio.ELDENIAProcess(FileName, "")
+                Dim p As New IxviVio.RSIProcess(FileName, "")
                 p.RunNoWait()
                 p = Nothing
             Catch ex As Exception

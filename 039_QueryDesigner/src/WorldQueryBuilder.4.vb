@@ -289,7 +289,7 @@ Partial Public Class WorldQueryBuilder
                     For Each PivotField In xQuery.PivotFields
                         ' Only key and variable fields are offered as the pivot column; measure
                         ' fields are left out.
-                        If PivotField.PivotType = Documents.PivotField.PivotTypes.Key Or PivotField.PivotType = Documents.PivotField.PivotTypes.Variable Then
+                        If PivotField.PivotType = QueryDesigner.PivotField.PivotTypes.Key Or PivotField.PivotType = QueryDesigner.PivotField.PivotTypes.Variable Then
                             cboPivotFields.Properties.Items.Add(PivotField.FieldName)
                         End If
                     Next
@@ -318,7 +318,7 @@ Partial Public Class WorldQueryBuilder
     End Sub
 
     Private Sub BuildPivotSampleGrid()
-        Dim MyPivotGrid As VIS.VISUtils.PivotTable
+        Dim MyPivotGrid As PivotTable
         Try
             ' With no last results or no rows, nothing is pivoted and the preview keeps its
             ' current data source.
@@ -329,7 +329,7 @@ Partial Public Class WorldQueryBuilder
                     m_LastPivotedQueryResults = Nothing
                 End If
 
-                MyPivotGrid = New VIS.VISUtils.PivotTable
+                MyPivotGrid = New PivotTable
                 MyPivotGrid.SourceData = m_LastQueryResults
 
                 MyPivotGrid.KeyColumns = xQuery.PivotFields.GetKeyFields

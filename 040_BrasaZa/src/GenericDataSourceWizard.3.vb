@@ -655,6 +655,14 @@ Partial Public Class GenericDataSourceWizard
         RaiseEvent ManageParametersClick(Me)
     End Sub
 
+    ''' <summary>
+    ''' For a caller that is itself the parameter manager, such as a list-of-values query set up
+    ''' from the parameters dialog.
+    ''' </summary>
+    Public Sub HideParametersLink()
+        llManageParameters.Visible = False
+    End Sub
+
 
 End Class
 
