@@ -125,9 +125,9 @@ Public Class AlertsConfiguration
         ' text is taken as an encoding name, and an unknown one throws before the file is even
         ' checked.
         If IsNumeric(EncodingString) Then
-            encoding = Text.Encoding.GetEncoding(CType(EncodingString, Integer))
+            encoding = System.Text.Encoding.GetEncoding(CType(EncodingString, Integer))
         Else
-            encoding = Text.Encoding.GetEncoding(EncodingString)
+            encoding = System.Text.Encoding.GetEncoding(EncodingString)
         End If
         sOutput = ""
 

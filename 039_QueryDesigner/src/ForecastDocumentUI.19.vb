@@ -329,7 +329,7 @@ Partial Public Class ForecastDocumentUI
     End Sub
 
     Public Sub ShowStickyNotes(ByVal CurrentViewName As String)
-        Dim sticky As Controls.StickyNote
+        Dim sticky As QueryDesigner.Controls.StickyNote
         Dim cView As Documents.ValtaTecOlapReportView
         Try
             ' Detaches every note first so notes from the previously shown view do not stay on
@@ -371,7 +371,7 @@ Partial Public Class ForecastDocumentUI
     Private Sub StickyNoteSelected(ByVal tag As Object)
         Dim sView As String
         Dim cView As Documents.ValtaTecOlapReportView
-        Dim sticky As Controls.StickyNote
+        Dim sticky As QueryDesigner.Controls.StickyNote
         Try
             sView = DefaultViewName
             cView = Def.Views.ItemData(sView)
@@ -392,7 +392,7 @@ Partial Public Class ForecastDocumentUI
     End Sub
     Public Sub InitStickyNotes()
         Dim i As Int32 = 0
-        Dim sticky As Controls.StickyNote
+        Dim sticky As QueryDesigner.Controls.StickyNote
         Dim xmlsticky As Controls.xmlStickyNoteObject
         Dim cView As Documents.ValtaTecOlapReportView
 
@@ -405,13 +405,13 @@ Partial Public Class ForecastDocumentUI
                         cView.StickyNoteArray = New Controls.CRCollectionStickyNotes
                     End If
                     If IsNothing(cView.StickyNoteDefs) Then
-                        cView.StickyNoteDefs = New Controls.StickyNoteDefinitionCollection
+                        cView.StickyNoteDefs = New QueryDesigner.Controls.StickyNoteDefinitionCollection
                     End If
 
                     ' Builds one live note per stored definition. The notes are not placed on the
                     ' form here; ShowStickyNotes does that.
                     For Each xmlsticky In cView.StickyNoteDefs
-                        sticky = New Controls.StickyNote(Me)
+                        sticky = New QueryDesigner.Controls.StickyNote(Me)
                         sticky.xmlStickyNote = xmlsticky
                         sticky.InitializeSerializedMembers()
                         i = 0
@@ -433,7 +433,7 @@ Partial Public Class ForecastDocumentUI
 
 
     Public Sub SyncronizeStickyNotes()
-        Dim sticky As Controls.StickyNote
+        Dim sticky As QueryDesigner.Controls.StickyNote
         Dim cView As Documents.ValtaTecOlapReportView
 
         If Def.Views IsNot Nothing Then
@@ -442,7 +442,7 @@ Partial Public Class ForecastDocumentUI
                     cView.StickyNoteArray = New Controls.CRCollectionStickyNotes
                 End If
                 If IsNothing(cView.StickyNoteDefs) Then
-                    cView.StickyNoteDefs = New Controls.StickyNoteDefinitionCollection
+                    cView.StickyNoteDefs = New QueryDesigner.Controls.StickyNoteDefinitionCollection
                 End If
                 ' The definitions are rebuilt from the live notes. Any definition without a
                 ' matching note in StickyNoteArray is dropped.
@@ -460,7 +460,7 @@ Partial Public Class ForecastDocumentUI
     Private Sub StickyNoteClosedEvent(ByVal sAlias As String)
         Dim sView As String
         Dim cView As Documents.ValtaTecOlapReportView
-        Dim sticky As Controls.StickyNote
+        Dim sticky As QueryDesigner.Controls.StickyNote
 
         sView = DefaultViewName
         cView = Def.Views.ItemData(sView)

@@ -27,7 +27,7 @@ Public Class GenericEditorRuntime
     Dim m_CurrentUserId As Integer
 
     Dim m_RunAsMDIChild As Boolean
-    Dim m_ParentWindow As Form
+    Dim m_ParentWindow As System.Windows.Forms.Form
 
     Public Event DoneLoadingWindow()
 
@@ -46,7 +46,7 @@ Public Class GenericEditorRuntime
         m_CurrentUserName = ""
     End Sub
 
-    Public Sub New(ByVal editorConfig As BrasaZa.GenericTableEditorConfig, ByVal ParentWindow As Form, Optional ByVal WebServiceURL As String = "")
+    Public Sub New(ByVal editorConfig As BrasaZa.GenericTableEditorConfig, ByVal ParentWindow As System.Windows.Forms.Form, Optional ByVal WebServiceURL As String = "")
         ed = editorConfig
         m_WebServiceURL = WebServiceURL
         m_RunAsMDIChild = True
@@ -73,7 +73,7 @@ Public Class GenericEditorRuntime
         ed = OpenEditorFromServer(EditorPath)
     End Sub
 
-    Public Sub New(ByVal EditorPath As String, ByVal ParentWindow As Form, ByRef WebServiceURL As String, ByVal AppSeparator As String, ByVal TimeoutAsSeconds As Integer)
+    Public Sub New(ByVal EditorPath As String, ByVal ParentWindow As System.Windows.Forms.Form, ByRef WebServiceURL As String, ByVal AppSeparator As String, ByVal TimeoutAsSeconds As Integer)
         m_RunAsMDIChild = True
         m_ParentWindow = ParentWindow
 
@@ -103,7 +103,7 @@ Public Class GenericEditorRuntime
         ed = OpenEditorFromServer(EditorId)
     End Sub
 
-    Public Sub New(ByVal EditorId As Integer, ByVal ParentWindow As Form, ByRef WebServiceURL As String, ByVal AppSeparator As String, ByVal TimeoutAsSeconds As Integer)
+    Public Sub New(ByVal EditorId As Integer, ByVal ParentWindow As System.Windows.Forms.Form, ByRef WebServiceURL As String, ByVal AppSeparator As String, ByVal TimeoutAsSeconds As Integer)
         m_RunAsMDIChild = True
         m_ParentWindow = ParentWindow
 

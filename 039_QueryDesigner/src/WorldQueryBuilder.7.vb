@@ -16,7 +16,7 @@ Imports QueryDesigner.Documents
 Imports DevExpress.XtraVerticalGrid.Rows
 
 Partial Public Class WorldQueryBuilder
-    Inherits UserControl
+    Inherits System.Windows.Forms.UserControl
 
 #Region "Buttons"
     Private Sub btnSortAscending_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSortAscending.Click

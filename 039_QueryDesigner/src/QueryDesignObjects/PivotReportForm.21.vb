@@ -292,7 +292,7 @@ Partial Public Class PivotReportForm
                 grd.CustomizationForm.Size = New Size(400, 400)
             End If
         Catch ex As Exception
-            bsMessageBox(ex.Message, MsgBoxStyle.OkOnly, MsgBoxResult.Unknown, "Error")
+            bsMessageBox(ex.Message, MsgBoxStyle.OkOnly, bsMsgBox.MsgBoxStyle.Critical, "Error")
         End Try
     End Sub
 
@@ -406,7 +406,7 @@ Partial Public Class PivotReportForm
                 End If
             End If
         Catch ex As Exception
-            bsMessageBox(ex.Message, MsgBoxStyle.OkOnly, MsgBoxResult.Unknown, "Error")
+            bsMessageBox(ex.Message, MsgBoxStyle.OkOnly, bsMsgBox.MsgBoxStyle.Critical, "Error")
         End Try
 
     End Sub
@@ -482,7 +482,7 @@ Partial Public Class PivotReportForm
             ' reported in the message box.
             pvt.KPIGraphic = kpi
         Catch ex As Exception
-            bsMessageBox(ex.Message, MsgBoxStyle.OkOnly, MsgBoxResult.Unknown, "Error")
+            bsMessageBox(ex.Message, MsgBoxStyle.OkOnly, bsMsgBox.MsgBoxStyle.Critical, "Error")
         End Try
 
     End Sub
