@@ -360,6 +360,32 @@ Partial Public Class ForecastDocumentUI
         End If
     End Sub
 
+    Public Sub SetChartLineMarker(ByVal v As Documents.BlueSkyOlapReportView)
+        ChartViewOptions.ApplyLineMarker(Me.Chart, v)
+    End Sub
+
+    ''' <summary>
+    ''' Applies the transparency stored on the named view to the chart and shows it on the
+    ''' transparency slider. An unknown view name changes nothing.
+    ''' </summary>
+    Public Sub SetChartTransparency(ByVal ViewName As String)
+        Dim v As Documents.BlueSkyOlapReportView = Def.Views.ItemData(ViewName)
+        If v Is Nothing Then Exit Sub
+        ChartViewOptions.ApplyTransparency(Me.Chart, v.LastChartTransparency)
+        tbChartTransparency.EditValue = v.LastChartTransparency
+    End Sub
+
+    ''' <summary>
+    ''' The transparency slider: the new value is kept on the default view, the one this document
+    ''' shows, and applied to the chart at once.
+    ''' </summary>
+    Private Sub RepositoryItemTrackBar1_EditValueChanging(ByVal sender As Object, ByVal e As DevExpress.XtraEditors.Controls.ChangingEventArgs) Handles RepositoryItemTrackBar1.EditValueChanging
+        Dim v As Documents.BlueSkyOlapReportView = Def.Views.ItemData(DefaultViewName)
+        If v Is Nothing Then Exit Sub
+        v.LastChartTransparency = CInt(e.NewValue)
+        ChartViewOptions.ApplyTransparency(Me.Chart, v.LastChartTransparency)
+    End Sub
+
     ''' <summary>
     ''' These are image indices of btnHideChart. The current ImageIndex also serves as the
     ''' shown/hidden state.

@@ -109,6 +109,35 @@ Partial Public Class ForecastDocumentUI
 
 #Region " custom drawing"
 
+    ''' <summary>
+    ''' Paints the marks the user keeps on cells in m_CellAttr: a highlighted cell gets a yellow
+    ''' background, and a cell with comments a red triangle in its top right corner. The grid paints
+    ''' alone while custom painting is off or the cell attributes are not loaded.
+    ''' </summary>
+    Private Sub grd_CustomDrawCell(ByVal sender As Object, ByVal e As DevExpress.XtraPivotGrid.PivotCustomDrawCellEventArgs)
+        Dim Key As String
+        Dim BackColor As Color
+        Try
+            If Not chkCustomPainting.Checked OrElse m_CellAttr Is Nothing Then Exit Sub
+            Key = BuildCellAttrKey(e)
+            If m_CellAttr.GetHighlight(Key) <> 0 Then e.Appearance.BackColor = Color.Yellow
+            If m_CellAttr.DoesCommentKeyExist(Key) Then
+                ' The cell is painted here, so that the grid does not paint over the corner mark.
+                BackColor = IIf(e.Appearance.BackColor.IsEmpty, Color.White, e.Appearance.BackColor)
+                Using b As New SolidBrush(BackColor), f As New StringFormat
+                    e.Graphics.FillRectangle(b, e.Bounds)
+                    f.Alignment = StringAlignment.Far
+                    f.LineAlignment = StringAlignment.Center
+                    e.Graphics.DrawString(e.DisplayText, e.Appearance.Font, Brushes.Black, e.Bounds, f)
+                End Using
+                e.Graphics.FillPolygon(Brushes.Red, New Point() {New Point(e.Bounds.Right - 6, e.Bounds.Top), New Point(e.Bounds.Right, e.Bounds.Top), New Point(e.Bounds.Right, e.Bounds.Top + 6)})
+                e.Handled = True
+            End If
+        Catch ex As Exception
+            'don't want to disturb functionality if this method throws an exception
+        End Try
+    End Sub
+
     Private Sub grd_CustomDrawFieldValue(ByVal sender As Object, ByVal e As DevExpress.XtraPivotGrid.PivotCustomDrawFieldValueEventArgs)
         Dim p As Pen = Nothing
         Dim lbr As Drawing2D.LinearGradientBrush = Nothing

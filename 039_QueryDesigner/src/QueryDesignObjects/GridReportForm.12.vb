@@ -428,6 +428,20 @@ Partial Public Class GridReportForm
         End If
     End Sub
 
+    ''' <summary>
+    ''' Records the press point and the tab under it, from which ViewTabs_MouseMove starts a drag
+    ''' and ViewTabs_DragOver moves that tab. A press off the tab headers records none.
+    ''' </summary>
+    Private Sub ViewTabs_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles ViewTabs.MouseDown
+        Dim MyTabHitInfo As DevExpress.XtraTab.ViewInfo.XtraTabHitInfo = ViewTabs.CalcHitInfo(e.Location)
+        If e.Button = MouseButtons.Left AndAlso MyTabHitInfo IsNot Nothing AndAlso MyTabHitInfo.Page IsNot Nothing Then
+            p = e.Location
+            curTab = MyTabHitInfo.Page
+        Else
+            p = System.Drawing.Point.Empty
+        End If
+    End Sub
+
     Private Sub ViewTabs_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles ViewTabs.MouseMove
         If e.Button = MouseButtons.Left Then
             ' p is the press point, and Point.Empty means no press has been recorded. A drag

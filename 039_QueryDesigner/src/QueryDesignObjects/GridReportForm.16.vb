@@ -59,90 +59,30 @@ Partial Public Class GridReportForm
 
     '...used to configure a chart based on the view
     Public Sub SetChartLineMarker(ByVal v As QueryDesigner.Documents.BlueSkyOlapReportView)
+        ChartViewOptions.ApplyLineMarker(Me.Chart, v)
+    End Sub
 
-        Try
+    ''' <summary>
+    ''' Applies the transparency stored on the named view to the chart and shows it on the
+    ''' transparency slider. An unknown view name changes nothing.
+    ''' </summary>
+    Public Sub SetChartTransparency(ByVal ViewName As String)
+        Dim v As QueryDesigner.Documents.BlueSkyOlapReportView = m_Report.Views.ItemData(ViewName)
+        If v Is Nothing Then Exit Sub
+        ChartViewOptions.ApplyTransparency(Me.Chart, v.LastChartTransparency)
+        tbChartTransparency.EditValue = v.LastChartTransparency
+    End Sub
 
-            '...if no setting established, default it to circle per client request Nov4,2014
-            If v.cChartLineMarker Is Nothing Then
-                v.cChartLineMarker = "Circle"
-            End If
-            If v.cChartLineMarker = "" Then
-                v.cChartLineMarker = "Circle"
-            End If
-
-            Dim cVisible As Boolean
-
-            Dim kind As DevExpress.XtraCharts.MarkerKind
-
-            ' There is no Case Else, so an unrecognised name leaves kind at the enum's zero value
-            ' and cVisible False, which hides the markers.
-            Select Case v.cChartLineMarker
-
-                Case "None"
-                    ' The kind is still set here, but with cVisible False the marker is not drawn.
-                    kind = DevExpress.XtraCharts.MarkerKind.Triangle
-                    cVisible = False
-
-                Case "Circle"
-                    kind = DevExpress.XtraCharts.MarkerKind.Circle
-                    cVisible = True
-
-                Case "Cross"
-                    kind = DevExpress.XtraCharts.MarkerKind.Cross
-                    cVisible = True
-
-                Case "Diamond"
-                    kind = DevExpress.XtraCharts.MarkerKind.Diamond
-                    cVisible = True
-
-                Case "Hexagon"
-                    kind = DevExpress.XtraCharts.MarkerKind.Hexagon
-                    cVisible = True
-
-                Case "InvertedTriangle"
-                    kind = DevExpress.XtraCharts.MarkerKind.InvertedTriangle
-                    cVisible = True
-
-                Case "Pentagon"
-                    kind = DevExpress.XtraCharts.MarkerKind.Pentagon
-                    cVisible = True
-
-                Case "Plus"
-                    kind = DevExpress.XtraCharts.MarkerKind.Plus
-                    cVisible = True
-
-                Case "Square"
-                    kind = DevExpress.XtraCharts.MarkerKind.Square
-                    cVisible = True
-
-                Case "Star"
-                    kind = DevExpress.XtraCharts.MarkerKind.Star
-                    cVisible = True
-
-                Case "Triangle"
-                    kind = DevExpress.XtraCharts.MarkerKind.Triangle
-                    cVisible = True
-
-            End Select
-
-            '...if the current chart is a line, spline or step
-            '...adjust it as well
-            If TypeOf Me.Chart.SeriesTemplate.View Is DevExpress.XtraCharts.LineSeriesView Then
-                CType(Me.Chart.SeriesTemplate.View, DevExpress.XtraCharts.LineSeriesView).LineMarkerOptions.Visible = cVisible
-                CType(CType(Me.Chart.SeriesTemplate.View, DevExpress.XtraCharts.LineSeriesView).LineMarkerOptions, DevExpress.XtraCharts.MarkerBase).Kind = kind
-            End If
-            If TypeOf Me.Chart.SeriesTemplate.View Is DevExpress.XtraCharts.SplineSeriesView Then
-                CType(Me.Chart.SeriesTemplate.View, DevExpress.XtraCharts.SplineSeriesView).LineMarkerOptions.Visible = cVisible
-                CType(CType(Me.Chart.SeriesTemplate.View, DevExpress.XtraCharts.SplineSeriesView).LineMarkerOptions, DevExpress.XtraCharts.MarkerBase).Kind = kind
-            End If
-            If TypeOf Me.Chart.SeriesTemplate.View Is DevExpress.XtraCharts.StepLineSeriesView Then
-                CType(Me.Chart.SeriesTemplate.View, DevExpress.XtraCharts.StepLineSeriesView).LineMarkerOptions.Visible = cVisible
-                CType(CType(Me.Chart.SeriesTemplate.View, DevExpress.XtraCharts.StepLineSeriesView).LineMarkerOptions, DevExpress.XtraCharts.MarkerBase).Kind = kind
-            End If
-
-        Catch ex As Exception
-        End Try
-
+    ''' <summary>
+    ''' The transparency slider: the new value is kept on the current view and shown on the chart
+    ''' at once.
+    ''' </summary>
+    Private Sub RepositoryItemTrackBar2_EditValueChanging(ByVal sender As Object, ByVal e As DevExpress.XtraEditors.Controls.ChangingEventArgs) Handles RepositoryItemTrackBar2.EditValueChanging
+        If ViewTabs.SelectedTabPage Is Nothing Then Exit Sub
+        Dim v As QueryDesigner.Documents.BlueSkyOlapReportView = m_Report.Views.ItemData(ViewTabs.SelectedTabPage.Text)
+        If v Is Nothing Then Exit Sub
+        v.LastChartTransparency = CInt(e.NewValue)
+        ChartViewOptions.ApplyTransparency(Me.Chart, v.LastChartTransparency)
     End Sub
 
     ''' <summary>

@@ -648,6 +648,33 @@ Partial Public Class PivotReportForm
         End If
     End Sub
 
+    Public Sub SetChartLineMarker(ByVal v As BlueSkyOlapReportView)
+        ChartViewOptions.ApplyLineMarker(Chart, v)
+    End Sub
+
+    ''' <summary>
+    ''' Applies the transparency stored on the named view to the chart and shows it on the
+    ''' transparency slider. An unknown view name changes nothing.
+    ''' </summary>
+    Public Sub SetChartTransparency(ByVal ViewName As String)
+        Dim v As BlueSkyOlapReportView = m_Report.Views.ItemData(ViewName)
+        If v Is Nothing Then Exit Sub
+        ChartViewOptions.ApplyTransparency(Chart, v.LastChartTransparency)
+        tbChartTransparency.EditValue = v.LastChartTransparency
+    End Sub
+
+    ''' <summary>
+    ''' The transparency slider: the new value is kept on the current view and shown on the chart
+    ''' at once.
+    ''' </summary>
+    Private Sub RepositoryItemTrackBar2_EditValueChanging(ByVal sender As Object, ByVal e As DevExpress.XtraEditors.Controls.ChangingEventArgs) Handles RepositoryItemTrackBar2.EditValueChanging
+        If ViewTabs.SelectedTabPage Is Nothing Then Exit Sub
+        Dim v As BlueSkyOlapReportView = m_Report.Views.ItemData(ViewTabs.SelectedTabPage.Text)
+        If v Is Nothing Then Exit Sub
+        v.LastChartTransparency = CInt(e.NewValue)
+        ChartViewOptions.ApplyTransparency(Chart, v.LastChartTransparency)
+    End Sub
+
 #End Region
 
 

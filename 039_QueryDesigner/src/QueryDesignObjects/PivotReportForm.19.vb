@@ -89,6 +89,19 @@ Partial Public Class PivotReportForm
         lblSummation.Caption = ""
     End Sub
 
+    ''' <summary>
+    ''' Shows the sum, count and average of the selected cells at the bottom of the form; the
+    ''' caption is left blank when they cannot be worked out.
+    ''' </summary>
+    Private Sub grd_CellSelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles grd.CellSelectionChanged
+        Try
+            lblSummation.Caption = ""
+            lblSummation.Caption = GetSummationText(grd)
+        Catch ex As Exception
+            lblSummation.Caption = ""
+        End Try
+    End Sub
+
     Private Function GetSummationText(ByVal Grid As PivotGridControl) As String
         Dim Sum As Decimal = 0
         Dim Count As Decimal = 0

@@ -614,6 +614,20 @@ Partial Public Class PivotReportForm
         End If
     End Sub
 
+    ''' <summary>
+    ''' Records the press point and the tab under it, from which ViewTabs_MouseMove starts a drag
+    ''' and ViewTabs_DragOver moves that tab. A press off the tab headers records none.
+    ''' </summary>
+    Private Sub ViewTabs_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ViewTabs.MouseDown
+        Dim hitInfo As DevExpress.XtraTab.ViewInfo.XtraTabHitInfo = ViewTabs.CalcHitInfo(e.Location)
+        If e.Button = Windows.Forms.MouseButtons.Left AndAlso hitInfo IsNot Nothing AndAlso hitInfo.Page IsNot Nothing Then
+            p = e.Location
+            curTab = hitInfo.Page
+        Else
+            p = Point.Empty
+        End If
+    End Sub
+
     Private Sub ViewTabs_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ViewTabs.MouseMove
         If e.Button = Windows.Forms.MouseButtons.Left Then
             ' Dragging starts only when p is set and the pointer has moved further than
