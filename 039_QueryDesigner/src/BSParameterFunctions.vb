@@ -14,6 +14,14 @@ Public Class BSParameterFunctions
     Private m_LastError As String
 
     ''' <summary>
+    ''' The report form whose last-used parameters file is read or written. The constructor takes it
+    ''' in the place of the file timeout, so that file is waited for the shortest time, 30 seconds.
+    ''' </summary>
+    Public Enum UpgradeSource
+        Grid
+    End Enum
+
+    ''' <summary>
     ''' Standard Constructor
     ''' </summary>
     ''' <param name="filename">String that contains the full path of the parameter file.</param>

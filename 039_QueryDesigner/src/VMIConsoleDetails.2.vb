@@ -189,6 +189,38 @@ Partial Public Class VMIConsoleDetails
     End Sub
 
 
+    ''' <summary>
+    ''' Loads the held header rows of the current customer and process date from VMI_HOLD_HEADER
+    ''' through tfHeader, which later saves them, into the upper grid. Date.MinValue as the process
+    ''' date means no date, and all dates of the customer are loaded.
+    ''' </summary>
+    Private Sub LoadHeader()
+        m_HeaderDT = LoadHoldRows(tfHeader)
+        grdHeader.DataSource = m_HeaderDT
+        lblProcessDateFilter.Text = "Date: " & IIf(m_CurrentProcessDate = Date.MinValue, "(all)", m_CurrentProcessDate.ToShortDateString)
+    End Sub
+
+    ''' <summary>
+    ''' Loads the held detail rows of the same customer and date from VMI_HOLD_DETAIL into the lower
+    ''' grid, whose filter then follows the focused header row.
+    ''' </summary>
+    Private Sub LoadDetail()
+        m_DetailDT = LoadHoldRows(tfDetail)
+        grdDetail.DataSource = m_DetailDT
+        lblCounts.Text = "Header rows: " & IIf(m_HeaderDT Is Nothing, 0, m_HeaderDT.Rows.Count) & "   Detail rows: " & IIf(m_DetailDT Is Nothing, 0, m_DetailDT.Rows.Count)
+    End Sub
+
+    ''' <summary>
+    ''' Nothing while the NorteNix database or the table is not connected.
+    ''' </summary>
+    Private Function LoadHoldRows(ByVal tf As GenericTableEditorFunctions) As DataTable
+        If Not m_IsConnected OrElse tf Is Nothing OrElse Not tf.IsConnected Then Return Nothing
+        If m_CurrentProcessDate = Date.MinValue Then
+            Return tf.LoadData(New String() {"CUSTOMER_ID"}, New Object() {m_CurrentCustomer})
+        End If
+        Return tf.LoadData(New String() {"CUSTOMER_ID", "PROCESS_DATE"}, New Object() {m_CurrentCustomer, m_CurrentProcessDate})
+    End Function
+
     Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
         Me.RefreshData(m_CurrentCustomer, m_CurrentProcessDate, False)
     End Sub

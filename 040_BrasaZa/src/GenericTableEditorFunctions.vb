@@ -147,6 +147,15 @@ Public Class GenericTableEditorFunctions
         Return AddKeyColumns(RunSelect("SELECT * FROM " & m_TableName & WhereSQL(WhereClause, False), Nothing))
     End Function
 
+    ''' <summary>The rows whose columns hold the given values; the values go as parameters.</summary>
+    Public Function LoadData(ByVal Columns() As String, ByVal Values() As Object) As DataTable
+        Dim terms As New List(Of String)
+        For i As Integer = 0 To Columns.Length - 1
+            terms.Add(Columns(i) & " = " & ParamName(i))
+        Next
+        Return AddKeyColumns(RunSelect("SELECT * FROM " & m_TableName & WhereSQL(String.Join(" AND ", terms), False), Values))
+    End Function
+
     Public Function LoadGroupData(ByVal GroupName As String, ByVal WhereClause As String) As DataTable
         Return AddKeyColumns(RunSelect("SELECT * FROM " & m_TableName & " WHERE " & m_GroupByField & " = " & ParamName(0) & WhereSQL(WhereClause, True), New Object() {GroupName}))
     End Function
