@@ -216,10 +216,10 @@ Public Class DataSetBuilder
     'is available.  The Ping code also gets us back the seperator character(s) used by this system
     'for transferring parameter arrays
     Public Sub InitServices()
-        ' Ping must come before GetValtaTecHomes because the second reply is parsed with the
+        ' Ping must come before GetBlueSkyHomes because the second reply is parsed with the
         ' separator that Ping returns.
         Dim Ping As NorteVo.Parsers.Ping
-        Dim ValtaTecHomes As NorteVo.Parsers.GetValtaTecHomes
+        Dim ValtaTecHomes As NorteVo.Parsers.GetBlueSkyHomes
 
         Dim retVal As String
         Dim Websvc As LanreVex.LanreVexWebServices
@@ -246,10 +246,10 @@ Public Class DataSetBuilder
         m_AppSeparator = Ping.AppSeparator
         m_UseCompression = Ping.UseCompression
 
-        retVal = Websvc.GetValtaTecHomes(GenCert("GetValtaTecHomes"))
-        ValtaTecHomes = New NorteVo.Parsers.GetValtaTecHomes(retVal, m_AppSeparator)
+        retVal = Websvc.GetBlueSkyHomes(GenCert("GetBlueSkyHomes"))
+        ValtaTecHomes = New NorteVo.Parsers.GetBlueSkyHomes(retVal, m_AppSeparator)
 
-        m_ValtaTecHome = ValtaTecHomes.ValtaTecHome
+        m_ValtaTecHome = ValtaTecHomes.BlueSkyHome
 
     End Sub
 

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmBookSaveValidation
-    Inherits TemplateQueryDesigner.BaseForm.baseForm
+    Inherits QueryDesigner.Form
 
 End Class
