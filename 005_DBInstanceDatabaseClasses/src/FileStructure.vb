@@ -7,13 +7,38 @@ Public Class FileStructure
     Public ActualColumnName As String = ""
     Public AliasColumnName As String = ""
     Public SimpleColumnName As String = ""
-    Public DescriptiveColumnName As String = ""
+    Private m_DescriptiveColumnName As String = ""
     Public Ordinal As Integer = 0
     Public IsKey As Boolean = False
     Public ColumnSize As Integer = 0
     Public NumericPrecision As Integer = 0
     Public Datatype As String = ""
     Public Tag As Object = Nothing
+    ''' <summary>The query designer's field id (unique within a world; -1 until given) and its "alias.column" id.</summary>
+    Public Id As Integer = -1
+    Public QueryId As String = ""
+    Public IsForeignKey As Boolean = False
+    Public ShortDescription As String = ""
+    ''' <summary>A calculated column: Calculation holds its SQL expression.</summary>
+    Public IsCalcColumn As Boolean = False
+    Public Calculation As String = ""
+    Public Hidden As Boolean = False
+    Public SelectedForQuery As Boolean = False
+    ''' <summary>The value a caller puts on the column while it writes a row (not saved with the column).</summary>
+    <NonSerialized(), System.Xml.Serialization.XmlIgnore()> Public Value As Object
+
+    ''' <summary>Raised when the descriptive name changes; Key is the field's tree tag, "Id&lt;TDx7570&gt;QueryId".</summary>
+    <NonSerialized()> Public Event DescriptiveColumnNameChanged(ByVal NewValue As String, ByVal Key As String)
+
+    Public Property DescriptiveColumnName() As String
+        Get
+            Return m_DescriptiveColumnName
+        End Get
+        Set(ByVal Value As String)
+            m_DescriptiveColumnName = Value
+            RaiseEvent DescriptiveColumnNameChanged(Value, CStr(Id) & "<TDx7570>" & QueryId)
+        End Set
+    End Property
 
     Public Function Clone() As FileStructure
         Return CType(Me.MemberwiseClone, FileStructure)
@@ -50,9 +75,12 @@ Public Class FileStructure
         Bool
         Binary
         Image
+        ''' <summary>A calculated column (the query designer's icon for it).</summary>
+        Calc
     End Enum
 
     Public Function GetGenericDataType() As GenericDataTypes
+        If IsCalcColumn Then Return GenericDataTypes.Calc
         Dim t As String = If(Datatype, "").ToUpper
         If t.Contains("IMAGE") Then Return GenericDataTypes.Image
         If t.Contains("BINARY") OrElse t.Contains("BLOB") OrElse t.Contains("BYTE") OrElse t = "BYTEA" Then Return GenericDataTypes.Binary
@@ -87,7 +115,7 @@ Public Class FileStructure
     ''' The value as a SQL literal for a database of the given type: Nothing or DBNull as NULL, numbers as they are,
     ''' dates in the connection's date format, texts quoted (MySQL also escapes the backslash), bytes as a hex literal.
     ''' </summary>
-    Public Function PrepForSQL(ByVal Value As Object, ByVal ConnectionType As ConnectionTypes, ByVal DateFormat As String) As String
+    Public Function PrepForSQL(ByVal Value As Object, ByVal ConnectionType As ConnectionTypes, Optional ByVal DateFormat As String = "") As String
         If Value Is Nothing OrElse IsDBNull(Value) Then Return "NULL"
         If TypeOf Value Is Boolean Then
             If ConnectionType = ConnectionTypes.PostgreSQL Then Return If(CBool(Value), "TRUE", "FALSE")
@@ -108,6 +136,136 @@ Public Class FileStructure
         Dim s As String = Value.ToString.Replace("'", "''")
         If ConnectionType = ConnectionTypes.MySQL Then s = s.Replace("\", "\\")
         Return "'" & s & "'"
+    End Function
+
+    ''' <summary>
+    ''' The value, held as text, as a SQL literal for the column of the given .NET type name (System.Int32, ...; the
+    ''' column's own Datatype where the name is System.DBNull or empty): numbers and booleans as they are, "" as NULL,
+    ''' anything else quoted.
+    ''' </summary>
+    Public Function PrepForSQL(ByVal Value As Object, ByVal TypeName As String, ByVal ConnectionType As ConnectionTypes) As String
+        If Value Is Nothing OrElse IsDBNull(Value) Then Return "NULL"
+        Dim text As String = Value.ToString
+        Select Case BasicType(TypeName)
+            Case "INTEGER", "BIGINT", "SMALLINT", "SHORT", "DECIMAL", "DOUBLE", "BINARY"
+                If text.Trim = "" Then Return "NULL"
+                Dim d As Double
+                If Double.TryParse(text, Globalization.NumberStyles.Any, Globalization.CultureInfo.InvariantCulture, d) Then Return text.Trim
+            Case "BOOLEAN"
+                If text.Trim = "" Then Return "NULL"
+                Return PrepForSQL(CBool(text), ConnectionType)
+        End Select
+        Return PrepForSQL(text, ConnectionType)
+    End Function
+
+    ''' <summary>The basic type name (upper case) of a .NET or database type name; the column's own for System.DBNull or "".</summary>
+    Private Function BasicType(ByVal TypeName As String) As String
+        If TypeName Is Nothing OrElse TypeName.Trim = "" OrElse TypeName = "System.DBNull" Then TypeName = Datatype
+        Return MapToBasicVBType(TypeName).ToUpper
+    End Function
+
+    ''' <summary>
+    ''' The text a missing (NULL) value of the column is written as: "0" for numbers and booleans, "1900-01-01" for
+    ''' dates, "" for anything else. The type is the column's Datatype, or the .NET type name given.
+    ''' </summary>
+    Public Function MapToDefaultValue(Optional ByVal TypeName As String = "") As String
+        Select Case BasicType(TypeName)
+            Case "INTEGER", "BIGINT", "SMALLINT", "SHORT", "DECIMAL", "DOUBLE", "BOOLEAN"
+                Return "0"
+            Case "DATETIME"
+                Return "1900-01-01"
+            Case Else
+                Return ""
+        End Select
+    End Function
+
+    ''' <summary>
+    ''' The column name as SQL of the given database writes it: a plain name (letters, digits and "_", not starting
+    ''' with a digit) as it is, any other between the database's identifier quotes ([..] for SQL Server, Access and
+    ''' Excel, `..` for MySQL, ".." elsewhere).
+    ''' </summary>
+    Public Function WrapColumnNameForSQL(ByVal ColumnName As String, ByVal ConnectionType As ConnectionTypes) As String
+        Return WrapName(ColumnName, ConnectionType)
+    End Function
+
+    Friend Shared Function WrapName(ByVal Name As String, ByVal ConnectionType As ConnectionTypes) As String
+        If Name Is Nothing Then Name = ""
+        If Text.RegularExpressions.Regex.IsMatch(Name, "^[A-Za-z_][A-Za-z0-9_]*$") Then Return Name
+        Select Case ConnectionType
+            Case ConnectionTypes.MsSql, ConnectionTypes.Access, ConnectionTypes.Excel
+                Return "[" & Name & "]"
+            Case ConnectionTypes.MySQL
+                Return "`" & Name & "`"
+            Case Else
+                Return """" & Name & """"
+        End Select
+    End Function
+
+    ''' <summary>
+    ''' The table aliases a calculated column's SQL names: "t1" and "t2" for "t1.QTY * t2.PRICE" (text in quotes
+    ''' left out), each once.
+    ''' </summary>
+    Public Function ExtractTablesAliases() As ArrayList
+        Dim aliases As New ArrayList
+        If Calculation Is Nothing Then Return aliases
+        Dim sql As String = Text.RegularExpressions.Regex.Replace(Calculation, "'[^']*'", "")
+        For Each m As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(sql, "(?<![\w.])([A-Za-z_][A-Za-z0-9_]*)\s*\.\s*[A-Za-z_\[""`]")
+            If Not aliases.Contains(m.Groups(1).Value) Then aliases.Add(m.Groups(1).Value)
+        Next
+        Return aliases
+    End Function
+
+    ''' <summary>
+    ''' The column as CREATE TABLE for the given database writes its type: basic type names (String, Integer,
+    ''' Decimal, DateTime, ...) as that database names them, character types sized by ColumnSize, decimals with
+    ''' (ColumnSize, NumericPrecision) where IncludeDecimals is set (the query designer's columns carry size and
+    ''' decimals so), else with the precision and scale read from the database; other names as they are.
+    ''' </summary>
+    Friend Function SqlTypeDefinition(ByVal ConnectionType As ConnectionTypes) As String
+        Dim size As Integer = If(ColumnSize > 0, ColumnSize, 255)
+        Select Case If(Datatype, "").ToUpper
+            Case "STRING", "VARCHAR", "NVARCHAR", "VARCHAR2", "CHAR", "NCHAR"
+                Dim t As String = If(Datatype.ToUpper = "STRING", "VARCHAR", Datatype.ToUpper)
+                If ConnectionType = ConnectionTypes.Oracle AndAlso t = "VARCHAR" Then t = "VARCHAR2"
+                Return t & "(" & size & ")"
+            Case "INTEGER", "INT"
+                Return "INTEGER"
+            Case "SMALLINT", "SHORT"
+                Return "SMALLINT"
+            Case "BIGINT"
+                Return If(ConnectionType = ConnectionTypes.Oracle, "NUMBER(19)", "BIGINT")
+            Case "DECIMAL", "NUMERIC", "NUMBER"
+                If IncludeDecimals Then Return "DECIMAL(" & size & "," & NumericPrecision & ")"
+                If NumericPrecision > 0 Then Return "DECIMAL(" & NumericPrecision & "," & NumericScale & ")"
+                Return "DECIMAL(18,4)"
+            Case "DOUBLE", "FLOAT"
+                Select Case ConnectionType
+                    Case ConnectionTypes.PostgreSQL : Return "DOUBLE PRECISION"
+                    Case ConnectionTypes.MySQL : Return "DOUBLE"
+                    Case Else : Return "FLOAT"
+                End Select
+            Case "DATETIME", "DATE", "TIMESTAMP"
+                Select Case ConnectionType
+                    Case ConnectionTypes.PostgreSQL : Return "TIMESTAMP"
+                    Case ConnectionTypes.Oracle : Return "DATE"
+                    Case Else : Return "DATETIME"
+                End Select
+            Case "BOOLEAN", "BIT"
+                Select Case ConnectionType
+                    Case ConnectionTypes.MsSql, ConnectionTypes.Access : Return "BIT"
+                    Case ConnectionTypes.PostgreSQL : Return "BOOLEAN"
+                    Case ConnectionTypes.Oracle : Return "NUMBER(1)"
+                    Case Else : Return "SMALLINT"
+                End Select
+            Case "BINARY"
+                Select Case ConnectionType
+                    Case ConnectionTypes.MsSql : Return "VARBINARY(MAX)"
+                    Case ConnectionTypes.PostgreSQL : Return "BYTEA"
+                    Case ConnectionTypes.MySQL : Return "LONGBLOB"
+                    Case Else : Return "BLOB"
+                End Select
+        End Select
+        Return TypeDefinition()
     End Function
 
     ''' <summary>
@@ -202,6 +360,103 @@ Public Class FileStructureCollection
         fs.NumericScale = Scale
         If DatatypeName IsNot Nothing AndAlso DatatypeName <> "" Then fs.Datatype = DatatypeName
     End Sub
+
+    ''' <summary>The column of that field id, Nothing when there is none.</summary>
+    Public Function ItemData(ByVal Id As Integer) As FileStructure
+        For Each fs As FileStructure In InnerList
+            If fs.Id = Id Then Return fs
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>The column of that name (SimpleColumnName, any case), Nothing when there is none.</summary>
+    Public Function ItemData(ByVal SimpleColumnName As String) As FileStructure
+        Return GetBySimpleColumnName(SimpleColumnName)
+    End Function
+
+    Public Sub RemoveId(ByVal Id As Integer)
+        Dim fs As FileStructure = ItemData(Id)
+        If fs IsNot Nothing Then InnerList.Remove(fs)
+    End Sub
+
+    ''' <summary>Removes the column shown under that caption (its DescriptiveColumnName).</summary>
+    Public Sub Remove(ByVal DescriptiveColumnName As String)
+        For Each fs As FileStructure In InnerList
+            If fs.DescriptiveColumnName = DescriptiveColumnName Then
+                InnerList.Remove(fs)
+                Return
+            End If
+        Next
+    End Sub
+
+    Public Sub UpdateDescriptiveName(ByVal Id As Integer, ByVal Name As String)
+        Dim fs As FileStructure = ItemData(Id)
+        If fs IsNot Nothing Then fs.DescriptiveColumnName = Name
+    End Sub
+
+    Public Sub UpdateAliasName(ByVal Id As Integer, ByVal Name As String)
+        Dim fs As FileStructure = ItemData(Id)
+        If fs IsNot Nothing Then fs.AliasColumnName = Name
+    End Sub
+
+    ''' <summary>A renamed calculated column: its name and caption both take the new name.</summary>
+    Public Sub UpdateCalcFieldNames(ByVal Id As Integer, ByVal Name As String)
+        Dim fs As FileStructure = ItemData(Id)
+        If fs Is Nothing Then Return
+        fs.ActualColumnName = Name
+        fs.DescriptiveColumnName = Name
+    End Sub
+
+    Public Sub UpdateShortDescriptionIfEmpty(ByVal Id As Integer, ByVal Description As String)
+        Dim fs As FileStructure = ItemData(Id)
+        If fs IsNot Nothing AndAlso (fs.ShortDescription Is Nothing OrElse fs.ShortDescription.Trim = "") Then fs.ShortDescription = Description
+    End Sub
+
+    Public Function GetSimpleColumnName(ByVal Id As Integer) As String
+        Dim fs As FileStructure = ItemData(Id)
+        Return If(fs Is Nothing, "", fs.SimpleColumnName)
+    End Function
+
+    Public Sub SetPrimaryKeyBySimpleColumnName(ByVal SimpleColumnName As String, ByVal IsKey As Boolean)
+        Dim fs As FileStructure = GetBySimpleColumnName(SimpleColumnName)
+        If fs IsNot Nothing Then fs.IsKey = IsKey
+    End Sub
+
+    Public Sub SetForeignKeyBySimpleColumnName(ByVal SimpleColumnName As String, ByVal IsForeignKey As Boolean)
+        Dim fs As FileStructure = GetBySimpleColumnName(SimpleColumnName)
+        If fs IsNot Nothing Then fs.IsForeignKey = IsForeignKey
+    End Sub
+
+    ''' <summary>Puts the value on the column of that name.</summary>
+    Public Sub UpdateValue(ByVal SimpleColumnName As String, ByVal Value As Object)
+        Dim fs As FileStructure = GetBySimpleColumnName(SimpleColumnName)
+        If fs IsNot Nothing Then fs.Value = Value
+    End Sub
+
+    ''' <summary>Drops the columns the table has no column for.</summary>
+    Public Sub RemoveUnmatchedFields(ByVal Table As DataTable)
+        For i As Integer = InnerList.Count - 1 To 0 Step -1
+            If Not Table.Columns.Contains(CType(InnerList(i), FileStructure).SimpleColumnName) Then InnerList.RemoveAt(i)
+        Next
+    End Sub
+
+    ''' <summary>"INSERT INTO table (columns)" in the database's SQL (names quoted where they need it); the caller adds the VALUES.</summary>
+    Public Function BuildInsertStatementTemplate(ByVal TableName As String, ByVal ConnectionType As ConnectionTypes) As String
+        Dim names As New List(Of String)
+        For Each fs As FileStructure In InnerList
+            names.Add(FileStructure.WrapName(fs.SimpleColumnName, ConnectionType))
+        Next
+        Return "INSERT INTO " & TableName & " (" & String.Join(", ", names.ToArray) & ")"
+    End Function
+
+    ''' <summary>CREATE TABLE in the database's SQL: each column's type as that database names it (SqlTypeDefinition).</summary>
+    Public Function BuildCreateTableStatement(ByVal TableName As String, ByVal ConnectionType As ConnectionTypes) As String
+        Dim cols As New List(Of String)
+        For Each fs As FileStructure In InnerList
+            cols.Add(FileStructure.WrapName(fs.SimpleColumnName, ConnectionType) & " " & fs.SqlTypeDefinition(ConnectionType))
+        Next
+        Return "CREATE TABLE " & TableName & " (" & vbCrLf & String.Join("," & vbCrLf, cols.ToArray) & vbCrLf & ")"
+    End Function
 
     ''' <summary>Fills the collection from the columns the web service returns (its own FileStructure class).</summary>
     Public Sub LoadFromWebServiceArray(ByVal WebServiceColumns As Array)

@@ -876,7 +876,7 @@ Public Class QueryDocument
                         'this is an ordinary function using a temporary name
                         curCriteria = curCriteria & prefix & JoinString & ClearOutTrailingNewlines(fs.Calculation) & " as """ & aliasName & """"
                         m_AliasFieldsList.Add(aliasName)
-                        m_PivotFieldsLastBestGuess.Add(aliasName, IIf(fs.DefaultAggregation = DBInstance.DatabaseClasses.FileStructure.DefaultAggrFunctions.NONE_, PivotField.PivotTypes.Key, PivotField.PivotTypes.Measure))
+                        m_PivotFieldsLastBestGuess.Add(aliasName, IIf(fs.DefaultAggregation = DBInstance.DatabaseClasses.FileStructure.DefaultAggrFunctions.AsDefined, PivotField.PivotTypes.Key, PivotField.PivotTypes.Measure))
 
                     Else
                         'this must be an sql aggregate function field 
@@ -1095,7 +1095,7 @@ Public Class QueryDocument
         For Each fs In m_Calcs
             If fs.SelectedForQuery AndAlso Not fs.Calculation Is Nothing Then
                 If ClearOutTrailingNewlines(fs.Calculation).Trim <> "" Then
-                    If fs.DefaultAggregation = DBInstance.DatabaseClasses.FileStructure.DefaultAggrFunctions.NONE_ Then
+                    If fs.DefaultAggregation = DBInstance.DatabaseClasses.FileStructure.DefaultAggrFunctions.AsDefined Then
                         groupbystr = groupbystr & prefix & JoinString & ClearOutTrailingNewlines(fs.Calculation)
                         'If this is the last field then we don't want to add a new line
                         If InclNewLines Then JoinString = vbCrLf

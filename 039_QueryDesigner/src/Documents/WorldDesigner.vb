@@ -1731,7 +1731,7 @@ Public Class WorldDesigner
         Dim strTagInfo As String
         Dim theTagInfo() As String
         Dim fieldnum As Integer
-        Dim ThefieldDataType As DBInstance.DatabaseClasses.FileStructure.GenericDataTypes = DBInstance.DatabaseClasses.FileStructure.GenericDataTypes.Generic
+        Dim ThefieldDataType As DBInstance.DatabaseClasses.FileStructure.GenericDataTypes = DBInstance.DatabaseClasses.FileStructure.GenericDataTypes.GenericField
         Dim tbl As TableDesignObject
         Dim DescColName As String
         Dim XLocation As Integer
@@ -1866,7 +1866,7 @@ Public Class WorldDesigner
                             If Not fs Is Nothing Then
                                 ThefieldDataType = fs.GetGenericDataType
                             Else
-                                ThefieldDataType = DBInstance.DatabaseClasses.FileStructure.GenericDataTypes.Generic
+                                ThefieldDataType = DBInstance.DatabaseClasses.FileStructure.GenericDataTypes.GenericField
                             End If
                         End If
 
@@ -1901,9 +1901,9 @@ Public Class WorldDesigner
                 Return BINARY_FIELD
             Case DBInstance.DatabaseClasses.FileStructure.GenericDataTypes.Bool
                 Return BOOL_FIELD
-            Case DBInstance.DatabaseClasses.FileStructure.GenericDataTypes.Calendar
+            Case DBInstance.DatabaseClasses.FileStructure.GenericDataTypes.DateTime
                 Return CALENDAR_FIELD
-            Case DBInstance.DatabaseClasses.FileStructure.GenericDataTypes.Generic
+            Case DBInstance.DatabaseClasses.FileStructure.GenericDataTypes.GenericField
                 Return GENERIC_FIELD
             Case DBInstance.DatabaseClasses.FileStructure.GenericDataTypes.Image
                 Return IMAGE_FIELD
@@ -2021,7 +2021,7 @@ Public Class WorldDesigner
                 fs.AliasColumnName = f.GetAliasName
                 fs.DescriptiveColumnName = f.GetName
                 fs.Calculation = f.CalculatedColumnSQL
-                fs.DefaultAggregation = DBInstance.DatabaseClasses.FileStructure.DefaultAggrFunctions.None
+                fs.DefaultAggregation = DBInstance.DatabaseClasses.FileStructure.DefaultAggrFunctions.AsDefined
                 xDoc.Calculations.Add(fs)
                 xnode.StateImageIndex = GetFieldImageIndex(DBInstance.DatabaseClasses.FileStructure.GenericDataTypes.Calc)
                 ' Tag is "id<delim>SQL". Delete, rename and the editors read the id from the first
