@@ -278,8 +278,8 @@ Public Class BlueSkyOfficeAddInFramework
                     MyUnique = New Parsers.GetUniqueId(ws.GetUniqueId(NorteVo.Globals.GenCert("GetUniqueId")), m_AppSeparator)
                     If MyUnique.ReturnType = Parsers.ReturnTypes.Succeeded Then
 
-                        MyResult.DatasetId = MyUnique.UID()
-                        m_DatasetDoc.Id = MyUnique.UID()
+                        MyResult.DatasetId = MyUnique.UID
+                        m_DatasetDoc.Id = MyUnique.UID
 
                         If GetServerPathInfo(BlueSkyOpenSaveForm.DialogTypes.SaveNew, BlueSkyOpenSaveForm.ServerAreas.SPDatasets, PathForSave, MineOrShared) Then
 
@@ -398,8 +398,8 @@ Public Class BlueSkyOfficeAddInFramework
                         ' returned with its default ReturnType.
                         If MyUnique.ReturnType = Parsers.ReturnTypes.Succeeded Then
 
-                            theResult.DatasetId = MyUnique.UID()
-                            m_DatasetDoc.Id = MyUnique.UID()
+                            theResult.DatasetId = MyUnique.UID
+                            m_DatasetDoc.Id = MyUnique.UID
 
                             If Not GetServerPathInfo(BlueSkyOpenSaveForm.DialogTypes.SaveAs, BlueSkyOpenSaveForm.ServerAreas.SPDatasets, PathForSave, MineOrShared) Then
                                 theResult.ReturnType = DatasetResult.ReturnTypes.Cancelled

@@ -112,12 +112,12 @@ Namespace Controls
         Private Sub StickyNote_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
             'HIdes the StickyNote form's sizers.
             m_IsResizing = False
-            If TypeOf m_Parent Is Form Then
+            If TypeOf m_Parent Is System.Windows.Forms.Form Then
                 ' The container's MouseUp ends any resize, even when the button is released
                 ' outside the resizer. Its MouseDown hides the sizers, so clicking the empty
                 ' canvas deselects the note.
-                AddHandler CType(m_Parent, Form).MouseUp, AddressOf Me.BottomRightResizer_MouseUp
-                AddHandler CType(m_Parent, Form).MouseDown, AddressOf Me.Container_MouseDown
+                AddHandler CType(m_Parent, System.Windows.Forms.Form).MouseUp, AddressOf Me.BottomRightResizer_MouseUp
+                AddHandler CType(m_Parent, System.Windows.Forms.Form).MouseDown, AddressOf Me.Container_MouseDown
             ElseIf TypeOf m_Parent Is Panel Then
                 AddHandler CType(m_Parent, Panel).MouseUp, AddressOf Me.BottomRightResizer_MouseUp
                 AddHandler CType(m_Parent, Panel).MouseDown, AddressOf Me.Container_MouseDown
@@ -146,10 +146,10 @@ Namespace Controls
 
         Public Sub AddToParent(ByVal ParentContainer As Object)
             m_Parent = ParentContainer
-            If TypeOf m_Parent Is Form Then
-                AddHandler CType(m_Parent, Form).MouseUp, AddressOf Me.BottomRightResizer_MouseUp
-                AddHandler CType(m_Parent, Form).MouseDown, AddressOf Me.Container_MouseDown
-                CType(m_Parent, Form).Controls.Add(Me)
+            If TypeOf m_Parent Is System.Windows.Forms.Form Then
+                AddHandler CType(m_Parent, System.Windows.Forms.Form).MouseUp, AddressOf Me.BottomRightResizer_MouseUp
+                AddHandler CType(m_Parent, System.Windows.Forms.Form).MouseDown, AddressOf Me.Container_MouseDown
+                CType(m_Parent, System.Windows.Forms.Form).Controls.Add(Me)
             ElseIf TypeOf m_Parent Is Panel Then
                 AddHandler CType(m_Parent, Panel).MouseUp, AddressOf Me.BottomRightResizer_MouseUp
                 AddHandler CType(m_Parent, Panel).MouseDown, AddressOf Me.Container_MouseDown
@@ -850,8 +850,8 @@ Namespace Controls
             End If
 
             Try
-                If TypeOf m_Parent Is Form Then
-                    CType(m_Parent, Form).Controls.Remove(Me)
+                If TypeOf m_Parent Is System.Windows.Forms.Form Then
+                    CType(m_Parent, System.Windows.Forms.Form).Controls.Remove(Me)
                 ElseIf TypeOf m_Parent Is Panel Then
                     CType(m_Parent, Panel).Controls.Remove(Me)
                 Else

@@ -188,17 +188,17 @@ Public Class StickyNoteEditor
         ' skin unchanged.
         Select Case cboSkin.Text
             Case "StickyNote"
-                cSn.SkinType = Controls.StickyNote.SkinTypes.StickyNote
+                cSn.SkinType = StickyNote.SkinTypes.StickyNote
             Case "WinXP"
-                cSn.SkinType = Controls.StickyNote.SkinTypes.WinXP
+                cSn.SkinType = StickyNote.SkinTypes.WinXP
             Case "Asphalt"
-                cSn.SkinType = Controls.StickyNote.SkinTypes.Asphalt
+                cSn.SkinType = StickyNote.SkinTypes.Asphalt
             Case "Sky"
-                cSn.SkinType = Controls.StickyNote.SkinTypes.Sky
+                cSn.SkinType = StickyNote.SkinTypes.Sky
             Case "Caramel"
-                cSn.SkinType = Controls.StickyNote.SkinTypes.Caramel
+                cSn.SkinType = StickyNote.SkinTypes.Caramel
             Case "RedAlert"
-                cSn.SkinType = Controls.StickyNote.SkinTypes.RedAlert
+                cSn.SkinType = StickyNote.SkinTypes.RedAlert
         End Select
         cSn.FontSize = uFontSize.Value
         If cboWrapText.Text = "True" Then

@@ -2181,7 +2181,7 @@ Public Class DatasetDocumentManager
 
                             'Write an initial blank line so we can update it 
                             'as datarecords get asssigned
-                            AddOrUpdateStatistics("DatasetJob", dsq.Alias & ": " & dsq.Name, "Local", JobStatus.JobStatusTypes.STARTED, 0, Now, True)
+                            AddOrUpdateStatistics("DatasetJob", dsq.Alias & ": " & dsq.Name, "Local", JobStatus.JobStatusTypes.Running, 0, Now, True)
 
                             dbi = New BrasaZa.DatabaseClasses.DBInstance(dsq.LocalDataObject.ConnectionString, dsq.LocalDataObject.ConnObject.ConnectionType)
                             DBConnection = dbi.Connect
@@ -2871,7 +2871,7 @@ Public Class DatasetDocumentManager
                         myCount = 0
                         ValueConcatAll.Length = 0
 
-                        AddOrUpdateStatistics("DatasetJob", QueryAlias & ": " & QueryName, "Local", JobStatus.JobStatusTypes.STARTED, totalProcessed, Now, False)
+                        AddOrUpdateStatistics("DatasetJob", QueryAlias & ": " & QueryName, "Local", JobStatus.JobStatusTypes.Running, totalProcessed, Now, False)
 
                     Catch ex As Exception
                         msg = "Error in local LoadQueryResultsToCacheDb" & lf & ex.Message
@@ -2891,7 +2891,7 @@ Public Class DatasetDocumentManager
 
                 totalProcessed += v
 
-                AddOrUpdateStatistics("DatasetJob", QueryAlias & ": " & QueryName, "Local", JobStatus.JobStatusTypes.STARTED, totalProcessed, Now, False)
+                AddOrUpdateStatistics("DatasetJob", QueryAlias & ": " & QueryName, "Local", JobStatus.JobStatusTypes.Running, totalProcessed, Now, False)
             End If
 
             'set the timespan diff
@@ -3172,7 +3172,7 @@ Public Class DatasetDocumentManager
                         LogEvt.LogEventMessage = "BlueSky Cube Query Log: " & lf & lf & LastLog
 
                         LogEvt.LogEventPID = 0
-                        LogEvt.LogEventType = BeldeTia.LorsaBex.LogEvent.LogEventTypes.INFO
+                        LogEvt.LogEventType = BeldeTia.LorsaBex.LogEvent.LogEventTypes.Informational
 
                         m_LastRunZENTAVIOLogEvents.Add(LogEvt)
 
@@ -3293,7 +3293,7 @@ Public Class DatasetDocumentManager
                         LogEvt.LogEventMessage = "BlueSky Cube Query Log: " & lf & lf & LastLog
 
                         LogEvt.LogEventPID = 0
-                        LogEvt.LogEventType = BeldeTia.LorsaBex.LogEvent.LogEventTypes.INFO
+                        LogEvt.LogEventType = BeldeTia.LorsaBex.LogEvent.LogEventTypes.Informational
 
                         m_LastRunZENTAVIOLogEvents.Add(LogEvt)
 

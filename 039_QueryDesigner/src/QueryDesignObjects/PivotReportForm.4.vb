@@ -246,8 +246,8 @@ Partial Public Class PivotReportForm
 
                     ' Any ERRMSG or EXCEPTIONERRMSG event sets DupCheckFlag, even one with no
                     ' message text. The flag covers every error, not just duplicate columns.
-                    If le.LogEventType = BeldeTia.LorsaBex.LogEvent.LogEventTypes.ERRMSG Or _
-                        le.LogEventType = BeldeTia.LorsaBex.LogEvent.LogEventTypes.EXCEPTIONERRMSG Then
+                    If le.LogEventType = BeldeTia.LorsaBex.LogEvent.LogEventTypes.[Error] Or _
+                        le.LogEventType = BeldeTia.LorsaBex.LogEvent.LogEventTypes.Fatal Then
 
                         If le.LogEventMessage IsNot Nothing Then
                             msg = msg & le.LogEventMessage & NewLine & NewLine
