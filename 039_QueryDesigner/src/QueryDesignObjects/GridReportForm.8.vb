@@ -112,11 +112,11 @@ Partial Public Class GridReportForm
             If Not m_Report.DatasetManager Is Nothing Then
                 If Not m_Report.DatasetManager.LastRunZENTAVIOLogEvents Is Nothing Then
                     If m_Report.DatasetManager.LastRunZENTAVIOLogEvents.Count > 0 Then
-                        Dim e As VISControls.LogEvent
+                        Dim e As BeldeTia.LorsaBex.LogEvent
                         For Each e In m_Report.DatasetManager.LastRunZENTAVIOLogEvents
                             ' Warnings count the same as errors. HasError is set even when the
                             ' event has no message, so the error box may show no detail for it.
-                            If e.LogEventType = VISControls.LogEvent.LogEventTypes.Error Or e.LogEventType = VISControls.LogEvent.LogEventTypes.Warning Then
+                            If e.LogEventType = BeldeTia.LorsaBex.LogEvent.LogEventTypes.Error Or e.LogEventType = BeldeTia.LorsaBex.LogEvent.LogEventTypes.Warning Then
                                 If Not e.LogEventMessage Is Nothing Then
                                     LogMessage = LogMessage & e.LogEventMessage & BoxChar & BoxChar
 

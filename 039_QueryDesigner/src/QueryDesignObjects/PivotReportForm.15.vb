@@ -106,7 +106,7 @@ Partial Public Class PivotReportForm
 
     Private Sub btnFunctions_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnFunctions.ItemClick
         Try
-            Dim f As New QueryDesignObjects.CalculatedColumnsMain(Me, Me.grd, m_Report, Me.ViewTabs.SelectedTabPage.Name)
+            Dim f As New CalculatedColumnsMain(Me, Me.grd, m_Report, Me.ViewTabs.SelectedTabPage.Name)
             f.ShowDialog()
 
         Catch ex As Exception
