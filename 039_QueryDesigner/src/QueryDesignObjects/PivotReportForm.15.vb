@@ -98,7 +98,7 @@ Partial Public Class PivotReportForm
 
 #Region "Functions Code"
     Private Sub CompileAllFunctions()
-        For Each PivotGridFunction As QueryDesignObjects.PivotGridFunction In m_Report.Functions
+        For Each PivotGridFunction As QueryDesigner.PivotGridFunction In m_Report.Functions
             PivotGridFunction.LastRunTimeError = ""
             Me.LoadFunctionClass(PivotGridFunction)
         Next
@@ -132,7 +132,7 @@ Partial Public Class PivotReportForm
         'strip identifiers (that add uniqueness to the function name)
         Dim PivotGridFunctionName As String = pggUnboundName.Replace("bsFnX", "")
 
-        Dim PivotGridFunction As QueryDesignObjects.PivotGridFunction = Me.m_Report.Functions.ItemData(PivotGridFunctionName)
+        Dim PivotGridFunction As QueryDesigner.PivotGridFunction = Me.m_Report.Functions.ItemData(PivotGridFunctionName)
         If PivotGridFunction Is Nothing Then PivotGridFunction = Me.m_Report.Functions.ItemData("bsFnX" & PivotGridFunctionName)
 
         If PivotGridFunction Is Nothing = False Then
@@ -191,7 +191,7 @@ Partial Public Class PivotReportForm
     End Sub
 
     'returns the compiler error string
-    Public Function LoadFunctionClass(ByRef obj As QueryDesignObjects.PivotGridFunction) As String
+    Public Function LoadFunctionClass(ByRef obj As QueryDesigner.PivotGridFunction) As String
         Dim strErrors As String = ""
         Dim strProgram As String = ""
 
@@ -233,7 +233,7 @@ Partial Public Class PivotReportForm
         Return strErrors
     End Function
     Private Sub grd_CustomUnboundFieldData(ByVal sender As Object, ByVal e As DevExpress.XtraPivotGrid.CustomFieldDataEventArgs) Handles grd.CustomUnboundFieldData
-        Dim bsFunction As QueryDesignObjects.PivotGridFunction = Nothing
+        Dim bsFunction As QueryDesigner.PivotGridFunction = Nothing
         Dim h As Hashtable
         Dim dColumn As DevExpress.XtraPivotGrid.PivotGridField = Nothing
         Dim sDataType As String = "System.Decimal"
@@ -250,7 +250,7 @@ Partial Public Class PivotReportForm
             If bsFunction Is Nothing Then bsFunction = m_Report.Functions.ItemData("bsFnXHiddenSort_" & Me.ViewTabs.SelectedTabPage.Text & "_" & FunctionName)
             If bsFunction Is Nothing Then bsFunction = m_Report.Functions.ItemData(e.Field.FieldName)
 
-            If bsFunction Is Nothing = False AndAlso bsFunction.FunctionType = QueryDesignObjects.PivotGridFunction.FunctionTypes.DataLevel Then
+            If bsFunction Is Nothing = False AndAlso bsFunction.FunctionType = QueryDesigner.PivotGridFunction.FunctionTypes.DataLevel Then
 
                 'if the CompiledCode object doesnt exist, this means there are compile errors
                 Dim asm As System.Reflection.Assembly = bsFunction.GetCompiledCode
@@ -268,7 +268,7 @@ Partial Public Class PivotReportForm
                     Dim p(bsFunction.Parameters.Count - 1) As Object
                     f = 0
                     h = New Hashtable
-                    For Each prm As QueryDesignObjects.PivotGridFunctionParameter In bsFunction.Parameters
+                    For Each prm As QueryDesigner.PivotGridFunctionParameter In bsFunction.Parameters
                         If prm.FieldName.StartsWith("bsFnX") = False AndAlso h.Item(prm.FieldName) Is Nothing Then
                             If prm.FieldType Is Nothing Then
                                 sDataType = "System.Decimal"
