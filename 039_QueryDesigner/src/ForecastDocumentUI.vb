@@ -193,8 +193,6 @@ Partial Public Class ForecastDocumentUI
     ''' Like the other public constants, this value is copied into callers at compile time.
     ''' </summary>
     Public Const DefaultViewName As String = "Default"
-    Public Const HideChartImage As Int32 = 25
-    Public Const ShowChartImage As Int32 = 26
 
 
     ''' <summary>

@@ -27,7 +27,6 @@ Partial Public Class ForecastGenerator
 #Region "Objects and Properties..."
 
 
-    Shared ReadOnly mNL As String = Environment.NewLine
 
 #End Region
 
