@@ -112,6 +112,34 @@ Public Class FileStructure
     End Function
 
     ''' <summary>
+    ''' The column as ALTER TABLE ... ADD or CREATE TABLE writes it for the given database: its name, then the type the
+    ''' type mapping list gives that database for the column's basic type (sized where the mapping says so), or the
+    ''' database's own type name (SqlTypeDefinition) where the list has none for it.
+    ''' </summary>
+    Public Function GetCreateTableDefinition(ByVal DBTypes As DrataRa.CRStructure.DBTypeMappingCollection, ByVal ConnectionType As ConnectionTypes) As String
+        Dim dbName As String = ""
+        Select Case ConnectionType
+            Case ConnectionTypes.MsSql : dbName = "MS SQL Server"
+            Case ConnectionTypes.Access : dbName = "MS Access"
+            Case ConnectionTypes.Excel : dbName = "MS Excel"
+            Case ConnectionTypes.Oracle : dbName = "Oracle"
+            Case ConnectionTypes.MySQL : dbName = "MySQL"
+            Case ConnectionTypes.DB2 : dbName = "IBM DB2"
+            Case ConnectionTypes.Teradata : dbName = "Teradata"
+            Case ConnectionTypes.Informix : dbName = "Informix"
+        End Select
+        Dim idx As Integer = If(DBTypes Is Nothing, -1, DBTypes.IndexOf(dbName, MapToBasicVBType(Datatype)))
+        If idx < 0 Then Return WrapName(SimpleColumnName, ConnectionType) & " " & SqlTypeDefinition(ConnectionType)
+        Dim mapping As DrataRa.CRStructure.DBTypeMapping = DBTypes(idx)
+        Dim sizing As String = ""
+        If mapping.IncludeSizing Then
+            Dim size As Integer = If(ColumnSize > 0, ColumnSize, 255)
+            sizing = If(IncludeDecimals, "(" & size & "," & NumericPrecision & ")", "(" & size & ")")
+        End If
+        Return WrapName(SimpleColumnName, ConnectionType) & " " & mapping.DBType & sizing
+    End Function
+
+    ''' <summary>
     ''' The value as a SQL literal for a database of the given type: Nothing or DBNull as NULL, numbers as they are,
     ''' dates in the connection's date format, texts quoted (MySQL also escapes the backslash), bytes as a hex literal.
     ''' </summary>
