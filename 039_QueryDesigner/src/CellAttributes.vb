@@ -342,7 +342,7 @@ Public Class CellAttributes
 
                     ' Oracle needs VARCHAR2. Every other connection type gets VARCHAR, with the
                     ' same 2000 length that BuildCommentsTable uses.
-                    If DBConnectionObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.Oracle Then
+                    If DBConnectionObject.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.Oracle Then
                         SQL = "ALTER TABLE " & m_CommentsTableName & " ADD MCOMMENT VARCHAR2(2000)"
                     Else
                         SQL = "ALTER TABLE " & m_CommentsTableName & " ADD MCOMMENT VARCHAR(2000)"

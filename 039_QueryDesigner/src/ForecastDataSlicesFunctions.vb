@@ -442,7 +442,7 @@ Public Class ForecastDataSlicesFunctions
     Dim Stuff As String = val
     SB.Append(val)
     SB = SB.Replace("'".ToString, "''".ToString)
-    If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.MsSql Then
+    If m_ConnObject.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.MsSql Then
       SB = SB.Replace("\", "\\")
     End If
     SB2.Append("'".ToString)
