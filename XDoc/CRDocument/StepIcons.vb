@@ -242,18 +242,18 @@ Namespace CRDocument
     ''' handed to the utility on its standard input.</summary>
     Public MustInherit Class LoadUtilityCRObjectIcon
         Inherits CRObjectIcon
-        Public Enum Runtimes
+        Public Enum LoadUtilityRuntimes
             Before = 0
             After = 1
         End Enum
-        <Category("Run")> Public Property Execute() As Runtimes
+        <Category("Run")> Public Property Execute() As LoadUtilityRuntimes
         <Category("Run")> Public Property ExecutionOrder() As Integer
         <Category("Utility"), Description("The utility program")> Public Property UtilityCommand() As String = ""
         <Category("Utility")> Public Property Arguments() As String = ""
         <Category("Utility")> Public Property ScriptText() As String = ""
         Friend Overrides ReadOnly Property RunsAfter() As Boolean
             Get
-                Return Execute = Runtimes.After
+                Return Execute = LoadUtilityRuntimes.After
             End Get
         End Property
     End Class
@@ -273,11 +273,11 @@ Namespace CRDocument
     ''' <summary>Calls a stored procedure through the vendor's ADO.NET provider (Teradata, Netezza, DB2).</summary>
     Public MustInherit Class StoredProcedureCRObjectIcon
         Inherits CRObjectIcon
-        Public Enum Runtimes
+        Public Enum ProcedureRuntimes
             Before = 0
             After = 1
         End Enum
-        <Category("Run")> Public Property Execute() As Runtimes
+        <Category("Run")> Public Property Execute() As ProcedureRuntimes
         <Category("Run")> Public Property ExecutionOrder() As Integer
         <Category("Connection"), Description("Provider invariant name")> Public Property DatabaseType() As String = ""
         <Category("Connection")> Public Property ConnectString() As String = ""
@@ -285,7 +285,7 @@ Namespace CRDocument
         <Category("Procedure"), Description("One name=value per line")> Public Property Parameters() As String = ""
         Friend Overrides ReadOnly Property RunsAfter() As Boolean
             Get
-                Return Execute = Runtimes.After
+                Return Execute = ProcedureRuntimes.After
             End Get
         End Property
     End Class
