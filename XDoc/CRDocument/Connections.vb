@@ -23,7 +23,8 @@ Namespace CRDocument
 
         Private Const HandleSize As Integer = 6
         Private Const IconClearance As Integer = 22
-        Private m_HotSpot As GraphicsPath
+        Private Const HotSpotWidth As Integer = 4
+        Private m_Drawn As Boolean
 
         <XmlIgnore()> Public X1, Y1, X2, Y2 As Integer
         <XmlIgnore()> Public Graphics As Graphics
@@ -46,8 +47,8 @@ Namespace CRDocument
             End If
         End Sub
 
-        ''' <summary>Draws the line with its arrow head (and grab handles when selected) onto Graphics and records
-        ''' the band around it that InHotSpot tests.</summary>
+        ''' <summary>Draws the line with its arrow head (and grab handles when selected) onto Graphics; from then on
+        ''' InHotSpot tests points against it.</summary>
         Public Sub DrawArrow(ByVal Quadrant As Integer, ByVal Strategy As Strategies)
             LastQuadrant = Quadrant
             Dim c As Color = Color.Navy
@@ -60,12 +61,7 @@ Namespace CRDocument
                     Case cIOTypes.JoinFile : c = Color.Purple : dash = DashStyle.DashDot
                 End Select
             End If
-            If m_HotSpot IsNot Nothing Then m_HotSpot.Dispose()
-            m_HotSpot = New GraphicsPath
-            m_HotSpot.AddLine(X1, Y1, X2, Y2)
-            Using wide As New Pen(Color.Black, 8)
-                m_HotSpot.Widen(wide)
-            End Using
+            m_Drawn = True
             If Graphics Is Nothing Then Exit Sub
             Using p As New Pen(c, 2)
                 p.DashStyle = dash
@@ -79,9 +75,14 @@ Namespace CRDocument
             End If
         End Sub
 
-        ''' <summary>True when the point is on the line as it was drawn last.</summary>
+        ''' <summary>True when the point is within a few pixels of the line as it was drawn last.</summary>
         Public Function InHotSpot(ByVal X As Integer, ByVal Y As Integer) As Boolean
-            Return m_HotSpot IsNot Nothing AndAlso m_HotSpot.IsVisible(X, Y)
+            If Not m_Drawn Then Return False
+            Dim dx As Double = X2 - X1, dy As Double = Y2 - Y1
+            Dim len2 As Double = dx * dx + dy * dy
+            Dim t As Double = If(len2 = 0, 0, Math.Max(0, Math.Min(1, ((X - X1) * dx + (Y - Y1) * dy) / len2)))
+            Dim px As Double = X1 + t * dx - X, py As Double = Y1 + t * dy - Y
+            Return px * px + py * py <= HotSpotWidth * HotSpotWidth
         End Function
     End Class
 
