@@ -613,7 +613,10 @@ Namespace CRDocument
             For Each a As String In attachments.Split(New Char() {ChrW(13), ChrW(10)}, StringSplitOptions.RemoveEmptyEntries)
                 m.Attachments.Add(New Net.Mail.Attachment(a.Trim()))
             Next
+            ' Mono marks SmtpClient obsolete; .NET Framework does not.
+#Disable Warning BC40000
             Dim c As New Net.Mail.SmtpClient(server, port)
+#Enable Warning BC40000
             c.Send(m)
         End Using
     End Sub

@@ -73,7 +73,8 @@ Public Class JobDesignTests
             Dim marker As String = Path.Combine(f.Root, "marker.txt")
             Dim d As XDocument = SqlDesign("Orders", db, marker)
             Dim dom As CRCodeDom = f.Compile(d)
-            Assert.Empty(dom.Errors.Cast(Of System.CodeDom.Compiler.CompilerError).Where(Function(e) Not e.IsWarning))
+            ' Not even a warning: the designer counts a job with warnings among those that had compilation errors.
+            Assert.Empty(dom.Errors.Cast(Of System.CodeDom.Compiler.CompilerError).Select(Function(e) e.ErrorNumber & " " & e.ErrorText))
 
             Assert.Equal(0, f.Run("Orders"))
             Assert.True(File.Exists(marker))
