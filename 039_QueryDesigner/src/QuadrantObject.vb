@@ -1355,7 +1355,7 @@ Public Class QuadrantObject
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub RedrawPie()
-        Dim l_Series As Series = Nothing
+        Dim l_Series As DevExpress.XtraCharts.Series = Nothing
         Dim strValues() As String = {""}
         Dim ex As Exception
 
@@ -1385,7 +1385,7 @@ Public Class QuadrantObject
 
                     ' One explicit pie series plus a pie template. SeriesDataMember is cleared so
                     ' no series are generated per group, which means GroupBy is ignored for pies.
-                    l_Series = New Series("PieView", ViewType.Pie)
+                    l_Series = New DevExpress.XtraCharts.Series("PieView", ViewType.Pie)
                     strValues(0) = m_YAxis
 
                     'the data source member acts like an overall series group by field
@@ -1444,7 +1444,7 @@ Public Class QuadrantObject
     Public Sub RedrawBarOrLine()
 
         'object vars
-        Dim l_Series As Series = Nothing
+        Dim l_Series As DevExpress.XtraCharts.Series = Nothing
         Dim strValues() As String
         Dim ex As Exception
 
@@ -1481,7 +1481,7 @@ Public Class QuadrantObject
                     'we should set it to empty and place group by field into series data source member
                     RuntimeChart.SeriesDataMember = ""
 
-                    l_Series = New Series
+                    l_Series = New DevExpress.XtraCharts.Series
                     l_Series.ArgumentDataMember = m_XAxis
                     l_Series.ValueDataMembers.AddRange(strValues)
                     l_Series.ArgumentScaleType = DevExpress.XtraCharts.ScaleType.Qualitative
@@ -1596,8 +1596,8 @@ Public Class QuadrantObject
     Public Sub RedrawLineBar()
 
         'object vars
-        Dim l_SeriesBar As Series = Nothing
-        Dim l_SeriesLine As Series = Nothing
+        Dim l_SeriesBar As DevExpress.XtraCharts.Series = Nothing
+        Dim l_SeriesLine As DevExpress.XtraCharts.Series = Nothing
         Dim strValues1() As String
         Dim strValues2() As String
         Dim ex As Exception
@@ -1634,7 +1634,7 @@ Public Class QuadrantObject
                     RuntimeChart.DataSource = m_ObjectData
 
                     'bar chart
-                    l_SeriesBar = New Series(m_YAxis, ViewType.Bar)
+                    l_SeriesBar = New DevExpress.XtraCharts.Series(m_YAxis, ViewType.Bar)
                     ' Series are named after their columns, so the legend shows the YAxis and
                     ' YAxisOverlay column names. Both series use XAxis as argument, and GroupBy is
                     ' not used here.
@@ -1663,7 +1663,7 @@ Public Class QuadrantObject
                     RuntimeChart.Series.Add(l_SeriesBar)
 
                     'line chart
-                    l_SeriesLine = New Series(m_YAxisOverlay, ViewType.Line)
+                    l_SeriesLine = New DevExpress.XtraCharts.Series(m_YAxisOverlay, ViewType.Line)
                     ' The cast relies on ViewType.Line creating a LineSeriesView. Markers are
                     ' hidden so only the line shows.
                     DirectCast(l_SeriesLine.View, LineSeriesView).LineMarkerOptions.Visible = False
