@@ -865,8 +865,8 @@ Namespace DevExpress.XtraCharts
                 g.TranslateTransform(at.X, at.Y)
                 Using br As New SolidBrush(label.TextColor)
                     If label.Angle <> 0 Then
-                        ' turned text ends at its tick
-                        g.RotateTransform(-label.Angle)
+                        ' turned text ends at its tick, and hangs below the bottom axis
+                        g.RotateTransform(If(bottom, -Math.Abs(label.Angle), -label.Angle))
                         g.DrawString(text, font, br, -size.Width, -size.Height / 2)
                     ElseIf bottom Then
                         g.DrawString(text, font, br, -size.Width / 2, 0)

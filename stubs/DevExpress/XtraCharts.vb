@@ -708,10 +708,13 @@ Namespace DevExpress.XtraCharts
             End Set
         End Property
 
-        Public ReadOnly Property Options As FillOptionsBase
+        Public Property Options As FillOptionsBase
             Get
                 Return m_Options
             End Get
+            Set(ByVal value As FillOptionsBase)
+                m_Options = value
+            End Set
         End Property
     End Class
 
