@@ -77,7 +77,7 @@ Public Class CubeURLForm
         newOrExisting.ShowDialog()
         ' False means the prompt was dismissed, so nothing changes.
         If newOrExisting.Status Then
-            Dim bsgcService As New QueryDesigner.LanreVex.LanreVexWebServices
+            Dim bsgcService As New NorteVo.LanreVex.LanreVexWebServices
             Dim retStr As String
             bsgcService.Url = m_WebServiceURL
             bsgcService.Timeout = GetWebServiceTimeoutMilliSeconds()
@@ -133,7 +133,7 @@ Public Class CubeURLForm
                 ' Set CurrentUserId before the user clicks the ellipsis, or the open dialog gets
                 ' 0.
                 dlg.CurrentUserId = m_CurUserId
-                dlg.SelectedArea = BlueSkyOpenSaveForm.ServerAreas.UploadedFiles
+                dlg.SelectedArea = BlueSkyOpenSaveForm.ServerAreas.Files
                 dlg.ShowDialog()
                 If dlg.Status = True Then
                     ' Turns the server path into a relative web path. With home "D:\Books\",

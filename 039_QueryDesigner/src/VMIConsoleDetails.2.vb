@@ -71,7 +71,7 @@ Partial Public Class VMIConsoleDetails
             End If
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             ' This is cleared in Finally so a failed load does not leave the form marked as
             ' loading.
@@ -85,7 +85,7 @@ Partial Public Class VMIConsoleDetails
             ' The user can save or discard changes here, but the close itself always proceeds
             ' because e.Cancel is never set.
             If IsDataDirty() Then
-                If Globals.bsMessageBox("You have uncommitted changes in the data, would you like to save these changes before refreshing from the database?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Save Changes?") = bsMsgBox.ReturnValues.Yes Then
+                If NorteVo.Globals.bsMessageBox("You have uncommitted changes in the data, would you like to save these changes before refreshing from the database?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Save Changes?") = bsMsgBox.ReturnValues.Yes Then
                     Me.Save()
                 End If
             End If
@@ -137,7 +137,7 @@ Partial Public Class VMIConsoleDetails
             ' The prompt comes before the new customer and date are stored. A Yes answer therefore
             ' saves the tables still loaded for the previous selection.
             If IsDataDirty() Then
-                Response = Globals.bsMessageBox("You have uncommitted changes in the data, would you like to save these changes before refreshing from the database?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Save Changes?")
+                Response = NorteVo.Globals.bsMessageBox("You have uncommitted changes in the data, would you like to save these changes before refreshing from the database?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Save Changes?")
                 If Response = bsMsgBox.ReturnValues.Yes Then
                     Call Me.Save()
                 End If
@@ -181,13 +181,45 @@ Partial Public Class VMIConsoleDetails
             TriggerReFilter()
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             ' The status is reset even when a load step throws.
             UpdateStatus("", 0)
         End Try
     End Sub
 
+
+    ''' <summary>
+    ''' Loads the held header rows of the current customer and process date from VMI_HOLD_HEADER
+    ''' through tfHeader, which later saves them, into the upper grid. Date.MinValue as the process
+    ''' date means no date, and all dates of the customer are loaded.
+    ''' </summary>
+    Private Sub LoadHeader()
+        m_HeaderDT = LoadHoldRows(tfHeader)
+        grdHeader.DataSource = m_HeaderDT
+        lblProcessDateFilter.Text = "Date: " & IIf(m_CurrentProcessDate = Date.MinValue, "(all)", m_CurrentProcessDate.ToShortDateString)
+    End Sub
+
+    ''' <summary>
+    ''' Loads the held detail rows of the same customer and date from VMI_HOLD_DETAIL into the lower
+    ''' grid, whose filter then follows the focused header row.
+    ''' </summary>
+    Private Sub LoadDetail()
+        m_DetailDT = LoadHoldRows(tfDetail)
+        grdDetail.DataSource = m_DetailDT
+        lblCounts.Text = "Header rows: " & IIf(m_HeaderDT Is Nothing, 0, m_HeaderDT.Rows.Count) & "   Detail rows: " & IIf(m_DetailDT Is Nothing, 0, m_DetailDT.Rows.Count)
+    End Sub
+
+    ''' <summary>
+    ''' Nothing while the NorteNix database or the table is not connected.
+    ''' </summary>
+    Private Function LoadHoldRows(ByVal tf As GenericTableEditorFunctions) As DataTable
+        If Not m_IsConnected OrElse tf Is Nothing OrElse Not tf.IsConnected Then Return Nothing
+        If m_CurrentProcessDate = Date.MinValue Then
+            Return tf.LoadData(New String() {"CUSTOMER_ID"}, New Object() {m_CurrentCustomer})
+        End If
+        Return tf.LoadData(New String() {"CUSTOMER_ID", "PROCESS_DATE"}, New Object() {m_CurrentCustomer, m_CurrentProcessDate})
+    End Function
 
     Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
         Me.RefreshData(m_CurrentCustomer, m_CurrentProcessDate, False)
@@ -265,7 +297,7 @@ Partial Public Class VMIConsoleDetails
                     ' The cursor is reset before the dialog so the wait cursor does not show
                     ' during the message.
                     Me.Cursor = Cursors.Default
-                    Globals.bsMessageBox("Unable to obtain a list of customers from VMI_SUMMARY." & _
+                    NorteVo.Globals.bsMessageBox("Unable to obtain a list of customers from VMI_SUMMARY." & _
                                             "  No data has been loaded yet." & NL & NL & Results, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
                 End If
 
@@ -297,7 +329,7 @@ Partial Public Class VMIConsoleDetails
                 End If
                 If Results.Trim <> "" Then
                     Me.Cursor = Cursors.Default
-                    Globals.bsMessageBox("Unable to obtain a list of Duns Numbers" & NL & NL & Results, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+                    NorteVo.Globals.bsMessageBox("Unable to obtain a list of Duns Numbers" & NL & NL & Results, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
                 End If
 
                 If Not DT Is Nothing Then
@@ -326,7 +358,7 @@ Partial Public Class VMIConsoleDetails
                 End If
                 If Results.Trim <> "" Then
                     Me.Cursor = Cursors.Default
-                    Globals.bsMessageBox("Unable to obtain a list of VMI Locations" & NL & NL & Results, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+                    NorteVo.Globals.bsMessageBox("Unable to obtain a list of VMI Locations" & NL & NL & Results, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
                 End If
 
                 If Not DT Is Nothing Then
@@ -353,7 +385,7 @@ Partial Public Class VMIConsoleDetails
                 End If
                 If Results.Trim <> "" Then
                     Me.Cursor = Cursors.Default
-                    Globals.bsMessageBox("Unable to obtain a list of Item Numbers" & NL & NL & Results, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+                    NorteVo.Globals.bsMessageBox("Unable to obtain a list of Item Numbers" & NL & NL & Results, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
                 End If
 
                 If Not DT Is Nothing Then
@@ -371,7 +403,7 @@ Partial Public Class VMIConsoleDetails
 
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             Me.Cursor = Cursors.Default
         End Try
@@ -427,7 +459,7 @@ Partial Public Class VMIConsoleDetails
         Catch ex As Exception
             UpdateStatus("", 0)
             Me.Cursor = Cursors.Default
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             UpdateStatus("", 0)
             Me.Cursor = Cursors.Default

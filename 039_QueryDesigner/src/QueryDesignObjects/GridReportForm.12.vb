@@ -14,7 +14,6 @@ Partial Public Class GridReportForm
 
 #Region " Class Variables "
 
-    Public Property Grid As DevExpress.XtraGrid.GridControl
 #End Region
 
 #Region " Report Manipulation Methods "
@@ -44,7 +43,7 @@ Partial Public Class GridReportForm
             If getname.Status Then
                 'Verify uniqueness
                 If Not m_Report.Views.ItemData(getname.NewName) Is Nothing Then
-                    Globals.bsMessageBox("There is already a report (tab) with this name, please enter a name that is unique to this report", , bsMsgBox.MsgBoxStyle.Exclamation, "Validation")
+                    NorteVo.Globals.bsMessageBox("There is already a report (tab) with this name, please enter a name that is unique to this report", , bsMsgBox.MsgBoxStyle.Exclamation, "Validation")
                     Exit Sub
                 End If
                 ' If the current view has a Sticky Notes collection, make a copy of it.
@@ -112,7 +111,7 @@ Partial Public Class GridReportForm
                 getname = Nothing
             End If
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         End Try
     End Sub
 
@@ -129,7 +128,7 @@ Partial Public Class GridReportForm
         If getname.Status Then
             'Verify uniqueness
             If Not m_Report.Views.ItemData(getname.NewName) Is Nothing Then
-                Globals.bsMessageBox("There is already a view with this name, please enter a name that is unique to this report", , bsMsgBox.MsgBoxStyle.Exclamation, "Validation")
+                NorteVo.Globals.bsMessageBox("There is already a view with this name, please enter a name that is unique to this report", , bsMsgBox.MsgBoxStyle.Exclamation, "Validation")
                 Exit Sub
             End If
 
@@ -336,7 +335,7 @@ Partial Public Class GridReportForm
                     ' report.
                     If msg IsNot Nothing AndAlso msg.Trim <> "" Then
                         msg = msg & nl & nl & "Do you want to remove the fields from this report?"
-                        rev = Globals.bsMessageBox(msg, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Exclamation, "Question")
+                        rev = NorteVo.Globals.bsMessageBox(msg, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Exclamation, "Question")
                         If rev = bsMsgBox.ReturnValues.Yes Then 'YES
                             RemoveMissingFields(missingUFs)
                         End If
@@ -428,6 +427,20 @@ Partial Public Class GridReportForm
         End If
     End Sub
 
+    ''' <summary>
+    ''' Records the press point and the tab under it, from which ViewTabs_MouseMove starts a drag
+    ''' and ViewTabs_DragOver moves that tab. A press off the tab headers records none.
+    ''' </summary>
+    Private Sub ViewTabs_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles ViewTabs.MouseDown
+        Dim MyTabHitInfo As DevExpress.XtraTab.ViewInfo.XtraTabHitInfo = ViewTabs.CalcHitInfo(e.Location)
+        If e.Button = MouseButtons.Left AndAlso MyTabHitInfo IsNot Nothing AndAlso MyTabHitInfo.Page IsNot Nothing Then
+            p = e.Location
+            curTab = MyTabHitInfo.Page
+        Else
+            p = System.Drawing.Point.Empty
+        End If
+    End Sub
+
     Private Sub ViewTabs_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles ViewTabs.MouseMove
         If e.Button = MouseButtons.Left Then
             ' p is the press point, and Point.Empty means no press has been recorded. A drag
@@ -510,7 +523,7 @@ Partial Public Class GridReportForm
             End If
         Catch Ex As Exception
             Me.Cursor = Cursors.Default
-            Globals.bsMessageBox(Ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(Ex.Message, , , "Error")
         Finally
             ' The status text is built even when an error occurred above. Example: "Total report
             ' load time: 120 ms (Record count: 5000)".
