@@ -31,6 +31,8 @@ Namespace DevExpress.XtraCharts
         Private m_PaletteName As String = ""
         Public Property AppearanceName As String
 
+        Private Shared ReadOnly s_Charts As New List(Of WeakReference)
+
         Public Event BoundDataChanged As EventHandler
         Public Event CustomDrawSeriesPoint(ByVal sender As Object, ByVal e As CustomDrawSeriesPointEventArgs)
 
@@ -39,6 +41,20 @@ Namespace DevExpress.XtraCharts
             m_Titles = New ChartCollection(Of ChartTitle)(Me)
             SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.UserPaint Or ControlStyles.ResizeRedraw, True)
             BackColor = Color.White
+            SyncLock s_Charts
+                s_Charts.Add(New WeakReference(Me))
+            End SyncLock
+        End Sub
+
+        ''' <summary>Redraws the charts shown, for a change in a part (view, label) that does not know its chart.</summary>
+        Friend Shared Sub RedrawAll()
+            SyncLock s_Charts
+                s_Charts.RemoveAll(Function(w) Not w.IsAlive)
+                For Each w As WeakReference In s_Charts
+                    Dim c As ChartControl = TryCast(w.Target, ChartControl)
+                    If c IsNot Nothing AndAlso c.IsHandleCreated Then c.Invalidate()
+                Next
+            End SyncLock
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
@@ -254,10 +270,8 @@ Namespace DevExpress.XtraCharts
         End Function
 
         Private Function FromTemplate(ByVal name As String) As Series
-            Dim s As New Series With {.Name = name, .View = m_Template.View, .Label = m_Template.Label, .PointOptions = m_Template.PointOptions,
-                                      .ArgumentDataMember = m_Template.ArgumentDataMember, .ArgumentScaleType = m_Template.ArgumentScaleType,
-                                      .ValueScaleType = m_Template.ValueScaleType}
-            s.ValueDataMembers.AddRange(m_Template.ValueDataMembers)
+            Dim s As New Series With {.Name = name}
+            s.CopyFrom(m_Template)
             Return s
         End Function
 
@@ -471,7 +485,7 @@ Namespace DevExpress.XtraCharts
                 For i As Integer = 0 To d.Points.Count - 1
                     Dim sweep As Single = CSng(share(i) * 360)
                     If sweep <= 0 Then Continue For
-                    Using path As New GraphicsPath, br As New SolidBrush(pal.ColorAt(i))
+                    Using path As New GraphicsPath, br As New SolidBrush(Color.FromArgb(255 - d.Series.View.Transparency, pal.ColorAt(i)))
                         path.AddPie(box, start, sweep)
                         Using region As New Region(path)
                             If hole Then
@@ -492,11 +506,6 @@ Namespace DevExpress.XtraCharts
                     End If
                     start += sweep
                 Next
-                If hole Then
-                    Using br As New SolidBrush(BackColor)
-                        g.FillEllipse(br, inner)
-                    End Using
-                End If
             Next
         End Sub
 
@@ -844,9 +853,10 @@ Namespace DevExpress.XtraCharts
                 g.Restore(state2)
                 For Each d As DrawnSeries In m_Drawn
                     If Not d.Series.Label.Visible Then Continue For
+                    If IsStacked(d.Series.View.Kind) Then Continue For
                     For i As Integer = 0 To d.Points.Count - 1
-                        Dim p As PointF = Map(X(d.Points(i)), If(d.Series.View.Kind = ViewType.FullStackedBar, 0, d.Points(i).Value))
-                        If d.Series.View.Kind <> ViewType.FullStackedBar Then ChartControl.DrawLabel(g, d.Series.Label, d.Labels(i), New PointF(p.X, p.Y - lineH))
+                        Dim p As PointF = Map(X(d.Points(i)), d.Points(i).Value)
+                        ChartControl.DrawLabel(g, d.Series.Label, d.Labels(i), New PointF(p.X, p.Y - lineH))
                     Next
                 Next
             End Sub
@@ -880,7 +890,7 @@ Namespace DevExpress.XtraCharts
             Private Sub DrawBars(ByVal g As Graphics, ByVal d As DrawnSeries, ByVal barSeries As List(Of DrawnSeries), ByVal stackUp As Dictionary(Of Double, Double), ByVal stackDown As Dictionary(Of Double, Double))
                 Dim kind As ViewType = d.Series.View.Kind
                 Dim share As Double() = If(kind = ViewType.FullStackedBar, Shares(m_Drawn, d), Nothing)
-                Using br As New SolidBrush(d.Color)
+                Using br As New SolidBrush(Color.FromArgb(255 - d.Series.View.Transparency, d.Color))
                     For i As Integer = 0 To d.Points.Count - 1
                         Dim p As SeriesPoint = d.Points(i)
                         Dim xv As Double = X(p)
@@ -902,7 +912,7 @@ Namespace DevExpress.XtraCharts
                         Dim r As RectangleF = RectangleF.FromLTRB(Math.Min(a.X, b.X), Math.Min(a.Y, b.Y), Math.Max(a.X, b.X), Math.Max(a.Y, b.Y))
                         g.FillRectangle(br, r)
                         g.DrawRectangle(Pens.White, r.X, r.Y, r.Width, r.Height)
-                        If kind = ViewType.FullStackedBar AndAlso d.Series.Label.Visible Then
+                        If IsStacked(kind) AndAlso d.Series.Label.Visible Then
                             Dim c As PointF = Map(xv, (y0 + y1) / 2)
                             ChartControl.DrawLabel(g, d.Series.Label, d.Labels(i), c)
                         End If
@@ -924,7 +934,7 @@ Namespace DevExpress.XtraCharts
                 If pts.Count = 0 Then Return
                 Dim spline As Boolean = kind = ViewType.Spline OrElse kind = ViewType.Spline3D OrElse kind = ViewType.SplineArea
                 If IsArea(kind) Then
-                    Using path As New GraphicsPath, br As New SolidBrush(Color.FromArgb(170, d.Color))
+                    Using path As New GraphicsPath, br As New SolidBrush(Color.FromArgb(Math.Min(170, 255 - d.Series.View.Transparency), d.Color))
                         Dim zero As Double = Math.Min(Math.Max(0, m_YMin), m_YMax)
                         path.AddLine(Map(X(sorted(0)), zero), pts(0))
                         If spline AndAlso pts.Count > 2 Then path.AddCurve(pts.ToArray()) Else path.AddLines(pts.ToArray())

@@ -141,6 +141,7 @@ Namespace DevExpress.XtraCharts
             End Get
             Set(ByVal value As SeriesViewBase)
                 m_View = value
+                ChartControl.RedrawAll()
             End Set
         End Property
 
@@ -150,6 +151,7 @@ Namespace DevExpress.XtraCharts
             End Get
             Set(ByVal value As SeriesLabelBase)
                 m_Label = value
+                ChartControl.RedrawAll()
             End Set
         End Property
 
@@ -168,9 +170,20 @@ Namespace DevExpress.XtraCharts
             End Get
         End Property
 
+        ''' <summary>Takes the template's view, label, point options and data members (for the series the chart makes).</summary>
+        Friend Sub CopyFrom(ByVal template As SeriesBase)
+            m_View = template.m_View
+            m_Label = template.m_Label
+            m_PointOptions = template.m_PointOptions
+            ArgumentDataMember = template.ArgumentDataMember
+            ArgumentScaleType = template.ArgumentScaleType
+            ValueScaleType = template.ValueScaleType
+            m_ValueDataMembers.AddRange(template.m_ValueDataMembers)
+        End Sub
+
         ''' <summary>Puts a new view of the given type in place of the current one.</summary>
         Public Sub ChangeView(ByVal type As ViewType)
-            m_View = SeriesViewBase.Create(type)
+            View = SeriesViewBase.Create(type)
         End Sub
     End Class
 
@@ -298,9 +311,26 @@ Namespace DevExpress.XtraCharts
 #End Region
 
 #Region " Views "
+    ''' <summary>A view drawn see-through: 0 opaque to 255 transparent (its bars, areas and slices).</summary>
+    Public Interface ISupportTransparency
+        Property Transparency As Byte
+    End Interface
+
     Public MustInherit Class SeriesViewBase
         Inherits ChartElement
+        Implements ISupportTransparency
         Private ReadOnly m_Kind As ViewType
+        Private m_Transparency As Byte
+
+        Public Property Transparency As Byte Implements ISupportTransparency.Transparency
+            Get
+                Return m_Transparency
+            End Get
+            Set(ByVal value As Byte)
+                m_Transparency = value
+                ChartControl.RedrawAll()
+            End Set
+        End Property
 
         Protected Sub New(ByVal kind As ViewType)
             m_Kind = kind
