@@ -342,7 +342,7 @@ Namespace DevExpress.XtraCharts
                     Dim e As New CustomDrawSeriesPointEventArgs(d.Series, p, text, If(view.IsPie, p.Argument, d.Series.Name))
                     RaiseEvent CustomDrawSeriesPoint(Me, e)
                     d.Labels.Add(e.LabelText)
-                    d.LegendTexts.Add(e.LegendText)
+                    d.LegendTexts.Add(If(e.LegendText, ""))
                 Next
             Next
         End Sub
