@@ -1446,13 +1446,13 @@ Public Class DataSetBuilder
     ''' Warnings are skipped and each error is listed as "text[Line: n]", e.g. "Missing )[Line:
     ''' 12]". When only warnings exist, no box is shown.
     ''' </summary>
-    Private Sub CompilerError(ByVal cro As CompilationReturnObject)
+    Private Sub CompilerError(ByVal cro As PelreTo.PririRia.CompilationReturnObject)
         ' Lots of information appears in the compiler error list.  We will
         ' only show the error portion.  This assumes that in the QDCreator
         ' when we compiled that we had already examined the errors collection
         ' and understood why the report design was not working...
 
-        Dim cError As CRCompilerError = Nothing
+        Dim cError As PelreTo.PririRia.CRCompilerError = Nothing
         Dim msg As String = ""
         Dim cr As String = vbCrLf
 
