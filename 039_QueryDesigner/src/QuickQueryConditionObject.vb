@@ -204,7 +204,7 @@ Public Class QuickQueryConditionObject
 
 
                     connObject = New LanreVex.ConnectionObject
-                    connObject.ConnectionType = conn.ConnectionType
+                    connObject.ConnectionType = CType([Enum].Parse(GetType(LanreVex.ConnectionTypes), conn.ConnectionType.ToString), LanreVex.ConnectionTypes)
                     connObject.Catalog = conn.Catalog
                     connObject.Driver = conn.Driver
                     connObject.OtherParams = conn.OtherParams
@@ -266,7 +266,7 @@ Public Class QuickQueryConditionObject
                                 RaiseEvent ConditionUpdated(Me)
                             Else
 
-                                SelectedValues = New SelectFieldValuesCheckbox(connObject.ConnectionType)
+                                SelectedValues = New SelectFieldValuesCheckbox(conn.ConnectionType)
                                 SelectedValues.InitSelectedValues = Me.m_SelectedValues
                                 SelectedValues.DataSource = dtFieldValues
                                 SelectedValues.ShowDialog()
