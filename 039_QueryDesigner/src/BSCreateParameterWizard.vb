@@ -721,7 +721,7 @@ Public Class BSCreateParameterWizard
                 ' connection's fields are copied across one by one.
                 dsConnection = New NorteVo.LanreVex.ConnectionObject
 
-                dsConnection.ConnectionType = tmpReturnObject.RuntimeConnectionObj.ConnectionType
+                dsConnection.ConnectionType = CType([Enum].Parse(GetType(NorteVo.LanreVex.ConnectionTypes), tmpReturnObject.RuntimeConnectionObj.ConnectionType.ToString), NorteVo.LanreVex.ConnectionTypes)
                 dsConnection.Catalog = tmpReturnObject.RuntimeConnectionObj.Catalog
                 dsConnection.Driver = tmpReturnObject.RuntimeConnectionObj.Driver
                 dsConnection.OtherParams = tmpReturnObject.RuntimeConnectionObj.OtherParams

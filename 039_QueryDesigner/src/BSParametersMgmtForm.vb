@@ -778,7 +778,7 @@ keep_loopin:
                 q.RuntimeConnectionObj = querymgr.WorldDocument.GetConnectionObject
                 WebService = New NorteVo.LanreVex.ConnectionObject
 
-                WebService.ConnectionType = q.RuntimeConnectionObj.ConnectionType
+                WebService.ConnectionType = CType([Enum].Parse(GetType(NorteVo.LanreVex.ConnectionTypes), q.RuntimeConnectionObj.ConnectionType.ToString), NorteVo.LanreVex.ConnectionTypes)
                 WebService.Catalog = q.RuntimeConnectionObj.Catalog
                 WebService.Driver = q.RuntimeConnectionObj.Driver
                 WebService.OtherParams = q.RuntimeConnectionObj.OtherParams

@@ -116,7 +116,7 @@ Partial Public Class ConditionBuilder
                 ' copied across one by one; a new setting on the local type is not sent unless
                 ' it is added here.
                 With ConnObject
-                    .ConnectionType = Me.WorldConnectionObject.ConnectionType
+                    .ConnectionType = CType([Enum].Parse(GetType(NorteVo.LanreVex.ConnectionTypes), Me.WorldConnectionObject.ConnectionType.ToString), NorteVo.LanreVex.ConnectionTypes)
                     .Catalog = Me.WorldConnectionObject.Catalog
                     .Driver = Me.WorldConnectionObject.Driver
                     .OtherParams = Me.WorldConnectionObject.OtherParams

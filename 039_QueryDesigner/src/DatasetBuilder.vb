@@ -710,7 +710,7 @@ Public Class DataSetBuilder
 
                 co = New LanreVex.ConnectionObject
 
-                co.ConnectionType = obj.QueryDoc.RuntimeConnectionObj.ConnectionType
+                co.ConnectionType = CType([Enum].Parse(GetType(NorteVo.LanreVex.ConnectionTypes), obj.QueryDoc.RuntimeConnectionObj.ConnectionType.ToString), NorteVo.LanreVex.ConnectionTypes)
                 co.Catalog = obj.QueryDoc.RuntimeConnectionObj.Catalog
                 co.Driver = obj.QueryDoc.RuntimeConnectionObj.Driver
                 co.OtherParams = obj.QueryDoc.RuntimeConnectionObj.OtherParams

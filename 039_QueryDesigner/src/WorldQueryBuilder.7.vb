@@ -443,7 +443,7 @@ Partial Public Class WorldQueryBuilder
                     ' The service takes its own ConnectionObject type, so each field of the local
                     ' connection is copied across one by one.
                     Dim ActualCO As NorteVo.LanreVex.ConnectionObject = New NorteVo.LanreVex.ConnectionObject
-                    ActualCO.ConnectionType = ado.ConnectionType
+                    ActualCO.ConnectionType = CType([Enum].Parse(GetType(NorteVo.LanreVex.ConnectionTypes), ado.ConnectionType.ToString), NorteVo.LanreVex.ConnectionTypes)
                     ActualCO.Catalog = ado.Catalog
                     ActualCO.Driver = ado.Driver
                     ActualCO.OtherParams = ado.OtherParams

@@ -2509,7 +2509,7 @@ Public Class DatasetDocumentManager
                                 ' up.
                                 bsWs.Timeout = (QueryTimeoutValueSeconds + 10) * 1000 ' timeout a little longer than the query
                                 ConnObj = New NorteVo.LanreVex.ConnectionObject
-                                ConnObj.ConnectionType = dsq.QueryDoc.RuntimeConnectionObj.ConnectionType
+                                ConnObj.ConnectionType = CType([Enum].Parse(GetType(NorteVo.LanreVex.ConnectionTypes), dsq.QueryDoc.RuntimeConnectionObj.ConnectionType.ToString), NorteVo.LanreVex.ConnectionTypes)
                                 ConnObj.Catalog = dsq.QueryDoc.RuntimeConnectionObj.Catalog
                                 ConnObj.Driver = dsq.QueryDoc.RuntimeConnectionObj.Driver
                                 ConnObj.OtherParams = dsq.QueryDoc.RuntimeConnectionObj.OtherParams
