@@ -591,7 +591,7 @@ Partial Public Class WorldQueryBuilder
     End Sub
 
 
-    Private Sub btnImportWorld_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnImportWorld_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnImportWorld.Click
         ImportWorld()
     End Sub
 
