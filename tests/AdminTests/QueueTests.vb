@@ -7,36 +7,48 @@ Imports Xunit
 ' each copied to and started at the least busy execution location.
 Public Class QueueTests
 
-    <Fact>
-    Public Sub QueueHost_RunsUpToTheLimitEachAtTheLeastBusyLocation()
-        Dim bin As String = AppDomain.CurrentDomain.BaseDirectory
-        For Each f As String In Directory.GetFiles(bin, "*DSQUEUE.DB")
+    ' A fresh DSQUEUE.DB beside the tests, the limit in BlueSkyConfig.xml and one execution location per name
+    ' (root & name & "/"); returns the temp root.
+    Private Shared Function NewQueue(ByVal limit As Integer, ByVal ParamArray locs() As String) As String
+        For Each f As String In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*DSQUEUE.DB")
             File.Delete(f)
         Next
         Dim root As String = Path.Combine(Path.GetTempPath(), "queue_" & Guid.NewGuid().ToString("N")) & "/"
-
         Dim init As New CRServerInit.CR.CRServerInitFile()
-        init.ConfigSettings.NumberOfConcurrentRunningReports = 2
+        init.ConfigSettings.NumberOfConcurrentRunningReports = limit
         Assert.True(init.WriteConfigFile())
         init.Cleanup()
+        Dim fns As New CRAdmin.CRAdmin.JobExecutionLocationFunctions
+        fns.Locations = New CRAdmin.CRAdmin.JobExecutionLocations
+        For Each l As String In locs
+            fns.Locations.Add(New CRAdmin.CRAdmin.JobExecutionLocation(root & l & "/", "Loc " & l))
+        Next
+        fns.WriteLocationsFile()
+        Return root
+    End Function
 
-        Dim locs As New CRAdmin.CRAdmin.JobExecutionLocationFunctions
-        locs.Locations = New CRAdmin.CRAdmin.JobExecutionLocations
-        locs.Locations.Add(New CRAdmin.CRAdmin.JobExecutionLocation(root & "L1/", "Loc 1"))
-        locs.Locations.Add(New CRAdmin.CRAdmin.JobExecutionLocation(root & "L2/", "Loc 2"))
-        locs.WriteLocationsFile()
+    ' Queues a shell script job.sh in its own folder jobDir.
+    Private Shared Sub AddJob(ByVal adder As QueueDataFunctions, ByVal name As String, ByVal jobDir As String, ByVal script As String)
+        Directory.CreateDirectory(jobDir)
+        File.WriteAllText(jobDir & "job.sh", "#!/bin/sh" & vbLf & script & vbLf)
+        Process.Start("chmod", "+x " & jobDir & "job.sh").WaitForExit()
+        adder.AddQueueJob(New QueueData(name, "JOB", "alice", "job.sh", "", jobDir))
+    End Sub
 
+    Private Shared Sub Service(ByVal svc As CRQueueService.CRQueueService, ByVal name As String, ByVal args As Object())
+        GetType(CRQueueService.CRQueueService).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(svc, args)
+    End Sub
+
+    <Fact>
+    Public Sub QueueHost_RunsUpToTheLimitEachAtTheLeastBusyLocation()
+        Dim root As String = NewQueue(2, "L1", "L2")
         Dim adder As New QueueDataFunctions
         For i As Integer = 1 To 3
-            Dim jobDir As String = root & "job" & i & "/"
-            Directory.CreateDirectory(jobDir)
-            File.WriteAllText(jobDir & "job.sh", "#!/bin/sh" & vbLf & "sleep 20" & vbLf)
-            Process.Start("chmod", "+x " & jobDir & "job.sh").WaitForExit()
-            adder.AddQueueJob(New QueueData("Job" & i, "JOB", "alice", "job.sh", "", jobDir))
+            AddJob(adder, "Job" & i, root & "job" & i & "/", "sleep 20")
         Next
 
         Dim svc As New CRQueueService.CRQueueService
-        GetType(CRQueueService.CRQueueService).GetMethod("OnStart", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(svc, New Object() {New String() {}})
+        Service(svc, "OnStart", New Object() {New String() {}})
         Try
             Dim check As New QueueDataFunctions
             Dim running As New List(Of String)
@@ -47,12 +59,38 @@ Public Class QueueTests
             Next
             Assert.Equal(1, queued)
             running.Sort()
-            Assert.Equal(New String() {"Loc 1", "Loc 2"}, running.ToArray)
+            Assert.Equal(New String() {"Loc L1", "Loc L2"}, running.ToArray)
             Assert.Single(Directory.GetDirectories(root & "L1/Cache/"))
             Assert.Single(Directory.GetDirectories(root & "L2/Cache/"))
         Finally
-            GetType(CRQueueService.CRQueueService).GetMethod("OnStop", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(svc, Nothing)
+            Service(svc, "OnStop", Nothing)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub QueueHost_FinishesAnExitedJobCopiesItsOutputBackAndKeepsItsPath()
+        Dim root As String = NewQueue(2, "L1")
+        Dim jobDir As String = root & "job/"
+        AddJob(New QueueDataFunctions, "Job", jobDir, "cd ""$(dirname ""$0"")"" && sleep 1 && echo done > out.txt")
+
+        Dim svc As New CRQueueService.CRQueueService
+        Service(svc, "OnStart", New Object() {New String() {}})
+        Dim rows As DataTable = Nothing
+        Try
+            ' The host looks at its running jobs every 10 seconds.
+            For i As Integer = 1 To 30
+                Threading.Thread.Sleep(1000)
+                rows = New QueueDataFunctions().GetQueueDataTable("Finished", "*")
+                If rows.Rows.Count > 0 Then Exit For
+            Next
+        Finally
+            Service(svc, "OnStop", Nothing)
+        End Try
+        Assert.Single(rows.Rows)
+        Assert.Equal(jobDir & "\", CStr(rows.Rows(0)("OriginalPath")))
+        Assert.StartsWith(root & "L1/\Cache\Job", CStr(rows.Rows(0)("ExecutionPath")))
+        Assert.Equal("done", File.ReadAllText(jobDir & "out.txt").Trim)
+        Assert.Empty(Directory.GetDirectories(root & "L1/Cache/"))
     End Sub
 
 End Class

@@ -655,8 +655,8 @@ Namespace QueueManagement
     End Function
 
     ''' <summary>
-    ''' Returns True while a process with m_PID still exists and False once it is gone. On the first
-    ''' False it copies results back and marks the job Finished.
+    ''' Returns True while the process with m_PID is still running and False once it has exited or
+    ''' is gone. On the first False it copies results back and marks the job Finished.
     ''' </summary>
     Public Function IsJobFinished() As Boolean
 
@@ -674,8 +674,8 @@ Namespace QueueManagement
           oProcess = Nothing
         End Try
 
-        'Is our process runing?
-        If Not oProcess Is Nothing Then
+        'Is our process runing? (an exited child can still be found by its id until its exit is seen)
+        If Not oProcess Is Nothing AndAlso Not oProcess.HasExited Then
           'Yes. Return true
           bReturnStatus = True
           m_Status = QueueStatus.Running
@@ -938,10 +938,10 @@ Namespace QueueManagement
         If SqlValue.Length > MaxLength Then
           SqlValue = SqlValue.Substring(0, MaxLength)
         End If
-        ' Backslashes are doubled before quotes are doubled, for a backslash-escaping SQL dialect.
-        ' Example: C:\Jobs\O'Neil becomes 'C:\\Jobs\\O''Neil'. Truncation happens first, so the
+        ' Only quotes are doubled: the queue is an SQLite file, which keeps backslashes as written.
+        ' Example: C:\Jobs\O'Neil becomes 'C:\Jobs\O''Neil'. Truncation happens first, so the
         ' stored text is at most MaxLength characters, but the literal can be longer.
-        Return "'" & SqlValue.Replace("\", "\\").Replace("'", "''") & "'"
+        Return "'" & SqlValue.Replace("'", "''") & "'"
       End If
 
     End Function
