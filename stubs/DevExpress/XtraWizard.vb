@@ -131,7 +131,9 @@ Namespace DevExpress.XtraWizard
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
+        ' The designer sets the pages' text after adding them: the first page's title shows once it is set.
         Public Sub EndInit() Implements ISupportInitialize.EndInit
+            SelectedPage = m_Selected
         End Sub
     End Class
 End Namespace
