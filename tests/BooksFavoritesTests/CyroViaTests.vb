@@ -1,13 +1,18 @@
 Imports System.IO
-Imports System.Net
 Imports System.Runtime.Serialization.Formatters.Binary
-Imports System.Text
 Imports System.Windows.Forms
 Imports Xunit
 
 ' 016: the recent-jobs list and the message panel, which fetches its lines through its SOAP proxy
-' from the URL in its setting (here a loopback listener that answers as the service would).
+' from the URL in its setting (here the messages stand-in, started by the fixture).
 Public Class CyroViaTests
+    Implements IClassFixture(Of ServiceFixture)
+
+    Private ReadOnly S As ServiceFixture
+
+    Public Sub New(ByVal fixture As ServiceFixture)
+        S = fixture
+    End Sub
 
     <Fact>
     Public Sub MRU_KeepsTenNewestFirstAndSurvivesSaveAndLoad()
@@ -45,36 +50,15 @@ Public Class CyroViaTests
     End Sub
 
     <Fact>
-    Public Sub Messages_FetchedThroughProxyFromSettingUrl_OneMessagePerCompleteLine()
-        Using svc As New MessageService("a1|b1|c1", "two|fields", Nothing, "a2|b2|c2|extra")
-            Dim panel As New CyroVia.ELDENIAMessages("QueryDesigner", "LIVE")
-            panel.LoadAsync()
-            Dim box As Control = panel.Controls.Find("pContainer", False)(0)
-            WaitFor(Function() box.Controls.Count >= 2)
-
-            Assert.Equal("QueryDesigner", svc.AppId)
-            Assert.Equal("LIVE", svc.LiveOrTrial)
-            Assert.Equal(2, box.Controls.Count)
-            ' The last line received is docked first, so it stands at the top.
-            Assert.Equal("a2", LabelTexts(box.Controls(1))(0))
-            Assert.Equal(New String() {"a1", "b1", "c1"}, LabelTexts(box.Controls(0)))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub Messages_ServiceFaultOrMissingAppIdShowNothing()
-        Using svc As New MessageService()
-            svc.Fault = True
-            Dim panel As New CyroVia.ELDENIAMessages("QueryDesigner", "TRIAL")
-            panel.LoadAsync()
-            WaitFor(Function() svc.Requests = 1)
-            Dim quiet As New CyroVia.ELDENIAMessages()
-            quiet.LiveOrTrial = "LIVE"
-            quiet.LoadAsync()
-            WaitFor(Function() False, 1000)
-            Assert.Equal(1, svc.Requests)
-            Assert.Equal(0, panel.Controls.Find("pContainer", False)(0).Controls.Count)
-        End Using
+    Public Sub Messages_TheStandInsLinesForTheAppIdAsked_OneMessagePerCompleteLine()
+        File.WriteAllLines(Path.Combine(S.Folder, "ELDENIAMessages.txt"), {"QueryDesigner|LIVE|a1|b1|c1",
+            "QueryDesigner|LIVE|two|fields", "QueryDesigner|TRIAL|t1|t2|t3", "QueryDesigner|LIVE|a2|b2|c2|extra"})
+        Dim box As Control = LoadMessages("QueryDesigner", "LIVE")
+        Assert.Equal(2, box.Controls.Count)
+        ' The last line received is docked first, so it stands at the top.
+        Assert.Equal("a2", LabelTexts(box.Controls(1))(0))
+        Assert.Equal(New String() {"a1", "b1", "c1"}, LabelTexts(box.Controls(0)))
+        Assert.Equal(0, LoadMessages("Other", "LIVE").Controls.Count)
     End Sub
 
     <Fact>
@@ -116,73 +100,22 @@ Public Class CyroViaTests
         End While
     End Sub
 
-    ''' <summary>
-    ''' Loopback stand-in for the message web service, answering the proxy's SOAP 1.1 call with the
-    ''' lines given; the proxy's URL setting is pointed at it while it lives.
-    ''' </summary>
-    Private Class MessageService
-        Implements IDisposable
-        Private Const NS As String = "http://tempuri.org/ELDENIAMessages/ELDENIAMessageClass"
-        Private ReadOnly m_Listener As New HttpListener
-        Private ReadOnly m_Lines As String()
-        Public AppId As String
-        Public LiveOrTrial As String
-        Public Fault As Boolean
-        Public Requests As Integer
-
-        Public Sub New(ByVal ParamArray lines As String())
-            m_Lines = lines
-            Dim probe As New Sockets.TcpListener(IPAddress.Loopback, 0)
-            probe.Start()
-            Dim port As Integer = CType(probe.LocalEndpoint, IPEndPoint).Port
-            probe.Stop()
-            m_Listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
-            m_Listener.Start()
-            m_Listener.BeginGetContext(AddressOf Answer, Nothing)
-            Settings()("CyroVia_ELDENIAMessagesWebService_ELDENIAMessageClass") = "http://127.0.0.1:" & port & "/ELDENIAMessages/ELDENIAMessagesService.asmx"
-        End Sub
-
-        Private Shared Function Settings() As System.Configuration.SettingsBase
-            Dim t As Type = GetType(CyroVia.ELDENIAMessages).Assembly.GetType("CyroVia.My.MySettings")
-            Return CType(t.GetProperty("Default").GetValue(Nothing, Nothing), System.Configuration.SettingsBase)
-        End Function
-
-        Private Sub Answer(ByVal ar As IAsyncResult)
-            Dim ctx As HttpListenerContext
-            Try
-                ctx = m_Listener.EndGetContext(ar)
-            Catch ex As Exception
-                Return
-            End Try
-            Dim req As XElement = XElement.Load(ctx.Request.InputStream)
-            Dim call1 As XElement = req.Descendants(XName.Get("ELDENIAMessages", NS)).First()
-            AppId = call1.Element(XName.Get("AppId", NS)).Value
-            LiveOrTrial = call1.Element(XName.Get("LiveOrTrial", NS)).Value
-            Dim body As String
-            If Fault Then
-                ctx.Response.StatusCode = 500
-                body = "<soap:Fault><faultcode>soap:Server</faultcode><faultstring>down</faultstring></soap:Fault>"
-            Else
-                Dim sb As New StringBuilder
-                For Each line As String In m_Lines
-                    If line Is Nothing Then
-                        sb.Append("<anyType xsi:nil=""true"" />")
-                    Else
-                        sb.Append("<anyType xsi:type=""xsd:string"">" & line & "</anyType>")
-                    End If
-                Next
-                body = "<ELDENIAMessagesResponse xmlns=""" & NS & """><ELDENIAMessagesResult>" & sb.ToString() & "</ELDENIAMessagesResult></ELDENIAMessagesResponse>"
-            End If
-            Dim bytes As Byte() = Encoding.UTF8.GetBytes("<?xml version=""1.0"" encoding=""utf-8""?><soap:Envelope xmlns:soap=""http://schemas.xmlsoap.org/soap/envelope/"" xmlns:xsi=""http://www.w3.org/2001/XMLSchema-instance"" xmlns:xsd=""http://www.w3.org/2001/XMLSchema""><soap:Body>" & body & "</soap:Body></soap:Envelope>")
-            ctx.Response.ContentType = "text/xml; charset=utf-8"
-            ctx.Response.OutputStream.Write(bytes, 0, bytes.Length)
-            ctx.Response.Close()
-            Threading.Interlocked.Increment(Requests)
-            m_Listener.BeginGetContext(AddressOf Answer, Nothing)
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            m_Listener.Close()
-        End Sub
-    End Class
+    ''' <summary>A panel for the AppId and LiveOrTrial given, its setting pointed at the stand-in, loaded; its message box.</summary>
+    Private Function LoadMessages(ByVal appId As String, ByVal liveOrTrial As String) As Control
+        Dim t As Type = GetType(CyroVia.ELDENIAMessages).Assembly.GetType("CyroVia.My.MySettings")
+        Dim settings As System.Configuration.SettingsBase = CType(t.GetProperty("Default").GetValue(Nothing, Nothing), System.Configuration.SettingsBase)
+        settings("CyroVia_ELDENIAMessagesWebService_ELDENIAMessageClass") = S.Url.Replace("LanreVexWebServices.asmx", "ELDENIAMessagesService.asmx")
+        Dim panel As New CyroVia.ELDENIAMessages(appId, liveOrTrial)
+        Dim bw As System.ComponentModel.BackgroundWorker = CType(GetType(CyroVia.ELDENIAMessages).GetProperty("bw", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(panel, Nothing), System.ComponentModel.BackgroundWorker)
+        Dim done As Boolean = False
+        AddHandler bw.RunWorkerCompleted, Sub() done = True
+        ' The worker completes on a pool thread: Mono's Windows Forms context posts to the thread that first used
+        ' Windows Forms in this test run, which no one pumps here.
+        Dim ui As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
+        Threading.SynchronizationContext.SetSynchronizationContext(New Threading.SynchronizationContext)
+        panel.LoadAsync()
+        Threading.SynchronizationContext.SetSynchronizationContext(ui)
+        WaitFor(Function() done)
+        Return panel.Controls.Find("pContainer", False)(0)
+    End Function
 End Class

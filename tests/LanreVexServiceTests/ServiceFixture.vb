@@ -27,6 +27,8 @@ Public Class ServiceFixture
         Directory.CreateDirectory(Path.Combine(Folder, "bin"))
         File.Copy(Path.Combine(source, "LanreVexWebServices.asmx"), Path.Combine(Folder, "LanreVexWebServices.asmx"))
         File.Copy(Path.Combine(source, "Web.config"), Path.Combine(Folder, "Web.config"))
+        File.Copy(Path.Combine(source, "ELDENIAMessagesService.asmx"), Path.Combine(Folder, "ELDENIAMessagesService.asmx"))
+        File.Copy(Path.Combine(source, "ELDENIAMessages.txt"), Path.Combine(Folder, "ELDENIAMessages.txt"))
         For Each f As String In Directory.GetFiles(Path.Combine(source, "bin"))
             File.Copy(f, Path.Combine(Folder, "bin", Path.GetFileName(f)))
         Next
