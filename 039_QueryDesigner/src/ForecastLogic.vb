@@ -233,7 +233,7 @@ Public Class ForecastLogic
         SettingsEx.bManualTransform = 0
         SettingsEx.eDefaultXSeas = FpLib.EnumSeasonal.additive
         SettingsEx.eModelMode = FpLib.EnumModelMode.MODE_AUTO
-        SettingsEx.eSeasSimp = FpLib.EnumModelMode.MODE_XSZL
+        SettingsEx.eSeasSimp = FpLib.EnumModelMode.MODE_AUTO
         SettingsEx.nSeasSimpBucketSize = 1
         ' This copies the series' current nPpc, not m_PeriodsPerCycle. Before RunTheForecast it is
         ' the value of a freshly constructed clsSeries.
