@@ -16,7 +16,7 @@ Namespace FpLib
 
         ''' <summary>nLen history periods and nHorizon forecast periods; nPpy periods make a year, nPpc a season's cycle.
         ''' Points, Upper, Lower, Events and Index cover nLen + nHorizon periods, Safety the horizon, Corrected the
-        ''' history. Weights and Events may be Nothing.</summary>
+        ''' history. Weights and Events may be Nothing; the fits weigh every period alike.</summary>
         Public Sub Initialize(ByVal nLen As Integer, ByVal nHorizon As Integer, ByVal nPpy As Integer, ByVal nPpc As Integer,
                               ByVal history As Double(), ByVal events As Double(), ByVal points As Double(),
                               ByVal upper As Double(), ByVal lower As Double(), ByVal safety As Double(),

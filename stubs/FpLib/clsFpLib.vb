@@ -6,7 +6,8 @@
 ' binomial by the history's mean and variance), the very simple last-year models, and expert selection of the
 ' family with the lowest BIC of its one-step errors on the history. Event periods get an additive or multiplicative
 ' index per event code; outliers are detected and corrected by their residual's distance in standard deviations.
-' The licence calls refuse: no key is kept and no licence is ever valid; the forecast runs, as the callers expect.
+' The licence calls refuse: no key is kept and no licence is ever valid. The forecast does not ask for one: the
+' callers ignore GetValidLicense's answer, as the first commit has it.
 Imports System.Collections.Generic
 
 Namespace FpLib
@@ -40,11 +41,24 @@ Namespace FpLib
             Dim curve As Integer = If(cf Is Nothing, 0, cf.iCurve)
             Dim e As New Engine With {.M = m, .Ppy = If(series.nPpy > 0, series.nPpy, m), .H = h, .S = settings, .Curve = curve}
 
-            Dim fit As Fit = e.FitFamily(settings.iModelFamily, y)
+            ' Events: the history is first fitted with each event period replaced by the mean of its nearest periods
+            ' without an event; each event code's index is the mean residual (or ratio) of its periods against that
+            ' fit. The history without the events' effect is then fitted.
+            Dim masked As Double() = CType(y.Clone(), Double())
+            For t As Integer = 0 To n - 1
+                If ev(t) <> 0 Then
+                    Dim b As Integer = t - 1, a As Integer = t + 1
+                    While b >= 0 AndAlso ev(b) <> 0
+                        b -= 1
+                    End While
+                    While a < n AndAlso ev(a) <> 0
+                        a += 1
+                    End While
+                    If b >= 0 OrElse a < n Then masked(t) = If(b < 0, y(a), If(a >= n, y(b), (y(a) + y(b)) / 2))
+                End If
+            Next
+            Dim fit As Fit = e.FitFamily(settings.iModelFamily, masked)
             If fit Is Nothing Then Return 2
-
-            ' Events: one index per event code, the mean residual (or ratio) of its history periods; the history
-            ' without the events is fitted again.
             Dim mult As Boolean = settings.eDefaultXSeas = EnumSeasonal.multiplicative
             Dim xsi As New Dictionary(Of Double, Double)
             For t As Integer = 0 To n - 1
@@ -74,9 +88,10 @@ Namespace FpLib
             End If
 
             ' Outliers: a residual further from the residuals' mean than dSigmaThreshold standard deviations.
-            ' Detection records them; correction replaces them by the fitted value and fits again.
+            ' Detection records them; correction replaces them by the fitted value and fits again. An intermittent
+            ' history has none: each of its demands stands far from the zeros around it.
             Dim found As New List(Of strOutlierStat)
-            If settings.Outlier.eLogic <> EnumOutlierLogic.OUTLIER_LOGIC_NONE Then
+            If settings.Outlier.eLogic <> EnumOutlierLogic.OUTLIER_LOGIC_NONE AndAlso Not Engine.Intermittent(y) Then
                 For it As Integer = 1 To settings.Outlier.nMaxIterations
                     Dim mean As Double = 0, sd As Double = 0
                     For t As Integer = 0 To n - 1
@@ -212,15 +227,18 @@ Namespace FpLib
             Return Nothing
         End Function
 
+        ''' <summary>At least 30 percent of the periods without demand, and some demand.</summary>
+        Friend Shared Function Intermittent(ByVal y As Double()) As Boolean
+            Dim zeros As Integer = Array.FindAll(y, Function(v) v = 0).Length
+            Return zeros >= 0.3 * y.Length AndAlso zeros < y.Length
+        End Function
+
+        ''' <summary>Every family that needs no settings of its own: Croston only for an intermittent history, the
+        ''' discrete distributions only for counts. The lowest BIC wins.</summary>
         Private Function Expert(ByVal y As Double()) As Fit
-            Dim zeros As Integer = 0, counts As Boolean = True
-            For Each v As Double In y
-                If v = 0 Then zeros += 1
-                If v < 0 OrElse v <> Math.Floor(v) Then counts = False
-            Next
             Dim all As New List(Of Fit) From {Smoothing(y, "*"c, "*"c), BoxJenkins(y), MovingAverage(y), CurveFit(y, 0)}
-            If zeros >= 0.3 * y.Length AndAlso zeros < y.Length Then all.Add(Croston(y))
-            If counts Then all.Add(Discrete(y))
+            If Intermittent(y) Then all.Add(Croston(y))
+            If Array.TrueForAll(y, Function(v) v >= 0 AndAlso v = Math.Floor(v)) Then all.Add(Discrete(y))
             Return Best(all)
         End Function
 
