@@ -64,6 +64,13 @@ Public Class CRCompilerErrorCollection
         Return Value
     End Function
 
+    ''' <summary>The web service hands the errors on as XML, which reads a collection through its indexer.</summary>
+    Default Public ReadOnly Property Item(ByVal idx As Integer) As CRCompilerError
+        Get
+            Return CType(InnerList(idx), CRCompilerError)
+        End Get
+    End Property
+
     ''' <summary>
     ''' Adds one CRCompilerError for each of the compiler's errors and warnings.
     ''' </summary>

@@ -310,11 +310,11 @@ Partial Public Class LanreVexWebServices
 #Region "Shares, descriptions, recent workbooks, KPI package"
 
     ''' <summary>The documents of a type shared with a user, by name or through a role, each once (the explorer keys them by LOCATION).</summary>
-    Private Function Shares(ByVal tableName As String, ByVal objectType As String, ByVal user As String, Optional ByVal appName As String = Nothing) As DataSet
-        Return Rows(tableName, "SELECT DISTINCT O.OBJECT_ID AS ID, O.NAME, O.DESCRIPTION, U.USER_NAME AS OWNER, @p2 || O.PATH AS LOCATION" &
-            " FROM SHARES S JOIN OBJECTS O ON O.OBJECT_ID = S.OBJECT_ID LEFT JOIN USERS U ON U.USER_ID = O.OWNER_ID WHERE O.OBJECT_TYPE = @p0" &
-            " AND (S.SHARED_WITH = @p1 OR S.SHARED_WITH IN (SELECT R.ROLE_NAME FROM ROLES R JOIN USER_ROLES UR ON UR.ROLE_ID = R.ROLE_ID JOIN USERS X ON X.USER_ID = UR.USER_ID WHERE X.USER_NAME = @p1))" &
-            " AND (@p3 IS NULL OR S.APP_NAME = @p3) ORDER BY O.NAME", objectType, user, Home(), appName)
+    Private Function Shares(ByVal tableName As String, ByVal objectType As String, ByVal user As String, Optional ByVal appName As String = Nothing,
+                            Optional ByVal idColumn As String = "ID") As DataSet
+        Return Rows(tableName, "SELECT DISTINCT O.OBJECT_ID AS " & idColumn & ", O.NAME, O.DESCRIPTION, O.GROUP_NAME, U.USER_NAME AS OWNER, @p2 || O.PATH AS LOCATION" &
+            " FROM SHARES S JOIN OBJECTS O ON O.OBJECT_ID = S.OBJECT_ID LEFT JOIN USERS U ON U.USER_ID = O.OWNER_ID WHERE O.OBJECT_TYPE = @p1" &
+            " AND " & SharedWithUser & " AND (@p3 IS NULL OR S.APP_NAME = @p3) ORDER BY O.NAME", user, objectType, Home(), appName)
     End Function
 
     <WebMethod()>
@@ -340,13 +340,13 @@ Partial Public Class LanreVexWebServices
         Return Rows("METADATA", "SELECT OBJECT_ID AS ID, NAME, DESCRIPTION, @p1 || PATH AS LOCATION FROM OBJECTS WHERE PATH LIKE @p0 || '/%' ORDER BY PATH", folder, Home())
     End Function
 
-    ''' <summary>The workbooks most recently shared with the user, newest first.</summary>
+    ''' <summary>The workbooks most recently shared with the user (AddLatestSharedWorkbook), newest first.</summary>
     <WebMethod()>
     Public Function GetLatestSharedWorkbooks(ByVal UserId As Integer, ByVal cert As String) As DataSet
         Return Rows("LATESTSHARES", "SELECT O.OBJECT_ID AS RPT_ID, O.NAME AS RPT_NAME, U.USER_NAME AS OWNER, @p1 || O.PATH AS LOCATION," &
-            " CAST(REPLACE(REPLACE(REPLACE(S.SHARED_ON, '-', ''), ':', ''), 'T', '') AS INTEGER) AS SHARED_ON, O.DESCRIPTION AS RPT_DESCRIPTION" &
-            " FROM SHARES S JOIN OBJECTS O ON O.OBJECT_ID = S.OBJECT_ID LEFT JOIN USERS U ON U.USER_ID = O.OWNER_ID WHERE O.OBJECT_TYPE = 'OLAPREPORT'" &
-            " AND S.SHARED_WITH = (SELECT USER_NAME FROM USERS WHERE USER_ID = @p0) ORDER BY S.SHARED_ON DESC LIMIT 20", UserId, Home())
+            " CAST(L.SHARED_ON AS INTEGER) AS SHARED_ON, O.DESCRIPTION AS RPT_DESCRIPTION FROM LATEST_SHARES L JOIN OBJECTS O ON O.OBJECT_ID = L.REPORT_ID" &
+            " LEFT JOIN USERS U ON U.USER_ID = O.OWNER_ID WHERE L.USER_NAME = (SELECT USER_NAME FROM USERS WHERE USER_ID = @p0)" &
+            " ORDER BY L.SHARED_ON DESC LIMIT " & LatestSharesKept, UserId, Home())
     End Function
 
     ''' <summary>The user's KPI spreadsheets (KPISpreadsheets\<user> under the data folder) as a Base64 zip, or "[NONE]".</summary>

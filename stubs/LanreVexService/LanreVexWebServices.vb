@@ -1,8 +1,9 @@
 ' Stand-in for the LanreVex web service (SOAP, namespace http://tempuri.org/), written from the LanreVexWebServices
 ' proxy's signatures and from how its callers read the replies: "[OK]<sep>field<sep>..." or "[ERROR]<sep>message"
 ' strings (the separator comes from Ping), and DataSets holding one table named as the callers test it.
-' This file: connection, sign-on, users and roles, and the alert consoles' methods. The explorer's methods are in
-' LanreVexWebServices.2.vb. Every method takes the caller's per-call token "cert"; the stand-in does not read it.
+' This file: connection, sign-on, users and roles, and the alert consoles' methods. The others: .2 the explorer, .3
+' worlds, queries and query groups, .4 datasets, application documents, editors and performance books, .5 profiles,
+' roles and access rights, .6 shares, alerts, mail and statistics, .7 the ZENTAVIO methods (the CR job server). Every method takes the caller's per-call token "cert"; the stand-in does not read it.
 Imports System.Web.Services
 
 <WebService(Namespace:="http://tempuri.org/")>
@@ -79,7 +80,7 @@ Partial Public Class LanreVexWebServices
 
     <WebMethod()>
     Public Function GetUserById(ByVal UserId As Integer, ByVal cert As String) As DataSet
-        Return Rows("USERS", "SELECT USER_ID, USER_NAME, FIRST_NAME, LAST_NAME, EMAIL, IS_SYSADMIN FROM USERS WHERE USER_ID = @p0", UserId)
+        Return Rows("USERS", "SELECT USER_ID, USER_NAME, FIRST_NAME, LAST_NAME, EMAIL, DESCRIPTION, IS_SYSADMIN FROM USERS WHERE USER_ID = @p0", UserId)
     End Function
 
     ''' <summary>Read with Parsers.GetObjectId.</summary>
@@ -100,12 +101,15 @@ Partial Public Class LanreVexWebServices
 
     <WebMethod()>
     Public Function GetUsers(ByVal cert As String) As DataSet
-        Return Rows("USERS", "SELECT USER_ID, USER_NAME, FIRST_NAME, LAST_NAME, EMAIL, IS_SYSADMIN FROM USERS ORDER BY USER_NAME")
+        Return Rows("USERS", "SELECT USER_ID, USER_NAME, FIRST_NAME, LAST_NAME, EMAIL, DESCRIPTION, IS_SYSADMIN FROM USERS ORDER BY USER_NAME")
     End Function
+
+    ''' <summary>A role's columns as the security windows read them; the flags are -1 for yes.</summary>
+    Private Const RoleColumns As String = "R.ROLE_ID, R.ROLE_NAME, R.ROLE_DESCRIPTION, R.SYSTEM_ADMIN, R.OBJECT_ADMINISTRATOR, R.OBJECT_DESIGNER, R.OBJECT_USER"
 
     <WebMethod()>
     Public Function GetRoles(ByVal cert As String) As DataSet
-        Return Rows("ROLES", "SELECT ROLE_ID, ROLE_NAME, DESCRIPTION FROM ROLES ORDER BY ROLE_NAME")
+        Return Rows("ROLES", "SELECT " & RoleColumns & " FROM ROLES R ORDER BY ROLE_NAME")
     End Function
 
     <WebMethod()>
@@ -166,7 +170,8 @@ Partial Public Class LanreVexWebServices
     Public Function GetProfileCountForUserInWorlds(ByVal UserId As Integer, ByVal WorldIds As String, ByVal cert As String) As Integer
         Dim count As Integer = 0
         For Each w As String In If(WorldIds, "").Split(New Char() {","c, ";"c}, StringSplitOptions.RemoveEmptyEntries)
-            If IsNumeric(w) Then count += CInt(Scalar("SELECT COUNT(*) FROM PROFILES WHERE WORLD_ID = @p1 AND (USER_ID = @p0 OR ROLE_ID IN (SELECT ROLE_ID FROM USER_ROLES WHERE USER_ID = @p0))", UserId, CInt(w)))
+            If IsNumeric(w) Then count += CInt(Scalar("SELECT COUNT(DISTINCT P.PROFILE_ID) FROM PROFILES P JOIN PROFILE_MEMBERS M ON M.PROFILE_ID = P.PROFILE_ID WHERE P.WORLD_ID = @p1" &
+                " AND (M.USER_ID = @p0 OR M.ROLE_ID IN (SELECT ROLE_ID FROM USER_ROLES WHERE USER_ID = @p0))", UserId, CInt(w)))
         Next
         Return count
     End Function

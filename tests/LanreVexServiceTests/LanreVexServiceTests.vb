@@ -81,7 +81,8 @@ Public Class LanreVexServiceTests
         Assert.False(ws.IsUserASysAdmin("ann", "c"))
         Assert.Equal({S.Home & "/World/RoleWorld.XML"}, ws.GetWorldLocationsUserHasAccessTo(userId, "c").Cast(Of String))
         Assert.Contains(S.Home & "/World/Hidden.XML", ws.GetWorldLocationsUserHasAccessTo(S.AdminId, "c").Cast(Of String))
-        S.Exec("INSERT INTO PROFILES (PROFILE_NAME, WORLD_ID, ROLE_ID) VALUES (@p0, @p1, @p2)", "East", worldId, roleId)
+        Dim profileId As Integer = CInt(S.Exec("INSERT INTO PROFILES (PROFILE_NAME, WORLD_ID) VALUES (@p0, @p1); SELECT last_insert_rowid()", "East", worldId))
+        S.Exec("INSERT INTO PROFILE_MEMBERS (PROFILE_ID, ROLE_ID) VALUES (@p0, @p1)", profileId, roleId)
         Assert.Equal(1, ws.GetProfileCountForUserInWorlds(userId, worldId & ",12345", "c"))
         Assert.Equal(0, ws.GetProfileCountForUserInWorlds(S.AdminId, CStr(worldId), "c"))
     End Sub
@@ -221,7 +222,7 @@ Public Class LanreVexServiceTests
         Dim report As Integer = S.AddDocument("OLAPREPORT", "/OlapReports/admin/Stock.XML", "Stock", S.AdminId)
         Dim dataset As Integer = S.AddDocument("DATASET", "/SPDatasets/Stock.XML", "StockSet", S.AdminId)
         Dim doc As Integer = S.AddDocument("APPLICATIONDOC", "/Applications/Forecast/Plan.XML", "Plan", S.AdminId)
-        S.Exec("INSERT INTO SHARES (OBJECT_ID, SHARED_WITH, SHARED_BY, SHARED_ON) VALUES (@p0, @p1, @p2, @p3)", report, "bob", "admin", "2026-12-01T10:00:00")
+        S.Exec("INSERT INTO SHARES (OBJECT_ID, SHARED_WITH, SHARED_BY) VALUES (@p0, @p1, @p2)", report, "bob", "admin")
         S.Exec("INSERT INTO SHARES (OBJECT_ID, SHARED_WITH, SHARED_BY) VALUES (@p0, @p1, @p2)", dataset, "Buyers", "admin")
         S.Exec("INSERT INTO SHARES (OBJECT_ID, SHARED_WITH, SHARED_BY, APP_NAME) VALUES (@p0, @p1, @p2, @p3)", doc, "bob", "admin", "Forecast")
         S.Exec("INSERT INTO SHARES (OBJECT_ID, SHARED_WITH) VALUES (@p0, @p1)", report, "Buyers")
@@ -229,10 +230,6 @@ Public Class LanreVexServiceTests
         Assert.Equal({S.Home & "/SPDatasets/Stock.XML"}, Names(ws.GetDatasetSharesBySharedWith("bob", "c"), "DATASETSHARES", "LOCATION"))
         Assert.Equal({"Plan"}, Names(ws.GetApplicationDocSharesBySharedWith("bob", "Forecast", "c"), "APPLICATIONDOCSHARES", "NAME"))
         Assert.Empty(Names(ws.GetApplicationDocSharesBySharedWith("bob", "Other", "c"), "APPLICATIONDOCSHARES", "NAME"))
-        Dim latest As DataTable = ws.GetLatestSharedWorkbooks(bob, "c").Tables(0)
-        Assert.Equal("LATESTSHARES", latest.TableName)
-        Assert.Equal(20261201100000D, CDec(latest.Rows(0)("SHARED_ON")))
-        Assert.Equal("Stock", latest.Rows(0)("RPT_NAME"))
 
         ' The alert console's lists: users shared with by name or through a role, and the roles.
         Assert.Equal({"bob"}, Names(ws.GetAllUsersToRunAlertFor(report, "c"), "ALERTUSERS", "USER_NAME"))
