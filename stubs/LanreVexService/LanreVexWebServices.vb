@@ -3,7 +3,8 @@
 ' strings (the separator comes from Ping), and DataSets holding one table named as the callers test it.
 ' This file: connection, sign-on, users and roles, and the alert consoles' methods. The others: .2 the explorer, .3
 ' worlds, queries and query groups, .4 datasets, application documents, editors and performance books, .5 profiles,
-' roles and access rights, .6 shares, alerts, mail and statistics, .7 the ZENTAVIO methods (the CR job server). Every method takes the caller's per-call token "cert"; the stand-in does not read it.
+' roles and access rights, .6 shares, alerts, mail and statistics, .7 the ZENTAVIO methods (the CR job server).
+' Every method takes the caller's per-call token "cert"; the stand-in does not read it.
 Imports System.Web.Services
 
 <WebService(Namespace:="http://tempuri.org/")>

@@ -6,7 +6,7 @@ Imports NorteVo.LanreVex
 Imports Xunit
 
 ''' <summary>The first slice of the LanreVex stand-in, called through the proxy: each test reads back what an earlier call stored.</summary>
-Public Class LanreVexServiceTests
+Partial Public Class LanreVexServiceTests
     Implements IClassFixture(Of ServiceFixture)
 
     Private ReadOnly S As ServiceFixture

@@ -16,6 +16,8 @@ Public Class ServiceFixture
     Public ReadOnly Sep As String
     Public ReadOnly Home As String
     Public ReadOnly AdminId As Integer
+    ''' <summary>The port that the copy's Web.config names for its SMTP server (on 127.0.0.1): a test's SmtpSink listens there.</summary>
+    Public ReadOnly SmtpPort As Integer
 
     Public Sub New()
         Dim source As String = AppDomain.CurrentDomain.BaseDirectory
@@ -26,16 +28,15 @@ Public Class ServiceFixture
         Folder = Path.Combine(Path.GetTempPath(), "lanrevex" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(Path.Combine(Folder, "bin"))
         File.Copy(Path.Combine(source, "LanreVexWebServices.asmx"), Path.Combine(Folder, "LanreVexWebServices.asmx"))
-        File.Copy(Path.Combine(source, "Web.config"), Path.Combine(Folder, "Web.config"))
+        SmtpPort = FreePort()
+        File.WriteAllText(Path.Combine(Folder, "Web.config"), File.ReadAllText(Path.Combine(source, "Web.config")).Replace(
+            "<add key=""SMTPPort"" value=""25"" />", "<add key=""SMTPPort"" value=""" & SmtpPort & """ />"))
         File.Copy(Path.Combine(source, "ELDENIAMessagesService.asmx"), Path.Combine(Folder, "ELDENIAMessagesService.asmx"))
         File.Copy(Path.Combine(source, "ELDENIAMessages.txt"), Path.Combine(Folder, "ELDENIAMessages.txt"))
         For Each f As String In Directory.GetFiles(Path.Combine(source, "bin"))
             File.Copy(f, Path.Combine(Folder, "bin", Path.GetFileName(f)))
         Next
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
+        Dim port As Integer = FreePort()
         Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(Folder, "bin", "LanreVexService.exe") & """ " & port) With {.UseShellExecute = False}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
         m_Process = Process.Start(psi)
@@ -52,6 +53,14 @@ Public Class ServiceFixture
         Home = ping(4)
         AdminId = CInt(Proxy().GetUserId("admin", "c").Split({Sep}, StringSplitOptions.None)(1))
     End Sub
+
+    Private Shared Function FreePort() As Integer
+        Dim l As New TcpListener(IPAddress.Loopback, 0)
+        l.Start()
+        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
+        l.Stop()
+        Return port
+    End Function
 
     Public Function Proxy() As LanreVexWebServices
         Return New LanreVexWebServices With {.Url = Url, .Timeout = 60000}

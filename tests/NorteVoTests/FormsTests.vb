@@ -214,7 +214,7 @@ Public Class FormsTests
     Public Sub RecentlyShared_ListsTheWorkbooksSharedWithTheUser_AndOpensOne()
         Dim report As Integer = S.AddDocument("OLAPREPORT", "/OlapReports/admin/Margins.XML", "Margins", S.AdminId)
         Dim carl As Integer = CInt(S.Exec("INSERT INTO USERS (USER_NAME, PASSWORD) VALUES (@p0, @p1); SELECT last_insert_rowid()", "carl", "x"))
-        S.Exec("INSERT INTO SHARES (OBJECT_ID, SHARED_WITH, SHARED_BY, SHARED_ON) VALUES (@p0, @p1, @p2, @p3)", report, "carl", "admin", "2026-12-01T10:00:00")
+        S.Proxy().AddLatestSharedWorkbook(report, New Object() {"carl"}, "c")
         Using host As New Form, list As New RecentlySharedReports("carl", carl, S.Url, 60)
             host.Controls.Add(list)
             host.Show()
