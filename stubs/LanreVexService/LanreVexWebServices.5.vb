@@ -138,6 +138,34 @@ Partial Public Class LanreVexWebServices
         Return AddToRole(PBId, RoleId)
     End Function
 
+    ''' <summary>A document's roles become those given (041's role assignment window); the reply lists them.</summary>
+    Private Function SetRoles(ByVal objectId As Integer, ByVal roleIds() As Object) As DataSet
+        Try
+            Exec("DELETE FROM OBJECT_ROLES WHERE OBJECT_ID = @p0", objectId)
+            For Each id As Object In If(roleIds, New Object() {})
+                Exec("INSERT OR IGNORE INTO OBJECT_ROLES (OBJECT_ID, ROLE_ID) SELECT @p0, ROLE_ID FROM ROLES WHERE ROLE_ID = @p1", objectId, CInt(id))
+            Next
+        Catch ex As Exception
+            Return ErrorSet(ex.Message)
+        End Try
+        Return RolesOf(objectId)
+    End Function
+
+    <WebMethod()>
+    Public Function SetWorldRoles(ByVal WorldId As Integer, ByVal RoleIds() As Object, ByVal cert As String) As DataSet
+        Return SetRoles(WorldId, RoleIds)
+    End Function
+
+    <WebMethod()>
+    Public Function SetQueryRoles(ByVal QueryId As Integer, ByVal RoleIds() As Object, ByVal cert As String) As DataSet
+        Return SetRoles(QueryId, RoleIds)
+    End Function
+
+    <WebMethod()>
+    Public Function SetPerformanceBookRoles(ByVal PBId As Integer, ByVal RoleIds() As Object, ByVal cert As String) As DataSet
+        Return SetRoles(PBId, RoleIds)
+    End Function
+
     <WebMethod()>
     Public Function RemoveWorldFromRole(ByVal WorldId As Integer, ByVal RoleId As Integer, ByVal cert As String) As String
         If Exec("DELETE FROM OBJECT_ROLES WHERE OBJECT_ID = @p0 AND ROLE_ID = @p1", WorldId, RoleId) = 0 Then Return Err("World " & WorldId & " is not in role " & RoleId)
