@@ -33,9 +33,11 @@ Namespace DevExpress.Utils
     Public Class FormatInfo
         Public Property FormatString As String = ""
         Public Property FormatType As FormatType = FormatType.None
+        Public Property Format As IFormatProvider
     End Class
 
     Public Class AppearanceOptions
+        Public Property UseBorderColor As Boolean
         Public Property UseBackColor As Boolean
         Public Property UseForeColor As Boolean
         Public Property UseFont As Boolean
@@ -46,6 +48,8 @@ Namespace DevExpress.Utils
     Public Class TextOptions
         Public Property WordWrap As WordWrap = WordWrap.Default
         Public Property HAlignment As HorzAlignment = HorzAlignment.Default
+        Public Property VAlignment As VertAlignment = VertAlignment.Default
+        Public Property Trimming As Trimming = Trimming.Default
     End Class
 
     ''' <summary>Colours, font and image of one element; a control that owns it applies it to itself.</summary>
@@ -97,6 +101,31 @@ Namespace DevExpress.Utils
             If m_Font IsNot Nothing Then c.Font = m_Font
         End Sub
         Public Property GradientMode As Drawing2D.LinearGradientMode
+        Public Property BorderColor As Color = Color.Empty
+
+        ''' <summary>The image at ImageIndex of ImageList becomes the Image.</summary>
+        Public Property ImageIndex As Integer
+            Get
+                Return m_ImageIndex
+            End Get
+            Set(value As Integer)
+                m_ImageIndex = value
+                Dim il As ImageList = ImageCollection.ToImageList(m_ImageList)
+                If il IsNot Nothing AndAlso value >= 0 AndAlso value < il.Images.Count Then Image = il.Images(value)
+            End Set
+        End Property
+        Private m_ImageIndex As Integer = -1
+
+        Public Property ImageList As Object
+            Get
+                Return m_ImageList
+            End Get
+            Set(value As Object)
+                m_ImageList = value
+                ImageIndex = m_ImageIndex
+            End Set
+        End Property
+        Private m_ImageList As Object
     End Class
 
     ''' <summary>Named appearances of a grid or tree (FocusedRow, SelectedRow, ...).</summary>
@@ -108,6 +137,10 @@ Namespace DevExpress.Utils
         Public ReadOnly Property Row As New AppearanceObject
         Public ReadOnly Property SelectedRow As New AppearanceObject
         Public ReadOnly Property TreeLine As New AppearanceObject
+        Public ReadOnly Property GroupRow As New AppearanceObject
+        Public ReadOnly Property HorzLine As New AppearanceObject
+        Public ReadOnly Property VertLine As New AppearanceObject
+        Public ReadOnly Property HeaderPanel As New AppearanceObject
     End Class
 
     Public MustInherit Class BaseToolTipItem
@@ -131,6 +164,14 @@ Namespace DevExpress.Utils
 
     Public Class SuperToolTip
         Public ReadOnly Property Items As New List(Of BaseToolTipItem)
+        Public Property OwnerAllowHtmlText As Boolean
+
+        ''' <summary>Replaces the items with the title and contents of args.</summary>
+        Public Sub Setup(args As SuperToolTipSetupArgs)
+            Items.Clear()
+            Items.Add(args.Title)
+            Items.Add(args.Contents)
+        End Sub
 
         ''' <summary>The tip as plain text: the item texts, one a line.</summary>
         Public Overrides Function ToString() As String
@@ -153,6 +194,7 @@ Namespace DevExpress.Utils
         Public Property [Object] As Object
         Public Property Text As String = ""
         Public Property SuperTip As SuperToolTip
+        Public Property ToolTipType As ToolTipType = ToolTipType.Default
     End Class
 
     Public Class ToolTipControllerGetActiveObjectInfoEventArgs
@@ -228,6 +270,178 @@ Namespace DevExpress.Utils
             MyBase.Dispose(disposing)
         End Sub
         Public Property Rounded As Boolean
+        Public Property ShowBeak As Boolean
+        Public ReadOnly Property Appearance As New AppearanceObject
+        Public Event BeforeShow As ToolTipControllerBeforeShowEventHandler
+        Private m_HintOwner As Control
+
+        Public Sub SetToolTip(c As Control, text As String)
+            m_Fixed(c) = text
+            m_Tip.SetToolTip(c, text)
+        End Sub
+
+        ''' <summary>Html tags are not drawn here: the text is shown as it stands.</summary>
+        Public Sub SetAllowHtmlText(c As Control, allow As DefaultBoolean)
+        End Sub
+
+        ''' <summary>Shows text at a point on the screen (the hint's corner; the location is not used).</summary>
+        Public Sub ShowHint(text As String, location As ToolTipLocation, screenPoint As Point)
+            Dim e As New ToolTipControllerShowEventArgs With {.ToolTip = text}
+            RaiseEvent BeforeShow(Me, e)
+            Dim owner As Control = Form.ActiveForm
+            If owner Is Nothing Then Return
+            HideHint()
+            m_HintOwner = owner
+            m_Tip.Show(e.ToolTip, owner, owner.PointToClient(screenPoint))
+        End Sub
+
+        Public Sub HideHint()
+            If m_HintOwner IsNot Nothing Then m_Tip.Hide(m_HintOwner)
+            m_HintOwner = Nothing
+        End Sub
+    End Class
+
+    Public Class ToolTipControllerShowEventArgs
+        Inherits EventArgs
+        Public Property ToolTip As String = ""
+    End Class
+
+    Public Delegate Sub ToolTipControllerBeforeShowEventHandler(sender As Object, e As ToolTipControllerShowEventArgs)
+
+    Public Enum ToolTipLocation
+        [Default]
+        BottomRight
+    End Enum
+
+    Public Enum VertAlignment
+        [Default]
+        Top
+        Center
+        Bottom
+    End Enum
+
+    Public Enum Trimming
+        [Default]
+        None
+    End Enum
+
+    Public Enum EditorShowMode
+        [Default]
+        MouseDown
+        MouseUp
+        Click
+        MouseDownFocused
+    End Enum
+
+    Public Enum Locations
+        [Default]
+        Top
+        Bottom
+        Left
+        Right
+    End Enum
+
+    Public Enum GroupElementLocation
+        [Default]
+        BeforeText
+        AfterText
+    End Enum
+
+    ''' <summary>Which parts of a layout a control saves and restores.</summary>
+    Public Class OptionsLayoutBase
+        Public Shared ReadOnly Property FullLayout As New OptionsLayoutBase
+    End Class
+
+    Public Class KeyShortcut
+        Public Sub New(key As Keys)
+            Me.Key = key
+        End Sub
+        Public ReadOnly Property Key As Keys
+    End Class
+
+    ''' <summary>A title and contents that SuperToolTip.Setup makes into tip items.</summary>
+    Public Class SuperToolTipSetupArgs
+        Public Sub New()
+        End Sub
+        Public Sub New(tip As SuperToolTip)
+        End Sub
+        Public ReadOnly Property Title As New ToolTipTitleItem
+        Public ReadOnly Property Contents As New ToolTipItem
+        Public Property ShowFooterSeparator As Boolean
+    End Class
+
+    ''' <summary>The images of a bar manager or list: a Windows Forms ImageList under the name.</summary>
+    Public Class ImageCollection
+        Inherits Component
+        Implements ISupportInitialize
+        Friend ReadOnly List As New ImageList With {.ColorDepth = ColorDepth.Depth32Bit}
+
+        Public Sub New()
+        End Sub
+        Public Sub New(container As IContainer)
+            container.Add(Me)
+        End Sub
+
+        Public ReadOnly Property Images As ImageList.ImageCollection
+            Get
+                Return List.Images
+            End Get
+        End Property
+
+        Public Property TransparentColor As Color
+            Get
+                Return List.TransparentColor
+            End Get
+            Set(value As Color)
+                List.TransparentColor = value
+            End Set
+        End Property
+
+        Public Property ImageSize As Size
+            Get
+                Return List.ImageSize
+            End Get
+            Set(value As Size)
+                List.ImageSize = value
+            End Set
+        End Property
+
+        ''' <summary>The images a form's resources hold, added in their order.</summary>
+        Public Property ImageStream As ImageCollectionStreamer
+            Get
+                Return New ImageCollectionStreamer(List)
+            End Get
+            Set(value As ImageCollectionStreamer)
+                If value IsNot Nothing Then value.AddTo(List)
+            End Set
+        End Property
+
+        ''' <summary>An ImageList as it is, or the ImageList behind an ImageCollection.</summary>
+        Friend Shared Function ToImageList(images As Object) As ImageList
+            Dim ic As ImageCollection = TryCast(images, ImageCollection)
+            Return If(ic IsNot Nothing, ic.List, TryCast(images, ImageList))
+        End Function
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
+    End Class
+
+    ''' <summary>The images of an ImageCollection as a form's resources keep them (serialized).</summary>
+    <Serializable>
+    Public Class ImageCollectionStreamer
+        Private ReadOnly m_Images As New List(Of Image)
+        Friend Sub New(list As ImageList)
+            For Each im As Image In list.Images
+                m_Images.Add(im)
+            Next
+        End Sub
+        Friend Sub AddTo(list As ImageList)
+            For Each im As Image In m_Images
+                list.Images.Add(im)
+            Next
+        End Sub
     End Class
 
     Public Class DXMouseEventArgs
@@ -244,13 +458,39 @@ Namespace DevExpress.Utils
     End Class
 End Namespace
 
+Namespace DevExpress.Utils.Text
+    Public Class TextUtils
+        Public Shared Function GetStringSize(g As Graphics, text As String, font As Font) As Size
+            Return Size.Ceiling(g.MeasureString(text, font))
+        End Function
+    End Class
+End Namespace
+
 Namespace DevExpress.LookAndFeel
+    Public Enum LookAndFeelStyle
+        Flat
+        UltraFlat
+        Style3D
+        Office2003
+        Skin
+    End Enum
+
+    ''' <summary>The look a control asks for; controls here keep the Windows Forms look.</summary>
     Public Class UserLookAndFeel
+        Public Property Style As LookAndFeelStyle = LookAndFeelStyle.Skin
+        Public Property UseDefaultLookAndFeel As Boolean = True
+        Public Property UseWindowsXPTheme As Boolean
+        Public Property SkinName As String = ""
     End Class
 End Namespace
 
 Namespace DevExpress.Skins
     Public Class Skin
+        Friend Sub New(name As String)
+            Me.Name = name
+        End Sub
+        Public ReadOnly Property Name As String
+
         ''' <summary>The skin's own colours are the system colours here.</summary>
         Public Function TranslateColor(c As System.Drawing.Color) As System.Drawing.Color
             Return c
@@ -259,7 +499,7 @@ Namespace DevExpress.Skins
 
     Public Class CommonSkins
         Public Shared Function GetSkin(provider As DevExpress.LookAndFeel.UserLookAndFeel) As Skin
-            Return New Skin
+            Return New Skin(If(provider Is Nothing, "", provider.SkinName))
         End Function
     End Class
 End Namespace

@@ -14,9 +14,54 @@ Namespace DevExpress.XtraEditors
         Skinned
     End Enum
 
+    Public Enum HotTrackSelectMode
+        SelectItemOnHotTrack
+        SelectItemOnClick
+        SelectItemOnHotTrackEx
+    End Enum
+
+    Public Class ListBoxDrawItemEventArgs
+        Inherits EventArgs
+        Public Sub New(item As Object, index As Integer, appearance As AppearanceObject)
+            Me.Item = item
+            Me.Index = index
+            Me.Appearance = appearance
+        End Sub
+        Public ReadOnly Property Item As Object
+        Public ReadOnly Property Index As Integer
+        Public ReadOnly Property Appearance As AppearanceObject
+    End Class
+
+    Public Delegate Sub ListBoxDrawItemEventHandler(sender As Object, e As ListBoxDrawItemEventArgs)
+
+    ''' <summary>A list box; a DrawItem handler may set each item's colours and font through e.Appearance.</summary>
     Public Class ListBoxControl
         Inherits ListBox
         Implements ISupportInitialize
+        Public Shadows Event DrawItem As ListBoxDrawItemEventHandler
+        Public ReadOnly Property Appearance As New AppearanceObject
+        Public Property HighlightedItemStyle As HighlightStyle = HighlightStyle.Default
+        Public Property HotTrackSelectMode As HotTrackSelectMode = HotTrackSelectMode.SelectItemOnClick
+
+        Public Sub New()
+            AddHandler Appearance.Changed, Sub() Appearance.ApplyTo(Me)
+        End Sub
+
+        ''' <summary>With a DrawItem handler the list draws its own items.</summary>
+        Protected Overrides Sub OnHandleCreated(e As EventArgs)
+            If DrawItemEvent IsNot Nothing Then DrawMode = DrawMode.OwnerDrawFixed
+            MyBase.OnHandleCreated(e)
+        End Sub
+
+        Protected Overrides Sub OnDrawItem(e As DrawItemEventArgs)
+            e.DrawBackground()
+            If e.Index < 0 OrElse e.Index >= Items.Count Then Return
+            Dim selected As Boolean = (e.State And DrawItemState.Selected) = DrawItemState.Selected
+            Dim ap As New AppearanceObject With {.Font = e.Font, .ForeColor = e.ForeColor}
+            RaiseEvent DrawItem(Me, New ListBoxDrawItemEventArgs(Items(e.Index), e.Index, ap))
+            TextRenderer.DrawText(e.Graphics, GetItemText(Items(e.Index)), ap.Font, e.Bounds, If(selected, e.ForeColor, ap.ForeColor), TextFormatFlags.VerticalCenter Or TextFormatFlags.Left)
+            e.DrawFocusRectangle()
+        End Sub
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
         Public Sub EndInit() Implements ISupportInitialize.EndInit
@@ -47,8 +92,10 @@ Namespace DevExpress.XtraEditors
         Public Sub EndInit() Implements ISupportInitialize.EndInit
         End Sub
         Public Shadows ReadOnly Property Items As New ImageListBoxItemCollection(Me)
-        Public Property ImageList As ImageList
+        ''' <summary>An ImageList or an ImageCollection.</summary>
+        Public Property ImageList As Object
         Public Property HighlightedItemStyle As HighlightStyle = HighlightStyle.Default
+        Public ReadOnly Property LookAndFeel As New DevExpress.LookAndFeel.UserLookAndFeel
 
         Public Shadows Property BorderStyle As BorderStyles
             Get
@@ -76,9 +123,10 @@ Namespace DevExpress.XtraEditors
             If e.Index < 0 OrElse e.Index >= MyBase.Items.Count Then Return
             Dim it As ImageListBoxItem = TryCast(MyBase.Items(e.Index), ImageListBoxItem)
             Dim left As Integer = e.Bounds.Left + 2
-            If it IsNot Nothing AndAlso ImageList IsNot Nothing AndAlso it.ImageIndex >= 0 AndAlso it.ImageIndex < ImageList.Images.Count Then
-                e.Graphics.DrawImage(ImageList.Images(it.ImageIndex), left, e.Bounds.Top + (e.Bounds.Height - ImageList.ImageSize.Height) \ 2)
-                left += ImageList.ImageSize.Width + 4
+            Dim il As ImageList = ImageCollection.ToImageList(ImageList)
+            If it IsNot Nothing AndAlso il IsNot Nothing AndAlso it.ImageIndex >= 0 AndAlso it.ImageIndex < il.Images.Count Then
+                e.Graphics.DrawImage(il.Images(it.ImageIndex), left, e.Bounds.Top + (e.Bounds.Height - il.ImageSize.Height) \ 2)
+                left += il.ImageSize.Width + 4
             End If
             TextRenderer.DrawText(e.Graphics, MyBase.Items(e.Index).ToString(), e.Font, New Rectangle(left, e.Bounds.Top, e.Bounds.Right - left, e.Bounds.Height), e.ForeColor, TextFormatFlags.VerticalCenter)
             e.DrawFocusRectangle()
@@ -88,6 +136,13 @@ Namespace DevExpress.XtraEditors
     Public Class MemoEdit
         Inherits TextBox
         Public ReadOnly Property Properties As RepositoryItemMemoEdit
+        Public Event EditValueChanged As EventHandler
+
+        Protected Overrides Sub OnTextChanged(e As EventArgs)
+            MyBase.OnTextChanged(e)
+            RaiseEvent EditValueChanged(Me, e)
+            If Properties IsNot Nothing Then Properties.RaiseEditValueChanged(Me)
+        End Sub
 
         Public Sub New()
             Multiline = True
@@ -107,6 +162,12 @@ Namespace DevExpress.XtraEditors
     Public Class PanelControl
         Inherits Panel
         Implements ISupportInitialize
+        Public ReadOnly Property Appearance As New AppearanceObject
+        Public ReadOnly Property LookAndFeel As New DevExpress.LookAndFeel.UserLookAndFeel
+
+        Public Sub New()
+            AddHandler Appearance.Changed, Sub() Appearance.ApplyTo(Me)
+        End Sub
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
         Public Sub EndInit() Implements ISupportInitialize.EndInit
@@ -177,18 +238,18 @@ Namespace DevExpress.XtraEditors
         Private m_PendingValue As Object
 
         Public Sub New()
-            Properties = New RepositoryItemRadioGroup(AddressOf BuildButtons)
+            Properties = New RepositoryItemRadioGroup(Me, AddressOf BuildButtons)
         End Sub
 
         Private Sub BuildButtons()
             Controls.Clear()
-            Dim top As Integer = 2
+            Dim cols As Integer = Math.Max(1, Properties.Columns)
+            Dim colWidth As Integer = Math.Max(1, (Width - 8) \ cols)
             For i As Integer = 0 To Properties.Items.Count - 1
                 Dim idx As Integer = i
-                Dim rb As New RadioButton With {.Text = Properties.Items(i).Description, .Left = 4, .Top = top, .AutoSize = True, .Tag = i}
+                Dim rb As New RadioButton With {.Text = Properties.Items(i).Description, .Left = 4 + (i Mod cols) * colWidth, .Top = 2 + (i \ cols) * 22, .AutoSize = True, .Tag = i}
                 AddHandler rb.CheckedChanged, Sub(s, e) If rb.Checked Then SelectedIndex = idx
                 Controls.Add(rb)
-                top += 22
             Next
             If m_PendingValue IsNot Nothing Then EditValue = m_PendingValue
         End Sub
@@ -328,13 +389,11 @@ End Namespace
 Namespace DevExpress.XtraEditors.Repository
     Public Class RepositoryItemMemoEdit
         Inherits RepositoryItemTextEdit
-        Public ReadOnly Property Appearance As New AppearanceObject
 
         Public Sub New()
         End Sub
         Friend Sub New(owner As TextBox)
             MyBase.New(owner)
-            AddHandler Appearance.Changed, Sub() Appearance.ApplyTo(m_Owner)
         End Sub
 
         Public Property AcceptsTab As Boolean
@@ -367,19 +426,42 @@ Namespace DevExpress.XtraEditors.Repository
 
     Public Class RepositoryItemPictureEdit
         Inherits RepositoryItem
-        Public ReadOnly Property Appearance As New AppearanceObject
-        Public Property BorderStyle As BorderStyles = BorderStyles.Default
+        Public Property NullText As String = ""
     End Class
 
     Public Class RepositoryItemRadioGroup
         Inherits RepositoryItem
+        Private ReadOnly m_Changed As Action
+        Private m_Columns As Integer
         Public ReadOnly Property Items As RadioGroupItemCollection
         Public Sub New()
             Items = New RadioGroupItemCollection(Nothing)
         End Sub
-        Friend Sub New(changed As Action)
+        Friend Sub New(owner As Control, changed As Action)
+            MyBase.New(owner)
+            m_Changed = changed
             Items = New RadioGroupItemCollection(changed)
         End Sub
+
+        ''' <summary>How many buttons stand side by side (0: one a row).</summary>
+        Public Property Columns As Integer
+            Get
+                Return m_Columns
+            End Get
+            Set(value As Integer)
+                m_Columns = value
+                If m_Changed IsNot Nothing Then m_Changed()
+            End Set
+        End Property
+
+        Public Property Enabled As Boolean
+            Get
+                Return OwnerControl Is Nothing OrElse OwnerControl.Enabled
+            End Get
+            Set(value As Boolean)
+                If OwnerControl IsNot Nothing Then OwnerControl.Enabled = value
+            End Set
+        End Property
     End Class
 
     Public Class RepositoryItemSpinEdit
@@ -408,10 +490,12 @@ Namespace DevExpress.XtraEditors.Repository
         End Property
     End Class
 
-    ''' <summary>A grid cell editor with buttons (the grid's cells are plain text cells, so ButtonClick is not raised).</summary>
+    ''' <summary>A grid cell editor with buttons (the grid's cells are plain text cells, so ButtonClick and ButtonPressed are
+    ''' not raised).</summary>
     Public Class RepositoryItemButtonEdit
         Inherits RepositoryItem
         Public Event ButtonClick As ButtonPressedEventHandler
+        Public Event ButtonPressed As ButtonPressedEventHandler
     End Class
 
     ''' <summary>A grid cell calculator editor (the grid's cells are plain text cells, so Spin is not raised).</summary>

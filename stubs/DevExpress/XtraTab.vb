@@ -25,20 +25,106 @@ Namespace DevExpress.XtraTab
         Never
     End Enum
 
+    Public Enum ClosePageButtonShowMode
+        [Default]
+        InAllTabPageHeaders
+        InActiveTabPageHeader
+        InAllTabPagesAndTabControlHeader
+        InActiveTabPageAndTabControlHeader
+    End Enum
+
     Public Class TabPageChangedEventArgs
         Inherits EventArgs
-        Public Sub New(page As XtraTabPage)
+        Public Sub New(prevPage As XtraTabPage, page As XtraTabPage)
+            Me.PrevPage = prevPage
             Me.Page = page
         End Sub
+        Public ReadOnly Property PrevPage As XtraTabPage
         Public ReadOnly Property Page As XtraTabPage
+    End Class
+
+    ''' <summary>The looks of a page's parts.</summary>
+    Public Class PageAppearance
+        Public ReadOnly Property Header As New AppearanceObject
+        Public ReadOnly Property HeaderActive As New AppearanceObject
+        Public ReadOnly Property PageClient As New AppearanceObject
     End Class
 
     Public Delegate Sub TabPageChangedEventHandler(sender As Object, e As TabPageChangedEventArgs)
 
+    ''' <summary>A tab control; with a ClosePageButtonShowMode other than Default the page headers draw a close mark whose
+    ''' click raises CloseButtonClick with a ClosePageButtonEventArgs.</summary>
     Public Class XtraTabControl
         Inherits TabControl
         Implements ISupportInitialize
+        Private Const CloseMark As Integer = 14
+        Private m_PrevPage As XtraTabPage
+        Private m_CloseMode As ClosePageButtonShowMode = ClosePageButtonShowMode.Default
         Public Event SelectedPageChanged As TabPageChangedEventHandler
+        Public Event CloseButtonClick As EventHandler
+        Public ReadOnly Property AppearancePage As New PageAppearance
+        Public Shadows ReadOnly Property Appearance As New AppearanceObject
+        Public ReadOnly Property LookAndFeel As New DevExpress.LookAndFeel.UserLookAndFeel
+        Public Property BorderStyle As DevExpress.XtraEditors.Controls.BorderStyles = DevExpress.XtraEditors.Controls.BorderStyles.Default
+
+        Public Sub New()
+            AddHandler Appearance.Changed, Sub() Appearance.ApplyTo(Me)
+        End Sub
+
+        Public Property ClosePageButtonShowMode As ClosePageButtonShowMode
+            Get
+                Return m_CloseMode
+            End Get
+            Set(value As ClosePageButtonShowMode)
+                m_CloseMode = value
+                If value <> ClosePageButtonShowMode.Default Then
+                    DrawMode = TabDrawMode.OwnerDrawFixed
+                    Padding = New Point(CloseMark, Padding.Y)
+                End If
+            End Set
+        End Property
+
+        Private Function ShowsCloseMark(index As Integer) As Boolean
+            If m_CloseMode = ClosePageButtonShowMode.Default Then Return False
+            Dim page As XtraTabPage = TryCast(MyBase.TabPages(index), XtraTabPage)
+            If page IsNot Nothing AndAlso page.ShowCloseButton = DefaultBoolean.False Then Return False
+            If m_CloseMode = ClosePageButtonShowMode.InActiveTabPageHeader OrElse m_CloseMode = ClosePageButtonShowMode.InActiveTabPageAndTabControlHeader Then Return index = SelectedIndex
+            Return True
+        End Function
+
+        Private Function CloseMarkRect(index As Integer) As Rectangle
+            Dim r As Rectangle = GetTabRect(index)
+            Return New Rectangle(r.Right - CloseMark - 2, r.Top + (r.Height - CloseMark) \ 2, CloseMark, CloseMark)
+        End Function
+
+        Protected Overrides Sub OnDrawItem(e As DrawItemEventArgs)
+            MyBase.OnDrawItem(e)
+            Dim r As Rectangle = GetTabRect(e.Index)
+            TextRenderer.DrawText(e.Graphics, MyBase.TabPages(e.Index).Text, Font, New Rectangle(r.Left + 4, r.Top, r.Width - CloseMark - 6, r.Height), ForeColor, TextFormatFlags.VerticalCenter Or TextFormatFlags.Left)
+            If ShowsCloseMark(e.Index) Then TextRenderer.DrawText(e.Graphics, "x", Font, CloseMarkRect(e.Index), ForeColor, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
+        End Sub
+
+        Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
+            MyBase.OnMouseUp(e)
+            For i As Integer = 0 To MyBase.TabPages.Count - 1
+                If ShowsCloseMark(i) AndAlso CloseMarkRect(i).Contains(e.Location) Then
+                    RaiseEvent CloseButtonClick(Me, New ViewInfo.ClosePageButtonEventArgs(MyBase.TabPages(i)))
+                    Return
+                End If
+            Next
+        End Sub
+
+        ''' <summary>The page header under a point of the control, if any.</summary>
+        Public Function CalcHitInfo(pt As Point) As ViewInfo.XtraTabHitInfo
+            Dim info As New ViewInfo.XtraTabHitInfo
+            For i As Integer = 0 To MyBase.TabPages.Count - 1
+                If GetTabRect(i).Contains(pt) Then
+                    info.Page = TryCast(MyBase.TabPages(i), XtraTabPage)
+                    info.HitTest = ViewInfo.XtraTabHitTest.PageHeader
+                End If
+            Next
+            Return info
+        End Function
         Public Property HeaderAutoFill As DefaultBoolean = DefaultBoolean.Default
         Public Property HeaderButtonsShowMode As TabButtonShowMode = TabButtonShowMode.Default
         Public Property HeaderOrientation As TabOrientation = TabOrientation.Default
@@ -70,7 +156,10 @@ Namespace DevExpress.XtraTab
 
         Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)
             MyBase.OnSelectedIndexChanged(e)
-            RaiseEvent SelectedPageChanged(Me, New TabPageChangedEventArgs(SelectedTabPage))
+            Dim prev As XtraTabPage = m_PrevPage
+            m_PrevPage = SelectedTabPage
+            RaiseEvent SelectedPageChanged(Me, New TabPageChangedEventArgs(prev, SelectedTabPage))
+            If m_CloseMode <> ClosePageButtonShowMode.Default Then Invalidate()
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
@@ -106,11 +195,35 @@ Namespace DevExpress.XtraTab
         Public Sub Add(page As XtraTabPage)
             m_Pages.Add(page)
         End Sub
+
+        ''' <summary>Adds a new page with the text given.</summary>
+        Public Function Add(text As String) As XtraTabPage
+            Dim page As New XtraTabPage With {.Text = text}
+            m_Pages.Add(page)
+            Return page
+        End Function
+
+        Public Function IndexOf(page As XtraTabPage) As Integer
+            Return m_Pages.IndexOf(page)
+        End Function
+
+        ''' <summary>Puts the page at position newIndex.</summary>
+        Public Sub Move(newIndex As Integer, page As XtraTabPage)
+            If Not m_Pages.Contains(page) Then Return
+            Dim owner As TabControl = DirectCast(page.Parent, TabControl)
+            Dim selected As Boolean = owner.SelectedTab Is page
+            m_Pages.Remove(page)
+            m_Pages.Insert(Math.Max(0, Math.Min(newIndex, m_Pages.Count)), page)
+            If selected Then owner.SelectedTab = page
+        End Sub
         Public Sub AddRange(pages As XtraTabPage())
             m_Pages.AddRange(pages)
         End Sub
         Public Sub Remove(page As XtraTabPage)
             m_Pages.Remove(page)
+        End Sub
+        Public Sub RemoveAt(index As Integer)
+            m_Pages.RemoveAt(index)
         End Sub
         Public Sub Clear()
             m_Pages.Clear()
@@ -127,6 +240,28 @@ Namespace DevExpress.XtraTab
         Private m_Index As Integer
         Private m_Visible As Boolean = True
         Public Property Image As Image
+        Public Property ShowCloseButton As DefaultBoolean = DefaultBoolean.Default
+        Public ReadOnly Property Appearance As New PageAppearance
+
+        Public Sub New()
+            AddHandler Appearance.PageClient.Changed, Sub() Appearance.PageClient.ApplyTo(Me)
+        End Sub
+
+        Public Property Tooltip As String
+            Get
+                Return ToolTipText
+            End Get
+            Set(value As String)
+                ToolTipText = value
+            End Set
+        End Property
+
+        ''' <summary>The tab control that shows the page.</summary>
+        Public ReadOnly Property TabControl As XtraTabControl
+            Get
+                Return TryCast(Parent, XtraTabControl)
+            End Get
+        End Property
 
         Public Property PageVisible As Boolean
             Get
@@ -146,5 +281,25 @@ Namespace DevExpress.XtraTab
                 End If
             End Set
         End Property
+    End Class
+End Namespace
+
+Namespace DevExpress.XtraTab.ViewInfo
+    Public Enum XtraTabHitTest
+        None
+        PageHeader
+    End Enum
+
+    Public Class XtraTabHitInfo
+        Public Property Page As XtraTabPage
+        Public Property HitTest As XtraTabHitTest = XtraTabHitTest.None
+    End Class
+
+    Public Class ClosePageButtonEventArgs
+        Inherits EventArgs
+        Public Sub New(page As TabPage)
+            Me.Page = page
+        End Sub
+        Public ReadOnly Property Page As TabPage
     End Class
 End Namespace

@@ -19,6 +19,10 @@ Namespace DevExpress.XtraTreeList
         Public Property ResizeNodes As Boolean = True
         Public Property ShowToolTips As Boolean = True
         Public Property UseTabKey As Boolean
+        Public Property AutoFocusNewNode As Boolean
+        Public Property EnterMovesNextColumn As Boolean
+        Public Property ExpandNodeOnDrag As Boolean = True
+        Public Property ExpandNodesOnIncrementalSearch As Boolean
     End Class
     Public Class TreeListOptionsMenu
         Public Property EnableColumnMenu As Boolean = True
@@ -26,9 +30,22 @@ Namespace DevExpress.XtraTreeList
     End Class
     Public Class TreeListOptionsSelection
         Public Property InvertSelection As Boolean
+        ''' <summary>The tree here selects one node at a time (the focused one).</summary>
+        Public Property MultiSelect As Boolean
     End Class
     Public Class TreeListOptionsView
+        Friend Tree As TreeList
         Public Property ShowColumns As Boolean = True
+
+        ''' <summary>Shows a check box before each node (its CheckState).</summary>
+        Public Property ShowCheckBoxes As Boolean
+            Get
+                Return Tree.CheckBoxes
+            End Get
+            Set(value As Boolean)
+                Tree.CheckBoxes = value
+            End Set
+        End Property
         Public Property ShowFocusedFrame As Boolean = True
         Public Property ShowHorzLines As Boolean = True
         Public Property ShowIndicator As Boolean = True
@@ -45,10 +62,69 @@ Namespace DevExpress.XtraTreeList
 
     Public Delegate Sub FocusedNodeChangedEventHandler(sender As Object, e As FocusedNodeChangedEventArgs)
 
+    Public Enum HitInfoType
+        None
+        Cell
+    End Enum
+
     Public Class TreeListHitInfo
         Public Property Node As TreeListNode
         Public Property Column As TreeListColumn
+        Public Property HitInfoType As HitInfoType = HitInfoType.None
     End Class
+
+    Public Class CellValueChangedEventArgs
+        Inherits EventArgs
+        Public Sub New(node As TreeListNode, column As TreeListColumn, value As Object)
+            Me.Node = node
+            Me.Column = column
+            Me.Value = value
+        End Sub
+        Public ReadOnly Property Node As TreeListNode
+        Public ReadOnly Property Column As TreeListColumn
+        Public ReadOnly Property Value As Object
+    End Class
+
+    Public Delegate Sub CellValueChangedEventHandler(sender As Object, e As CellValueChangedEventArgs)
+
+    ''' <summary>Drawing of a part of a node (raised by a custom-drawn tree; the tree here is drawn by Windows Forms).</summary>
+    Public Class CustomDrawEventArgs
+        Inherits EventArgs
+        Public Sub New(graphics As Graphics, bounds As Rectangle)
+            Me.Graphics = graphics
+            Me.Bounds = bounds
+        End Sub
+        Public ReadOnly Property Graphics As Graphics
+        Public ReadOnly Property Bounds As Rectangle
+        Public Property Handled As Boolean
+    End Class
+
+    Public Class CustomDrawNodeEventArgs
+        Inherits CustomDrawEventArgs
+        Public Sub New(graphics As Graphics, bounds As Rectangle, node As TreeListNode)
+            MyBase.New(graphics, bounds)
+            Me.Node = node
+        End Sub
+        Public ReadOnly Property Node As TreeListNode
+    End Class
+
+    Public Class CustomDrawNodeCheckBoxEventArgs
+        Inherits CustomDrawNodeEventArgs
+        Public Sub New(graphics As Graphics, bounds As Rectangle, node As TreeListNode)
+            MyBase.New(graphics, bounds, node)
+        End Sub
+    End Class
+
+    Public Delegate Sub CustomDrawNodeCheckBoxEventHandler(sender As Object, e As CustomDrawNodeCheckBoxEventArgs)
+
+    Public Class CustomDrawNodeImagesEventArgs
+        Inherits CustomDrawNodeEventArgs
+        Public Sub New(graphics As Graphics, bounds As Rectangle, node As TreeListNode)
+            MyBase.New(graphics, bounds, node)
+        End Sub
+    End Class
+
+    Public Delegate Sub CustomDrawNodeImagesEventHandler(sender As Object, e As CustomDrawNodeImagesEventArgs)
 
     Public Class TreeListCellToolTipInfo
         Public Sub New(node As TreeListNode, column As TreeListColumn, obj As Object)
@@ -85,18 +161,75 @@ Namespace DevExpress.XtraTreeList
                 Return If(index = 0, m_Tree.FocusedNode, Nothing)
             End Get
         End Property
+        Public Sub Clear()
+            m_Tree.FocusedNode = Nothing
+        End Sub
     End Class
 
+    ''' <summary>The first column's values are the node texts; with OptionsBehavior.Editable the user edits them in place
+    ''' (ValidatingEditor, then CellValueChanged).</summary>
     Public Class TreeList
         Inherits TreeView
         Implements ISupportInitialize
         Private m_NextId As Integer
         Private m_ToolTipController As ToolTipController
         Public Event FocusedNodeChanged As FocusedNodeChangedEventHandler
+        Public Event SelectionChanged As EventHandler
+        Public Event CellValueChanged As CellValueChangedEventHandler
+        Public Event ValidatingEditor As DevExpress.XtraEditors.Controls.BaseContainerValidateEditorEventHandler
+        Public Event CustomDrawNodeCheckBox As CustomDrawNodeCheckBoxEventHandler
+        Public Event CustomDrawNodeImages As CustomDrawNodeImagesEventHandler
+        Public ReadOnly Property RepositoryItems As New DevExpress.XtraEditors.Repository.RepositoryItemCollection
+        Public Property SelectImageList As Object
+        Public ReadOnly Property ViewInfo As New ViewInfo.TreeListViewInfo
 
         Public Sub New()
             HideSelection = False
+            LabelEdit = True
             Selection = New TreeListMultiSelection(Me)
+            OptionsView.Tree = Me
+        End Sub
+
+        Public Property RowHeight As Integer
+            Get
+                Return ItemHeight
+            End Get
+            Set(value As Integer)
+                ItemHeight = value
+            End Set
+        End Property
+
+        ''' <summary>The column being edited: the first (the one the tree shows).</summary>
+        Public ReadOnly Property FocusedColumn As TreeListColumn
+            Get
+                Return If(Columns.Count > 0, Columns(0), Nothing)
+            End Get
+        End Property
+
+        Protected Overrides Sub OnBeforeLabelEdit(e As NodeLabelEditEventArgs)
+            MyBase.OnBeforeLabelEdit(e)
+            If Not OptionsBehavior.Editable OrElse (FocusedColumn IsNot Nothing AndAlso Not FocusedColumn.OptionsColumn.AllowEdit) Then e.CancelEdit = True
+        End Sub
+
+        Protected Overrides Sub OnAfterLabelEdit(e As NodeLabelEditEventArgs)
+            MyBase.OnAfterLabelEdit(e)
+            Dim node As TreeListNode = TryCast(e.Node, TreeListNode)
+            If e.Label Is Nothing OrElse node Is Nothing Then Return
+            e.CancelEdit = True
+            Dim v As New DevExpress.XtraEditors.Controls.BaseContainerValidateEditorEventArgs(e.Label)
+            RaiseEvent ValidatingEditor(Me, v)
+            If Not v.Valid Then Return
+            node(0) = v.Value
+            RaiseEvent CellValueChanged(Me, New CellValueChangedEventArgs(node, FocusedColumn, v.Value))
+        End Sub
+
+        ''' <summary>Ends an edit in progress and keeps its text.</summary>
+        Public Sub PostEditor()
+            If SelectedNode IsNot Nothing AndAlso SelectedNode.IsEditing Then SelectedNode.EndEdit(False)
+        End Sub
+
+        Public Sub EndCurrentEdit()
+            PostEditor()
         End Sub
 
         Public ReadOnly Property Columns As New TreeListColumnCollection
@@ -151,6 +284,7 @@ Namespace DevExpress.XtraTreeList
         Protected Overrides Sub OnAfterSelect(e As TreeViewEventArgs)
             MyBase.OnAfterSelect(e)
             RaiseEvent FocusedNodeChanged(Me, New FocusedNodeChangedEventArgs(TryCast(e.Node, TreeListNode)))
+            RaiseEvent SelectionChanged(Me, EventArgs.Empty)
             RaiseEvent AfterFocusNode(Me, New NodeEventArgs(TryCast(e.Node, TreeListNode)))
         End Sub
 
@@ -197,6 +331,7 @@ Namespace DevExpress.XtraTreeList
         Public Function CalcHitInfo(pt As Point) As TreeListHitInfo
             Dim info As New TreeListHitInfo With {.Node = TryCast(GetNodeAt(pt), TreeListNode)}
             If Columns.Count > 0 Then info.Column = Columns(0)
+            If info.Node IsNot Nothing Then info.HitInfoType = HitInfoType.Cell
             Return info
         End Function
 
@@ -316,6 +451,9 @@ Namespace DevExpress.XtraTreeList.Nodes
         Public Sub Remove(node As TreeListNode)
             m_Nodes.Remove(node)
         End Sub
+        Public Function IndexOf(node As TreeListNode) As Integer
+            Return m_Nodes.IndexOf(node)
+        End Function
     End Class
 
     Public Class TreeListNode
@@ -367,6 +505,12 @@ Namespace DevExpress.XtraTreeList.Nodes
             End Get
         End Property
 
+        Public ReadOnly Property HasChildren As Boolean
+            Get
+                Return MyBase.Nodes.Count > 0
+            End Get
+        End Property
+
         Public ReadOnly Property ParentNode As TreeListNode
             Get
                 Return TryCast(Parent, TreeListNode)
@@ -403,6 +547,37 @@ Namespace DevExpress.XtraTreeList.Nodes
         Public Function GetDisplayText(column As Object) As String
             Return Item(column) & ""
         End Function
+
+        Public Function GetValue(column As Object) As Object
+            Return Item(column)
+        End Function
+
+        Public Sub SetValue(column As Object, value As Object)
+            Item(column) = value
+        End Sub
+
+        Public Property CheckState As CheckState
+            Get
+                Return If(Checked, CheckState.Checked, CheckState.Unchecked)
+            End Get
+            Set(value As CheckState)
+                Checked = (value = CheckState.Checked)
+            End Set
+        End Property
+
+        ''' <summary>True when the node is the tree's focused (selected) node.</summary>
+        Public Property Selected As Boolean
+            Get
+                Return m_Tree IsNot Nothing AndAlso m_Tree.SelectedNode Is Me
+            End Get
+            Set(value As Boolean)
+                If value Then
+                    m_Tree.SelectedNode = Me
+                ElseIf Selected Then
+                    m_Tree.SelectedNode = Nothing
+                End If
+            End Set
+        End Property
     End Class
 End Namespace
 
@@ -428,9 +603,41 @@ Namespace DevExpress.XtraTreeList.Columns
         Public Property VisibleIndex As Integer = -1
         Public Property SortOrder As SortOrder = SortOrder.None
         Public ReadOnly Property OptionsColumn As New TreeListOptionsColumn
+        Public Property ColumnEdit As DevExpress.XtraEditors.Repository.RepositoryItem
     End Class
 
     Public Class TreeListColumnCollection
         Inherits List(Of TreeListColumn)
+    End Class
+End Namespace
+
+Namespace DevExpress.XtraTreeList.ViewInfo
+    ''' <summary>Layout figures of the tree: the indent of a level and the brush of the tree lines (none here: Windows Forms
+    ''' draws the lines).</summary>
+    Public Class TreeListViewInfo
+        Public ReadOnly Property RC As New TreeListResourceCache
+        Public ReadOnly Property RowsInfo(node As TreeListNode) As RowInfo
+            Get
+                Return New RowInfo(If(node Is Nothing OrElse node.TreeView Is Nothing, 19, node.TreeView.Indent))
+            End Get
+        End Property
+    End Class
+
+    Public Class TreeListResourceCache
+        Public ReadOnly Property TreeLineBrush As Brush
+    End Class
+
+    Public Class RowInfo
+        Friend Sub New(levelWidth As Integer)
+            IndentInfo = New IndentInfo(levelWidth)
+        End Sub
+        Public ReadOnly Property IndentInfo As IndentInfo
+    End Class
+
+    Public Class IndentInfo
+        Friend Sub New(levelWidth As Integer)
+            Me.LevelWidth = levelWidth
+        End Sub
+        Public ReadOnly Property LevelWidth As Integer
     End Class
 End Namespace

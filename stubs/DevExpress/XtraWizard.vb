@@ -48,11 +48,18 @@ Namespace DevExpress.XtraWizard
         End Sub
     End Class
 
+    ''' <summary>The looks of the wizard's pages (kept; the pages draw as panels).</summary>
+    Public Class WizardAppearanceCollection
+        Public ReadOnly Property ExteriorPage As New DevExpress.Utils.AppearanceObject
+        Public ReadOnly Property Page As New DevExpress.Utils.AppearanceObject
+    End Class
+
     Public Class WizardControl
         Inherits Panel
         Implements ISupportInitialize
 
         Public Event NextClick As WizardCommandButtonClickEventHandler
+        Public Event PrevClick As WizardCommandButtonClickEventHandler
         Public Event CancelClick As CancelEventHandler
         Public Event FinishClick As CancelEventHandler
 
@@ -88,7 +95,7 @@ Namespace DevExpress.XtraWizard
         End Sub
 
         ''' <summary>The page now shown.</summary>
-        Private Property SelectedPage As BaseWizardPage
+        Public Property SelectedPage As BaseWizardPage
             Get
                 Return m_Selected
             End Get
@@ -119,8 +126,22 @@ Namespace DevExpress.XtraWizard
 
         Private Sub GoBack()
             Dim idx As Integer = Pages.IndexOf(m_Selected)
-            If idx > 0 Then SelectedPage = Pages(idx - 1)
+            Dim e As New WizardCommandButtonClickEventArgs(m_Selected)
+            RaiseEvent PrevClick(Me, e)
+            If Not e.Handled AndAlso idx > 0 Then SelectedPage = Pages(idx - 1)
         End Sub
+
+        ''' <summary>The text of the Next button (the page shown last sets it to Finish).</summary>
+        Public Property NextText As String
+            Get
+                Return btnNext.Text
+            End Get
+            Set(value As String)
+                btnNext.Text = value
+            End Set
+        End Property
+
+        Public ReadOnly Property Appearance As New WizardAppearanceCollection
 
         Protected Overrides Sub OnControlAdded(e As ControlEventArgs)
             MyBase.OnControlAdded(e)
