@@ -95,6 +95,48 @@ Namespace DevExpress.Utils
             End Set
         End Property
 
+        ''' <summary>The string format of the text options: horizontal and vertical alignment, wrapping.</summary>
+        Public Function GetStringFormat() As StringFormat
+            Dim f As New StringFormat
+            Select Case TextOptions.HAlignment
+                Case HorzAlignment.Center : f.Alignment = StringAlignment.Center
+                Case HorzAlignment.Far : f.Alignment = StringAlignment.Far
+            End Select
+            Select Case TextOptions.VAlignment
+                Case VertAlignment.Center : f.LineAlignment = StringAlignment.Center
+                Case VertAlignment.Bottom : f.LineAlignment = StringAlignment.Far
+            End Select
+            If TextOptions.WordWrap <> WordWrap.Wrap Then f.FormatFlags = StringFormatFlags.NoWrap
+            Return f
+        End Function
+
+        Public Sub DrawBackground(cache As GraphicsCache, bounds As Rectangle)
+            If m_BackColor = Color.Empty Then Return
+            If BackColor2 = Color.Empty OrElse bounds.Width <= 0 OrElse bounds.Height <= 0 Then
+                Using b As New SolidBrush(m_BackColor)
+                    cache.Graphics.FillRectangle(b, bounds)
+                End Using
+            Else
+                Using b As New Drawing2D.LinearGradientBrush(bounds, m_BackColor, BackColor2, GradientMode)
+                    cache.Graphics.FillRectangle(b, bounds)
+                End Using
+            End If
+        End Sub
+
+        Public Sub DrawString(cache As GraphicsCache, text As String, bounds As Rectangle)
+            Using b As New SolidBrush(If(m_ForeColor = Color.Empty, SystemColors.ControlText, m_ForeColor))
+                DrawString(cache, text, bounds, If(m_Font, Control.DefaultFont), b, GetStringFormat())
+            End Using
+        End Sub
+
+        Public Sub DrawString(cache As GraphicsCache, text As String, bounds As Rectangle, font As Font, brush As Brush, format As StringFormat)
+            cache.Graphics.DrawString(text, font, brush, bounds, format)
+        End Sub
+
+        Public Function CalcTextSize(cache As GraphicsCache, text As String, width As Integer) As SizeF
+            Return cache.Graphics.MeasureString(text, If(m_Font, Control.DefaultFont), width, GetStringFormat())
+        End Function
+
         Friend Sub ApplyTo(c As Control)
             If m_BackColor <> Color.Empty Then c.BackColor = m_BackColor
             If m_ForeColor <> Color.Empty Then c.ForeColor = m_ForeColor
@@ -368,6 +410,16 @@ Namespace DevExpress.Utils
         Public ReadOnly Property Title As New ToolTipTitleItem
         Public ReadOnly Property Contents As New ToolTipItem
         Public Property ShowFooterSeparator As Boolean
+    End Class
+
+    ''' <summary>The graphics a custom-draw event paints on. It stands in DevExpress.Utils: no caller names its type, and a
+    ''' DevExpress.Utils.Drawing namespace would take the name Drawing from System.Drawing in the files that import
+    ''' DevExpress.Utils (they write Drawing.Bitmap).</summary>
+    Public Class GraphicsCache
+        Public Sub New(graphics As Graphics)
+            Me.Graphics = graphics
+        End Sub
+        Public ReadOnly Property Graphics As Graphics
     End Class
 
     ''' <summary>The images of a bar manager or list: a Windows Forms ImageList under the name.</summary>

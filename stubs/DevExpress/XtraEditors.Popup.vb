@@ -242,6 +242,7 @@ Namespace DevExpress.XtraEditors.Repository
         Inherits RepositoryItem
         Protected ReadOnly m_Owner As TrackBar
         Private ReadOnly m_Own As New TrackBar With {.Maximum = 10}
+        Public Property AutoSize As Boolean = True
         Public Property ScrollThumbStyle As ScrollThumbStyle = ScrollThumbStyle.Rectangle
 
         Public Sub New()
@@ -350,5 +351,6 @@ Namespace DevExpress.XtraEditors.Mask
 
     Public Class MaskProperties
         Public Property MaskType As MaskType = MaskType.None
+        Public Property UseMaskAsDisplayFormat As Boolean
     End Class
 End Namespace
