@@ -18,6 +18,15 @@ Public Class BSParametersMgmtForm
     Enum Modes
         ManageParameters = 0
         GetValues = 1
+        ' The other names callers use for these modes.
+        ParameterMaintenance = ManageParameters
+        Modify = ManageParameters
+        ParameterEntryOnly = GetValues
+        Parameters = GetValues
+        Runtime = GetValues
+        RUN_REPORT = GetValues
+        ExecuteSingleModule = GetValues
+        ShowValues = GetValues
     End Enum
 
     '-------------------------------------------------------------------------------------------
@@ -677,15 +686,15 @@ keep_loopin:
         Dim Parms As BSParametersCollection
         Dim UseFullCodes As Boolean = True
         Dim language As String
-        Dim WebService As QueryDesigner.LanreVex.ConnectionObject
-        Dim WSAttempt As New DBInstance
+        Dim WebService As NorteVo.LanreVex.ConnectionObject
+        Dim WSAttempt As New BrasaZa.DatabaseClasses.DBInstance
         Dim ServerVersion As String = ""
         Dim rs As DataSet
         Dim rtnval As String = Nothing
         Dim PingResponse As String = ""
         Dim q As QueryDocument
 
-        Dim Bluesky As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim Bluesky As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Dim na As NoteAndAskMaxTimeout = Nothing
         Dim t As Integer = 60
 
@@ -724,7 +733,7 @@ keep_loopin:
                 '-----------------------------------------------------------------------
                 ' see if the WebService is there
                 '-----------------------------------------------------------------------
-                Bluesky = New QueryDesigner.LanreVex.LanreVexWebServices
+                Bluesky = New NorteVo.LanreVex.LanreVexWebServices
                 Bluesky.Url = m_WebServiceURL
                 Bluesky.Timeout = GetWebServiceTimeoutMilliSeconds()
 
@@ -767,7 +776,7 @@ keep_loopin:
                 ' set RuntimeConnection
                 '-------------------------------------------------------------------
                 q.RuntimeConnectionObj = querymgr.WorldDocument.GetConnectionObject
-                WebService = New QueryDesigner.LanreVex.ConnectionObject
+                WebService = New NorteVo.LanreVex.ConnectionObject
 
                 WebService.ConnectionType = q.RuntimeConnectionObj.ConnectionType
                 WebService.Catalog = q.RuntimeConnectionObj.Catalog
@@ -862,7 +871,7 @@ keep_loopin:
                 '----------------------------------------------------------------------------------------
                 ' spin up db
                 '----------------------------------------------------------------------------------------
-                newdb = New DBInstance(q.LocalDataObject.ConnObject.BuildConnectString, _
+                newdb = New BrasaZa.DatabaseClasses.DBInstance(q.LocalDataObject.ConnObject.BuildConnectString, _
                                         q.LocalDataObject.ConnObject.ConnectionType)
                 '-----------------------------------------------------------------------------------------
                 ' connect

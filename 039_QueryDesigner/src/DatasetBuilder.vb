@@ -5,7 +5,7 @@ Imports NorteVo
 Imports CyroVia
 Imports QueryDesigner.QueryDesignObjects
 Imports QueryDesigner.Documents
-Imports QueryDesigner.LanreVex
+Imports NorteVo.LanreVex
 Imports BrasaZa
 Imports BrasaZa.DatabaseClasses
 Imports PelreTo.PririRia
@@ -216,10 +216,10 @@ Public Class DataSetBuilder
     'is available.  The Ping code also gets us back the seperator character(s) used by this system
     'for transferring parameter arrays
     Public Sub InitServices()
-        ' Ping must come before GetValtaTecHomes because the second reply is parsed with the
+        ' Ping must come before GetBlueSkyHomes because the second reply is parsed with the
         ' separator that Ping returns.
         Dim Ping As NorteVo.Parsers.Ping
-        Dim ValtaTecHomes As NorteVo.Parsers.GetValtaTecHomes
+        Dim ValtaTecHomes As NorteVo.Parsers.GetBlueSkyHomes
 
         Dim retVal As String
         Dim Websvc As LanreVex.LanreVexWebServices
@@ -246,10 +246,10 @@ Public Class DataSetBuilder
         m_AppSeparator = Ping.AppSeparator
         m_UseCompression = Ping.UseCompression
 
-        retVal = Websvc.GetValtaTecHomes(GenCert("GetValtaTecHomes"))
-        ValtaTecHomes = New NorteVo.Parsers.GetValtaTecHomes(retVal, m_AppSeparator)
+        retVal = Websvc.GetBlueSkyHomes(GenCert("GetBlueSkyHomes"))
+        ValtaTecHomes = New NorteVo.Parsers.GetBlueSkyHomes(retVal, m_AppSeparator)
 
-        m_ValtaTecHome = ValtaTecHomes.ValtaTecHome
+        m_ValtaTecHome = ValtaTecHomes.BlueSkyHome
 
     End Sub
 
@@ -635,8 +635,8 @@ Public Class DataSetBuilder
     ''' captioned "Name [Alias]". With exactly one query they become the dataset result instead.
     ''' </summary>
     Private Sub ExecuteSingleQuery(ByVal obj As DatasetQuery, ByVal originator As Object)
-        Dim dbInstance As DBInstance
-        Dim dbInstanceLocalQuery As DBInstance
+        Dim dbInstance As BrasaZa.DatabaseClasses.DBInstance
+        Dim dbInstanceLocalQuery As BrasaZa.DatabaseClasses.DBInstance
 
         Dim dbCmd As DbCommand
         Dim dbConn As DbConnection
@@ -662,7 +662,7 @@ Public Class DataSetBuilder
 
         lastError = ""
 
-        dbInstance = New DBInstance
+        dbInstance = New BrasaZa.DatabaseClasses.DBInstance
         cws = Nothing
         dbInstanceLocalQuery = Nothing
         dbConn = Nothing
@@ -1186,19 +1186,19 @@ Public Class DataSetBuilder
                     ' The query type follows the connection type chosen in the wizard, so the icon
                     ' matches. Any other connection type leaves the type unchanged.
                     Select Case dbisw.LocalDataObject.ConnObject.ConnectionType
-                        Case BrasaZa.DatabaseClasses.ConnectionTypes.ctExcel
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.Excel
                             CType(sender, DatasetQuery).DatasetQueryType = DatasetQuery.DatasetQueryTypes.Excel
-                        Case BrasaZa.DatabaseClasses.ConnectionTypes.ctAccess
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.Access
                             CType(sender, DatasetQuery).DatasetQueryType = DatasetQuery.DatasetQueryTypes.Access
-                        Case BrasaZa.DatabaseClasses.ConnectionTypes.ctODBC
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.Odbc
                             CType(sender, DatasetQuery).DatasetQueryType = DatasetQuery.DatasetQueryTypes.ODBC
-                        Case BrasaZa.DatabaseClasses.ConnectionTypes.ctOLEDB
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.Oledb
                             CType(sender, DatasetQuery).DatasetQueryType = DatasetQuery.DatasetQueryTypes.OLEDB
-                        Case BrasaZa.DatabaseClasses.ConnectionTypes.ctSQLServer
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.MsSql
                             CType(sender, DatasetQuery).DatasetQueryType = DatasetQuery.DatasetQueryTypes.MSSQL
-                        Case BrasaZa.DatabaseClasses.ConnectionTypes.ctOracle
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.Oracle
                             CType(sender, DatasetQuery).DatasetQueryType = DatasetQuery.DatasetQueryTypes.ORACLE
-                        Case BrasaZa.DatabaseClasses.ConnectionTypes.ctMySql
+                        Case DBInstance.DatabaseClasses.ConnectionTypes.MySQL
                             CType(sender, DatasetQuery).DatasetQueryType = DatasetQuery.DatasetQueryTypes.MYSQL
                     End Select
 

@@ -16,8 +16,6 @@ Partial Public Class ForecastDocumentUI
 
 #Region "events"
 
-    Public Const HideChartImage As Integer = 25
-    Public Const ShowChartImage As Integer = 26
 
 
     ''' <summary>
@@ -285,7 +283,7 @@ Partial Public Class ForecastDocumentUI
         Dim sticky As QueryDesigner.Controls.StickyNote
         Dim Counter As Int32
         Dim sView As String
-        Dim cView As Documents.ValtaTecOlapReportView
+        Dim cView As Documents.BlueSkyOlapReportView
         Try
             ' Marks the definition dirty so IsSaveNecessary reports true even when no grid rows
             ' changed.
@@ -329,8 +327,8 @@ Partial Public Class ForecastDocumentUI
     End Sub
 
     Public Sub ShowStickyNotes(ByVal CurrentViewName As String)
-        Dim sticky As Controls.StickyNote
-        Dim cView As Documents.ValtaTecOlapReportView
+        Dim sticky As QueryDesigner.Controls.StickyNote
+        Dim cView As Documents.BlueSkyOlapReportView
         Try
             ' Detaches every note first so notes from the previously shown view do not stay on
             ' screen.
@@ -370,8 +368,8 @@ Partial Public Class ForecastDocumentUI
 
     Private Sub StickyNoteSelected(ByVal tag As Object)
         Dim sView As String
-        Dim cView As Documents.ValtaTecOlapReportView
-        Dim sticky As Controls.StickyNote
+        Dim cView As Documents.BlueSkyOlapReportView
+        Dim sticky As QueryDesigner.Controls.StickyNote
         Try
             sView = DefaultViewName
             cView = Def.Views.ItemData(sView)
@@ -392,9 +390,9 @@ Partial Public Class ForecastDocumentUI
     End Sub
     Public Sub InitStickyNotes()
         Dim i As Int32 = 0
-        Dim sticky As Controls.StickyNote
+        Dim sticky As QueryDesigner.Controls.StickyNote
         Dim xmlsticky As Controls.xmlStickyNoteObject
-        Dim cView As Documents.ValtaTecOlapReportView
+        Dim cView As Documents.BlueSkyOlapReportView
 
         Try
             If Def.Views IsNot Nothing Then
@@ -405,13 +403,13 @@ Partial Public Class ForecastDocumentUI
                         cView.StickyNoteArray = New Controls.CRCollectionStickyNotes
                     End If
                     If IsNothing(cView.StickyNoteDefs) Then
-                        cView.StickyNoteDefs = New Controls.StickyNoteDefinitionCollection
+                        cView.StickyNoteDefs = New QueryDesigner.Controls.StickyNoteDefinitionCollection
                     End If
 
                     ' Builds one live note per stored definition. The notes are not placed on the
                     ' form here; ShowStickyNotes does that.
                     For Each xmlsticky In cView.StickyNoteDefs
-                        sticky = New Controls.StickyNote(Me)
+                        sticky = New QueryDesigner.Controls.StickyNote(Me)
                         sticky.xmlStickyNote = xmlsticky
                         sticky.InitializeSerializedMembers()
                         i = 0
@@ -433,8 +431,8 @@ Partial Public Class ForecastDocumentUI
 
 
     Public Sub SyncronizeStickyNotes()
-        Dim sticky As Controls.StickyNote
-        Dim cView As Documents.ValtaTecOlapReportView
+        Dim sticky As QueryDesigner.Controls.StickyNote
+        Dim cView As Documents.BlueSkyOlapReportView
 
         If Def.Views IsNot Nothing Then
             For Each cView In Def.Views
@@ -442,7 +440,7 @@ Partial Public Class ForecastDocumentUI
                     cView.StickyNoteArray = New Controls.CRCollectionStickyNotes
                 End If
                 If IsNothing(cView.StickyNoteDefs) Then
-                    cView.StickyNoteDefs = New Controls.StickyNoteDefinitionCollection
+                    cView.StickyNoteDefs = New QueryDesigner.Controls.StickyNoteDefinitionCollection
                 End If
                 ' The definitions are rebuilt from the live notes. Any definition without a
                 ' matching note in StickyNoteArray is dropped.
@@ -459,8 +457,8 @@ Partial Public Class ForecastDocumentUI
     End Sub
     Private Sub StickyNoteClosedEvent(ByVal sAlias As String)
         Dim sView As String
-        Dim cView As Documents.ValtaTecOlapReportView
-        Dim sticky As Controls.StickyNote
+        Dim cView As Documents.BlueSkyOlapReportView
+        Dim sticky As QueryDesigner.Controls.StickyNote
 
         sView = DefaultViewName
         cView = Def.Views.ItemData(sView)
@@ -513,7 +511,7 @@ Partial Public Class ForecastDocumentUI
         sTemp = val
         sTemp = sTemp.Replace("'", "''")
 
-        If m_ConnObject.ConnectionType = BrasaZa.DatabaseClasses.ConnectionTypes.OleDb Then
+        If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.OleDb Then
             sTemp = sTemp.Replace("\", "\\")
         End If
 

@@ -146,7 +146,7 @@ Public Class QuickQueryConditionObject
         Dim parsedFieldName As String = ""
         Dim theTable As QueryDesignObjects.TableDesignObject = Nothing
         Dim tod As QueryDesignObjects.TableDesignObject
-        Dim conn As BrasaZa.DatabaseClasses.ConnectionObject = Nothing
+        Dim conn As DBInstance.DatabaseClasses.ConnectionObject = Nothing
         Dim foundTable As Boolean = False
         Dim newSQL As String = ""
         Dim connObject As LanreVex.ConnectionObject
@@ -239,7 +239,7 @@ Public Class QuickQueryConditionObject
 
                         If dtFieldValues.Rows.Count > 0 Then
                             If Me.m_FieldType = FieldTypes.DateTimeValue Then
-                                Dim gdr As New GetDateRangeFreeForm
+                                Dim gdr As New GetDateRange
                                 gdr.SetDateFormat(GetFavoriteDateFormat)
                                 If Me.m_SelectedValues.Count = 2 Then
                                     gdr.Setup(CType(m_SelectedValues(0), String), CType(m_SelectedValues(1), String))
@@ -355,7 +355,7 @@ Public Class QuickQueryConditionObject
         GetFavoriteDateFormat = "MM/dd/yyyy"
 
         Try
-            fileName = Globals.GetMyDocumentsValtaTecAnalyticsPath
+            fileName = Globals.GetMyDocumentsBlueSkyAnalyticsPath
             fileName &= "QQFavDateFormat.txt"
             If System.IO.File.Exists(fileName) Then
                 DefaultDateFormat = Globals.ReadTextFile(fileName)
@@ -370,7 +370,7 @@ Public Class QuickQueryConditionObject
         Dim fileName As String = ""
         Try
 
-            fileName = Globals.GetMyDocumentsValtaTecAnalyticsPath
+            fileName = Globals.GetMyDocumentsBlueSkyAnalyticsPath
             fileName &= "QQFavDateFormat.txt"
             Globals.DumpToTextFile(fileName, DateFormat)
 

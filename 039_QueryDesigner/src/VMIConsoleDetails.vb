@@ -8,7 +8,7 @@ Imports DevExpress.XtraEditors
 
 Imports BrasaZa.DatabaseClasses
 Imports QueryDesigner.GlobalClass
-Imports QueryDesigner.LanreVex
+Imports NorteVo.LanreVex
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class VMIConsoleDetails
@@ -83,7 +83,7 @@ Partial Public Class VMIConsoleDetails
     Private m_DBDateFormat As String
 
     'connections
-    Private dbi As DBInstance
+    Private dbi As BrasaZa.DatabaseClasses.DBInstance
     ''' <summary>
     ''' Typed as the ADO.NET base class, so this field can hold a connection from any provider.
     ''' </summary>
