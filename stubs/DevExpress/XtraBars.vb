@@ -510,31 +510,40 @@ Namespace DevExpress.XtraBars
             Set(value As Object)
                 If Object.Equals(value, m_EditValue) Then Return
                 m_EditValue = value
-                m_Setting = True
-                Try
-                    For Each t As ToolStripItem In ToolItems
-                        Dim pb As ToolStripProgressBar = TryCast(t, ToolStripProgressBar)
-                        Dim host As ToolStripControlHost = TryCast(t, ToolStripControlHost)
-                        If pb IsNot Nothing Then
-                            pb.Value = Math.Max(pb.Minimum, Math.Min(pb.Maximum, CInt(Val(value & ""))))
-                        ElseIf host IsNot Nothing AndAlso TypeOf host.Control Is TrackBar Then
-                            Dim tb As TrackBar = DirectCast(host.Control, TrackBar)
-                            tb.Value = Math.Max(tb.Minimum, Math.Min(tb.Maximum, CInt(Val(value & ""))))
-                        Else
-                            t.Text = value & ""
-                        End If
-                    Next
-                Finally
-                    m_Setting = False
-                End Try
+                ShowValue()
                 RaiseEvent EditValueChanged(Me, EventArgs.Empty)
             End Set
         End Property
 
-        ''' <summary>The user's change: the repository item may refuse it (EditValueChanging), then it is kept.</summary>
+        ''' <summary>Puts EditValue into the tool items.</summary>
+        Private Sub ShowValue()
+            m_Setting = True
+            Try
+                For Each t As ToolStripItem In ToolItems
+                    Dim pb As ToolStripProgressBar = TryCast(t, ToolStripProgressBar)
+                    Dim host As ToolStripControlHost = TryCast(t, ToolStripControlHost)
+                    If pb IsNot Nothing Then
+                        pb.Value = Math.Max(pb.Minimum, Math.Min(pb.Maximum, CInt(Val(m_EditValue & ""))))
+                    ElseIf host IsNot Nothing AndAlso TypeOf host.Control Is TrackBar Then
+                        Dim tb As TrackBar = DirectCast(host.Control, TrackBar)
+                        tb.Value = Math.Max(tb.Minimum, Math.Min(tb.Maximum, CInt(Val(m_EditValue & ""))))
+                    Else
+                        t.Text = m_EditValue & ""
+                    End If
+                Next
+            Finally
+                m_Setting = False
+            End Try
+        End Sub
+
+        ''' <summary>The user's change: the repository item may refuse it (EditValueChanging, which puts the value back),
+        ''' then it is kept.</summary>
         Private Sub UserChanged(value As Object)
             If m_Setting Then Return
-            If Edit IsNot Nothing AndAlso Not Edit.RaiseChanging(Me, m_EditValue, value) Then Return
+            If Edit IsNot Nothing AndAlso Not Edit.RaiseChanging(Me, m_EditValue, value) Then
+                ShowValue()
+                Return
+            End If
             EditValue = value
             If Edit IsNot Nothing Then Edit.RaiseEditValueChanged(Me)
         End Sub
@@ -565,7 +574,6 @@ Namespace DevExpress.XtraBars
                 AddHandler cb.DropDown, Sub() fill()
                 cb.Text = m_EditValue & ""
                 AddHandler cb.SelectedIndexChanged, Sub()
-                                                        If m_Setting Then Return
                                                         UserChanged(cb.SelectedItem)
                                                         Edit.RaiseSelectedIndexChanged(Me)
                                                     End Sub
