@@ -433,6 +433,7 @@ Namespace DevExpress.XtraEditors
     Public Class DateEdit
         Inherits DateTimePicker
         Public Event DateTimeChanged As EventHandler
+        Public Event EditValueChanged As EventHandler
         Public ReadOnly Property Properties As New RepositoryItemDateEdit
 
         Public Property DateTime As Date
@@ -456,6 +457,7 @@ Namespace DevExpress.XtraEditors
         Protected Overrides Sub OnValueChanged(e As EventArgs)
             MyBase.OnValueChanged(e)
             RaiseEvent DateTimeChanged(Me, e)
+            RaiseEvent EditValueChanged(Me, e)
         End Sub
     End Class
 
