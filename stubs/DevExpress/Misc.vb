@@ -124,7 +124,7 @@ Namespace DevExpress.XtraBars
     ''' <summary>A drop-down of the texts in Strings.</summary>
     Public Class BarListItem
         Inherits BarItem
-        Public ReadOnly Property Strings As New System.Collections.Specialized.StringCollection
+        Public ReadOnly Property Strings As New List(Of Object)
 
         Friend Overrides Function MakeToolItem(images As ImageList) As ToolStripItem
             Dim b As New ToolStripDropDownButton(Caption) With {.Enabled = Enabled}
