@@ -733,24 +733,21 @@ Namespace DevExpress.XtraBars
                 Next
                 host.Controls.Add(ts)
             Next
-            Dim f As Form = TryCast(Form, Form)
-            If f IsNot Nothing AndAlso Items.Exists(Function(i) i.ItemShortcut IsNot Nothing) Then
-                f.KeyPreview = True
-                AddHandler f.KeyDown, AddressOf Form_KeyDown
-            End If
+            Dim xf As DevExpress.XtraEditors.XtraForm = TryCast(Form, DevExpress.XtraEditors.XtraForm)
+            If xf IsNot Nothing Then xf.BarManagers.Add(Me)
         End Sub
 
-        ''' <summary>Runs the enabled, visible item whose shortcut was pressed.</summary>
-        Private Sub Form_KeyDown(sender As Object, e As KeyEventArgs)
+        ''' <summary>Runs the enabled, visible item whose shortcut the keys are (the form asks before its own key
+        ''' handling, so the key goes no further).</summary>
+        Friend Function RunShortcut(keys As Keys) As Boolean
             For Each it As BarItem In Items
-                If it.ItemShortcut IsNot Nothing AndAlso it.ItemShortcut.Key = e.KeyData AndAlso it.Enabled AndAlso it.Visibility <> BarItemVisibility.Never Then
-                    e.Handled = True
-                    e.SuppressKeyPress = True
+                If it.ItemShortcut IsNot Nothing AndAlso it.ItemShortcut.Key = keys AndAlso it.Enabled AndAlso it.Visibility <> BarItemVisibility.Never Then
                     it.PerformClick()
-                    Return
+                    Return True
                 End If
             Next
-        End Sub
+            Return False
+        End Function
     End Class
 
     ''' <summary>A context menu of item links, shown by a drop-down button that names it.</summary>

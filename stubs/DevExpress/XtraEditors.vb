@@ -48,6 +48,15 @@ Namespace DevExpress.XtraEditors
         Inherits Form
         Public ReadOnly Property LookAndFeel As New DevExpress.LookAndFeel.UserLookAndFeel
         Public Shadows ReadOnly Property Appearance As New AppearanceObject
+        Friend ReadOnly BarManagers As New List(Of DevExpress.XtraBars.BarManager)
+
+        ''' <summary>A bar item's shortcut runs the item before the form's own key handling.</summary>
+        Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
+            For Each bm As DevExpress.XtraBars.BarManager In BarManagers
+                If bm.RunShortcut(keyData) Then Return True
+            Next
+            Return MyBase.ProcessCmdKey(msg, keyData)
+        End Function
 
         Public Sub New()
             AddHandler Appearance.Changed, Sub() Appearance.ApplyTo(Me)
