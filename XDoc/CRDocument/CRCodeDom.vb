@@ -111,11 +111,8 @@ Namespace CRDocument
                 If Not done.Add(n.Name) OrElse Not File.Exists(src) Then Continue While
                 Dim dst As String = Path.Combine(outDir, n.Name & ".dll")
                 If Not File.Exists(dst) Then File.Copy(src, dst)
-                ' The SQLite provider loads its native part from beside it.
-                Dim native As String = Path.Combine(fromDir, "SQLite.Interop.dll")
-                If n.Name = "System.Data.SQLite" AndAlso File.Exists(native) AndAlso Not File.Exists(Path.Combine(outDir, "SQLite.Interop.dll")) Then
-                    File.Copy(native, Path.Combine(outDir, "SQLite.Interop.dll"))
-                End If
+                ' A library's dll.config (the SQLite provider's maps its native library to the system's) goes with it.
+                If File.Exists(src & ".config") AndAlso Not File.Exists(dst & ".config") Then File.Copy(src & ".config", dst & ".config")
                 For Each r As Reflection.AssemblyName In Reflection.Assembly.LoadFrom(src).GetReferencedAssemblies
                     todo.Enqueue(r)
                 Next
