@@ -808,6 +808,8 @@ Namespace DevExpress.XtraEditors.Repository
         Public ReadOnly Property AppearanceReadOnly As New AppearanceObject
         Public ReadOnly Property LookAndFeel As New DevExpress.LookAndFeel.UserLookAndFeel
         Public Property BorderStyle As BorderStyles = BorderStyles.Default
+        Public ReadOnly Property DisplayFormat As New FormatInfo
+        Public ReadOnly Property EditFormat As New FormatInfo
         Public Event EditValueChanged As EventHandler
         Public Event EditValueChanging As ChangingEventHandler
 
@@ -847,8 +849,6 @@ Namespace DevExpress.XtraEditors.Repository
         Inherits RepositoryItem
         Protected ReadOnly m_Owner As TextBox
         Private m_MaxLength As Integer
-        Public ReadOnly Property DisplayFormat As New FormatInfo
-        Public ReadOnly Property EditFormat As New FormatInfo
         Public ReadOnly Property Mask As New DevExpress.XtraEditors.Mask.MaskProperties
         Public Event Enter As EventHandler
         Public Event KeyUp As KeyEventHandler
@@ -981,8 +981,6 @@ Namespace DevExpress.XtraEditors.Repository
 
     Public Class RepositoryItemDateEdit
         Inherits RepositoryItem
-        Public ReadOnly Property DisplayFormat As New FormatInfo
-        Public ReadOnly Property EditFormat As New FormatInfo
         Public ReadOnly Property VistaTimeProperties As New RepositoryItemTimeEdit
         Public Event Spin As SpinEventHandler
     End Class
@@ -1007,7 +1005,6 @@ Namespace DevExpress.XtraEditors.Repository
         Public Property ShowTitle As Boolean
         Public Property PercentView As Boolean = True
         Public Property [ReadOnly] As Boolean
-        Public ReadOnly Property DisplayFormat As New FormatInfo
         Public Property ProgressKind As ProgressKind = ProgressKind.Horizontal
         Public Property ProgressViewStyle As ProgressViewStyle = ProgressViewStyle.Solid
         Public Property ExportMode As ExportMode = ExportMode.Default
