@@ -92,6 +92,19 @@ Namespace Aspose.Cells
                 Return New Cells(Me)
             End Get
         End Property
+
+        Public WriteOnly Property Name As String
+            Set(value As String)
+                Wb.Book.SetSheetName(Index, value)
+            End Set
+        End Property
+
+        ''' <summary>Widens every column that holds a cell to fit its contents.</summary>
+        Public Sub AutoFitColumns()
+            For c As Integer = 0 To Cells.MaxColumn
+                Sheet.AutoSizeColumn(c)
+            Next
+        End Sub
     End Class
 
     Public Class Cells
@@ -118,6 +131,20 @@ Namespace Aspose.Cells
                 Return max
             End Get
         End Property
+
+        ''' <summary>The highest column index of any cell, written or styled (a cell exists here once it is read or
+        ''' written, and MaxDataColumn counts every one), or -1 on an empty sheet.</summary>
+        Public ReadOnly Property MaxColumn As Integer
+            Get
+                Return MaxDataColumn
+            End Get
+        End Property
+
+        ''' <summary>Sets the row's height in screen pixels (96 to the inch; the sheet keeps points).</summary>
+        Public Sub SetRowHeightPixel(row As Integer, pixels As Integer)
+            Dim r As IRow = If(m_Ws.Sheet.GetRow(row), m_Ws.Sheet.CreateRow(row))
+            r.HeightInPoints = CSng(pixels * 72.0 / 96.0)
+        End Sub
 
         Public Sub Clear()
             For i As Integer = m_Ws.Sheet.LastRowNum To 0 Step -1
@@ -165,7 +192,23 @@ Namespace Aspose.Cells
             Return r - firstRow
         End Function
 
-        Private Shared Function IsNumericType(v As Object) As Boolean
+        ''' <summary>The whole table from (firstRow, firstColumn); with insertRows the rows already there move down below it.</summary>
+        Public Function ImportDataTable(dataTable As DataTable, isFieldNameShown As Boolean, firstRow As Integer, firstColumn As Integer, insertRows As Boolean, convertStringToNumber As Boolean) As Integer
+            Dim count As Integer = dataTable.Rows.Count + If(isFieldNameShown, 1, 0)
+            If insertRows AndAlso count > 0 AndAlso firstRow <= m_Ws.Sheet.LastRowNum Then m_Ws.Sheet.ShiftRows(firstRow, m_Ws.Sheet.LastRowNum, count)
+            Return ImportDataTable(dataTable, isFieldNameShown, firstRow, firstColumn, dataTable.Rows.Count, dataTable.Columns.Count, convertStringToNumber, DefaultDateFormat)
+        End Function
+
+        ''' <summary>The whole table from the named cell ("A2" is row 1, column 0).</summary>
+        Public Function ImportDataTable(dataTable As DataTable, isFieldNameShown As Boolean, startCell As String) As Integer
+            Dim ref As New NPOI.SS.Util.CellReference(startCell)
+            Return ImportDataTable(dataTable, isFieldNameShown, ref.Row, ref.Col, False, False)
+        End Function
+
+        ''' <summary>Excel's built-in short date, for imports that name no date format.</summary>
+        Private Const DefaultDateFormat As String = "m/d/yy"
+
+        Friend Shared Function IsNumericType(v As Object) As Boolean
             Select Case Type.GetTypeCode(v.GetType())
                 Case TypeCode.Byte, TypeCode.SByte, TypeCode.Int16, TypeCode.UInt16, TypeCode.Int32, TypeCode.UInt32,
                      TypeCode.Int64, TypeCode.UInt64, TypeCode.Single, TypeCode.Double, TypeCode.Decimal
@@ -183,9 +226,27 @@ Namespace Aspose.Cells
             m_Cell = cell
         End Sub
 
+        ''' <summary>Writes the value as the sheet keeps it: dates, booleans and numbers as such, anything else as text.</summary>
+        Public WriteOnly Property Value As Object
+            Set(v As Object)
+                If v Is Nothing OrElse TypeOf v Is DBNull Then
+                    m_Cell.SetBlank()
+                ElseIf TypeOf v Is Date Then
+                    m_Cell.SetCellValue(CDate(v))
+                ElseIf TypeOf v Is Boolean Then
+                    m_Cell.SetCellValue(CBool(v))
+                ElseIf Cells.IsNumericType(v) Then
+                    m_Cell.SetCellValue(Convert.ToDouble(v))
+                Else
+                    m_Cell.SetCellValue(v.ToString())
+                End If
+            End Set
+        End Property
+
         Public Function GetStyle() As Style
             Dim f As IFont = m_Cell.CellStyle.GetFont(m_Ws.Wb.Book)
-            Return New Style With {.Font = New Font With {.IsBold = f IsNot Nothing AndAlso f.IsBold}}
+            Return New Style With {.Font = New Font With {.IsBold = f IsNot Nothing AndAlso f.IsBold,
+                                                          .Size = If(f Is Nothing, 0, CInt(f.FontHeightInPoints))}}
         End Function
 
         Public Sub SetStyle(style As Style)
@@ -194,6 +255,7 @@ Namespace Aspose.Cells
             cs.CloneStyleFrom(m_Cell.CellStyle)
             Dim f As IFont = book.CreateFont()
             f.IsBold = style.Font.IsBold
+            If style.Font.Size > 0 Then f.FontHeightInPoints = style.Font.Size
             cs.SetFont(f)
             m_Cell.CellStyle = cs
         End Sub
@@ -205,5 +267,7 @@ Namespace Aspose.Cells
 
     Public Class Font
         Public Property IsBold As Boolean
+        ''' <summary>In points.</summary>
+        Public Property Size As Integer
     End Class
 End Namespace
