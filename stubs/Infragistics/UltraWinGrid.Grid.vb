@@ -731,6 +731,34 @@ Namespace Infragistics.Win.UltraWinGrid
             Return result
         End Function
 
+        ''' <summary>The shown grid cells of a row, or of one of its columns.</summary>
+        Private Function GridCells(r As UltraGridRow, c As UltraGridColumn) As List(Of DataGridViewCell)
+            Dim result As New List(Of DataGridViewCell)
+            Dim i As Integer = m_Display.IndexOf(r)
+            If i < 0 OrElse i >= MyBase.Rows.Count Then Return result
+            For Each gc As DataGridViewCell In MyBase.Rows(i).Cells
+                If c Is Nothing OrElse ColumnAt(gc.ColumnIndex) Is c Then result.Add(gc)
+            Next
+            Return result
+        End Function
+
+        ''' <summary>Whether a row (column Nothing) or one of its cells is selected.</summary>
+        Friend Function IsSelected(r As UltraGridRow, c As UltraGridColumn) As Boolean
+            Dim cells As List(Of DataGridViewCell) = GridCells(r, c)
+            Return cells.Count > 0 AndAlso cells.TrueForAll(Function(gc) gc.Selected)
+        End Function
+
+        Friend Sub SetSelected(r As UltraGridRow, c As UltraGridColumn, value As Boolean)
+            Dim i As Integer = m_Display.IndexOf(r)
+            If c Is Nothing AndAlso i >= 0 AndAlso SelectionMode = DataGridViewSelectionMode.FullRowSelect Then
+                MyBase.Rows(i).Selected = value
+                Return
+            End If
+            For Each gc As DataGridViewCell In GridCells(r, c)
+                gc.Selected = value
+            Next
+        End Sub
+
         ''' <summary>The element under a point: a cell (with its row and column), a row, or a column header.</summary>
         Friend Function ElementFromPoint(pt As Point) As UIElement
             Dim h As HitTestInfo = HitTest(pt.X, pt.Y)

@@ -140,6 +140,19 @@ Namespace Infragistics.Win.UltraWinGrid
             Return ParentCollection IsNot Nothing AndAlso Index < ParentCollection.Count - 1
         End Function
 
+        Public Function HasPrevSibling() As Boolean
+            Return ParentCollection IsNot Nothing AndAlso Index > 0
+        End Function
+
+        Public Property Selected As Boolean
+            Get
+                Return Grid.IsSelected(Me, Nothing)
+            End Get
+            Set(value As Boolean)
+                Grid.SetSelected(Me, Nothing, value)
+            End Set
+        End Property
+
         Public Function GetSibling(sibling As SiblingRow) As UltraGridRow
             If Not HasNextSibling() Then Return Nothing
             Return ParentCollection(Index + 1)
@@ -285,6 +298,15 @@ Namespace Infragistics.Win.UltraWinGrid
             Get
                 Return Row.Grid.CellSelLength(Me)
             End Get
+        End Property
+
+        Public Property Selected As Boolean
+            Get
+                Return Row.Grid.IsSelected(Row, Column)
+            End Get
+            Set(value As Boolean)
+                Row.Grid.SetSelected(Row, Column, value)
+            End Set
         End Property
 
         Public Property Activated As Boolean
