@@ -38,6 +38,9 @@ Namespace Infragistics.Win.UltraWinGrid
         Public Event AfterRowActivate As EventHandler
         Public Event AfterCellActivate As EventHandler
         Public Event ClickCellButton As EventHandler(Of CellEventArgs)
+        ''' <summary>The grid's own KeyDown: a handler that sets Handled keeps the key from moving the grid's cell
+        ''' (Mono's DataGridView moves it whatever the handler says).</summary>
+        Public Shadows Event KeyDown As KeyEventHandler
 
         Public Property UseOsThemes As DefaultableBoolean
 
@@ -373,19 +376,18 @@ Namespace Infragistics.Win.UltraWinGrid
         End Function
 
         Private Function FirstShownColumn() As Integer
-            Dim dc As DataGridViewColumn = MyBase.Columns.GetFirstColumn(DataGridViewElementStates.Visible)
-            Return If(dc Is Nothing, -1, dc.Index)
+            Dim cols As List(Of Integer) = ShownColumns()
+            Return If(cols.Count = 0, -1, cols(0))
         End Function
 
         ''' <summary>The shown columns' grid indexes, left to right.</summary>
         Private Function ShownColumns() As List(Of Integer)
-            Dim result As New List(Of Integer)
-            Dim dc As DataGridViewColumn = MyBase.Columns.GetFirstColumn(DataGridViewElementStates.Visible)
-            While dc IsNot Nothing
-                result.Add(dc.Index)
-                dc = MyBase.Columns.GetNextColumn(dc, DataGridViewElementStates.Visible, DataGridViewElementStates.None)
-            End While
-            Return result
+            Dim shown As New List(Of DataGridViewColumn)
+            For Each dc As DataGridViewColumn In MyBase.Columns
+                If dc.Visible Then shown.Add(dc)
+            Next
+            shown.Sort(Function(x, y) x.DisplayIndex.CompareTo(y.DisplayIndex))
+            Return shown.ConvertAll(Function(dc) dc.Index)
         End Function
 
         Private Sub BuildColumns()
@@ -457,9 +459,10 @@ Namespace Infragistics.Win.UltraWinGrid
             End If
         End Sub
 
+        ''' <summary>Sorting or grouping changed: rows again, and the header area (sort marks, group-by box).</summary>
         Friend Sub SortChanged()
-            If m_List Is Nothing Then Return
-            BuildRows()
+            ApplySettings()
+            If m_List IsNot Nothing Then BuildRows()
         End Sub
 
         Friend Sub SettingsChanged()
@@ -834,7 +837,6 @@ Namespace Infragistics.Win.UltraWinGrid
                 Next
             End If
             sorted.Add(c.Key, descending, c.IsGroupBy)
-            ApplySettings()
         End Sub
 
         ''' <summary>A group row opens or closes on a click on its box or a double click.</summary>
@@ -869,6 +871,36 @@ Namespace Infragistics.Win.UltraWinGrid
 #End Region
 
 #Region "Actions"
+
+        Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
+            RaiseEvent KeyDown(Me, e)
+            If Not e.Handled Then MyBase.OnKeyDown(e)
+        End Sub
+
+        ''' <summary>
+        ''' Keys pressed in a cell's editor reach the grid's KeyDown handlers first (a handled key goes no further),
+        ''' and the editor's KeyUp is the grid's too.
+        ''' </summary>
+        Protected Overrides Function ProcessKeyPreview(ByRef m As Message) As Boolean
+            Const WM_KEYDOWN As Integer = &H100
+            Const WM_SYSKEYDOWN As Integer = &H104
+            If (m.Msg = WM_KEYDOWN OrElse m.Msg = WM_SYSKEYDOWN) AndAlso EditingControl IsNot Nothing AndAlso EditingControl.Focused Then
+                Dim e As New KeyEventArgs(CType(CInt(m.WParam.ToInt64() And &HFFFF), Keys) Or ModifierKeys)
+                RaiseEvent KeyDown(Me, e)
+                If e.Handled Then Return True
+            End If
+            Return MyBase.ProcessKeyPreview(m)
+        End Function
+
+        Protected Overrides Sub OnEditingControlShowing(e As DataGridViewEditingControlShowingEventArgs)
+            MyBase.OnEditingControlShowing(e)
+            RemoveHandler e.Control.KeyUp, AddressOf Editor_KeyUp
+            AddHandler e.Control.KeyUp, AddressOf Editor_KeyUp
+        End Sub
+
+        Private Sub Editor_KeyUp(sender As Object, e As KeyEventArgs)
+            OnKeyUp(e)
+        End Sub
 
         ''' <summary>Does what a key of the grid would: moves the active cell, or enters or leaves edit mode.</summary>
         Public Function PerformAction(action As UltraGridAction, shift As Boolean, control As Boolean) As Boolean
