@@ -11,7 +11,7 @@ Namespace ActiproSoftware.SyntaxEditor
         Private m_Text As String = ""
         Friend Event TextChanged As EventHandler
 
-        Public Property Text As String
+        Friend Property Text As String
             Get
                 Return m_Text
             End Get

@@ -84,10 +84,8 @@ Namespace Infragistics.Win.UltraWinDock
     End Class
 
     Public Class DockablePanesCollection
-        Implements IEnumerable
-
         Private ReadOnly m_Owner As DockAreaPane
-        Private ReadOnly m_Items As New List(Of DockablePaneBase)
+        Friend ReadOnly Items As New List(Of DockablePaneBase)
 
         Friend Sub New(owner As DockAreaPane)
             m_Owner = owner
@@ -95,15 +93,11 @@ Namespace Infragistics.Win.UltraWinDock
 
         Public Sub AddRange(panes() As DockablePaneBase)
             For Each p As DockablePaneBase In panes
-                m_Items.Add(p)
+                Items.Add(p)
                 Dim cp As DockableControlPane = TryCast(p, DockableControlPane)
                 If cp IsNot Nothing Then cp.DockAreaPane = m_Owner
             Next
         End Sub
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return m_Items.GetEnumerator()
-        End Function
     End Class
 
     ''' <summary>A dock area: panes docked together at one side of the host.</summary>
@@ -114,7 +108,7 @@ Namespace Infragistics.Win.UltraWinDock
         Friend Splitter As Splitter
 
         Public Property FloatingLocation As Point
-        Public ReadOnly Property DockedLocation As DockedLocation
+        Friend ReadOnly DockedLocation As DockedLocation
         Public ReadOnly Property Panes As DockablePanesCollection
 
         Public Sub New(location As DockedLocation, id As Guid)
@@ -125,7 +119,7 @@ Namespace Infragistics.Win.UltraWinDock
         Friend Sub ShowState()
             If Area Is Nothing Then Return
             Dim shown As Boolean = False
-            For Each p As DockablePaneBase In Panes
+            For Each p As DockablePaneBase In Panes.Items
                 Dim cp As DockableControlPane = TryCast(p, DockableControlPane)
                 If cp Is Nothing OrElse cp.Window Is Nothing Then Continue For
                 cp.Window.Visible = Not cp.Closed
@@ -141,23 +135,11 @@ Namespace Infragistics.Win.UltraWinDock
     End Class
 
     Public Class DockAreasCollection
-        Implements IEnumerable
-
-        Private ReadOnly m_Items As New List(Of DockAreaPane)
+        Friend ReadOnly Items As New List(Of DockAreaPane)
 
         Public Sub AddRange(areas() As DockAreaPane)
-            m_Items.AddRange(areas)
+            Items.AddRange(areas)
         End Sub
-
-        Friend ReadOnly Property Items As List(Of DockAreaPane)
-            Get
-                Return m_Items
-            End Get
-        End Property
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return m_Items.GetEnumerator()
-        End Function
     End Class
 
     Public Class ControlPanesCollection
@@ -172,18 +154,12 @@ Namespace Infragistics.Win.UltraWinDock
                 Return m_Manager.AllControlPanes()(index)
             End Get
         End Property
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return m_Manager.AllControlPanes().Count
-            End Get
-        End Property
     End Class
 
     Public Class ControlPaneEventArgs
         Inherits EventArgs
 
-        Public ReadOnly Property Pane As DockableControlPane
+        Friend ReadOnly Pane As DockableControlPane
 
         Friend Sub New(pane As DockableControlPane)
             Me.Pane = pane
@@ -326,7 +302,7 @@ Namespace Infragistics.Win.UltraWinDock
         Friend Function AllControlPanes() As List(Of DockableControlPane)
             Dim result As New List(Of DockableControlPane)
             For Each a As DockAreaPane In DockAreas.Items
-                For Each p As DockablePaneBase In a.Panes
+                For Each p As DockablePaneBase In a.Panes.Items
                     If TypeOf p Is DockableControlPane Then result.Add(DirectCast(p, DockableControlPane))
                 Next
             Next
@@ -354,7 +330,7 @@ Namespace Infragistics.Win.UltraWinDock
                 a.Area = If(i < areas.Count, DirectCast(areas(i), WindowDockingArea), New WindowDockingArea With {.Owner = Me})
                 a.Area.Dock = DockStyle.Left
                 If a.Size.Width > 0 Then a.Area.Width = a.Size.Width
-                For Each p As DockablePaneBase In a.Panes
+                For Each p As DockablePaneBase In a.Panes.Items
                     Dim cp As DockableControlPane = TryCast(p, DockableControlPane)
                     If cp Is Nothing Then Continue For
                     Dim w As DockableWindow = Nothing

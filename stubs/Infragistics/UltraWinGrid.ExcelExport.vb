@@ -67,7 +67,7 @@ Namespace Infragistics.Win.UltraWinGrid.ExcelExport
 
         Private Shared Sub WriteRows(rows As RowsCollection, cols As List(Of UltraGridColumn), sheet As NPOI.SS.UserModel.ISheet, ByRef n As Integer,
                                      bold As NPOI.SS.UserModel.ICellStyle, dateStyle As NPOI.SS.UserModel.ICellStyle)
-            For Each r As UltraGridRow In rows
+            For Each r As UltraGridRow In rows.Items
                 Dim line As NPOI.SS.UserModel.IRow = sheet.CreateRow(n)
                 n += 1
                 Dim g As UltraGridGroupByRow = TryCast(r, UltraGridGroupByRow)

@@ -172,7 +172,7 @@ Namespace Infragistics.Win.UltraWinGrid
         End Sub
 
         Private Shared Sub CollectExpanded(rows As RowsCollection, path As String, expanded As Dictionary(Of String, Boolean))
-            For Each r As UltraGridRow In rows
+            For Each r As UltraGridRow In rows.Items
                 Dim g As UltraGridGroupByRow = TryCast(r, UltraGridGroupByRow)
                 If g Is Nothing Then Continue For
                 Dim key As String = path & "|" & g.Column.Key & "=" & Convert.ToString(g.Value)
@@ -293,7 +293,7 @@ Namespace Infragistics.Win.UltraWinGrid
         End Sub
 
         Private Shared Sub Flatten(rows As RowsCollection, into As List(Of UltraGridRow))
-            For Each r As UltraGridRow In rows
+            For Each r As UltraGridRow In rows.Items
                 into.Add(r)
                 Dim g As UltraGridGroupByRow = TryCast(r, UltraGridGroupByRow)
                 If g IsNot Nothing AndAlso g.Expanded Then Flatten(g.Rows, into)
@@ -420,7 +420,7 @@ Namespace Infragistics.Win.UltraWinGrid
                 dc = New DataGridViewCheckBoxColumn
             ElseIf kind Is GetType(DataGridViewComboBoxColumn) Then
                 Dim combo As New DataGridViewComboBoxColumn With {.DisplayStyle = DataGridViewComboBoxDisplayStyle.ComboBox, .FlatStyle = FlatStyle.Flat}
-                For Each item As ValueListItem In c.ValueList.ValueListItems
+                For Each item As ValueListItem In c.ValueList.ValueListItems.Items
                     combo.Items.Add(item.DisplayText)
                 Next
                 dc = combo
@@ -641,7 +641,7 @@ Namespace Infragistics.Win.UltraWinGrid
         End Function
 
         Private Shared Function FindPath(rows As RowsCollection, target As UltraGridRow, path As List(Of UltraGridGroupByRow)) As Boolean
-            For Each r As UltraGridRow In rows
+            For Each r As UltraGridRow In rows.Items
                 If r Is target Then Return True
                 Dim g As UltraGridGroupByRow = TryCast(r, UltraGridGroupByRow)
                 If g IsNot Nothing Then

@@ -471,7 +471,7 @@ Namespace Infragistics.Win.UltraWinGrid
         Friend Property IsGroupBy As Boolean
         Friend Property IsSorted As Boolean
 
-        Public ReadOnly Property Band As UltraGridBand
+        Friend ReadOnly Band As UltraGridBand
         Public ReadOnly Property Key As String
         Public ReadOnly Property Header As New ColumnHeader
 
@@ -642,7 +642,6 @@ Namespace Infragistics.Win.UltraWinGrid
 
     ''' <summary>The columns a band is sorted on, in order; group-by columns also split the rows into groups.</summary>
     Public Class SortedColumnsCollection
-        Implements IEnumerable
 
         Private ReadOnly m_Band As UltraGridBand
         Private ReadOnly m_Items As New List(Of UltraGridColumn)
@@ -654,12 +653,6 @@ Namespace Infragistics.Win.UltraWinGrid
         Friend ReadOnly Property Items As List(Of UltraGridColumn)
             Get
                 Return m_Items
-            End Get
-        End Property
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return m_Items.Count
             End Get
         End Property
 
@@ -694,10 +687,6 @@ Namespace Infragistics.Win.UltraWinGrid
             c.IsGroupBy = False
             m_Items.Remove(c)
         End Sub
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return m_Items.GetEnumerator()
-        End Function
     End Class
 
     ''' <summary>One level of the grid's data: its columns, header, override and sorting.</summary>
@@ -705,7 +694,7 @@ Namespace Infragistics.Win.UltraWinGrid
         Friend Layout As UltraGridLayout
         Private m_ColHeaderLines As Integer = 1
 
-        Public ReadOnly Property Key As String
+        Friend ReadOnly Key As String
         Public ReadOnly Property Columns As New ColumnsCollection
         Public ReadOnly Property Header As New BandHeader
         Public ReadOnly Property Override As New UltraGridOverride
@@ -717,12 +706,6 @@ Namespace Infragistics.Win.UltraWinGrid
             SortedColumns = New SortedColumnsCollection(Me)
             Override.Changed = Sub() If Layout IsNot Nothing Then Layout.SettingsChanged()
         End Sub
-
-        Public ReadOnly Property Index As Integer
-            Get
-                Return If(Layout Is Nothing, 0, Layout.Bands.IndexOf(Me))
-            End Get
-        End Property
 
         Public Property ColHeaderLines As Integer
             Get
@@ -761,7 +744,6 @@ Namespace Infragistics.Win.UltraWinGrid
     End Class
 
     Public Class BandsCollection
-        Implements IEnumerable
 
         Private ReadOnly m_Layout As UltraGridLayout
         Private ReadOnly m_Items As New List(Of UltraGridBand)
@@ -776,24 +758,16 @@ Namespace Infragistics.Win.UltraWinGrid
             End Get
         End Property
 
-        Public ReadOnly Property Count As Integer
+        Friend ReadOnly Property Count As Integer
             Get
                 Return m_Items.Count
             End Get
         End Property
 
-        Friend Function IndexOf(b As UltraGridBand) As Integer
-            Return m_Items.IndexOf(b)
-        End Function
-
         Friend Sub Add(b As UltraGridBand)
             b.Layout = m_Layout
             m_Items.Add(b)
         End Sub
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return m_Items.GetEnumerator()
-        End Function
     End Class
 
     ''' <summary>Where the designer hands the layout the bands it wrote (their overrides apply once data is bound).</summary>
@@ -810,44 +784,30 @@ Namespace Infragistics.Win.UltraWinGrid
     End Class
 
     Public Class ValueListItem
-        Public ReadOnly Property DataValue As Object
-        Public ReadOnly Property DisplayText As String
+        Friend ReadOnly DisplayText As String
 
         Friend Sub New(dataValue As Object)
-            Me.DataValue = dataValue
             DisplayText = If(dataValue Is Nothing, "", dataValue.ToString())
         End Sub
     End Class
 
     Public Class ValueListItemsCollection
-        Implements IEnumerable
-
-        Private ReadOnly m_Items As New List(Of ValueListItem)
+        Friend ReadOnly Items As New List(Of ValueListItem)
 
         Public Function Add(dataValue As Object) As ValueListItem
             Dim item As New ValueListItem(dataValue)
-            m_Items.Add(item)
+            Items.Add(item)
             Return item
         End Function
 
         Public Sub Clear()
-            m_Items.Clear()
+            Items.Clear()
         End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return m_Items.Count
-            End Get
-        End Property
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return m_Items.GetEnumerator()
-        End Function
     End Class
 
     ''' <summary>The choices of a drop-down column.</summary>
     Public Class ValueList
-        Public ReadOnly Property Key As String
+        Friend ReadOnly Key As String
         Public ReadOnly Property ValueListItems As New ValueListItemsCollection
 
         Friend Sub New(key As String)

@@ -34,7 +34,6 @@ Namespace Infragistics.Win.UltraWinGrid
 
     ''' <summary>A list of rows: the grid's top level, or the rows of one group.</summary>
     Public Class RowsCollection
-        Implements IEnumerable
 
         Private ReadOnly m_Grid As UltraGrid
         Private ReadOnly m_Items As New List(Of UltraGridRow)
@@ -85,7 +84,7 @@ Namespace Infragistics.Win.UltraWinGrid
         Private Sub SetExpanded(value As Boolean, recursive As Boolean)
             m_Grid.SuspendDisplay()
             Try
-                For Each r As UltraGridRow In m_Items
+                For Each r As UltraGridRow In Items
                     Dim g As UltraGridGroupByRow = TryCast(r, UltraGridGroupByRow)
                     If g Is Nothing Then Continue For
                     g.Expanded = value
@@ -95,10 +94,6 @@ Namespace Infragistics.Win.UltraWinGrid
                 m_Grid.ResumeDisplay()
             End Try
         End Sub
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return m_Items.GetEnumerator()
-        End Function
     End Class
 
     ''' <summary>A row of the grid: one item of the bound list (or, as UltraGridGroupByRow, a group of rows).</summary>
@@ -107,8 +102,8 @@ Namespace Infragistics.Win.UltraWinGrid
         Friend ParentCollection As RowsCollection
         Private m_Cells As CellsCollection
 
-        Public ReadOnly Property Band As UltraGridBand
-        Public ReadOnly Property ListObject As Object
+        Friend ReadOnly Band As UltraGridBand
+        Friend ReadOnly ListObject As Object
 
         Friend Sub New(grid As UltraGrid, band As UltraGridBand, listObject As Object)
             Me.Grid = grid
@@ -172,7 +167,7 @@ Namespace Infragistics.Win.UltraWinGrid
         Private m_Expanded As Boolean
         Friend ReadOnly Level As Integer
 
-        Public ReadOnly Property Column As UltraGridColumn
+        Friend ReadOnly Column As UltraGridColumn
         Public ReadOnly Property Value As Object
         Public ReadOnly Property Rows As RowsCollection
         Public Property Description As String
@@ -208,7 +203,6 @@ Namespace Infragistics.Win.UltraWinGrid
     End Class
 
     Public Class CellsCollection
-        Implements IEnumerable
 
         Private ReadOnly m_Row As UltraGridRow
         Private ReadOnly m_Items As New List(Of UltraGridCell)
@@ -242,10 +236,6 @@ Namespace Infragistics.Win.UltraWinGrid
                 Return m_Items.Count
             End Get
         End Property
-
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return m_Items.GetEnumerator()
-        End Function
     End Class
 
     ''' <summary>One value of a row: read from and written to the row's list item.</summary>

@@ -18,7 +18,6 @@ Namespace Infragistics.Win
         ForwardDiagonal
         VerticalDownFrom
         HorizontalCenterExplorerBar
-        GlassTop
         GlassTop100
     End Enum
 
@@ -120,7 +119,6 @@ Namespace Infragistics.Win
         Public Property BorderAlpha As Alpha
         Public Property ForeColor As Color
         Public Property ForeColorDisabled As Color
-        Public Property Image As Object
         Public Property ImageAlpha As Alpha
         Public Property ImageBackgroundStyle As ImageBackgroundStyle
         Public Property TextHAlign As HAlign
@@ -149,7 +147,6 @@ Namespace Infragistics.Win
                 If a.BackGradientStyle <> GradientStyle.Default Then r.BackGradientStyle = a.BackGradientStyle
                 If Not a.BorderColor.IsEmpty Then r.BorderColor = a.BorderColor
                 If Not a.ForeColor.IsEmpty Then r.ForeColor = a.ForeColor
-                If a.Image IsNot Nothing Then r.Image = a.Image
                 If a.TextHAlign <> HAlign.Default Then r.TextHAlign = a.TextHAlign
                 If a.TextVAlign <> VAlign.Default Then r.TextVAlign = a.TextVAlign
                 If a.TextTrimming <> TextTrimming.Default Then r.TextTrimming = a.TextTrimming
