@@ -243,10 +243,40 @@ Namespace Infragistics.Win.UltraWinGrid
                     If m_RowOf.TryGetValue(RowKey(m_List(e.NewIndex)), r) Then SyncRow(m_Display.IndexOf(r))
                 Case ListChangedType.PropertyDescriptorAdded, ListChangedType.PropertyDescriptorDeleted, ListChangedType.PropertyDescriptorChanged
                     Bind()
+                Case ListChangedType.ItemAdded
+                    If m_UpdateLevel > 0 Then
+                        m_RowsDirty = True
+                    ElseIf Not AppendRow(e.NewIndex) Then
+                        BuildRows()
+                    End If
                 Case Else
                     If m_UpdateLevel > 0 Then m_RowsDirty = True Else BuildRows()
             End Select
         End Sub
+
+        ''' <summary>
+        ''' An item added at the end of an unsorted, ungrouped list gets its row at the bottom without the other rows
+        ''' being rebuilt, so a cell being edited stays in edit (a form that adds a row while the user types in the last).
+        ''' </summary>
+        Private Function AppendRow(index As Integer) As Boolean
+            If m_Layout.Bands.Count = 0 OrElse index <> m_List.Count - 1 OrElse m_Layout.Bands(0).SortedColumns.Items.Count > 0 Then Return False
+            Dim item As Object = m_List(index)
+            If m_RowOf.ContainsKey(RowKey(item)) OrElse MyBase.Columns.Count = 0 OrElse m_Display.Count <> MyBase.Rows.Count Then Return False
+            Dim r As New UltraGridRow(Me, m_Layout.Bands(0), item)
+            m_RowOf(RowKey(item)) = r
+            m_Rows.Items.Add(r)
+            r.ParentCollection = m_Rows
+            m_Display.Add(r)
+            m_Syncing += 1
+            Try
+                MyBase.Rows.Add()
+            Finally
+                m_Syncing -= 1
+            End Try
+            SyncRow(m_Display.Count - 1)
+            RaiseEvent InitializeRow(Me, New InitializeRowEventArgs(r))
+            Return True
+        End Function
 
         ''' <summary>Reads the bound items again (rows added or removed behind the grid's back are picked up) and repaints.</summary>
         Public Overrides Sub Refresh()
