@@ -52,14 +52,22 @@ End Namespace
 
 Namespace Infragistics.Win.UltraWinSchedule
 
-    ''' <summary>A date picked from a drop-down calendar; Value holds it.</summary>
+    ''' <summary>A date picked from a drop-down calendar; Value holds it. The designer brackets its settings with
+    ''' BeginInit/EndInit, which have nothing to defer here.</summary>
     Public Class UltraCalendarCombo
         Inherits DateTimePicker
+        Implements System.ComponentModel.ISupportInitialize
 
         Public Property NonAutoSizeHeight As Integer
 
         Public Sub New()
             Format = DateTimePickerFormat.Short
+        End Sub
+
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
         End Sub
     End Class
 
