@@ -826,16 +826,16 @@ Public Class DataSetBuilder
     ''' </summary>
     Public Sub RepaintObjects()
         Dim b As System.Drawing.Brush, f As System.Drawing.Font, g As System.Drawing.Graphics
-        Dim xFont As Drawing.Font = Nothing
-        Dim titleFont As Drawing.Font = Nothing
-        Dim titleBrush As Drawing.Brush = Nothing
+        Dim xFont As System.Drawing.Font = Nothing
+        Dim titleFont As System.Drawing.Font = Nothing
+        Dim titleBrush As System.Drawing.Brush = Nothing
 
-        Dim sSize As Drawing.Size
-        sSize = New Drawing.Size
+        Dim sSize As System.Drawing.Size
+        sSize = New System.Drawing.Size
 
-        Dim r As Drawing.Rectangle
+        Dim r As System.Drawing.Rectangle
 
-        Dim textFont As Drawing.Font = Nothing
+        Dim textFont As System.Drawing.Font = Nothing
 
         sSize.Height = xDoc.GridSize
         sSize.Width = xDoc.GridSize
@@ -857,8 +857,8 @@ Public Class DataSetBuilder
 
             offScreenDC.FillRectangle(b, 0, 0, DesignerPanel.Width, DesignerPanel.Height)
 
-            titleFont = New Drawing.Font(Font.FontFamily, 16, Drawing.FontStyle.Bold)
-            textFont = New Drawing.Font(Font.FontFamily, 8, Drawing.FontStyle.Bold)
+            titleFont = New System.Drawing.Font(Font.FontFamily, 16, System.Drawing.FontStyle.Bold)
+            textFont = New System.Drawing.Font(Font.FontFamily, 8, System.Drawing.FontStyle.Bold)
 
             titleBrush = New SolidBrush(Color.LightGray)
             offScreenDC.DrawString("Dataset Designer", titleFont, titleBrush, 0, 0)
