@@ -241,7 +241,7 @@ Partial Public Class PivotReportForm
             printComp.Component = grd
 
             ' Page settings are written back to the view only when this preview form closes.
-            AddHandler CType(printComp.PrintingSystem.PreviewFormEx, Form).FormClosed, New FormClosedEventHandler(AddressOf PreviewFormEx_FormClosed)
+            AddHandler CType(printComp.PrintingSystem.PreviewFormEx, System.Windows.Forms.Form).FormClosed, New FormClosedEventHandler(AddressOf PreviewFormEx_FormClosed)
 
             m_CurrentView = CurrentView
             If m_CurrentView Is Nothing Then m_CurrentView = ""
