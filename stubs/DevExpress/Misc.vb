@@ -20,6 +20,22 @@ Namespace DevExpress.Data
         Ascending
         Descending
     End Enum
+
+    Public Enum SummaryItemType
+        Sum
+        Min
+        Max
+        Count
+        Average
+        Custom
+        None
+    End Enum
+
+    Public Class SelectionChangedEventArgs
+        Inherits EventArgs
+    End Class
+
+    Public Delegate Sub SelectionChangedEventHandler(sender As Object, e As SelectionChangedEventArgs)
 End Namespace
 
 Namespace DevExpress.Utils
@@ -177,33 +193,72 @@ Namespace DevExpress.XtraPrinting
         Public Property QuoteStringsWithSeparators As Boolean
     End Class
 
-    ''' <summary>The export writes cell texts as the grid shows them; the mode and grid lines are not kept.</summary>
+    ''' <summary>Value mode writes the cells' values (numbers and dates as such), Text mode the texts the grid shows; the
+    ''' sheet takes SheetName. Grid lines are not kept.</summary>
     Public Class XlsExportOptions
-        Public Sub New(mode As TextExportMode, showGridLines As Boolean)
+        Public Sub New()
         End Sub
+        Public Sub New(mode As TextExportMode, showGridLines As Boolean)
+            TextExportMode = mode
+        End Sub
+        Public Property TextExportMode As TextExportMode = TextExportMode.Value
+        Public Property SheetName As String = ""
     End Class
 
     Public Class XlsxExportOptions
         Inherits XlsExportOptions
+        Public Sub New()
+        End Sub
         Public Sub New(mode As TextExportMode, showGridLines As Boolean)
             MyBase.New(mode, showGridLines)
         End Sub
     End Class
 
+    ''' <summary>The printed document's scaling: ScaleFactor, or with AutoFitToPagesWidth 1 the page width.</summary>
+    Public Class PrintingDocument
+        Public Property AutoFitToPagesWidth As Integer
+        Public Property ScaleFactor As Single = 1
+    End Class
+
     Public Class PrintingSystem
         Inherits Component
         Friend Link As PrintableComponentLink
+        Private m_PreviewForm As PrintPreviewDialog
+        Public ReadOnly Property Document As New PrintingDocument
+
+        ''' <summary>The preview window ShowPreview opens.</summary>
+        Public ReadOnly Property PreviewFormEx As PrintPreviewDialog
+            Get
+                If m_PreviewForm Is Nothing OrElse m_PreviewForm.IsDisposed Then m_PreviewForm = New PrintPreviewDialog
+                Return m_PreviewForm
+            End Get
+        End Property
 
         Public Sub Print()
             If Link IsNot Nothing Then Link.MakeDocument().Print()
         End Sub
     End Class
 
-    ''' <summary>Prints a control (the grid) as it is drawn on the screen.</summary>
+    ''' <summary>Left, centre and right texts of a page header or footer.</summary>
+    Public Class PageArea
+        Public ReadOnly Property Content As New System.Collections.Specialized.StringCollection
+    End Class
+
+    Public Class PageHeaderFooter
+        Public ReadOnly Property Header As New PageArea
+        Public ReadOnly Property Footer As New PageArea
+    End Class
+
+    ''' <summary>Prints a control (the grid) as it is drawn on the screen, on the paper, orientation and margins set, with
+    ''' the page header and footer texts at the top and bottom of each page.</summary>
     Public Class PrintableComponentLink
         Inherits Component
         Private m_PrintingSystem As PrintingSystem
         Public Property Component As Object
+        Public ReadOnly Property PageHeaderFooter As New PageHeaderFooter
+        Public Property Landscape As Boolean
+        Public Property PaperKind As System.Drawing.Printing.PaperKind = System.Drawing.Printing.PaperKind.Letter
+        Public ReadOnly Property Margins As New System.Drawing.Printing.Margins(100, 100, 100, 100)
 
         Public Property PrintingSystem As PrintingSystem
             Get
@@ -220,21 +275,41 @@ Namespace DevExpress.XtraPrinting
 
         Friend Function MakeDocument() As System.Drawing.Printing.PrintDocument
             Dim doc As New System.Drawing.Printing.PrintDocument
+            Dim ps As System.Drawing.Printing.PageSettings = doc.DefaultPageSettings
+            ps.Landscape = Landscape
+            ps.Margins = New System.Drawing.Printing.Margins(Margins.Left, Margins.Right, Margins.Top, Margins.Bottom)
+            For Each size As System.Drawing.Printing.PaperSize In doc.PrinterSettings.PaperSizes
+                If size.Kind = PaperKind Then ps.PaperSize = size : Exit For
+            Next
             AddHandler doc.PrintPage, Sub(s, e)
+                                          Dim b As Rectangle = e.MarginBounds
+                                          DrawArea(e.Graphics, PageHeaderFooter.Header, New Rectangle(b.Left, e.PageBounds.Top, b.Width, b.Top - e.PageBounds.Top))
+                                          DrawArea(e.Graphics, PageHeaderFooter.Footer, New Rectangle(b.Left, b.Bottom, b.Width, e.PageBounds.Bottom - b.Bottom))
                                           Dim c As Control = TryCast(Component, Control)
                                           If c Is Nothing Then Return
                                           Using bmp As New Bitmap(Math.Max(1, c.Width), Math.Max(1, c.Height))
                                               c.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
-                                              e.Graphics.DrawImage(bmp, e.MarginBounds.Location)
+                                              Dim doc0 As PrintingDocument = If(PrintingSystem Is Nothing, New PrintingDocument, PrintingSystem.Document)
+                                              Dim scale As Single = If(doc0.AutoFitToPagesWidth > 0, CSng(b.Width * doc0.AutoFitToPagesWidth / bmp.Width), If(doc0.ScaleFactor > 0, doc0.ScaleFactor, 1.0F))
+                                              e.Graphics.DrawImage(bmp, b.Left, b.Top, bmp.Width * scale, bmp.Height * scale)
                                           End Using
                                       End Sub
             Return doc
         End Function
 
+        ''' <summary>The area's texts (left, centre, right) in the band.</summary>
+        Private Shared Sub DrawArea(g As Graphics, area As PageArea, band As Rectangle)
+            Dim flags() As TextFormatFlags = {TextFormatFlags.Left, TextFormatFlags.HorizontalCenter, TextFormatFlags.Right}
+            For i As Integer = 0 To Math.Min(2, area.Content.Count - 1)
+                TextRenderer.DrawText(g, area.Content(i), SystemFonts.DefaultFont, band, Color.Black, flags(i) Or TextFormatFlags.VerticalCenter Or TextFormatFlags.WordBreak)
+            Next
+        End Sub
+
+        ''' <summary>Opens the printing system's preview window on the document.</summary>
         Public Sub ShowPreview()
-            Using dlg As New PrintPreviewDialog With {.Document = MakeDocument()}
-                dlg.ShowDialog()
-            End Using
+            Dim dlg As PrintPreviewDialog = If(PrintingSystem Is Nothing, New PrintPreviewDialog, PrintingSystem.PreviewFormEx)
+            dlg.Document = MakeDocument()
+            dlg.ShowDialog()
         End Sub
     End Class
 End Namespace
