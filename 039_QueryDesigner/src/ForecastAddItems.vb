@@ -10,7 +10,7 @@ Imports System.Text
 
 Public Class ForecastAddItems
 
-    Private ForecastDBI As DBInstance
+    Private ForecastDBI As BrasaZa.DatabaseClasses.DBInstance
     Private ForecastDB As Common.DbConnection
     Private m_IsConnected As Boolean
     Private m_RowsPerTransaction As Integer
@@ -72,13 +72,13 @@ Public Class ForecastAddItems
                 schemaColumn = m_Schema.GetBySimpleColumnName(ss)
                 If schemaColumn IsNot Nothing Then
                     Select Case schemaColumn.GetGenericDataType
-                        Case FileStructure.GenericDataTypes.gdtBoolean
+                        Case FileStructure.GenericDataTypes.Bool
                             ' Boolean group fields are held as Decimal and shown in numeric format
                             ' below.
                             dc = New DataColumn(ss, GetType(Decimal))
-                        Case FileStructure.GenericDataTypes.gdtOLESTRING
+                        Case FileStructure.GenericDataTypes.Text
                             dc = New DataColumn(ss, GetType(String))
-                        Case FileStructure.GenericDataTypes.gdtTIMESTAMP
+                        Case FileStructure.GenericDataTypes.DateTime
                             dc = New DataColumn(ss, GetType(DateTime))
                         Case Else
                             dc = New DataColumn(ss, GetType(String))
@@ -170,11 +170,11 @@ Public Class ForecastAddItems
 
                         'setup the column
                         Select Case vartype
-                            Case FileStructure.GenericDataTypes.gdtBoolean
+                            Case FileStructure.GenericDataTypes.Bool
                                 GridC.DisplayFormat.FormatType = DevExpress.Utils.FormatType.Numeric
-                            Case FileStructure.GenericDataTypes.gdtOLESTRING
+                            Case FileStructure.GenericDataTypes.Text
                                 GridC.DisplayFormat.FormatType = DevExpress.Utils.FormatType.None
-                            Case FileStructure.GenericDataTypes.gdtTIMESTAMP
+                            Case FileStructure.GenericDataTypes.DateTime
                                 GridC.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
                                 GridC.DisplayFormat.FormatString = m_ConnObject.DefaultDateFormat
                             Case Else
@@ -282,7 +282,7 @@ Public Class ForecastAddItems
     ''' m_IsConnected stays False and Load skips the grid setup.
     ''' </summary>
     Public Sub Connect()
-        ForecastDBI = New DBInstance(Me.m_ConnObject.BuildConnectString, Me.m_ConnObject.ConnectionType)
+        ForecastDBI = New BrasaZa.DatabaseClasses.DBInstance(Me.m_ConnObject.BuildConnectString, Me.m_ConnObject.ConnectionType)
         ForecastDB = ForecastDBI.Connect
         If ForecastDB.State = ConnectionState.Connecting Or ForecastDB.State = ConnectionState.Open Then
             m_IsConnected = True

@@ -18,7 +18,7 @@ Public Class ForecastBuilderUI
 
     Private m_RunType As ForecastGlobals.RunTypes
     Private m_Definition As ForecastDefinition
-    Private m_ForecastDbConnectionObject As DatabaseClasses.ConnectionObject
+    Private m_ForecastDbConnectionObject As DBInstance.DatabaseClasses.ConnectionObject
     Private m_Log As String
     Private nl As String = ControlChars.NewLine
 
@@ -51,7 +51,7 @@ Public Class ForecastBuilderUI
     ''' ReGenerate run.
     ''' </summary>
     Public Sub New(ByVal Definition As ForecastDefinition, _
-                   ByVal ForecastDbConnObj As DatabaseClasses.ConnectionObject, _
+                   ByVal ForecastDbConnObj As DBInstance.DatabaseClasses.ConnectionObject, _
                    ByVal RunType As ForecastGlobals.RunTypes)
 
         InitializeComponent()
@@ -70,7 +70,7 @@ Public Class ForecastBuilderUI
     ''' ReGenerateWHEREClause is passed to GenerateForecast only when RunType is ReGenerate.
     ''' </summary>
     Public Sub New(ByVal Definition As ForecastDefinition, _
-                   ByVal ForecastDbConnObj As DatabaseClasses.ConnectionObject, _
+                   ByVal ForecastDbConnObj As DBInstance.DatabaseClasses.ConnectionObject, _
                    ByVal RunType As ForecastGlobals.RunTypes, _
                    ByVal ReGenerateWHEREClause As String)
 
@@ -428,7 +428,7 @@ Public Class ForecastBuilderUI
                             msg = msg & "for this functionality to be enabled" & NewLine & NewLine
                             msg = msg & "Would you like to view the Pricing errors now?"
 
-                            If Globals.bsMessageBox(msg, bsMsgBox.Buttons.OK_NO, bsMsgBox.MsgBoxStyle.Question, "Pricing Errors") = bsMsgBox.ReturnValues.YES Then
+                            If NorteVo.Globals.bsMessageBox(msg, bsMsgBox.Buttons.OK_NO, bsMsgBox.MsgBoxStyle.Question, "Pricing Errors") = bsMsgBox.ReturnValues.YES Then
 
                                 arrColumnNames.Add("CUSTOMER_ID")
                                 arrColumnNames.Add("PRODUCT_ID")
@@ -438,7 +438,7 @@ Public Class ForecastBuilderUI
                                 arrFormats.Add(New GridFieldFormat("DATEBUCKET", FormatType.None, "", False, "Date Bucket", False, 100))
                                 arrFormats.Add(New GridFieldFormat("ERROR", FormatType.None, "", False, "Error", False, 370))
 
-                                Dim dg As New GenericTableDataEditor(m_ForecastDbConnectionObject, m_ForecastDbConnectionObject.DefaultDateFormat, GenericTableDataEditor.SourceTypes.IsDataTable, m_PricingErrors, "", "", True, "Pricing Errors", "Pricing errors detected in the matching algorithm", arrColumnNames, Nothing, Nothing, arrFormats, DisplayFormatsHash, "", "", False, False, False, True, "")
+                                Dim dg As New GenericTableDataEditor(m_ForecastDbConnectionObject, m_ForecastDbConnectionObject.DefaultDateFormat, GenericTableDataEditor.SourceTypes.DataTable, m_PricingErrors, "", "", True, "Pricing Errors", "Pricing errors detected in the matching algorithm", arrColumnNames, Nothing, Nothing, arrFormats, DisplayFormatsHash, "", "", False, False, False, True, "")
                                 dg.Text = "Pricing Errors"
                                 dg.ShowDialog()
 

@@ -16,7 +16,6 @@ Partial Public Class ForecastGeneratorRw
 
 #Region "Variable Declaration"
 
-       Private Const mNL As String = ControlChars.NewLine
 
 #End Region
 
@@ -331,7 +330,7 @@ Partial Public Class ForecastGeneratorRw
 
                                            InsertCommand = InsertString.ToString
 
-                                           If m_ConnObject.ConnectionType = DatabaseClasses.ConnectionTypes.SQLite Then
+                                           If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.SqlLite Then
                                                'Building an insert statement for SQLite that takes advantage of a multi-row VALUES clause
 
                                                If FirstInsert Then
@@ -355,7 +354,7 @@ Partial Public Class ForecastGeneratorRw
                                        If InsertCommand.Length > 0 AndAlso InsertCommand(InsertCommand.Length - 1) = "," Then
                                            InsertCommand = InsertCommand.Substring(0, InsertCommand.Length - 1)
                                        End If
-                                       If m_ConnObject.ConnectionType = DatabaseClasses.ConnectionTypes.DB2 Then
+                                       If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.DB2 Then
                                            InsertCommand = "BEGIN " & InsertCommand & " END;"
                                        End If
 
@@ -556,7 +555,7 @@ Partial Public Class ForecastGeneratorRw
 
            SB.Append(val)
            SB = SB.Replace("'".ToString, "''".ToString)
-           If m_ConnObject.ConnectionType = DatabaseClasses.ConnectionTypes.SQLite Then
+           If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.SqlLite Then
                SB = SB.Replace("\", "\\")
            End If
 
@@ -665,32 +664,32 @@ Partial Public Class ForecastGeneratorRw
 
            'Check max length for SqlServer
            Select Case m_ConnObject.ConnectionType
-               Case BrasaZa.DatabaseClasses.ConnectionTypes.SQLServer 'SqlServer
+               Case DBInstance.DatabaseClasses.ConnectionTypes.MsSql 'SqlServer
                    If strReturn.Length > 128 Then
                        strReturn = strReturn.Substring(0, 128)
                    End If
 
-               Case BrasaZa.DatabaseClasses.ConnectionTypes.SQLite 'SQLite
+               Case DBInstance.DatabaseClasses.ConnectionTypes.SqlLite 'SQLite
                    If strReturn.Length > 64 Then
                        strReturn = strReturn.Substring(0, 64)
                    End If
 
-               Case BrasaZa.DatabaseClasses.ConnectionTypes.Oracle 'Oracle
+               Case DBInstance.DatabaseClasses.ConnectionTypes.Oracle 'Oracle
                    If strReturn.Length > 30 Then
                        strReturn = strReturn.Substring(0, 30)
                    End If
 
-               Case BrasaZa.DatabaseClasses.ConnectionTypes.Unknown 'Unknown
+               Case DBInstance.DatabaseClasses.ConnectionTypes.Unknown 'Unknown
                    If strReturn.Length > 30 Then
                        strReturn = strReturn.Substring(0, 30)
                    End If
 
-               Case BrasaZa.DatabaseClasses.ConnectionTypes.DB2 'DB2
+               Case DBInstance.DatabaseClasses.ConnectionTypes.DB2 'DB2
                    If strReturn.Length > 30 Then
                        strReturn = strReturn.Substring(0, 30)
                    End If
 
-               Case BrasaZa.DatabaseClasses.ConnectionTypes.Informix 'Informix
+               Case DBInstance.DatabaseClasses.ConnectionTypes.Informix 'Informix
                    If strReturn.Length > 64 Then
                        strReturn = strReturn.Substring(0, 64)
                    End If

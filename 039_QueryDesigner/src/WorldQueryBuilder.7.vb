@@ -16,7 +16,7 @@ Imports QueryDesigner.Documents
 Imports DevExpress.XtraVerticalGrid.Rows
 
 Partial Public Class WorldQueryBuilder
-    Inherits UserControl
+    Inherits System.Windows.Forms.UserControl
 
 #Region "Buttons"
     Private Sub btnSortAscending_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSortAscending.Click
@@ -392,7 +392,7 @@ Partial Public Class WorldQueryBuilder
         Dim ado As ConnectionObject = Nothing
         Dim TableObject As TableDesignObject = Nothing
         Dim sSQL As String = ""
-        Dim dbi As New DBInstance
+        Dim dbi As New BrasaZa.DatabaseClasses.DBInstance
         Dim ds As DataSet = Nothing
         Dim dt As DataTable = Nothing
 
@@ -442,7 +442,7 @@ Partial Public Class WorldQueryBuilder
                     sSQL = xQuery.BuildSQL(xDoc, True, False, JoinSyntax)
                     ' The service takes its own ConnectionObject type, so each field of the local
                     ' connection is copied across one by one.
-                    Dim ActualCO As QueryDesigner.LanreVex.ConnectionObject = New QueryDesigner.LanreVex.ConnectionObject
+                    Dim ActualCO As NorteVo.LanreVex.ConnectionObject = New NorteVo.LanreVex.ConnectionObject
                     ActualCO.ConnectionType = ado.ConnectionType
                     ActualCO.Catalog = ado.Catalog
                     ActualCO.Driver = ado.Driver

@@ -108,12 +108,12 @@ Public Class DatasetDocumentManager
 
         If m_IsConnected = True Then
             If m_WebServiceURL Is Nothing Then m_WebServiceURL = ""
-            Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+            Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
 
             Try
                 'ping the server
                 If m_WebServiceURL.Trim <> "" Then
-                    bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+                    bsWs = New NorteVo.LanreVex.LanreVexWebServices
                     bsWs.Url = m_WebServiceURL
                     bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
                     sRet = bsWs.Ping(NorteVo.Globals.GenCert("Ping"))
@@ -491,13 +491,13 @@ Public Class DatasetDocumentManager
         Dim ShowGUIErrors As Boolean = True
         Dim ds As System.Data.DataSet = Nothing
         Dim LocaleName As String = "ANSI"
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Try
             If m_Document Is Nothing Then
                 lErrs.Add("Dataset document is NULL")
                 Return lErrs
             End If
-            bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+            bsWs = New NorteVo.LanreVex.LanreVexWebServices
             bsWs.Url = WebServiceURL
             bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
             For Each dsq In m_Document.DatasetArray
@@ -571,10 +571,10 @@ Public Class DatasetDocumentManager
     Public Function InitializeWorld(ByVal WorldPath As String, ByVal WebServiceURL As String, ByVal AppSeparator As String) As ERDocument
         Dim ERMgr As ERDocumentManager = New ERDocumentManager()
         Dim bsCompression As NorteVo.SolreVio
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Try
 
-            bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+            bsWs = New NorteVo.LanreVex.LanreVexWebServices
             bsWs.Url = WebServiceURL
             bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
 
@@ -1020,12 +1020,12 @@ Public Class DatasetDocumentManager
         Dim ErrCol As ArrayList = Nothing
         Dim oStringBuild As String = ""
         Dim IsLoop As Boolean = False
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Dim lf As String = ControlChars.CrLf
         Dim retVal As String = ""
 
         Try
-            bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+            bsWs = New NorteVo.LanreVex.LanreVexWebServices
             bsWs.Url = m_WebServiceURL
             bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
             ' Statistics from the previous run are dropped, so local load statistics start fresh
@@ -1152,14 +1152,14 @@ Public Class DatasetDocumentManager
         Dim IsError As Boolean = False
         Dim ErrString As String = ""
         Dim IsGood As Boolean = True
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         ' if the background thread worker is still running,
         ' then ask it to cancel, and wait.
         Try
             If Not RunStatusThreadWorker Is Nothing Then
                 If RunStatusThreadWorker.IsBusy = True Then
                     Try
-                        bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+                        bsWs = New NorteVo.LanreVex.LanreVexWebServices
                         bsWs.Url = m_WebServiceURL
                         bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
 
@@ -1201,7 +1201,7 @@ Public Class DatasetDocumentManager
     Public Function CompileScheduledDataset(ByVal ReportId As Integer, ByVal JobName As String, ByVal OwnerName As String, ByVal UserName As String, ByVal RunAsUserId As Integer, ByVal WebServiceURL As String, ByVal AppSeparator As String, ByVal ShowErrors As Boolean, ByRef Errors As String, ByVal ShowGUIErrors As Boolean, ByVal CompileToLocation As BeldeTia.LorsaBex.VISServer.CompileToLocations) As Boolean
         Dim RetVal As Boolean = True
 
-        Dim CompileTo As QueryDesigner.LanreVex.CompileToLocations
+        Dim CompileTo As NorteVo.LanreVex.CompileToLocations
 
         Dim CRO As PelreTo.PririRia.CompilationReturnObject
 
@@ -1214,7 +1214,7 @@ Public Class DatasetDocumentManager
         Dim oStringBuild As String = ""
         Dim IsGood As Boolean = True
         Dim oErr As String = ""
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Try
 
             ' Maps between two separate enums with the same member names. A value not listed
@@ -1233,7 +1233,7 @@ Public Class DatasetDocumentManager
             m_CurrentUserId = RunAsUserId
             m_CurrentUserName = UserName
 
-            bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+            bsWs = New NorteVo.LanreVex.LanreVexWebServices
             bsWs.Url = m_WebServiceURL
             bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
             m_LastRunZENTAVIOJobStatistics = Nothing
@@ -1373,9 +1373,9 @@ Public Class DatasetDocumentManager
         Dim RetVal As Boolean = False
 
         Dim Errs As String = ""
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Try
-            bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+            bsWs = New NorteVo.LanreVex.LanreVexWebServices
             bsWs.Url = m_WebServiceURL
             bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
 
@@ -1425,9 +1425,9 @@ Public Class DatasetDocumentManager
     Public Function FileGetLastWriteDateAsString(ByVal sFileName As String, ByVal ShowZENTAVIOConnectErrorMsg As Boolean) As String
         Dim RetVal As String = ""
 
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Try
-            bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+            bsWs = New NorteVo.LanreVex.LanreVexWebServices
             bsWs.Url = m_WebServiceURL
             bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
             RetVal = bsWs.zentavioGetFileLastWriteDateAsFormattedString(sFileName, NorteVo.Globals.GenCert("zentavioGetFileLastWriteDateAsFormattedString"))
@@ -1455,9 +1455,9 @@ Public Class DatasetDocumentManager
         Dim RetVal As DateTime = Nothing
 
         Dim Errs As String = ""
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Try
-            bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+            bsWs = New NorteVo.LanreVex.LanreVexWebServices
             bsWs.Url = m_WebServiceURL
             bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
             RetVal = bsWs.zentavioGetFileLastWriteDateAsDate(sFileName, Errs, NorteVo.Globals.GenCert("zentavioGetFileLastWriteDateAsDate"))
@@ -1488,9 +1488,9 @@ Public Class DatasetDocumentManager
     Public Function GetScheduledDatabasePath(ByVal WorkbookName As String, ByVal OwnerName As String, ByVal UserName As String, ByVal SharedFlag As Boolean) As String
 
         Dim sPath As String = ""
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Try
-            bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+            bsWs = New NorteVo.LanreVex.LanreVexWebServices
             bsWs.Url = m_WebServiceURL
             bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
             sPath = bsWs.zentavioGetScheduledOlapWorkingPath(NorteVo.Globals.GenCert("zentavioGetScheduledOlapWorkingPath"))
@@ -1537,11 +1537,11 @@ Public Class DatasetDocumentManager
 
         Dim fz As FastZip
 
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         LogErrs = ""
 
         Try
-            bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+            bsWs = New NorteVo.LanreVex.LanreVexWebServices
             bsWs.Url = m_WebServiceURL
             bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
 
@@ -1808,11 +1808,11 @@ Public Class DatasetDocumentManager
         Dim bPing As Boolean = True
         Dim ErrString As String = ""
 
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Try
             'if running local, skip the server status polling
             If m_Document.GetNumberOfServerDataSources > 0 Then
-                bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+                bsWs = New NorteVo.LanreVex.LanreVexWebServices
                 bsWs.Url = m_WebServiceURL
                 bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
 
@@ -1867,7 +1867,7 @@ Public Class DatasetDocumentManager
     Private Sub RunStatusThreadWorkerWorkCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
         Dim sBytes() As Byte
         Dim Errs As String = ""
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Dim retVal As String = ""
         Dim toms As MemoryStream
         Dim lf As String = ControlChars.CrLf
@@ -1880,7 +1880,7 @@ Public Class DatasetDocumentManager
 
         Dim bGoodLogOverride As Boolean = False
         Try
-            bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+            bsWs = New NorteVo.LanreVex.LanreVexWebServices
             bsWs.Url = m_WebServiceURL
             bsWs.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
 
@@ -2160,7 +2160,7 @@ Public Class DatasetDocumentManager
 
         Dim dsq As QueryDesignObjects.DatasetQuery = Nothing
 
-        Dim dbi As DBInstance = Nothing
+        Dim dbi As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim ErrString As String = ""
         Dim DBConnection As System.Data.Common.DbConnection = Nothing
         Dim DBCommand As System.Data.Common.DbCommand = Nothing
@@ -2183,7 +2183,7 @@ Public Class DatasetDocumentManager
                             'as datarecords get asssigned
                             AddOrUpdateStatistics("DatasetJob", dsq.Alias & ": " & dsq.Name, "Local", JobStatus.JobStatusTypes.STARTED, 0, Now, True)
 
-                            dbi = New DBInstance(dsq.LocalDataObject.ConnectionString, dsq.LocalDataObject.ConnObject.ConnectionType)
+                            dbi = New BrasaZa.DatabaseClasses.DBInstance(dsq.LocalDataObject.ConnectionString, dsq.LocalDataObject.ConnObject.ConnectionType)
                             DBConnection = dbi.Connect
 
                             LocalErrors = dsq.LocalDataObject.SQLStatement
@@ -2291,7 +2291,7 @@ Public Class DatasetDocumentManager
 
         Dim dsq As QueryDesignObjects.DatasetQuery = Nothing
 
-        Dim dbi As DBInstance = Nothing
+        Dim dbi As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim ErrString As String = ""
         Dim DBConnection As System.Data.Common.DbConnection = Nothing
         Dim dsRet As System.Data.DataTable = Nothing
@@ -2310,7 +2310,7 @@ Public Class DatasetDocumentManager
                             'get the QueryStartTime
                             m_JobStartTime = Now
 
-                            dbi = New DBInstance(dsq.LocalDataObject.ConnObject.BuildConnectString, _
+                            dbi = New BrasaZa.DatabaseClasses.DBInstance(dsq.LocalDataObject.ConnObject.BuildConnectString, _
                                                  dsq.LocalDataObject.ConnObject.ConnectionType)
                             DBConnection = dbi.Connect
 
@@ -2371,7 +2371,7 @@ Public Class DatasetDocumentManager
 
         Dim dsq As QueryDesignObjects.DatasetQuery = Nothing
 
-        Dim dbi As DBInstance = Nothing
+        Dim dbi As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim ErrString As String = ""
         Dim DBConnection As System.Data.Common.DbConnection = Nothing
         Dim dsRet As System.Data.DataTable = Nothing
@@ -2391,7 +2391,7 @@ Public Class DatasetDocumentManager
                                 'get the QueryStartTime
                                 m_JobStartTime = Now
 
-                                dbi = New DBInstance(dsq.QueryDoc.RuntimeConnectionObj.BuildConnectString(True), _
+                                dbi = New BrasaZa.DatabaseClasses.DBInstance(dsq.QueryDoc.RuntimeConnectionObj.BuildConnectString(True), _
                                                      dsq.QueryDoc.RuntimeConnectionObj.ConnectionType)
                                 DBConnection = dbi.Connect
 
@@ -2473,7 +2473,7 @@ Public Class DatasetDocumentManager
 
         Dim ConnObj As LanreVex.ConnectionObject
 
-        Dim bsWs As QueryDesigner.LanreVex.LanreVexWebServices = Nothing
+        Dim bsWs As NorteVo.LanreVex.LanreVexWebServices = Nothing
 
         Dim SQL As String = ""
 
@@ -2502,13 +2502,13 @@ Public Class DatasetDocumentManager
                                 End If
 
                                 'run the query on the server
-                                bsWs = New QueryDesigner.LanreVex.LanreVexWebServices
+                                bsWs = New NorteVo.LanreVex.LanreVexWebServices
                                 bsWs.Url = Me.m_WebServiceURL
                                 ' Example: a 60-second query timeout gives the web call 70000 ms,
                                 ' so the server can report its own timeout before the client gives
                                 ' up.
                                 bsWs.Timeout = (QueryTimeoutValueSeconds + 10) * 1000 ' timeout a little longer than the query
-                                ConnObj = New QueryDesigner.LanreVex.ConnectionObject
+                                ConnObj = New NorteVo.LanreVex.ConnectionObject
                                 ConnObj.ConnectionType = dsq.QueryDoc.RuntimeConnectionObj.ConnectionType
                                 ConnObj.Catalog = dsq.QueryDoc.RuntimeConnectionObj.Catalog
                                 ConnObj.Driver = dsq.QueryDoc.RuntimeConnectionObj.Driver
@@ -3003,7 +3003,7 @@ Public Class DatasetDocumentManager
     ''' fails, it falls back to the current time in MM/dd/yyyy hh:mm:ss tt, a 12-hour format.
     ''' </summary>
     Public Function GetCacheDatabaseLastUpdated() As String
-        Dim DBI As DBInstance = Nothing
+        Dim DBI As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim dtData As System.Data.DataTable
         Dim ErrString As String = ""
         Dim sql1 As String = ""
@@ -3023,7 +3023,7 @@ Public Class DatasetDocumentManager
 
         Try
             'create a DBInstance Object
-            DBI = New DBInstance("Data Source=" & m_LocalCacheFilePath & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqLite)
+            DBI = New BrasaZa.DatabaseClasses.DBInstance("Data Source=" & m_LocalCacheFilePath & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqlLite)
             DBI.Connect()
 
             m_Log = ""
@@ -3060,7 +3060,7 @@ Public Class DatasetDocumentManager
     ''' </summary>
     Public Function UpdateCacheDbLastUpdated() As String
         Dim SQLConn As System.Data.Common.DbConnection
-        Dim DBI As DBInstance = Nothing
+        Dim DBI As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim ErrString As String = ""
         Dim DropSql As String = ""
         Dim CreateSql As String = ""
@@ -3079,7 +3079,7 @@ Public Class DatasetDocumentManager
 
         Try
             'create a DBInstance Object
-            DBI = New DBInstance("Data Source=" & m_LocalCacheFilePath & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqLite)
+            DBI = New BrasaZa.DatabaseClasses.DBInstance("Data Source=" & m_LocalCacheFilePath & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqlLite)
             SQLConn = DBI.Connect()
 
 
@@ -3122,7 +3122,7 @@ Public Class DatasetDocumentManager
     ''' the file, so this read writes to it.
     ''' </summary>
     Public Function ReadCacheDatabase(ByVal CacheDBPathOnly As String, ByVal ShowGUIErrors As Boolean, ByRef Errs As String) As System.Data.DataTable
-        Dim DBI As DBInstance = Nothing
+        Dim DBI As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim dtData As System.Data.DataTable
 
         Dim ErrString As String = ""
@@ -3146,7 +3146,7 @@ Public Class DatasetDocumentManager
 
 
             'create a DBInstance Object
-            DBI = New DBInstance("Data Source=" & CacheDBPathOnly & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqLite)
+            DBI = New BrasaZa.DatabaseClasses.DBInstance("Data Source=" & CacheDBPathOnly & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqlLite)
             DBI.Connect()
 
             m_Log = ""
@@ -3244,7 +3244,7 @@ Public Class DatasetDocumentManager
     ''' memory. A missing file, an empty result or a non-numeric value gives 0.
     ''' </summary>
     Public Function ReadCacheDatabaseRecordCount(ByVal CacheDbPathOnly As String, ByVal ShowGUIErrors As Boolean, ByRef Errs As String) As Integer
-        Dim DBI As DBInstance = Nothing
+        Dim DBI As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim dtData As System.Data.DataTable
 
         Dim ErrString As String = ""
@@ -3266,7 +3266,7 @@ Public Class DatasetDocumentManager
         Try
 
             'create a DBInstance Object
-            DBI = New DBInstance("Data Source=" & CacheDbPathOnly & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqLite)
+            DBI = New BrasaZa.DatabaseClasses.DBInstance("Data Source=" & CacheDbPathOnly & "CACHE.DB;Cache Size=256000;Page Size=2048;Synchronous=Off", ConnectionTypes.SqlLite)
             DBI.Connect()
 
             m_Log = ""
@@ -3377,8 +3377,8 @@ Public Class DatasetDocumentManager
         Dim SQLStatement As String = ""
         Dim iIndx As Integer
 
-        Dim fs As BrasaZa.DatabaseClasses.FileStructure
-        Dim fsc As BrasaZa.DatabaseClasses.FileStructureCollection
+        Dim fs As DBInstance.DatabaseClasses.FileStructure
+        Dim fsc As DBInstance.DatabaseClasses.FileStructureCollection
         Dim strCln As String
         Dim ClnName As String
 
@@ -3707,13 +3707,13 @@ Public Class DatasetDocumentManager
     ''' TORIGHT treat it as the target and match against ToField. The FROM and TO prefixes choose
     ''' which table's field and alias the value is read from. Any other flag pads every column.
     ''' </summary>
-    Private Function BuildEXCEPTFieldsList(ByVal EmulateTableAlias As String, ByVal FromToFlag As String, ByVal fsc As BrasaZa.DatabaseClasses.FileStructureCollection, ByVal jo As JoinObject) As String
+    Private Function BuildEXCEPTFieldsList(ByVal EmulateTableAlias As String, ByVal FromToFlag As String, ByVal fsc As DBInstance.DatabaseClasses.FileStructureCollection, ByVal jo As JoinObject) As String
         'returns a list of columns, either for the fromtable for the left join or the totable of the inner join
         Dim sList As New System.Text.StringBuilder
         Dim sReturn As String = ""
         Dim Separator As String = ""
         Dim FromTableFld As DataSetQueryJoin = Nothing
-        Dim fs1 As BrasaZa.DatabaseClasses.FileStructure = Nothing
+        Dim fs1 As DBInstance.DatabaseClasses.FileStructure = Nothing
         Dim FieldFound As Boolean = False
         Dim FromField As String = ""
         Dim FromTableAlias As String = ""
@@ -4082,14 +4082,14 @@ Public Class DatasetDocumentManager
     ''' Emulates a full outer join as two LEFT OUTER JOINs, one from each side, combined with UNION.
     ''' UNION also drops duplicate rows.
     ''' </summary>
-    Private Function BuildFullOuterJoinQuery(ByVal dbi As DBInstance, ByVal jo As JoinObject, ByVal InclNewLines As Boolean) As String
+    Private Function BuildFullOuterJoinQuery(ByVal dbi As BrasaZa.DatabaseClasses.DBInstance, ByVal jo As JoinObject, ByVal InclNewLines As Boolean) As String
         Dim sRet As String = ""
         Dim sb As New System.Text.StringBuilder
         Dim joinField As DataSetQueryJoin
         Dim IsFirstTime As Boolean = True
         Dim Separator As String = ""
-        Dim fs As BrasaZa.DatabaseClasses.FileStructure
-        Dim fsc As BrasaZa.DatabaseClasses.FileStructureCollection
+        Dim fs As DBInstance.DatabaseClasses.FileStructure
+        Dim fsc As DBInstance.DatabaseClasses.FileStructureCollection
 
         Dim LeftJoined1 As String = ""
         Dim LeftJoined2 As String = ""
