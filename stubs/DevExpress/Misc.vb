@@ -1,5 +1,6 @@
 ' Stand-in for smaller DevExpress types the stand-in lacked (no registry serves DevExpress): data enums, grid event
-' arguments, a bar list item, a tree-list node event, a date navigator, and grid printing handed on to Windows Forms.
+' arguments, a bar list item, a tree-list node event, a date navigator, grid export options, and grid printing (paper,
+' margins, page header and footer texts) handed on to Windows Forms.
 Imports System.ComponentModel
 Imports System.Drawing
 Imports System.Windows.Forms
@@ -27,7 +28,6 @@ Namespace DevExpress.Data
         Max
         Count
         Average
-        Custom
         None
     End Enum
 

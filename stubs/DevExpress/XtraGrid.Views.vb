@@ -14,8 +14,6 @@ Namespace DevExpress.XtraGrid
     Public Enum ColumnSortMode
         [Default]
         Value
-        DisplayText
-        Custom
     End Enum
 
     Public Enum FormatConditionEnum
@@ -176,10 +174,6 @@ Namespace DevExpress.XtraGrid.Columns
             MyBase.AddRange(items)
             m_View.SortingChanged()
         End Sub
-        Public Shadows Sub Clear()
-            MyBase.Clear()
-            m_View.SortingChanged()
-        End Sub
     End Class
 
     Public Class LayoutViewColumn
@@ -191,10 +185,7 @@ End Namespace
 Namespace DevExpress.XtraGrid.Views.Base
     Public Enum ShowButtonModeEnum
         [Default]
-        ShowAlways
         ShowForFocusedCell
-        ShowForFocusedRow
-        ShowOnlyInEditor
     End Enum
 
     Public Class CellValueChangedEventArgs
@@ -221,15 +212,13 @@ Namespace DevExpress.XtraGrid.Views.Base
 
     Public Class CustomColumnDisplayTextEventArgs
         Inherits EventArgs
-        Public Sub New(column As GridColumn, listSourceRowIndex As Integer, value As Object, displayText As String)
+        Public Sub New(column As GridColumn, listSourceRowIndex As Integer, displayText As String)
             Me.Column = column
             Me.ListSourceRowIndex = listSourceRowIndex
-            Me.Value = value
             Me.DisplayText = displayText
         End Sub
         Public ReadOnly Property Column As GridColumn
         Public ReadOnly Property ListSourceRowIndex As Integer
-        Public ReadOnly Property Value As Object
         Public Property DisplayText As String
     End Class
     Public Delegate Sub CustomColumnDisplayTextEventHandler(sender As Object, e As CustomColumnDisplayTextEventArgs)
@@ -246,21 +235,13 @@ Namespace DevExpress.XtraGrid.Views.Base
         Public ReadOnly Property Column As GridColumn
         Public ReadOnly Property ListSourceRowIndex As Integer
         Public ReadOnly Property IsGetData As Boolean
-        Public ReadOnly Property IsSetData As Boolean
-            Get
-                Return Not IsGetData
-            End Get
-        End Property
         Public Property Value As Object
     End Class
     Public Delegate Sub CustomColumnDataEventHandler(sender As Object, e As CustomColumnDataEventArgs)
 
+    ''' <summary>A group row expanding or collapsing (group rows are not shown here).</summary>
     Public Class RowEventArgs
         Inherits EventArgs
-        Public Sub New(rowHandle As Integer)
-            Me.RowHandle = rowHandle
-        End Sub
-        Public ReadOnly Property RowHandle As Integer
     End Class
     Public Delegate Sub RowEventHandler(sender As Object, e As RowEventArgs)
 
@@ -416,7 +397,7 @@ Namespace DevExpress.XtraGrid.Views.Base
                     text = value.ToString()
                 End Try
             End If
-            Dim e As New CustomColumnDisplayTextEventArgs(column, rowHandle, value, text)
+            Dim e As New CustomColumnDisplayTextEventArgs(column, rowHandle, text)
             RaiseEvent CustomColumnDisplayText(Me, e)
             Return e.DisplayText
         End Function
@@ -715,7 +696,7 @@ Namespace DevExpress.XtraGrid.Views.Base
             If named.Count > 0 AndAlso Not OptionsLayout.Columns.AddNewColumns Then Columns.RemoveAll(Function(c) Not named.Contains(c))
             Dim f As Xml.XmlElement = DirectCast(root.SelectSingleNode("Filter"), Xml.XmlElement)
             If f IsNot Nothing Then
-                CType(SortInfo, List(Of GridColumnSortInfo)).Clear()
+                SortInfo.Clear()
                 For Each e As Xml.XmlElement In root.SelectNodes("Sort")
                     Dim c As GridColumn = Columns.ColumnByFieldName(e.GetAttribute("FieldName"))
                     If c IsNot Nothing Then SortInfo.Add(New GridColumnSortInfo(c, ParseEnum(Of DevExpress.Data.ColumnSortOrder)(e, "SortOrder")))
@@ -793,35 +774,24 @@ Namespace DevExpress.XtraGrid.Views.Grid
 
     Public Class RowCellClickEventArgs
         Inherits EventArgs
-        Public Sub New(rowHandle As Integer, column As GridColumn)
+        Public Sub New(rowHandle As Integer)
             Me.RowHandle = rowHandle
-            Me.Column = column
         End Sub
         Public ReadOnly Property RowHandle As Integer
-        Public ReadOnly Property Column As GridColumn
     End Class
     Public Delegate Sub RowCellClickEventHandler(sender As Object, e As RowCellClickEventArgs)
 
     ''' <summary>A master row's detail opening or closing (detail levels are not shown here).</summary>
     Public Class CustomMasterRowEventArgs
         Inherits EventArgs
-        Public Sub New(rowHandle As Integer, relationIndex As Integer)
-            Me.RowHandle = rowHandle
-            Me.RelationIndex = relationIndex
-        End Sub
-        Public ReadOnly Property RowHandle As Integer
-        Public ReadOnly Property RelationIndex As Integer
     End Class
     Public Delegate Sub CustomMasterRowEventHandler(sender As Object, e As CustomMasterRowEventArgs)
 End Namespace
 
 Namespace DevExpress.XtraGrid.Views.Grid
     Public Enum GridMenuType
-        User
         Summary
-        Column
         Group
-        Row
     End Enum
 
     ''' <summary>A grid menu about to open (the footer and group-panel menus: neither is shown here).</summary>
@@ -842,24 +812,14 @@ End Namespace
 
 Namespace DevExpress.XtraGrid.Menu
     Public Class GridViewMenu
-        Public Sub New(view As GridView)
-            Me.View = view
-        End Sub
-        Public ReadOnly Property View As GridView
     End Class
 
     Public Class GridViewColumnMenu
         Inherits GridViewMenu
-        Public Sub New(view As GridView)
-            MyBase.New(view)
-        End Sub
     End Class
 
     Public Class GridViewFooterMenu
         Inherits GridViewMenu
-        Public Sub New(view As GridView)
-            MyBase.New(view)
-        End Sub
     End Class
 End Namespace
 
@@ -885,7 +845,7 @@ Namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
             Get
                 Dim i As Integer = GridColumnIndex(column)
                 If i < 0 Then Return Nothing
-                Return New DevExpress.XtraGrid.Drawing.GridColumnInfoArgs With {.Column = column, .Bounds = m_View.GridControl.GetCellDisplayRectangle(i, -1, False)}
+                Return New DevExpress.XtraGrid.Drawing.GridColumnInfoArgs With {.Bounds = m_View.GridControl.GetCellDisplayRectangle(i, -1, False)}
             End Get
         End Property
 
@@ -893,18 +853,15 @@ Namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
             Dim i As Integer = GridColumnIndex(column)
             Dim r As Rectangle = Rectangle.Empty
             If i >= 0 AndAlso rowHandle >= 0 AndAlso rowHandle < m_View.GridControl.Rows.Count Then r = m_View.GridControl.GetCellDisplayRectangle(i, rowHandle, False)
-            Return New GridCellInfo With {.RowHandle = rowHandle, .Column = column, .Bounds = r}
+            Return New GridCellInfo With {.Bounds = r}
         End Function
     End Class
 
     Public Class GridCellInfo
-        Public Property RowHandle As Integer
-        Public Property Column As GridColumn
         Public Property Bounds As Rectangle
     End Class
 
     Public Class GridRowInfo
-        Public Property RowHandle As Integer
         Public Property Bounds As Rectangle
         Friend Graphics As Graphics
     End Class
@@ -918,7 +875,6 @@ End Namespace
 
 Namespace DevExpress.XtraGrid.Drawing
     Public Class GridColumnInfoArgs
-        Public Property Column As GridColumn
         Public Property Bounds As Rectangle
     End Class
 
@@ -970,10 +926,6 @@ End Namespace
 Namespace DevExpress.XtraGrid.Views.Layout
     Public Enum LayoutViewMode
         SingleRecord
-        Row
-        Column
-        MultiRow
-        MultiColumn
         Carousel
     End Enum
 

@@ -284,7 +284,7 @@ Namespace DevExpress.XtraGrid
         Protected Overrides Sub OnCellClick(e As DataGridViewCellEventArgs)
             MyBase.OnCellClick(e)
             Dim view As GridView = TryCast(m_MainView, GridView)
-            If view IsNot Nothing AndAlso e.RowIndex >= 0 Then view.RaiseRowCellClick(New RowCellClickEventArgs(e.RowIndex, ViewColumn(e.ColumnIndex)))
+            If view IsNot Nothing AndAlso e.RowIndex >= 0 Then view.RaiseRowCellClick(New RowCellClickEventArgs(e.RowIndex))
         End Sub
 
         Protected Overrides Sub OnEditingControlShowing(e As DataGridViewEditingControlShowingEventArgs)
@@ -921,7 +921,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
     Public Enum GridMultiSelectMode
         RowSelect
         CellSelect
-        CellMultiSelect
     End Enum
 
     Public Class GridOptionsBehavior

@@ -93,8 +93,6 @@ Namespace DevExpress.XtraVerticalGrid
     Public Enum ShowButtonModeEnum
         [Default]
         ShowAlways
-        ShowForFocusedRow
-        ShowOnlyInEditor
     End Enum
 
     Public Class PGridOptionsBehavior
