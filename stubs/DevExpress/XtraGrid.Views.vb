@@ -958,9 +958,19 @@ Namespace DevExpress.XtraGrid.Views.Layout
         Public ReadOnly Property OptionsView As New LayoutViewOptionsView
         Public Property TemplateCard As LayoutViewCard
 
+        ''' <summary>The columns with a field on the card are shown, in the fields' order on it (top to bottom).</summary>
         Protected Overrides Sub ApplyOptions()
             GridControl.ReadOnly = Not OptionsBehavior.Editable
+            Dim onCard As List(Of GridColumn) = Columns.FindAll(Function(c) Not c.Visible AndAlso TypeOf c Is LayoutViewColumn AndAlso DirectCast(c, LayoutViewColumn).LayoutViewField IsNot Nothing)
+            onCard.Sort(Function(a, b) FieldOf(a).Location.Y.CompareTo(FieldOf(b).Location.Y))
+            For Each c As GridColumn In onCard
+                c.Visible = True
+            Next
         End Sub
+
+        Private Shared Function FieldOf(c As GridColumn) As LayoutViewField
+            Return DirectCast(c, LayoutViewColumn).LayoutViewField
+        End Function
     End Class
 
     Public Class LayoutViewField
