@@ -264,6 +264,7 @@ Namespace DevExpress.XtraGrid.Views.Base
         Private m_FilterEnabled As Boolean = True
         Private m_AppliedFilter As String = ""
         Private m_AppliedSort As String = ""
+        Private m_AppliedView As DataView
         Private m_GroupCount As Integer
 
         Public Sub New()
@@ -505,6 +506,11 @@ Namespace DevExpress.XtraGrid.Views.Base
         Friend Overrides Sub ApplyDataSettings()
             Dim dv As DataView = DataView
             If dv Is Nothing Then Return
+            If dv IsNot m_AppliedView Then
+                m_AppliedView = dv
+                m_AppliedSort = ""
+                m_AppliedFilter = ""
+            End If
             Dim keys As New List(Of String), seen As New List(Of GridColumn)
             Dim addKey = Sub(c As GridColumn, order As DevExpress.Data.ColumnSortOrder)
                              If c Is Nothing OrElse seen.Contains(c) OrElse order = DevExpress.Data.ColumnSortOrder.None OrElse Not dv.Table.Columns.Contains(c.FieldName) Then Return
