@@ -153,7 +153,7 @@ Namespace DevExpress.XtraGrid
                 dc.HeaderText = If(gc.OptionsColumn.ShowCaption, gc.Caption, "")
                 dc.Visible = gc.Visible
                 If gc.Width > 0 Then dc.Width = gc.Width
-                dc.MinimumWidth = Math.Max(2, gc.MinWidth)
+                dc.MinimumWidth = Math.Max(2, Math.Min(gc.MinWidth, dc.Width))
                 dc.ToolTipText = gc.ToolTip
                 If Not view.IsUnbound(gc) Then dc.ReadOnly = Not gc.OptionsColumn.AllowEdit OrElse gc.OptionsColumn.ReadOnly
                 dc.Resizable = If(gc.OptionsColumn.AllowSize, DataGridViewTriState.True, DataGridViewTriState.False)
