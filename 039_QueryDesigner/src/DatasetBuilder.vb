@@ -710,7 +710,7 @@ Public Class DataSetBuilder
 
                 co = New LanreVex.ConnectionObject
 
-                co.ConnectionType = obj.QueryDoc.RuntimeConnectionObj.ConnectionType
+                co.ConnectionType = CType([Enum].Parse(GetType(NorteVo.LanreVex.ConnectionTypes), obj.QueryDoc.RuntimeConnectionObj.ConnectionType.ToString), NorteVo.LanreVex.ConnectionTypes)
                 co.Catalog = obj.QueryDoc.RuntimeConnectionObj.Catalog
                 co.Driver = obj.QueryDoc.RuntimeConnectionObj.Driver
                 co.OtherParams = obj.QueryDoc.RuntimeConnectionObj.OtherParams
@@ -826,16 +826,16 @@ Public Class DataSetBuilder
     ''' </summary>
     Public Sub RepaintObjects()
         Dim b As System.Drawing.Brush, f As System.Drawing.Font, g As System.Drawing.Graphics
-        Dim xFont As Drawing.Font = Nothing
-        Dim titleFont As Drawing.Font = Nothing
-        Dim titleBrush As Drawing.Brush = Nothing
+        Dim xFont As System.Drawing.Font = Nothing
+        Dim titleFont As System.Drawing.Font = Nothing
+        Dim titleBrush As System.Drawing.Brush = Nothing
 
-        Dim sSize As Drawing.Size
-        sSize = New Drawing.Size
+        Dim sSize As System.Drawing.Size
+        sSize = New System.Drawing.Size
 
-        Dim r As Drawing.Rectangle
+        Dim r As System.Drawing.Rectangle
 
-        Dim textFont As Drawing.Font = Nothing
+        Dim textFont As System.Drawing.Font = Nothing
 
         sSize.Height = xDoc.GridSize
         sSize.Width = xDoc.GridSize
@@ -857,8 +857,8 @@ Public Class DataSetBuilder
 
             offScreenDC.FillRectangle(b, 0, 0, DesignerPanel.Width, DesignerPanel.Height)
 
-            titleFont = New Drawing.Font(Font.FontFamily, 16, Drawing.FontStyle.Bold)
-            textFont = New Drawing.Font(Font.FontFamily, 8, Drawing.FontStyle.Bold)
+            titleFont = New System.Drawing.Font(Font.FontFamily, 16, System.Drawing.FontStyle.Bold)
+            textFont = New System.Drawing.Font(Font.FontFamily, 8, System.Drawing.FontStyle.Bold)
 
             titleBrush = New SolidBrush(Color.LightGray)
             offScreenDC.DrawString("Dataset Designer", titleFont, titleBrush, 0, 0)
@@ -1446,13 +1446,13 @@ Public Class DataSetBuilder
     ''' Warnings are skipped and each error is listed as "text[Line: n]", e.g. "Missing )[Line:
     ''' 12]". When only warnings exist, no box is shown.
     ''' </summary>
-    Private Sub CompilerError(ByVal cro As CompilationReturnObject)
+    Private Sub CompilerError(ByVal cro As PelreTo.PririRia.CompilationReturnObject)
         ' Lots of information appears in the compiler error list.  We will
         ' only show the error portion.  This assumes that in the QDCreator
         ' when we compiled that we had already examined the errors collection
         ' and understood why the report design was not working...
 
-        Dim cError As CRCompilerError = Nothing
+        Dim cError As PelreTo.PririRia.CRCompilerError = Nothing
         Dim msg As String = ""
         Dim cr As String = vbCrLf
 
