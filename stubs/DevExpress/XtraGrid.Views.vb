@@ -145,6 +145,7 @@ Namespace DevExpress.XtraGrid
     ''' <summary>What a layout stream holds: the columns, the data settings (sorting, grouping, filter, totals), the
     ''' visual options and the appearance.</summary>
     Public Class OptionsLayoutGrid
+        Inherits OptionsLayoutBase
         Public ReadOnly Property Columns As New OptionsColumnLayout
         Public Property StoreDataSettings As Boolean = True
         Public Property StoreVisualOptions As Boolean = True
@@ -623,9 +624,15 @@ Namespace DevExpress.XtraGrid.Views.Base
 
         ''' <summary>Writes the layout (as OptionsLayout says) as XML.</summary>
         Public Sub SaveLayoutToStream(stream As IO.Stream)
+            SaveLayoutToStream(stream, OptionsLayout)
+        End Sub
+
+        ''' <summary>Writes the layout as XML: all of it for FullLayout, else the parts the options name.</summary>
+        Public Sub SaveLayoutToStream(stream As IO.Stream, options As OptionsLayoutBase)
+            Dim ol As OptionsLayoutGrid = TryCast(options, OptionsLayoutGrid)
+            If ol Is Nothing Then ol = If(options Is OptionsLayoutBase.FullLayout, New OptionsLayoutGrid With {.StoreAppearance = True, .StoreAllOptions = True}, OptionsLayout)
             Dim doc As New Xml.XmlDocument
             Dim root As Xml.XmlElement = DirectCast(doc.AppendChild(doc.CreateElement("GridLayout")), Xml.XmlElement)
-            Dim ol As OptionsLayoutGrid = OptionsLayout
             Dim look As Boolean = ol.StoreAppearance OrElse ol.StoreAllOptions
             Dim font As TypeConverter = TypeDescriptor.GetConverter(GetType(Font))
             If ol.Columns.StoreLayout Then
@@ -659,6 +666,10 @@ Namespace DevExpress.XtraGrid.Views.Base
                 Next
             End If
             doc.Save(stream)
+        End Sub
+
+        Public Sub RestoreLayoutFromStream(stream As IO.Stream, options As OptionsLayoutBase)
+            RestoreLayoutFromStream(stream)
         End Sub
 
         ''' <summary>Reads a layout written by SaveLayoutToStream: the columns it names take its settings (a column the view
@@ -818,6 +829,7 @@ End Namespace
 
 Namespace DevExpress.XtraGrid.Menu
     Public Class GridViewMenu
+        Inherits DevExpress.Utils.Menu.DXPopupMenu
     End Class
 
     Public Class GridViewColumnMenu
@@ -912,9 +924,11 @@ Namespace DevExpress.XtraGrid.Views.Base
             Me.RowHandle = rowHandle
             Me.Info = info
             Me.Appearance = appearance
+            Cache = New GraphicsCache(graphics)
             info.Graphics = graphics
         End Sub
         Public ReadOnly Property Graphics As Graphics
+        Public ReadOnly Property Cache As GraphicsCache
         Public ReadOnly Property RowHandle As Integer
         Public ReadOnly Property Info As DevExpress.XtraGrid.Views.Grid.ViewInfo.GridRowInfo
         Public ReadOnly Property Appearance As AppearanceObject
@@ -984,10 +998,12 @@ Namespace DevExpress.XtraGrid.Views.Layout
         Public Property EditorPreferredWidth As Integer
         Public Property ImageAlignment As ContentAlignment
         Public Property ImageIndex As Integer = -1
+        Public Property TextLocation As Locations = Locations.Default
     End Class
 
     Public Class LayoutViewCard
         Inherits DevExpress.XtraLayout.LayoutControlGroup
+        Public Property ExpandButtonLocation As GroupElementLocation = GroupElementLocation.Default
     End Class
 End Namespace
 
