@@ -83,6 +83,7 @@ Namespace DevExpress.XtraEditors
 
     Public Class XtraUserControl
         Inherits UserControl
+        Public ReadOnly Property LookAndFeel As New DevExpress.LookAndFeel.UserLookAndFeel
     End Class
 
     ''' <summary>The tooltip of an editor: its text, or its super tip shown as plain text.</summary>

@@ -517,6 +517,18 @@ Namespace DevExpress.XtraTreeList.Nodes
             End Get
         End Property
 
+        Public Shadows ReadOnly Property PrevNode As TreeListNode
+            Get
+                Return TryCast(MyBase.PrevNode, TreeListNode)
+            End Get
+        End Property
+
+        Public Shadows ReadOnly Property NextNode As TreeListNode
+            Get
+                Return TryCast(MyBase.NextNode, TreeListNode)
+            End Get
+        End Property
+
         Public Property Expanded As Boolean
             Get
                 Return IsExpanded

@@ -356,8 +356,8 @@ Partial Public Class GridReportForm
                             ' grid's height. For example, an 800x400 chart with a 600x300 grid
                             ' gives 800x700, with the chart drawn from y = 300. A grid wider than
                             ' the chart is clipped at the right.
-                            bmp = New Drawing.Bitmap(d.Width, d.Height + g.Height)
-                            graph = Drawing.Graphics.FromImage(bmp)
+                            bmp = New System.Drawing.Bitmap(d.Width, d.Height + g.Height)
+                            graph = System.Drawing.Graphics.FromImage(bmp)
 
                             graph.DrawImage(g, New Point(0, 0))
                             graph.DrawImage(d, New Point(0, g.Height))
