@@ -522,7 +522,7 @@ Module Module1
 
         If GetTracePath Is Nothing Then GetTracePath = ""
         If GetTracePath.Trim <> "" Then
-            If GetTracePath(GetTracePath.Length - 1) <> "\" Then GetTracePath &= "\"
+            If GetTracePath.Chars(GetTracePath.Length - 1) <> "\" Then GetTracePath &= "\"
         End If
         GetTracePath &= "Trace\"
         If Not System.IO.Directory.Exists(GetTracePath) Then
