@@ -102,11 +102,33 @@ Public Class SelsaLiaTests
 
 End Class
 
+''' <summary>The consoles that the scheduler starts with arguments (033, 042) tell a wrong argument list on their output.</summary>
+Public Class ConsoleArgumentsTests
+
+    <Fact>
+    Public Sub BuildSSOlapDatasets_ReportsAReportIdThatIsNoNumber()
+        Dim run As New ConsoleRun("033_BuildSSOlapDatasetsLanreVex", "BuildSSOlapDatasets.exe")
+        run.Start("Stock")
+        Directory.Delete(run.Folder, True)
+        Assert.Contains("<exepath> <ReportId> [RunToRunFor] [TRACE]", run.Output)
+    End Sub
+
+    <Fact>
+    Public Sub UpdateAlertCount_ReportsAMissingCachePath()
+        Dim run As New ConsoleRun("042_UpdateAlertCount", "UpdateAlertCount.exe")
+        run.Start("12 7")
+        Directory.Delete(run.Folder, True)
+        Assert.Contains("<exepath> <ReportId> <AlertUserId> <""CachePath"">", run.Output)
+    End Sub
+
+End Class
+
 ''' <summary>A console program's output folder copied to a temporary folder and its exe run there under Mono.</summary>
 Public Class ConsoleRun
     Public ReadOnly Folder As String
     Private ReadOnly m_Exe As String
     Public Log As String
+    Public Output As String
 
     Public Sub New(ByVal part As String, ByVal exe As String)
         Dim root As String = AppDomain.CurrentDomain.BaseDirectory
@@ -123,9 +145,10 @@ Public Class ConsoleRun
     End Sub
 
     Public Sub Start(ByVal arguments As String)
-        Dim psi As New ProcessStartInfo("mono", """" & m_Exe & """ " & arguments) With {.UseShellExecute = False, .WorkingDirectory = Folder}
+        Dim psi As New ProcessStartInfo("mono", """" & m_Exe & """ " & arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = Folder}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
         Using p As Process = Process.Start(psi)
+            Output = p.StandardOutput.ReadToEnd()
             Assert.True(p.WaitForExit(120000), "the console did not end")
         End Using
     End Sub
