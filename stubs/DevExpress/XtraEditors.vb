@@ -156,6 +156,13 @@ Namespace DevExpress.XtraEditors
         Inherits TextBox
         Public ReadOnly Property Properties As RepositoryItemTextEdit
 
+        ''' <summary>True while the editor holds the focus.</summary>
+        Public ReadOnly Property IsEditorActive As Boolean
+            Get
+                Return Focused
+            End Get
+        End Property
+
         Public Property EditValue As Object
             Get
                 Return Text
