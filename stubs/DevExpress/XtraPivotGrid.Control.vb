@@ -1314,8 +1314,10 @@ Namespace DevExpress.XtraPivotGrid
             Dim ed As DevExpress.XtraEditors.TextEdit = m_Editor
             PostEditor()
             m_Editor = Nothing
+            Dim hadFocus As Boolean = ed.Focused
             Controls.Remove(ed)
-            ed.Dispose()
+            If hadFocus Then Focus()
+            If IsHandleCreated Then BeginInvoke(New MethodInvoker(AddressOf ed.Dispose)) Else ed.Dispose()
             Invalidate()
         End Sub
 #End Region
@@ -1672,7 +1674,7 @@ Namespace DevExpress.XtraPivotGrid
         Private ReadOnly m_Grid As PivotGridControl
         Private m_Valid As Boolean
         Private m_Building As Boolean
-        Private m_List As IList = New ArrayList
+        Private m_Items As Object() = New Object() {}
         Private m_Props As PropertyDescriptorCollection
         Private ReadOnly m_Values As New Dictionary(Of PivotGridField, Object())
         Private m_RowFields As New List(Of PivotGridField)
@@ -1713,25 +1715,39 @@ Namespace DevExpress.XtraPivotGrid
         End Sub
 
 #Region "Source values"
+        ''' <summary>Takes the data source's rows as they are now (a DataRowView as its DataRow, which stays the same row
+        ''' when the view changes).</summary>
         Private Sub ReadSource()
             m_Values.Clear()
             Dim src As Object = m_Grid.DataSource
-            m_List = Nothing
-            If src IsNot Nothing Then
-                m_List = TryCast(ListBindingHelper.GetList(src), IList)
-            End If
-            If m_List Is Nothing Then m_List = New ArrayList
-            m_Props = ListBindingHelper.GetListItemProperties(m_List)
+            Dim list As IList = If(src Is Nothing, Nothing, TryCast(ListBindingHelper.GetList(src), IList))
+            If list Is Nothing Then list = New ArrayList
+            m_Props = ListBindingHelper.GetListItemProperties(list)
+            ReDim m_Items(list.Count - 1)
+            For i As Integer = 0 To list.Count - 1
+                Dim rv As DataRowView = TryCast(list(i), DataRowView)
+                m_Items(i) = If(rv Is Nothing, list(i), rv.Row)
+            Next
+        End Sub
+
+        Private Sub EnsureSource()
+            If m_Props Is Nothing Then ReadSource()
         End Sub
 
         Friend ReadOnly Property ListCount As Integer
             Get
-                Return m_List.Count
+                EnsureSource()
+                Return m_Items.Length
             End Get
         End Property
 
+        Friend Function ListItem(row As Integer) As Object
+            EnsureSource()
+            Return If(row >= 0 AndAlso row < m_Items.Length, m_Items(row), Nothing)
+        End Function
+
         Friend Function PropertyType(name As String) As Type
-            If m_Props Is Nothing Then ReadSource()
+            EnsureSource()
             Dim pd As PropertyDescriptor = m_Props.Find(name, True)
             If pd Is Nothing Then Return Nothing
             Return If(Nullable.GetUnderlyingType(pd.PropertyType), pd.PropertyType)
@@ -1739,41 +1755,53 @@ Namespace DevExpress.XtraPivotGrid
 
         ''' <summary>A column's value in a data source row.</summary>
         Friend Function GetListValue(row As Integer, name As String) As Object
-            If m_Props Is Nothing Then ReadSource()
-            Dim pd As PropertyDescriptor = m_Props.Find(name, True)
-            If pd Is Nothing OrElse row < 0 OrElse row >= m_List.Count Then Return Nothing
-            Return pd.GetValue(m_List(row))
+            Return GetItemValue(ListItem(row), name)
         End Function
 
-        Friend Sub SetListValue(row As Integer, name As String, value As Object)
-            If m_Props Is Nothing Then ReadSource()
+        Friend Function GetItemValue(item As Object, name As String) As Object
+            If item Is Nothing Then Return Nothing
+            Dim dr As DataRow = TryCast(item, DataRow)
+            If dr IsNot Nothing Then
+                If dr.RowState = DataRowState.Deleted OrElse dr.RowState = DataRowState.Detached Then Return Nothing
+                Dim i As Integer = dr.Table.Columns.IndexOf(name)
+                Return If(i < 0, Nothing, dr(i))
+            End If
+            EnsureSource()
             Dim pd As PropertyDescriptor = m_Props.Find(name, True)
-            If pd Is Nothing Then Throw New ArgumentException("The data source has no column " & name & ".")
-            pd.SetValue(m_List(row), If(value, DBNull.Value))
+            Return If(pd Is Nothing, Nothing, pd.GetValue(item))
+        End Function
+
+        ''' <summary>Writes a column's value in a data source row; the grid computes again at its next read.</summary>
+        Friend Sub SetItemValue(item As Object, name As String, value As Object)
+            Dim dr As DataRow = TryCast(item, DataRow)
+            If dr IsNot Nothing Then
+                dr(name) = If(value, DBNull.Value)
+            Else
+                EnsureSource()
+                Dim pd As PropertyDescriptor = m_Props.Find(name, True)
+                If pd Is Nothing Then Throw New ArgumentException("The data source has no column " & name & ".")
+                pd.SetValue(item, value)
+            End If
             m_Values.Clear()
-            Invalidate()
+            m_Grid.LayoutChanged()
         End Sub
 
         ''' <summary>A field's value in a data source row: the column's, or for an unbound field the CustomUnboundFieldData
         ''' event's.</summary>
         Friend Function GetFieldValue(row As Integer, field As PivotGridField) As Object
+            EnsureSource()
             Dim vals As Object() = Nothing
             If Not m_Values.TryGetValue(field, vals) Then
-                ReDim vals(m_List.Count - 1)
-                If field.UnboundType <> DevExpress.Data.UnboundColumnType.Bound Then
-                    For i As Integer = 0 To vals.Length - 1
+                ReDim vals(m_Items.Length - 1)
+                For i As Integer = 0 To vals.Length - 1
+                    If field.UnboundType <> DevExpress.Data.UnboundColumnType.Bound Then
                         Dim e As New CustomFieldDataEventArgs(m_Grid, field, i)
                         m_Grid.RaiseCustomUnboundFieldData(e)
                         vals(i) = PivotValues.Normalize(e.Value)
-                    Next
-                Else
-                    Dim pd As PropertyDescriptor = m_Props.Find(field.FieldName, True)
-                    If pd IsNot Nothing Then
-                        For i As Integer = 0 To vals.Length - 1
-                            vals(i) = PivotValues.Normalize(pd.GetValue(m_List(i)))
-                        Next
+                    Else
+                        vals(i) = PivotValues.Normalize(GetItemValue(m_Items(i), field.FieldName))
                     End If
-                End If
+                Next
                 m_Values(field) = vals
             End If
             If row < 0 OrElse row >= vals.Length Then Return Nothing
@@ -1840,7 +1868,7 @@ Namespace DevExpress.XtraPivotGrid
                 For Each f As PivotGridField In m_Grid.Fields
                     If f.Visible AndAlso Not f.FilterValues.IsEmpty Then filtered.Add(f)
                 Next
-                For i As Integer = 0 To m_List.Count - 1
+                For i As Integer = 0 To m_Items.Length - 1
                     Dim pass As Boolean = True
                     For Each f As PivotGridField In filtered
                         If Not f.FilterValues.Passes(GroupedValue(i, f)) Then pass = False : Exit For
@@ -1848,8 +1876,8 @@ Namespace DevExpress.XtraPivotGrid
                     If pass Then rows.Add(i)
                 Next
 
-                ReDim m_RowLeaf(m_List.Count - 1)
-                ReDim m_ColLeaf(m_List.Count - 1)
+                ReDim m_RowLeaf(m_Items.Length - 1)
+                ReDim m_ColLeaf(m_Items.Length - 1)
                 m_RowRoot = BuildTree(m_RowFields, rows, m_RowLeaf, "R")
                 m_ColRoot = BuildTree(m_ColFields, rows, m_ColLeaf, "C")
                 NumberNodes(m_RowRoot, 0)
@@ -2294,10 +2322,16 @@ Namespace DevExpress.XtraPivotGrid
             Return acc.Result(df.SummaryType)
         End Function
 
-        ''' <summary>A data field's summary at a cell's row and column.</summary>
+        ''' <summary>A field's summary at a cell's row and column (a field outside the data area is summed over the cell's
+        ''' rows by its own summary type).</summary>
         Friend Function SummaryAt(x As Integer, y As Integer, df As PivotGridField) As Object
-            If Not IsCell(x, y) Then Return Nothing
-            Return NodeSummary(m_RowLines(y).Node, m_ColLines(x).Node, df)
+            If Not IsCell(x, y) OrElse df Is Nothing Then Return Nothing
+            If m_DataFields.Contains(df) Then Return NodeSummary(m_RowLines(y).Node, m_ColLines(x).Node, df)
+            Dim acc As New PivotAccumulator
+            For Each r As Integer In CellRows(x, y)
+                acc.Add(GetFieldValue(r, df))
+            Next
+            Return acc.Result(df.SummaryType)
         End Function
 
         ''' <summary>The cell's value as shown: the summary, as its data field's display type gives it, as the

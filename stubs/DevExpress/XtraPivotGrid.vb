@@ -422,8 +422,9 @@ Namespace DevExpress.XtraPivotGrid
             Set(value As PivotArea)
                 If m_Area = value Then Return
                 m_Area = value
-                m_AreaIndex = -1
-                If m_Grid IsNot Nothing Then m_Grid.OnFieldAreaChanged(Me)
+                If m_Grid Is Nothing Then Return
+                m_AreaIndex = m_Grid.Fields.NextOrder()
+                m_Grid.OnFieldAreaChanged(Me)
             End Set
         End Property
 
@@ -1206,31 +1207,38 @@ Namespace DevExpress.XtraPivotGrid
         End Sub
     End Class
 
+    ''' <summary>A data source row: its values by column name or field; writing one writes the data source row.</summary>
     Public Class PivotDrillDownDataRow
         Private ReadOnly m_Grid As PivotGridControl
+        Private ReadOnly m_Item As Object
+
         Friend Sub New(grid As PivotGridControl, index As Integer, listIndex As Integer)
             m_Grid = grid
             Me.Index = index
             ListSourceRowIndex = listIndex
+            m_Item = grid.Engine.ListItem(listIndex)
         End Sub
+
         Public ReadOnly Property Index As Integer
         Public ReadOnly Property ListSourceRowIndex As Integer
 
         Default Public Property Item(fieldName As String) As Object
             Get
-                Return m_Grid.Engine.GetListValue(ListSourceRowIndex, fieldName)
+                Return m_Grid.Engine.GetItemValue(m_Item, fieldName)
             End Get
             Set(value As Object)
-                m_Grid.Engine.SetListValue(ListSourceRowIndex, fieldName, value)
+                m_Grid.Engine.SetItemValue(m_Item, fieldName, value)
             End Set
         End Property
 
+        ''' <summary>A field's value in this row (an unbound field's as the grid last computed it).</summary>
         Default Public Property Item(field As PivotGridField) As Object
             Get
-                Return m_Grid.Engine.GetFieldValue(ListSourceRowIndex, field)
+                If field.UnboundType <> DevExpress.Data.UnboundColumnType.Bound Then Return m_Grid.Engine.GetFieldValue(ListSourceRowIndex, field)
+                Return m_Grid.Engine.GetItemValue(m_Item, field.FieldName)
             End Get
             Set(value As Object)
-                m_Grid.Engine.SetListValue(ListSourceRowIndex, field.FieldName, value)
+                m_Grid.Engine.SetItemValue(m_Item, field.FieldName, value)
             End Set
         End Property
     End Class
