@@ -139,7 +139,6 @@ Namespace DevExpress.XtraPivotGrid
 #End Region
 
 #Region "Events"
-        Public Shadows Event Click As EventHandler
         Public Event CellClick As EventHandler(Of PivotCellEventArgs)
         Public Event CellDoubleClick As EventHandler(Of PivotCellEventArgs)
         Public Event CustomDrawCell As EventHandler(Of PivotCustomDrawCellEventArgs)
@@ -945,7 +944,6 @@ Namespace DevExpress.XtraPivotGrid
                 If fc.Applies(df, type, value) Then Merge(ap, fc.Appearance)
             Next
             If selected Then Merge(ap, Appearance.SelectedCell)
-            If focused Then Merge(ap, Appearance.FocusedCell)
             If ap.Font Is Nothing Then ap.Font = Font
             If ap.BackColor.IsEmpty Then
                 ap.BackColor = If(selected, SystemColors.Highlight, If(type = PivotGridValueType.Value, BackColor, Color.FromArgb(240, 240, 232)))
@@ -1081,7 +1079,7 @@ Namespace DevExpress.XtraPivotGrid
                     DropField(f, e.Location)
                 ElseIf e.X >= HeaderRect(f).Right - 20 Then
                     ShowFilterPopup(f)
-                ElseIf (f.Area = PivotArea.RowArea OrElse f.Area = PivotArea.ColumnArea) AndAlso OptionsCustomization.AllowSort AndAlso f.Options.AllowSort <> DefaultBoolean.False Then
+                ElseIf (f.Area = PivotArea.RowArea OrElse f.Area = PivotArea.ColumnArea) AndAlso f.Options.AllowSort <> DefaultBoolean.False Then
                     f.SortOrder = If(f.SortOrder = PivotSortOrder.Ascending, PivotSortOrder.Descending, PivotSortOrder.Ascending)
                 End If
                 Return
@@ -1098,11 +1096,6 @@ Namespace DevExpress.XtraPivotGrid
             m_MouseCell = New Point(-1, -1)
         End Sub
         Private m_LastClickCell As Point = New Point(-1, -1)
-
-        Protected Overrides Sub OnClick(e As EventArgs)
-            MyBase.OnClick(e)
-            RaiseEvent Click(Me, e)
-        End Sub
 
         Protected Overrides Sub OnDoubleClick(e As EventArgs)
             MyBase.OnDoubleClick(e)
@@ -1189,7 +1182,7 @@ Namespace DevExpress.XtraPivotGrid
 
         ''' <summary>The field's values with check boxes; the unchecked ones are filtered out.</summary>
         Private Sub ShowFilterPopup(f As PivotGridField)
-            If Not OptionsCustomization.AllowFilter OrElse f.Options.AllowFilter = DefaultBoolean.False Then Return
+            If f.Options.AllowFilter = DefaultBoolean.False Then Return
             Dim values As New List(Of Object)
             Dim hasBlank As Boolean
             For i As Integer = 0 To Engine.ListCount - 1

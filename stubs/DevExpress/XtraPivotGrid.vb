@@ -175,13 +175,7 @@ Namespace DevExpress.XtraPivotGrid
             m_Field = field
         End Sub
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return m_Values.Count
-            End Get
-        End Property
-
-        Public Property FilterType As PivotFilterType
+        Friend Property FilterType As PivotFilterType
             Get
                 Return m_FilterType
             End Get
@@ -221,13 +215,6 @@ Namespace DevExpress.XtraPivotGrid
             m_Values.Add(PivotValues.Normalize(value)) : Changed()
         End Sub
 
-        Public Sub AddRange(values As Object())
-            For Each v As Object In values
-                m_Values.Add(PivotValues.Normalize(v))
-            Next
-            Changed()
-        End Sub
-
         Public Sub Clear()
             m_Values.Clear()
             m_FilterType = PivotFilterType.Excluded
@@ -247,7 +234,7 @@ Namespace DevExpress.XtraPivotGrid
             Changed()
         End Sub
 
-        Public Function ToArray() As Object()
+        Friend Function ToArray() As Object()
             Return m_Values.ToArray()
         End Function
 
@@ -354,7 +341,6 @@ Namespace DevExpress.XtraPivotGrid
 
         Public Property Name As String = ""
         Public Property Caption As String = ""
-        Public Property Tag As Object
         Public Property ImageIndex As Integer = -1
         Public Property UnboundExpression As String = ""
         Public Property KPIGraphic As PivotKPIGraphic = PivotKPIGraphic.None
@@ -467,7 +453,7 @@ Namespace DevExpress.XtraPivotGrid
             End Set
         End Property
 
-        Public Property Width As Integer
+        Friend Property Width As Integer
             Get
                 Return m_Width
             End Get
@@ -582,7 +568,7 @@ Namespace DevExpress.XtraPivotGrid
             If m_Grid IsNot Nothing Then m_Grid.SetFieldExpanded(Me, False)
         End Sub
 
-        Public Sub ExpandAll()
+        Friend Sub ExpandAll()
             If m_Grid IsNot Nothing Then m_Grid.SetFieldExpanded(Me, True)
         End Sub
 
@@ -663,7 +649,7 @@ Namespace DevExpress.XtraPivotGrid
             End Get
         End Property
 
-        Public Function IndexOf(field As PivotGridField) As Integer
+        Friend Function IndexOf(field As PivotGridField) As Integer
             Return List.IndexOf(field)
         End Function
 
@@ -852,8 +838,6 @@ Namespace DevExpress.XtraPivotGrid
         Public Property AllowEdit As Boolean = True
         Public Property AllowDrag As Boolean = True
         Public Property AllowExpand As Boolean = True
-        Public Property AllowSort As Boolean = True
-        Public Property AllowFilter As Boolean = True
         Public Property AllowPrefilter As Boolean = True
         Public Property AllowHideFields As AllowHideFieldsType = AllowHideFieldsType.Always
         Public Property CustomizationFormStyle As Customization.CustomizationFormStyle = Customization.CustomizationFormStyle.Simple
@@ -938,7 +922,6 @@ Namespace DevExpress.XtraPivotGrid
         Public ReadOnly Property GrandTotalCell As New AppearanceObject
         Public ReadOnly Property CustomTotalCell As New AppearanceObject
         Public ReadOnly Property SelectedCell As New AppearanceObject
-        Public ReadOnly Property FocusedCell As New AppearanceObject
         Public ReadOnly Property FieldHeader As New AppearanceObject
         Public ReadOnly Property FieldValue As New AppearanceObject
         Public ReadOnly Property FieldValueTotal As New AppearanceObject
@@ -948,7 +931,7 @@ Namespace DevExpress.XtraPivotGrid
         Friend Function All() As Dictionary(Of String, AppearanceObject)
             Return New Dictionary(Of String, AppearanceObject) From {
                 {"Cell", Cell}, {"TotalCell", TotalCell}, {"GrandTotalCell", GrandTotalCell}, {"CustomTotalCell", CustomTotalCell},
-                {"SelectedCell", SelectedCell}, {"FocusedCell", FocusedCell}, {"FieldHeader", FieldHeader}, {"FieldValue", FieldValue},
+                {"SelectedCell", SelectedCell}, {"FieldHeader", FieldHeader}, {"FieldValue", FieldValue},
                 {"FieldValueTotal", FieldValueTotal}, {"FieldValueGrandTotal", FieldValueGrandTotal}}
         End Function
     End Class
@@ -1066,19 +1049,10 @@ Namespace DevExpress.XtraPivotGrid
         End Property
 
         ''' <summary>The rectangle of the block selection (columns x, rows y); empty when nothing is selected.</summary>
-        Public Property Selection As Rectangle
+        Public ReadOnly Property Selection As Rectangle
             Get
                 Return MultiSelection.Bounds
             End Get
-            Set(value As Rectangle)
-                Dim pts As New List(Of Point)
-                For y As Integer = value.Top To value.Bottom - 1
-                    For x As Integer = value.Left To value.Right - 1
-                        pts.Add(New Point(x, y))
-                    Next
-                Next
-                MultiSelection.SetSelection(pts.ToArray())
-            End Set
         End Property
 
         Public Function GetCellInfo(columnIndex As Integer, rowIndex As Integer) As PivotCellEventArgs
@@ -1153,12 +1127,12 @@ Namespace DevExpress.XtraPivotGrid
             Me.StartLevel = startLevel : Me.EndLevel = endLevel : Me.MinIndex = minIndex : Me.MaxIndex = maxIndex
             Me.Node = node : Me.DataField = dataField
         End Sub
-        Public ReadOnly Property Field As PivotGridField
-        Public ReadOnly Property Value As Object
-        Public ReadOnly Property ValueType As PivotGridValueType
-        Public ReadOnly Property StartLevel As Integer
+        Friend ReadOnly Field As PivotGridField
+        Friend ReadOnly Value As Object
+        Friend ReadOnly ValueType As PivotGridValueType
+        Friend ReadOnly StartLevel As Integer
         Public ReadOnly Property EndLevel As Integer
-        Public ReadOnly Property MinIndex As Integer
+        Friend ReadOnly MinIndex As Integer
         Public ReadOnly Property MaxIndex As Integer
         Friend ReadOnly IsColumn As Boolean
         Friend ReadOnly Node As Object
@@ -1219,8 +1193,8 @@ Namespace DevExpress.XtraPivotGrid
             m_Item = grid.Engine.ListItem(listIndex)
         End Sub
 
-        Public ReadOnly Property Index As Integer
-        Public ReadOnly Property ListSourceRowIndex As Integer
+        Friend ReadOnly Index As Integer
+        Friend ReadOnly ListSourceRowIndex As Integer
 
         Default Public Property Item(fieldName As String) As Object
             Get
@@ -1256,18 +1230,12 @@ Namespace DevExpress.XtraPivotGrid
             Me.RowIndex = rowIndex
         End Sub
 
-        Public ReadOnly Property ColumnIndex As Integer
-        Public ReadOnly Property RowIndex As Integer
+        Friend ReadOnly ColumnIndex As Integer
+        Friend ReadOnly RowIndex As Integer
 
         Public ReadOnly Property Value As Object
             Get
                 Return m_Grid.Engine.GetCellValue(ColumnIndex, RowIndex)
-            End Get
-        End Property
-
-        Public ReadOnly Property DisplayText As String
-            Get
-                Return m_Grid.Engine.GetCellText(ColumnIndex, RowIndex)
             End Get
         End Property
 
@@ -1469,7 +1437,7 @@ Namespace DevExpress.XtraPivotGrid
         Friend Sub New(field As PivotGridField)
             Me.Field = field
         End Sub
-        Public ReadOnly Property Field As PivotGridField
+        Friend ReadOnly Property Field As PivotGridField
     End Class
 
     Public Class PivotGridMenuEventArgs
@@ -1553,7 +1521,7 @@ Namespace DevExpress.XtraPivotGrid
             m_Grid = grid : Me.Field = field : Me.ListSourceRowIndex = listSourceRowIndex
         End Sub
         Public ReadOnly Property Field As PivotGridField
-        Public ReadOnly Property ListSourceRowIndex As Integer
+        Friend ReadOnly ListSourceRowIndex As Integer
         Public Property Value As Object
         Public Function GetListSourceColumnValue(columnName As String) As Object
             Return m_Grid.Engine.GetListValue(ListSourceRowIndex, columnName)
@@ -1570,7 +1538,7 @@ Namespace DevExpress.XtraPivotGrid
         Public ReadOnly Property HitPoint As Point
         Public ReadOnly Property CellInfo As PivotCellEventArgs
         Public ReadOnly Property ValueInfo As PivotFieldValueEventArgs
-        Public ReadOnly Property HeaderField As PivotGridField
+        Friend ReadOnly HeaderField As PivotGridField
     End Class
 #End Region
 
@@ -1635,12 +1603,6 @@ Namespace DevExpress.XtraPivotGrid.ViewInfo
         Public Sub New(data As PivotGridViewInfoData)
             m_Data = data
         End Sub
-
-        Public ReadOnly Property Data As PivotGridViewInfoData
-            Get
-                Return m_Data
-            End Get
-        End Property
 
         Protected ReadOnly Property VisualItems As PivotVisualItems
             Get
@@ -1754,9 +1716,9 @@ End Namespace
 
 Namespace DevExpress.Utils.Drawing
     Public Class GraphicsCache
-        Public Sub New(graphics As Graphics)
+        Friend Sub New(graphics As Graphics)
             Me.Graphics = graphics
         End Sub
-        Public ReadOnly Property Graphics As Graphics
+        Friend ReadOnly Property Graphics As Graphics
     End Class
 End Namespace
