@@ -96,8 +96,8 @@ Namespace DevExpress.XtraPivotGrid
         Public ReadOnly Property OptionsPrint As New PivotGridOptionsPrint
         Public ReadOnly Property OptionsLayout As New PivotGridOptionsLayout
         Public ReadOnly Property FormatConditions As PivotGridFormatConditionCollection
-        ''' <summary>The images the fields' ImageIndex picks for their headers (an ImageList or an image collection).</summary>
-        Public Property HeaderImages As Object
+        ''' <summary>The images the fields' ImageIndex picks for their headers.</summary>
+        Public Property HeaderImages As ImageList
 
         ''' <summary>The rows to pivot: a DataTable, DataView or list. Setting it drops the collapsed state.</summary>
         Public Property DataSource As Object
@@ -868,6 +868,11 @@ Namespace DevExpress.XtraPivotGrid
             End Using
             ControlPaint.DrawBorder3D(g, r, Border3DStyle.RaisedInner)
             Dim textRect As New Rectangle(r.X + 4, r.Y, r.Width - 24, r.Height)
+            If HeaderImages IsNot Nothing AndAlso f.ImageIndex >= 0 AndAlso f.ImageIndex < HeaderImages.Images.Count Then
+                Dim img As Image = HeaderImages.Images(f.ImageIndex)
+                g.DrawImage(img, r.X + 3, r.Y + (r.Height - img.Height) \ 2, img.Width, img.Height)
+                textRect = Rectangle.FromLTRB(r.X + img.Width + 6, r.Y, textRect.Right, r.Bottom)
+            End If
             TextRenderer.DrawText(g, f.HeaderText, If(ap.Font, Font), textRect, If(ap.ForeColor.IsEmpty, SystemColors.ControlText, ap.ForeColor),
                                   TextFormatFlags.VerticalCenter Or TextFormatFlags.EndEllipsis Or TextFormatFlags.Left)
             Dim gx As Integer = r.Right - 16, gy As Integer = r.Y + r.Height \ 2
@@ -1785,20 +1790,55 @@ Namespace DevExpress.XtraPivotGrid
             EnsureSource()
             Dim vals As Object() = Nothing
             If Not m_Values.TryGetValue(field, vals) Then
-                ReDim vals(m_Items.Length - 1)
-                For i As Integer = 0 To vals.Length - 1
-                    If field.UnboundType <> DevExpress.Data.UnboundColumnType.Bound Then
-                        Dim e As New CustomFieldDataEventArgs(m_Grid, field, i)
-                        m_Grid.RaiseCustomUnboundFieldData(e)
-                        vals(i) = PivotValues.Normalize(e.Value)
-                    Else
-                        vals(i) = PivotValues.Normalize(GetItemValue(m_Items(i), field.FieldName))
-                    End If
-                Next
+                Dim unbound As Boolean = field.UnboundType <> DevExpress.Data.UnboundColumnType.Bound
+                If unbound AndAlso field.UnboundExpression <> "" Then
+                    vals = EvaluateExpression(field.UnboundExpression)
+                Else
+                    ReDim vals(m_Items.Length - 1)
+                    For i As Integer = 0 To vals.Length - 1
+                        If unbound Then
+                            Dim e As New CustomFieldDataEventArgs(m_Grid, field, i)
+                            m_Grid.RaiseCustomUnboundFieldData(e)
+                            vals(i) = PivotValues.Normalize(e.Value)
+                        Else
+                            vals(i) = PivotValues.Normalize(GetItemValue(m_Items(i), field.FieldName))
+                        End If
+                    Next
+                End If
                 m_Values(field) = vals
             End If
             If row < 0 OrElse row >= vals.Length Then Return Nothing
             Return vals(row)
+        End Function
+
+        ''' <summary>An expression's value in every row: the rows' columns copied into a table with the expression as a
+        ''' computed column (System.Data's expression syntax).</summary>
+        Private Function EvaluateExpression(expression As String) As Object()
+            Dim t As New DataTable With {.Locale = CultureInfo.InvariantCulture}
+            Dim names As New List(Of String)
+            For Each pd As PropertyDescriptor In m_Props
+                Dim type As Type = If(Nullable.GetUnderlyingType(pd.PropertyType), pd.PropertyType)
+                If Not t.Columns.Contains(pd.Name) AndAlso (type.IsPrimitive OrElse type Is GetType(Decimal) OrElse type Is GetType(String) OrElse type Is GetType(DateTime)) Then
+                    t.Columns.Add(pd.Name, type)
+                    names.Add(pd.Name)
+                End If
+            Next
+            For Each item As Object In m_Items
+                Dim r As DataRow = t.NewRow()
+                For Each name As String In names
+                    r(name) = If(GetItemValue(item, name), DBNull.Value)
+                Next
+                t.Rows.Add(r)
+            Next
+            Dim vals(m_Items.Length - 1) As Object
+            Try
+                Dim c As DataColumn = t.Columns.Add("pivot$expression", GetType(Object), expression)
+                For i As Integer = 0 To vals.Length - 1
+                    vals(i) = PivotValues.Normalize(t.Rows(i)(c))
+                Next
+            Catch ex As Exception When TypeOf ex Is EvaluateException OrElse TypeOf ex Is SyntaxErrorException
+            End Try
+            Return vals
         End Function
 
         ''' <summary>The value a row or column field groups a row under: its value, or a part of a date.</summary>
@@ -2150,6 +2190,8 @@ Namespace DevExpress.XtraPivotGrid
 
         Private Function ValueCellText(n As PivotNode, vt As PivotGridValueType, fieldCount As Integer) As String
             If vt = PivotGridValueType.GrandTotal Then
+                Dim show As Boolean = If(n Is m_ColRoot, m_Grid.OptionsView.ShowColumnGrandTotalHeader, m_Grid.OptionsView.ShowRowGrandTotalHeader)
+                If Not show Then Return ""
                 If fieldCount = 0 AndAlso m_DataFields.Count = 1 Then Return m_DataFields(0).HeaderText
                 Return "Grand Total"
             End If

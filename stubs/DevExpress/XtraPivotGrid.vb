@@ -342,6 +342,8 @@ Namespace DevExpress.XtraPivotGrid
         Public Property Name As String = ""
         Public Property Caption As String = ""
         Public Property ImageIndex As Integer = -1
+        ''' <summary>An unbound field's values as a DataColumn expression over the data source's columns (e.g.
+        ''' "[Dollars] - [Cost]"); without one the CustomUnboundFieldData event gives them.</summary>
         Public Property UnboundExpression As String = ""
         Public Property KPIGraphic As PivotKPIGraphic = PivotKPIGraphic.None
         ''' <summary>Formats values with the cell and value formats (False) or shows them as the data holds them.</summary>
@@ -605,6 +607,11 @@ Namespace DevExpress.XtraPivotGrid
         Friend Sub New(grid As PivotGridControl)
             m_Grid = grid
         End Sub
+
+        ''' <summary>Adds a new field with no field name, in the filter area.</summary>
+        Public Function Add() As PivotGridField
+            Return Add("", PivotArea.FilterArea)
+        End Function
 
         Public Function Add(fieldName As String, area As PivotArea) As PivotGridField
             Dim f As New PivotGridField(fieldName, area)
