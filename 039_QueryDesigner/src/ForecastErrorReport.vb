@@ -18,7 +18,7 @@ Imports NorteVo
 
 Public Class ForecastErrorReport
     Private m_ConnObject As ConnectionObject
-    Private DBI As DBInstance
+    Private DBI As BrasaZa.DatabaseClasses.DBInstance
     Private DB As DbConnection
     Private m_AppSeparator As String
     Private m_IsOwner As Boolean
@@ -34,7 +34,7 @@ Public Class ForecastErrorReport
     Private m_LastEndDate As DateTime
 
 #Region " Form Events "
-    Private Sub ErrorReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ErrorReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.m_SkinDarkColor = DevExpress.Skins.CommonSkins.GetSkin(Me.LookAndFeel).TranslateColor(System.Drawing.SystemColors.ControlDark)
 
         InitializeDataSlices()
@@ -44,7 +44,7 @@ Public Class ForecastErrorReport
         Me.Timer1.Interval = 300
         Me.Timer1.Enabled = True
     End Sub
-    Private Sub ForecastErrorReport_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub ForecastErrorReport_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' The database connection is closed before the layout and the date range are written.
         CleanUp()
 
@@ -158,7 +158,7 @@ Public Class ForecastErrorReport
 
             ' The connection is kept open after the query. It is released by the next refresh or
             ' when the form closes.
-            Me.DBI = New DBInstance(Me.m_ConnObject.BuildConnectString, Me.m_ConnObject.ConnectionType)
+            Me.DBI = New BrasaZa.DatabaseClasses.DBInstance(Me.m_ConnObject.BuildConnectString, Me.m_ConnObject.ConnectionType)
             Me.DBI.Connect()
             Me.DB = Me.DBI.DBConnectionObject
 
@@ -892,7 +892,7 @@ Public Class ForecastErrorReport
                 Application.DoEvents()
                 If bsMessageBox("Export has completed!" & vbCrLf & vbCrLf & "Would you like to open the file?", NorteVo.bsMsgBox.Buttons.YesNo, NorteVo.bsMsgBox.MsgBoxStyle.Question, "Export") = NorteVo.bsMsgBox.ReturnValues.Yes Then
                     Try
-                        Dim Process As New NorteVo.IxviVio.ELDENIAProcess(F.FileName, "")
+                        Dim Process As New NorteVo.IxviVio.RSIProcess(F.FileName, "")
                         Process.RunNoWait()
                         Process = Nothing
                     Catch ex As Exception

@@ -43,7 +43,7 @@ Partial Public Class ForecastGenerator
         Dim CodeFile As DefaultDateFormatsFile = Nothing
         Dim Proceed As Boolean = True
         Dim Rows_Per_Trans As Integer
-        Dim DBI As DBInstance = Nothing
+        Dim DBI As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim DbConn As DbConnection = Nothing
         Dim SQLString As String = ""
         Dim SQLResult As String = ""
@@ -58,15 +58,15 @@ Partial Public Class ForecastGenerator
 
         Try
             'If the Access file already exists, ask before overwriting it
-            If (lds.ConnObject.ConnectionType = ConnectionTypes.MSAccess) Then
+            If (lds.ConnObject.ConnectionType = ConnectionTypes.Access) Then
 
                 ' Answering No, or a failed delete, leaves before any connection is opened.
                 If IO.File.Exists(CStr(lds.OfficeFileName)) Then
-                    If Globals.bsMessageBox(lds.OfficeFileName & " already exists..." & Buffer & Buffer & "Overwrite?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "File Exists") = bsMsgBox.ReturnValues.Yes Then
+                    If NorteVo.Globals.bsMessageBox(lds.OfficeFileName & " already exists..." & Buffer & Buffer & "Overwrite?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "File Exists") = bsMsgBox.ReturnValues.Yes Then
                         Try
                             IO.File.Delete(CStr(lds.OfficeFileName))
                         Catch ex As Exception
-                            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+                            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
                             Exit Sub
                         End Try
                     Else
@@ -78,7 +78,7 @@ Partial Public Class ForecastGenerator
             '***************************************************************************
             ' Make the Forecast Connection
             '***************************************************************************
-            DBI = New DBInstance(lds.ConnectionString, lds.ConnObject.ConnectionType)
+            DBI = New BrasaZa.DatabaseClasses.DBInstance(lds.ConnectionString, lds.ConnObject.ConnectionType)
             DbConn = DBI.Connect()
 
             ' Without a connection, table creation and the name list are skipped, and the name
@@ -145,20 +145,20 @@ Partial Public Class ForecastGenerator
                 ' afterwards, so the user can change it.
                 Select Case lds.ConnObject.ConnectionType
 
-                    Case ConnectionTypes.MSAccess
+                    Case ConnectionTypes.Access
                         NewName.RowsPerTransaction = 1
 
                     Case ConnectionTypes.Excel
                         NewName.RowsPerTransaction = 1
 
-                    Case ConnectionTypes.Sql
+                    Case ConnectionTypes.MsSql
                         'Update default to 500 for sql
                         NewName.RowsPerTransaction = ROWS_PER_TRANS_DEFAULT
 
                     Case ConnectionTypes.BpcwDb
                         NewName.RowsPerTransaction = 1
 
-                    Case ConnectionTypes.DB2x8000
+                    Case ConnectionTypes.DB2
                         NewName.RowsPerTransaction = 1
 
                     Case ConnectionTypes.Oracle
@@ -168,7 +168,7 @@ Partial Public Class ForecastGenerator
                     Case ConnectionTypes.MySql
                         NewName.RowsPerTransaction = 1
 
-                    Case ConnectionTypes.UnknownType
+                    Case ConnectionTypes.Unknown
                         NewName.RowsPerTransaction = 1
                     Case Else
                         NewName.RowsPerTransaction = 1
@@ -207,7 +207,7 @@ Partial Public Class ForecastGenerator
                     If dt.Rows.Count > 0 Then
                         If CInt(dt.Rows(0)(0)) > 0 Then                                                       'Get Record count 
                             NoForecastName = "The forecast: " & NewName.SelectedValue & " already exists." & Buffer & "Would you like to overwrite it?"
-                            If Globals.bsMessageBox(NoForecastName, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Forecast Exists") = bsMsgBox.ReturnValues.No Then      'If No then get New name from the user
+                            If NorteVo.Globals.bsMessageBox(NoForecastName, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Forecast Exists") = bsMsgBox.ReturnValues.No Then      'If No then get New name from the user
                                 Proceed = False
                             Else
                                 ' An exception thrown inside this block is caught without setting
@@ -226,7 +226,7 @@ Partial Public Class ForecastGenerator
                                     If SQLResult.Trim <> "" Then
                                         RaiseEvent ShowCursor(Cursors.Default)
                                         Application.DoEvents()
-                                        Globals.bsMessageBox(SQLResult, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+                                        NorteVo.Globals.bsMessageBox(SQLResult, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
                                         Proceed = False
                                     End If
                                 Catch ex As Exception
@@ -266,7 +266,7 @@ Partial Public Class ForecastGenerator
             End If
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             RaiseEvent ShowCursor(Cursors.Default)
             RaiseEvent ProgressEvent(0, "")
@@ -296,7 +296,7 @@ Partial Public Class ForecastGenerator
                             , ByVal RowsPerTransaction As Integer)
 
         Dim ConnDb As DbConnection = Nothing
-        Dim DBI As DBInstance = Nothing
+        Dim DBI As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim SQLString As String = ""
         Dim ErrorMessage As String = ""
         Dim NumRows As Integer = 0
@@ -339,7 +339,7 @@ Partial Public Class ForecastGenerator
         Dim bMultipleRowsMultiTransactions As Boolean = True
 
         Try
-            DBI = New DBInstance(OutputDataSource.ConnectionString, OutputDataSource.ConnObject.ConnectionType)
+            DBI = New BrasaZa.DatabaseClasses.DBInstance(OutputDataSource.ConnectionString, OutputDataSource.ConnObject.ConnectionType)
             ConnDb = DBI.Connect()
             ' On Oracle, the date format passed in is replaced by the configured default, right
             ' after the session date format is set.
@@ -418,7 +418,7 @@ Partial Public Class ForecastGenerator
                         Case ConnectionTypes.BpcwDb
                             RowsPerTransaction = 1              'This Connection Type has a bug if more than 1 sql statemtent is ran
                             bMultipleRowsMultiTransactions = False
-                        Case ConnectionTypes.MSAccess
+                        Case ConnectionTypes.Access
                             RowsPerTransaction = 1              'Not supported as of (11/20/07)
                             bMultipleRowsMultiTransactions = False
 
@@ -644,11 +644,11 @@ Partial Public Class ForecastGenerator
                 CompletionString = CompletionString & "Data published to table: " & ExportTableName & Buffer
                 ' This format shows 0 as "0" and 1234567 as "1,234,567".
                 CompletionString = CompletionString & "Rows written: " & Format(TotalRowsPublished, "###,###,##0")
-                Globals.bsMessageBox(CompletionString, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Information")
+                NorteVo.Globals.bsMessageBox(CompletionString, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Information")
             End If
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             InsertSql = ""
             sInsertSingleRecString.Length = 0

@@ -7,7 +7,6 @@ Imports System.Data.SqlClient
 Partial Public Class ForecastGenerator
     ' Forecast definition object
 
-    Private Const mNL As String = Chr(13) & Chr(10)
 
 #Region "Methods - History Table ----------------------------------------------------------------------"
 
@@ -517,8 +516,8 @@ Partial Public Class ForecastGenerator
 
         Dim SQL As String = ""
         Dim fld As String = ""
-        Dim fs As BrasaZa.DatabaseClasses.FileStructure
-        Dim fsc As BrasaZa.DatabaseClasses.FileStructureCollection
+        Dim fs As DBInstance.DatabaseClasses.FileStructure
+        Dim fsc As DBInstance.DatabaseClasses.FileStructureCollection
         Dim BlockID As Integer = 0
         Dim NumGroupFields As Integer = 0
 
@@ -635,8 +634,8 @@ Partial Public Class ForecastGenerator
     Function BuildHistoryInsertStatementTemplate() As String
         Dim SQL As String = ""
         Dim fld As String = ""
-        Dim fs As BrasaZa.DatabaseClasses.FileStructure
-        Dim fsc As BrasaZa.DatabaseClasses.FileStructureCollection
+        Dim fs As DBInstance.DatabaseClasses.FileStructure
+        Dim fsc As DBInstance.DatabaseClasses.FileStructureCollection
         Dim BlockID As Integer = 0
         Dim NumGroupFields As Integer = 0
 

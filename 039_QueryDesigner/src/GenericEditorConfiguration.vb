@@ -52,7 +52,7 @@ Public Class GenericEditorConfiguration
         ' SaveEditorToServer fetch an id and makes btnSharing save before sharing.
         If Config Is Nothing Then
             m_EditorConfig = New BrasaZa.GenericTableEditorConfig
-            m_CurrentConnection = New BrasaZa.DatabaseClasses.ConnectionObject
+            m_CurrentConnection = New DBInstance.DatabaseClasses.ConnectionObject
             m_CurrentConnection.DefaultDateFormat = "MM/dd/yyyy"
             Me.lblDateFormat.Text = ""
             m_CurrentID = -1
@@ -335,9 +335,9 @@ Public Class GenericEditorConfiguration
                     ' A blank SQL is filled without asking. An existing one is replaced only after
                     ' the user confirms.
                     If llSourceSQL.Text.Trim = "" Then
-                        llSourceSQL.Text = dbw.Tables(0).BuildSQLSelect(DatabaseClasses.TableObject.SQLFormattingTypes.CommaSeparatedColumnNames)
+                        llSourceSQL.Text = dbw.Tables(0).BuildSQLSelect(DatabaseClasses.TableObject.SQLFormattingTypes.None)
                     ElseIf NorteVo.Globals.bsMessageBox("Overwrite SQL Select Statement to reflect any changes?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Overwrite?") = bsMsgBox.ReturnValues.Yes Then
-                        llSourceSQL.Text = dbw.Tables(0).BuildSQLSelect(DatabaseClasses.TableObject.SQLFormattingTypes.CommaSeparatedColumnNames)
+                        llSourceSQL.Text = dbw.Tables(0).BuildSQLSelect(DatabaseClasses.TableObject.SQLFormattingTypes.None)
                     End If
                     If Me.SyncFieldsBasedOnSQL() Then
                         If newTable Then
@@ -355,7 +355,7 @@ Public Class GenericEditorConfiguration
     ''' shown by then. The database instance is closed in every case.
     ''' </summary>
     Private Function SyncFieldsBasedOnSQL() As Boolean
-        Dim dbi As DBInstance = Nothing
+        Dim dbi As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim cn As Data.Common.DbConnection = Nothing
         Dim fsc As FileStructureCollection
         Dim retValue As Boolean = True
@@ -419,11 +419,11 @@ Public Class GenericEditorConfiguration
                 newRow.Item("FIELDNAME") = fs.SimpleColumnName
                 newRow.Item("ISKEYFIELD") = False
                 Select Case fs.GetGenericDataType
-                    Case FileStructure.GenericDataTypes.NumberType
+                    Case FileStructure.GenericDataTypes.Number
                         newRow.Item("FORMATTYPE") = NUMBER_TYPE
-                    Case FileStructure.GenericDataTypes.DateType
+                    Case FileStructure.GenericDataTypes.DateTime
                         newRow.Item("FORMATTYPE") = DATE_TYPE
-                    Case FileStructure.GenericDataTypes.Integer
+                    Case FileStructure.GenericDataTypes.Number
                         newRow.Item("FORMATTYPE") = NUMBER_TYPE
                     Case Else
                         newRow.Item("FORMATTYPE") = STRING_TYPE
@@ -605,7 +605,7 @@ Public Class GenericEditorConfiguration
             txtConfigDesc.Text = m_EditorConfig.ConfigDesc
             cboGroupName.EditValue = m_EditorConfig.GroupName
             If m_EditorConfig.Connection Is Nothing Then
-                m_EditorConfig.Connection = New DatabaseClasses.ConnectionObject
+                m_EditorConfig.Connection = New DBInstance.DatabaseClasses.ConnectionObject
                 llDatabaseConnection.Text = "{none}"
             Else
                 llDatabaseConnection.Text = m_EditorConfig.Connection.BuildConnectString(False, True)
@@ -717,11 +717,11 @@ Public Class GenericEditorConfiguration
             ' A format type outside these three leaves FORMATTYPE as DBNull, and
             ' SaveFieldsDataTable saves that back as StringType.
             Select Case f.FormatType
-                Case GenericTableEditorField.FormatTypes.StringType
+                Case GenericTableEditorField.FormatTypes.AsString
                     r.Item("FORMATTYPE") = STRING_TYPE
-                Case GenericTableEditorField.FormatTypes.NumberType
+                Case GenericTableEditorField.FormatTypes.AsNumeric
                     r.Item("FORMATTYPE") = NUMBER_TYPE
-                Case GenericTableEditorField.FormatTypes.DateType
+                Case GenericTableEditorField.FormatTypes.AsDate
                     r.Item("FORMATTYPE") = DATE_TYPE
             End Select
             r.Item("FORMATMASK") = f.FormatMask
@@ -901,14 +901,14 @@ Public Class GenericEditorConfiguration
                 If Not IsDBNull(r.Item("FORMATTYPE")) Then
                     Select Case r.Item("FORMATTYPE")
                         Case STRING_TYPE
-                            f.FormatType = GenericTableEditorField.FormatTypes.StringType
+                            f.FormatType = GenericTableEditorField.FormatTypes.AsString
                         Case NUMBER_TYPE
-                            f.FormatType = GenericTableEditorField.FormatTypes.NumberType
+                            f.FormatType = GenericTableEditorField.FormatTypes.AsNumeric
                         Case DATE_TYPE
-                            f.FormatType = GenericTableEditorField.FormatTypes.DateType
+                            f.FormatType = GenericTableEditorField.FormatTypes.AsDate
                     End Select
                 Else
-                    f.FormatType = GenericTableEditorField.FormatTypes.StringType
+                    f.FormatType = GenericTableEditorField.FormatTypes.AsString
                 End If
 
                 If Not IsDBNull(r.Item("FORMATMASK")) Then

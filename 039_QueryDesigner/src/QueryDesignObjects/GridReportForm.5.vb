@@ -6,8 +6,6 @@ Namespace QueryDesignObjects
 Partial Public Class GridReportForm
     Inherits DevExpress.XtraEditors.XtraForm
 
-    Public Property Grid As DevExpress.XtraGrid.GridControl
-    Public Property GridView As DevExpress.XtraGrid.Views.Grid.GridView
 
     ''' <summary>
     ''' This adjusts the focused cell, or the whole row when a group, FORECASTYEAR or INFO column is
@@ -250,7 +248,7 @@ Partial Public Class GridReportForm
             End If
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         End Try
     End Sub
 
@@ -327,7 +325,7 @@ Partial Public Class GridReportForm
 
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         End Try
 
     End Sub
@@ -439,7 +437,7 @@ Partial Public Class GridReportForm
             End If
 
         Catch ex As Exception
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         End Try
     End Sub
 
@@ -520,7 +518,7 @@ Partial Public Class GridReportForm
             ' The cursor is restored before the message box so the error is not shown with the
             ' wait cursor. Finally restores it again on every path.
             Me.Cursor = Cursors.Default
-            Globals.bsMessageBox(ex.Message, , , "Error")
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
 
         Finally
             Me.Cursor = Cursors.Default

@@ -292,7 +292,7 @@ Partial Public Class PivotReportForm
                 grd.CustomizationForm.Size = New Size(400, 400)
             End If
         Catch ex As Exception
-            bsMessageBox(ex.Message, MsgBoxStyle.OkOnly, MsgBoxResult.Unknown, "Error")
+            bsMessageBox(ex.Message, MsgBoxStyle.OkOnly, bsMsgBox.MsgBoxStyle.Critical, "Error")
         End Try
     End Sub
 
@@ -321,13 +321,13 @@ Partial Public Class PivotReportForm
         ' The text must match the item captions added in LoadRunModeCombo exactly. Any other text
         ' falls back to EnterpriseWithCache.
         If sel = "Run Direct" Then
-            m_Report.QueryExecutionType = QueryDesigner.Documents.ValtaTecOlapReport.QueryExecutionTypes.EnterpriseLocal
+            m_Report.QueryExecutionType = QueryDesigner.Documents.BlueSkyOlapReport.QueryExecutionTypes.EnterpriseLocal
         ElseIf sel = "Run via Web Service" Then
-            m_Report.QueryExecutionType = QueryDesigner.Documents.ValtaTecOlapReport.QueryExecutionTypes.EnterpriseViaWebService
+            m_Report.QueryExecutionType = QueryDesigner.Documents.BlueSkyOlapReport.QueryExecutionTypes.EnterpriseViaWebService
         ElseIf sel = "Run & Save Cube" Then
-            m_Report.QueryExecutionType = QueryDesigner.Documents.ValtaTecOlapReport.QueryExecutionTypes.EnterpriseWithCache
+            m_Report.QueryExecutionType = QueryDesigner.Documents.BlueSkyOlapReport.QueryExecutionTypes.EnterpriseWithCache
         Else
-            m_Report.QueryExecutionType = QueryDesigner.Documents.ValtaTecOlapReport.QueryExecutionTypes.EnterpriseWithCache
+            m_Report.QueryExecutionType = QueryDesigner.Documents.BlueSkyOlapReport.QueryExecutionTypes.EnterpriseWithCache
         End If
 
     End Sub
@@ -406,7 +406,7 @@ Partial Public Class PivotReportForm
                 End If
             End If
         Catch ex As Exception
-            bsMessageBox(ex.Message, MsgBoxStyle.OkOnly, MsgBoxResult.Unknown, "Error")
+            bsMessageBox(ex.Message, MsgBoxStyle.OkOnly, bsMsgBox.MsgBoxStyle.Critical, "Error")
         End Try
 
     End Sub
@@ -482,7 +482,7 @@ Partial Public Class PivotReportForm
             ' reported in the message box.
             pvt.KPIGraphic = kpi
         Catch ex As Exception
-            bsMessageBox(ex.Message, MsgBoxStyle.OkOnly, MsgBoxResult.Unknown, "Error")
+            bsMessageBox(ex.Message, MsgBoxStyle.OkOnly, bsMsgBox.MsgBoxStyle.Critical, "Error")
         End Try
 
     End Sub
