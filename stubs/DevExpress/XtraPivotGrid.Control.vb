@@ -641,22 +641,42 @@ Namespace DevExpress.XtraPivotGrid
             Return res
         End Function
 
-        Private Function ColumnWidth(x As Integer) As Integer
-            Dim l As PivotLine = Engine.Lines(True)(x)
-            If l.DataField IsNot Nothing Then Return l.DataField.Width
+        ''' <summary>Works out where the data cells start and each column's offset (UpdateGeometry keeps them).</summary>
+        Private Sub ComputeMetrics()
+            m_ColLevels = LevelHeights(True)
+            m_RowLevels = LevelHeights(False)
+            m_ColPad = If(OptionsView.ShowRowHeaders, Math.Max(0, HeaderHeight + 4 - m_ColLevels.Sum()), 0)
+            m_CellsTop = FilterAreaHeight() + HeaderBandHeight() + m_ColPad + m_ColLevels.Sum()
+            m_CellsLeft = m_RowLevels.Sum()
+            Dim lines As List(Of PivotLine) = Engine.Lines(True)
             Dim df As List(Of PivotGridField) = Engine.DataFields
-            Return If(df.Count > 0, df(0).Width, 100)
+            Dim deflt As Integer = If(df.Count > 0, df(0).Width, 100)
+            ReDim m_Lefts(lines.Count)
+            For i As Integer = 0 To lines.Count - 1
+                m_Lefts(i + 1) = m_Lefts(i) + If(lines(i).DataField IsNot Nothing, lines(i).DataField.Width, deflt)
+            Next
+        End Sub
+        Private m_ColLevels As New List(Of Integer)
+        Private m_RowLevels As New List(Of Integer)
+        Private m_CellsTop As Integer
+        ''' <summary>Room above the column values so the row headers, drawn beside them, fit.</summary>
+        Private m_ColPad As Integer
+        Private m_CellsLeft As Integer
+        Private m_Lefts As Integer() = {0}
+
+        Private Function ColumnWidth(x As Integer) As Integer
+            Return m_Lefts(x + 1) - m_Lefts(x)
         End Function
 
         Private ReadOnly Property CellsTop As Integer
             Get
-                Return FilterAreaHeight() + HeaderBandHeight() + LevelHeights(True).Sum()
+                Return m_CellsTop
             End Get
         End Property
 
         Private ReadOnly Property CellsLeft As Integer
             Get
-                Return LevelHeights(False).Sum()
+                Return m_CellsLeft
             End Get
         End Property
 
@@ -674,11 +694,7 @@ Namespace DevExpress.XtraPivotGrid
         End Function
 
         Private Function ColumnLeft(x As Integer) As Integer
-            Dim left As Integer = CellsLeft - ScrollX()
-            For i As Integer = 0 To x - 1
-                left += ColumnWidth(i)
-            Next
-            Return left
+            Return m_CellsLeft - ScrollX() + m_Lefts(x)
         End Function
 
         Private Function CellsViewport() As Rectangle
@@ -694,16 +710,14 @@ Namespace DevExpress.XtraPivotGrid
 
         ''' <summary>Places every field value cell and sizes the scroll bars for the current result.</summary>
         Private Sub UpdateGeometry()
-            Dim colLevels As List(Of Integer) = LevelHeights(True), rowLevels As List(Of Integer) = LevelHeights(False)
-            Dim top As Integer = FilterAreaHeight() + HeaderBandHeight()
-            Dim cellsTop As Integer = top + colLevels.Sum()
+            ComputeMetrics()
+            Dim colLevels As List(Of Integer) = m_ColLevels, rowLevels As List(Of Integer) = m_RowLevels
+            Dim top As Integer = FilterAreaHeight() + HeaderBandHeight() + m_ColPad
+            Dim cellsTop As Integer = m_CellsTop
             Dim lefts As New List(Of Integer)
-            Dim x As Integer = CellsLeft - ScrollX()
-            For i As Integer = 0 To Engine.ColumnCount - 1
-                lefts.Add(x)
-                x += ColumnWidth(i)
+            For i As Integer = 0 To m_Lefts.Length - 1
+                lefts.Add(ColumnLeft(i))
             Next
-            lefts.Add(x)
             For Each c As FieldValueCell In Engine.ValueCells(True)
                 Dim y As Integer = top + colLevels.GetRange(0, c.StartLevel).Sum()
                 c.Bounds = Rectangle.FromLTRB(lefts(c.MinIndex), y, lefts(c.MaxIndex + 1), y + colLevels.GetRange(c.StartLevel, c.EndLevel - c.StartLevel + 1).Sum())
@@ -736,6 +750,7 @@ Namespace DevExpress.XtraPivotGrid
 
         Private Sub EnsureVisible(p As Point)
             If Not Engine.IsCell(p.X, p.Y) Then Return
+            UpdateGeometry()
             Dim view As Rectangle = CellsViewport()
             Dim r As Rectangle = CellBounds(p.X, p.Y)
             If m_VScroll.Visible Then
@@ -749,6 +764,7 @@ Namespace DevExpress.XtraPivotGrid
         End Sub
 
         Private Function CellAt(pt As Point) As Point
+            UpdateGeometry()
             Dim view As Rectangle = CellsViewport()
             If Not view.Contains(pt) Then Return New Point(-1, -1)
             Dim y As Integer = (pt.Y - CellsTop + ScrollY()) \ RowHeight
@@ -1276,6 +1292,7 @@ Namespace DevExpress.XtraPivotGrid
         Public Sub ShowEditor()
             If m_Editor IsNot Nothing OrElse Not Engine.IsCell(m_Focused.X, m_Focused.Y) OrElse Not CanEdit(m_Focused) Then Return
             m_EditCell = m_Focused
+            UpdateGeometry()
             Dim v As Object = Engine.GetCellValue(m_EditCell.X, m_EditCell.Y)
             m_EditText = If(v Is Nothing, "", Convert.ToString(v, CultureInfo.CurrentCulture))
             m_Editor = New DevExpress.XtraEditors.TextEdit With {.Bounds = CellBounds(m_EditCell.X, m_EditCell.Y), .Text = m_EditText, .BorderStyle = BorderStyle.FixedSingle}

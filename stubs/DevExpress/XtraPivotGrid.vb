@@ -1246,6 +1246,12 @@ Namespace DevExpress.XtraPivotGrid
             End Get
         End Property
 
+        Public ReadOnly Property DisplayText As String
+            Get
+                Return m_Grid.Engine.GetCellText(ColumnIndex, RowIndex)
+            End Get
+        End Property
+
         Public ReadOnly Property DataField As PivotGridField
             Get
                 Return m_Grid.Engine.CellDataField(ColumnIndex, RowIndex)
