@@ -58,16 +58,6 @@ Namespace DevExpress.Utils
         Public ReadOnly Property Options As New AppearanceOptions
         Public ReadOnly Property TextOptions As New TextOptions
         Public Property BackColor2 As Color = Color.Empty
-        ''' <summary>The string format of the text options' horizontal alignment, centred vertically.</summary>
-        Public Function GetStringFormat() As StringFormat
-            Dim f As New StringFormat With {.LineAlignment = StringAlignment.Center, .Trimming = StringTrimming.EllipsisCharacter}
-            f.Alignment = If(TextOptions.HAlignment = HorzAlignment.Center, StringAlignment.Center, If(TextOptions.HAlignment = HorzAlignment.Far, StringAlignment.Far, StringAlignment.Near))
-            Return f
-        End Function
-
-        Public Sub DrawString(cache As DevExpress.Utils.Drawing.GraphicsCache, text As String, bounds As Rectangle, font As Font, brush As Brush, format As StringFormat)
-            cache.Graphics.DrawString(text, font, brush, bounds, format)
-        End Sub
         Public Property BackColor As Color
             Get
                 Return m_BackColor

@@ -152,16 +152,9 @@ Namespace DevExpress.XtraEditors
         Inherits Splitter
     End Class
 
-    Public Class TextEdit
+    Partial Public Class TextEdit
         Inherits TextBox
         Public ReadOnly Property Properties As RepositoryItemTextEdit
-
-        ''' <summary>True while the editor holds the focus.</summary>
-        Public ReadOnly Property IsEditorActive As Boolean
-            Get
-                Return Focused
-            End Get
-        End Property
 
         Public Property EditValue As Object
             Get

@@ -1329,14 +1329,14 @@ Namespace DevExpress.XtraPivotGrid
                        appearance As AppearanceObject, selected As Boolean, focused As Boolean)
             MyBase.New(grid, columnIndex, rowIndex)
             Me.Graphics = graphics
-            GraphicsCache = New DevExpress.Utils.Drawing.GraphicsCache(graphics)
+            GraphicsCache = New GraphicsCache(graphics)
             Me.Bounds = bounds
             Me.Appearance = appearance
             Me.Selected = selected
             Me.Focused = focused
         End Sub
         Public ReadOnly Property Graphics As Graphics
-        Public ReadOnly Property GraphicsCache As DevExpress.Utils.Drawing.GraphicsCache
+        Public ReadOnly Property GraphicsCache As GraphicsCache
         Public ReadOnly Property Bounds As Rectangle
         Public ReadOnly Property Appearance As AppearanceObject
         Public ReadOnly Property Selected As Boolean
@@ -1727,11 +1727,13 @@ Namespace DevExpress.XtraPivotGrid.Data
     End Class
 End Namespace
 
-Namespace DevExpress.Utils.Drawing
-    Public Class GraphicsCache
-        Friend Sub New(graphics As Graphics)
-            Me.Graphics = graphics
-        End Sub
-        Friend ReadOnly Property Graphics As Graphics
+Namespace DevExpress.XtraEditors
+    Partial Public Class TextEdit
+        ''' <summary>True while the editor holds the focus (the pivot grid's cell editor is this editor).</summary>
+        Public ReadOnly Property IsEditorActive As Boolean
+            Get
+                Return Focused
+            End Get
+        End Property
     End Class
 End Namespace
