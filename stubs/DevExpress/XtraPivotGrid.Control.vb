@@ -1654,25 +1654,33 @@ Namespace DevExpress.XtraPivotGrid
             m_Count += 1
             If m_Min Is Nothing OrElse PivotValues.Compare(v, m_Min) < 0 Then m_Min = v
             If m_Max Is Nothing OrElse PivotValues.Compare(v, m_Max) > 0 Then m_Max = v
-            Dim d As Decimal
+            Dim x As Double
             If PivotValues.IsNumber(v) Then
-                d = Convert.ToDecimal(v)
-            ElseIf Not Decimal.TryParse(v.ToString(), d) Then
+                x = Convert.ToDouble(v)
+            ElseIf Not Double.TryParse(v.ToString(), x) Then
                 Return
             End If
-            m_Sum += d
-            m_SumD += CDbl(d)
-            m_SumSq += CDbl(d) * CDbl(d)
+            m_SumD += x
+            m_SumSq += x * x
+            If m_Exact Then
+                Try
+                    m_Sum += If(PivotValues.IsNumber(v), Convert.ToDecimal(v), Decimal.Parse(v.ToString()))
+                Catch ex As Exception When TypeOf ex Is OverflowException OrElse TypeOf ex Is FormatException
+                    m_Exact = False
+                End Try
+            End If
         End Sub
+        ''' <summary>False once a value (or the sum) left Decimal's range: Sum and Average then come from the Double sum.</summary>
+        Private m_Exact As Boolean = True
 
         Friend Function Result(t As PivotSummaryType) As Object
             If m_Count = 0 Then Return Nothing
             Select Case t
                 Case PivotSummaryType.Count : Return m_Count
-                Case PivotSummaryType.Sum : Return m_Sum
+                Case PivotSummaryType.Sum : Return If(m_Exact, CObj(m_Sum), m_SumD)
                 Case PivotSummaryType.Min : Return m_Min
                 Case PivotSummaryType.Max : Return m_Max
-                Case PivotSummaryType.Average : Return m_Sum / m_Count
+                Case PivotSummaryType.Average : Return If(m_Exact, CObj(m_Sum / m_Count), m_SumD / m_Count)
                 Case PivotSummaryType.Var, PivotSummaryType.StdDev
                     If m_Count < 2 Then Return Nothing
                     Dim var As Double = Math.Max(0, (m_SumSq - m_SumD * m_SumD / m_Count) / (m_Count - 1))
@@ -2107,7 +2115,7 @@ Namespace DevExpress.XtraPivotGrid
                 Return PivotValues.AreEqual(x, y)
             End Function
             Public Overloads Function GetHashCode(o As Object) As Integer Implements IEqualityComparer(Of Object).GetHashCode
-                If PivotValues.IsNumber(o) Then Return Convert.ToDecimal(o).GetHashCode()
+                If PivotValues.IsNumber(o) Then Return Convert.ToDouble(o).GetHashCode()
                 Return o.GetHashCode()
             End Function
         End Class

@@ -1574,7 +1574,10 @@ Namespace DevExpress.XtraPivotGrid
             a = Normalize(a) : b = Normalize(b)
             If a Is Nothing Then Return If(b Is Nothing, 0, -1)
             If b Is Nothing Then Return 1
-            If IsNumber(a) AndAlso IsNumber(b) Then Return Convert.ToDecimal(a).CompareTo(Convert.ToDecimal(b))
+            If IsNumber(a) AndAlso IsNumber(b) Then
+                If TypeOf a Is Double OrElse TypeOf a Is Single OrElse TypeOf b Is Double OrElse TypeOf b Is Single Then Return Convert.ToDouble(a).CompareTo(Convert.ToDouble(b))
+                Return Convert.ToDecimal(a).CompareTo(Convert.ToDecimal(b))
+            End If
             If a.GetType() Is b.GetType() AndAlso TypeOf a Is IComparable Then Return DirectCast(a, IComparable).CompareTo(b)
             If IsNumber(a) OrElse IsNumber(b) Then
                 Dim da, db As Decimal
