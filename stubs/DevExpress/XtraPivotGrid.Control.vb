@@ -878,7 +878,9 @@ Namespace DevExpress.XtraPivotGrid
         ''' <summary>A field header: its caption, a sort arrow in the row and column areas, a filter mark when it filters.</summary>
         Private Sub DrawHeader(g As Graphics, f As PivotGridField, r As Rectangle)
             m_Headers.Add(New KeyValuePair(Of Rectangle, PivotGridField)(r, f))
-            Dim ap As AppearanceObject = f.Appearance.Header
+            Dim ap As New AppearanceObject
+            Merge(ap, Appearance.FieldHeader)
+            Merge(ap, f.Appearance.Header)
             Using b As New SolidBrush(If(ap.BackColor.IsEmpty, SystemColors.ControlLight, ap.BackColor))
                 g.FillRectangle(b, r)
             End Using

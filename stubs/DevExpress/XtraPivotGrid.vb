@@ -150,7 +150,7 @@ Namespace DevExpress.XtraPivotGrid
         Public Property AllowSort As DefaultBoolean = DefaultBoolean.Default
         Public Property AllowFilter As DefaultBoolean = DefaultBoolean.Default
         Public Property AllowDrag As DefaultBoolean = DefaultBoolean.Default
-        ''' <summary>With a variation display type, items whose variation cannot be worked out show no value.</summary>
+        ''' <summary>Kept: a variation that cannot be worked out (the first column) shows no value whatever it says.</summary>
         Public Property HideEmptyVariationItems As Boolean
     End Class
 
