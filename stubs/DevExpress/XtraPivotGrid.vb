@@ -639,6 +639,12 @@ Namespace DevExpress.XtraPivotGrid
             m_Grid.LayoutChanged()
         End Sub
 
+        Protected Overrides Sub OnClear()
+            For Each f As PivotGridField In List
+                f.SetGrid(Nothing)
+            Next
+        End Sub
+
         Protected Overrides Sub OnClearComplete()
             m_Grid.LayoutChanged()
         End Sub
