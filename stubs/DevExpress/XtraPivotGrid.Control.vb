@@ -230,14 +230,19 @@ Namespace DevExpress.XtraPivotGrid
 
 #Region "Expanding"
         Friend Function IsCollapsed(area As String, n As PivotNode) As Boolean
-            Return m_FieldCollapsed.Contains(n.Field) Xor m_Toggled.Contains(area & n.Level & ChrW(30) & n.Key())
+            Return m_FieldCollapsed.Contains(n.Field) Xor m_Toggled.Contains(NodeKey(area, n))
+        End Function
+
+        ''' <summary>A value's key in the collapsed state: its area, level and values.</summary>
+        Private Shared Function NodeKey(area As String, n As PivotNode) As String
+            Return area & n.Level & ChrW(30) & n.Key()
         End Function
 
         Friend Sub SetFieldExpanded(field As PivotGridField, expanded As Boolean)
             If expanded Then m_FieldCollapsed.Remove(field) Else m_FieldCollapsed.Add(field)
             Dim area As String = If(field.Area = PivotArea.ColumnArea, "C", "R")
             For Each n As PivotNode In Engine.NodesOf(field)
-                m_Toggled.Remove(area & n.Level & ChrW(30) & n.Key())
+                m_Toggled.Remove(NodeKey(area, n))
             Next
             LayoutChanged()
         End Sub
@@ -252,7 +257,7 @@ Namespace DevExpress.XtraPivotGrid
         Private Sub ToggleValue(cell As FieldValueCell)
             Dim n As PivotNode = TryCast(cell.Node, PivotNode)
             If n Is Nothing OrElse n.Level < 0 Then Return
-            Dim key As String = If(cell.IsColumn, "C", "R") & n.Level & ChrW(30) & n.Key()
+            Dim key As String = NodeKey(If(cell.IsColumn, "C", "R"), n)
             If Not m_Toggled.Remove(key) Then m_Toggled.Add(key)
             Dim wasCollapsed As Boolean = n.Collapsed
             LayoutChanged()
@@ -320,16 +325,14 @@ Namespace DevExpress.XtraPivotGrid
 #End Region
 
 #Region "Layout streams"
-        Public Sub SaveLayoutToStream(stream As Stream)
-            SaveLayoutToStream(stream, OptionsLayout)
-        End Sub
-
-        ''' <summary>Writes the fields and, as OptionsLayout says, their data and visual settings, the view options and the
-        ''' appearances, as XML.</summary>
+        ''' <summary>Writes the fields and, as OptionsLayout says (everything for FullLayout), their data and visual
+        ''' settings, the view options and the appearances, as XML.</summary>
         Public Sub SaveLayoutToStream(stream As Stream, options As OptionsLayoutBase)
             Dim lo As PivotGridOptionsLayout = OptionsLayout
-            Dim data As Boolean = lo.StoreAllOptions OrElse lo.StoreDataSettings
-            Dim visual As Boolean = lo.StoreAllOptions OrElse lo.StoreVisualOptions
+            Dim full As Boolean = options Is OptionsLayoutBase.FullLayout OrElse lo.StoreAllOptions
+            Dim data As Boolean = full OrElse lo.StoreDataSettings
+            Dim visual As Boolean = full OrElse lo.StoreVisualOptions
+            Dim withAppearance As Boolean = full OrElse lo.StoreAppearance
             Using w As XmlWriter = XmlWriter.Create(stream, New XmlWriterSettings With {.CloseOutput = False, .Indent = True})
                 w.WriteStartElement("PivotGridLayout")
                 For Each f As PivotGridField In Fields
@@ -373,7 +376,7 @@ Namespace DevExpress.XtraPivotGrid
                         Next
                         w.WriteEndElement()
                     End If
-                    If lo.StoreAllOptions OrElse lo.StoreAppearance Then
+                    If withAppearance Then
                         WriteAppearance(w, "Header", f.Appearance.Header)
                         WriteAppearance(w, "Value", f.Appearance.Value)
                         WriteAppearance(w, "ValueTotal", f.Appearance.ValueTotal)
@@ -388,7 +391,7 @@ Namespace DevExpress.XtraPivotGrid
                     w.WriteAttributeString("DataFieldArea", OptionsDataField.Area.ToString())
                     w.WriteEndElement()
                 End If
-                If lo.StoreAllOptions OrElse lo.StoreAppearance Then
+                If withAppearance Then
                     For Each kv As KeyValuePair(Of String, AppearanceObject) In Appearance.All()
                         WriteAppearance(w, kv.Key, kv.Value)
                     Next
@@ -410,10 +413,6 @@ Namespace DevExpress.XtraPivotGrid
             If e.HasAttribute("BackColor") Then a.BackColor = Color.FromArgb(Integer.Parse(e.GetAttribute("BackColor"), CultureInfo.InvariantCulture))
             If e.HasAttribute("ForeColor") Then a.ForeColor = Color.FromArgb(Integer.Parse(e.GetAttribute("ForeColor"), CultureInfo.InvariantCulture))
             If e.HasAttribute("Font") Then a.Font = DirectCast(New FontConverter().ConvertFromInvariantString(e.GetAttribute("Font")), Font)
-        End Sub
-
-        Public Sub RestoreLayoutFromStream(stream As Stream)
-            RestoreLayoutFromStream(stream, OptionsLayout)
         End Sub
 
         ''' <summary>Reads a layout SaveLayoutToStream wrote: the fields it names are updated or added; the grid's other
@@ -514,13 +513,13 @@ Namespace DevExpress.XtraPivotGrid
 
         Public Sub SaveLayoutToXml(path As String)
             Using fs As New FileStream(path, FileMode.Create)
-                SaveLayoutToStream(fs)
+                SaveLayoutToStream(fs, OptionsLayout)
             End Using
         End Sub
 
         Public Sub RestoreLayoutFromXml(path As String)
             Using fs As New FileStream(path, FileMode.Open, FileAccess.Read)
-                RestoreLayoutFromStream(fs)
+                RestoreLayoutFromStream(fs, OptionsLayout)
             End Using
         End Sub
 #End Region
@@ -1421,16 +1420,8 @@ Namespace DevExpress.XtraPivotGrid
             End Using
         End Sub
 
-        Public Sub ExportToXls(fileName As String)
-            ExportToXls(fileName, Nothing)
-        End Sub
-
         Public Sub ExportToXls(fileName As String, options As DevExpress.XtraPrinting.XlsExportOptions)
             ExportThroughGrid(Sub(g) g.ExportToXls(fileName, options))
-        End Sub
-
-        Public Sub ExportToXlsx(fileName As String)
-            ExportToXlsx(fileName, Nothing)
         End Sub
 
         Public Sub ExportToXlsx(fileName As String, options As DevExpress.XtraPrinting.XlsxExportOptions)
