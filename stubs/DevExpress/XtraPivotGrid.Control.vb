@@ -1548,8 +1548,13 @@ Namespace DevExpress.XtraPivotGrid.Customization
             For Each l As ListBox In m_Lists.Values
                 l.Items.Clear()
             Next
+            For Each area As PivotArea In {PivotArea.FilterArea, PivotArea.ColumnArea, PivotArea.RowArea, PivotArea.DataArea}
+                For Each f As PivotGridField In m_Grid.Fields.GetAreaFields(area)
+                    m_Lists(area.ToString().Replace("Area", "")).Items.Add(f)
+                Next
+            Next
             For Each f As PivotGridField In m_Grid.Fields
-                m_Lists(If(f.Visible, f.Area.ToString().Replace("Area", ""), "Hidden")).Items.Add(f)
+                If Not f.Visible Then m_Lists("Hidden").Items.Add(f)
             Next
         End Sub
 
