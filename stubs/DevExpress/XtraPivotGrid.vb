@@ -948,23 +948,6 @@ Namespace DevExpress.XtraPivotGrid
                 {"FieldValueTotal", FieldValueTotal}, {"FieldValueGrandTotal", FieldValueGrandTotal}}
         End Function
     End Class
-
-    ''' <summary>A dialog that edits one appearance of the grid (colours and font) in a property grid.</summary>
-    Public Class PivotGridAppearanceProperties
-        Inherits Form
-
-        Public Sub New(appearance As AppearanceObject, caption As String)
-            Text = caption
-            Size = New Size(360, 320)
-            StartPosition = FormStartPosition.CenterParent
-            FormBorderStyle = FormBorderStyle.SizableToolWindow
-            Dim pg As New PropertyGrid With {.Dock = DockStyle.Fill, .SelectedObject = appearance, .ToolbarVisible = False}
-            Dim ok As New Button With {.Text = "OK", .Dock = DockStyle.Bottom, .DialogResult = DialogResult.OK}
-            Controls.Add(pg)
-            Controls.Add(ok)
-            AcceptButton = ok
-        End Sub
-    End Class
 #End Region
 
 #Region "Format conditions"
