@@ -258,7 +258,7 @@ Namespace DevExpress.XtraEditors
         End Sub
     End Class
 
-    Public Class TextEdit
+    Partial Public Class TextEdit
         Inherits TextBox
         Public ReadOnly Property Properties As RepositoryItemTextEdit
         Public Event EditValueChanged As EventHandler
