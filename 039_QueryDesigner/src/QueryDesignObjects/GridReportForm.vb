@@ -111,7 +111,7 @@ Partial Public Class GridReportForm
     ''' indexer overwrites.
     ''' </summary>
     Private m_ErroredFunctions As System.Collections.Hashtable
-    Private m_Properties As DevExpress.XtraPivotGrid.PivotGridAppearanceProperties
+    Private m_Properties As PivotGridAppearanceProperties
     Private m_AlreadyAskedToSaveFlag As Boolean
     Private SkinColor As System.Drawing.Color
     Private lockChanges As Boolean
