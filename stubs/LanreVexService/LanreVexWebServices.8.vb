@@ -2,7 +2,6 @@
 ' performance-book data file by 039's QueryDocumentManager.ExportToXML (the query built on its world and run on the
 ' world's database, the rows written as the books' XML and XSD), the query groups run that way query by query with a log
 ' line each, and the alert e-mail settings, which travel to and from the CR job server as 039's AlertEmailConfiguration.
-' Until 039 builds, LanreVexService.vbproj leaves this file out (see there).
 Imports System.Web.Services
 Imports QueryDesigner
 

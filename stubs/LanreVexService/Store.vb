@@ -82,8 +82,19 @@ Friend Module Store
         Return s.TrimEnd("/"c)
     End Function
 
+    ''' <summary>The full path of a path the callers give; each part that is not there as given takes the case of an entry
+    ''' that is, as on the Windows server the callers were written for (they upper-case the books' data paths).</summary>
     Public Function Full(ByVal anyPath As String) As String
-        Return Home() & Rel(anyPath)
+        Dim resolved As String = Home()
+        For Each part As String In Rel(anyPath).Split("/"c).Skip(1)
+            Dim exact As String = resolved & "/" & part
+            If Not File.Exists(exact) AndAlso Not Directory.Exists(exact) AndAlso Directory.Exists(resolved) Then
+                exact = If(Directory.EnumerateFileSystemEntries(resolved).FirstOrDefault(
+                    Function(e) String.Equals(Path.GetFileName(e), part, StringComparison.OrdinalIgnoreCase)), exact)
+            End If
+            resolved = exact
+        Next
+        Return resolved
     End Function
 
     Public Function Hash(ByVal password As String) As String

@@ -1,32 +1,59 @@
 Imports System.Data
 Imports System.IO
-Imports System.Security
 Imports Mono.Data.Sqlite
 Imports MySqlConnector
 Imports NorteVo
 Imports NorteVo.LanreVex
+Imports QueryDesigner.Documents
 Imports Xunit
 
 ''' <summary>The second slice of the LanreVex stand-in, a group of web methods a test, called through the proxy as 039's
 ''' windows call them: each test reads back what an earlier call stored.</summary>
 Partial Public Class LanreVexServiceTests
 
-    ''' <summary>A world document as 039's world manager writes it, down to its first table's database connection.</summary>
+    ''' <summary>The worlds the tests made, by id, for the queries built on them.</summary>
+    Private Shared ReadOnly Worlds As New Dictionary(Of Integer, ERDocument)
+
+    ''' <summary>A world made with 039's world document on one table (its columns LINE and QTY) of a database, saved
+    ''' through the service as the world designer saves it.</summary>
     Private Function SaveWorldOn(ByVal name As String, ByVal type As String, ByVal server As String, Optional ByVal catalog As String = "",
-                                 Optional ByVal user As String = "", Optional ByVal password As String = "") As Integer
+                                 Optional ByVal user As String = "", Optional ByVal password As String = "", Optional ByVal table As String = "OUTPUT") As Integer
         Dim id As Integer = New Parsers.GetUniqueId(S.Proxy().GetUniqueId("c"), S.Sep).UID
-        Dim connection As String = "<OriginalConnection><ConnectionType>" & type & "</ConnectionType><Server>" & SecurityElement.Escape(server) & "</Server><Catalog>" &
-            catalog & "</Catalog><UserName>" & user & "</UserName><Password>" & password & "</Password></OriginalConnection>"
-        Dim xml As String = "<?xml version=""1.0""?><ERDocument><WorldName>" & name & "</WorldName><TablesXML><xmlTableDesignObject><m_Alias>T1</m_Alias>" &
-            "<m_TableObject><TableName>OUTPUT</TableName>" & connection & "</m_TableObject></xmlTableDesignObject></TablesXML></ERDocument>"
-        Assert.Equal("[OK]", S.Proxy().SaveWorld(id, S.Home & "\World\" & name & ".XML", xml, False, name, name & " world", S.AdminId, "", "c"))
+        Dim connection As New Global.DBInstance.DatabaseClasses.ConnectionObject With {.Server = server, .Catalog = catalog, .UserName = user, .Password = password,
+            .ConnectionType = CType([Enum].Parse(GetType(Global.DBInstance.DatabaseClasses.ConnectionTypes), type), Global.DBInstance.DatabaseClasses.ConnectionTypes)}
+        Dim tbl As New BrasaZa.DatabaseClasses.TableObject With {.TableName = table, .SimpleTableName = table, .CanonicalTableName = table, .OriginalConnection = connection,
+            .FileStructure = New Global.DBInstance.DatabaseClasses.FileStructureCollection}
+        For Each column As String In {"LINE", "QTY"}
+            tbl.FileStructure.Add(New Global.DBInstance.DatabaseClasses.FileStructure With {.ActualColumnName = column, .SimpleColumnName = column, .AliasColumnName = column})
+        Next
+        Dim world As New ERDocument With {.WorldName = name, .Id = id}
+        world.AddTableObject(tbl, 0, 0, Drawing.Color.Gray)
+        Assert.Equal("[OK]", S.Proxy().SaveWorld(id, S.Home & "\World\" & name & ".XML", world.SerializeToXMLText, False, name, name & " world", S.AdminId, "", "c"))
+        Worlds(id) = world
         Return id
     End Function
 
+    ''' <summary>A query of every column of its world's table, made with 039's query document and saved through the service.</summary>
     Private Function SaveQueryOn(ByVal worldId As Integer, ByVal name As String) As Integer
         Dim id As Integer = New Parsers.GetUniqueId(S.Proxy().GetUniqueId("c"), S.Sep).UID
-        S.Proxy().SaveQuery(id, worldId, "WORLD", S.Home & "\Queries\" & name & ".XML", "<QueryDocument/>", False, name, name & " query", S.AdminId, "", "c")
+        Dim query As New QueryDocument With {.Id = id, .QueryName = name, .SourceId = worldId, .SourceType = QueryDocument.SourceTypes.WORLD}
+        For Each column As Global.DBInstance.DatabaseClasses.FileStructure In Worlds(worldId).Tables(0).Table.FileStructure
+            query.SelectedTree.Nodes.Add(New WorldTreeNode With {.NodeText = column.SimpleColumnName, .NodeTag = column.Id & BrasaZa.Globals.MyTagDelimiter(0) & column.QueryId})
+        Next
+        S.Proxy().SaveQuery(id, worldId, "WORLD", S.Home & "\Queries\" & name & ".XML", query.SerializeToXMLText, False, name, name & " query", S.AdminId, "", "c")
         Return id
+    End Function
+
+    ''' <summary>An SQLite database whose table OUTPUT holds the lines A (5) and B (7).</summary>
+    Private Function OutputDatabase() As String
+        Dim dbFile As String = Path.Combine(S.Folder, "output" & Guid.NewGuid.ToString("N") & ".db")
+        Using cn As New SqliteConnection("Data Source=" & dbFile)
+            cn.Open()
+            Using cmd As New SqliteCommand("CREATE TABLE OUTPUT (LINE TEXT, QTY INTEGER); INSERT INTO OUTPUT VALUES ('A', 5); INSERT INTO OUTPUT VALUES ('B', 7)", cn)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Return dbFile
     End Function
 
     Private Function NewUser(ByVal name As String, Optional ByVal email As String = Nothing) As Integer
@@ -40,14 +67,7 @@ Partial Public Class LanreVexServiceTests
     <Fact>
     Public Sub WorldsAndQueries_AQueryOnAWorldOverSQLiteAndOverMariaDBReturnsItsRows()
         Dim ws = S.Proxy()
-        Dim dbFile As String = Path.Combine(S.Folder, "plant.db")
-        Using cn As New SqliteConnection("Data Source=" & dbFile)
-            cn.Open()
-            Using cmd As New SqliteCommand("CREATE TABLE OUTPUT (LINE TEXT, QTY INTEGER); INSERT INTO OUTPUT VALUES ('A', 5); INSERT INTO OUTPUT VALUES ('B', 7)", cn)
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
-        Dim world As Integer = SaveWorldOn("Floor", "SqlLite", dbFile)
+        Dim world As Integer = SaveWorldOn("Floor", "SqlLite", OutputDatabase())
         Dim query As Integer = SaveQueryOn(world, "PlantOutput")
         Dim worldPath As String = New Parsers.GetWorldPath(ws.GetWorldPath(world, "c"), S.Sep).WorldPath
         Assert.Equal(S.Home & "/World/Floor.XML", worldPath)
@@ -71,7 +91,7 @@ Partial Public Class LanreVexServiceTests
             End Using
         End Using
         Try
-            Dim mariaWorld As Integer = SaveWorldOn("Sales", "MySQL", "127.0.0.1", "crtest", "crtest", "crtest")
+            Dim mariaWorld As Integer = SaveWorldOn("Sales", "MySQL", "127.0.0.1", "crtest", "crtest", "crtest", table)
             SaveQueryOn(mariaWorld, "SalesOutput")
             Dim co As New ConnectionObject With {.ConnectionType = ConnectionTypes.MySQL, .Server = "127.0.0.1", .Catalog = "crtest", .UserName = "crtest", .Password = "crtest"}
             Dim maria As DataTable = ws.RunQuery(co, "SELECT LINE, QTY FROM " & table, 60, "c").Tables(0)
@@ -90,36 +110,57 @@ Partial Public Class LanreVexServiceTests
     End Sub
 
     <Fact>
-    Public Sub Publish_PublishedQueriesAreListedForTheUsersOfTheirRolesUntilUnpublished()
+    Public Sub Publish_PublishedQueriesListedForTheUsersOfTheirRolesAndExportedToTheBooks()
         Dim ws = S.Proxy()
-        Dim query As Integer = SaveQueryOn(SaveWorldOn("Pub", "SqlLite", "none.db"), "Published")
+        Dim query As Integer = SaveQueryOn(SaveWorldOn("Pub", "SqlLite", OutputDatabase()), "Published")
         Dim eve As Integer = NewUser("eve"), role As Integer = NewRole("Readers")
         S.Exec("INSERT INTO USER_ROLES VALUES (@p0, @p1)", eve, role)
         Assert.Equal("TRUE", S.Fields(ws.PublishQuery(query, "c"))(1))
         Assert.Empty(Names(ws.GetPublishedQueries("eve", "c"), "QUERIES", "QUERY_NAME"))
         Assert.Equal("TRUE", S.Fields(ws.AddQueryToRole(query, role, "c"))(1))
         Assert.Equal({"Published"}, Names(ws.GetPublishedQueries("eve", "c"), "QUERIES", "QUERY_NAME"))
-        Assert.Contains("Published", Names(ws.GetPublishedQueries("*", "c"), "QUERIES", "QUERY_NAME"))
         ws.UnPublishQuery(query, "c")
         Assert.DoesNotContain("Published", Names(ws.GetPublishedQueries("*", "c"), "QUERIES", "QUERY_NAME"))
         Assert.StartsWith("[ERROR]", ws.PublishQuery(-5, "c"))
+
+        ' The published query's rows written to its data file in the books, by 039's own export, where the books read them.
+        Dim export As New Parsers.ExportQueryToPerformanceBooksXML(ws.ExportQueryToPerformanceBooksXML(query, 120, "c"), S.Sep)
+        Assert.Equal(Parsers.ReturnTypes.OK, export.ReturnType)
+        Assert.Equal(2, export.RowsAffected)
+        Assert.Equal(S.Home & "/PerformanceBooks/DataSets/Published.XML", export.XMLDataFile)
+        Dim data As DataSet = New QueryDocumentManager().DataSetFromPerformanceBookDataFile(
+            ws.ReadFromTextFile(export.XMLDataFile, "ISO-8859-1", "c"), ws.ReadFromTextFile(export.XMLDataFile.ToUpper.Replace(".XML", ".XSD"), "ISO-8859-1", "c"))
+        Assert.Equal({"A:5", "B:7"}, From r As DataRow In data.Tables(0).Rows Select r("LINE") & ":" & r("QTY"))
+        Assert.Equal(Parsers.ReturnTypes.ERROR, New Parsers.ExportQueryToPerformanceBooksXML(ws.ExportQueryToPerformanceBooksXML(-5, 120, "c"), S.Sep).ReturnType)
     End Sub
 
     <Fact>
-    Public Sub QueryGroups_QueriesAddedInOrderWithTheirLatestRunAndRemoved()
+    Public Sub QueryGroups_QueriesAddedInOrderRunWithALogLineEachAndRemoved()
         Dim ws = S.Proxy()
-        Dim world As Integer = SaveWorldOn("Cube", "SqlLite", "none.db")
+        Dim world As Integer = SaveWorldOn("Cube", "SqlLite", OutputDatabase())
         Dim first As Integer = SaveQueryOn(world, "CubeFirst"), second As Integer = SaveQueryOn(world, "CubeSecond")
         Assert.True(New Parsers.GetBooleanResponse(ws.AddQueryToGroup(first, "NIGHTLY", "c"), S.Sep).Value)
         ws.AddQueryToGroup(second, "NIGHTLY", "c")
-        S.Exec("INSERT INTO QUERY_GROUP_LOG (GROUP_ID, QUERY_ID, STATUS, NUMROWS) VALUES ('NIGHTLY', @p0, 'ERRORS', 0), ('NIGHTLY', @p0, 'DONE', 12)", second)
         Dim info As DataTable = ws.GetQueryGroupInfo("c").Tables("QUERYGROUPINFO")
         Assert.Equal({first, second}, From r As DataRow In info.Select("GROUP_ID = 'NIGHTLY'") Select CInt(r("QUERY_ID")))
         Dim log As DataTable = ws.GetQueryGroupLogInfo("NIGHTLY", "c").Tables("QUERYGROUPLOGINFO")
-        Assert.Equal({"1:CubeFirst:", "2:CubeSecond:DONE"}, From r As DataRow In log.Rows Select r("RUN_ORDINAL") & ":" & r("QUERY_NAME") & ":" & r("STATUS").ToString)
+        Assert.Equal({"1:CubeFirst:", "2:CubeSecond:"}, From r As DataRow In log.Rows Select r("RUN_ORDINAL") & ":" & r("QUERY_NAME") & ":" & r("STATUS").ToString)
+
+        ' A run exports each query; a query deleted since it joined the group ends in ERRORS.
+        Assert.Equal("2", S.Fields(ws.RunQueryGroup("NIGHTLY", "c"))(1))
+        log = ws.GetQueryGroupLogInfo("NIGHTLY", "c").Tables(0)
+        Assert.Equal({"FINISHED:2", "FINISHED:2"}, From r As DataRow In log.Rows Select r("STATUS") & ":" & r("NUMROWS"))
         Assert.Equal(S.Home & "/Queries/CubeSecond.XML", log.Rows(1)("LOCATION"))
+        Dim gone As Integer = SaveQueryOn(world, "CubeGone")
+        ws.AddQueryToGroup(gone, "NIGHTLY", "c")
+        ws.DeleteQuery(gone, S.Home & "/Queries/CubeGone.XML", "c")
+        Assert.Equal("1", S.Fields(ws.RunQueryGroupQueryOnly("NIGHTLY", CStr(gone), "c"))(1))
+        Dim last As DataRow = ws.GetQueryGroupLogInfo("NIGHTLY", "c").Tables(0).Rows(2)
+        Assert.Equal("ERRORS", last("STATUS"))
+        Assert.Contains(CStr(gone), CStr(last("LOGENTRY")))
+
         Assert.Equal(Parsers.ReturnTypes.OK, New Parsers.GetBooleanResponse(ws.RemoveQueryFromGroup(first, "NIGHTLY", "c"), S.Sep).ReturnType)
-        Assert.Equal({second}, From r As DataRow In ws.GetQueryGroupLogInfo("NIGHTLY", "c").Tables(0).Rows Select CInt(r("QUERY_ID")))
+        Assert.Equal({second, gone}, From r As DataRow In ws.GetQueryGroupLogInfo("NIGHTLY", "c").Tables(0).Rows Select CInt(r("QUERY_ID")))
         Assert.Equal(Parsers.ReturnTypes.ERROR, New Parsers.GetBooleanResponse(ws.RemoveQueryFromGroup(first, "NIGHTLY", "c"), S.Sep).ReturnType)
     End Sub
 

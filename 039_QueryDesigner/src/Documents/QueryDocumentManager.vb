@@ -767,9 +767,9 @@ Namespace Documents
 
 			perfds = Nothing
 			Try
-				' `c:\out\data.xml` gives `C:\OUT\DATA.XSD`. The whole path is uppercased and
-				' every `.XML` is replaced.
-				lSchemaName = filename.ToUpper.Replace(".XML", ".XSD")
+				' `c:\out\data.xml` gives `c:\out\DATA.XSD`: the file name is uppercased and its
+				' `.XML` replaced, in the data file's own folder.
+				lSchemaName = Path.Combine(Path.GetDirectoryName(filename), Path.GetFileName(filename).ToUpper.Replace(".XML", ".XSD"))
 				Try
 					fi = New FileInfo(lSchemaName)
 					' Directory creation failures are ignored here and surface when the schema
