@@ -33,6 +33,17 @@ Public Class ForecastErrorReport
     Private m_LastStartDate As DateTime
     Private m_LastEndDate As DateTime
 
+    ''' <summary>
+    ''' The forecast, its database connection and the web service's separator come from the window that opens the
+    ''' report.
+    ''' </summary>
+    Public Sub New(ByVal ForecastDef As ForecastDefinition, ByVal ConnObject As ConnectionObject, ByVal AppSeparator As String)
+        InitializeComponent()
+        m_Definition = ForecastDef
+        m_ConnObject = ConnObject
+        m_AppSeparator = AppSeparator
+    End Sub
+
 #Region " Form Events "
     Private Sub ErrorReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.m_SkinDarkColor = DevExpress.Skins.CommonSkins.GetSkin(Me.LookAndFeel).TranslateColor(System.Drawing.SystemColors.ControlDark)

@@ -350,7 +350,7 @@ Public Class ForecastServerConfigFile
         Try
             If GetLockedFileHandle(IO.FileMode.Open, IO.FileAccess.Read) Then
                 If infile_stream IsNot Nothing Then
-                    Dim reader As New System.Xml.Serialization.XmlSerializer(GetType(AppConfig))
+                    Dim reader As New System.Xml.Serialization.XmlSerializer(GetType(ForecastServerConfig))
                     ' Call the Deserialize method and cast to the object type.
                     m_ConfigSettings = _
                     CType(reader.Deserialize(infile_stream), ForecastServerConfig)

@@ -1,0 +1,391 @@
+Imports NorteVo
+Imports NorteVo.Parsers
+Imports QueryDesigner.Documents
+Imports QueryDesigner.QueryDesignObjects
+
+''' <summary>
+''' The program's main window (MDI parent), opened after the sign-on. Each top-level window gets the sign-on's context
+''' (web-service URL, user id and name, separator, worlds, timeout) from here, opens as a child of this window or as a
+''' dialog over it, and raises its events here. The forecast windows also get the forecast database's connection from
+''' conf.xml (ForecastServerConfigFile) beside the program.
+''' </summary>
+Public Class MainForm
+
+    ''' <summary>The application name the forecast documents are kept under on the server.</summary>
+    Private Const SystemAppId As String = "DEMANDPLANNING"
+
+    Private m_WebServiceURL As String
+    Private m_UserId As Integer
+    Private m_UserName As String
+    Private m_Password As String
+    Private m_AppSeparator As String
+    Private m_UseCompression As Boolean
+    Private m_IsSysAdmin As Boolean
+    Private m_WorldsUserCanAccess As Hashtable
+    Private m_TimeoutSeconds As Integer
+    Private m_ShowStartup As Boolean
+    Private m_ForecastConnObject As ConnectionObject
+
+    Public Sub New(ByVal SignOn As ValidateUserHelper)
+        InitializeComponent()
+
+        m_WebServiceURL = SignOn.WebServiceURL
+        m_UserId = SignOn.UserId
+        m_UserName = SignOn.UserName
+        m_Password = SignOn.Password
+        m_AppSeparator = SignOn.AppSeparator
+        m_UseCompression = CBool(SignOn.UseCompression)
+        m_IsSysAdmin = SignOn.IsUserASysAdmin
+        m_WorldsUserCanAccess = SignOn.WorldsUserCanAccess
+        If m_WorldsUserCanAccess Is Nothing Then m_WorldsUserCanAccess = New Hashtable
+        ForecastGlobals.gWorldsUserCanAccess = m_WorldsUserCanAccess
+
+        Dim ac As New ForecastAppConfig
+        m_TimeoutSeconds = ac.ConfigSettings.ServerTimeout
+        m_ShowStartup = ac.ConfigSettings.ShowStartup
+        If ac.ConfigSettings.LastWindowState = FormWindowState.Maximized.ToString Then WindowState = FormWindowState.Maximized
+        ac.Cleanup()
+
+        Dim sc As New ForecastServerConfigFile
+        m_ForecastConnObject = sc.ConfigSettings.GetForecastDatabaseConnectionObject()
+        sc.Cleanup()
+
+        Text = Text & " - " & m_UserName
+        UpdateMainInterface(Me, False)
+    End Sub
+
+    Private Sub MainForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        If m_ShowStartup Then mnuStartPage.PerformClick()
+    End Sub
+
+    Private Sub MainForm_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        Dim ac As New ForecastAppConfig
+        ac.ConfigSettings.LastWindowState = WindowState.ToString
+        ac.WriteConfigFile()
+        ac.Cleanup()
+    End Sub
+
+    Private Sub ShowChild(ByVal f As System.Windows.Forms.Form)
+        f.MdiParent = Me
+        f.Show()
+    End Sub
+
+    Private Function NewWebService() As LanreVex.LanreVexWebServices
+        Return New LanreVex.LanreVexWebServices With {.Url = m_WebServiceURL, .Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()}
+    End Function
+
+    ''' <summary>Asks for a server path in one area; "" when cancelled.</summary>
+    Private Function SelectServerPath(ByVal Area As BlueSkyOpenSaveForm.ServerAreas) As String
+        Dim dlg As New BlueSkyOpenSaveForm(BlueSkyOpenSaveForm.DialogTypes.OpenDialog, m_WebServiceURL)
+        dlg.CurrentUserId = m_UserId
+        dlg.CurrentUserName = m_UserName
+        dlg.SelectedArea = Area
+        If Area = BlueSkyOpenSaveForm.ServerAreas.Application Then
+            dlg.ApplicationArea = BlueSkyOpenSaveForm.ApplicationAreas.Forecast
+            dlg.ApplicationName = SystemAppId
+            dlg.ApplicationIsUserSpecific = True
+            dlg.ApplicationAllowSharing = True
+            AddHandler dlg.DeleteApplicationFile, AddressOf DeleteFileEvent
+            AddHandler dlg.ShareEvent, AddressOf ShareEvent
+        End If
+        dlg.ShowDialog()
+        If dlg.Status Then Return dlg.FullPath
+        Return ""
+    End Function
+
+    ''' <summary>The server id of a document path in an area, -1 when the server does not know it.</summary>
+    Private Function GetObjectIdFromPath(ByVal ServerPath As String, ByVal Area As BlueSkyOpenSaveForm.ServerAreas) As Integer
+        Dim ws As LanreVex.LanreVexWebServices = NewWebService()
+        Dim reply As String
+        Select Case Area
+            Case BlueSkyOpenSaveForm.ServerAreas.World
+                reply = ws.GetWorldIdFromPath(ServerPath, GenCert("GetWorldIdFromPath"))
+            Case BlueSkyOpenSaveForm.ServerAreas.PerformanceBooks
+                reply = ws.GetPerformanceBookIdFromPath(ServerPath, GenCert("GetPerformanceBookIdFromPath"))
+            Case BlueSkyOpenSaveForm.ServerAreas.OlapReports
+                reply = ws.GetOlapReportIdFromPath(ServerPath, GenCert("GetOlapReportIdFromPath"))
+            Case Else
+                reply = ws.GetApplicationDocIdFromPath(ServerPath, GenCert("GetApplicationDocIdFromPath"))
+        End Select
+        Dim id As New GetObjectId(reply, m_AppSeparator)
+        If id.ReturnType <> ReturnTypes.OK Then
+            bsMessageBox(id.ErrorMessage, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+            Return -1
+        End If
+        Return id.ID
+    End Function
+
+#Region "Events of the windows"
+
+    Private Sub UpdateMainProgress(ByVal msg As String, ByVal perc As Integer)
+        lblStatus.Text = msg
+        pbStatus.Visible = perc > 0 AndAlso perc < 100
+        pbStatus.Value = Math.Max(0, Math.Min(100, perc))
+        StatusStrip1.Refresh()
+    End Sub
+
+    ''' <summary>The forecast entries that change a forecast are the owner's; the front window tells who that is.</summary>
+    Private Sub UpdateMainInterface(ByVal sender As Object, ByVal IsOwner As Boolean)
+        Dim forecastOpen As Boolean = TypeOf sender Is ForecastDocumentUI
+        mnuForecastGenerate.Enabled = forecastOpen AndAlso IsOwner
+        mnuForecastUsers.Enabled = forecastOpen AndAlso IsOwner
+        mnuForecastPriceLists.Enabled = forecastOpen
+        mnuForecastErrorReport.Enabled = forecastOpen
+    End Sub
+
+    Private Sub OpenForecastEvent(ByVal ForecastID As String, ByVal ForecastPath As String)
+        Dim doc As New GetApplicationDoc(NewWebService().GetApplicationDoc(ForecastPath, False, GenCert("GetApplicationDoc")), m_AppSeparator)
+        If doc.ReturnType <> ReturnTypes.OK Then
+            bsMessageBox(doc.ErrorMessage, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+            Return
+        End If
+        Dim fdf As New ForecastDefinitionFile
+        Dim def As ForecastDefinition = fdf.DeserializeFromText(doc.ApplicationDocXML)
+        fdf.Cleanup()
+        def.ForecastConnectionObject = m_ForecastConnObject
+        def.CurrentFileName = ForecastPath
+        def.WebServiceURL = m_WebServiceURL
+        def.UserName = m_UserName
+        def.UserId = m_UserId
+        def.SetEncryptedPassword(m_Password)
+
+        Dim f As New ForecastDocumentUI(def, m_ForecastConnObject, m_AppSeparator)
+        AddHandler f.UpdateMainProgress, AddressOf UpdateMainProgress
+        AddHandler f.UpdateMainInterfaceMenuOptions, AddressOf UpdateMainInterface
+        ShowChild(f)
+    End Sub
+
+    Private Sub ShareEvent(ByVal ServerPath As String, ByVal Area As BlueSkyOpenSaveForm.ServerAreas)
+        Dim id As Integer = GetObjectIdFromPath(ServerPath, Area)
+        If id < 0 Then Return
+        If Area = BlueSkyOpenSaveForm.ServerAreas.OlapReports Then
+            Call New BlueSkyOlapShares(m_WebServiceURL, id, m_UserName, m_UserId).ShowDialog()
+        Else
+            Call New ShareObjectForm(m_WebServiceURL, id, IO.Path.GetFileNameWithoutExtension(ServerPath), m_UserName, m_UserId, _
+                                     ShareObjectForm.SharedObjectTypes.Application, SystemAppId, ServerPath).ShowDialog()
+        End If
+    End Sub
+
+    ''' <summary>The open dialog has asked to delete a forecast document: it goes from the server.</summary>
+    Private Sub DeleteFileEvent(ByVal sender As Object, ByVal FilePath As String, ByVal ParentPath As String)
+        Dim id As Integer = GetObjectIdFromPath(FilePath, BlueSkyOpenSaveForm.ServerAreas.Application)
+        If id < 0 Then Return
+        Dim res As New GetBooleanResponse(NewWebService().DeleteApplicationDoc(id, SystemAppId, FilePath, GenCert("DeleteApplicationDoc")), m_AppSeparator)
+        If res.ReturnType <> ReturnTypes.OK Then bsMessageBox(res.ErrorMessage, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+    End Sub
+
+    Private Sub OpenFileEvent(ByVal SourcePath As String, ByVal Area As BlueSkyOpenSaveForm.ServerAreas)
+        Select Case Area
+            Case BlueSkyOpenSaveForm.ServerAreas.World
+                Dim world As New GetWorld(NewWebService().GetWorld(SourcePath, False, GenCert("GetWorld")), m_AppSeparator)
+                If world.ReturnType <> ReturnTypes.OK Then
+                    bsMessageBox(world.ErrorMessage, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+                    Return
+                End If
+                Dim f As WorldDesigner = NewWorldDesigner()
+                f.LoadDocument(world.WorldXML)
+            Case BlueSkyOpenSaveForm.ServerAreas.PerformanceBooks
+                Dim id As Integer = GetObjectIdFromPath(SourcePath, Area)
+                If id >= 0 Then ShowChild(New PerformanceBookDesigner(id, m_WebServiceURL))
+            Case BlueSkyOpenSaveForm.ServerAreas.Application
+                OpenForecastEvent("", SourcePath)
+        End Select
+    End Sub
+
+    Private Sub RunEditor(ByVal EditorId As Integer, ByVal EditorPath As String)
+        Call New GenericEditorRuntime(EditorPath, Me, m_WebServiceURL, m_AppSeparator, m_TimeoutSeconds).RunEditor()
+    End Sub
+
+    Private Sub ShowVMIConsoleDetails(ByVal Customer As String, ByVal ProcessDate As Date, ByVal DisplayType As VMIConsoleDetails.DisplayTypes)
+        Dim f As New VMIConsoleDetails(m_WebServiceURL, m_TimeoutSeconds, m_AppSeparator, m_UserId, m_UserName, m_IsSysAdmin, DisplayType)
+        f.CurrentCustomer = Customer
+        ShowChild(f)
+        f.RefreshData(Customer, ProcessDate, False)
+    End Sub
+
+#End Region
+
+#Region "Menu"
+
+    Private Sub mnuExplorer_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuExplorer.Click
+        Dim f As New BlueSkyOpenSaveForm(BlueSkyOpenSaveForm.DialogTypes.Browse, m_WebServiceURL)
+        f.CurrentUserId = m_UserId
+        f.CurrentUserName = m_UserName
+        AddHandler f.OpenFile, AddressOf OpenFileEvent
+        AddHandler f.ShareEvent, AddressOf ShareEvent
+        AddHandler f.DeleteApplicationFile, AddressOf DeleteFileEvent
+        f.ShowDialog()
+    End Sub
+
+    Private Sub mnuProxySettings_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuProxySettings.Click
+        Call New ProxySettings().ShowDialog()
+    End Sub
+
+    Private Sub mnuExit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuExit.Click
+        Close()
+    End Sub
+
+    Private Function NewWorldDesigner() As WorldDesigner
+        Dim f As New WorldDesigner
+        f.WebServiceURL = m_WebServiceURL
+        ShowChild(f)
+        Return f
+    End Function
+
+    Private Sub mnuWorldDesigner_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuWorldDesigner.Click
+        NewWorldDesigner()
+    End Sub
+
+    Private Sub mnuQueryWizard_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuQueryWizard.Click
+        Call New QuickQueryWizardForm(Nothing, m_WebServiceURL, m_UserId, m_UserName, m_WorldsUserCanAccess).ShowDialog()
+    End Sub
+
+    Private Sub mnuQueryBuilder_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuQueryBuilder.Click
+        Dim wiz As New DatasetQueryWizard(m_WebServiceURL, Nothing, m_UserId, m_UserName)
+        wiz.RuntimeParameters = Nothing
+        wiz.WorldsUserCanAccess = m_WorldsUserCanAccess
+        wiz.OpenQueryDocument(Nothing)
+        wiz.ShowDialog()
+    End Sub
+
+    Private Sub mnuPublishedQueries_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPublishedQueries.Click
+        ShowChild(New PublishedQueriesForm(m_WebServiceURL, m_AppSeparator, m_UseCompression, m_UserId, m_UserName, m_IsSysAdmin))
+    End Sub
+
+    Private Sub mnuDataCubes_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDataCubes.Click
+        ShowChild(New QueryGroupScheduling(m_WebServiceURL, m_UserId, m_UserName))
+    End Sub
+
+    Private Sub mnuDatasetBuilder_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDatasetBuilder.Click
+        Dim f As New DataSetBuilder(m_WebServiceURL, m_UserId, m_UserName)
+        f.WorldsUserCanAccess = m_WorldsUserCanAccess
+        f.ShowDialog()
+    End Sub
+
+    Private Sub mnuNewGridReport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuNewGridReport.Click
+        ShowReport(New GridReportForm(m_WebServiceURL, m_UserId, BlueSkyOlapReport.ConnectivityTypes.Online, BlueSkyOlapReport.InitModes.NewReport, BlueSkyOlapReport.BlueSkyOlapReportTypes.User))
+    End Sub
+
+    Private Sub mnuNewPivotReport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuNewPivotReport.Click
+        ShowReport(New PivotReportForm(m_WebServiceURL, m_UserId, BlueSkyOlapReport.ConnectivityTypes.Online, BlueSkyOlapReport.InitModes.NewReport, BlueSkyOlapReport.BlueSkyOlapReportTypes.User))
+    End Sub
+
+    Private Sub ShowReport(ByVal f As System.Windows.Forms.Form)
+        If TypeOf f Is GridReportForm Then
+            AddHandler CType(f, GridReportForm).UpdateMainStatus, AddressOf UpdateMainProgress
+        End If
+        ShowChild(f)
+    End Sub
+
+    Private Sub mnuOpenWorkbookPackage_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuOpenWorkbookPackage.Click
+        Dim f As New GridReportForm(m_WebServiceURL, m_UserId, BlueSkyOlapReport.ConnectivityTypes.Offline, BlueSkyOlapReport.InitModes.DSSReportFile, BlueSkyOlapReport.BlueSkyOlapReportTypes.User)
+        ShowReport(f)
+        If Not f.OpenWorkbookPackage() Then f.Close()
+    End Sub
+
+    ''' <summary>A workbook kept in the user's local cache (its .rpt report file) opens in the window of its layout.</summary>
+    Private Sub mnuOpenLocalCacheReport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuOpenLocalCacheReport.Click
+        Dim dlg As New OpenLocalCacheReport(m_UserName)
+        dlg.ShowDialog()
+        If Not dlg.Status Then Return
+        Dim mgr As New ValtaTecOlapReportManager
+        Dim xml As String = mgr.ReadFromTextFile(dlg.SelectedFile, Nothing)
+        Dim askToRun As Boolean
+        If mgr.DeserializeFromText(xml).LayoutType = BlueSkyOlapReport.LayoutTypes.GRID Then
+            Dim f As New GridReportForm(m_WebServiceURL, m_UserId, BlueSkyOlapReport.ConnectivityTypes.Online, BlueSkyOlapReport.InitModes.ExistingReport, BlueSkyOlapReport.BlueSkyOlapReportTypes.User)
+            ShowReport(f)
+            f.LoadDocument(xml, m_WebServiceURL, m_UserName, m_UserId, "", False, BlueSkyOlapReport.ConnectivityTypes.Online, askToRun)
+        Else
+            Dim f As New PivotReportForm(m_WebServiceURL, m_UserId, BlueSkyOlapReport.ConnectivityTypes.Online, BlueSkyOlapReport.InitModes.ExistingReport, BlueSkyOlapReport.BlueSkyOlapReportTypes.User)
+            ShowReport(f)
+            f.LoadDocument(xml, m_WebServiceURL, m_UserName, m_UserId, "", False, BlueSkyOlapReport.ConnectivityTypes.Online, askToRun)
+        End If
+    End Sub
+
+    Private Sub mnuSharedWorkbooks_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSharedWorkbooks.Click
+        Call New OpenSharedWorkbooks(m_WebServiceURL, m_UserName).ShowDialog()
+    End Sub
+
+    Private Sub mnuOlapShares_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuOlapShares.Click
+        Dim reportPath As String = SelectServerPath(BlueSkyOpenSaveForm.ServerAreas.OlapReports)
+        If reportPath <> "" Then ShareEvent(reportPath, BlueSkyOpenSaveForm.ServerAreas.OlapReports)
+    End Sub
+
+    Private Sub mnuStartPage_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuStartPage.Click
+        Dim f As New ForecastStartPage(m_ForecastConnObject, m_WebServiceURL, m_UserId, m_UserName, m_Password, SystemAppId, m_AppSeparator, ForecastDocumentUI.AdjustmentPrefix)
+        AddHandler f.UpdateMainProgress, AddressOf UpdateMainProgress
+        AddHandler f.UpdateMainInterface, AddressOf UpdateMainInterface
+        AddHandler f.OpenForecastEvent, AddressOf OpenForecastEvent
+        AddHandler f.ShareEvent, AddressOf ShareEvent
+        AddHandler f.DeleteFileEvent, AddressOf DeleteFileEvent
+        ShowChild(f)
+    End Sub
+
+    Private Sub mnuOpenForecast_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuOpenForecast.Click
+        Dim forecastPath As String = SelectServerPath(BlueSkyOpenSaveForm.ServerAreas.Application)
+        If forecastPath <> "" Then OpenForecastEvent("", forecastPath)
+    End Sub
+
+    ''' <summary>The forecast entries work on the forecast in the front window.</summary>
+    Private Function ActiveForecast() As ForecastDocumentUI
+        Return TryCast(ActiveMdiChild, ForecastDocumentUI)
+    End Function
+
+    Private Sub mnuForecastGenerate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuForecastGenerate.Click
+        Dim doc As ForecastDocumentUI = ActiveForecast()
+        If doc Is Nothing Then Return
+        Dim f As New ForecastBuilderUI(doc.ForecastDefinition, m_ForecastConnObject, ForecastGlobals.RunTypes.Generate)
+        f.StartOnLoad = True
+        f.ShowDialog()
+        doc.ReloadData(True, True)
+    End Sub
+
+    Private Sub mnuForecastPriceLists_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuForecastPriceLists.Click
+        Dim doc As ForecastDocumentUI = ActiveForecast()
+        If doc IsNot Nothing Then ShowChild(New ForecastPriceListManagement(doc.ForecastDefinition, m_ForecastConnObject))
+    End Sub
+
+    Private Sub mnuForecastUsers_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuForecastUsers.Click
+        Dim doc As ForecastDocumentUI = ActiveForecast()
+        If doc IsNot Nothing Then ShowChild(New ForecastUserManagement(doc.ForecastDefinition, m_WebServiceURL, m_AppSeparator, m_ForecastConnObject, m_UserName, m_UserId))
+    End Sub
+
+    Private Sub mnuForecastErrorReport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuForecastErrorReport.Click
+        Dim doc As ForecastDocumentUI = ActiveForecast()
+        If doc IsNot Nothing Then ShowChild(New ForecastErrorReport(doc.ForecastDefinition, m_ForecastConnObject, m_AppSeparator))
+    End Sub
+
+    Private Sub mnuNewBook_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuNewBook.Click
+        Call New NewPerformanceBook(m_WebServiceURL).ShowDialog()
+    End Sub
+
+    Private Sub mnuBookDesigner_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuBookDesigner.Click
+        Dim bookPath As String = SelectServerPath(BlueSkyOpenSaveForm.ServerAreas.PerformanceBooks)
+        If bookPath <> "" Then OpenFileEvent(bookPath, BlueSkyOpenSaveForm.ServerAreas.PerformanceBooks)
+    End Sub
+
+    Private Sub mnuEditorManagement_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuEditorManagement.Click
+        Dim f As New GenericEditorManagement(m_WebServiceURL, m_TimeoutSeconds, m_AppSeparator, m_UserId, m_UserName, m_IsSysAdmin)
+        AddHandler f.RunEditor, AddressOf RunEditor
+        ShowChild(f)
+    End Sub
+
+    Private Sub mnuEditorList_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuEditorList.Click
+        Dim dlg As New SelectEditorList(m_WebServiceURL, m_TimeoutSeconds, m_AppSeparator, m_UserId, m_UserName)
+        dlg.ShowDialog()
+        If dlg.Status Then RunEditor(CInt(Val(dlg.SelectedEditorId)), dlg.SelectedEditorPath)
+    End Sub
+
+    Private Sub mnuVMIConsole_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuVMIConsole.Click
+        Dim f As New VMIConsoleMain(m_WebServiceURL, m_TimeoutSeconds, m_AppSeparator, m_UserId, m_UserName, m_IsSysAdmin)
+        AddHandler f.ShowVMIConsoleDetails, AddressOf ShowVMIConsoleDetails
+        ShowChild(f)
+    End Sub
+
+    Private Sub mnuAlertsConfiguration_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAlertsConfiguration.Click
+        ShowChild(New AlertsConfiguration(m_WebServiceURL, m_AppSeparator, m_UserName))
+    End Sub
+
+#End Region
+
+End Class
