@@ -35,7 +35,7 @@ Namespace QueryDesignObjects
         Private Const SelectFrame As Integer = 3
 
         ' The canvas controls (made by AddToParent)
-        Public a As Label
+        <Xml.Serialization.XmlIgnore()> Public a As Label
         Private m_Text As Label
         Private WithEvents m_EditText As TextBox
         Private m_Select As Label
@@ -333,7 +333,7 @@ Namespace QueryDesignObjects
 
 #Region " Properties "
 
-        Public Property ParentDocument() As DatasetDocument
+        <Xml.Serialization.XmlIgnore()> Public Property ParentDocument() As DatasetDocument
             Get
                 Return m_ParentDocument
             End Get
