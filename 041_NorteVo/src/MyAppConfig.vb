@@ -111,13 +111,14 @@ Public Class MyAppConfig
     End Function
 
     ''' <summary>
-    ''' The stored settings. The web-service timeouts start at the minimums that Globals enforces.
+    ''' The stored settings. The web-service timeouts start at the minimums that Globals enforces. ExplorerStartIn stays
+    ''' unset until the user picks an area in the explorer, so until then an open dialog shows the area its caller chose.
     ''' </summary>
     <Serializable()> _
     Public Class AppSettings
         Public WSTimeoutSeconds As Integer = 60
         Public WSRunQueryTimeoutSeconds As Integer = 180
-        Public ExplorerStartIn As String = "WORLD"
+        Public ExplorerStartIn As String
         Public FavoriteUserView As String = "Icons"
         Public ShowJoinHelpBubble As Boolean = True
     End Class
