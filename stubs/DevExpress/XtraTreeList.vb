@@ -268,8 +268,10 @@ Namespace DevExpress.XtraTreeList
             End Set
         End Property
 
+        ''' <summary>As the tree list has it, the first node is the focused one until another is focused.</summary>
         Public Property FocusedNode As TreeListNode
             Get
+                If SelectedNode Is Nothing AndAlso MyBase.Nodes.Count > 0 Then Return TryCast(MyBase.Nodes(0), TreeListNode)
                 Return TryCast(SelectedNode, TreeListNode)
             End Get
             Set(value As TreeListNode)
