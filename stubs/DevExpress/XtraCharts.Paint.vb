@@ -57,10 +57,15 @@ Namespace DevExpress.XtraCharts
             End SyncLock
         End Sub
 
+        ''' <summary>While a designer sets the chart up (BeginInit to EndInit) it raises no BoundDataChanged.</summary>
+        Private m_Initializing As Boolean
+
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+            m_Initializing = True
         End Sub
 
         Public Sub EndInit() Implements ISupportInitialize.EndInit
+            m_Initializing = False
         End Sub
 
 #Region " Settings "
@@ -184,7 +189,7 @@ Namespace DevExpress.XtraCharts
         End Sub
 
         Friend Sub OnBindingChanged()
-            RaiseEvent BoundDataChanged(Me, EventArgs.Empty)
+            If Not m_Initializing Then RaiseEvent BoundDataChanged(Me, EventArgs.Empty)
             Invalidate()
         End Sub
 

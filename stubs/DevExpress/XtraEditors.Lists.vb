@@ -73,6 +73,18 @@ Namespace DevExpress.XtraEditors
             End Get
         End Property
 
+        ''' <summary>The editors' border styles: no border, or the list box's own.</summary>
+        Public Shadows Property BorderStyle As DevExpress.XtraEditors.Controls.BorderStyles
+            Get
+                Return m_BorderStyle
+            End Get
+            Set(value As DevExpress.XtraEditors.Controls.BorderStyles)
+                m_BorderStyle = value
+                MyBase.BorderStyle = If(value = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder, System.Windows.Forms.BorderStyle.None, System.Windows.Forms.BorderStyle.Fixed3D)
+            End Set
+        End Property
+        Private m_BorderStyle As DevExpress.XtraEditors.Controls.BorderStyles = DevExpress.XtraEditors.Controls.BorderStyles.Default
+
         Public Property SortOrder As System.Windows.Forms.SortOrder
             Get
                 Return If(Sorted, System.Windows.Forms.SortOrder.Ascending, System.Windows.Forms.SortOrder.None)
