@@ -156,12 +156,12 @@ Public Class CRCacheWorker
         Try
             objCRJobStatus = GetCacheJobStatus()
             ' A job that is not running counts as already stopped, so no stop flag is written.
-            If objCRJobStatus.JobStatus <> CRAdmin.CRAdmin.CRJobStatus.StatusTypes.es_Running Then
+            If objCRJobStatus.JobStatus <> CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Running Then
                 Return True
             End If
             objCRJobControl = New CRAdmin.CRAdmin.CRJobControl(JobControlFile, intTimeout)
             If Not (objCRJobControl Is Nothing) Then
-                objCRJobControl.SetFlag(CRAdmin.CRAdmin.CRJobControl.CacheFlags.f_JobStop)
+                objCRJobControl.SetFlag(CRAdmin.CRAdmin.CRJobControl.ControlTypes.Exit_Job)
                 objCRJobControl.CleanUp()
             End If
             objCRJobControl = Nothing
@@ -175,7 +175,7 @@ Public Class CRCacheWorker
                 If objCRJobStatus Is Nothing Then
                     Exit For
                 End If
-                If objCRJobStatus.JobStatus <> CRAdmin.CRAdmin.CRJobStatus.StatusTypes.es_Running Then
+                If objCRJobStatus.JobStatus <> CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Running Then
                     StopCacheJob = True
                     Exit For
                 End If

@@ -778,7 +778,7 @@ Partial Public Class CRServer
 
                 If Not myCS Is Nothing Then
 
-                    If myCS.JobStatus = CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Running Or myCS.JobStatus = CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Initial Then
+                    If myCS.JobStatus = CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Running Or myCS.JobStatus = CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Ready Then
                         'We are still processing.  Check to see whether or not the cache file 
 
                         'Does not exist or the cache file is less than BlockSize
@@ -845,7 +845,7 @@ Partial Public Class CRServer
                         End If
 
                     Else
-                        If myCS.JobStatus = CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Archiving Or myCS.JobStatus = CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Canceled Then
+                        If myCS.JobStatus = CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Finished Or myCS.JobStatus = CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Aborted Then
                             'the report is completed, but has not been archived-- or we aborted the job-- 
                             'Therefore, send back an empty memory stream and the current status
                             myCRC.MemStream = New MemoryStream

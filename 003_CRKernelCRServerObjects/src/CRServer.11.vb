@@ -329,7 +329,7 @@ Partial Public Class CRServer
             If isJobStatusListLoaded Then
                 For Each jstatus In objJobStatusFunctions.JobStatusCollection
                     If jstatus.JobName = sJobName Then
-                        If (jstatus.JobStatus = CRJobStatus.StatusTypes.FinishedRunning) Or (jstatus.JobStatus = CRJobStatus.StatusTypes.ReadyToRun) Then
+                        If (jstatus.JobStatus = CRJobStatus.StatusTypes.Finished) Or (jstatus.JobStatus = CRJobStatus.StatusTypes.Ready) Then
                             isSelectedJobRunning = False
                             Exit For
                         End If
@@ -367,7 +367,7 @@ Partial Public Class CRServer
                                             ms = Nothing
                                         End If
                                         ms = pkg.ReadFileIntoMemoryStream(oFileInfo.FullName)
-                                        pkg.AddFile(ms, pkg.ExtractFileName(oFileInfo.FullName), jw.AppDomainName, jw.JobName, CRFilePackager.VISPackages.VISFilePiece.FilePieceTypes.AllDLLFiles)
+                                        pkg.AddFile(ms, pkg.ExtractFileName(oFileInfo.FullName), jw.AppDomainName, jw.JobName, CRFilePackager.VISPackages.VISFilePiece.FilePieceTypes.ReferencedFile)
                                     End If
                                 Catch
 
@@ -397,12 +397,12 @@ Partial Public Class CRServer
                     ms = Nothing
                 End If
                 ms = pkg.ReadFileIntoMemoryStream(jw.JobPath)
-                pkg.AddFile(ms, pkg.ExtractFileName(jw.JobPath), jw.AppDomainName, jw.JobName, CRFilePackager.VISPackages.VISFilePiece.FilePieceTypes.JOBPATHFILE)
+                pkg.AddFile(ms, pkg.ExtractFileName(jw.JobPath), jw.AppDomainName, jw.JobName, CRFilePackager.VISPackages.VISFilePiece.FilePieceTypes.JobExecutable)
                 If Not (ms Is Nothing) Then
                     ms = Nothing
                 End If
                 ms = pkg.ReadFileIntoMemoryStream(jw.JobDesignFile)
-                pkg.AddFile(ms, pkg.ExtractFileName(jw.JobDesignFile), jw.AppDomainName, jw.JobName, CRFilePackager.VISPackages.VISFilePiece.FilePieceTypes.JobDesignFile)
+                pkg.AddFile(ms, pkg.ExtractFileName(jw.JobDesignFile), jw.AppDomainName, jw.JobName, CRFilePackager.VISPackages.VISFilePiece.FilePieceTypes.JobFile)
                 If Not (ms Is Nothing) Then
                     ms = Nothing
                 End If
@@ -595,7 +595,7 @@ Partial Public Class CRServer
                 Dim CurrentFileName As String
                 For Each oFilePiece In pkg.FileCollection
                     Select Case oFilePiece.PieceType
-                        Case CRFilePackager.VISPackages.VISFilePiece.FilePieceTypes.JOBPATHFILE
+                        Case CRFilePackager.VISPackages.VISFilePiece.FilePieceTypes.JobExecutable
                             CurrentFileName = jw.JobPath
                         Case CRFilePackager.VISPackages.VISFilePiece.FilePieceTypes.ControlFile
                             CurrentFileName = jw.ControlFileName
@@ -603,14 +603,14 @@ Partial Public Class CRServer
                             CurrentFileName = jw.LogFileName
                         Case CRFilePackager.VISPackages.VISFilePiece.FilePieceTypes.ParameterFile
                             CurrentFileName = jw.ParameterFileName
-                        Case CRFilePackager.VISPackages.VISFilePiece.FilePieceTypes.AllDLLFiles
+                        Case CRFilePackager.VISPackages.VISFilePiece.FilePieceTypes.ReferencedFile
                             CurrentFileName = jw.ExePathOnly & oFilePiece.OriginalFileName
                             If Not IsPathInsideFolder(jw.ExePathOnly, CurrentFileName) Then
                                 isCriticalError = True
                                 strErrorMsg &= "Invalid file name for " & oFilePiece.PieceType.ToString & ": " & oFilePiece.OriginalFileName & sMsg1
                                 Continue For
                             End If
-                        Case CRFilePackager.VISPackages.VISFilePiece.FilePieceTypes.JobDesignFile
+                        Case CRFilePackager.VISPackages.VISFilePiece.FilePieceTypes.JobFile
                             CurrentFileName = jw.JobDesignFile
                     End Select
 
@@ -619,16 +619,16 @@ Partial Public Class CRServer
                             System.IO.File.Delete(CurrentFileName)
                         Catch ex As Exception
                             Select Case oFilePiece.PieceType
-                                Case CRFilePackager.VISPackages.VISFilePiece.FilePieceTypes.JOBPATHFILE
+                                Case CRFilePackager.VISPackages.VISFilePiece.FilePieceTypes.JobExecutable
                                     isCriticalError = True
                                     strErrorMsg &= "Unable to overwrite " & oFilePiece.PieceType.ToString & ": " & CurrentFileName & sMsg1
-                                Case CRFilePackager.VISPackages.VISFilePiece.FilePieceTypes.JobDesignFile
+                                Case CRFilePackager.VISPackages.VISFilePiece.FilePieceTypes.JobFile
                                     isCriticalError = True
                                     strErrorMsg &= "Unable to overwrite " & oFilePiece.PieceType.ToString & ": " & CurrentFileName & sMsg1
                                 Case CRFilePackager.VISPackages.VISFilePiece.FilePieceTypes.ParameterFile
                                     isCriticalError = True
                                     strErrorMsg &= "Unable to overwrite " & oFilePiece.PieceType.ToString & ": " & CurrentFileName & sMsg1
-                                Case CRFilePackager.VISPackages.VISFilePiece.FilePieceTypes.AllDLLFiles
+                                Case CRFilePackager.VISPackages.VISFilePiece.FilePieceTypes.ReferencedFile
                                     isCriticalError = True
                                     strErrorMsg &= "Unable to overwrite " & oFilePiece.PieceType.ToString & ": " & CurrentFileName & sMsg1
                             End Select
@@ -646,22 +646,22 @@ Partial Public Class CRServer
                 If strErrorMsg.Trim = "" Then
                     smsg = New PelreTo.PririRia.CRSimpleMessage("OK")
                     objJobStatusFunctions.AddOrUpdateStatus(jw.JobName, _
-                                                        CRJobStatus.StatusTypes.UnPackaged, _
+                                                        CRJobStatus.StatusTypes.NotCompiled, _
                                                         CRJobStatus.JobTypes.Job, _
-                                                        CRJobStatusFunctions.UpdateFromToFlag.FromSourceFile, "", "", "0", jw.RelativePath)
+                                                        CRJobStatusFunctions.UpdateFromToFlag.UpdateFrom, "", "", "0", jw.RelativePath)
 
                     objJobStatusFunctions.AddOrUpdateStatus(jw.JobName, _
-                                                        CRJobStatus.StatusTypes.FinishedRunning, _
+                                                        CRJobStatus.StatusTypes.Finished, _
                                                         CRJobStatus.JobTypes.Job, _
-                                                        CRJobStatusFunctions.UpdateFromToFlag.FromSourceFile, "", "", "0", jw.RelativePath)
+                                                        CRJobStatusFunctions.UpdateFromToFlag.UpdateFrom, "", "", "0", jw.RelativePath)
                 Else
                     smsg = New PelreTo.PririRia.CRSimpleMessage("ERROR")
                     smsg.UDF1 = strErrorMsg
 
                     objJobStatusFunctions.AddOrUpdateStatus(jw.JobName, _
-                                                        CRJobStatus.StatusTypes.UnPackaged, _
+                                                        CRJobStatus.StatusTypes.NotCompiled, _
                                                         CRJobStatus.JobTypes.Job, _
-                                                        CRJobStatusFunctions.UpdateFromToFlag.FromSourceFile, "", "", "0", jw.RelativePath)
+                                                        CRJobStatusFunctions.UpdateFromToFlag.UpdateFrom, "", "", "0", jw.RelativePath)
                 End If
 
                 Dim cProcess = New PelreTo.PririRia.CrProcessCommand("PROCESSUNPACKAGEDFILE", PelreTo.PririRia.CRProcessCommand.CRCommandState.CRCommand)

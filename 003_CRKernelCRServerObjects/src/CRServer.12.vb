@@ -122,7 +122,7 @@ Partial Public Class CRServer
     End Sub
 
     Private Function GetFileStructureFromEDIFile(ByVal EdiSchemaPath As String) As CRFileStructure
-        Dim p_oFileStructureHandler As FileStructure
+        Dim p_oFileStructureHandler As DrataRa.CRStructure.FileStructure
         Dim p_EDIFileStructure As CRTextFiles.CRTextFileStructure
         Dim p_FileStructure As CRFileStructure
         Dim p_TextFileStruct As CRTextFiles.TextFileStructure
@@ -134,7 +134,7 @@ Partial Public Class CRServer
             If Not p_EDIFileStructure Is Nothing Then
                 p_FileStructure = New CRFileStructure
                 For Each p_TextFileStruct In p_EDIFileStructure
-                    p_oFileStructureHandler = New FileStructure
+                    p_oFileStructureHandler = New DrataRa.CRStructure.FileStructure
                     p_oFileStructureHandler.ActualColumnName = p_TextFileStruct.ActualColumnName
                     p_oFileStructureHandler.AliasColumnName = p_TextFileStruct.AliasColumnName
                     p_oFileStructureHandler.ColumnDecs = p_TextFileStruct.ColumnDecs

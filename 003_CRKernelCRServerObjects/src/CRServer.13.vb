@@ -239,7 +239,7 @@ Partial Public Class CRServer
                     If File.Exists(objNewJob.JobStatusFileName) = False Then
                         Try
                             objJobStatusFunctions = New CRJobStatusFunctions(objNewJob.JobStatusFileName, nTimeout)
-                            objJobStatusFunctions.AddOrUpdateStatus(objNewJob.JobName, CRJobStatus.StatusTypes.Complete, CRJobStatus.JobTypes.Unknown, CRJobStatusFunctions.UpdateFromToFlag.JobBoth, "", "", "0", objNewJob.RelativePath)
+                            objJobStatusFunctions.AddOrUpdateStatus(objNewJob.JobName, CRJobStatus.StatusTypes.Finished, CRJobStatus.JobTypes.Job, CRJobStatusFunctions.UpdateFromToFlag.UpdateBoth, "", "", "0", objNewJob.RelativePath)
                         Catch
                         Finally
                             If objJobStatusFunctions Is Nothing = False Then

@@ -1,5 +1,5 @@
 Imports PelreTo.PririRia
-Imports CRAdmin = CRUsersRoles.CRAdmin
+Imports CRUsersRoles.CRAdmin
 Imports System.Data.Common
 
 Partial Public Class CRServer
@@ -238,7 +238,7 @@ Partial Public Class CRServer
 
         Try
 
-            Dim UsersAndRoleData As CRAdmin.CRUsersAndRoleData = UserRoleFunctions.GetAllUserAndRoleData()
+            Dim UsersAndRoleData As CRUsersAndRoleData = UserRoleFunctions.GetAllUserAndRoleData()
 
             Proc = New CRProcessCommand( _
                 "PROCESSUSERSANDROLES", _

@@ -618,12 +618,12 @@ Partial Public Class CRServer
 
                         If File.Exists(jobWorld.LogFileName) = True Then
                             logFns = New CRLogEventFunctions(jobWorld.LogFileName, ServerTimeout)
-                            logFns.AddLogEvent(jobWorld.JobName, CRLogEvent.LogEventTypes.Information, "Versioning Message: " & vbNewLine & jobWorld.JobName & " has been compiled and a new version has been created")
+                            logFns.AddLogEvent(jobWorld.JobName, CRLogEvent.LogEventTypes.Informational, "Versioning Message: " & vbNewLine & jobWorld.JobName & " has been compiled and a new version has been created")
                             logFns.ManualFlush()
                         Else
                             logFns = New CRLogEventFunctions(jobWorld.LogFileName, ServerTimeout)
                             logFns.CreateNew()
-                            logFns.AddLogEvent(jobWorld.JobName, CRLogEvent.LogEventTypes.Information, "Versioning Message: " & vbNewLine & jobWorld.JobName & " has been compiled and a new version has been created")
+                            logFns.AddLogEvent(jobWorld.JobName, CRLogEvent.LogEventTypes.Informational, "Versioning Message: " & vbNewLine & jobWorld.JobName & " has been compiled and a new version has been created")
                             logFns.ManualFlush()
                         End If
 
@@ -640,12 +640,12 @@ Partial Public Class CRServer
                     Try
                         If File.Exists(jobWorld.LogFileName) = True Then
                             logFns = New CRLogEventFunctions(jobWorld.LogFileName, ServerTimeout)
-                            logFns.AddLogEvent(jobWorld.JobName, CRLogEvent.LogEventTypes.Information, "Versioning: " & vbNewLine & ex.Message)
+                            logFns.AddLogEvent(jobWorld.JobName, CRLogEvent.LogEventTypes.Informational, "Versioning: " & vbNewLine & ex.Message)
                             logFns.ManualFlush()
                         Else
                             logFns = New CRLogEventFunctions(jobWorld.LogFileName, ServerTimeout)
                             logFns.CreateNew()
-                            logFns.AddLogEvent(jobWorld.JobName, CRLogEvent.LogEventTypes.Information, "Versioning: " & vbNewLine & ex.Message)
+                            logFns.AddLogEvent(jobWorld.JobName, CRLogEvent.LogEventTypes.Informational, "Versioning: " & vbNewLine & ex.Message)
                             logFns.ManualFlush()
                         End If
 

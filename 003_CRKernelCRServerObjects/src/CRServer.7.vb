@@ -340,7 +340,7 @@ Partial Public Class CRServer
                     JobStatusFunctions = New CRAdmin.CRAdmin.CRJobStatusFunctions(thejobstatusfilename, timeout)
                     JobStatusFunctions.AddOrUpdateStatus(thejob.JobName, CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Ready,
                                                     CRAdmin.CRAdmin.CRJobStatus.JobTypes.Job,
-                                                     CRAdmin.CRAdmin.CRJobStatusFunctions.UpdateFromToFlag.FromSave, "", "", "0", "Cache")
+                                                     CRAdmin.CRAdmin.CRJobStatusFunctions.UpdateFromToFlag.UpdateFrom, "", "", "0", "Cache")
                 Catch
                 Finally
                     If JobStatusFunctions IsNot Nothing Then
@@ -559,20 +559,20 @@ Partial Public Class CRServer
                 'do not change status
             Else
                 If OnSave = True Then
-                    If tstatus.JobStatus = CRAdmin.CRAdmin.CRJobStatus.StatusTypes.None Then
+                    If tstatus.JobStatus = CRAdmin.CRAdmin.CRJobStatus.StatusTypes.NotCompiled Then
                         'don't save in that case
                     Else
                         If JobType = "Batch" Then
-                            JobStatusFunctions.AddOrUpdateStatus(Jobname, CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Ready, CRAdmin.CRAdmin.CRJobStatus.JobTypes.Batch, CRAdmin.CRAdmin.CRJobStatusFunctions.UpdateFromToFlag.FromSave, "", "", "0", RelativePath)
+                            JobStatusFunctions.AddOrUpdateStatus(Jobname, CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Ready, CRAdmin.CRAdmin.CRJobStatus.JobTypes.Batch, CRAdmin.CRAdmin.CRJobStatusFunctions.UpdateFromToFlag.UpdateFrom, "", "", "0", RelativePath)
                         Else
-                            JobStatusFunctions.AddOrUpdateStatus(Jobname, CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Ready, CRAdmin.CRAdmin.CRJobStatus.JobTypes.Job, CRAdmin.CRAdmin.CRJobStatusFunctions.UpdateFromToFlag.FromSave, "", "", "0", RelativePath)
+                            JobStatusFunctions.AddOrUpdateStatus(Jobname, CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Ready, CRAdmin.CRAdmin.CRJobStatus.JobTypes.Job, CRAdmin.CRAdmin.CRJobStatusFunctions.UpdateFromToFlag.UpdateFrom, "", "", "0", RelativePath)
                         End If
                     End If
                 Else
                     If JobType = "Batch" Then
-                        JobStatusFunctions.AddOrUpdateStatus(Jobname, CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Ready, CRAdmin.CRAdmin.CRJobStatus.JobTypes.Batch, CRAdmin.CRAdmin.CRJobStatusFunctions.UpdateFromToFlag.FromSave, "", "", "0", RelativePath)
+                        JobStatusFunctions.AddOrUpdateStatus(Jobname, CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Ready, CRAdmin.CRAdmin.CRJobStatus.JobTypes.Batch, CRAdmin.CRAdmin.CRJobStatusFunctions.UpdateFromToFlag.UpdateFrom, "", "", "0", RelativePath)
                     Else
-                        JobStatusFunctions.AddOrUpdateStatus(Jobname, CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Ready, CRAdmin.CRAdmin.CRJobStatus.JobTypes.Job, CRAdmin.CRAdmin.CRJobStatusFunctions.UpdateFromToFlag.FromSave, "", "", "0", RelativePath)
+                        JobStatusFunctions.AddOrUpdateStatus(Jobname, CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Ready, CRAdmin.CRAdmin.CRJobStatus.JobTypes.Job, CRAdmin.CRAdmin.CRJobStatusFunctions.UpdateFromToFlag.UpdateFrom, "", "", "0", RelativePath)
                     End If
                 End If
 
@@ -582,7 +582,7 @@ Partial Public Class CRServer
                 If LogIt = True Then
                     If IO.File.Exists(JobLogFile) Then
                         lf = New CRAdmin.CRAdmin.CRLogEventFunctions(JobLogFile, timeout)
-                        lf.AddLogEvent(Jobname, CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.Information, "Reset called: " & Now)
+                        lf.AddLogEvent(Jobname, CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.Informational, "Reset called: " & Now)
                         lf.ManualFlush()
                     Else
                         lf = New CRAdmin.CRAdmin.CRLogEventFunctions(JobLogFile, timeout)
@@ -594,7 +594,7 @@ Partial Public Class CRServer
                 'nuke stats
                 If IO.File.Exists(JobStatsFile) Then
                     If OnSave = True Then
-                        If tstatus.JobStatus = CRAdmin.CRAdmin.CRJobStatus.StatusTypes.None Then
+                        If tstatus.JobStatus = CRAdmin.CRAdmin.CRJobStatus.StatusTypes.NotCompiled Then
                             'don't reset stats
                         Else
                             jstat = New CRAdmin.CRAdmin.CRJobStatisticsFunctions(JobStatsFile, timeout)

@@ -86,24 +86,24 @@ Partial Public Class CRServer
             status = jobstatus.GetJobStatus(Jobname) ' must first know previous status
 
             If OnSave Then
-                If Not (status.JobStatus = CRJobStatus.StatusTypes.Running_NoStats) Then
+                If Not (status.JobStatus = CRJobStatus.StatusTypes.Running) Then
 
                     If JobType = "Batch" Then
-                        jobstatus.AddOrUpdateStatus(Jobname, CRJobStatus.StatusTypes.Failed, _
-                       CRJobStatus.JobTypes.Batch, CRJobStatusFunctions.UpdateFromToFlag.DateToDate, "", "", "0", RelativePath)
+                        jobstatus.AddOrUpdateStatus(Jobname, CRJobStatus.StatusTypes.Aborted, _
+                       CRJobStatus.JobTypes.Batch, CRJobStatusFunctions.UpdateFromToFlag.UpdateBoth, "", "", "0", RelativePath)
                     Else
-                        jobstatus.AddOrUpdateStatus(Jobname, CRJobStatus.StatusTypes.Failed, _
-                           CRJobStatus.JobTypes.ReportObject, CRJobStatusFunctions.UpdateFromToFlag.DateToDate, "", "", "0", RelativePath)
+                        jobstatus.AddOrUpdateStatus(Jobname, CRJobStatus.StatusTypes.Aborted, _
+                           CRJobStatus.JobTypes.Job, CRJobStatusFunctions.UpdateFromToFlag.UpdateBoth, "", "", "0", RelativePath)
                     End If
                 End If
             Else
 
                 If JobType = "Batch" Then
-                    jobstatus.AddOrUpdateStatus(Jobname, CRJobStatus.StatusTypes.Failed, _
-                       CRJobStatus.JobTypes.Batch, CRJobStatusFunctions.UpdateFromToFlag.DateToDate, "", "", "0", RelativePath)
+                    jobstatus.AddOrUpdateStatus(Jobname, CRJobStatus.StatusTypes.Aborted, _
+                       CRJobStatus.JobTypes.Batch, CRJobStatusFunctions.UpdateFromToFlag.UpdateBoth, "", "", "0", RelativePath)
                 Else
-                    jobstatus.AddOrUpdateStatus(Jobname, CRJobStatus.StatusTypes.Failed, _
-                       CRJobStatus.JobTypes.ReportObject, CRJobStatusFunctions.UpdateFromToFlag.DateToDate, "", "", "0", RelativePath)
+                    jobstatus.AddOrUpdateStatus(Jobname, CRJobStatus.StatusTypes.Aborted, _
+                       CRJobStatus.JobTypes.Job, CRJobStatusFunctions.UpdateFromToFlag.UpdateBoth, "", "", "0", RelativePath)
                 End If
             End If
 
@@ -115,7 +115,7 @@ Partial Public Class CRServer
                 If File.Exists(JobLogFile) Then
                     'Add a new log event
                     logfunctions = New CRLogEventFunctions(JobLogFile, stimeout)
-                    logfunctions.AddLogEvent(Jobname, CRLogEvent.LogEventTypes.InformationLogEvent, "Reset called: " & Now())
+                    logfunctions.AddLogEvent(Jobname, CRLogEvent.LogEventTypes.Informational, "Reset called: " & Now())
                     logfunctions.ManualFlush()
                 Else
                     logfunctions = New CRLogEventFunctions(JobLogFile, stimeout)
@@ -126,7 +126,7 @@ Partial Public Class CRServer
 
             If File.Exists(JobStatsFile) Then
                 If OnSave Then
-                    If Not (status.JobStatus = CRJobStatus.StatusTypes.Running_NoStats) Then
+                    If Not (status.JobStatus = CRJobStatus.StatusTypes.Running) Then
                         statsfunctions = New CRJobStatisticsFunctions(JobStatsFile, stimeout)
                         statsfunctions.ClearStatistics()
                     End If

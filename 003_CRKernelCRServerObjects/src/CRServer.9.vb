@@ -363,7 +363,7 @@ Partial Public Class CRServer
 
         Try
             Dim lst As System.Collections.ArrayList
-            Dim fu As CR.Fusion.NativeFunctions.FusionApi = New CR.Fusion.NativeFunctions.FusionApi
+            Dim fu As FusionApi = New FusionApi
             lst = fu.GetAssembliesArray
             Dim reply As New PririRia.CRProcessCommand("PROCESSGETCOMPONENTS", PririRia.CRProcessCommand.CRCommandState.SendingToClient)
             reply.ObjectToProcess = lst

@@ -486,7 +486,7 @@ Partial Public Class CRServer
     End Sub
 
     Private Sub CRServer_SendError(ByVal sErrMsg As String, ByVal sErrCode As Short, _
-        ByVal sFromFunction As String, ByVal sAttempting As String, ByVal sOther As String)
+        ByVal sFromFunction As String, ByVal sAttempting As String, Optional ByVal sOther As String = "")
 
         Dim newError As New CRServerError()
 

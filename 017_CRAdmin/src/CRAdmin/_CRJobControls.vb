@@ -17,6 +17,12 @@ Namespace CRAdmin
 ''' </summary>
 Public Class CRJobControl
 
+    ' The flags the server writes: a running job goes on while its flag is 1 and stops before its next step on any other.
+    Public Enum ControlTypes
+        Exit_Job = 0
+        Reset_Force = 1
+    End Enum
+
 
     Private infile_stream As FileStream
     Private m_FileName As String
