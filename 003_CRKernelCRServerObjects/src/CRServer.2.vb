@@ -27,7 +27,7 @@ Partial Public Class CRServer
     ' NOTES:   This handles commands received by the server
     '          
     ' =====================================================================================
-    Private Sub CRServer_DataReceived(ByVal data As Object)
+    Private Sub CRServer_DataReceived(ByVal data As Object) Handles MyBase.DataReceived
 
         Dim lMessage As CRProcessCommand
         Dim lException As Exception

@@ -479,7 +479,7 @@ Partial Public Class CRServer
 
 #Region " Other ProcessCommand Events INPUT "
 
-    Private Sub CRServer_ConnectionClosed()
+    Private Sub CRServer_ConnectionClosed() Handles MyBase.ConnectionClosed
 
         Me.Close()
 

@@ -489,6 +489,16 @@ Error_Handler:
     End Sub
 
     ''' <summary>
+    ''' The "..." beside the cache path: picks the folder, starting from the one typed. Save stores it.
+    ''' </summary>
+    Private Sub btnDir_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDir.Click
+        Using dlg As New FolderBrowserDialog
+            dlg.SelectedPath = txtCachePath.Text.Trim
+            If dlg.ShowDialog(Me) = DialogResult.OK Then txtCachePath.Text = dlg.SelectedPath
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Closing only hides the form and cancels, unless the Close menu set ExitApp or the session is
     ''' ending. Only the Close menu stops the listener on the way out.
     ''' </summary>

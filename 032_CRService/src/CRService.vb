@@ -194,7 +194,7 @@ Public Class VISEnterpriseServer
                 sVCacheDir = myConfigsettings.CacheDirectory
                 m_Port = myConfigsettings.DefaultPort
                 m_ServerWaitTime = myConfigsettings.ServerTimeout
-                s = "VISEnterpriseServer found CRServerInit.xml file: " & vbCrLf
+                s = "VISEnterpriseServer found BlueSkyConfig.xml file: " & vbCrLf
                 s &= "Port: " & Me.m_Port & vbCrLf
                 s &= "CachePath: " & sVCacheDir & vbCrLf
                 s &= "Server Timeout: " & m_ServerWaitTime
@@ -205,7 +205,7 @@ Public Class VISEnterpriseServer
                 End Try
                 s = ""
                 Try
-                    s = VISEnterpriseServer.ReadTextFile(sDir & "CRServerInit.xml")
+                    s = VISEnterpriseServer.ReadTextFile(sDir & "BlueSkyConfig.xml")
                 Catch ex As Exception
                 End Try
 
@@ -215,9 +215,9 @@ Public Class VISEnterpriseServer
                 ' its text lacks "UseVersioning". A failed read leaves s empty, and a missing
                 ' file gives "No output found", so both cases also lead to the rewrite.
                 If InStr(s, "UseVersioning") = 0 Then
-                    'ver 3.5+ adds new settings to CRServerInit.xml file
+                    'ver 3.5+ adds new settings to BlueSkyConfig.xml file
                     'make sure those settings are set to default and save them back
-                    'to CRServerInit.xml if the settings are new
+                    'to BlueSkyConfig.xml if the settings are new
                     'keep x number of versions - default 10
                     MyServerConfigs.ConfigSettings.UseVersioning = True
                     MyServerConfigs.ConfigSettings.KeepXNumberOfVersions = 10
@@ -233,7 +233,7 @@ Public Class VISEnterpriseServer
                 m_Port = "7570"
                 m_ServerWaitTime = 600
                 Try
-                    EventLog1.WriteEntry("Unable to access CRServerInit.xml file, using defaults (port 7570)")
+                    EventLog1.WriteEntry("Unable to access BlueSkyConfig.xml file, using defaults (port 7570)")
                 Catch ex As Exception
                     s = ""
                 End Try
