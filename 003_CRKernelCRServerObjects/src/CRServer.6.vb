@@ -474,17 +474,15 @@ Partial Public Class CRServer
                 JobPath = jobWorld.ExePathOnly
                 If Not JobPath(JobPath.Length - 1) = "\" Then JobPath = JobPath & "\"
 
-                If IntPtr.Size = 8 Then
-                    SQLitePath = ServerPath & "3rdParty\SQLite\x64\System.Data.SQLite.dll"
-                    File.Copy(SQLitePath, JobPath & "System.Data.SQLite.DLL", True)
-                Else
-                    SQLitePath = ServerPath & "3rdParty\SQLite\x32\System.Data.SQLite.dll"
-                    File.Copy(SQLitePath, JobPath & "System.Data.SQLite.DLL", True)
-                End If
+                ' The SQLite provider and the map to the system's native SQLite library (one build for every platform).
+                SQLitePath = ServerPath & "System.Data.SQLite.dll"
+                File.Copy(SQLitePath, JobPath & "System.Data.SQLite.dll", True)
+                File.Copy(SQLitePath & ".config", JobPath & "System.Data.SQLite.dll.config", True)
 
                 File.Copy(ServerPath & "ICSharpCode.SharpZipLib.dll", JobPath & "ICSharpCode.SharpZipLib.dll", True)
                 File.Copy(ServerPath & "HtmlAgilityPack.dll", JobPath & "HtmlAgilityPack.dll", True)
                 File.Copy(ServerPath & "ValroDex.exe", JobPath & "ValroDex.exe", True)
+                CopyReferencedAssemblies(ServerPath, JobPath, "ValroDex.exe")
 
 
             Catch ex As System.Exception

@@ -201,4 +201,22 @@ Partial Public Class CRServer
         File.AppendAllText(LogFile, Now.ToString("yyyy-MM-dd HH:mm:ss") & " " & TheText & vbCrLf)
     End Sub
 
+    ''' <summary>
+    ''' Copies beside a job the libraries that a program copied there loads (ValroDex's spreadsheet and zip libraries),
+    ''' and theirs in turn, from the server's folder where they stand.
+    ''' </summary>
+    Private Shared Sub CopyReferencedAssemblies(ByVal ServerPath As String, ByVal JobPath As String, ByVal Program As String)
+        Dim todo As New Queue(Of String)
+        Dim done As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
+        todo.Enqueue(Program)
+        While todo.Count > 0
+            Dim file As String = todo.Dequeue()
+            If Not done.Add(file) OrElse Not IO.File.Exists(ServerPath & file) Then Continue While
+            IO.File.Copy(ServerPath & file, JobPath & file, True)
+            For Each ref As Reflection.AssemblyName In Reflection.Assembly.ReflectionOnlyLoadFrom(ServerPath & file).GetReferencedAssemblies()
+                todo.Enqueue(ref.Name & ".dll")
+            Next
+        End While
+    End Sub
+
 End Class

@@ -8,7 +8,7 @@ Imports CRAppConfig.CR
 Public Class CRUserRoleFunctions
 
 #Region "Private consts"
-    Private Const eValidateMe As String = "REPLACE_WITH_VALIDATION_KEY"
+    Public Const eValidateMe As String = "REPLACE_WITH_VALIDATION_KEY"
 #End Region
 
 #Region "Private Member Vars"

@@ -49,11 +49,12 @@ Public Class CRServerForm
             img = img + "\"
         End If
 
-        ' IntPtr.Size is 8 only in a 64-bit process, which picks the matching background image.
+        ' IntPtr.Size is 8 only in a 64-bit process, which picks the matching background image. It is read through a
+        ' file stream, which takes the backslash path under Mono (GDI+ opens no such path itself).
         If IntPtr.Size = 8 Then
-            PictureBox1.Image = Image.FromFile(img & "PSBackground64.jpg")
+            PictureBox1.Image = Image.FromStream(System.IO.File.OpenRead(img & "PSBackground64.jpg"))
         Else
-            PictureBox1.Image = Image.FromFile(img & "PSBackground32.jpg")
+            PictureBox1.Image = Image.FromStream(System.IO.File.OpenRead(img & "PSBackground32.jpg"))
         End If
     End Sub
 

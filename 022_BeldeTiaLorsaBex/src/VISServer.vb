@@ -283,7 +283,7 @@ Public Class VISServer
         If obj Is Nothing = False Then
             If TypeOf obj Is CRAdmin.CRAdmin.CRConnObject Then
                 m_CRUserRoles = CType(obj, CRAdmin.CRAdmin.CRConnObject).UserRoles
-                bOK = m_CRUserRoles.Users.ValidateUser(m_Username, m_Password, "YOUR_VALIDATION_KEY")
+                bOK = m_CRUserRoles.Users.ValidateUser(m_Username, m_Password, CRUsersRoles.CRAdmin.CRUserRoleFunctions.eValidateMe)
                 If bOK Then
                     m_CRCurrentRoles = m_CRUserRoles.UserRoles.GetRoles(m_Username)
                 Else

@@ -1,0 +1,67 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports BeldeTia.LorsaBex
+Imports Xunit
+
+''' <summary>
+''' The personal server as a user starts it: 020's window on a free loopback port (written to BlueSkyConfig.xml beside
+''' the program, where the window reads it), its Run button clicked. The server keeps its files beside the program,
+''' here the test's folder.
+''' </summary>
+Public Class ServerFixture
+    Implements IDisposable
+
+    Public ReadOnly Port As Integer = FreePort()
+    Public ReadOnly Form As CRServer.CRServerForm
+    Public ReadOnly Base As String = AppDomain.CurrentDomain.BaseDirectory
+
+    Public Sub New()
+        Dim ini As New CRServerInit.CR.CRServerInitFile
+        ini.ConfigSettings.DefaultPort = Port.ToString
+        ini.ConfigSettings.AutoStart = False
+        ini.WriteConfigFile()
+        ini.Cleanup()
+        Form = New CRServer.CRServerForm
+        Form.Show()
+        Application.DoEvents()
+        Click("lblRun")
+    End Sub
+
+    Public Shared Function FreePort() As Integer
+        Dim probe As New TcpListener(IPAddress.Loopback, 0)
+        probe.Start()
+        Dim p As Integer = CType(probe.LocalEndpoint, IPEndPoint).Port
+        probe.Stop()
+        Return p
+    End Function
+
+    ''' <summary>Clicks a control of the window (its handler, as a click raises it).</summary>
+    Public Sub Click(ByVal Control As String)
+        Form.GetType.GetMethod(Control & "_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Form, {Form, EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
+    Public Function Field(Of T)(ByVal Name As String) As T
+        Return CType(Form.GetType.GetProperty(Name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Form), T)
+    End Function
+
+    ''' <summary>022's client signed on as the seeded administrator.</summary>
+    Public Function Connect(Optional ByVal Password As String = "manager") As VISServer
+        Dim s As New VISServer
+        Dim info = s.Connect("127.0.0.1", Port.ToString, "administrator", Password)
+        Assert.Equal(VISServer.ConnectionInfo.OK, info)
+        Return s
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Click("lblStop")
+        Form.Dispose()
+    End Sub
+End Class
+
+<CollectionDefinition("server")>
+Public Class ServerCollection
+    Implements ICollectionFixture(Of ServerFixture)
+End Class
