@@ -55,6 +55,36 @@ Public Class ServerFixture
         Return s
     End Function
 
+    ''' <summary>
+    ''' A request as the designer/admin client (011) sends it over 029's connection: the reply whose command is Reply,
+    ''' or the server's error as an exception.
+    ''' </summary>
+    Public Function Ask(ByVal Command As String, ByVal Payload As Object, ByVal Reply As String, Optional ByVal Seconds As Integer = 60) As Object
+        Dim got As New Concurrent.BlockingCollection(Of PelreTo.PririRia.CRProcessCommand)
+        Dim conn As New PelreTo.PririRia.SmartConnection
+        conn.RunInBackground = True
+        AddHandler conn.DataReceived, Sub(data As Object) got.Add(CType(data, PelreTo.PririRia.CRProcessCommand))
+        conn.ConnectTo("127.0.0.1", Port)
+        Try
+            Dim cmd As New PelreTo.PririRia.CRProcessCommand(Command, PelreTo.PririRia.CRProcessCommand.CRCommandState.Execute)
+            cmd.ObjectToProcess = Payload
+            conn.Send(cmd)
+            Dim answer As PelreTo.PririRia.CRProcessCommand = Nothing
+            Dim seen As String = ""
+            Dim limit As Date = Now.AddSeconds(Seconds)
+            While got.TryTake(answer, 1000) OrElse Now < limit
+                If answer Is Nothing Then Continue While
+                seen &= answer.Command & " "
+                If answer.Command = Reply Then Return answer.ObjectToProcess
+                If answer.Command = "PROCESSSERVERERROR" Then Throw New InvalidOperationException(CType(answer.ObjectToProcess, PelreTo.PririRia.CRServerError).ErrorMessage)
+                answer = Nothing
+            End While
+            Throw New TimeoutException(Command & " got " & seen)
+        Finally
+            conn.Disconnect()
+        End Try
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Click("lblStop")
         Form.Dispose()

@@ -856,7 +856,9 @@ Public Class CRProcess
 
         Try
             p = New Process
-            p.StartInfo.FileName = m_Command
+            ' A job's path is built with backslashes; where the system separates folders otherwise (Mono on Linux, where
+            ' starting a program takes no mapped path) they are turned into its separator.
+            p.StartInfo.FileName = m_Command.Replace("\"c, IO.Path.DirectorySeparatorChar)
             p.StartInfo.Arguments = m_CommandLineArgs
             ' Shell execution lets Command be anything the shell can open, but it cannot redirect
             ' output, so nothing is captured here.
