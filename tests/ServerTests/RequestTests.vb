@@ -17,7 +17,9 @@ Public Class RequestTests
         Try
             Assert.True(c.SetBlueSkyWebServiceURL("http://127.0.0.1:8084/LanreVex/LanreVexWebServices.asmx"))
             Assert.Equal("http://127.0.0.1:8084/LanreVex/LanreVexWebServices.asmx", c.GetBlueSkyWebServiceURL())
-            Assert.Equal("http://127.0.0.1:8084/LanreVex/LanreVexWebServices.asmx", New CRServerInit.CR.CRServerInitFile().ConfigSettings.BlueSkyEnterpriseWebServiceURL)
+            Dim ini As New CRServerInit.CR.CRServerInitFile
+            Assert.Equal("http://127.0.0.1:8084/LanreVex/LanreVexWebServices.asmx", ini.ConfigSettings.BlueSkyEnterpriseWebServiceURL)
+            ini.Cleanup()
             Assert.StartsWith(S.Base, c.GetZENTAVIOServerPath())
             Dim olap As String = c.GetScheduledOlapWorkingPath()
             Assert.EndsWith("ScheduledOlapReports\", olap)
