@@ -486,17 +486,13 @@ Partial Public Class CRServer
             'these need move because they are native methods that must be     '
             'deployed to the same directory as the running executable.         '
             '                                                                  '
-            'check which platform (32/64bit) and move the appropriate assembly '
+            'one build for every platform, beside the server, with its map to '
+            'the system's native SQLite library (its .dll.config)              '
             '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 
-            Dim provider As String
-            If IntPtr.Size = 8 Then
-                provider = AssemblyLocation & "3rdParty\SQLite\x64\System.Data.SQLite.DLL"
-                File.Copy(provider, SaveDirectory & "System.Data.SQLite.DLL", True)
-            Else
-                provider = AssemblyLocation & "3rdParty\SQLite\x32\System.Data.SQLite.DLL"
-                File.Copy(provider, SaveDirectory & "System.Data.SQLite.DLL", True)
-            End If
+            Dim provider As String = AssemblyLocation & "System.Data.SQLite.dll"
+            File.Copy(provider, SaveDirectory & "System.Data.SQLite.dll", True)
+            File.Copy(provider & ".config", SaveDirectory & "System.Data.SQLite.dll.config", True)
 
             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''
             'Now write out the dataset document's xml file                    '
@@ -748,16 +744,12 @@ Partial Public Class CRServer
             'these need move because they are native methods that must be     '
             'deployed to the same directory as the running executable.         '
             '                                                                  '
-            'check which platform (32/64bit) and move the appropriate assembly '
+            'one build for every platform, beside the server, with its map to '
+            'the system's native SQLite library (its .dll.config)              '
             '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 
-            If IntPtr.Size = 8 Then
-                provider = AssemblyLocation & "3rdParty\SQLite\x64\System.Data.SQLite.DLL"
-                File.Copy(provider, CurDir & "System.Data.SQLite.DLL", True)
-            Else
-                provider = AssemblyLocation & "3rdParty\SQLite\x32\System.Data.SQLite.DLL"
-                File.Copy(provider, CurDir & "System.Data.SQLite.DLL", True)
-            End If
+            provider = AssemblyLocation & "System.Data.SQLite.dll"
+            File.Copy(provider, CurDir & "System.Data.SQLite.dll", True)
 
             DatasetAssembly = New CRAdmin.CRAdmin.CRAssembly("System.Data.SQLite", "", provider, False)
 
