@@ -8,8 +8,8 @@ Imports QueryDesigner.Documents
 Imports QueryDesigner.QueryDesignObjects
 Imports Xunit
 
-''' <summary>The BI programs' requests through 022: a dataset built into its cache by a job on the server, the alert
-''' e-mail settings, and an alert e-mail sent over SMTP.</summary>
+''' <summary>The BI programs' requests through 022: a dataset built into its cache by a job on the server (and stopped by a
+''' failing query), the alert e-mail settings, and an alert e-mail sent over SMTP.</summary>
 <Collection("server")>
 Public Class BIRequestTests
     Private ReadOnly S As ServerFixture
@@ -24,6 +24,24 @@ Public Class BIRequestTests
         q.QueryDoc = New QueryDocument With {.RuntimeSQL = Sql, .RuntimeParameters = New QueryDesigner.BSParametersCollection}
         q.QueryDoc.RuntimeConnectionObj = New ConnectionObject With {.ConnectionType = Kind, .Server = Server, .Catalog = "crtest", .UserName = "crtest", .Password = "crtest"}
         Return q
+    End Function
+
+    ''' <summary>Has the server compile and run the dataset's job, as the client asks it to (022), and waits for the job to end
+    ''' with Status; Log gets its log.</summary>
+    Private Shared Function BuildAndWait(ByVal c As VISServer, ByVal Doc As DatasetDocument, ByVal Status As JobStatus.JobStatusTypes, ByRef Log As String) As PelreTo.PririRia.CompilationReturnObject
+        Dim xml As String = New DatasetDocumentManager With {.Document = Doc}.SerializeToText()
+        Dim cro As PelreTo.PririRia.CompilationReturnObject = c.CompileDatasetJob(xml, Doc.DesignName, True, VISServer.CompileToLocations.CACHE, "administrator", "administrator", 0, 0)
+        Assert.False(cro.CompileErrors.HasErrors, cro.Output)
+        Assert.StartsWith("YES:", cro.IsJobRunning)
+        Dim js As JobStatus = Nothing
+        For i As Integer = 1 To 120
+            js = c.GetJobStatusInFile("ZENTAVIODatasetJob", cro.JobStatusFile)
+            If js IsNot Nothing AndAlso js.JobStatus <> JobStatus.JobStatusTypes.Running Then Exit For
+            Threading.Thread.Sleep(500)
+        Next
+        Log = String.Join(vbLf, c.GetJobLogEventsInFile(cro.JobLogFile, "ZENTAVIODatasetJob").Cast(Of LogEvent).Select(Function(e) e.LogEventMessage))
+        Assert.True(js.JobStatus = Status, Log)
+        Return cro
     End Function
 
     <Fact>
@@ -46,21 +64,11 @@ Public Class BIRequestTests
         Dim doc As New DatasetDocument With {.DesignName = "Sales"}
         doc.DatasetArray.Add(sales)
         doc.DatasetArray.Add(WorldQuery("q2", ConnectionTypes.MySQL, "127.0.0.1", "SELECT item, qty FROM ds_stock"))
-        Dim xml As String = New DatasetDocumentManager With {.Document = doc}.SerializeToText()
 
         Dim c As VISServer = S.Connect()
         Try
-            Dim cro As PelreTo.PririRia.CompilationReturnObject = c.CompileDatasetJob(xml, "Sales", True, VISServer.CompileToLocations.CACHE, "administrator", "administrator", 0, 0)
-            Assert.False(cro.CompileErrors.HasErrors, cro.Output)
-            Assert.StartsWith("YES:", cro.IsJobRunning)
-            Dim js As JobStatus = Nothing
-            For i As Integer = 1 To 120
-                js = c.GetJobStatusInFile("ZENTAVIODatasetJob", cro.JobStatusFile)
-                If js IsNot Nothing AndAlso js.JobStatus <> JobStatus.JobStatusTypes.Running Then Exit For
-                Threading.Thread.Sleep(500)
-            Next
-            Dim log As String = String.Join(vbLf, c.GetJobLogEventsInFile(cro.JobLogFile, "ZENTAVIODatasetJob").Cast(Of LogEvent).Select(Function(e) e.LogEventMessage))
-            Assert.True(js.JobStatus = JobStatus.JobStatusTypes.Finished, log)
+            Dim log As String = ""
+            Dim cro As PelreTo.PririRia.CompilationReturnObject = BuildAndWait(c, doc, JobStatus.JobStatusTypes.Finished, log)
             Assert.Contains("Query q2: q2 query: 2 rows", log)
 
             ' The client's download: the server zips CACHE.DB as CACHE.BSZ, the client unzips it.
@@ -78,6 +86,22 @@ Public Class BIRequestTests
         Finally
             c.Close()
             Directory.Delete(work, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DatasetJobStopsAtAFailingQueryWithTheDatabasesError()
+        Dim doc As New DatasetDocument With {.DesignName = "Broken"}
+        doc.DatasetArray.Add(WorldQuery("q1", ConnectionTypes.MySQL, "127.0.0.1", "SELECT nothing FROM no_such_table"))
+        doc.DatasetArray.Add(WorldQuery("q2", ConnectionTypes.MySQL, "127.0.0.1", "SELECT 1"))
+        Dim c As VISServer = S.Connect()
+        Try
+            Dim log As String = ""
+            BuildAndWait(c, doc, JobStatus.JobStatusTypes.Aborted, log)
+            Assert.Contains("q1: q1 query failed: Table 'crtest.no_such_table' doesn't exist", log)
+            Assert.DoesNotContain("q2", log)
+        Finally
+            c.Close()
         End Try
     End Sub
 
