@@ -18,6 +18,8 @@ Public Class ServiceFixture
     Public ReadOnly AdminId As Integer
     ''' <summary>The port that the copy's Web.config names for its SMTP server (on 127.0.0.1): a test's SmtpSink listens there.</summary>
     Public ReadOnly SmtpPort As Integer
+    ''' <summary>The port that the copy's Web.config names for the CR job server (on 127.0.0.1): a test's server listens there.</summary>
+    Public ReadOnly ZentavioPort As Integer
 
     Public Sub New()
         Dim source As String = AppDomain.CurrentDomain.BaseDirectory
@@ -29,8 +31,10 @@ Public Class ServiceFixture
         Directory.CreateDirectory(Path.Combine(Folder, "bin"))
         File.Copy(Path.Combine(source, "LanreVexWebServices.asmx"), Path.Combine(Folder, "LanreVexWebServices.asmx"))
         SmtpPort = FreePort()
+        ZentavioPort = FreePort()
         File.WriteAllText(Path.Combine(Folder, "Web.config"), File.ReadAllText(Path.Combine(source, "Web.config")).Replace(
-            "<add key=""SMTPPort"" value=""25"" />", "<add key=""SMTPPort"" value=""" & SmtpPort & """ />"))
+            "<add key=""SMTPPort"" value=""25"" />", "<add key=""SMTPPort"" value=""" & SmtpPort & """ />").Replace(
+            "<add key=""ZENTAVIOPort"" value=""7570"" />", "<add key=""ZENTAVIOPort"" value=""" & ZentavioPort & """ />"))
         File.Copy(Path.Combine(source, "ELDENIAMessagesService.asmx"), Path.Combine(Folder, "ELDENIAMessagesService.asmx"))
         File.Copy(Path.Combine(source, "ELDENIAMessages.txt"), Path.Combine(Folder, "ELDENIAMessages.txt"))
         For Each f As String In Directory.GetFiles(Path.Combine(source, "bin"))
