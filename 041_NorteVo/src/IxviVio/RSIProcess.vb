@@ -80,9 +80,10 @@ Public Class RSIProcess
         Try
             Dim myProcess As New Process
             ' ------------------------------------------------------------------------
-            ' extract the command into the FileName property
+            ' extract the command into the FileName property; a path built with backslashes takes the
+            ' system's separator (Mono on Linux starts a program by no mapped path)
             ' ------------------------------------------------------------------------
-            myProcess.StartInfo.FileName = m_Command
+            myProcess.StartInfo.FileName = m_Command.Replace("\"c, IO.Path.DirectorySeparatorChar)
 
             ' ------------------------------------------------------------------------
             ' now set the arguments
