@@ -632,10 +632,11 @@ Module Module1
                                                             DocMgr.DeserializeFromText(ScheduledOwnerDataSet)
 
                                                             ' The compile uses the owner's document with the
-                                                            ' shared user's name and id, and writes to the cache
-                                                            ' folder. The error text comes back through
+                                                            ' shared user's name and id, and writes to the user's
+                                                            ' shared folder (SharedScheduledDataSet), where the
+                                                            ' queued job runs. The error text comes back through
                                                             ' ReturnedErrorMessage.
-                                                            bHasError = DocMgr.CompileScheduledDataset(ReportId, ReportName, ScheduledOwnerValtaTecAlerts, alertUserName, i, WebServiceURL, AppSeparator, False, ReturnedErrorMessage, False, VISServer.CompileToLocations.CACHE)
+                                                            bHasError = DocMgr.CompileScheduledDataset(ReportId, ReportName, ScheduledOwnerValtaTecAlerts, alertUserName, i, WebServiceURL, AppSeparator, False, ReturnedErrorMessage, False, VISServer.CompileToLocations.SHAREDSCHEDULED)
                                                             TraceLog(TRACE & "SecId[" & NextParameterToRunFor & "]: Compile done, returned: " & bHasError.ToString & "  " & Now.ToShortDateString & " " & Now.ToLongTimeString)
 
                                                             ' The code logs ReturnedErrorMessage when the
