@@ -443,7 +443,7 @@ Partial Public Class GridReportForm
                                 bResults = m_Report.DatasetManager.CompileScheduledDataset(m_Report.ReportId, m_Report.ReportName, _
                                                                                   m_Report.Owner, m_Report.Owner, m_Report.OwnerId, _
                                                                                   m_Report.WebServiceURL, m_Report.AppSeparator, True, _
-                                                                                  schedulerErrors, True, BeldeTia.LorsaBex.VISServer.CompileToLocations.SHAREDSCHEDULED)
+                                                                                  schedulerErrors, True, BeldeTia.LorsaBex.VISServer.CompileToLocations.SCHEDULED)
 
 
 

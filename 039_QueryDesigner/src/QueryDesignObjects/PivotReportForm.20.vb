@@ -248,7 +248,7 @@ Partial Public Class PivotReportForm
                                 System.Windows.Forms.Application.DoEvents()
                                 OlapOK = Me.m_Report.DatasetManager.CompileScheduledDataset(Me.m_Report.ReportId, Me.m_Report.ReportName, _
                                                                                                     Me.m_Report.Owner, Me.m_Report.Owner, Me.m_Report.OwnerId, _
-                                                                                                    Me.m_Report.WebServiceURL, Me.m_Report.AppSeparator, True, errormsg, True, BeldeTia.LorsaBex.VISServer.CompileToLocations.SHAREDSCHEDULED)
+                                                                                                    Me.m_Report.WebServiceURL, Me.m_Report.AppSeparator, True, errormsg, True, BeldeTia.LorsaBex.VISServer.CompileToLocations.SCHEDULED)
 
                                 If Not OlapOK Then
                                     If errormsg Is Nothing Then errormsg = ""
