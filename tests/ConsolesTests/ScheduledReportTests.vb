@@ -61,9 +61,16 @@ Public Class ScheduledReportTests
     End Function
 
     <Fact>
-    Public Sub BuildSSOlapDatasets_RebuildsAScheduledWorkbookForItsOwnerAndTheUserItIsSharedWith()
+    Public Sub BuildSSOlapDatasets_RebuildsAScheduledWorkbookForItsOwnerAndTheUsersItIsSharedWith()
         Dim dataset As DatasetDocument = Nothing, lena As Integer, lenaName As String = Nothing
         Dim report As Integer = MakeWorkbook("Floor", dataset, lena, lenaName)
+        ' A second user, whose profile in the workbook's world lets her see line A only.
+        Dim monaName As String = "mona" & Guid.NewGuid.ToString("N").Substring(0, 6)
+        Dim mona As Integer = CInt(S.Exec("INSERT INTO USERS (USER_NAME, PASSWORD) VALUES (@p0, 'x'); SELECT last_insert_rowid()", monaName))
+        Dim profile As Integer = CInt(S.Exec("INSERT INTO PROFILES (PROFILE_NAME, WORLD_ID, TABLE_ALIAS, COLUMN_NAME, OPERATOR, VALUE1) VALUES ('Line A', @p0, 'a', 'LINE', '=', '''A'''); SELECT last_insert_rowid()",
+                                             dataset.DatasetArray(0).QueryDoc.SourceId))
+        S.Exec("INSERT INTO PROFILE_MEMBERS (PROFILE_ID, USER_ID) VALUES (@p0, @p1)", profile, mona)
+        S.Proxy().SetAlertSharesForUsers(report, New Object() {lena, mona}, "c")
         Using server As New JobServer(S)
             ' Scheduled as the workbook window schedules it: its dataset compiled to the owner's scheduled folder.
             Dim errors As String = Nothing
@@ -74,11 +81,20 @@ Public Class ScheduledReportTests
             server.Configure(run.Folder)
             run.Start(report & " TRACE")
             Dim trace As String = File.ReadAllText(Path.Combine(server.Scheduled, "Trace", "BuildSSOlapDatasets" & report & ".log"))
+            Dim queued As String
+            Using cn As New SqliteConnection("Data Source=" & Path.Combine(run.Folder, "DSQUEUE.DB")), cmd As New SqliteCommand("SELECT OriginalPath || EXEName FROM JobQueue", cn)
+                cn.Open()
+                queued = CStr(cmd.ExecuteScalar()).Replace("\"c, "/"c)
+            End Using
             Directory.Delete(run.Folder, True)
+            ' The owner's job run and counted; the user without a profile given the owner's cache and its count.
             Dim today As String = Now.ToString("yyyyMMdd")
             Assert.True("2@" & today = CStr(AlertCount(report, S.AdminId)), trace)
             Assert.Equal("2@" & today, AlertCount(report, lena))
             Assert.True(File.Exists(Path.Combine(server.Scheduled, "SharedOlapReports", lenaName, "admin", "Floor", "CACHE.DB")), trace)
+            ' The profiled user's own job compiled into her folder and put on the job queue there.
+            Assert.Equal(Path.Combine(server.Scheduled, "SharedOlapReports", monaName, "admin", "Floor", "Floor.exe"), queued)
+            Assert.True(File.Exists(queued), trace)
         End Using
     End Sub
 
