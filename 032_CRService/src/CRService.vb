@@ -282,10 +282,10 @@ Public Class VISEnterpriseServer
                 End Try
                 Throw New System.Exception(s)
             End If
-            ' Accepts only ports 1025 to 65335. A port that is not numeric makes CInt throw,
+            ' Accepts only ports 1025 to 65535. A port that is not numeric makes CInt throw,
             ' and the outer Catch logs that failure.
-            If (CInt(Trim(Me.m_Port)) <= 1024) Or (CInt(Trim(Me.m_Port)) > 65335) Then
-                s = "VISEnterpriseServer: Port Number must be between 1025 and 65335"
+            If (CInt(Trim(Me.m_Port)) <= 1024) Or (CInt(Trim(Me.m_Port)) > 65535) Then
+                s = "VISEnterpriseServer: Port Number must be between 1025 and 65535"
                 Try
                     EventLog1.WriteEntry(s)
 
