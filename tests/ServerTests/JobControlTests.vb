@@ -49,7 +49,32 @@ Public Class JobControlTests
         Assert.False(result.CompileErrors.HasErrors, String.Join(vbLf, result.CompileErrors.Cast(Of CRCompilerError).Select(Function(e) e.ErrorText)))
     End Sub
 
-    Private Shared Function WaitFor(ByVal c As VISServer, ByVal Job As String, ByVal Status As String) As JobStatus
+    Private Shared m_PauseCompiled As Boolean
+
+    ''' <summary>
+    ''' A job of two programs, a pause and then an echo, saved and compiled once for the tests that run and control a job
+    ''' (stopped during the pause, it stops before the echo).
+    ''' </summary>
+    Friend Shared Function PauseJob(ByVal S As ServerFixture) As String
+        If Not m_PauseCompiled Then
+            Dim d As New XDocument With {.DesignName = "Pause", .AppDomain = "SharedDomain", .JobType = XDocument.JobTypes.SequenceJob}
+            Dim pause = CType(d.AddCRObjectIcon(Nothing, Nothing, False, "EXEC", 40, 20), ExecCRObjectIcon)
+            pause.Name = "Pause"
+            pause.Command = "/bin/sleep"
+            pause.CommandLineArguments = "3"
+            Dim echo = CType(d.AddCRObjectIcon(Nothing, Nothing, False, "EXEC", 40, 200), ExecCRObjectIcon)
+            echo.Name = "Echo"
+            echo.Command = "/bin/echo"
+            d.AddConnector(pause, echo)
+            Dim c As VISServer = S.Connect()
+            SaveAndCompile(S, c.GetJobsPath("SharedDomain") & "\", d)
+            c.Close()
+            m_PauseCompiled = True
+        End If
+        Return "Pause"
+    End Function
+
+    Friend Shared Function WaitFor(ByVal c As VISServer, ByVal Job As String, ByVal Status As String) As JobStatus
         Dim js As JobStatus = Nothing
         For i As Integer = 1 To 120
             js = c.GetJobStatus(Job, "SharedDomain")
@@ -90,6 +115,37 @@ Public Class JobControlTests
             WaitFor(c, "Orders", "Stopped")
             Assert.True(c.ResetJob("Orders", "SharedDomain"))
             WaitFor(c, "Orders", "Ready")
+        Finally
+            c.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub JobIsScheduledAndUnscheduledAndItsLogCleared()
+        Dim job As String = PauseJob(S)
+        Dim c As VISServer = S.Connect()
+        Try
+            Assert.True(c.RunJob(job, "SharedDomain"))
+            Dim js As JobStatus = WaitFor(c, job, "Finished")
+            Assert.Contains("Job " & job & " finished", c.GetJobLogEvents(job, "SharedDomain").Cast(Of LogEvent).Select(Function(e) e.LogEventMessage))
+
+            Dim world As New CRAdmin.CRAdmin.CRJobWorld(job, js.JobPath, "SharedDomain", S.Base & "\")
+            Dim at As Date = Date.Today.AddDays(1).AddHours(6)
+            Dim plan As New SchedulerObject With {.JobName = job, .SchedulerPath = world.SchedulerPath,
+                .SchedulerObj = New Schedule With {.JobName = job, .JobPath = world.JobPath, .JobType = "BISJOB", .ScheduledBy = "administrator",
+                    .rdoEvery = True, .lstDays = "Monday,Friday", .txtRunAt = at, .NextRun = at}}
+            Assert.Equal("OK", c.SaveSchedule(plan))
+            Dim saved As SchedulerObject = c.GetSchedule(job, "BISJOB", "administrator", world.SchedulerPath)
+            Assert.Equal(world.JobPath, saved.SchedulerObj.JobPath)
+            Assert.Equal("Monday,Friday", saved.SchedulerObj.lstDays)
+            Assert.Equal(at, saved.SchedulerObj.txtRunAt)
+            Assert.Equal("OK", c.ClearSchedule(job, "BISJOB", "administrator", world.SchedulerPath))
+            Assert.Null(c.GetSchedule(job, "BISJOB", "administrator", world.SchedulerPath))
+
+            ' The log viewer's Clear Log sends the job's log file and name; the reply is what is left of the log.
+            Dim left = CType(S.Ask("ADMIN_CLEARJOBLOG", New CRSimpleMessage(world.LogFileName) With {.UDF1 = job}, "PROCESSREQUESTLOG"), CRAdmin.CRAdmin.CRLogEventCollection)
+            Assert.Equal(0, left.Count)
+            Assert.Empty(c.GetJobLogEvents(job, "SharedDomain"))
         Finally
             c.Close()
         End Try
