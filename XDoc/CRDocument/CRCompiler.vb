@@ -157,6 +157,8 @@ Namespace CRDocument
               If(d.JobType = XDocument.JobTypes.SequenceJob, "Batch", "Job"))
             L("    Private ReadOnly BaseDir As String = AppDomain.CurrentDomain.BaseDirectory")
             L("    Private CurrentStep As String = """"")
+            L("    Private CurrentStepType As String = """"")
+            L("    Private StepRows As Long")
             L("")
             L("#Region ""Global code""")
             L(d.GlobalVarCode)
@@ -213,6 +215,7 @@ Namespace CRDocument
             L("            Return 2")
             L("        Catch ex As Exception")
             L("            WriteLog(CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.Error, ""Step "" & CurrentStep & "" failed: "" & ex.Message)")
+            L("            StepStatistics(CRAdmin.CRAdmin.CRJobStatistics.StatusTypes.Aborted)")
             L("            Try")
             For Each o As CRObjectIcon In Document.CRObjectArray
                 Dim m As MailCRObjectIcon = TryCast(o, MailCRObjectIcon)
@@ -232,9 +235,10 @@ Namespace CRDocument
         End Sub
 
         Private Sub CallStep(ByVal o As CRObjectIcon)
-            L("            CurrentStep = " & Q(o.Name))
+            L("            CurrentStep = " & Q(o.Name) & " : CurrentStepType = " & Q(o.DragType) & " : StepRows = 0")
             L("            BeginStep()")
             L("            " & Ident(o) & "()")
+            L("            StepStatistics(CRAdmin.CRAdmin.CRJobStatistics.StatusTypes.Finished)")
             L("            WriteLog(CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.Informational, ""Step "" & CurrentStep & "" done"")")
         End Sub
 
@@ -351,6 +355,7 @@ Namespace CRDocument
             L("            End Using")
             L("        End Using")
             L("        For Each w As TableWriter In writers : w.Finish() : Next")
+            L("        StepRows = rows")
             L("        WriteLog(CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.Informational, " & Q(j.Name) & " & "": "" & rows & "" rows"")")
             L(j.InternalPostJoinCode)
         End Sub
@@ -373,7 +378,7 @@ Namespace CRDocument
         End Function
 #End Region
 
-        ''' <summary>The helpers every job carries: status, log and control file, databases, programs, mail, FTP.</summary>
+        ''' <summary>The helpers every job carries: status, log, statistics and control file, databases, programs, mail, FTP.</summary>
         Private Const RuntimeHelpers As String = "
     Private Class StopRequestedException
         Inherits Exception
@@ -416,6 +421,17 @@ Namespace CRDocument
     Private Sub BeginStep()
         If IO.File.Exists(JobFile(""Ctrl.crf"")) AndAlso New CRAdmin.CRAdmin.CRJobControl(JobFile(""Ctrl.crf""), 0).GetFlag() <> 1 Then Throw New StopRequestedException()
         WriteLog(CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.Informational, ""Step "" & CurrentStep & "" started"")
+        StepStatistics(CRAdmin.CRAdmin.CRJobStatistics.StatusTypes.Running)
+    End Sub
+
+    ' The step's line in the job's statistics file (what the server and its clients show as the job's statistics).
+    Private Sub StepStatistics(ByVal status As CRAdmin.CRAdmin.CRJobStatistics.StatusTypes)
+        Dim f As New CRAdmin.CRAdmin.CRJobStatisticsFunctions(JobFile(""Stats.crf""), 30)
+        Try
+            f.AddOrUpdateStatistics(JobName, CurrentStep, CurrentStepType, status, StepRows, Now)
+        Finally
+            f.Cleanup()
+        End Try
     End Sub
 
     Private Function OpenConnection(ByVal provider As String, ByVal connect As String) As DbConnection
