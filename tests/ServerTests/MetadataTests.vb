@@ -1,0 +1,52 @@
+Imports System.IO
+Imports DrataRa.CRStructure
+Imports PelreTo.PririRia
+Imports Xunit
+
+''' <summary>
+''' Database metadata as the designer asks the server for it: a table made by a create-table statement, rows added by a
+''' non-query statement, the table in the database's table list and its column layout imported.
+''' </summary>
+<Collection("server")>
+Public Class MetadataTests
+    Private ReadOnly S As ServerFixture
+
+    Public Sub New(ByVal Server As ServerFixture)
+        S = Server
+    End Sub
+
+    Private Function Statement(ByVal Command As String, ByVal Reply As String, ByVal Kind As String, ByVal Connect As String, ByVal Sql As String) As CRSimpleMessage
+        Return CType(S.Ask(Command, New CRSimpleMessage(Connect) With {.UDF1 = Kind, .UDF2 = Sql}, Reply), CRSimpleMessage)
+    End Function
+
+    <Theory>
+    <InlineData("BSDB", "ADMIN_REQUESTBSDBTABLES", "PROCESSBSDBTABLES", "")>
+    <InlineData("MYSQL", "ADMIN_REQUESTMYSQLTABLES", "PROCESSMYSQLTABLES", "Server=127.0.0.1;Database=crtest;Uid=crtest;Pwd=crtest")>
+    <InlineData("POSTGRESQL", "ADMIN_REQUESTPOSTGRESQLTABLES", "PROCESSPOSTGRESQLTABLES", "Host=127.0.0.1;Database=crtest;Username=crtest;Password=crtest")>
+    Public Sub TableIsCreatedFilledListedAndItsSchemaImported(ByVal Kind As String, ByVal ListCommand As String, ByVal ListReply As String, ByVal Connect As String)
+        If Kind = "BSDB" Then Connect = "Data Source=" & Path.Combine(Path.GetTempPath(), "srvmeta" & Guid.NewGuid.ToString("N") & ".db")
+        Dim table As String = "srvmeta" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim made As CRSimpleMessage = Statement("ADMIN_RUNCREATETABLESTMT", "PROCESSRUNCREATETABLESTMT", Kind, Connect,
+            "CREATE TABLE " & table & " (id INTEGER NOT NULL PRIMARY KEY, name VARCHAR(40), price DECIMAL(10,2))")
+        Assert.Equal("OK", made.Message)
+        Try
+            Dim added As CRSimpleMessage = Statement("ADMIN_RUNNONQUERYSQLSTATEMENT", "PROCESSRUNNONQUERYSQLSTATEMENT", Kind, Connect,
+                "INSERT INTO " & table & " (id, name, price) VALUES (1, 'bolt', 0.25), (2, 'nut', 0.10)")
+            Assert.Equal("OK", added.Message)
+            Assert.Equal("2", added.UDF1)
+            Assert.Equal("ERROR", Statement("ADMIN_RUNNONQUERYSQLSTATEMENT", "PROCESSRUNNONQUERYSQLSTATEMENT", Kind, Connect,
+                "INSERT INTO " & table & "_missing VALUES (1)").Message)
+
+            Dim tables As DataTable = CType(S.Ask(ListCommand, Connect, ListReply), DataTable)
+            Assert.Contains(tables.Rows.Cast(Of DataRow), Function(r) r.ItemArray.Any(Function(v) String.Equals(CStr(If(TypeOf v Is DBNull, "", v)), table, StringComparison.OrdinalIgnoreCase)))
+
+            Dim import As New CRImportTableMetaDataList With {.DataType = Kind, .ConnString = Connect}
+            import.TableList.Add(table)
+            Dim imported As CRSimpleMessage = CType(S.Ask("ADMIN_IMPORTDBTABLE", import, "PROCESSIMPORTDBTABLE"), CRSimpleMessage)
+            Dim layout As CRFileStructure = CType(imported.Obj, CRFileStructure)
+            Assert.Equal({"id", "name", "price"}, layout.Cast(Of FileStructure).Select(Function(f) f.ActualColumnName.ToLower).ToArray)
+        Finally
+            Statement("ADMIN_RUNNONQUERYSQLSTATEMENT", "PROCESSRUNNONQUERYSQLSTATEMENT", Kind, Connect, "DROP TABLE " & table)
+        End Try
+    End Sub
+End Class
