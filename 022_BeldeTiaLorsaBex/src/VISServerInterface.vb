@@ -23,6 +23,9 @@ Public Class VISServerInterface
     Dim m_LastError As String
     Dim m_KillFlag As Boolean
     Dim m_completed As Boolean
+    ' A timer tick already under way when Reset starts a new request ends before Reset, so a tick that saw the last
+    ' reply cannot mark the next request complete before its reply arrives.
+    Private ReadOnly m_TickLock As New Object
     Dim m_ValidConnection As Boolean
 
     Public Sub New()
@@ -307,10 +310,12 @@ Public Class VISServerInterface
 
         'Need to stop the timer so it doesn't keep running while
         'the client is sending.
-        m_Timer.Enabled = False
-        m_RecFlag = False
-        m_TimeoutCounter = 0
-        m_Object = Nothing
+        SyncLock m_TickLock
+            m_Timer.Enabled = False
+            m_RecFlag = False
+            m_TimeoutCounter = 0
+            m_Object = Nothing
+        End SyncLock
         m_Conn = myConn
         ' myConn must not be Nothing, because it is used here before any validation. The second
         ' constructor depends on this as well.
@@ -498,6 +503,12 @@ Public Class VISServerInterface
     End Sub
 
     Public Sub CRSendAndWait_TimerTick(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
+        SyncLock m_TickLock
+            TimerTick()
+        End SyncLock
+    End Sub
+
+    Private Sub TimerTick()
         Dim cr As New CRGlobalFunctions
 
 
