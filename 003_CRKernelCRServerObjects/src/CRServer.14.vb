@@ -917,7 +917,7 @@ Partial Public Class CRServer
             Else
                 FullBase = Path.GetFullPath(Base)
             End If
-            If Not FullBase.EndsWith("\") Then FullBase &= "\"
+            If Not FullBase.EndsWith(Path.DirectorySeparatorChar) Then FullBase &= Path.DirectorySeparatorChar
             If Target.StartsWith(FullBase, StringComparison.OrdinalIgnoreCase) Then Return True
         Next
         Return False

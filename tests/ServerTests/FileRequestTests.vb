@@ -1,0 +1,77 @@
+Imports System.IO
+Imports BeldeTia.LorsaBex
+Imports ICSharpCode.SharpZipLib.Zip
+Imports PelreTo.PririRia
+Imports Xunit
+
+''' <summary>Files on the server: folders, a text file's sample, uploads, a zip of chosen files and a cache download.</summary>
+<Collection("server")>
+Public Class FileRequestTests
+    Private ReadOnly S As ServerFixture
+
+    Public Sub New(ByVal Server As ServerFixture)
+        S = Server
+    End Sub
+
+    Private Function Answer(ByVal Command As String, ByVal Payload As Object, ByVal Reply As String) As String
+        Return CType(S.Ask(Command, Payload, Reply), CRSimpleMessage).Message
+    End Function
+
+    Private Shared Function Entries(ByVal Zip As Stream) As String()
+        Return New ZipFile(Zip).Cast(Of ZipEntry).Select(Function(e) Path.GetFileName(e.Name)).ToArray
+    End Function
+
+    <Fact>
+    Public Sub FoldersTextFilesUploadsAndZipsOnTheServer()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "srvfiles" & Guid.NewGuid.ToString("N"))
+        Try
+            Assert.Equal("OK", Answer("FILEIO_CREATEDIRECTORY", New CRSimpleMessage("CREATEDIR") With {.UDF1 = dir}, "FILEIO_DIRECTORYCREATED"))
+            Assert.Equal("Folder already exists", Answer("FILEIO_CREATEDIRECTORY", New CRSimpleMessage("CREATEDIR") With {.UDF1 = dir}, "FILEIO_DIRECTORYCREATED"))
+
+            Dim upload As New UploadCompiledJob With {.FilePath = Path.Combine(dir, "lines.txt"),
+                .MemStream = New MemoryStream(Text.Encoding.UTF8.GetBytes("one" & vbLf & "two" & vbLf & "three" & vbLf))}
+            Assert.Equal("OK", Answer("FILEIO_UPLOADASSEMBLY", upload, "PROCESSUPLOADASSEMBLY"))
+            File.WriteAllText(Path.Combine(dir, "other.csv"), "a,b")
+
+            Dim listing = CType(S.Ask("SENDDIRECTORYINFO", New CRSimpleMessage(dir), "PROCESSDIRECTORYINFO"), CRServerDirectoryInfo)
+            Assert.Equal({"lines.txt", "other.csv"}, listing.ServerFiles.Select(Function(f) f.Name).OrderBy(Function(n) n).ToArray)
+            Dim sample As New CRSampleTextFile With {.sFileName = upload.FilePath, .eEncoding = Text.Encoding.UTF8, .lNumRecords = 2}
+            Assert.Equal({"one", "two"}, CType(S.Ask("SENDSAMPLETEXTFILE", sample, "PROCESSSAMPLETEXTFILE"), String()))
+
+            Dim chosen As New CRSimpleMessage("") With {.Obj = New ArrayList From {upload.FilePath, Path.Combine(dir, "other.csv")}}
+            Dim zipped = CType(CType(S.Ask("FILEIO_RETURNFILESINZIPFILE", chosen, "PROCESSGETFILESINZIPFILE"), CRSimpleMessage).Obj, DownloadFileObject)
+            Assert.Equal({"lines.txt", "other.csv"}, Entries(zipped.MemStream))
+
+            Assert.Equal("Unable to remove folder, it is not empty", Answer("FILEIO_REMOVEDIRECTORY", New CRSimpleMessage("REMOVEDIR") With {.UDF1 = dir}, "FILEIO_DIRECTORYREMOVED"))
+            File.Delete(upload.FilePath)
+            File.Delete(Path.Combine(dir, "other.csv"))
+            Assert.Equal("OK", Answer("FILEIO_REMOVEDIRECTORY", New CRSimpleMessage("REMOVEDIR") With {.UDF1 = dir}, "FILEIO_DIRECTORYREMOVED"))
+            Assert.False(Directory.Exists(dir))
+        Finally
+            If Directory.Exists(dir) Then Directory.Delete(dir, True)
+        End Try
+    End Sub
+
+    ''' <summary>A report's cached dataset comes down compressed through 022; only from a cache folder.</summary>
+    <Fact>
+    Public Sub CachedDatasetDownloadsCompressedOnlyFromACacheFolder()
+        Dim ini As New CRServerInit.CR.CRServerInitFile
+        Dim cache As String = ini.ConfigSettings.ReportCacheDirectory & "RptCache" & Guid.NewGuid.ToString("N").Substring(0, 6) & "\"
+        ini.Cleanup()
+        Dim outside As String = Path.Combine(Path.GetTempPath(), "srvdl" & Guid.NewGuid.ToString("N")) & "\"
+        Directory.CreateDirectory(cache)
+        Directory.CreateDirectory(outside)
+        Dim c As VISServer = S.Connect()
+        Try
+            File.WriteAllText(cache & "CACHE.DB", "rows")
+            File.WriteAllText(outside & "CACHE.DB", "rows")
+            Assert.Equal({"CACHE.DB"}, Entries(c.DownloadCompressedFile(cache & "CACHE.DB", cache)))
+            Assert.Null(c.DownloadCompressedFile(outside & "CACHE.DB", outside))
+            Assert.False(File.Exists(outside & "CACHE.BSZ"))
+        Finally
+            c.Close()
+            Directory.Delete(cache, True)
+            Directory.Delete(outside, True)
+        End Try
+    End Sub
+End Class
