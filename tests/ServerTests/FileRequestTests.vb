@@ -4,7 +4,7 @@ Imports ICSharpCode.SharpZipLib.Zip
 Imports PelreTo.PririRia
 Imports Xunit
 
-''' <summary>Files on the server: folders, a text file's sample, uploads, a zip of chosen files and a cache download.</summary>
+''' <summary>Files on the server: folders, a text file's sample, uploads, a zip of chosen files; no download from outside the caches.</summary>
 <Collection("server")>
 Public Class FileRequestTests
     Private ReadOnly S As ServerFixture
@@ -52,25 +52,18 @@ Public Class FileRequestTests
         End Try
     End Sub
 
-    ''' <summary>A report's cached dataset comes down compressed through 022; only from a cache folder.</summary>
+    ''' <summary>A file outside the report and OLAP cache folders does not come down (BIRequestTests downloads a cached dataset).</summary>
     <Fact>
-    Public Sub CachedDatasetDownloadsCompressedOnlyFromACacheFolder()
-        Dim ini As New CRServerInit.CR.CRServerInitFile
-        Dim cache As String = ini.ConfigSettings.ReportCacheDirectory & "RptCache" & Guid.NewGuid.ToString("N").Substring(0, 6) & "\"
-        ini.Cleanup()
+    Public Sub NoCompressedDownloadFromOutsideTheCacheFolders()
         Dim outside As String = Path.Combine(Path.GetTempPath(), "srvdl" & Guid.NewGuid.ToString("N")) & "\"
-        Directory.CreateDirectory(cache)
         Directory.CreateDirectory(outside)
         Dim c As VISServer = S.Connect()
         Try
-            File.WriteAllText(cache & "CACHE.DB", "rows")
             File.WriteAllText(outside & "CACHE.DB", "rows")
-            Assert.Equal({"CACHE.DB"}, Entries(c.DownloadCompressedFile(cache & "CACHE.DB", cache)))
             Assert.Null(c.DownloadCompressedFile(outside & "CACHE.DB", outside))
             Assert.False(File.Exists(outside & "CACHE.BSZ"))
         Finally
             c.Close()
-            Directory.Delete(cache, True)
             Directory.Delete(outside, True)
         End Try
     End Sub
