@@ -1,0 +1,66 @@
+Imports System.IO
+Imports BeldeTia.LorsaBex
+Imports PelreTo.PririRia
+Imports VersionManager.Versioning
+Imports Xunit
+
+''' <summary>A compiled job's versions, package, search and documentation, asked as the designer/admin client (011) asks.</summary>
+<Collection("server")>
+Public Class RepositoryTests
+    Private ReadOnly S As ServerFixture
+
+    Public Sub New(ByVal Server As ServerFixture)
+        S = Server
+    End Sub
+
+    Private Function DesignFile(ByVal Job As String) As String
+        Dim c As VISServer = S.Connect()
+        Try
+            Return c.GetJobsPath("SharedDomain") & "\" & Job & ".xml"
+        Finally
+            c.Close()
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub VersionIsCreatedListedAndRolledBack()
+        Dim design As String = DesignFile(JobControlTests.PauseJob(S))
+        Dim onDisk As String = design.Replace("\", "/")
+        Dim ask As New CRSimpleMessage(design) With {.UDF1 = "SharedDomain"}
+        Dim made = CType(S.Ask("ADMIN_CREATEVERSION", ask, "PROCESSCREATENEWVERSION"), VersionFiles)
+        Dim mine As VersionFile = made.Cast(Of VersionFile).First(Function(v) v.OriginalFullPath = design)
+        Dim original As String = File.ReadAllText(onDisk)
+        File.WriteAllText(onDisk, "changed")
+        Try
+            Dim listed = CType(S.Ask("ADMIN_REQUESTVERSIONLIST", ask, "PROCESSREQUESTVERSIONLIST"), VersionFiles)
+            Assert.Contains(mine.VersionGroupStamp, listed.Cast(Of VersionFile).Select(Function(v) v.VersionGroupStamp))
+            ask.UDF2 = mine.VersionGroupStamp
+            Dim errors = CType(S.Ask("ADMIN_ROLLBACKVERSION", ask, "PROCESSROLLBACKVERSION"), ArrayList)
+            Assert.Empty(errors)
+            Assert.Equal(original, File.ReadAllText(onDisk))
+        Finally
+            File.WriteAllText(onDisk, original)
+        End Try
+    End Sub
+
+    ''' <summary>A compiled job packaged (030) and unpacked under another name runs there.</summary>
+    <Fact>
+    Public Sub PackagedJobUnpacksUnderAnotherNameAndRuns()
+        Dim job As String = JobControlTests.PauseJob(S)
+        Dim c As VISServer = S.Connect()
+        Try
+            Dim exe As String = c.GetJobsPath("SharedDomain") & "\crj_" & job & "\" & job & ".exe"
+            Dim ask As New CRSimpleMessage(exe) With {.UDF1 = "SharedDomain", .UDF2 = job}
+            Dim pkg = CType(S.Ask("FILEIO_PACKAGEJOB", ask, "PROCESSPACKAGEDFILE"), CRFilePackager.VISPackages.VISFilePackageTransport)
+            pkg.SelectedJobPath = exe.Replace("crj_" & job, "crj_Copy")
+            pkg.SelectedAppDomain = "SharedDomain"
+            pkg.SelectedJobName = "Copy"
+            Assert.Equal("OK", CType(S.Ask("FILEIO_UNPACKAGEJOB", pkg, "PROCESSUNPACKAGEDFILE"), CRSimpleMessage).Message)
+            Assert.True(File.Exists(DesignFile("Copy").Replace("\", "/")))
+            Assert.True(c.RunJob("Copy", "SharedDomain"))
+            JobControlTests.WaitFor(c, "Copy", "Finished")
+        Finally
+            c.Close()
+        End Try
+    End Sub
+End Class
