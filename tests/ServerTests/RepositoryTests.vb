@@ -63,4 +63,23 @@ Public Class RepositoryTests
             c.Close()
         End Try
     End Sub
+
+    ''' <summary>011's job search over a domain's designs, and the documentation of a list of jobs.</summary>
+    <Fact>
+    Public Sub JobsAreSearchedAndDocumented()
+        Dim job As String = JobControlTests.PauseJob(S)
+        Dim c As VISServer = S.Connect()
+        Dim domain As ApplicationDomain = c.GetAppDomains().Cast(Of ApplicationDomain).First(Function(d) d.ApplicationDomainName = "SharedDomain")
+        c.Close()
+        Dim search As New CRSimpleMessage("/bin/sleep") With {.UDF1 = domain.FilePath.TrimEnd("\"c) & "\SharedDomain\", .UDF2 = "False", .UDF3 = "FULL"}
+        Dim found = CType(S.Ask("FILEIO_SEARCHJOBS", search, "PROCESSGETSEARCHRESULTS"), DataTable)
+        Dim hits = found.Rows.Cast(Of DataRow).Select(Function(r) r("JobName").ToString & "|" & r("Property").ToString).Distinct
+        Assert.Equal({job & "|Pause.Command"}, hits)
+
+        Dim ask As New DocumentationRequestReturn With {.DocumentationMethod = "LISTOFJOBS", .ListOfJobs = {job}, .AppDomainName = "SharedDomain", .CurrentUserName = "administrator"}
+        Dim doc = CType(S.Ask("ADMIN_BUILDDOCUMENTATION", ask, "PROCESSBUILDDOCUMENTATION"), DocumentationRequestReturn)
+        Dim html As String = Text.Encoding.UTF8.GetString(doc.ReturnMemoryStream.ToArray)
+        Assert.Contains("/bin/sleep", html)
+        Assert.Contains("Echo", html)
+    End Sub
 End Class
