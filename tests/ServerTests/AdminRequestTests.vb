@@ -97,4 +97,11 @@ Public Class AdminRequestTests
         Assert.Null(UsersAndRoles().Users(bob))
         Assert.Empty(RolesOf(bob))
     End Sub
+
+    ''' <summary>011's server statistics: Mono has no WMI, so the server answers with its error.</summary>
+    <Fact>
+    Public Sub ServerInfoAnswersWithTheServersErrorWhereThereIsNoWmi()
+        Dim ex = Assert.Throws(Of InvalidOperationException)(Function() S.Ask("ADMIN_GETSERVERINFO", Nothing, "PROCESSGETSERVERINFO"))
+        Assert.StartsWith("The method or operation is not implemented", ex.Message)
+    End Sub
 End Class
