@@ -1,0 +1,54 @@
+Imports CRAdmin.CRAdmin
+Imports CREvaluator.CREvaluationCode
+Imports PelreTo.PririRia
+Imports Xunit
+
+''' <summary>The server's assembly list and its evaluation of a code-store function (008) against test data.</summary>
+<Collection("server")>
+Public Class AssemblyTests
+    Private ReadOnly S As ServerFixture
+
+    Public Sub New(ByVal Server As ServerFixture)
+        S = Server
+    End Sub
+
+    Private Shared Function Inputs(ByVal Code As String, ParamArray Tests As Integer()) As CREvalInputs
+        Dim ei As New CREvaluatorInterface With {.FunctionName = "Twice", .ReturnType = "Integer", .Code = Code}
+        ei.AddParameter("x", "Integer")
+        Dim data As New CREvalTestDataCollection
+        For Each t As Integer In Tests
+            Dim row As New CREvalParamCollection
+            row.Add(New CREvalParam With {.ParameterName = "x", .ParameterType = "Integer", .TestValue = t})
+            data.Add(row)
+        Next
+        Return New CREvalInputs With {.EvalInterface = ei, .TestCollection = data}
+    End Function
+
+    <Fact>
+    Public Sub FunctionIsEvaluatedOnEachTestRowOrItsCompileErrorsComeBack()
+        Dim reply = CType(S.Ask("ADMIN_EVALUATEEVALCODE", Inputs("Return x * 2", 21, 5), "PROCESSEVALUATEEVALCODE"), CRSimpleMessage)
+        Dim done = CType(reply.Obj, CREvalInputs)
+        Assert.Equal({42, 10}, done.TestCollection.Cast(Of CREvalParamCollection).Select(Function(r) CInt(r.ReturnValue)).ToArray)
+
+        reply = CType(S.Ask("ADMIN_COMPILEEVALCODE", Inputs("Return y * 2"), "PROCESSCOMPILEEVALCODE"), CRSimpleMessage)
+        Dim cro = CType(reply.Obj, CompilationReturnObject)
+        Assert.Equal("ERROR", cro.Status)
+        Assert.Contains(cro.CompileErrors.Cast(Of CRCompilerError), Function(e) e.ErrorText.Contains("'y'"))
+    End Sub
+
+    ''' <summary>011's job designer asks the server to add the MySQL provider's assembly; the admin saves the list back.</summary>
+    <Fact>
+    Public Sub AssembliesAreConfiguredForAProviderListedAndSaved()
+        Dim before = CType(S.Ask("ADMIN_REQUESTASSEMBLIES", Nothing, "PROCESSASSEMBLIES"), CRAssemblyCollection)
+        Try
+            Dim configured = CType(S.Ask("ADMIN_CONFIGUREASSEMBLIES", New CRSimpleMessage("MYSQL"), "PROCESSCONFIGUREASSEMBLIES"), CRAssemblyCollection)
+            Assert.True(configured.DoesAssemblyExist("MySQL.Data"))
+            Assert.True(CType(S.Ask("ADMIN_REQUESTASSEMBLIES", Nothing, "PROCESSASSEMBLIES"), CRAssemblyCollection).DoesAssemblyExist("MySQL.Data"))
+        Finally
+            Assert.Equal("OK", CType(S.Ask("ADMIN_SAVEASSEMBLIES", before, "PROCESSSAVEASSEMBLIES"), CRSimpleMessage).Message)
+        End Try
+        Dim after = CType(S.Ask("ADMIN_REQUESTASSEMBLIES", Nothing, "PROCESSASSEMBLIES"), CRAssemblyCollection)
+        Assert.Equal(before.AssemblyCount, after.AssemblyCount)
+        Assert.Equal(before.DoesAssemblyExist("MySQL.Data"), after.DoesAssemblyExist("MySQL.Data"))
+    End Sub
+End Class
