@@ -39,6 +39,27 @@ Public Class HostTests
         Return ok
     End Function
 
+    ''' <summary>In btnDir's folder dialog, walks from My Computer's disk (the root folder) down to Folder and clicks OK.</summary>
+    Private Sub PickInFolderDialog(ByVal Folder As String)
+        Dim t As New Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               Dim dlg As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = "Browse For Folder")
+                               If dlg Is Nothing Then Return
+                               t.Stop()
+                               Dim tree = dlg.Controls.OfType(Of TreeView).Single
+                               Dim node As TreeNode = tree.Nodes(0).Nodes.Cast(Of TreeNode).Single(Function(n) n.Text = "My Computer")
+                               node.Expand()
+                               node = node.Nodes(0)
+                               For Each part As String In Folder.Split({"/"c}, StringSplitOptions.RemoveEmptyEntries)
+                                   node.Expand()
+                                   node = node.Nodes.Cast(Of TreeNode).Single(Function(n) n.Text = part)
+                               Next
+                               tree.SelectedNode = node
+                               dlg.Controls.OfType(Of Button).Single(Function(b) b.Text = "OK").PerformClick()
+                           End Sub
+        t.Start()
+    End Sub
+
     <Fact>
     Public Sub WindowAndTrayMenuStartAndStopTheServer()
         Dim tray As MenuItem = S.Field(Of MenuItem)("mnuStartStop")
@@ -59,6 +80,7 @@ Public Class HostTests
         Assert.True(Answers())
     End Sub
 
+    ''' <summary>The cache path is picked with btnDir ("..." beside it); a port or timeout out of range is refused.</summary>
     <Fact>
     Public Sub SettingsAreSavedAndAPortOrTimeoutOutOfRangeIsRefused()
         Dim port As TextBox = S.Field(Of TextBox)("txtPort"), timeout As TextBox = S.Field(Of TextBox)("txtServerTimeout")
@@ -80,7 +102,9 @@ Public Class HostTests
             Assert.Contains("cannot be less than 30 seconds", m_Messages(1))
             Assert.Equal("30", timeout.Text)
 
-            cachePath.Text = cache
+            PickInFolderDialog(cache)
+            S.Click("btnDir")
+            Assert.Equal(cache, cachePath.Text)
             timeout.Text = "45"
             S.Click("btnSave")
             Assert.Equal(2, m_Messages.Count)
