@@ -1,6 +1,8 @@
 Imports System.IO
 Imports System.Text
+Imports System.Runtime.Serialization
 Imports System.Runtime.Serialization.Formatters.Binary
+Imports System.Windows.Forms
 
 Public Module StreamHelper
 
@@ -77,7 +79,7 @@ Public Module StreamHelper
 
     Public Sub WriteObject(ByVal obj As Object, ByVal target As Stream)
         Dim buff As New MemoryStream
-        Dim format As New BinaryFormatter
+        Dim format As New BinaryFormatter With {.SurrogateSelector = TreeNodes()}
 
         format.Serialize(buff, obj)
         buff.Position = 0
@@ -88,8 +90,42 @@ Public Module StreamHelper
         buff.Close()
     End Sub
 
+    ''' <summary>
+    ''' Mono's TreeNode writes its child nodes under names that its deserializing constructor does not read, so a job
+    ''' tree (FILEIO_GETJOBSTREENODES) came back without its folders and jobs; tree nodes travel as nested arrays instead.
+    ''' </summary>
+    Private Class TreeNodeSurrogate
+        Implements ISerializationSurrogate
+
+        Private Shared Function Flat(ByVal n As TreeNode) As Object()
+            Return New Object() {n.Text, n.ImageIndex, n.SelectedImageIndex, n.Tag, n.Nodes.Cast(Of TreeNode).Select(AddressOf Flat).ToArray}
+        End Function
+
+        Private Shared Function Build(ByVal f As Object()) As TreeNode
+            Dim n As New TreeNode(CStr(f(0)), CInt(f(1)), CInt(f(2))) With {.Tag = f(3)}
+            For Each c As Object() In CType(f(4), Object())
+                n.Nodes.Add(Build(c))
+            Next
+            Return n
+        End Function
+
+        Public Sub GetObjectData(ByVal obj As Object, ByVal info As SerializationInfo, ByVal context As StreamingContext) Implements ISerializationSurrogate.GetObjectData
+            info.AddValue("Node", Flat(CType(obj, TreeNode)))
+        End Sub
+
+        Public Function SetObjectData(ByVal obj As Object, ByVal info As SerializationInfo, ByVal context As StreamingContext, ByVal selector As ISurrogateSelector) As Object Implements ISerializationSurrogate.SetObjectData
+            Return Build(CType(info.GetValue("Node", GetType(Object())), Object()))
+        End Function
+    End Class
+
+    Private Function TreeNodes() As SurrogateSelector
+        Dim s As New SurrogateSelector
+        s.AddSurrogate(GetType(TreeNode), New StreamingContext(StreamingContextStates.All), New TreeNodeSurrogate)
+        Return s
+    End Function
+
     Public Function ReadObject(ByVal source As Stream) As Object
-        Dim format As New BinaryFormatter
+        Dim format As New BinaryFormatter With {.SurrogateSelector = TreeNodes()}
 
         Dim length As Long = ReadLong(source)
         Dim buffer As Byte() = New Byte(CInt(length - 1)) {}

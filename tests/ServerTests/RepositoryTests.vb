@@ -43,7 +43,7 @@ Public Class RepositoryTests
         End Try
     End Sub
 
-    ''' <summary>A compiled job packaged (030) and unpacked under another name runs there.</summary>
+    ''' <summary>A compiled job packaged (030) and unpacked under another name runs there, and is deleted.</summary>
     <Fact>
     Public Sub PackagedJobUnpacksUnderAnotherNameAndRuns()
         Dim job As String = JobControlTests.PauseJob(S)
@@ -59,6 +59,12 @@ Public Class RepositoryTests
             Assert.True(File.Exists(DesignFile("Copy").Replace("\", "/")))
             Assert.True(c.RunJob("Copy", "SharedDomain"))
             JobControlTests.WaitFor(c, "Copy", "Finished")
+
+            ' 011's job control deletes it: the job's files, folder and status go.
+            Dim gone As New CRSimpleMessage(pkg.SelectedJobPath) With {.UDF1 = "SharedDomain", .UDF2 = "Copy"}
+            Assert.Equal("OK", CType(S.Ask("ADMIN_DELETEJOB", gone, "PROCESSDELETEJOBRETURN"), CRSimpleMessage).Message)
+            Assert.False(File.Exists(DesignFile("Copy").Replace("\", "/")))
+            Assert.DoesNotContain("Copy", c.GetJobs("SharedDomain").Cast(Of JobStatus).Select(Function(j) j.JobName))
         Finally
             c.Close()
         End Try
@@ -81,5 +87,27 @@ Public Class RepositoryTests
         Dim html As String = Text.Encoding.UTF8.GetString(doc.ReturnMemoryStream.ToArray)
         Assert.Contains("/bin/sleep", html)
         Assert.Contains("Echo", html)
+    End Sub
+
+    ''' <summary>022's job tree of a domain: its folders and jobs, after a ping.</summary>
+    <Fact>
+    Public Sub JobTreeShowsTheDomainsFoldersAndJobs()
+        Dim job As String = JobControlTests.PauseJob(S)
+        Dim c As VISServer = S.Connect()
+        Dim folder As String = "Sub" & Guid.NewGuid.ToString("N").Substring(0, 6)
+        Try
+            Assert.Equal("OK", c.PingTest(False, 5))
+            Dim made As New CRSimpleMessage("CREATEDIR") With {.UDF1 = c.GetJobsPath("SharedDomain") & "\" & folder}
+            Assert.Equal("OK", CType(S.Ask("FILEIO_CREATEDIRECTORY", made, "FILEIO_DIRECTORYCREATED"), CRSimpleMessage).Message)
+            Dim names = c.GetJobTreeNodes("SharedDomain", False).Nodes.Cast(Of Windows.Forms.TreeNode).Select(Function(n) n.Text).ToList
+            Assert.Contains(job, names)
+            Assert.Contains(folder, names)
+            Dim folders = c.GetJobTreeNodes("SharedDomain", True).Nodes.Cast(Of Windows.Forms.TreeNode).Select(Function(n) n.Text).ToList
+            Assert.Contains(folder, folders)
+            Assert.DoesNotContain(job, folders)
+        Finally
+            c.Close()
+            Directory.Delete(S.Base & "/SharedDomain/Jobs/" & folder, True)
+        End Try
     End Sub
 End Class

@@ -401,7 +401,7 @@ Namespace CRAdmin
     End Function
 
     ''' <summary>
-    ''' This returns the text between the last "\" and the first "." of the whole string.
+    ''' This returns the text between the last "\" (or the system's separator) and the first "." of the whole string.
     ''' "C:\CR\Jobs\crj_Nightly\Nightly.exe" gives "Nightly".
     ''' </summary>
     Public Function ExtractJobName(ByVal FullJobPathAndName As String) As String
@@ -418,7 +418,7 @@ Namespace CRAdmin
             XLoc = InStr(FullJobPathAndName, ".")
             JobName = FullJobPathAndName
             For J = JobName.Length - 1 To 0 Step -1
-                If JobName(J) = CChar("\") Then
+                If JobName(J) = CChar("\") OrElse JobName(J) = IO.Path.DirectorySeparatorChar Then
                     SlashLoc = J
                     Exit For
                 End If
