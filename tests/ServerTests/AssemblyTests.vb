@@ -51,4 +51,11 @@ Public Class AssemblyTests
         Assert.Equal(before.AssemblyCount, after.AssemblyCount)
         Assert.Equal(before.DoesAssemblyExist("MySQL.Data"), after.DoesAssemblyExist("MySQL.Data"))
     End Sub
+
+    ''' <summary>The components the server offers are the global assembly cache's (Mono's gac folder), by display name.</summary>
+    <Fact>
+    Public Sub ComponentsAreTheGlobalAssemblyCache()
+        Dim gac = CType(S.Ask("ADMIN_GETCOMPONENTS", Nothing, "PROCESSGETCOMPONENTS"), ArrayList).Cast(Of String).ToList
+        Assert.Contains("System.Data, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b77a5c561934e089", gac)
+    End Sub
 End Class

@@ -49,4 +49,20 @@ Public Class MetadataTests
             Statement("ADMIN_RUNNONQUERYSQLSTATEMENT", "PROCESSRUNNONQUERYSQLSTATEMENT", Kind, Connect, "DROP TABLE " & table)
         End Try
     End Sub
+
+    ''' <summary>The ODBC data sources the server offers: unixODBC's user DSNs (ODBCINI), each with its driver.</summary>
+    <Fact>
+    Public Sub DsnListHoldsTheUsersDataSources()
+        Dim ini As String = Path.GetTempFileName()
+        Dim before As String = Environment.GetEnvironmentVariable("ODBCINI")
+        File.WriteAllText(ini, "[Sales]" & vbLf & "Driver = SQLite3" & vbLf & "Description = sales book" & vbLf & "# Driver = none" & vbLf & "[Stock]" & vbLf & "Driver=MariaDB" & vbLf)
+        Environment.SetEnvironmentVariable("ODBCINI", ini)
+        Try
+            Dim dsns = CType(S.Ask("ADMIN_REQUESTDSNLIST", Nothing, "PROCESSDSNLIST"), DataTable).Select("TYPE = 'User'")
+            Assert.Equal({"Sales|SQLite3|sales book", "Stock|MariaDB|"}, dsns.Select(Function(r) r("DSN") & "|" & r("DRIVER") & "|" & r("DESCRIPTION")).ToArray)
+        Finally
+            Environment.SetEnvironmentVariable("ODBCINI", before)
+            File.Delete(ini)
+        End Try
+    End Sub
 End Class
