@@ -65,4 +65,31 @@ Public Class MetadataTests
             File.Delete(ini)
         End Try
     End Sub
+
+    ''' <summary>A column layout kept in the metadata repository: saved, read back and duplicated under a new name.</summary>
+    <Fact>
+    Public Sub ColumnLayoutIsSavedReadBackAndDuplicated()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "srvfsmd" & Guid.NewGuid.ToString("N")) & "\"
+        Directory.CreateDirectory(folder)
+        Try
+            Dim layout As New CRFileStructure
+            layout.Add(New FileStructure With {.AliasColumnName = "ID", .ActualColumnName = "id", .Datatype = "Integer", .IsKey = True})
+            layout.Add(New FileStructure With {.AliasColumnName = "NAME", .ActualColumnName = "name", .Datatype = "String", .ColumnSize = 40})
+            Dim md As New CRAdmin.CRAdmin.CRFileStructureMetaData With {.Name = "Parts", .CurrentVersion = "1", .FilePath = folder, .ApplicationDomain = "SharedDomain"}
+            md.SetFileStructureCollection(layout)
+            Assert.Equal("TRUE", CType(S.Ask("ADMIN_SAVEFSMETADATA", md, "PROCESSSAVEMETADATASTATUS"), CRSimpleMessage).Message)
+
+            Dim ask As New CRSimpleMessage("Parts") With {.UDF1 = folder, .UDF2 = folder & "Parts.xml", .UDF3 = "SharedDomain", .UDF4 = "PartsCopy"}
+            Dim read = CType(S.Ask("ADMIN_GETFSMETADATA", ask, "PROCESSMETADATARETURN"), CRAdmin.CRAdmin.CRFileStructureMetaData)
+            Dim columns = Function(m As CRAdmin.CRAdmin.CRFileStructureMetaData) m.GetFileStructureCollection.Cast(Of FileStructure).Select(Function(f) f.AliasColumnName & ":" & f.Datatype & ":" & f.IsKey).ToArray
+            Assert.Equal({"ID:Integer:True", "NAME:String:False"}, columns(read))
+
+            Assert.Equal("OK", CType(S.Ask("ADMIN_DUPLICATEFSMETADATA", ask, "PROCESSDUPLICATEFSMETADATA"), CRSimpleMessage).Message)
+            ask.Message = "PartsCopy"
+            ask.UDF2 = folder & "PartsCopy.xml"
+            Assert.Equal(columns(read), columns(CType(S.Ask("ADMIN_GETFSMETADATA", ask, "PROCESSMETADATARETURN"), CRAdmin.CRAdmin.CRFileStructureMetaData)))
+        Finally
+            Directory.Delete(folder.Replace("\", "/"), True)
+        End Try
+    End Sub
 End Class
