@@ -150,4 +150,22 @@ Public Class JobControlTests
             c.Close()
         End Try
     End Sub
+
+    ''' <summary>What the designer's run dialog asks before a run: the job is compiled, its status, a new unique id.</summary>
+    <Fact>
+    Public Sub ValidationInfoTellsACompiledJobFromOneNeverCompiled()
+        Dim job As String = PauseJob(S)
+        Dim c As VISServer = S.Connect()
+        Dim jobs As String = c.GetJobsPath("SharedDomain") & "\"
+        Dim domain As String = c.GetAppDomains().Cast(Of ApplicationDomain).First(Function(d) d.ApplicationDomainName = "SharedDomain").FilePath
+        c.Close()
+        Dim ask = Function(name As String) CType(S.Ask("ADMIN_REQUESTJOBVALIDATIONINFO", New JobValidationInfo With {.JobName = name, .JobFilename = jobs & name & ".xml",
+            .AppDomain = "SharedDomain", .AppDomainPath = domain}, "PROCESSJOBVALIDATIONINFO"), JobValidationInfo)
+        Dim compiled As JobValidationInfo = ask(job)
+        Assert.True(compiled.FileExists)
+        Assert.Contains(compiled.CurrentStatus, {"Ready", "Finished"})
+        Dim never As JobValidationInfo = ask("NeverCompiled")
+        Assert.False(never.FileExists)
+        Assert.True(CLng(never.UniqueId) > CLng(compiled.UniqueId))
+    End Sub
 End Class
