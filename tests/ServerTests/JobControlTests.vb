@@ -168,4 +168,23 @@ Public Class JobControlTests
         Assert.False(never.FileExists)
         Assert.True(CLng(never.UniqueId) > CLng(compiled.UniqueId))
     End Sub
+
+    ''' <summary>A saved design opened from the server comes with the date its job was compiled, and its save and compile stamps.</summary>
+    <Fact>
+    Public Sub DesignOpensWithItsCompileDateAndStamps()
+        Dim job As String = PauseJob(S)
+        Dim c As VISServer = S.Connect()
+        Dim design As String = c.GetJobsPath("SharedDomain") & "\" & job & ".xml"
+        c.Close()
+        Dim opened = CType(S.Ask("FILEIO_PROCESSOPENDESIGN", New RemoteDesignObject With {.FilePath = design, .AppDomainName = "SharedDomain", .JobName = job},
+                                 "PROCESSOPENDESIGN"), RemoteDesignObject)
+        Assert.Equal(File.ReadAllText(design.Replace("\", "/")), Text.Encoding.UTF8.GetString(opened.MemStream.ToArray))
+        Assert.Equal(Format(File.GetLastWriteTime(Path.Combine(S.Base, "SharedDomain", "Jobs", "crj_" & job, job & ".exe")), "MMM dd, yyyy - hh:mm:ss tt"), opened.EXEFileDate)
+
+        Dim stamps = CType(S.Ask("FILEIO_GETJOBDATESTAMPS", New CRSimpleMessage(design) With {.UDF1 = "SharedDomain"}, "PROCESSGETJOBDATESTAMPS"), CRSimpleMessage)
+        Assert.StartsWith("Last Saved on: ", stamps.Message)
+        Assert.DoesNotContain("Unknown", stamps.Message)
+        Assert.DoesNotContain("Not Compiled", stamps.UDF1)
+        Assert.Equal("Last compiled on: Not Compiled", CType(S.Ask("FILEIO_GETJOBDATESTAMPS", New CRSimpleMessage(design.Replace(job & ".xml", "NeverCompiled.xml")) With {.UDF1 = "SharedDomain"}, "PROCESSGETJOBDATESTAMPS"), CRSimpleMessage).UDF1)
+    End Sub
 End Class
