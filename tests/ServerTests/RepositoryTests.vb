@@ -110,4 +110,29 @@ Public Class RepositoryTests
             Directory.Delete(S.Base & "/SharedDomain/Jobs/" & folder, True)
         End Try
     End Sub
+
+    ''' <summary>A job moved into a folder of its domain takes its files along and runs from there.</summary>
+    <Fact>
+    Public Sub JobMovesIntoAFolderAndRunsThere()
+        Dim d As New XDoc.CRDocument.XDocument With {.DesignName = "Mover", .AppDomain = "SharedDomain", .JobType = XDoc.CRDocument.XDocument.JobTypes.SequenceJob}
+        CType(d.AddCRObjectIcon(Nothing, Nothing, False, "EXEC", 40, 20), XDoc.CRDocument.ExecCRObjectIcon).Command = "/bin/true"
+        Dim c As VISServer = S.Connect()
+        Dim jobs As String = c.GetJobsPath("SharedDomain") & "\"
+        Dim folder As String = jobs & "Moved" & Guid.NewGuid.ToString("N").Substring(0, 6) & "\"
+        Try
+            JobControlTests.SaveAndCompile(S, jobs, d)
+            Directory.CreateDirectory(folder.Replace("\", "/"))
+            Dim move As New CRSimpleMessage(jobs & "crj_Mover\Mover.exe") With {.UDF1 = "SharedDomain", .UDF2 = "Mover", .UDF3 = folder}
+            Assert.Equal("OK", CType(S.Ask("ADMIN_MOVEJOB", move, "PROCESSMOVEJOB"), CRSimpleMessage).Message)
+            Assert.False(File.Exists((jobs & "Mover.xml").Replace("\", "/")))
+            Assert.True(File.Exists((folder & "crj_Mover\Mover.exe").Replace("\", "/")))
+            Assert.True(c.RunJob("Mover", "SharedDomain"))
+            JobControlTests.WaitFor(c, "Mover", "Finished")
+        Finally
+            c.Close()
+            Dim gone As New CRSimpleMessage(folder & "crj_Mover\Mover.exe") With {.UDF1 = "SharedDomain", .UDF2 = "Mover"}
+            S.Ask("ADMIN_DELETEJOB", gone, "PROCESSDELETEJOBRETURN")
+            Directory.Delete(folder.Replace("\", "/"), True)
+        End Try
+    End Sub
 End Class
