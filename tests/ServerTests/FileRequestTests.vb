@@ -4,7 +4,7 @@ Imports ICSharpCode.SharpZipLib.Zip
 Imports PelreTo.PririRia
 Imports Xunit
 
-''' <summary>Files on the server: folders, a text file's sample, uploads, a zip of chosen files; no download from outside the caches.</summary>
+''' <summary>Files on the server: folders, a text file's sample, uploads, a zip of chosen files, removal; no download from outside the caches.</summary>
 <Collection("server")>
 Public Class FileRequestTests
     Private ReadOnly S As ServerFixture
@@ -43,8 +43,10 @@ Public Class FileRequestTests
             Assert.Equal({"lines.txt", "other.csv"}, Entries(zipped.MemStream))
 
             Assert.Equal("Unable to remove folder, it is not empty", Answer("FILEIO_REMOVEDIRECTORY", New CRSimpleMessage("REMOVEDIR") With {.UDF1 = dir}, "FILEIO_DIRECTORYREMOVED"))
-            File.Delete(upload.FilePath)
-            File.Delete(Path.Combine(dir, "other.csv"))
+            For Each f As String In {upload.FilePath, Path.Combine(dir, "other.csv")}
+                Assert.Equal("OK", Answer("FILEIO_REMOVEFILE", New CRSimpleMessage("REMOVEFILE") With {.UDF1 = f}, "FILEIO_FILEREMOVED"))
+            Next
+            Assert.Equal("File does not exist", Answer("FILEIO_REMOVEFILE", New CRSimpleMessage("REMOVEFILE") With {.UDF1 = upload.FilePath}, "FILEIO_FILEREMOVED"))
             Assert.Equal("OK", Answer("FILEIO_REMOVEDIRECTORY", New CRSimpleMessage("REMOVEDIR") With {.UDF1 = dir}, "FILEIO_DIRECTORYREMOVED"))
             Assert.False(Directory.Exists(dir))
         Finally
