@@ -58,4 +58,20 @@ Public Class AssemblyTests
         Dim gac = CType(S.Ask("ADMIN_GETCOMPONENTS", Nothing, "PROCESSGETCOMPONENTS"), ArrayList).Cast(Of String).ToList
         Assert.Contains("System.Data, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b77a5c561934e089", gac)
     End Sub
+
+    ''' <summary>The server's extra Imports, saved by the admin, are in force in the code it compiles.</summary>
+    <Fact>
+    Public Sub SavedImportsAreInForceInEvaluatedCode()
+        Dim before = CType(S.Ask("ADMIN_REQUESTIMPORTS", Nothing, "PROCESSIMPORTS"), CRImports)
+        Dim code As String = "Return Regex.Matches(CStr(x), ""\d"").Count"
+        Try
+            Dim extra As New CRImports With {.VBImports = "Imports System.Text.RegularExpressions"}
+            Assert.Equal("OK", CType(S.Ask("ADMIN_SAVEIMPORTS", extra, "PROCESSSAVEIMPORTS"), CRSimpleMessage).Message)
+            Assert.Equal("Imports System.Text.RegularExpressions", CType(S.Ask("ADMIN_REQUESTIMPORTS", Nothing, "PROCESSIMPORTS"), CRImports).VBImports)
+            Assert.Equal("OK", CType(CType(S.Ask("ADMIN_COMPILEEVALCODE", Inputs(code), "PROCESSCOMPILEEVALCODE"), CRSimpleMessage).Obj, CompilationReturnObject).Status)
+        Finally
+            S.Ask("ADMIN_SAVEIMPORTS", before, "PROCESSSAVEIMPORTS")
+        End Try
+        Assert.Equal("ERROR", CType(CType(S.Ask("ADMIN_COMPILEEVALCODE", Inputs(code), "PROCESSCOMPILEEVALCODE"), CRSimpleMessage).Obj, CompilationReturnObject).Status)
+    End Sub
 End Class
