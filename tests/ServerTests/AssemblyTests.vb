@@ -74,4 +74,24 @@ Public Class AssemblyTests
         End Try
         Assert.Equal("ERROR", CType(CType(S.Ask("ADMIN_COMPILEEVALCODE", Inputs(code), "PROCESSCOMPILEEVALCODE"), CRSimpleMessage).Obj, CompilationReturnObject).Status)
     End Sub
+
+    ''' <summary>A job folder's assemblies and control files come down as components; an assembly there is reflected.</summary>
+    <Fact>
+    Public Sub JobComponentsComeDownAndTheirTypesAreReflected()
+        Dim job As String = JobControlTests.PauseJob(S)
+        Dim c As BeldeTia.LorsaBex.VISServer = S.Connect()
+        Dim folder As String = c.GetJobsPath("SharedDomain") & "\crj_" & job & "\"
+        c.Close()
+        Dim files = CType(S.Ask("FILEIO_DOWNLOADCOMPONENT", New CRSimpleMessage(folder), "PROCESSDOWNLOADCOMPONENT"), ArrayList).Cast(Of DownloadFileObject).ToList
+        Assert.Contains(job & "Ctrl.crf", files.Select(Function(f) f.FileName))
+        Dim zip As DownloadFileObject = files.Single(Function(f) f.FileName = "ICSharpCode.SharpZipLib.dll")
+        Assert.Equal(IO.File.ReadAllBytes(IO.Path.Combine(S.Base, "SharedDomain", "Jobs", "crj_" & job, zip.FileName)), zip.MemStream.ToArray)
+        Assert.DoesNotContain(files, Function(f) f.FileName.EndsWith(".exe"))
+
+        Dim reflected = CType(S.Ask("ADMIN_REFLECTASSEMBLY", New CRSimpleMessage(folder & zip.FileName), "PROCESSREFLECTASSEMBLY"), CRSimpleMessage)
+        Assert.Equal("OK", reflected.Message)
+        Dim info = CType(reflected.Obj, CRAssemblyInfo)
+        Assert.Contains("ICSharpCode.SharpZipLib.Zip", info.NamespaceArray.Cast(Of String))
+        Assert.Contains("ZipFile", info.TypesArray.Cast(Of String))
+    End Sub
 End Class
