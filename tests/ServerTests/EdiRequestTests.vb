@@ -25,24 +25,35 @@ Public Class EdiRequestTests
     End Function
 
     <Fact>
-    Public Sub SchemaIsSavedListedCopiedBesideAJobAndSentBack()
+    Public Sub SchemaIsSavedListedCopiedBesideAJobSentBackAndEdited()
         Dim job As String = JobControlTests.PauseJob(S)
         Dim c As VISServer = S.Connect()
         Dim exe As String = c.GetJobsPath("SharedDomain") & "\crj_" & job & "\" & job & ".exe"
         c.Close()
         Dim name As String = "po" & Guid.NewGuid.ToString("N").Substring(0, 6) & ".xml"
-        Dim upload As New DownloadFileObject With {.FileName = name, .MemStream = New MemoryStream(Text.Encoding.UTF8.GetBytes(Schema))}
-        Dim saved = S.Ask("ADMIN_SAVEREPOSITORYEDISCHEMA", New CRSimpleMessage(name) With {.Obj = upload}, "PROCESSSAVEREPOSITORYEDISCHEMA")
-        Assert.Equal({"LINE:Integer", "PRICE:Decimal"}, Columns(saved))
-        Assert.Contains(name, CType(S.Ask("ADMIN_REQUESTEDISCHEMAS", Nothing, "PROCESSEDISCHEMALIST"), ArrayList).Cast(Of String))
+        Try
+            Dim upload As New DownloadFileObject With {.FileName = name, .MemStream = New MemoryStream(Text.Encoding.UTF8.GetBytes(Schema))}
+            Dim saved = S.Ask("ADMIN_SAVEREPOSITORYEDISCHEMA", New CRSimpleMessage(name) With {.Obj = upload}, "PROCESSSAVEREPOSITORYEDISCHEMA")
+            Assert.Equal({"LINE:Integer", "PRICE:Decimal"}, Columns(saved))
+            Assert.Contains(name, CType(S.Ask("ADMIN_REQUESTEDISCHEMAS", Nothing, "PROCESSEDISCHEMALIST"), ArrayList).Cast(Of String))
 
-        Dim local As New CRSimpleMessage(exe) With {.UDF1 = "SharedDomain", .UDF2 = name, .UDF3 = job}
-        Assert.Equal({"LINE:Integer", "PRICE:Decimal"}, Columns(S.Ask("ADMIN_EDISCHEMACREATELOCALCOPY", local, "PROCESSEDISCHEMALOCALCOPY")))
-        Dim sent = CType(S.Ask("ADMIN_SENDEDISCHEMA", local, "PROCESSSENDEDISCHEMA"), DownloadFileObject)
-        Assert.Equal(Schema, Text.Encoding.UTF8.GetString(sent.MemStream.ToArray))
+            Dim local As New CRSimpleMessage(exe) With {.UDF1 = "SharedDomain", .UDF2 = name, .UDF3 = job}
+            Assert.Equal({"LINE:Integer", "PRICE:Decimal"}, Columns(S.Ask("ADMIN_EDISCHEMACREATELOCALCOPY", local, "PROCESSEDISCHEMALOCALCOPY")))
+            Dim sent = CType(S.Ask("ADMIN_SENDEDISCHEMA", local, "PROCESSSENDEDISCHEMA"), DownloadFileObject)
+            Assert.Equal(Schema, Text.Encoding.UTF8.GetString(sent.MemStream.ToArray))
 
-        local.UDF2 = "..\" & name
-        Dim ex = Assert.Throws(Of InvalidOperationException)(Function() S.Ask("ADMIN_SENDEDISCHEMA", local, "PROCESSSENDEDISCHEMA"))
-        Assert.StartsWith("EDI schema file name is outside the schema directory", ex.Message)
+            ' The designer's edited copy saved beside the job: its new column comes back.
+            Dim edited As String = Schema.Replace("<Element name=""Price""", "<Element name=""Qty"" position=""2"" size=""6"" dataType=""Integer"" mappedColumnName=""QTY"" /><Element name=""Price""")
+            local.Obj = New DownloadFileObject With {.FileName = name, .MemStream = New MemoryStream(Text.Encoding.UTF8.GetBytes(edited))}
+            Assert.Equal({"LINE:Integer", "QTY:Integer", "PRICE:Decimal"}, Columns(S.Ask("ADMIN_SAVELOCALEDISCHEMA", local, "PROCESSSAVELOCALEDISCHEMA")))
+            local.Obj = Nothing
+
+            local.UDF2 = "..\" & name
+            Dim ex = Assert.Throws(Of InvalidOperationException)(Function() S.Ask("ADMIN_SENDEDISCHEMA", local, "PROCESSSENDEDISCHEMA"))
+            Assert.StartsWith("EDI schema file name is outside the schema directory", ex.Message)
+        Finally
+            File.Delete(Path.Combine(S.Base, "EDI", name))
+            File.Delete(Path.Combine(S.Base, "SharedDomain", "Jobs", "crj_" & job, name))
+        End Try
     End Sub
 End Class
