@@ -187,4 +187,27 @@ Public Class JobControlTests
         Assert.DoesNotContain("Not Compiled", stamps.UDF1)
         Assert.Equal("Last compiled on: Not Compiled", CType(S.Ask("FILEIO_GETJOBDATESTAMPS", New CRSimpleMessage(design.Replace(job & ".xml", "NeverCompiled.xml")) With {.UDF1 = "SharedDomain"}, "PROCESSGETJOBDATESTAMPS"), CRSimpleMessage).UDF1)
     End Sub
+
+    ''' <summary>A job left marked Running with no program behind it stays so on a reset; a forced reset marks it aborted, and it runs again.</summary>
+    <Fact>
+    Public Sub StuckJobRunsAgainOnlyAfterAForcedReset()
+        Dim job As String = PauseJob(S)
+        Dim c As VISServer = S.Connect()
+        Try
+            WaitFor(c, job, c.GetJobStatus(job, "SharedDomain").JobStatus.ToString)
+            Dim status As New CRAdmin.CRAdmin.CRJobStatusFunctions(Path.Combine(S.Base, "SharedDomain", "CRJobStatus.xml"), 30)
+            status.AddOrUpdateStatus(job, CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Running, CRAdmin.CRAdmin.CRJobStatus.JobTypes.Job,
+                                     CRAdmin.CRAdmin.CRJobStatusFunctions.UpdateFromToFlag.UpdateFrom, "", "", "0", "\")
+            status.Cleanup()
+            Assert.Equal("Running", c.GetJobStatus(job, "SharedDomain").JobStatus.ToString)
+            c.ResetJob(job, "SharedDomain")
+            Assert.Equal("Running", c.GetJobStatus(job, "SharedDomain").JobStatus.ToString)
+            Assert.True(c.ForceResetJob(job, "SharedDomain"))
+            WaitFor(c, job, "Aborted")
+            Assert.True(c.RunJob(job, "SharedDomain"))
+            WaitFor(c, job, "Finished")
+        Finally
+            c.Close()
+        End Try
+    End Sub
 End Class
