@@ -66,6 +66,11 @@ Public Class ServerFixture
         AddHandler conn.DataReceived, Sub(data As Object) got.Add(CType(data, PelreTo.PririRia.CRProcessCommand))
         conn.ConnectTo("127.0.0.1", Port)
         Try
+            ' As 011 does, the request goes once the server has sent the client its connection data (the server reads its
+            ' files for it while the connection's requests are already being answered).
+            Dim hello As PelreTo.PririRia.CRProcessCommand = Nothing
+            While got.TryTake(hello, 30000) AndAlso hello.Command <> "SENDCLIENTINFO"
+            End While
             Dim cmd As New PelreTo.PririRia.CRProcessCommand(Command, PelreTo.PririRia.CRProcessCommand.CRCommandState.Execute)
             cmd.ObjectToProcess = Payload
             conn.Send(cmd)
