@@ -160,6 +160,8 @@ Public Class ForecastDefinition
         Dim objSequenceGen As ForecastSequenceGenerator
         Dim iNextId As Integer
         objSequenceGen = New ForecastSequenceGenerator(connObj)
+        ' The sequence table is made and seeded on a forecast database that has none yet.
+        objSequenceGen.ValidateTable()
 
         m_ForecastConnectionObject = connObj
         ' retrieve the next id from the table

@@ -101,6 +101,9 @@ Public Class PriceListFunctions
 
     End Sub
     Public Sub Connect()
+        ' A forecast database without the price list table gets it here.
+        Dim tableGen As New ForecastPriceListTableGenerator(ForecastDbConnectionObject)
+        tableGen.ValidateTable()
         ForecastDBI = New BrasaZa.DatabaseClasses.DBInstance(ForecastDbConnectionObject.BuildConnectString, ForecastDbConnectionObject.ConnectionType)
         ForecastDB = ForecastDBI.Connect
         ' A connection still in the Connecting state is also counted as connected.

@@ -1,0 +1,177 @@
+Imports System.IO
+Imports System.Data
+Imports System.ComponentModel
+Imports Xunit
+Imports QueryDesigner
+Imports ConnectionObject = DBInstance.DatabaseClasses.ConnectionObject
+Imports ConnectionTypes = DBInstance.DatabaseClasses.ConnectionTypes
+
+''' <summary>
+''' 039's forecasting over the FpLib engine stand-in: ForecastLogic, the generator of the forecast document
+''' (ForecastGeneratorRw) and the price list functions, on sales series made here in SQLite (a trend, a season and an
+''' intermittent item, 36 months from January 2022) with the forecast database's CALENDAR script that ships with 039.
+''' </summary>
+Public Class ForecastTests
+    Implements IDisposable
+
+    Private ReadOnly m_Dir As String = Path.Combine(Path.GetTempPath(), "qdfc" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly m_Shown As List(Of String)
+
+    Public Sub New()
+        Directory.CreateDirectory(m_Dir)
+        m_Shown = AnswerMessageBoxes()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Data.SQLite.SQLiteConnection.ClearAllPools()
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+        Try
+            Directory.Delete(m_Dir, True)
+        Catch ex As IOException
+        End Try
+    End Sub
+
+    Private Function Sqlite(ByVal name As String, ByVal sql As String) As ConnectionObject
+        Dim c As New ConnectionObject With {.ConnectionType = ConnectionTypes.SqlLite, .Server = Path.Combine(m_Dir, name), .DefaultDateFormat = "yyyy-MM-dd"}
+        Using cn As New Data.SQLite.SQLiteConnection("Data Source=" & c.Server), cmd As New Data.SQLite.SQLiteCommand(sql, cn)
+            cn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Return c
+    End Function
+
+    Private Shared Function Sales(ByVal product As String, ByVal m As Integer) As Double
+        Select Case product
+            Case "TREND" : Return 100.5 + 5 * m
+            Case "SEASON" : Return 200 + 80 * Math.Sin(2 * Math.PI * m / 12)
+            Case Else : Return If(m Mod 4 = 1, 12, 0)
+        End Select
+    End Function
+
+    ''' <summary>A forecast over the SALES table of months 0 to months-1 of the given items, grouped by customer and product.</summary>
+    Private Function Definition(ByVal months As Integer, ByVal ParamArray products() As String) As ForecastDefinition
+        Dim sql As New Text.StringBuilder("CREATE TABLE SALES (CUSTOMER VARCHAR(20), PRODUCT VARCHAR(20), SALEDATE DATETIME, UNITS DECIMAL(16,4), DOLLARS DECIMAL(16,4));")
+        For m As Integer = 0 To months - 1
+            For Each p As String In products
+                sql.AppendFormat(Globalization.CultureInfo.InvariantCulture, "INSERT INTO SALES VALUES ('C1', '{0}', '{1:yyyy-MM-dd}', {2}, {3});", p, New Date(2022, 1, 1).AddMonths(m), Sales(p, m), Sales(p, m) * 2.5)
+            Next
+        Next
+        Dim fc As ConnectionObject = Sqlite("forecast.db", File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ForecastCalendar.sqlite.sql")))
+        Dim def As New ForecastDefinition(fc)
+        def.ForecastConnectionObject = fc
+        def.ConnectionType = ForecastDefinition.DataSourceConnectionTypes.LocalDataSource
+        def.LDS = New BrasaZa.DatabaseClasses.LocalDataSourceObject
+        def.LDS.ConnObject = Sqlite("sales.db", sql.ToString)
+        def.LDS.SQLStatement = "SELECT CUSTOMER, PRODUCT, SALEDATE, UNITS, DOLLARS FROM SALES"
+        def.GroupFields.Add("CUSTOMER")
+        def.GroupFields.Add("PRODUCT")
+        def.DateField = "SALEDATE"
+        def.CustomerIdField = "CUSTOMER"
+        def.ProductIdField = "PRODUCT"
+        def.SalesUnitsField = "UNITS"
+        def.SalesDollarsField = "DOLLARS"
+        def.UserName = "admin"
+        Return def
+    End Function
+
+    ''' <summary>Loads the history and generates the forecast as ForecastBuilderUIrw's Generate run does; the forecast rows by item.</summary>
+    Private Function Generate(ByVal def As ForecastDefinition) As Dictionary(Of String, List(Of Double))
+        Dim gen As New ForecastGeneratorRw(def, def.ForecastConnectionObject, def.UserName)
+        Dim bw As New BackgroundWorker With {.WorkerReportsProgress = True, .WorkerSupportsCancellation = True}
+        gen.RebuildForecastTable(False)
+        gen.LoadHistory(bw, Nothing)
+        gen.GenerateForecast(bw, ForecastGlobals.RunTypes.Generate, "", Date.MinValue)
+        Dim errs As String = ""
+        Dim dt As DataTable = gen.GetForecastDataForEditor("", errs)
+        gen.CleanUp()
+        Assert.Equal("", If(errs, ""))
+        Assert.Empty(m_Shown)
+        Dim result As New Dictionary(Of String, List(Of Double))
+        For Each r As DataRow In dt.Select("DATATYPE = 'Forecast'", "PRODUCTID, DATEBUCKET")
+            If Not result.ContainsKey(CStr(r("PRODUCTID"))) Then result(CStr(r("PRODUCTID"))) = New List(Of Double)
+            result(CStr(r("PRODUCTID"))).Add(CDbl(r("UNITS")))
+        Next
+        Return result
+    End Function
+
+    ''' <summary>Each item gets twelve months of forecast from its own history: the trend goes on, the season comes
+    ''' round again, the intermittent item keeps its total.</summary>
+    <Fact>
+    Public Sub GeneratorForecastsEachItemFromItsHistory()
+        Dim f As Dictionary(Of String, List(Of Double)) = Generate(Definition(36, "TREND", "SEASON", "INTERM"))
+        Assert.Equal(3, f.Count)
+        For m As Integer = 0 To 11
+            Assert.Equal(Sales("TREND", 36 + m), f("TREND")(m), 1)
+            Assert.Equal(Sales("SEASON", 36 + m), f("SEASON")(m), 1)
+        Next
+        Assert.Equal(36, f("INTERM").Sum, 0)
+    End Sub
+
+    ''' <summary>Five months of history are padded with zeros to a full year before they reach the model; an empty
+    ''' source gives no forecast and no error.</summary>
+    <Fact>
+    Public Sub GeneratorPadsAShortSeriesAndSkipsAnEmptyOne()
+        Dim f As Dictionary(Of String, List(Of Double)) = Generate(Definition(5, "TREND"))
+        Assert.Equal(12, f("TREND").Count)
+        Assert.True(f("TREND").TrueForAll(Function(v) v >= 0))
+        Dispose()
+        Directory.CreateDirectory(m_Dir)
+        Assert.Empty(Generate(Definition(0, "TREND")))
+    End Sub
+
+    Private Shared Function RunModel(ByVal model As ForecastLogic.ForecastModels, ByVal history() As Double, ByVal exsm As ForecastLogic.ExponentialSmoothingTypes, ByVal vsm As ForecastLogic.VerySimpleModelTypes, ByRef log As String) As Double()
+        Dim fl As New ForecastLogic With {.SampleSize = history.Length, .Horizon = 12}
+        fl.InitializeArrays()
+        fl.SetHistoryArrayValues(history)
+        fl.SetTheModel(model, exsm, vsm, 10D, 0D, 0D, ForecastLogic.CurveFitTypes.Automatic)
+        fl.RunTheForecast()
+        log = fl.BuildLog()
+        Return fl.GetForecastedData()
+    End Function
+
+    ''' <summary>The model chosen reaches the engine: Holt continues a trend and says so in its log; the very simple
+    ''' "same as last year plus 10 percent" model gives last year's values raised by a tenth.</summary>
+    <Fact>
+    Public Sub ForecastLogicRunsTheChosenModel()
+        Dim log As String = ""
+        Dim trend() As Double = Enumerable.Range(0, 24).Select(Function(m) Sales("TREND", m)).ToArray()
+        Dim f() As Double = RunModel(ForecastLogic.ForecastModels.ExponentialSmoothing, trend, ForecastLogic.ExponentialSmoothingTypes.Holt, 0, log)
+        Assert.Equal(Sales("TREND", 24), f(0), 1)
+        Assert.Equal(Sales("TREND", 35), f(11), 1)
+        Assert.Contains("Mode: HOLT", log)
+
+        Dim season() As Double = Enumerable.Range(0, 24).Select(Function(m) Sales("SEASON", m)).ToArray()
+        f = RunModel(ForecastLogic.ForecastModels.VerySimpleModel, season, 0, ForecastLogic.VerySimpleModelTypes.SameAsLastYearPlusPercent, log)
+        For m As Integer = 0 To 11
+            Assert.Equal(season(12 + m) * 1.1, f(m), 1)
+        Next
+        Assert.Contains("Very Simple", log)
+    End Sub
+
+    ''' <summary>History set before the arrays are made is refused, as the code checks.</summary>
+    <Fact>
+    Public Sub ForecastLogicRefusesHistoryBeforeItsArrays()
+        Dim ex As Exception = Assert.Throws(Of Exception)(Sub() Call New ForecastLogic().SetHistoryArrayValues(New Double() {1, 2, 3}))
+        Assert.Equal("History Array has not been initialized", ex.Message)
+    End Sub
+
+    ''' <summary>A price list made from the forecast's history prices each customer and item at its mean dollars per
+    ''' unit over the range the code gives it (2000 to 2020); a date outside it has no price.</summary>
+    <Fact>
+    Public Sub PriceListFromHistoryPricesEachItem()
+        Dim def As ForecastDefinition = Definition(12, "TREND", "SEASON", "INTERM")
+        Generate(def)
+        Dim pl As New PriceListFunctions(def.ForecastConnectionObject)
+        pl.Connect()
+        Assert.Equal(3, pl.GenerateFromHistory("FROMHISTORY", def))
+        Assert.True(pl.DoesPriceListExist("FROMHISTORY"))
+        Assert.Equal(3, pl.CountOf("FROMHISTORY"))
+        pl.LoadLookupTable("FROMHISTORY")
+        Dim p As PriceClass = pl.GetPrice("c1", "trend", New Date(2015, 6, 1))
+        Assert.Equal(2.5D, p.SellingPrice)
+        Assert.Null(pl.GetPrice("c1", "trend", New Date(2023, 6, 1)))
+        pl.Cleanup()
+    End Sub
+
+End Class
