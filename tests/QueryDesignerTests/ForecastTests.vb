@@ -41,6 +41,8 @@ Public Class ForecastTests
         Return c
     End Function
 
+    ''' <summary>Units of month m; dollars are 2.5 a unit. The trend's half units keep SQLite from dividing whole
+    ''' numbers as integers in the price list's dollars per unit.</summary>
     Private Shared Function Sales(ByVal product As String, ByVal m As Integer) As Double
         Select Case product
             Case "TREND" : Return 100.5 + 5 * m
