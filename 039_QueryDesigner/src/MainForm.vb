@@ -334,7 +334,9 @@ Public Class MainForm
     Private Sub mnuForecastGenerate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuForecastGenerate.Click
         Dim doc As ForecastDocumentUI = ActiveForecast()
         If doc Is Nothing Then Return
-        Dim f As New ForecastBuilderUI(doc.ForecastDefinition, m_ForecastConnObject, ForecastGlobals.RunTypes.Generate)
+        ' The document's own generator (ForecastGeneratorRw, its _FORECAST rows); ForecastBuilderUI's generator rebuilds
+        ' that table in the column layout of the workbooks' forecasts.
+        Dim f As New ForecastBuilderUIrw(doc.ForecastDefinition, m_ForecastConnObject, ForecastGlobals.RunTypes.Generate)
         f.StartOnLoad = True
         f.ShowDialog()
         doc.ReloadData(True, True)

@@ -718,6 +718,9 @@ Namespace DevExpress.XtraBars
                 Dim ts As ToolStrip = If(bar Is MainMenu, New MenuStrip, If(bar Is StatusBar, New StatusStrip, New ToolStrip))
                 ts.Text = bar.Text
                 ts.GripStyle = ToolStripGripStyle.Hidden
+                ' A bar stays on its own form: Mono merges an MDI child's menu strip into the parent's when the child is
+                ' maximized and throws taking it back, as its edit and static items are no menu items.
+                ts.AllowMerge = False
                 ts.ImageList = il
                 ts.Visible = bar.Visible
                 bar.Strip = ts
