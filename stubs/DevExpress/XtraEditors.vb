@@ -451,7 +451,8 @@ Namespace DevExpress.XtraEditors
                 Return Value
             End Get
             Set(v As Date)
-                Value = v
+                ' An unset date (Date.MinValue) is below what the picker holds: it shows the earliest it can.
+                Value = If(v < MinDate, MinDate, If(v > MaxDate, MaxDate, v))
             End Set
         End Property
 
