@@ -5,6 +5,20 @@ Imports Xunit
 Imports QueryDesigner
 Imports ConnectionObject = DBInstance.DatabaseClasses.ConnectionObject
 Imports ConnectionTypes = DBInstance.DatabaseClasses.ConnectionTypes
+Imports Xunit.Abstractions
+
+' The test classes run in the order of their names. Once a sign-on has called the web service, Mono reads the
+' configuration through its web configuration, without this assembly's DbProviderFactories (the SQLite provider), so
+' the forecast tests run before the start's sign-on test.
+<Assembly: TestCollectionOrderer("QueryDesignerTests.ByNameOrderer", "QueryDesignerTests")>
+
+Public Class ByNameOrderer
+    Implements ITestCollectionOrderer
+
+    Public Function OrderTestCollections(ByVal testCollections As IEnumerable(Of ITestCollection)) As IEnumerable(Of ITestCollection) Implements ITestCollectionOrderer.OrderTestCollections
+        Return testCollections.OrderBy(Function(c) c.DisplayName)
+    End Function
+End Class
 
 ''' <summary>
 ''' 039's forecasting over the FpLib engine stand-in: ForecastLogic, the generator of the forecast document
