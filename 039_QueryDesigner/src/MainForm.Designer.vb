@@ -47,6 +47,7 @@ Partial Class MainForm
         Me.mnuForecastPriceLists = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuForecastUsers = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuForecastErrorReport = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuForecastAddItems = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuBooks = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuNewBook = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuBookDesigner = New System.Windows.Forms.ToolStripMenuItem
@@ -176,7 +177,7 @@ Partial Class MainForm
         '
         'mnuForecasts
         '
-        Me.mnuForecasts.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuStartPage, Me.mnuOpenForecast, Me.mnuForecastGenerate, Me.mnuForecastPriceLists, Me.mnuForecastUsers, Me.mnuForecastErrorReport})
+        Me.mnuForecasts.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuStartPage, Me.mnuOpenForecast, Me.mnuForecastGenerate, Me.mnuForecastAddItems, Me.mnuForecastPriceLists, Me.mnuForecastUsers, Me.mnuForecastErrorReport})
         Me.mnuForecasts.Name = "mnuForecasts"
         Me.mnuForecasts.Text = "Fore&casts"
         '
@@ -209,6 +210,11 @@ Partial Class MainForm
         '
         Me.mnuForecastErrorReport.Name = "mnuForecastErrorReport"
         Me.mnuForecastErrorReport.Text = "&Error Report"
+        '
+        'mnuForecastAddItems
+        '
+        Me.mnuForecastAddItems.Name = "mnuForecastAddItems"
+        Me.mnuForecastAddItems.Text = "&Add Items..."
         '
         'mnuBooks
         '
@@ -338,6 +344,7 @@ Partial Class MainForm
     Friend WithEvents mnuForecastPriceLists As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuForecastUsers As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuForecastErrorReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuForecastAddItems As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuBooks As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuNewBook As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuBookDesigner As System.Windows.Forms.ToolStripMenuItem

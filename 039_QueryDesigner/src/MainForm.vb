@@ -128,6 +128,7 @@ Public Class MainForm
     Private Sub UpdateMainInterface(ByVal sender As Object, ByVal IsOwner As Boolean)
         Dim forecastOpen As Boolean = TypeOf sender Is ForecastDocumentUI
         mnuForecastGenerate.Enabled = forecastOpen AndAlso IsOwner
+        mnuForecastAddItems.Enabled = forecastOpen AndAlso IsOwner
         mnuForecastUsers.Enabled = forecastOpen AndAlso IsOwner
         mnuForecastPriceLists.Enabled = forecastOpen
         mnuForecastErrorReport.Enabled = forecastOpen
@@ -340,6 +341,15 @@ Public Class MainForm
         f.StartOnLoad = True
         f.ShowDialog()
         doc.ReloadData(True, True)
+    End Sub
+
+    ''' <summary>New items (ForecastAddItems) go into the forecast in the front window, one row for each of its date buckets.</summary>
+    Private Sub mnuForecastAddItems_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuForecastAddItems.Click
+        Dim doc As ForecastDocumentUI = ActiveForecast()
+        If doc Is Nothing Then Return
+        Dim f As New ForecastAddItems(doc.ForecastDefinition, m_ForecastConnObject)
+        f.ShowDialog()
+        If f.Status Then doc.ReloadData(True, True)
     End Sub
 
     Private Sub mnuForecastPriceLists_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuForecastPriceLists.Click

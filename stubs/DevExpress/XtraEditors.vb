@@ -525,6 +525,18 @@ Namespace DevExpress.XtraEditors
 
         Public Shadows ReadOnly Property Items As CheckedListBoxItemCollection
         Friend Adding As Boolean
+        Private m_BorderStyle As DevExpress.XtraEditors.Controls.BorderStyles
+
+        ''' <summary>The DevExpress border style; the list shows no border or a sunken one.</summary>
+        Public Shadows Property BorderStyle As DevExpress.XtraEditors.Controls.BorderStyles
+            Get
+                Return m_BorderStyle
+            End Get
+            Set(value As DevExpress.XtraEditors.Controls.BorderStyles)
+                m_BorderStyle = value
+                MyBase.BorderStyle = If(value = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder, System.Windows.Forms.BorderStyle.None, System.Windows.Forms.BorderStyle.Fixed3D)
+            End Set
+        End Property
 
         Friend ReadOnly Property BaseItems As CheckedListBox.ObjectCollection
             Get

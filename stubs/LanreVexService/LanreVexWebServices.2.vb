@@ -254,6 +254,11 @@ Partial Public Class LanreVexWebServices
     End Function
 
     <WebMethod()>
+    Public Function DeleteApplicationDoc(ByVal DocumentId As Integer, ByVal AppName As String, ByVal DocumentPath As String, ByVal cert As String) As String
+        Return DeleteDocument(DocumentId, DocumentPath)
+    End Function
+
+    <WebMethod()>
     Public Function DeleteWorld(ByVal WorldId As Integer, ByVal WorldPath As String, ByVal cert As String) As String
         Return DeleteDocument(WorldId, WorldPath)
     End Function
