@@ -26,12 +26,25 @@ End Class
 ''' intermittent item, 36 months from January 2022) with the forecast database's CALENDAR script that ships with 039.
 ''' </summary>
 Public Class ForecastTests
-    Implements IDisposable
+    Implements IDisposable, IClassFixture(Of ForecastTests.Service)
+
+    ''' <summary>The web-service stand-in (the forecast owner and shares), started after the provider registrations of
+    ''' this assembly's config are read: once the web service has been called, Mono reads the configuration through its
+    ''' web configuration, which does not hold them.</summary>
+    Public Class Service
+        Inherits ServiceFixture
+        Shared Sub New()
+            Common.DbProviderFactories.GetFactoryClasses()
+        End Sub
+    End Class
 
     Private ReadOnly m_Dir As String = Path.Combine(Path.GetTempPath(), "qdfc" & Guid.NewGuid.ToString("N"))
     Private ReadOnly m_Shown As List(Of String)
 
-    Public Sub New()
+    Private ReadOnly S As ServiceFixture
+
+    Public Sub New(ByVal fixture As Service)
+        S = fixture
         Directory.CreateDirectory(m_Dir)
         m_Shown = AnswerMessageBoxes()
     End Sub
@@ -91,23 +104,38 @@ Public Class ForecastTests
         Return def
     End Function
 
-    ''' <summary>Loads the history and generates the forecast as ForecastBuilderUIrw's Generate run does; the forecast rows by item.</summary>
-    Private Function Generate(ByVal def As ForecastDefinition) As Dictionary(Of String, List(Of Double))
+    ''' <summary>Loads the history and generates the forecast as ForecastBuilderUIrw's Generate run does.</summary>
+    Private Function NewGenerator(ByVal def As ForecastDefinition) As ForecastGeneratorRw
         Dim gen As New ForecastGeneratorRw(def, def.ForecastConnectionObject, def.UserName)
-        Dim bw As New BackgroundWorker With {.WorkerReportsProgress = True, .WorkerSupportsCancellation = True}
         gen.RebuildForecastTable(False)
-        gen.LoadHistory(bw, Nothing)
-        gen.GenerateForecast(bw, ForecastGlobals.RunTypes.Generate, "", Date.MinValue)
+        gen.LoadHistory(Worker(), Nothing)
+        gen.GenerateForecast(Worker(), ForecastGlobals.RunTypes.Generate, "", Date.MinValue)
+        Return gen
+    End Function
+
+    Private Shared Function Worker() As BackgroundWorker
+        Return New BackgroundWorker With {.WorkerReportsProgress = True, .WorkerSupportsCancellation = True}
+    End Function
+
+    ''' <summary>The rows of one data type by item, in date order, as the forecast document reads them.</summary>
+    Private Function Rows(ByVal gen As ForecastGeneratorRw, Optional ByVal dataType As String = "Forecast") As Dictionary(Of String, List(Of DataRow))
         Dim errs As String = ""
         Dim dt As DataTable = gen.GetForecastDataForEditor("", errs)
-        gen.CleanUp()
         Assert.Equal("", If(errs, ""))
         Assert.Empty(m_Shown)
-        Dim result As New Dictionary(Of String, List(Of Double))
-        For Each r As DataRow In dt.Select("DATATYPE = 'Forecast'", "PRODUCTID, DATEBUCKET")
-            If Not result.ContainsKey(CStr(r("PRODUCTID"))) Then result(CStr(r("PRODUCTID"))) = New List(Of Double)
-            result(CStr(r("PRODUCTID"))).Add(CDbl(r("UNITS")))
+        Dim result As New Dictionary(Of String, List(Of DataRow))
+        For Each r As DataRow In dt.Select("DATATYPE = '" & dataType & "'", "PRODUCTID, DATEBUCKET")
+            If Not result.ContainsKey(CStr(r("PRODUCTID"))) Then result(CStr(r("PRODUCTID"))) = New List(Of DataRow)
+            result(CStr(r("PRODUCTID"))).Add(r)
         Next
+        Return result
+    End Function
+
+    ''' <summary>Generates the forecast; the forecast units by item.</summary>
+    Private Function Generate(ByVal def As ForecastDefinition) As Dictionary(Of String, List(Of Double))
+        Dim gen As ForecastGeneratorRw = NewGenerator(def)
+        Dim result As Dictionary(Of String, List(Of Double)) = Rows(gen).ToDictionary(Function(p) p.Key, Function(p) p.Value.Select(Function(r) CDbl(r("UNITS"))).ToList())
+        gen.CleanUp()
         Return result
     End Function
 
@@ -134,6 +162,45 @@ Public Class ForecastTests
         Dispose()
         Directory.CreateDirectory(m_Dir)
         Assert.Empty(Generate(Definition(0, "TREND")))
+    End Sub
+
+    ''' <summary>Reforecasting a selection from a date (the document's "Generate forecast data for this selection")
+    ''' forecasts that item from its history before the date and leaves the other items alone; the latest history
+    ''' date, which the document checks the date against, is the item's last month.</summary>
+    <Fact>
+    Public Sub ReforecastOfASelectionFromADateUsesTheHistoryBeforeIt()
+        Dim gen As ForecastGeneratorRw = NewGenerator(Definition(36, "TREND", "SEASON"))
+        Assert.Equal(New Date(2024, 12, 1), gen.GetLatestHistoryDate("PRODUCT = 'TREND'"))
+        gen.GenerateForecast(Worker(), ForecastGlobals.RunTypes.ReGenerate, "PRODUCT = 'TREND'", New Date(2023, 1, 1))
+        Dim f As Dictionary(Of String, List(Of DataRow)) = Rows(gen)
+        gen.CleanUp()
+        Dim trend2023 As List(Of DataRow) = f("TREND").FindAll(Function(r) CDate(r("DATEBUCKET")).Year = 2023)
+        Assert.Equal(12, trend2023.Count)
+        For m As Integer = 0 To 11
+            Assert.Equal(Sales("TREND", 12 + m), CDbl(trend2023(m)("UNITS")), 1)
+        Next
+        Assert.True(f("SEASON").TrueForAll(Function(r) CDate(r("DATEBUCKET")).Year = 2025))
+    End Sub
+
+    ''' <summary>User management: the owner limits a user the forecast is shared with to some customers; that user's
+    ''' WHERE (which the document, the start page and the error report add to their queries) keeps to them, and the
+    ''' owner, known to the web service, is not limited.</summary>
+    <Fact>
+    Public Sub ASharedUserIsLimitedToTheValuesTheOwnerChose()
+        Dim def As ForecastDefinition = Definition(12, "TREND")
+        Generate(def)
+        S.Exec("INSERT INTO OBJECTS (OBJECT_ID, OBJECT_TYPE, PATH, NAME, OWNER_ID) VALUES (@p0, 'APPLICATIONDOC', @p1, 'Plan', @p2)",
+               CInt(def.Id.Substring(1)), "/Applications/DEMANDPLANNING/admin/Plan" & def.Id & ".xml", S.AdminId)
+        Dim owner As New ForecastDataSlicesFunctions(S.Url, S.Sep, def.ForecastConnectionObject, "admin", S.AdminId)
+        owner.DataSlices.SetValues(def.Id, 2, "planner", "CUSTOMER", New ArrayList From {"C1", "C2"})
+        owner.SaveData(def.Id, "2")
+        owner.Cleanup()
+        Dim planner As New ForecastDataSlicesFunctions(S.Url, S.Sep, def.ForecastConnectionObject, "planner", 2)
+        planner.LoadData(def.Id, 2)
+        Assert.Equal("(CUSTOMER IN ('C1', 'C2'))", planner.BuildWHEREClause(def.Id, 2, "planner"))
+        Assert.Equal("", planner.BuildWHEREClause(def.Id, S.AdminId, "admin"))
+        planner.Cleanup()
+        Assert.Empty(m_Shown)
     End Sub
 
     Private Shared Function RunModel(ByVal model As ForecastLogic.ForecastModels, ByVal history() As Double, ByVal exsm As ForecastLogic.ExponentialSmoothingTypes, ByVal vsm As ForecastLogic.VerySimpleModelTypes, ByRef log As String) As Double()
@@ -187,6 +254,11 @@ Public Class ForecastTests
         Dim p As PriceClass = pl.GetPrice("c1", "trend", New Date(2015, 6, 1))
         Assert.Equal(2.5D, p.SellingPrice)
         Assert.Null(pl.GetPrice("c1", "trend", New Date(2023, 6, 1)))
+
+        ' Save As copies a list under a new name; Delete removes only that one.
+        Assert.Equal(3, pl.DuplicatePriceList("FROMHISTORY", "PROMO"))
+        pl.DeletePriceList("FROMHISTORY")
+        Assert.Equal(New ArrayList From {"PROMO"}, pl.GetUniquePriceListNames())
         pl.Cleanup()
     End Sub
 
