@@ -240,7 +240,7 @@ Public Class ForecastTests
     End Sub
 
     ''' <summary>A price list made from the forecast's history prices each customer and item at its mean dollars per
-    ''' unit over the range the code gives it (2000 to 2020); a date outside it has no price.</summary>
+    ''' unit over the range the code gives it (2000 to 2020); a date outside it has no price, and is a pricing error.</summary>
     <Fact>
     Public Sub PriceListFromHistoryPricesEachItem()
         Dim def As ForecastDefinition = Definition(12, "TREND", "SEASON", "INTERM")
@@ -260,6 +260,22 @@ Public Class ForecastTests
         pl.DeletePriceList("FROMHISTORY")
         Assert.Equal(New ArrayList From {"PROMO"}, pl.GetUniquePriceListNames())
         pl.Cleanup()
+
+        ' Pricing errors: a forecast shown in dollars is priced cell by cell; a month the list does not cover becomes
+        ' 0 and is reported.
+        def.PriceList = "PROMO"
+        def.LastMeasureSelected = "Dollars"
+        Dim dt As New DataTable("FORECAST")
+        dt.Columns.Add("CUSTOMER")
+        dt.Columns.Add("PRODUCT")
+        dt.Columns.Add("20150101", GetType(Decimal))
+        dt.Columns.Add("20230101", GetType(Decimal))
+        dt.Rows.Add("C1", "TREND", 10D, 10D)
+        Dim gen As New ForecastGenerator(def, def.ForecastConnectionObject)
+        Dim errors As DataTable = gen.ApplyMeasureConversion(dt, New ArrayList From {"20150101", "20230101"}, Worker(), True)
+        gen.CleanUp()
+        Assert.Equal(New Object() {"C1", "TREND", 25D, 0D}, dt.Rows(0).ItemArray)
+        Assert.Equal(New Object() {"C1", "TREND", New Date(2023, 1, 1), "No Price record found, unable to calculate dollars"}, errors.Rows.Cast(Of DataRow).Single().ItemArray)
     End Sub
 
 End Class
