@@ -182,13 +182,6 @@ Partial Public Class ForecastDocumentUI
         m.Tag = rowDrillDownDataSource
         menu.Items.Add(m)
 
-        ' A row's value can also be moved by an amount, spread over its cells (AdjustByValue_Click).
-        If blnIsDimRow Then
-          m = New DXMenuItem("Adjust by Value", AddressOf AdjustByValue_Click)
-          m.Tag = rowDrillDownDataSource
-          menu.Items.Add(m)
-        End If
-
       End If
 
     Catch ex As Exception
