@@ -182,6 +182,36 @@ Public Class ForecastTests
         Assert.True(f("SEASON").TrueForAll(Function(r) CDate(r("DATEBUCKET")).Year = 2025))
     End Sub
 
+    ''' <summary>Add Items: an item entered in ForecastAddItems goes into the forecast with a row for each of its date
+    ''' buckets; an item the forecast already holds is refused, and nothing is added until it is taken out.</summary>
+    <Fact>
+    Public Sub AddItemsPutsANewItemIntoEachDateBucket()
+        Dim def As ForecastDefinition = Definition(24, "TREND")
+        Dim gen As ForecastGeneratorRw = NewGenerator(def)
+        Using f As New ForecastAddItems(def, def.ForecastConnectionObject)
+            f.Show()
+            Dim items As DataTable = Field(Of DataTable)(f, "m_DataTable")
+            Dim added As DataRow = items.Rows(0)
+            added("CUSTOMER") = "C1"
+            added("PRODUCT") = "NEWITEM"
+            Dim known As DataRow = items.Rows.Add()
+            known("CUSTOMER") = "C1"
+            known("PRODUCT") = "TREND"
+            Dim ok As DevExpress.XtraEditors.SimpleButton = Find(Of DevExpress.XtraEditors.SimpleButton)(f, "btnOK")
+            ok.PerformClick()
+            Assert.True(PumpUntil(Function() m_Shown.Count > 0, 10))
+            Assert.Equal({"OK", "Record already exists"}, {added("STATUS"), known("STATUS")})
+            Assert.False(f.Status)
+            m_Shown.Clear()
+            known.Delete()
+            ok.PerformClick()
+            Assert.True(f.Status)
+        End Using
+        Dim rowsAfter As Dictionary(Of String, List(Of DataRow)) = Rows(gen)
+        gen.CleanUp()
+        Assert.Equal(rowsAfter("TREND").Select(Function(r) r("DATEBUCKET")), rowsAfter("NEWITEM").Select(Function(r) r("DATEBUCKET")))
+    End Sub
+
     ''' <summary>User management: the owner limits a user the forecast is shared with to some customers; that user's
     ''' WHERE (which the document, the start page and the error report add to their queries) keeps to them, and the
     ''' owner, known to the web service, is not limited.</summary>
