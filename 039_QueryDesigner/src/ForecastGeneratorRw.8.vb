@@ -332,7 +332,7 @@ Partial Public Class ForecastGeneratorRw
                         GroupValues.Append(MajorStr)
                         GroupValues.Append(LogString)
 
-                        WhereBuilder.Append(MajorStr)
+                        WhereBuilder.Append(JoinStr)
                         WhereBuilder.Append(FS.WrapColumnNameForSQL(Def.GroupFields.Item(Idx), m_ConnObject.ConnectionType))
                         WhereBuilder.Append(" = ")
                         WhereBuilder.Append(LogString)
@@ -360,7 +360,7 @@ Partial Public Class ForecastGeneratorRw
                     EventsData = Nothing
 
                     Try
-                        EventsData = GetEventsPivotDataForGeneration(WHEREClause, FirstPeriodOfActualData, ForecastEndDate, History_Sample_Size, lSafeStr)
+                        EventsData = GetEventsPivotDataForGeneration(lcode, FirstPeriodOfActualData, ForecastEndDate, History_Sample_Size, lSafeStr)
 
                     Catch ex As System.Exception
                         Log &= "ERROR: GetEventsPivotDataForGeneration" & vbCrLf

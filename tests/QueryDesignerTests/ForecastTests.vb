@@ -74,6 +74,8 @@ Public Class ForecastTests
         Select Case product
             Case "TREND" : Return 100.5 + 5 * m
             Case "SEASON" : Return 200 + 80 * Math.Sin(2 * Math.PI * m / 12)
+            Case "PLAIN" : Return 100
+            Case "PROMO" : Return If(m = 2 OrElse m = 15 OrElse m = 26, 150, 100)
             Case Else : Return If(m Mod 4 = 1, 12, 0)
         End Select
     End Function
@@ -180,6 +182,29 @@ Public Class ForecastTests
             Assert.Equal(Sales("TREND", 12 + m), CDbl(trend2023(m)("UNITS")), 1)
         Next
         Assert.True(f("SEASON").TrueForAll(Function(r) CDate(r("DATEBUCKET")).Year = 2025))
+    End Sub
+
+    ''' <summary>Events: a promotion that lifted an item by 50 in the months marked with an event (managed as the
+    ''' document's Manage Events saves them) lifts the forecast month marked with it, and only that item's.</summary>
+    <Fact>
+    Public Sub AnEventLiftsTheForecastMonthItMarksForItsItemOnly()
+        Dim def As ForecastDefinition = Definition(36, "PLAIN", "PROMO")
+        Dim gen As ForecastGeneratorRw = NewGenerator(def)
+        Sqlite("forecast.db", String.Format("INSERT INTO {0}_FORECAST (CUSTOMER, PRODUCT, BSDP_JUL_DATE_GROUPING, BSDP_DATE_GROUPING, DATA_TYPE, RECORD_ID, EVENT_ID)" &
+               " SELECT CUSTOMER, PRODUCT, BSDP_JUL_DATE_GROUPING, BSDP_DATE_GROUPING, 'Event', RECORD_ID + 100000, 0 FROM {0}_FORECAST WHERE DATA_TYPE IN ('History', 'Forecast')", def.Id))
+        Dim errs As String = ""
+        Dim marks As DataTable = gen.GetEventsDataForEditor("", Date.MinValue, Date.MaxValue, errs)
+        For Each r As DataRow In marks.Rows
+            If CStr(r("PRODUCT")) = "PROMO" AndAlso {New Date(2022, 3, 1), New Date(2023, 4, 1), New Date(2024, 3, 1), New Date(2025, 4, 1)}.Contains(CDate(r("BSDP_DATE_GROUPING"))) Then r("EVENT_ID") = 1
+        Next
+        Assert.True(gen.UpdateEventData(marks, errs), errs)
+        gen.GenerateForecast(Worker(), ForecastGlobals.RunTypes.Generate, "", Date.MinValue)
+        Dim f As Dictionary(Of String, List(Of DataRow)) = Rows(gen)
+        gen.CleanUp()
+        For m As Integer = 0 To 11
+            Assert.Equal(If(m = 3, 150, 100), CDbl(f("PROMO")(m)("UNITS")), 1)
+            Assert.Equal(100, CDbl(f("PLAIN")(m)("UNITS")), 1)
+        Next
     End Sub
 
     ''' <summary>Add Items: an item entered in ForecastAddItems goes into the forecast with a row for each of its date
