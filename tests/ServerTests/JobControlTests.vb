@@ -49,7 +49,32 @@ Public Class JobControlTests
         Assert.False(result.CompileErrors.HasErrors, String.Join(vbLf, result.CompileErrors.Cast(Of CRCompilerError).Select(Function(e) e.ErrorText)))
     End Sub
 
-    Private Shared Function WaitFor(ByVal c As VISServer, ByVal Job As String, ByVal Status As String) As JobStatus
+    Private Shared m_PauseCompiled As Boolean
+
+    ''' <summary>
+    ''' A job of two programs, a pause and then an echo, saved and compiled once for the tests that run and control a job
+    ''' (stopped during the pause, it stops before the echo).
+    ''' </summary>
+    Friend Shared Function PauseJob(ByVal S As ServerFixture) As String
+        If Not m_PauseCompiled Then
+            Dim d As New XDocument With {.DesignName = "Pause", .AppDomain = "SharedDomain", .JobType = XDocument.JobTypes.SequenceJob}
+            Dim pause = CType(d.AddCRObjectIcon(Nothing, Nothing, False, "EXEC", 40, 20), ExecCRObjectIcon)
+            pause.Name = "Pause"
+            pause.Command = "/bin/sleep"
+            pause.CommandLineArguments = "3"
+            Dim echo = CType(d.AddCRObjectIcon(Nothing, Nothing, False, "EXEC", 40, 200), ExecCRObjectIcon)
+            echo.Name = "Echo"
+            echo.Command = "/bin/echo"
+            d.AddConnector(pause, echo)
+            Dim c As VISServer = S.Connect()
+            SaveAndCompile(S, c.GetJobsPath("SharedDomain") & "\", d)
+            c.Close()
+            m_PauseCompiled = True
+        End If
+        Return "Pause"
+    End Function
+
+    Friend Shared Function WaitFor(ByVal c As VISServer, ByVal Job As String, ByVal Status As String) As JobStatus
         Dim js As JobStatus = Nothing
         For i As Integer = 1 To 120
             js = c.GetJobStatus(Job, "SharedDomain")
@@ -93,5 +118,73 @@ Public Class JobControlTests
         Finally
             c.Close()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub JobIsScheduledAndUnscheduledAndItsLogCleared()
+        Dim job As String = PauseJob(S)
+        Dim c As VISServer = S.Connect()
+        Try
+            Assert.True(c.RunJob(job, "SharedDomain"))
+            Dim js As JobStatus = WaitFor(c, job, "Finished")
+            Assert.Contains("Job " & job & " finished", c.GetJobLogEvents(job, "SharedDomain").Cast(Of LogEvent).Select(Function(e) e.LogEventMessage))
+
+            Dim world As New CRAdmin.CRAdmin.CRJobWorld(job, js.JobPath, "SharedDomain", S.Base & "\")
+            Dim at As Date = Date.Today.AddDays(1).AddHours(6)
+            Dim plan As New SchedulerObject With {.JobName = job, .SchedulerPath = world.SchedulerPath,
+                .SchedulerObj = New Schedule With {.JobName = job, .JobPath = world.JobPath, .JobType = "BISJOB", .ScheduledBy = "administrator",
+                    .rdoEvery = True, .lstDays = "Monday,Friday", .txtRunAt = at, .NextRun = at}}
+            Assert.Equal("OK", c.SaveSchedule(plan))
+            Dim saved As SchedulerObject = c.GetSchedule(job, "BISJOB", "administrator", world.SchedulerPath)
+            Assert.Equal(world.JobPath, saved.SchedulerObj.JobPath)
+            Assert.Equal("Monday,Friday", saved.SchedulerObj.lstDays)
+            Assert.Equal(at, saved.SchedulerObj.txtRunAt)
+            Assert.Equal("OK", c.ClearSchedule(job, "BISJOB", "administrator", world.SchedulerPath))
+            Assert.Null(c.GetSchedule(job, "BISJOB", "administrator", world.SchedulerPath))
+
+            ' The log viewer's Clear Log sends the job's log file and name; the reply is what is left of the log.
+            Dim left = CType(S.Ask("ADMIN_CLEARJOBLOG", New CRSimpleMessage(world.LogFileName) With {.UDF1 = job}, "PROCESSREQUESTLOG"), CRAdmin.CRAdmin.CRLogEventCollection)
+            Assert.Equal(0, left.Count)
+            Assert.Empty(c.GetJobLogEvents(job, "SharedDomain"))
+        Finally
+            c.Close()
+        End Try
+    End Sub
+
+    ''' <summary>What the designer's run dialog asks before a run: the job is compiled, its status, a new unique id.</summary>
+    <Fact>
+    Public Sub ValidationInfoTellsACompiledJobFromOneNeverCompiled()
+        Dim job As String = PauseJob(S)
+        Dim c As VISServer = S.Connect()
+        Dim jobs As String = c.GetJobsPath("SharedDomain") & "\"
+        Dim domain As String = c.GetAppDomains().Cast(Of ApplicationDomain).First(Function(d) d.ApplicationDomainName = "SharedDomain").FilePath
+        c.Close()
+        Dim ask = Function(name As String) CType(S.Ask("ADMIN_REQUESTJOBVALIDATIONINFO", New JobValidationInfo With {.JobName = name, .JobFilename = jobs & name & ".xml",
+            .AppDomain = "SharedDomain", .AppDomainPath = domain}, "PROCESSJOBVALIDATIONINFO"), JobValidationInfo)
+        Dim compiled As JobValidationInfo = ask(job)
+        Assert.True(compiled.FileExists)
+        Assert.Contains(compiled.CurrentStatus, {"Ready", "Finished"})
+        Dim never As JobValidationInfo = ask("NeverCompiled")
+        Assert.False(never.FileExists)
+        Assert.True(CLng(never.UniqueId) > CLng(compiled.UniqueId))
+    End Sub
+
+    ''' <summary>A saved design opened from the server comes with the date its job was compiled, and its save and compile stamps.</summary>
+    <Fact>
+    Public Sub DesignOpensWithItsCompileDateAndStamps()
+        Dim job As String = PauseJob(S)
+        Dim c As VISServer = S.Connect()
+        Dim design As String = c.GetJobsPath("SharedDomain") & "\" & job & ".xml"
+        c.Close()
+        Dim opened = CType(S.Ask("FILEIO_PROCESSOPENDESIGN", New RemoteDesignObject With {.FilePath = design, .AppDomainName = "SharedDomain", .JobName = job},
+                                 "PROCESSOPENDESIGN"), RemoteDesignObject)
+        Assert.Equal(File.ReadAllText(design.Replace("\", "/")), Text.Encoding.UTF8.GetString(opened.MemStream.ToArray))
+        Assert.Equal(Format(File.GetLastWriteTime(Path.Combine(S.Base, "SharedDomain", "Jobs", "crj_" & job, job & ".exe")), "MMM dd, yyyy - hh:mm:ss tt"), opened.EXEFileDate)
+
+        Dim stamps = CType(S.Ask("FILEIO_GETJOBDATESTAMPS", New CRSimpleMessage(design) With {.UDF1 = "SharedDomain"}, "PROCESSGETJOBDATESTAMPS"), CRSimpleMessage)
+        Assert.StartsWith("Last Saved on: ", stamps.Message)
+        Assert.DoesNotContain("Unknown", stamps.Message)
+        Assert.DoesNotContain("Not Compiled", stamps.UDF1)
+        Assert.Equal("Last compiled on: Not Compiled", CType(S.Ask("FILEIO_GETJOBDATESTAMPS", New CRSimpleMessage(design.Replace(job & ".xml", "NeverCompiled.xml")) With {.UDF1 = "SharedDomain"}, "PROCESSGETJOBDATESTAMPS"), CRSimpleMessage).UDF1)
     End Sub
 End Class
