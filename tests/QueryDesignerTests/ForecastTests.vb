@@ -22,8 +22,9 @@ End Class
 
 ''' <summary>
 ''' 039's forecasting over the FpLib engine stand-in: ForecastLogic, the generator of the forecast document
-''' (ForecastGeneratorRw) and the price list functions, on sales series made here in SQLite (a trend, a season and an
-''' intermittent item, 36 months from January 2022) with the forecast database's CALENDAR script that ships with 039.
+''' (ForecastGeneratorRw) with its reforecast, events and added items, the price list functions and pricing errors,
+''' and the user management's data slices, on sales series made here in SQLite (a trend, a season, an intermittent
+''' item, a promoted one, 36 months from January 2022) with the forecast database's CALENDAR script that ships with 039.
 ''' </summary>
 Public Class ForecastTests
     Implements IDisposable, IClassFixture(Of ForecastTests.Service)
