@@ -29,6 +29,7 @@ Public Class GenericTableEditorFunctions
     Private m_Fields As FileStructureCollection
     Private m_IgnoreDatabaseFields As New ArrayList
     Private m_CrossRef As New DataTableColumnCrossReferenceCollection
+    Private m_DateFormat As String
 
     Public Property Trace As Boolean
     Public Property UserName As String = ""
@@ -237,8 +238,8 @@ Public Class GenericTableEditorFunctions
 
     ''' <summary>
     ''' Writes the table's pending changes in one transaction and returns the log; a log starting
-    ''' with "ERROR" means nothing was written. DateFormat is kept for the callers' signature: the
-    ''' dates go to the database as date values.
+    ''' with "ERROR" means nothing was written. The dates go to the database as date values; SQLite,
+    ''' which keeps them as text, gets them in DateFormat, the form the rest of the program writes them in.
     ''' </summary>
     Public Function Save(ByVal dt As DataTable, ByVal DateFormat As String, _
                          Optional ByVal DefaultValues As GridFieldDefaultValueCollection = Nothing, _
@@ -248,6 +249,7 @@ Public Class GenericTableEditorFunctions
         If dt Is Nothing Then Return "OK"
         Dim changes As DataTable = dt.GetChanges()
         If changes Is Nothing Then Return "OK"
+        m_DateFormat = DateFormat
         Try
             Dim total As Integer = changes.Rows.Count
             Dim done As Integer = 0
@@ -430,7 +432,9 @@ Public Class GenericTableEditorFunctions
             For i As Integer = 0 To prms.Length - 1
                 Dim p As DbParameter = cmd.CreateParameter()
                 p.ParameterName = ParamName(i).TrimStart("?"c)
-                p.Value = If(prms(i), DBNull.Value)
+                Dim v As Object = If(prms(i), DBNull.Value)
+                If m_ConnectionType = ConnectionTypes.SqlLite AndAlso TypeOf v Is Date AndAlso Not String.IsNullOrEmpty(m_DateFormat) Then v = Format(CDate(v), m_DateFormat)
+                p.Value = v
                 cmd.Parameters.Add(p)
             Next
         End If

@@ -134,6 +134,12 @@ Public Class ForecastTests
         Return result
     End Function
 
+    ''' <summary>The forecast's document on the web service, owned by admin (each test's forecast database starts its ids anew).</summary>
+    Private Sub OwnedByAdmin(ByVal def As ForecastDefinition)
+        S.Exec("INSERT OR REPLACE INTO OBJECTS (OBJECT_ID, OBJECT_TYPE, PATH, NAME, OWNER_ID) VALUES (@p0, 'APPLICATIONDOC', @p1, 'Plan', @p2)",
+               CInt(def.Id.Substring(1)), "/Applications/DEMANDPLANNING/admin/Plan" & def.Id & ".xml", S.AdminId)
+    End Sub
+
     ''' <summary>Generates the forecast; the forecast units by item.</summary>
     Private Function Generate(ByVal def As ForecastDefinition) As Dictionary(Of String, List(Of Double))
         Dim gen As ForecastGeneratorRw = NewGenerator(def)
@@ -208,6 +214,42 @@ Public Class ForecastTests
         Next
     End Sub
 
+    ''' <summary>Save: an adjustment line added in the forecast document is saved into the month it belongs to, in the
+    ''' form the generator writes months, so the error report and the start page, which select and group by month,
+    ''' count it there.</summary>
+    <Fact>
+    Public Sub ASavedAdjustmentLineCountsInItsMonth()
+        Dim def As ForecastDefinition = Definition(24, "TREND")
+        NewGenerator(def).CleanUp()
+        OwnedByAdmin(def)
+        def.WebServiceURL = S.Url
+        def.UserId = S.AdminId
+        Using doc As New ForecastDocumentUI(def, def.ForecastConnectionObject, S.Sep)
+            doc.Show()
+            Dim lines As DataTable = Nothing
+            Assert.True(PumpUntil(Function()
+                                      lines = Field(Of DataTable)(doc, "m_DataTable")
+                                      Return lines IsNot Nothing AndAlso lines.PrimaryKey.Length > 0
+                                  End Function, 30))
+            Dim adj As DataRow = lines.NewRow()
+            adj.ItemArray = lines.Select("DATATYPE = 'Forecast'", "DATEBUCKET")(0).ItemArray
+            adj("DATATYPE") = ForecastDocumentUI.AdjustmentPrefix & "Allocation Adjustment"
+            adj("UNITS") = 10D
+            adj("RECORDID") = -1
+            adj("PK__RECORD_ID") = -1
+            lines.Rows.Add(adj)
+            doc.SaveData()
+        End Using
+        Dim months As New DataTable
+        Using cn As New Data.SQLite.SQLiteConnection("Data Source=" & def.ForecastConnectionObject.Server),
+              da As New Data.SQLite.SQLiteDataAdapter("SELECT DATA_TYPE, SUM(UNITS) FROM " & def.Id & "_FORECAST WHERE BSDP_DATE_GROUPING = '2024-01-01' GROUP BY DATA_TYPE ORDER BY DATA_TYPE", cn)
+            da.Fill(months)
+        End Using
+        Assert.Equal({"   > Allocation Adjustment", "Forecast"}, months.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+        Assert.Equal(10D, CDec(months.Rows(0)(1)))
+        Assert.Empty(m_Shown)
+    End Sub
+
     ''' <summary>Add Items: an item entered in ForecastAddItems goes into the forecast with a row for each of its date
     ''' buckets; an item the forecast already holds is refused, and nothing is added until it is taken out.</summary>
     <Fact>
@@ -245,8 +287,7 @@ Public Class ForecastTests
     Public Sub ASharedUserIsLimitedToTheValuesTheOwnerChose()
         Dim def As ForecastDefinition = Definition(12, "TREND")
         Generate(def)
-        S.Exec("INSERT INTO OBJECTS (OBJECT_ID, OBJECT_TYPE, PATH, NAME, OWNER_ID) VALUES (@p0, 'APPLICATIONDOC', @p1, 'Plan', @p2)",
-               CInt(def.Id.Substring(1)), "/Applications/DEMANDPLANNING/admin/Plan" & def.Id & ".xml", S.AdminId)
+        OwnedByAdmin(def)
         Dim owner As New ForecastDataSlicesFunctions(S.Url, S.Sep, def.ForecastConnectionObject, "admin", S.AdminId)
         owner.DataSlices.SetValues(def.Id, 2, "planner", "CUSTOMER", New ArrayList From {"C1", "C2"})
         owner.SaveData(def.Id, "2")
