@@ -128,6 +128,7 @@ Public Class MainForm
     Private Sub UpdateMainInterface(ByVal sender As Object, ByVal IsOwner As Boolean)
         Dim forecastOpen As Boolean = TypeOf sender Is ForecastDocumentUI
         mnuForecastGenerate.Enabled = forecastOpen AndAlso IsOwner
+        mnuForecastAddItems.Enabled = forecastOpen AndAlso IsOwner
         mnuForecastUsers.Enabled = forecastOpen AndAlso IsOwner
         mnuForecastPriceLists.Enabled = forecastOpen
         mnuForecastErrorReport.Enabled = forecastOpen
@@ -334,10 +335,21 @@ Public Class MainForm
     Private Sub mnuForecastGenerate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuForecastGenerate.Click
         Dim doc As ForecastDocumentUI = ActiveForecast()
         If doc Is Nothing Then Return
-        Dim f As New ForecastBuilderUI(doc.ForecastDefinition, m_ForecastConnObject, ForecastGlobals.RunTypes.Generate)
+        ' The document's own generator (ForecastGeneratorRw, its _FORECAST rows); ForecastBuilderUI's generator rebuilds
+        ' that table in the column layout of the workbooks' forecasts.
+        Dim f As New ForecastBuilderUIrw(doc.ForecastDefinition, m_ForecastConnObject, ForecastGlobals.RunTypes.Generate)
         f.StartOnLoad = True
         f.ShowDialog()
         doc.ReloadData(True, True)
+    End Sub
+
+    ''' <summary>New items (ForecastAddItems) go into the forecast in the front window, one row for each of its date buckets.</summary>
+    Private Sub mnuForecastAddItems_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuForecastAddItems.Click
+        Dim doc As ForecastDocumentUI = ActiveForecast()
+        If doc Is Nothing Then Return
+        Dim f As New ForecastAddItems(doc.ForecastDefinition, m_ForecastConnObject)
+        f.ShowDialog()
+        If f.Status Then doc.ReloadData(True, True)
     End Sub
 
     Private Sub mnuForecastPriceLists_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuForecastPriceLists.Click
