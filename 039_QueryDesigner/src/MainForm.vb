@@ -65,6 +65,15 @@ Public Class MainForm
         ac.Cleanup()
     End Sub
 
+    ''' <summary>
+    ''' The forecast entries follow the front window also when it comes to the front because another closed (Mono raises
+    ''' no Activated for it then, and the entries stayed on with no forecast in front).
+    ''' </summary>
+    Private Sub MainForm_MdiChildActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MdiChildActivate
+        Dim doc As ForecastDocumentUI = ActiveForecast()
+        UpdateMainInterface(doc, doc IsNot Nothing AndAlso doc.IsOwner)
+    End Sub
+
     Private Sub ShowChild(ByVal f As System.Windows.Forms.Form)
         f.MdiParent = Me
         f.Show()
