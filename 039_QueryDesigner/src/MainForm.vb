@@ -66,10 +66,10 @@ Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' The forecast entries follow the front window also when it comes to the front because another closed (Mono raises
-    ''' no Activated for it then, and the entries stayed on with no forecast in front).
+    ''' The forecast entries follow the front window when their menu opens: Mono raises no Activated for a child that
+    ''' comes to the front because another closed or from the Window list, and the entries stayed as the last one left them.
     ''' </summary>
-    Private Sub MainForm_MdiChildActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MdiChildActivate
+    Private Sub mnuForecasts_DropDownOpening(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuForecasts.DropDownOpening
         Dim doc As ForecastDocumentUI = ActiveForecast()
         UpdateMainInterface(doc, doc IsNot Nothing AndAlso doc.IsOwner)
     End Sub
