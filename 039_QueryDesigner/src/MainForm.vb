@@ -65,6 +65,15 @@ Public Class MainForm
         ac.Cleanup()
     End Sub
 
+    ''' <summary>
+    ''' The forecast entries follow the front window when their menu opens: Mono raises no Activated for a child that
+    ''' comes to the front because another closed or from the Window list, and the entries stayed as the last one left them.
+    ''' </summary>
+    Private Sub mnuForecasts_DropDownOpening(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuForecasts.DropDownOpening
+        Dim doc As ForecastDocumentUI = ActiveForecast()
+        UpdateMainInterface(doc, doc IsNot Nothing AndAlso doc.IsOwner)
+    End Sub
+
     Private Sub ShowChild(ByVal f As System.Windows.Forms.Form)
         f.MdiParent = Me
         f.Show()
