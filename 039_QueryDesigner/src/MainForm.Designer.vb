@@ -27,6 +27,11 @@ Partial Class MainForm
         Me.mnuExit = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuWorlds = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuWorldDesigner = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuOpenWorld = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuSaveWorld = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuSaveWorldAs = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuImportWorld = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuExportWorld = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuQueries = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuQueryWizard = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuQueryBuilder = New System.Windows.Forms.ToolStripMenuItem
@@ -98,7 +103,7 @@ Partial Class MainForm
         '
         'mnuWorlds
         '
-        Me.mnuWorlds.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuWorldDesigner})
+        Me.mnuWorlds.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuWorldDesigner, Me.mnuOpenWorld, Me.mnuSaveWorld, Me.mnuSaveWorldAs, Me.mnuImportWorld, Me.mnuExportWorld})
         Me.mnuWorlds.Name = "mnuWorlds"
         Me.mnuWorlds.Text = "&Worlds"
         '
@@ -106,6 +111,31 @@ Partial Class MainForm
         '
         Me.mnuWorldDesigner.Name = "mnuWorldDesigner"
         Me.mnuWorldDesigner.Text = "&World Designer"
+        '
+        'mnuOpenWorld
+        '
+        Me.mnuOpenWorld.Name = "mnuOpenWorld"
+        Me.mnuOpenWorld.Text = "&Open World..."
+        '
+        'mnuSaveWorld
+        '
+        Me.mnuSaveWorld.Name = "mnuSaveWorld"
+        Me.mnuSaveWorld.Text = "&Save World"
+        '
+        'mnuSaveWorldAs
+        '
+        Me.mnuSaveWorldAs.Name = "mnuSaveWorldAs"
+        Me.mnuSaveWorldAs.Text = "Save World &As..."
+        '
+        'mnuImportWorld
+        '
+        Me.mnuImportWorld.Name = "mnuImportWorld"
+        Me.mnuImportWorld.Text = "&Import World File..."
+        '
+        'mnuExportWorld
+        '
+        Me.mnuExportWorld.Name = "mnuExportWorld"
+        Me.mnuExportWorld.Text = "&Export World File..."
         '
         'mnuQueries
         '
@@ -318,6 +348,11 @@ Partial Class MainForm
     Friend WithEvents mnuExit As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuWorlds As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuWorldDesigner As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuOpenWorld As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSaveWorld As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSaveWorldAs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuImportWorld As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuExportWorld As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuQueries As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuQueryWizard As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuQueryBuilder As System.Windows.Forms.ToolStripMenuItem

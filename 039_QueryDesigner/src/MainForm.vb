@@ -184,6 +184,7 @@ Public Class MainForm
                 End If
                 Dim f As WorldDesigner = NewWorldDesigner()
                 f.LoadDocument(world.WorldXML)
+                f.Tag = SourcePath
             Case BlueSkyOpenSaveForm.ServerAreas.PerformanceBooks
                 Dim id As Integer = GetObjectIdFromPath(SourcePath, Area)
                 If id >= 0 Then ShowChild(New PerformanceBookDesigner(id, m_WebServiceURL))
@@ -225,7 +226,20 @@ Public Class MainForm
         Close()
     End Sub
 
+    ''' <summary>040's database tree, docked at the left while world designers are open: its tables are dragged onto a
+    ''' world's diagram.</summary>
+    Private m_DatabaseTree As BrasaZa.DBTreeView
+
+    ''' <summary>A world designer; its Tag keeps the world's server path once it has one.</summary>
     Private Function NewWorldDesigner() As WorldDesigner
+        If m_DatabaseTree Is Nothing Then
+            m_DatabaseTree = New BrasaZa.DBTreeView With {.Dock = DockStyle.Left, .Width = 280}
+            Dim split As New Splitter With {.Dock = DockStyle.Left}
+            Controls.Add(m_DatabaseTree)
+            Controls.Add(split)
+            Controls.SetChildIndex(m_DatabaseTree, 0)
+            Controls.SetChildIndex(split, 0)
+        End If
         Dim f As New WorldDesigner
         f.WebServiceURL = m_WebServiceURL
         ShowChild(f)
@@ -234,6 +248,61 @@ Public Class MainForm
 
     Private Sub mnuWorldDesigner_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuWorldDesigner.Click
         NewWorldDesigner()
+    End Sub
+
+    Private Sub mnuOpenWorld_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuOpenWorld.Click
+        Dim worldPath As String = SelectServerPath(BlueSkyOpenSaveForm.ServerAreas.World)
+        If worldPath <> "" Then OpenFileEvent(worldPath, BlueSkyOpenSaveForm.ServerAreas.World)
+    End Sub
+
+    Private Sub mnuSaveWorld_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSaveWorld.Click
+        Dim f As WorldDesigner = TryCast(ActiveMdiChild, WorldDesigner)
+        If f IsNot Nothing Then SaveWorld(f, TryCast(f.Tag, String))
+    End Sub
+
+    Private Sub mnuSaveWorldAs_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSaveWorldAs.Click
+        Dim f As WorldDesigner = TryCast(ActiveMdiChild, WorldDesigner)
+        If f IsNot Nothing Then SaveWorld(f, Nothing)
+    End Sub
+
+    ''' <summary>Saves the designer's world on the server at WorldPath; with none, asks where and gives the world a new id.</summary>
+    Private Sub SaveWorld(ByVal f As WorldDesigner, ByVal WorldPath As String)
+        Dim ws As LanreVex.LanreVexWebServices = NewWebService()
+        Dim doc As ERDocument = f.Document
+        If String.IsNullOrEmpty(WorldPath) Then
+            Dim dlg As New BlueSkyOpenSaveForm(BlueSkyOpenSaveForm.DialogTypes.SaveAs, m_WebServiceURL)
+            dlg.CurrentUserId = m_UserId
+            dlg.CurrentUserName = m_UserName
+            dlg.SelectedArea = BlueSkyOpenSaveForm.ServerAreas.World
+            dlg.ShowDialog()
+            If Not dlg.Status Then Return
+            WorldPath = dlg.FullPath
+            Dim uid As New GetUniqueId(ws.GetUniqueId(GenCert("GetUniqueId")), m_AppSeparator)
+            If uid.ReturnType <> ReturnTypes.OK Then
+                bsMessageBox(uid.ErrorMessage, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+                Return
+            End If
+            doc.Id = uid.UID
+            If doc.WorldName Is Nothing OrElse doc.WorldName.Trim = "" OrElse doc.WorldName = "Untitled" Then doc.WorldName = IO.Path.GetFileNameWithoutExtension(WorldPath)
+        End If
+        f.SyncronizeObjects()
+        Dim reply As New SaveQuery(ws.SaveWorld(doc.Id, WorldPath, doc.SerializeToXMLText(), False, doc.WorldName, doc.Description, m_UserId, Now.ToShortDateString, GenCert("SaveWorld")), m_AppSeparator)
+        If reply.ReturnType <> ReturnTypes.OK Then
+            bsMessageBox(reply.ErrorMessage, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+            Return
+        End If
+        f.Tag = WorldPath
+        f.WorldNameChanged(doc.WorldName)
+    End Sub
+
+    Private Sub mnuImportWorld_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuImportWorld.Click
+        Dim dlg As New OpenFileDialog With {.Filter = "XML Files (*.xml)|*.xml|All files (*.*)|*.*", .CheckFileExists = True}
+        If dlg.ShowDialog() = DialogResult.OK Then NewWorldDesigner().ImportWorld(dlg.FileName)
+    End Sub
+
+    Private Sub mnuExportWorld_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuExportWorld.Click
+        Dim f As WorldDesigner = TryCast(ActiveMdiChild, WorldDesigner)
+        If f IsNot Nothing Then f.ExportWorld()
     End Sub
 
     Private Sub mnuQueryWizard_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuQueryWizard.Click

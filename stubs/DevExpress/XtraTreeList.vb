@@ -223,6 +223,15 @@ Namespace DevExpress.XtraTreeList
             RaiseEvent CellValueChanged(Me, New CellValueChangedEventArgs(node, FocusedColumn, v.Value))
         End Sub
 
+        ''' <summary>With OptionsBehavior.DragNodes a node dragged with the mouse is dragged as itself (the TreeListNode).</summary>
+        Protected Overrides Sub OnItemDrag(e As ItemDragEventArgs)
+            MyBase.OnItemDrag(e)
+            If OptionsBehavior.DragNodes AndAlso TypeOf e.Item Is TreeListNode Then
+                SelectedNode = DirectCast(e.Item, TreeListNode)
+                DoDragDrop(e.Item, DragDropEffects.Copy Or DragDropEffects.Move)
+            End If
+        End Sub
+
         ''' <summary>Ends an edit in progress and keeps its text.</summary>
         Public Sub PostEditor()
             If SelectedNode IsNot Nothing AndAlso SelectedNode.IsEditing Then SelectedNode.EndEdit(False)
