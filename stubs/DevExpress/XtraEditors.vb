@@ -536,7 +536,8 @@ Namespace DevExpress.XtraEditors
             Dim item As CheckedListBoxItem = TryCast(MyBase.Items(ice.Index), CheckedListBoxItem)
             If item IsNot Nothing AndAlso Not item.Enabled AndAlso Not Adding Then ice.NewValue = ice.CurrentValue
             If item IsNot Nothing Then item.CheckState = ice.NewValue
-            RaiseEvent ItemCheck(Me, New Controls.ItemCheckEventArgs(ice.Index, ice.NewValue))
+            ' An item added in its check state is no check by the user: no ItemCheck.
+            If Not Adding Then RaiseEvent ItemCheck(Me, New Controls.ItemCheckEventArgs(ice.Index, ice.NewValue))
         End Sub
     End Class
 

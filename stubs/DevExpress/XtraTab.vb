@@ -156,7 +156,8 @@ Namespace DevExpress.XtraTab
 
         Protected Overrides Sub OnSelectedIndexChanged(e As EventArgs)
             MyBase.OnSelectedIndexChanged(e)
-            Dim prev As XtraTabPage = m_PrevPage
+            ' Until a page has been selected, the page shown is the first one.
+            Dim prev As XtraTabPage = If(m_PrevPage, If(MyBase.TabPages.Count > 0, TryCast(MyBase.TabPages(0), XtraTabPage), Nothing))
             m_PrevPage = SelectedTabPage
             RaiseEvent SelectedPageChanged(Me, New TabPageChangedEventArgs(prev, SelectedTabPage))
             If m_CloseMode <> ClosePageButtonShowMode.Default Then Invalidate()
