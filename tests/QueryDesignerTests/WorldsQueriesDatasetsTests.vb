@@ -1,0 +1,194 @@
+Imports System.Data
+Imports System.IO
+Imports System.Windows.Forms
+Imports MySqlConnector
+Imports Npgsql
+Imports NorteVo
+Imports QueryDesigner.Documents
+Imports QueryDesigner.QueryDesignObjects
+Imports Xunit
+Imports FileStructure = DBInstance.DatabaseClasses.FileStructure
+
+''' <summary>039's worlds, queries and datasets as its windows run them, against the web-service stand-in and, for a
+''' dataset, the CR job server: a world designed on MariaDB, a query on PostgreSQL built with a user's profile, a
+''' dataset of two SQLite queries joined over its cache.</summary>
+Public Class WorldsQueriesDatasetsTests
+    Implements IClassFixture(Of Service)
+
+    Private ReadOnly S As ServiceFixture
+    Private Const MariaDB As String = "Server=127.0.0.1;Database=crtest;Uid=crtest;Pwd=crtest"
+    Private Const PostgreSQL As String = "Host=127.0.0.1;Database=crtest;Username=crtest;Password=crtest"
+
+    ''' <summary>The web-service stand-in, with the test's provider registrations (039's App.config) read before its
+    ''' first call: under the test runner's application domain, Mono reads the configuration through its web configuration
+    ''' once the web service has been called, and the registrations of this assembly's config are then no longer found.</summary>
+    Public Class Service
+        Inherits ServiceFixture
+        Shared Sub New()
+            Common.DbProviderFactories.GetFactoryClasses()
+        End Sub
+    End Class
+
+    Public Sub New(ByVal fixture As Service)
+        S = fixture
+    End Sub
+
+    Private Shared Function Unique() As String
+        Return "QW" & Guid.NewGuid.ToString("N").Substring(0, 8).ToUpper
+    End Function
+
+    ''' <summary>Customers 1 Acme (North), 2 Bolt (South), 3 Cog (North); orders of 5 and 2 (Acme), 7 (Bolt), 1 (Cog).</summary>
+    Private Const Rows As String = "INSERT INTO {0}C VALUES (1, 'Acme', 'North'), (2, 'Bolt', 'South'), (3, 'Cog', 'North');" &
+        " INSERT INTO {0}O VALUES (10, 1, 5), (11, 1, 2), (12, 2, 7), (13, 3, 1)"
+    Private Const Tables As String = "CREATE TABLE {0}C (ID INT PRIMARY KEY, NAME VARCHAR(20), REGION VARCHAR(10));" &
+        " CREATE TABLE {0}O (ID INT PRIMARY KEY, CUSTOMER_ID INT, QTY INT)"
+
+    Private Shared Sub OnMariaDB(ByVal sql As String)
+        Using c As New MySqlConnection(MariaDB), cmd As New MySqlCommand(sql, c)
+            c.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Private Shared Sub OnPostgreSQL(ByVal sql As String)
+        Using c As New NpgsqlConnection(PostgreSQL), cmd As New NpgsqlCommand(sql, c)
+            c.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ''' <summary>A handler of a window, run as the click on its control runs it.</summary>
+    Private Shared Sub ClickOn(ByVal owner As Object, ByVal handler As String)
+        Dim m = owner.GetType.GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        m.Invoke(owner, {owner, If(m.GetParameters()(1).ParameterType Is GetType(EventArgs), EventArgs.Empty, Nothing)})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>A world of the customers and orders tables of a database (columns as the database wizard reads them),
+    ''' the orders joined to their customer, saved on the server as the Worlds menu saves it.</summary>
+    Private Function SaveWorld(ByVal name As String, ByVal connection As Global.DBInstance.DatabaseClasses.ConnectionObject) As ERDocument
+        Using f As New WorldDesigner With {.WebServiceURL = S.Url}
+            f.Show()
+            Dim world As ERDocument = f.Document
+            world.WorldName = name
+            world.Id = New Parsers.GetUniqueId(S.Proxy().GetUniqueId("c"), S.Sep).UID
+            ' The tables as a drop from the database tree adds them.
+            For Each t As String In {name & "C", name & "O"}
+                Dim dbi As New BrasaZa.DatabaseClasses.DBInstance(connection.BuildConnectString(False), connection.ConnectionType)
+                dbi.Connect()
+                Dim tbl As New BrasaZa.DatabaseClasses.TableObject With {.TableName = t, .SimpleTableName = t, .CanonicalTableName = t,
+                    .OriginalConnection = connection.Clone, .FileStructure = dbi.GetTableSchema(t)}
+                dbi.Close()
+                world.AddTableObject(tbl, 0, 0, Drawing.Color.Gray)
+            Next
+            ' PostgreSQL names its columns in lower case.
+            Dim column = Function(t As Integer, c As String) (From k As FileStructure In world.Tables(t).Table.FileStructure Where k.SimpleColumnName.ToUpper = c Select k.SimpleColumnName).First
+            world.AddJoin(world.Tables(1), column(1, "CUSTOMER_ID"), world.Tables(0), column(0, "ID"))
+            f.SyncronizeObjects()
+            Assert.Equal("[OK]", S.Proxy().SaveWorld(world.Id, S.Home & "\World\" & name & ".XML", world.SerializeToXMLText, False, name, "", S.AdminId, "", "c"))
+            Return world
+        End Using
+    End Function
+
+    ''' <summary>A query's field as the query builder's tree tags it: the world's field id and its alias.column.</summary>
+    Private Shared Function QueryField(ByVal world As ERDocument, ByVal table As Integer, ByVal column As String, ByVal action As String) As WorldTreeNode
+        Dim fs As FileStructure = world.Tables(table).Table.FileStructure.GetBySimpleColumnName(column)
+        Return New WorldTreeNode With {.NodeText = column, .NodeAction = action, .NodeTag = fs.Id & BrasaZa.Globals.MyTagDelimiter(0) & fs.QueryId}
+    End Function
+
+    <Fact>
+    Public Sub WorldDesigner_TablesOfTheDatabaseWizardJoinedSavedAndOpenedAgain()
+        Dim name As String = Unique()
+        OnMariaDB(String.Format(Tables, name))
+        Dim messages = AnswerMessageBoxes()
+        Try
+            Dim xml As String
+            Using f As New WorldDesigner With {.WebServiceURL = S.Url}
+                f.Show()
+                ' The reverse-engineering button's database wizard: MariaDB, its catalog, the two tables.
+                AnswerNext(Of BrasaZa.DatabaseWizard)(
+                    Sub(w)
+                        Dim wiz = Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1")
+                        Field(Of RadioButton)(w, "rdoMySQL").Checked = True
+                        wiz.Next()
+                        Field(Of Control)(w, "txtServer").Text = "127.0.0.1"
+                        Field(Of Control)(w, "txtUserName").Text = "crtest"
+                        Field(Of Control)(w, "txtPassword").Text = "crtest"
+                        Field(Of Control)(w, "txtCatalog").Text = "crtest"
+                        wiz.Next()
+                        Dim catalogs = Field(Of DevExpress.XtraEditors.ListBoxControl)(w, "lstCatalogs")
+                        catalogs.SelectedIndex = catalogs.FindStringExact("crtest")
+                        wiz.Next()
+                        Dim lst = Field(Of DevExpress.XtraEditors.ListBoxControl)(w, "lstTables")
+                        lst.SetSelected(lst.FindStringExact("crtest." & name & "C"), True)
+                        lst.SetSelected(lst.FindStringExact("crtest." & name & "O"), True)
+                        wiz.Next()
+                        wiz.Next()
+                    End Sub)
+                ClickOn(f, "btnReverseEngineer_Click")
+                Dim doc As ERDocument = f.Document
+                Assert.True(2 = doc.Tables.Count, String.Join("; ", messages))
+                Dim customers = doc.Tables.GetTableBySimpleTableName(name & "C"), orders = doc.Tables.GetTableBySimpleTableName(name & "O")
+                ' A field dropped on another field draws the join.
+                doc.AddJoin(orders, "CUSTOMER_ID", customers, "ID")
+                f.SyncronizeObjects()
+                doc.Id = New Parsers.GetUniqueId(S.Proxy().GetUniqueId("c"), S.Sep).UID
+                doc.WorldName = name
+                Assert.Equal("[OK]", S.Proxy().SaveWorld(doc.Id, S.Home & "\World\" & name & ".XML", doc.SerializeToXMLText, False, name, "", S.AdminId, "", "c"))
+            End Using
+            xml = New Parsers.GetWorld(S.Proxy().GetWorld(S.Home & "\World\" & name & ".XML", False, "c"), S.Sep).WorldXML
+            Using g As New WorldDesigner With {.WebServiceURL = S.Url}
+                g.Show()
+                g.LoadDocument(xml)
+                Dim doc As ERDocument = g.Document
+                Assert.Equal({name & "C", name & "O"}, From t As TableDesignObject In doc.Tables Order By t.Table.SimpleTableName Select t.Table.SimpleTableName)
+                Dim c = doc.Tables.GetTableBySimpleTableName(name & "C"), o = doc.Tables.GetTableBySimpleTableName(name & "O")
+                Assert.Equal(1, doc.Joins.Count)
+                Assert.Equal({o.Alias, c.Alias}, {doc.Joins(0).FromTableAlias, doc.Joins(0).ToTableAlias})
+                Assert.Equal({"ID", "NAME", "REGION"}, From k As FileStructure In c.Table.FileStructure Select k.SimpleColumnName)
+            End Using
+        Finally
+            OnMariaDB("DROP TABLE " & name & "O; DROP TABLE " & name & "C")
+        End Try
+    End Sub
+
+    Private Function NewUserWithProfile(ByVal world As ERDocument, ByVal column As String, ByVal value As String) As Integer
+        Dim user As Integer = CInt(S.Exec("INSERT INTO USERS (USER_NAME, PASSWORD) VALUES (@p0, 'x'); SELECT last_insert_rowid()", "u" & world.WorldName))
+        Dim role As Integer = CInt(S.Exec("INSERT INTO ROLES (ROLE_NAME, OBJECT_ADMINISTRATOR, OBJECT_DESIGNER, OBJECT_USER) VALUES (@p0, 0, 0, 1); SELECT last_insert_rowid()", "r" & world.WorldName))
+        S.Exec("INSERT INTO USER_ROLES VALUES (@p0, @p1)", user, role)
+        Dim profile As Integer = CInt(S.Exec("INSERT INTO PROFILES (PROFILE_NAME, WORLD_ID, TABLE_NAME, TABLE_ALIAS, COLUMN_NAME, OPERATOR, VALUE1) VALUES" &
+                                             " (@p0, @p1, @p2, @p3, @p4, '=', @p5); SELECT last_insert_rowid()", "p" & world.WorldName, world.Id,
+                                             world.Tables(0).Table.SimpleTableName, world.Tables(0).Alias, column, value))
+        S.Exec("INSERT INTO PROFILE_MEMBERS (PROFILE_ID, ROLE_ID) VALUES (@p0, @p1)", profile, role)
+        Return user
+    End Function
+
+    <Fact>
+    Public Sub Query_SavedOpenedBuiltWithTheUsersProfileAndRunOnItsWorld()
+        Dim name As String = Unique().ToLower
+        OnPostgreSQL(String.Format(Tables & "; " & Rows, name))
+        Try
+            Dim world As ERDocument = SaveWorld(name, New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.PostgreSQL,
+                .Server = "127.0.0.1", .Catalog = "crtest", .UserName = "crtest", .Password = "crtest"})
+            Dim ivan As Integer = NewUserWithProfile(world, "region", "'North'")
+            Dim query As New QueryDocument With {.Id = New Parsers.GetUniqueId(S.Proxy().GetUniqueId("c"), S.Sep).UID, .QueryName = name, .SourceId = world.Id,
+                .SourceType = QueryDocument.SourceTypes.WORLD, .SourceBindingLocale = QueryDocument.SourceLocale.WebService}
+            query.SelectedTree.Nodes.Add(QueryField(world, 0, "name", "GROUP"))
+            query.SelectedTree.Nodes.Add(QueryField(world, 1, "qty", "GROUP"))
+            Dim path As String = S.Home & "\Queries\" & name & ".XML"
+            S.Proxy().SaveQuery(query.Id, world.Id, "WORLD", path, query.SerializeToXMLText, False, name, "", S.AdminId, "", "c")
+
+            Dim mgr As New QueryDocumentManager
+            mgr.LoadDocument(New Parsers.GetQuery(S.Proxy().GetQuery(path, False, "c"), S.Sep).QueryXML)
+            Dim sql As String = mgr.BuildSQL(mgr.Document, S.Url, ivan, "u" & name, Nothing, False)
+            Dim c As String = world.Tables(0).Alias, o As String = world.Tables(1).Alias
+            Assert.Equal(String.Format("SELECT {0}.name as ""name"",{1}.qty as ""qty"" FROM {2}O {1}  INNER JOIN {2}C {0} ON {1}.customer_id = {0}.id" &
+                                       " WHERE ({0}.region = 'North') GROUP BY {0}.name,{1}.qty", c, o, name), sql)
+            Dim rows As DataTable = S.Proxy().RunQueryViaWorld(world.Id, sql, 60, "c").Tables(0)
+            Assert.Equal({"Acme:2", "Acme:5", "Cog:1"}, From r As DataRow In rows.Rows Select v = r(0) & ":" & r(1) Order By v)
+        Finally
+            OnPostgreSQL(String.Format("DROP TABLE {0}O; DROP TABLE {0}C", name))
+        End Try
+    End Sub
+
+End Class
