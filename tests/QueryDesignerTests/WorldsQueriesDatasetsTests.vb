@@ -6,6 +6,7 @@ Imports Npgsql
 Imports NorteVo
 Imports QueryDesigner.Documents
 Imports QueryDesigner.QueryDesignObjects
+Imports ZENTAVIOLogViewer = QueryDesigner.ZENTAVIOLogViewer
 Imports Xunit
 Imports FileStructure = DBInstance.DatabaseClasses.FileStructure
 
@@ -188,6 +189,92 @@ Public Class WorldsQueriesDatasetsTests
             Assert.Equal({"Acme:2", "Acme:5", "Cog:1"}, From r As DataRow In rows.Rows Select v = r(0) & ":" & r(1) Order By v)
         Finally
             OnPostgreSQL(String.Format("DROP TABLE {0}O; DROP TABLE {0}C", name))
+        End Try
+    End Sub
+
+    ''' <summary>The CR job server as a user starts it: 020's window on the service's ZENTAVIO port, its Run button clicked.</summary>
+    Private Function StartJobServer() As CRServer.CRServerForm
+        Dim ini As New CRServerInit.CR.CRServerInitFile
+        ini.ConfigSettings.DefaultPort = S.ZentavioPort.ToString
+        ini.ConfigSettings.AutoStart = False
+        ini.WriteConfigFile()
+        ini.Cleanup()
+        Dim server As New CRServer.CRServerForm
+        server.Show()
+        ClickOn(server, "lblRun_Click")
+        Return server
+    End Function
+
+    ''' <summary>A world query of some columns of one table, as the dataset builder's query wizard hands it to the canvas.</summary>
+    Private Function WorldQuery(ByVal world As ERDocument, ByVal table As Integer, ByVal ParamArray columns() As String) As QueryDocument
+        Dim q As New QueryDocument With {.QueryName = world.Tables(table).Table.SimpleTableName, .SourceId = world.Id,
+            .SourceType = QueryDocument.SourceTypes.WORLD, .SourceBindingLocale = QueryDocument.SourceLocale.WebService}
+        For Each c As String In columns
+            q.SelectedTree.Nodes.Add(QueryField(world, table, c, "GROUP"))
+        Next
+        Return q
+    End Function
+
+    <Fact>
+    Public Sub DatasetBuilder_TwoQueriesCompiledAndRunOnTheJobServerJoinedOverTheirCache()
+        Dim name As String = Unique()
+        Dim dbFile As String = Path.Combine(S.Folder, name & ".db")
+        Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & dbFile), cmd As New Mono.Data.Sqlite.SqliteCommand(String.Format(Tables & "; " & Rows, name), cn)
+            cn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim world As ERDocument = SaveWorld(name, New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.SqlLite, .Server = dbFile})
+        Dim cache As String = Path.Combine(S.Folder, "cache" & name) & "/"
+        Directory.CreateDirectory(cache)
+        Dim messages = AnswerMessageBoxes()
+        Dim server As CRServer.CRServerForm = StartJobServer()
+        Try
+            Using b As New QueryDesigner.DataSetBuilder(S.Url, S.AdminId, "admin") With {.CachePath = cache, .JobName = name}
+                b.Show()
+                ' Two world queries put on the canvas, the orders joined to their customer.
+                ClickOn(b, "btnNewQuery_ItemClick")
+                ClickOn(b, "btnNewQuery_ItemClick")
+                Dim doc As DatasetDocument = b.DatasetDoc
+                Dim customers As DatasetQuery = doc.DatasetArray(0), orders As DatasetQuery = doc.DatasetArray(1)
+                customers.QueryDoc = WorldQuery(world, 0, "NAME", "ID")
+                orders.QueryDoc = WorldQuery(world, 1, "CUSTOMER_ID", "QTY")
+                doc.AddConnector(orders, customers)
+                Dim join = doc.ConnectionArray(0)
+                join.JoinType = cLine.JoinTypes.InnerJoin
+                join.DatasetQueryJoinObject.Add(New DataSetQueryJoin With {.FromField = "CUSTOMER_ID", .ToField = "ID"})
+
+                ClickOn(b, "btnExecuteDataset_ItemClick")
+                Assert.True(PumpUntil(Function() b.LastResultsDataTable IsNot Nothing OrElse messages.Count > 0, 120), "no results")
+                Assert.True(b.LastResultsDataTable IsNot Nothing, String.Join("; ", messages))
+                Assert.Equal({"q2_CUSTOMER_ID", "q2_QTY", "q1_NAME", "q1_ID"}, From c As DataColumn In b.LastResultsDataTable.Columns Select c.ColumnName)
+                Assert.Equal({"1:2:Acme:1", "1:5:Acme:1", "2:7:Bolt:2", "3:1:Cog:3"}, From r As DataRow In b.LastResultsDataTable.Rows Select v = String.Join(":", r.ItemArray) Order By v)
+
+                ' A job that fails on the server (its table is gone) brings no cache down, and says so.
+                Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & dbFile), cmd As New Mono.Data.Sqlite.SqliteCommand("DROP TABLE " & name & "C", cn)
+                    cn.Open()
+                    cmd.ExecuteNonQuery()
+                End Using
+                doc.DownloadZENTAVIOLog = True
+                ClickOn(b, "btnExecuteDataset_ItemClick")
+                Assert.True(PumpUntil(Function() messages.Count > 0, 120), "no message")
+                Assert.Equal({"No data returned, please see the Log for the job status"}, messages)
+                ' The job's log in the ZENTAVIO log viewer: the failing query's entry, its text shown once focused.
+                Dim shown As String = Nothing
+                AnswerNext(Of ZENTAVIOLogViewer)(
+                    Sub(v)
+                        Dim view = Field(Of DevExpress.XtraGrid.Views.Grid.GridView)(v, "GridView1")
+                        For i As Integer = 0 To view.RowCount - 1
+                            If CStr(view.GetDataRow(i)("LogEventMessage")).Contains("q1 failed") Then view.FocusedRowHandle = i
+                        Next
+                        shown = Field(Of Control)(v, "txtLogText").Text
+                        v.Close()
+                    End Sub)
+                ClickOn(b, "btnViewLastLog_ItemClick")
+                Assert.Contains("no such table", shown)
+            End Using
+        Finally
+            ClickOn(server, "lblStop_Click")
+            server.Dispose()
         End Try
     End Sub
 
