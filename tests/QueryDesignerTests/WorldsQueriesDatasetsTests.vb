@@ -278,4 +278,37 @@ Public Class WorldsQueriesDatasetsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ErrorPaths_AnEmptyWorldHasNoConnectionToChangeAndAQueryWithNoFieldsTellsTheDatabasesError()
+        Dim messages = AnswerMessageBoxes()
+        Using f As New WorldDesigner With {.WebServiceURL = S.Url}
+            f.Show()
+            ClickOn(f, "btnDBConnection_Click")
+            Assert.True(PumpUntil(Function() messages.Count > 0, 10))
+            Assert.Equal("No tables exist in this World.  Please add at least one table first", messages(0))
+        End Using
+
+        Dim name As String = Unique()
+        OnMariaDB(String.Format(Tables & "; " & Rows, name))
+        Try
+            SaveWorld(name, New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.MySQL,
+                .Server = "127.0.0.1", .Catalog = "crtest", .UserName = "crtest", .Password = "crtest"})
+            messages = AnswerMessageBoxes()
+            Using host As New Form With {.Width = 900, .Height = 700}
+                Dim qb As New QueryDesigner.WorldQueryBuilder(S.Home & "\World\" & name & ".XML", QueryDocument.SourceLocale.WebService, Nothing) With {
+                    .Dock = DockStyle.Fill, .WebServiceDescriptor = S.Url, .AppSeparator = S.Sep, .RunAsUserId = S.AdminId, .RunAsUserName = "admin"}
+                host.Controls.Add(qb)
+                host.Show()
+                Application.DoEvents()
+                ' The run's timeout question answered, the query of no fields run on the world's database.
+                AnswerNext(Of QueryDesigner.NoteAndAskMaxTimeout)(Sub(d) ClickOn(d, "OkButton_Click"))
+                ClickOn(qb, "btnExecuteQuery_Click")
+                Assert.True(PumpUntil(Function() messages.Count > 0, 60), "no message")
+                Assert.Contains("error in your SQL syntax", messages(0))
+            End Using
+        Finally
+            OnMariaDB("DROP TABLE " & name & "O; DROP TABLE " & name & "C")
+        End Try
+    End Sub
+
 End Class
