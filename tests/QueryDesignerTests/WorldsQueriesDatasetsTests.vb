@@ -147,6 +147,7 @@ Public Class WorldsQueriesDatasetsTests
                 Assert.Equal(1, doc.Joins.Count)
                 Assert.Equal({o.Alias, c.Alias}, {doc.Joins(0).FromTableAlias, doc.Joins(0).ToTableAlias})
                 Assert.Equal({"ID", "NAME", "REGION"}, From k As FileStructure In c.Table.FileStructure Select k.SimpleColumnName)
+                Assert.Equal({"ID", "CUSTOMER_ID", "QTY"}, o.FieldsListBox.Items.Cast(Of Object).Select(Function(i) CStr(i)))
             End Using
         Finally
             OnMariaDB("DROP TABLE " & name & "O; DROP TABLE " & name & "C")
