@@ -167,12 +167,28 @@ Namespace DevExpress.XtraTab
         End Sub
         Public Sub EndInit() Implements ISupportInitialize.EndInit
         End Sub
+        ''' <summary>Every page in the order it was added, hidden ones (PageVisible = False) included: the page index
+        ''' counts them all.</summary>
+        Friend ReadOnly AllPages As New List(Of TabPage)
+
+        Protected Overrides Sub OnControlAdded(e As ControlEventArgs)
+            MyBase.OnControlAdded(e)
+            If TypeOf e.Control Is TabPage AndAlso Not AllPages.Contains(DirectCast(e.Control, TabPage)) Then AllPages.Add(DirectCast(e.Control, TabPage))
+        End Sub
+
+        Protected Overrides Sub OnControlRemoved(e As ControlEventArgs)
+            MyBase.OnControlRemoved(e)
+            Dim page As XtraTabPage = TryCast(e.Control, XtraTabPage)
+            If page Is Nothing OrElse page.PageVisible Then AllPages.Remove(TryCast(e.Control, TabPage))
+        End Sub
+
+        ''' <summary>The selected page's index among all pages, hidden ones included; a hidden page is not selected.</summary>
         Public Property SelectedTabPageIndex As Integer
             Get
-                Return SelectedIndex
+                Return If(SelectedTab Is Nothing, -1, AllPages.IndexOf(SelectedTab))
             End Get
             Set(value As Integer)
-                SelectedIndex = value
+                If value >= 0 AndAlso value < AllPages.Count AndAlso MyBase.TabPages.Contains(AllPages(value)) Then SelectedTab = AllPages(value)
             End Set
         End Property
     End Class
@@ -278,6 +294,9 @@ Namespace DevExpress.XtraTab
                         m_Owner.TabPages.Remove(Me)
                     End If
                 ElseIf m_Owner IsNot Nothing AndAlso Not m_Owner.TabPages.Contains(Me) Then
+                    ' Back in its place among the pages shown: after the shown pages that stand before it.
+                    Dim x As XtraTabControl = TryCast(m_Owner, XtraTabControl)
+                    If x IsNot Nothing Then m_Index = x.AllPages.TakeWhile(Function(p) p IsNot Me).Count(Function(p) m_Owner.TabPages.Contains(p))
                     m_Owner.TabPages.Insert(Math.Min(m_Index, m_Owner.TabPages.Count), Me)
                 End If
             End Set
