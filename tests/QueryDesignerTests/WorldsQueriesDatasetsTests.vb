@@ -80,11 +80,28 @@ Public Class WorldsQueriesDatasetsTests
                 Dim tbl As New BrasaZa.DatabaseClasses.TableObject With {.TableName = t, .SimpleTableName = t, .CanonicalTableName = t,
                     .OriginalConnection = connection.Clone, .FileStructure = dbi.GetTableSchema(t)}
                 dbi.Close()
+                ' The default aggregations the database wizard gives the tables of the database tree.
+                For Each k As FileStructure In tbl.FileStructure
+                    k.DefaultAggregation = If(k.GetGenericDataType = FileStructure.GenericDataTypes.Number, FileStructure.DefaultAggrFunctions.SUM, FileStructure.DefaultAggrFunctions.GROUP)
+                Next
                 world.AddTableObject(tbl, 0, 0, Drawing.Color.Gray)
             Next
             ' PostgreSQL names its columns in lower case.
             Dim column = Function(t As Integer, c As String) (From k As FileStructure In world.Tables(t).Table.FileStructure Where k.SimpleColumnName.ToUpper = c Select k.SimpleColumnName).First
             world.AddJoin(world.Tables(1), column(1, "CUSTOMER_ID"), world.Tables(0), column(0, "ID"))
+            ' A folder of every field, the fields dropped in as from the tables' lists.
+            Dim tree = Field(Of DevExpress.XtraTreeList.TreeList)(f, "WorldTree")
+            tree.FocusedNode = f.GetParentNode("Folders")
+            ClickOn(f, "btnNewFolder_Click")
+            Dim folder = f.GetParentNode("Folders").Nodes(0)
+            Dim pt = tree.PointToScreen(New Drawing.Point(folder.Bounds.X + 5, folder.Bounds.Y + 3))
+            For Each t As TableDesignObject In world.Tables
+                For Each k As FileStructure In t.Table.FileStructure
+                    Dim text As String = k.Id & BrasaZa.Globals.MyTagDelimiter(0) & k.QueryId & BrasaZa.Globals.MyTagDelimiter(0) & k.SimpleColumnName
+                    f.GetType.GetMethod("WorldTree_DragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f,
+                        {tree, New DragEventArgs(New DataObject(DataFormats.Text, text), 0, pt.X, pt.Y, DragDropEffects.Copy, DragDropEffects.Copy)})
+                Next
+            Next
             f.SyncronizeObjects()
             Assert.Equal("[OK]", S.Proxy().SaveWorld(world.Id, S.Home & "\World\" & name & ".XML", world.SerializeToXMLText, False, name, "", S.AdminId, "", "c"))
             Return world
@@ -306,6 +323,58 @@ Public Class WorldsQueriesDatasetsTests
                 ClickOn(qb, "btnExecuteQuery_Click")
                 Assert.True(PumpUntil(Function() messages.Count > 0, 60), "no message")
                 Assert.Contains("error in your SQL syntax", messages(0))
+            End Using
+        Finally
+            OnMariaDB("DROP TABLE " & name & "O; DROP TABLE " & name & "C")
+        End Try
+    End Sub
+
+    ''' <summary>A private step of a window that takes no arguments (the wizard's page step).</summary>
+    Private Shared Sub Run(ByVal owner As Object, ByVal method As String)
+        owner.GetType.GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(owner, Nothing)
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub QuickQueryWizard_AWorldsFieldsPickedThroughItsPagesToRunIt()
+        Dim name As String = Unique()
+        OnMariaDB(String.Format(Tables & "; " & Rows, name))
+        Try
+            SaveWorld(name, New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.MySQL,
+                .Server = "127.0.0.1", .Catalog = "crtest", .UserName = "crtest", .Password = "crtest"})
+            Dim signOn As New ValidateUserHelper
+            Assert.True(signOn.ValidateBlueSkyUser(S.Url, "admin", "admin", ""))
+            Using f As New QueryDesigner.QuickQueryWizardForm(Nothing, S.Url, S.AdminId, "admin", signOn.WorldsUserCanAccess)
+                f.Show()
+                Dim qb = f.QueryBuilder
+                Dim find = Function(tree As DevExpress.XtraTreeList.TreeList, text As String)
+                               Dim all As New List(Of DevExpress.XtraTreeList.Nodes.TreeListNode)
+                               Dim walk As Action(Of DevExpress.XtraTreeList.Nodes.TreeListNodes) = Sub(ns)
+                                                                                                      For Each n As DevExpress.XtraTreeList.Nodes.TreeListNode In ns
+                                                                                                          all.Add(n)
+                                                                                                          walk(n.Nodes)
+                                                                                                      Next
+                                                                                                  End Sub
+                               walk(tree.Nodes)
+                               Return all.First(Function(n) n.GetDisplayText(0) = text)
+                           End Function
+                Dim worlds = Field(Of DevExpress.XtraTreeList.TreeList)(qb, "WorldsDirTree")
+                worlds.FocusedNode = find(worlds, name & ".XML")
+                Run(f, "MoveNext")
+                Dim fields = Field(Of DevExpress.XtraTreeList.TreeList)(qb, "WorldTree")
+                For Each column As String In {"Name", "Qty"}
+                    fields.FocusedNode = find(fields, column)
+                    ClickOn(qb, "btnMoveOneRight_Click")
+                Next
+                ' Past the two pages of easy conditions to the Finished page, and Run it.
+                Run(f, "MoveNext")
+                Run(f, "MoveNext")
+                Run(f, "MoveNext")
+                Assert.Equal("tpFinished", Field(Of DevExpress.XtraTab.XtraTabControl)(qb, "XtraTabControl1").SelectedTabPage.Name)
+                ClickOn(qb, "btnSaveAndRunButton_Click")
+                Assert.Equal(QueryDesigner.QuickQueryWizardForm.ReturnTypes.SaveAndRun, f.ReturnType)
+                Dim sql As String = Text.RegularExpressions.Regex.Replace(Field(Of Control)(qb, "SQLEditor").Text, "\s+", " ").Trim
+                Assert.Equal(String.Format("SELECT a.NAME as ""NAME"", b.QTY as ""QTY"" FROM {0}O b INNER JOIN {0}C a ON b.CUSTOMER_ID = a.ID GROUP BY a.NAME, b.QTY", name), sql)
             End Using
         Finally
             OnMariaDB("DROP TABLE " & name & "O; DROP TABLE " & name & "C")
