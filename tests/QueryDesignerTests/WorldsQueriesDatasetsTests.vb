@@ -381,4 +381,37 @@ Public Class WorldsQueriesDatasetsTests
         End Try
     End Sub
 
+    ''' <summary>The Office add-in's host part: the framework made and initialised for the signed-on user, a dataset
+    ''' saved on the server (one query of a PostgreSQL world) run by its id, its rows handed back.</summary>
+    <Fact>
+    Public Sub OfficeAddIn_TheHostRunsASavedDatasetByItsId()
+        Dim name As String = Unique().ToLower
+        OnPostgreSQL(String.Format(Tables & "; " & Rows, name))
+        Try
+            Dim world As ERDocument = SaveWorld(name, New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.PostgreSQL,
+                .Server = "127.0.0.1", .Catalog = "crtest", .UserName = "crtest", .Password = "crtest"})
+            Dim dataset As New DatasetDocument With {.Id = New Parsers.GetUniqueId(S.Proxy().GetUniqueId("c"), S.Sep).UID, .Description = name}
+            dataset.DatasetArray.Add(New DatasetQuery With {.DatasetQueryType = DatasetQuery.DatasetQueryTypes.World, .Alias = "q1", .Name = "Customers", .Tag = "q1",
+                                                          .QueryDoc = WorldQuery(world, 0, "name", "region")})
+            Dim path As String = S.Home & "\Datasets\" & name & ".XML"
+            Assert.Equal("[OK]", S.Proxy().SaveDataset(dataset.Id, path, New DatasetDocumentManager With {.Document = dataset}.SerializeToText, False, name, "MsOffice", S.AdminId, "", "c"))
+
+            Dim messages = AnswerMessageBoxes()
+            Dim server As CRServer.CRServerForm = StartJobServer()
+            Try
+                Dim addin As New QueryDesigner.BlueSkyOffice.BlueSkyOfficeAddInFramework(S.Url, 60000, "admin", S.Sep)
+                Assert.True(addin.Initialize())
+                Dim result = addin.RunDatasetQuery(dataset.Id)
+                Assert.True(result.ReturnType = QueryDesigner.BlueSkyOffice.DatasetResult.ReturnTypes.Saved, result.ErrorString & String.Join("; ", messages))
+                Assert.Equal({"Acme:North", "Bolt:South", "Cog:North"}, From r As DataRow In result.ResultsTable.Rows Select v = String.Join(":", r.ItemArray) Order By v)
+                addin.Cleanup()
+            Finally
+                ClickOn(server, "lblStop_Click")
+                server.Dispose()
+            End Try
+        Finally
+            OnPostgreSQL(String.Format("DROP TABLE {0}O; DROP TABLE {0}C", name))
+        End Try
+    End Sub
+
 End Class
