@@ -22,6 +22,9 @@ Public Class ServiceFixture
     Public ReadOnly ZentavioPort As Integer
 
     Public Sub New()
+        ' The providers a test project's config registers are read before the first web-service call: in the test
+        ' runner's application domain Mono then reads the configuration through its web configuration, without them.
+        Common.DbProviderFactories.GetFactoryClasses()
         Dim source As String = AppDomain.CurrentDomain.BaseDirectory
         Do Until Directory.Exists(Path.Combine(source, "stubs", "LanreVexService"))
             source = Path.GetDirectoryName(source)

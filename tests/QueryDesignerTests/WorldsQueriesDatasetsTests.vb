@@ -14,23 +14,13 @@ Imports FileStructure = DBInstance.DatabaseClasses.FileStructure
 ''' dataset, the CR job server: a world designed on MariaDB, a query on PostgreSQL built with a user's profile, a
 ''' dataset of two SQLite queries joined over its cache.</summary>
 Public Class WorldsQueriesDatasetsTests
-    Implements IClassFixture(Of Service)
+    Implements IClassFixture(Of ServiceFixture)
 
     Private ReadOnly S As ServiceFixture
     Private Const MariaDB As String = "Server=127.0.0.1;Database=crtest;Uid=crtest;Pwd=crtest"
     Private Const PostgreSQL As String = "Host=127.0.0.1;Database=crtest;Username=crtest;Password=crtest"
 
-    ''' <summary>The web-service stand-in, with the test's provider registrations (039's App.config) read before its
-    ''' first call: under the test runner's application domain, Mono reads the configuration through its web configuration
-    ''' once the web service has been called, and the registrations of this assembly's config are then no longer found.</summary>
-    Public Class Service
-        Inherits ServiceFixture
-        Shared Sub New()
-            Common.DbProviderFactories.GetFactoryClasses()
-        End Sub
-    End Class
-
-    Public Sub New(ByVal fixture As Service)
+    Public Sub New(ByVal fixture As ServiceFixture)
         S = fixture
     End Sub
 
