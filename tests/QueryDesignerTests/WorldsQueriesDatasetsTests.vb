@@ -257,12 +257,22 @@ Public Class WorldsQueriesDatasetsTests
                 Assert.Equal({"q2_CUSTOMER_ID", "q2_QTY", "q1_NAME", "q1_ID"}, From c As DataColumn In b.LastResultsDataTable.Columns Select c.ColumnName)
                 Assert.Equal({"1:2:Acme:1", "1:5:Acme:1", "2:7:Bolt:2", "3:1:Cog:3"}, From r As DataRow In b.LastResultsDataTable.Rows Select v = String.Join(":", r.ItemArray) Order By v)
 
+                ' A run cancelled while its job runs, as the report windows cancel it: nothing is brought down. (Each run
+                ' is named anew: the last run's folder is cleaned up on the server while the next one starts.)
+                b.JobName = name & "b"
+                ClickOn(b, "btnExecuteDataset_ItemClick")
+                Field(Of DatasetDocumentManager)(b, "dsDocMgr").CancelExecuteDataset()
+                Assert.True(PumpUntil(Function() messages.Count > 0, 120), "no message")
+                Assert.Equal({"The workbook run was cancelled at the request of the user..."}, messages)
+                messages.Clear()
+
                 ' A job that fails on the server (its table is gone) brings no cache down, and says so.
                 Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & dbFile), cmd As New Mono.Data.Sqlite.SqliteCommand("DROP TABLE " & name & "C", cn)
                     cn.Open()
                     cmd.ExecuteNonQuery()
                 End Using
                 doc.DownloadZENTAVIOLog = True
+                b.JobName = name & "c"
                 ClickOn(b, "btnExecuteDataset_ItemClick")
                 Assert.True(PumpUntil(Function() messages.Count > 0, 120), "no message")
                 Assert.Equal({"No data returned, please see the Log for the job status"}, messages)
