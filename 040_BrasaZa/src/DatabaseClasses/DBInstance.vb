@@ -364,11 +364,12 @@ Public Class DBInstance
                 End If
                 ' The MetaDataCollections table is kept because _GetTables and
                 ' UpdateTableSchemaTypes read NumberOfRestrictions from it. Failures here are
-                ' swallowed, and the earlier values stay in place.
+                ' swallowed, and the earlier metadata stays in place.
                 m_AvailableMetaData = m_Connection.GetSchema()
-                m_DatabaseCollectionName = GetDatabaseCollectionName()
             Catch ex As Exception
             End Try
+            ' Without metadata (Mono's ODBC provider has none) the name is "NA": no database list is read.
+            m_DatabaseCollectionName = GetDatabaseCollectionName()
         End If
         Try
             ' This falls back to the Tables collection and then to Nothing; no failure here stops
