@@ -414,4 +414,34 @@ Public Class WorldsQueriesDatasetsTests
         End Try
     End Sub
 
+    ''' <summary>A dataset's local ODBC query (MariaDB through unixODBC and its driver, as the local-query wizard's ODBC
+    ''' kind connects) loaded into the dataset's cache as a run does, in the table of its alias.</summary>
+    <Fact>
+    Public Sub LocalDataSource_AnOdbcQueryIsLoadedIntoTheCache()
+        Dim name As String = Unique()
+        OnMariaDB(String.Format(Tables & "; " & Rows, name))
+        ' The test's own DSN, in the user DSN file unixODBC reads (ODBCINI); the driver is Debian's odbc-mariadb.
+        Dim ini As String = Path.Combine(S.Folder, "odbc.ini")
+        File.WriteAllText(ini, "[" & name & "]" & vbLf & "Driver=MariaDB Unicode" & vbLf & "Server=127.0.0.1" & vbLf & "Database=crtest" & vbLf & "User=crtest" & vbLf & "Password=crtest" & vbLf)
+        Environment.SetEnvironmentVariable("ODBCINI", ini)
+        Try
+            Dim query As New DatasetQuery With {.DatasetQueryType = DatasetQuery.DatasetQueryTypes.ODBC, .Alias = "q2", .Name = "Orders"}
+            query.LocalDataObject = New BrasaZa.DatabaseClasses.LocalDataSourceObject With {.Name = "Orders", .SQLStatement = "SELECT CUSTOMER_ID, QTY FROM " & name & "O",
+                .ConnObject = New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.Odbc},
+                .ConnectionString = "DSN=" & name}
+            Dim dataset As New DatasetDocument
+            dataset.DatasetArray.Add(query)
+            Dim cache As String = Path.Combine(S.Folder, "local" & name & ".db")
+            Dim errors As String = ""
+            Assert.True(New DatasetDocumentManager With {.Document = dataset}.ExecuteLocalDataSources(cache, errors))
+            Assert.Equal("", errors)
+            Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & cache), cmd As New Mono.Data.Sqlite.SqliteCommand("SELECT group_concat(CUSTOMER_ID || ':' || QTY) FROM (SELECT * FROM q2 ORDER BY QTY)", cn)
+                cn.Open()
+                Assert.Equal("3:1,1:2,1:5,2:7", cmd.ExecuteScalar())
+            End Using
+        Finally
+            OnMariaDB("DROP TABLE " & name & "O; DROP TABLE " & name & "C")
+        End Try
+    End Sub
+
 End Class
