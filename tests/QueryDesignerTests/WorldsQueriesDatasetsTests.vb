@@ -11,8 +11,9 @@ Imports Xunit
 Imports FileStructure = DBInstance.DatabaseClasses.FileStructure
 
 ''' <summary>039's worlds, queries and datasets as its windows run them, against the web-service stand-in and, for a
-''' dataset, the CR job server: a world designed on MariaDB, a query on PostgreSQL built with a user's profile, a
-''' dataset of two SQLite queries joined over its cache.</summary>
+''' dataset, the CR job server: a world designed on MariaDB, a query on PostgreSQL built with a user's profile, the quick
+''' query wizard, a dataset of two SQLite queries joined over its cache, the Office add-in's run of a saved dataset, a
+''' local ODBC query loaded into the cache, and the error paths the code checks.</summary>
 Public Class WorldsQueriesDatasetsTests
     Implements IClassFixture(Of ServiceFixture)
 
