@@ -130,13 +130,13 @@ Partial Public Class Admin
                 If Not Globals.AppDomains Is Nothing Then
                     For Each ad In Globals.AppDomains
                         If Not ad.m_ApplicationDomainName Is Nothing Then
-                            If .CanUserDesignIn(ad.m_ApplicationDomainName) = CRUsersRoles.CRAdmin.CRSecurityCheck.SecurityAnswers.GOOD_GUY Then
+                            If .CanUserDesignIn(ad.m_ApplicationDomainName) = CRUsersRoles.CRAdmin.CRSecurityCheck.SecurityAnswers.Yes Then
                                 num = num + 1
                             End If
                         End If
                     Next
                 Else
-                    If .IsUserAnAdministrator = CRUsersRoles.CRAdmin.CRSecurityCheck.SecurityAnswers.GOOD_GUY Then
+                    If .IsUserAnAdministrator = CRUsersRoles.CRAdmin.CRSecurityCheck.SecurityAnswers.Yes Then
                         num = 1
                     Else
                         num = 0
@@ -208,7 +208,7 @@ Partial Public Class Admin
             With New CRUsersRoles.CRAdmin.CRSecurityCheck(Globals.MyCurrentRoles)
                 ' Only a NOT_DESIGN answer blocks access. Any other answer lets the user through
                 ' to the licence check.
-                If .DoesUserHaveAnyDesignCapability = CRUsersRoles.CRAdmin.CRSecurityCheck.SecurityAnswers.NOT_DESIGN Then
+                If .DoesUserHaveAnyDesignCapability = CRUsersRoles.CRAdmin.CRSecurityCheck.SecurityAnswers.No Then
                     MsgBox("You must have Design access to use CodeStore", MsgBoxStyle.Information, "Security")
                     Exit Sub
                 End If

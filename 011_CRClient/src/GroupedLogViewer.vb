@@ -18,7 +18,7 @@ Imports CRClient.Globals
 Public Class GroupedLogViewer
 #Region " Class Member Declarations "
 
-    Private m_LogEvents As CRAdmin.CRLogEventCollection
+    Private m_LogEvents As CRAdmin.CRAdmin.CRLogEventCollection
     Private m_SendAndWait As CRSendAndWait
     Private m_conn As SmartConnection
     Private m_WaitTime As Integer
@@ -141,7 +141,7 @@ Public Class GroupedLogViewer
             End If
 
             Dim les As CRLogEventCollection
-            If TypeOf obj Is CRAdmin.CRLogEventCollection Then
+            If TypeOf obj Is CRAdmin.CRAdmin.CRLogEventCollection Then
                 les = CType(obj, CRLogEventCollection)
             Else
                 les = New CRLogEventCollection

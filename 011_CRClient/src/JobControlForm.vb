@@ -557,7 +557,7 @@ Public Class JobControlForm
             Dim vCRsec As New CRUsersRoles.CRAdmin.CRSecurityCheck(Globals.MyCurrentRoles)
             For Each vboAD In m_AppDomains
                 'Only show Apps that the user has sercurity rights to.
-                If vCRsec.CanUserJobControlIn(vboAD.m_ApplicationDomainName) = SecurityAnswers.Allowed Or Globals.MyUserRoles.Users(Globals.CurrentUsername).IsAdmin Then
+                If vCRsec.CanUserJobControlIn(vboAD.m_ApplicationDomainName) = SecurityAnswers.Yes Or Globals.MyUserRoles.Users(Globals.CurrentUsername).IsAdmin Then
                     cboAppDomains.Items.Add(vboAD.m_ApplicationDomainName)
                 End If
 
@@ -732,10 +732,10 @@ Public Class JobControlForm
                             lvIFound.SubItems(3).Text = Item.RunFromDate & " " & Item.RunFromTime
                             lvIFound.SubItems(4).Text = Item.RunToDate & " " & Item.RunToTime
                             Try
-                                ' Runtime is shown only for NotRunning jobs whose start and end
+                                ' Runtime is shown only for Finished jobs whose start and end
                                 ' text are both present. Any parse failure leaves the cell blank
                                 ' instead of stopping the refresh.
-                                If Item.JobStatus = CRJobStatus.StatusTypes.NotRunning Then
+                                If Item.JobStatus = CRJobStatus.StatusTypes.Finished Then
                                     If Not (lvIFound.SubItems(3).Text.Trim = "") And Not (lvIFound.SubItems(4).Text.Trim = "") Then
                                         RunFromString = lvIFound.SubItems(3).Text
                                         RunToString = lvIFound.SubItems(4).Text
@@ -768,27 +768,27 @@ Public Class JobControlForm
                                 RunFromTime = Nothing
                                 RunToTime = Nothing
                             End Try
-                            ' Faulted gets a red background with white text, Running gets blue
-                            ' text, and Aborting gets red text. Every other state is black on
+                            ' Aborted gets a red background with white text, Running gets blue
+                            ' text, and Stopped gets red text. Every other state is black on
                             ' white. These per-cell colours show only because
                             ' UseItemStyleForSubItems is False on the rows.
                             Select Case Item.JobStatus
-                                Case CRJobStatus.StatusTypes.NotRunning
+                                Case CRJobStatus.StatusTypes.Finished
                                     lvIFound.SubItems(1).BackColor = Color.White
                                     lvIFound.SubItems(1).ForeColor = Color.Black
                                 Case CRJobStatus.StatusTypes.Running
                                     lvIFound.SubItems(1).BackColor = Color.White
                                     lvIFound.SubItems(1).ForeColor = Color.Blue
-                                Case CRJobStatus.StatusTypes.Faulted
+                                Case CRJobStatus.StatusTypes.Aborted
                                     lvIFound.SubItems(1).BackColor = Color.Red
                                     lvIFound.SubItems(1).ForeColor = Color.White
-                                Case CRJobStatus.StatusTypes.Aborting
+                                Case CRJobStatus.StatusTypes.Stopped
                                     lvIFound.SubItems(1).BackColor = Color.White
                                     lvIFound.SubItems(1).ForeColor = Color.Red
-                                Case CRJobStatus.StatusTypes.Initializing
+                                Case CRJobStatus.StatusTypes.Ready
                                     lvIFound.SubItems(1).BackColor = Color.White
                                     lvIFound.SubItems(1).ForeColor = Color.Black
-                                Case CRJobStatus.StatusTypes.Completed
+                                Case CRJobStatus.StatusTypes.Finished
                                     lvIFound.SubItems(1).BackColor = Color.White
                                     lvIFound.SubItems(1).ForeColor = Color.Black
                                 Case Else ' Unknown, Starting, Any other cases go here...
@@ -802,24 +802,24 @@ Public Class JobControlForm
                         Dim CLVI As ListViewItem
                         ' Image 3 marks a sequence and image 2 a plain job. ResetJob, ShowMonitor
                         ' and mnuDocumentFromSequence read the job kind back from ImageIndex.
-                        If Item.JobType = CRJobStatus.JobTypes.Sequence Then
+                        If Item.JobType = CRJobStatus.JobTypes.Batch Then
                             CLVI = New ListViewItem(Item.JobName, 3)
                         Else
                             CLVI = New ListViewItem(Item.JobName, 2)
                         End If
                         CLVI.UseItemStyleForSubItems = False
                         Select Case Item.JobStatus
-                            Case CRJobStatus.StatusTypes.NotRunning
+                            Case CRJobStatus.StatusTypes.Finished
                                 CLVI.SubItems.Add(Item.JobStatus.ToString, Color.Black, Color.White, JobsList.Font)
                             Case CRJobStatus.StatusTypes.Running
                                 CLVI.SubItems.Add(Item.JobStatus.ToString, Color.Blue, Color.White, JobsList.Font)
-                            Case CRJobStatus.StatusTypes.Faulted
+                            Case CRJobStatus.StatusTypes.Aborted
                                 CLVI.SubItems.Add(Item.JobStatus.ToString, Color.White, Color.Red, JobsList.Font)
-                            Case CRJobStatus.StatusTypes.Aborting
+                            Case CRJobStatus.StatusTypes.Stopped
                                 CLVI.SubItems.Add(Item.JobStatus.ToString, Color.Red, Color.White, JobsList.Font)
-                            Case CRJobStatus.StatusTypes.Initializing
+                            Case CRJobStatus.StatusTypes.Ready
                                 CLVI.SubItems.Add(Item.JobStatus.ToString, Color.Black, Color.White, JobsList.Font)
-                            Case CRJobStatus.StatusTypes.Completed
+                            Case CRJobStatus.StatusTypes.Finished
                                 CLVI.SubItems.Add(Item.JobStatus.ToString, Color.Black, Color.White, JobsList.Font)
                             Case Else ' Unknown, Starting, Any other cases go here...
                                 CLVI.SubItems.Add(Item.JobStatus.ToString, Color.Black, Color.White, JobsList.Font)
@@ -830,7 +830,7 @@ Public Class JobControlForm
                         CLVI.SubItems.Add(Item.RunToDate & " " & Item.RunToTime)
                         RunToString = Item.RunToDate & " " & Item.RunToTime
                         Try
-                            If Item.JobStatus = CRJobStatus.StatusTypes.NotRunning Then
+                            If Item.JobStatus = CRJobStatus.StatusTypes.Finished Then
                                 If Not (RunFromString.Trim = "") And Not (RunToString.Trim = "") Then
                                     RunFromTime = System.DateTime.ParseExact(RunFromString, "M/d/yyyy h:mm tt", vbpDTF)
                                     RunToTime = System.DateTime.ParseExact(RunToString, "M/d/yyyy h:mm tt", vbpDTF)
@@ -2055,7 +2055,7 @@ Public Class JobControlForm
         Dim vCRsec As New CRUsersRoles.CRAdmin.CRSecurityCheck(Globals.MyCurrentRoles)
         ' Only an explicit Denied blocks the delete, and admins always pass. The
         ' PROCESSDELETEJOBRETURN reply refreshes the grid.
-        If vCRsec.CanUserDesignIn(m_CurAppDomain.m_ApplicationDomainName) = SecurityAnswers.Denied And Not Globals.MyUserRoles.Users(Globals.CurrentUsername).IsAdmin Then
+        If vCRsec.CanUserDesignIn(m_CurAppDomain.m_ApplicationDomainName) = SecurityAnswers.No And Not Globals.MyUserRoles.Users(Globals.CurrentUsername).IsAdmin Then
             MsgBox("You must have design access to this Application Domain to delete jobs", MsgBoxStyle.Information, "Security")
             Exit Sub
         Else
@@ -2206,7 +2206,7 @@ Public Class JobControlForm
             End If
 
             vCRsec = New CRUsersRoles.CRAdmin.CRSecurityCheck(Globals.MyCurrentRoles)
-            If vCRsec.CanUserDesignIn(m_CurAppDomain.m_ApplicationDomainName) = SecurityAnswers.Denied And Not Globals.MyUserRoles.Users(Globals.CurrentUsername).IsAdmin Then
+            If vCRsec.CanUserDesignIn(m_CurAppDomain.m_ApplicationDomainName) = SecurityAnswers.No And Not Globals.MyUserRoles.Users(Globals.CurrentUsername).IsAdmin Then
                 MsgBox("You must have design access to this Application Domain to design jobs", MsgBoxStyle.Information, "Security")
                 Exit Sub
             Else
@@ -2258,7 +2258,7 @@ Public Class JobControlForm
             End If
 
             vCRsec = New CRUsersRoles.CRAdmin.CRSecurityCheck(Globals.MyCurrentRoles)
-            If vCRsec.CanUserDesignIn(m_CurAppDomain.m_ApplicationDomainName) = SecurityAnswers.Denied And Not Globals.MyUserRoles.Users(Globals.CurrentUsername).IsAdmin Then
+            If vCRsec.CanUserDesignIn(m_CurAppDomain.m_ApplicationDomainName) = SecurityAnswers.No And Not Globals.MyUserRoles.Users(Globals.CurrentUsername).IsAdmin Then
                 MsgBox("You must have design access to work with the Version Manager", MsgBoxStyle.Information, "Security")
                 Exit Sub
             Else

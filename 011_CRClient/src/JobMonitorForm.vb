@@ -368,22 +368,22 @@ Public Class JobMonitorForm
                         ' These colours must stay the same as the ones used for new rows below.
                         ' Otherwise a row would change colour after its first refresh.
                         Select Case CRJobStatistics.JobObjStatus
-                            Case CRJobStatistics.StatusTypes.Started
+                            Case CRJobStatistics.StatusTypes.Ready
                                 ColItem2.SubItems(1).BackColor = Color.White
                                 ColItem2.SubItems(1).ForeColor = Color.Black
                             Case CRJobStatistics.StatusTypes.Running
                                 ColItem2.SubItems(1).BackColor = Color.White
                                 ColItem2.SubItems(1).ForeColor = Color.Blue
-                            Case CRJobStatistics.StatusTypes.FailedToStart
+                            Case CRJobStatistics.StatusTypes.Aborted
                                 ColItem2.SubItems(1).BackColor = Color.Red
                                 ColItem2.SubItems(1).ForeColor = Color.White
                             Case CRJobStatistics.StatusTypes.Stopped
                                 ColItem2.SubItems(1).BackColor = Color.White
                                 ColItem2.SubItems(1).ForeColor = Color.Red
-                            Case CRJobStatistics.StatusTypes.Error
+                            Case CRJobStatistics.StatusTypes.Aborted
                                 ColItem2.SubItems(1).BackColor = Color.White
                                 ColItem2.SubItems(1).ForeColor = Color.Black
-                            Case CRJobStatistics.StatusTypes.Completed
+                            Case CRJobStatistics.StatusTypes.Finished
                                 ColItem2.SubItems(1).BackColor = Color.White
                                 ColItem2.SubItems(1).ForeColor = Color.Black
                             Case Else
@@ -403,17 +403,17 @@ Public Class JobMonitorForm
                     ' and the status colour coding is lost.
                     ColItem.UseItemStyleForSubItems = False
                     Select Case CRJobStatistics.JobObjStatus
-                        Case CRJobStatistics.StatusTypes.Started
+                        Case CRJobStatistics.StatusTypes.Ready
                             ColItem.SubItems.Add(CRJobStatistics.JobObjStatus.ToString, Color.Black, Color.White, JobsList.Font)
                         Case CRJobStatistics.StatusTypes.Running
                             ColItem.SubItems.Add(CRJobStatistics.JobObjStatus.ToString, Color.Blue, Color.White, JobsList.Font)
-                        Case CRJobStatistics.StatusTypes.FailedToStart
+                        Case CRJobStatistics.StatusTypes.Aborted
                             ColItem.SubItems.Add(CRJobStatistics.JobObjStatus.ToString, Color.White, Color.Red, JobsList.Font)
                         Case CRJobStatistics.StatusTypes.Stopped
                             ColItem.SubItems.Add(CRJobStatistics.JobObjStatus.ToString, Color.Red, Color.White, JobsList.Font)
-                        Case CRJobStatistics.StatusTypes.Error
+                        Case CRJobStatistics.StatusTypes.Aborted
                             ColItem.SubItems.Add(CRJobStatistics.JobObjStatus.ToString, Color.Black, Color.White, JobsList.Font)
-                        Case CRJobStatistics.StatusTypes.Completed
+                        Case CRJobStatistics.StatusTypes.Finished
                             ColItem.SubItems.Add(CRJobStatistics.JobObjStatus.ToString, Color.Black, Color.White, JobsList.Font)
                         Case Else
                             ColItem.SubItems.Add(CRJobStatistics.JobObjStatus.ToString, Color.Black, Color.White, JobsList.Font)

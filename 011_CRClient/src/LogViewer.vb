@@ -118,32 +118,28 @@ Public Class LogViewer
             ' when the form is shown.
             For Each ev In m_LogEvents
                 Select Case ev.LogEventType
-                    Case CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.All
-                        TypeInteger = 0
-                    Case CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.Information
+                    Case CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.Informational
                         TypeInteger = 1
                     Case CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.Warning
                         TypeInteger = 2
-                    Case CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.Errors
+                    Case CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.[Error]
                         TypeInteger = 3
                     Case Else
                         TypeInteger = 0
                 End Select
 
-                ' TypeInteger is the image index in ListImages. All and unknown types share image
+                ' TypeInteger is the image index in ListImages. Fatal and unknown types share image
                 ' 0.
                 Dim newItem As New ListViewItem(ev.LogEventID.ToString(), TypeInteger)
                 ' Without this the sub-item colours below would be ignored and the item's own
                 ' style used.
                 newItem.UseItemStyleForSubItems = False
                 Select Case ev.LogEventType
-                    Case CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.All
-                        newItem.SubItems.Add(ev.LogEventType.ToString(), Color.Black, Color.White, LogList.Font)
-                    Case CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.Information
+                    Case CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.Informational
                         newItem.SubItems.Add(ev.LogEventType.ToString(), Color.Blue, Color.White, LogList.Font)
                     Case CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.Warning
                         newItem.SubItems.Add(ev.LogEventType.ToString(), Color.Red, Color.White, LogList.Font)
-                    Case CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.Errors
+                    Case CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.[Error]
                         newItem.SubItems.Add(ev.LogEventType.ToString(), Color.Red, Color.White, LogList.Font)
                     Case Else
                         newItem.SubItems.Add(ev.LogEventType.ToString(), Color.Black, Color.White, LogList.Font)

@@ -67,7 +67,7 @@ Public Class StatisticsReport
             cboAppDomains.Items.Clear()
             For Each appdomain As CRAdmin.CRAdmin.CRApplicationDomain In AppDomains
                 ' Only domains the current user may design in are listed.
-                If sc.CanUserDesignIn(appdomain.m_ApplicationDomainName) = CRUsersRoles.CRAdmin.CRSecurityCheck.SecurityAnswers.Allow Then
+                If sc.CanUserDesignIn(appdomain.m_ApplicationDomainName) = CRUsersRoles.CRAdmin.CRSecurityCheck.SecurityAnswers.Yes Then
                     cboAppDomains.Items.Add(appdomain.m_ApplicationDomainName)
                 End If
             Next

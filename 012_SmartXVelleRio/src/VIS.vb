@@ -658,6 +658,11 @@ Public Class VISScheme
     Public KeyID As String
     Public OnOff As Integer
 
+    ' The values of OnOff that the callers compare with.
+    Public Enum OnOffTypes
+        VO_OFF = 0
+    End Enum
+
     Public Sub New()
         KeyName = ""
         KeyID = ""

@@ -41,7 +41,7 @@ Public Class CRProcessCommand
     Public ObjectToProcess As Object
     Private m_State As CRCommandState
 
-    Public Sub New(ByVal command As String, ByVal state As CRCommandState)
+    Public Sub New(ByVal command As String, Optional ByVal state As CRCommandState = CRCommandState.CRS_NONE)
         Me.Command = command
         m_State = state
     End Sub
