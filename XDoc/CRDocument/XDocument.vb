@@ -55,6 +55,24 @@ Namespace CRDocument
             CurrentRoles = Roles
         End Sub
 
+        ''' <summary>Puts a design read from its file on a canvas: its steps and notes stand on Container with the given
+        ''' pictures (SmallIcons picks the small ones), as a new design's do.</summary>
+        Public Sub ShowOn(ByVal Container As Control, ByVal LargeImages As ImageList, ByVal SmallImages As ImageList, ByVal SmallIcons As Boolean,
+                          ByVal Conn As SmartConnection, ByVal WaitTime As Integer, ByVal Roles As ArrayList)
+            m_Container = Container
+            m_LargeImages = LargeImages : m_SmallImages = SmallImages : m_SmallIcons = SmallIcons
+            Connection = Conn
+            ServerWaitTime = WaitTime
+            CurrentRoles = Roles
+            For Each o As CRObjectIcon In New ArrayList(CRObjectArray)
+                AttachCRObject(o)
+            Next
+            For Each n As StickyNote In StickyNotes
+                ShowStickyNote(n)
+            Next
+            DocumentChanged = False
+        End Sub
+
 #Region "Design"
         <Category("Job"), Description("Name of the job")> Public Property DesignName() As String = "Untitled"
         <Category("Job"), Description("Application domain the job belongs to")> Public Property AppDomain() As String = ""
