@@ -309,7 +309,7 @@ Public Class MainForm
         End If
         rdo.JobType = If(doc.XDoc.JobType = XDoc.CRDocument.XDocument.JobTypes.ETL, "Job", "Batch")
         Dim tmp As String = ClientTempDirectory & rdo.JobName & ".xml"
-        New XDoc.CRDocument.xDocumentIO().SerializeDocToFile(doc.XDoc, tmp)
+        Call New XDoc.CRDocument.xDocumentIO().SerializeDocToFile(doc.XDoc, tmp)
         rdo.MemStream = New MemoryStream(File.ReadAllBytes(tmp))
         If Ask("FILEIO_PROCESSSAVEDESIGN", rdo, "PROCESSSAVEDESIGN") Is Nothing Then
             doc.XDoc.DocumentChanged = True
