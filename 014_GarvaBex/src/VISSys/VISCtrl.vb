@@ -222,8 +222,8 @@ Public Class VISCtrl
             End If
         End If
         OldSF = New VelleRio.LicenseSchemeFunctions
-        OldSF.LoadSchemes()
-        m_Schemes = OldSF.Schemes.GetSchemes(m_KeyFunctionalityIndicator)
+        ' Without a scheme file there are no schemes (the client leaves every feature on when it has none).
+        If OldSF.LoadSchemes() Then m_Schemes = OldSF.Schemes.GetSchemes(m_KeyFunctionalityIndicator)
         OldSF = Nothing
         sclss = Nothing
 
