@@ -64,7 +64,7 @@ Public Class MainForm
     End Sub
 
 #Region " Start "
-    Private Sub MainForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub MainForm_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Shown
         If Not CheckLicense() Then
             Close()
             Return
@@ -135,7 +135,7 @@ Public Class MainForm
         f.Controls.AddRange({ok, cancel})
         f.AcceptButton = ok
         f.CancelButton = cancel
-        If f.ShowDialog(Me) <> DialogResult.OK Then Return False
+        If f.ShowDialog() <> DialogResult.OK Then Return False
         server = boxes(0).Text.Trim : port = boxes(1).Text.Trim : user = boxes(2).Text.Trim : pwd = boxes(3).Text
         Return True
     End Function

@@ -97,7 +97,7 @@ Public Class Splash
         Me.Close()
     End Sub
 
-    Private Sub lblSerialNumber_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lblSerialNumber_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblActivated.Click
         Me.Close()
     End Sub
 
@@ -105,7 +105,7 @@ Public Class Splash
         Me.Close()
     End Sub
 
-    Private Sub Label1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label1.Click
         Me.Close()
     End Sub
 
