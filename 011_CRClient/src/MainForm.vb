@@ -69,7 +69,7 @@ Public Class MainForm
             Close()
             Return
         End If
-        Call New Splash(True).Show()
+        Call New Splash(True).ShowDialog(Me)
         Dim cfg As New CRAppConfig.CR.CRConfigFile
         ServerWaitTime = cfg.ConfigSettings.ServerTimeout
         ClientShowStartup = cfg.ConfigSettings.ShowStartup
