@@ -414,7 +414,8 @@ Public Class LicenseWizard
         Dim responseStream As IO.Stream
 
         Try
-            address = New Uri("http://203.0.113.10/sitename.html")
+            ' The activation site's host, as the web service's URL setting names it.
+            address = New Uri(New Uri(My.MySettings.Default.GarvaBex_WebReference_VelvaVia), "/sitename.html")
             request = CType(System.Net.WebRequest.Create(address), System.Net.HttpWebRequest)
 
             request.AllowAutoRedirect = True
