@@ -1,0 +1,78 @@
+Imports System.Reflection
+
+''' <summary>
+''' Runs the client from its start (011's MainForm) the way a user does: each dialog that opens is handed to the answer
+''' given for its type, message boxes are closed and their text kept.
+''' </summary>
+Friend Class Program
+
+    Public ReadOnly Main As New CRClient.MainForm
+    Public ReadOnly Messages As New List(Of String)
+    Private ReadOnly m_Answers As New Dictionary(Of String, Action(Of Form))
+    Private ReadOnly m_Answered As New HashSet(Of Form)
+    Private WithEvents m_Watch As New Timer With {.Interval = 100}
+
+    ''' <summary>Answers each form of type name typeName that opens (once per form).</summary>
+    Public Sub Answer(ByVal typeName As String, ByVal answer As Action(Of Form))
+        m_Answers(typeName) = answer
+    End Sub
+
+    Public Sub Start()
+        m_Watch.Start()
+        Main.Show()
+    End Sub
+
+    ''' <summary>Runs the message loop until done() holds or the time is up.</summary>
+    Public Shared Function PumpUntil(ByVal done As Func(Of Boolean), Optional ByVal seconds As Integer = 60) As Boolean
+        Dim until As Date = Date.Now.AddSeconds(seconds)
+        Do Until done() OrElse Date.Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Return done()
+    End Function
+
+    Private Sub m_Watch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles m_Watch.Tick
+        For Each f As Form In Application.OpenForms
+            If Not f.Visible OrElse m_Answered.Contains(f) Then Continue For
+            If f.GetType().Name = "MessageBoxForm" Then
+                Dim text As String = ""
+                For Each fi As FieldInfo In f.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance)
+                    If fi.FieldType Is GetType(String) Then text &= CStr(fi.GetValue(f)) & "|"
+                Next
+                Messages.Add(text)
+                m_Answered.Add(f)
+                f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                Exit For
+            End If
+            Dim key As String = If(m_Answers.ContainsKey(f.Name), f.Name, f.GetType().Name)
+            If m_Answers.ContainsKey(key) Then
+                m_Answered.Add(f)
+                Dim answer As Action(Of Form) = m_Answers(key)
+                Dim target As Form = f
+                f.BeginInvoke(New MethodInvoker(Sub() answer(target)))
+                Exit For
+            End If
+        Next
+    End Sub
+
+    Public Sub [Stop]()
+        m_Watch.Stop()
+        If Not Main.IsDisposed Then Main.Close()
+    End Sub
+
+    ''' <summary>The first visible, enabled button with this text under parent.</summary>
+    Public Shared Function FindButton(ByVal parent As Control, ByVal text As String) As Button
+        For Each c As Control In parent.Controls
+            If TypeOf c Is Button AndAlso c.Text = text AndAlso c.Visible AndAlso c.Enabled Then Return DirectCast(c, Button)
+            Dim b As Button = FindButton(c, text)
+            If b IsNot Nothing Then Return b
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>A form's control (a designer field) by its name.</summary>
+    Public Shared Function Ctl(Of T As Control)(ByVal owner As Control, ByVal name As String) As T
+        Return DirectCast(owner.Controls.Find(name, True)(0), T)
+    End Function
+End Class
