@@ -75,4 +75,31 @@ Friend Class Program
     Public Shared Function Ctl(Of T As Control)(ByVal owner As Control, ByVal name As String) As T
         Return DirectCast(owner.Controls.Find(name, True)(0), T)
     End Function
+
+    ''' <summary>
+    ''' Answers the start as a user of a new install does: the licence wizard takes the trial key, the
+    ''' splash is clicked away and the sign-on is to the server on port as user with pwd. Start runs it.
+    ''' </summary>
+    Public Sub SignOnTo(ByVal port As Integer, ByVal user As String, ByVal pwd As String)
+        IO.File.Delete(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "VIS.LIC")) ' as a new install
+        Answer("LicenseWizard", Sub(f)
+                                    FindButton(f, "&Next >").PerformClick()
+                                    FindButton(f, "&Finish").PerformClick()
+                                End Sub)
+        Answer("Splash", Sub(f) f.Close())
+        Answer("SignOn", Sub(f) SignOn(f, port, user, pwd))
+    End Sub
+
+    Public Shared Sub SignOn(ByVal f As Form, ByVal port As Integer, ByVal user As String, ByVal pwd As String)
+        Ctl(Of TextBox)(f, "txtServer").Text = "127.0.0.1"
+        Ctl(Of TextBox)(f, "txtPort").Text = port.ToString
+        Ctl(Of TextBox)(f, "txtUser").Text = user
+        Ctl(Of TextBox)(f, "txtPassword").Text = pwd
+        FindButton(f, "OK").PerformClick()
+    End Sub
+
+    ''' <summary>A value the client keeps in its Globals module.</summary>
+    Public Shared Function [Global](Of T)(ByVal name As String) As T
+        Return CType(GetType(CRClient.MainForm).Assembly.GetType("CRClient.Globals").GetField(name).GetValue(Nothing), T)
+    End Function
 End Class
