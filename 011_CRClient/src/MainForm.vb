@@ -172,6 +172,8 @@ Public Class MainForm
         cmd.ObjectToProcess = New CRClientInfo With {.DNSName = ClientDNSName, .IPAddress = ClientIPAddress}
         conn.Send(cmd)
         RemoveHandler conn.DataReceived, AddressOf Connection_DataReceived
+        ' From now on the server's replies reach the forms that share this connection on the window's thread.
+        conn.Synchronize(Me)
         MyConnection = conn
         ServerIPAddress = server
         ServerPort = port
