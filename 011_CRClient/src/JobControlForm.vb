@@ -275,7 +275,8 @@ Public Class JobControlForm
 
         Try
             CRServerConnection = New PelreTo.PririRia.SmartConnection
-            Call CRServerConnection.Synchronize(Nothing)
+            ' The reply handlers work this form's controls, so replies are raised on its thread.
+            Call CRServerConnection.Synchronize(Me)
             Call CRServerConnection.ConnectTo(m_ServerIP, m_ServerPort)
             If CRServerConnection IsNot Nothing Then
                 If Not CRServerConnection.ConnectionValid Then CRServerConnection = Nothing
@@ -401,7 +402,7 @@ Public Class JobControlForm
                 Try
                     SetServerStatusBarText("Attempting to auto re-connect: " & index.ToString)
                     CRServerConnection = New PelreTo.PririRia.SmartConnection
-                    CRServerConnection.Synchronize(Nothing)
+                    CRServerConnection.Synchronize(Me)
                     CRServerConnection.ConnectTo(Globals.ServerIPAddress, Globals.ServerPort, False)
                     If CRServerConnection IsNot Nothing Then
                         If Not CRServerConnection.ConnectionValid Then
@@ -1619,7 +1620,7 @@ Public Class JobControlForm
             ' by the zero check below.
             If Value And vControl.IsHandleCreated And vControl.Visible Then
                 If vfc.Count = 0 Then
-                    Dim Result As Integer = SendMessageAPI(vControl.Handle.ToInt32, WM_SETREDRAW, 0, 0)
+                    CType(vControl, ListView).BeginUpdate()
                 End If
                 vfc.Count += 1
             End If
@@ -1627,7 +1628,7 @@ Public Class JobControlForm
                 If vfc.Count = 0 Then Exit Property
                 vfc.Count -= 1
                 If vfc.Count = 0 Then
-                    Dim Result As Integer = SendMessageAPI(vControl.Handle.ToInt32, WM_SETREDRAW, 1, 0)
+                    CType(vControl, ListView).EndUpdate()
                     vControl.Invalidate(True)
                     mPaintFrozenHT.Remove(vControl.GetHashCode)
                 End If

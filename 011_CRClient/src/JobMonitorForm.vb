@@ -188,7 +188,8 @@ Public Class JobMonitorForm
 
         Try
             CRServerConnection = New SmartConnection
-            CRServerConnection.Synchronize(Nothing)
+            ' The reply handlers work this form's controls, so replies are raised on its thread.
+            CRServerConnection.Synchronize(Me)
             CRServerConnection.ConnectTo(m_ServerIP, CInt(m_ServerPort))
             If Not CRServerConnection Is Nothing Then
                 If CRServerConnection.ConnectionValid = False Then
@@ -620,7 +621,7 @@ Public Class JobMonitorForm
     End Sub
     ''' <summary>
     ''' Nested freeze/unfreeze calls are counted per control, keyed by its hash code. Only the first
-    ''' freeze sends WM_SETREDRAW off, and only the last unfreeze turns redraw back on, repaints the
+    ''' freeze stops the list redrawing (BeginUpdate), and only the last unfreeze resumes it, repaints the
     ''' control and its children, and drops the entry. Every True must be matched by one False.
     ''' </summary>
     Default Public Property FreezePainting(ByVal vControl As System.Windows.Forms.Control) As Boolean
@@ -639,7 +640,7 @@ Public Class JobMonitorForm
             ' still balances.
             If value And vControl.IsHandleCreated And vControl.Visible Then
                 If c.Count = 0 Then
-                    SendMessageAPI(vControl.Handle.ToInt32, WM_SETREDRAW, 0, 0)
+                    CType(vControl, ListView).BeginUpdate()
                 End If
                 c.Count += 1
             End If
@@ -648,7 +649,7 @@ Public Class JobMonitorForm
                 If c.Count = 0 Then Exit Property
                 c.Count -= 1
                 If c.Count = 0 Then
-                    SendMessageAPI(vControl.Handle.ToInt32, WM_SETREDRAW, 1, 0)
+                    CType(vControl, ListView).EndUpdate()
                     vControl.Invalidate(True)
                     mPaintFrozenHT.Remove(vControl.GetHashCode)
                 End If
