@@ -9,11 +9,18 @@ Friend Class Program
     Public ReadOnly Main As New CRClient.MainForm
     Public ReadOnly Messages As New List(Of String)
     Private ReadOnly m_Answers As New Dictionary(Of String, Action(Of Form))
+    Private ReadOnly m_Ready As New Dictionary(Of String, Func(Of Form, Boolean))
     Private ReadOnly m_Answered As New HashSet(Of Form)
     Private WithEvents m_Watch As New Timer With {.Interval = 100}
 
     ''' <summary>Answers each form of type name typeName that opens (once per form).</summary>
     Public Sub Answer(ByVal typeName As String, ByVal answer As Action(Of Form))
+        m_Answers(typeName) = answer
+    End Sub
+
+    ''' <summary>Answers each form of type name typeName once ready(form) holds (a dialog still busy is left alone).</summary>
+    Public Sub Answer(ByVal typeName As String, ByVal ready As Func(Of Form, Boolean), ByVal answer As Action(Of Form))
+        m_Ready(typeName) = ready
         m_Answers(typeName) = answer
     End Sub
 
@@ -46,7 +53,7 @@ Friend Class Program
                 Exit For
             End If
             Dim key As String = If(m_Answers.ContainsKey(f.Name), f.Name, f.GetType().Name)
-            If m_Answers.ContainsKey(key) Then
+            If m_Answers.ContainsKey(key) AndAlso (Not m_Ready.ContainsKey(key) OrElse m_Ready(key)(f)) Then
                 m_Answered.Add(f)
                 Dim answer As Action(Of Form) = m_Answers(key)
                 Dim target As Form = f
@@ -102,4 +109,25 @@ Friend Class Program
     Public Shared Function [Global](Of T)(ByVal name As String) As T
         Return CType(GetType(CRClient.MainForm).Assembly.GetType("CRClient.Globals").GetField(name).GetValue(Nothing), T)
     End Function
+
+    ''' <summary>Runs the main window's menu or toolbar command that this Globals constant names, as its click does.</summary>
+    Public Sub Click(ByVal command As String)
+        Dim id As Integer = [Global](Of Integer)(command)
+        Dim bars As DevExpress.XtraBars.BarManager = CType(Main.GetType().GetProperty("bm", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Main), DevExpress.XtraBars.BarManager)
+        bars.Items.First(Function(i) i.Id = id).PerformClick()
+    End Sub
+
+    ''' <summary>Raises a control's protected On... event method with these arguments, as the user's action does.</summary>
+    Public Shared Sub Raise(ByVal c As Control, ByVal method As String, ByVal e As EventArgs)
+        c.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, New Type() {e.GetType()}, Nothing).Invoke(c, New Object() {e})
+    End Sub
+
+    ''' <summary>Answers 028's server file dialog: the folder Jobs of the domain it shows, the design name given.</summary>
+    Public Shared Sub SaveAs(ByVal f As Form, ByVal designName As String)
+        Dim tree As TreeView = Ctl(Of TreeView)(f, "TreeView1")
+        PumpUntil(Function() tree.Nodes.Count > 0, 30)
+        tree.SelectedNode = tree.Nodes(0)
+        Ctl(Of TextBox)(f, "txtDesignName").Text = designName
+        FindButton(f, "OK").PerformClick()
+    End Sub
 End Class

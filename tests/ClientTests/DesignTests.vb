@@ -1,0 +1,72 @@
+Imports System.Drawing
+Imports System.IO
+Imports Xunit
+Imports XDoc.CRDocument
+
+' Design a job in 011's designer: two program steps dropped from the palette on the canvas, connected, their
+' properties set; saved to the server through 028's server file dialog, compiled (Build) and run from job control.
+<Collection("server")>
+Public Class DesignTests
+    Private ReadOnly S As ServerProcess
+
+    Public Sub New(ByVal Server As ServerProcess)
+        S = Server
+    End Sub
+
+    ''' <summary>Drops a step of this kind from the palette on the canvas at (x, y).</summary>
+    Friend Shared Function Drop(ByVal doc As CRClient.XFormDoc, ByVal kind As String, ByVal x As Integer, ByVal y As Integer) As CRObjectIcon
+        Dim at As Point = doc.WorkArea.PointToScreen(New Point(x, y))
+        Program.Raise(doc.WorkArea, "OnDragDrop", New DragEventArgs(New DataObject(DataFormats.Text, kind), 0, at.X, at.Y, DragDropEffects.Copy, DragDropEffects.Copy))
+        Return CType(doc.XDoc.CRObjectArray(doc.XDoc.CRObjectArray.Count - 1), CRObjectIcon)
+    End Function
+
+    ''' <summary>The picture of a step on the canvas.</summary>
+    Friend Shared Function Picture(ByVal doc As CRClient.XFormDoc, ByVal icon As CRObjectIcon) As Label
+        Return doc.WorkArea.Controls.OfType(Of Label).First(Function(l) l.Tag Is icon)
+    End Function
+
+    <Fact>
+    Public Sub DesignedJob_IsSavedCompiledAndRuns()
+        Dim marker As String = Path.Combine(Path.GetTempPath(), "designed_" & Guid.NewGuid.ToString("N"))
+        Dim name As String = "Designed" & Now.ToString("HHmmssfff")
+        Dim p As New Program
+        p.SignOnTo(S.Port, "administrator", "manager")
+        p.Answer("CRSelectJob", Sub(f) Program.SaveAs(f, name))
+        p.Answer("CompilerValidation", Function(f) Program.FindButton(f, "Run") IsNot Nothing, Sub(f) Program.FindButton(f, "Run").PerformClick())
+        p.Start()
+        Try
+            Assert.True(Program.PumpUntil(Function() Program.[Global](Of Boolean)("ValidConnection")))
+            p.Click("FILE_NEW")
+            Dim doc As CRClient.XFormDoc = CType(p.Main.ActiveMdiChild, CRClient.XFormDoc)
+            doc.XDoc.JobType = XDocument.JobTypes.SequenceJob
+            Dim first As ExecCRObjectIcon = CType(Drop(doc, "EXEC", 60, 60), ExecCRObjectIcon)
+            Dim second As ExecCRObjectIcon = CType(Drop(doc, "EXEC", 260, 60), ExecCRObjectIcon)
+            first.Command = "/bin/sh"
+            first.CommandLineArguments = "-c ""echo first > '" & marker & "'"""
+            second.Command = "/bin/sh"
+            second.CommandLineArguments = "-c ""echo second >> '" & marker & "'"""
+            ' connect: the line button down, a drag from the first step's picture onto the second's
+            p.Click("TB_LINE")
+            Dim from As Label = Picture(doc, first), onto As Label = Picture(doc, second)
+            Program.Raise(from, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+            Program.Raise(from, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, onto.Left - from.Left + 5, onto.Top - from.Top + 5, 0))
+            Assert.Equal(1, doc.XDoc.ConnectionArray.Count)
+
+            p.Click("BUILD_EXECUTABLE")     ' saves first (a new design asks where), then compiles
+            Assert.Equal(name, doc.Text)
+            Assert.Empty(p.Messages)
+
+            ' run it from job control (Build opened it): the job's row, then Run
+            Dim jc As CRClient.JobControlForm = p.Main.MdiChildren.OfType(Of CRClient.JobControlForm).Single
+            Dim jobs As ListView = Program.Ctl(Of ListView)(jc, "JobsList")
+            Assert.True(Program.PumpUntil(Function() jobs.Items.Cast(Of ListViewItem).Any(Function(i) i.Text = name)))
+            Dim row As ListViewItem = jobs.Items.Cast(Of ListViewItem).First(Function(i) i.Text = name)
+            row.Selected = True
+            Program.Ctl(Of Button)(jc, "btnPlay").PerformClick()
+            Assert.True(Program.PumpUntil(Function() jobs.Items.Cast(Of ListViewItem).First(Function(i) i.Text = name).SubItems(1).Text = "Finished", 120))
+            Assert.Equal({"first", "second"}, File.ReadAllLines(marker))
+        Finally
+            p.Stop()
+        End Try
+    End Sub
+End Class
