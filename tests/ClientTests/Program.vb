@@ -8,6 +8,8 @@ Friend Class Program
 
     Public ReadOnly Main As New CRClient.MainForm
     Public ReadOnly Messages As New List(Of String)
+    ''' <summary>Message boxes that ask are answered Yes (else every message box is closed).</summary>
+    Public Confirm As Boolean
     Private ReadOnly m_Answers As New Dictionary(Of String, Action(Of Form))
     Private ReadOnly m_Ready As New Dictionary(Of String, Func(Of Form, Boolean))
     Private ReadOnly m_Answered As New HashSet(Of Form)
@@ -49,7 +51,8 @@ Friend Class Program
                 Next
                 Messages.Add(text)
                 m_Answered.Add(f)
-                f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                Dim yes As Button = If(Confirm, FindButton(f, "Yes"), Nothing)
+                If yes IsNot Nothing Then f.BeginInvoke(New MethodInvoker(AddressOf yes.PerformClick)) Else f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
                 Exit For
             End If
             Dim key As String = If(m_Answers.ContainsKey(f.Name), f.Name, f.GetType().Name)
@@ -68,10 +71,10 @@ Friend Class Program
         If Not Main.IsDisposed Then Main.Close()
     End Sub
 
-    ''' <summary>The first visible, enabled button with this text under parent.</summary>
+    ''' <summary>The first visible, enabled button with this text (access keys aside) under parent.</summary>
     Public Shared Function FindButton(ByVal parent As Control, ByVal text As String) As Button
         For Each c As Control In parent.Controls
-            If TypeOf c Is Button AndAlso c.Text = text AndAlso c.Visible AndAlso c.Enabled Then Return DirectCast(c, Button)
+            If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = text.Replace("&", "") AndAlso c.Visible AndAlso c.Enabled Then Return DirectCast(c, Button)
             Dim b As Button = FindButton(c, text)
             If b IsNot Nothing Then Return b
         Next
@@ -130,4 +133,39 @@ Friend Class Program
         Ctl(Of TextBox)(f, "txtDesignName").Text = designName
         FindButton(f, "OK").PerformClick()
     End Sub
+
+    ''' <summary>
+    ''' Signs on (see SignOnTo), designs a sequence job of one program step running sh -c script, saves it as name in the
+    ''' Jobs folder and builds it (menu Build), and hands back job control, which the build opened, with the job's row
+    ''' selected. A run is let through the job's validation.
+    ''' </summary>
+    Public Function BuildJob(ByVal port As Integer, ByVal name As String, ByVal script As String) As CRClient.JobControlForm
+        SignOnTo(port, "administrator", "manager")
+        Answer("CRSelectJob", Sub(f) SaveAs(f, name))
+        Answer("CompilerValidation", Function(f) FindButton(f, "Run") IsNot Nothing, Sub(f) FindButton(f, "Run").PerformClick())
+        Start()
+        PumpUntil(Function() [Global](Of Boolean)("ValidConnection"))
+        Click("FILE_NEW")
+        Dim doc As CRClient.XFormDoc = CType(Main.ActiveMdiChild, CRClient.XFormDoc)
+        doc.XDoc.JobType = XDoc.CRDocument.XDocument.JobTypes.SequenceJob
+        Dim run As XDoc.CRDocument.ExecCRObjectIcon = CType(DesignTests.Drop(doc, "EXEC", 60, 60), XDoc.CRDocument.ExecCRObjectIcon)
+        run.Command = "/bin/sh"
+        run.CommandLineArguments = "-c """ & script & """"
+        Click("BUILD_EXECUTABLE")
+        Dim jc As CRClient.JobControlForm = Main.MdiChildren.OfType(Of CRClient.JobControlForm).Single
+        PumpUntil(Function() Row(jc, name) IsNot Nothing)
+        Row(jc, name).Selected = True
+        Return jc
+    End Function
+
+    ''' <summary>A job's row in job control's list (Nothing until it is listed).</summary>
+    Public Shared Function Row(ByVal jc As CRClient.JobControlForm, ByVal name As String) As ListViewItem
+        Return Ctl(Of ListView)(jc, "JobsList").Items.Cast(Of ListViewItem).FirstOrDefault(Function(i) i.Text = name)
+    End Function
+
+    ''' <summary>The status job control shows for a job.</summary>
+    Public Shared Function Status(ByVal jc As CRClient.JobControlForm, ByVal name As String) As String
+        Dim r As ListViewItem = Row(jc, name)
+        Return If(r Is Nothing, "", r.SubItems(1).Text)
+    End Function
 End Class

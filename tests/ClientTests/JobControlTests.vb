@@ -1,0 +1,44 @@
+Imports System.IO
+Imports Xunit
+
+' Job control in 011 against the CR server, on a job designed and built from the client: run and stop, the log of
+' the runs, versions, the schedule, compiling and documentation.
+<Collection("server")>
+Public Class JobControlTests
+    Private ReadOnly S As ServerProcess
+
+    Public Sub New(ByVal Server As ServerProcess)
+        S = Server
+    End Sub
+
+    Private Shared Function NewName(ByVal kind As String) As String
+        Return kind & Now.ToString("HHmmssfff")
+    End Function
+
+    <Fact>
+    Public Sub RunningJob_IsStopped_AndTheLogShowsTheRun()
+        Dim name As String = NewName("Stop")
+        Dim p As New Program With {.Confirm = True}
+        Dim shown As New List(Of String)
+        p.Answer("GroupedLogViewer", Function(f) Program.Ctl(Of DataGridView)(f, "LogList").RowCount > 0,
+                 Sub(f)
+                     For Each r As DataGridViewRow In Program.Ctl(Of DataGridView)(f, "LogList").Rows
+                         For Each c As DataGridViewCell In r.Cells
+                             shown.Add(CStr(c.FormattedValue))
+                         Next
+                     Next
+                     f.Close()
+                 End Sub)
+        Try
+            Dim jc As CRClient.JobControlForm = p.BuildJob(S.Port, name, "sleep 60")
+            Program.Ctl(Of Button)(jc, "btnPlay").PerformClick()
+            Assert.True(Program.PumpUntil(Function() Program.Status(jc, name) = "Running", 60))
+            Program.Ctl(Of Button)(jc, "btnStop").PerformClick()
+            Assert.True(Program.PumpUntil(Function() Program.Status(jc, name) = "Stopped", 60))
+            Program.Ctl(Of Button)(jc, "btnLogs").PerformClick()
+            Assert.Contains(shown, Function(t) t.Contains("Job " & name & " started"))
+        Finally
+            p.Stop()
+        End Try
+    End Sub
+End Class
