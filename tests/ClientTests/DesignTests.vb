@@ -25,6 +25,14 @@ Public Class DesignTests
         Return doc.WorkArea.Controls.OfType(Of Label).First(Function(l) l.Tag Is icon)
     End Function
 
+    ''' <summary>Connects two steps: the line button down, a drag from the first step's picture onto the second's.</summary>
+    Friend Shared Sub Connect(ByVal p As Program, ByVal doc As CRClient.XFormDoc, ByVal a As CRObjectIcon, ByVal b As CRObjectIcon)
+        p.Click("TB_LINE")
+        Dim from As Label = Picture(doc, a), onto As Label = Picture(doc, b)
+        Program.Raise(from, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        Program.Raise(from, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, onto.Left - from.Left + 5, onto.Top - from.Top + 5, 0))
+    End Sub
+
     <Fact>
     Public Sub DesignedJob_IsSavedCompiledAndRuns()
         Dim marker As String = Path.Combine(Path.GetTempPath(), "designed_" & Guid.NewGuid.ToString("N"))
@@ -45,11 +53,7 @@ Public Class DesignTests
             first.CommandLineArguments = "-c ""echo first > '" & marker & "'"""
             second.Command = "/bin/sh"
             second.CommandLineArguments = "-c ""echo second >> '" & marker & "'"""
-            ' connect: the line button down, a drag from the first step's picture onto the second's
-            p.Click("TB_LINE")
-            Dim from As Label = Picture(doc, first), onto As Label = Picture(doc, second)
-            Program.Raise(from, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
-            Program.Raise(from, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, onto.Left - from.Left + 5, onto.Top - from.Top + 5, 0))
+            Connect(p, doc, first, second)
             Assert.Equal(1, doc.XDoc.ConnectionArray.Count)
 
             p.Click("BUILD_EXECUTABLE")     ' saves first (a new design asks where), then compiles

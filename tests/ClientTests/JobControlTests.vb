@@ -30,7 +30,7 @@ Public Class JobControlTests
                      f.Close()
                  End Sub)
         Try
-            Dim jc As CRClient.JobControlForm = p.BuildJob(S.Port, name, "sleep 60")
+            Dim jc As CRClient.JobControlForm = p.BuildJob(S.Port, name, "sleep 15", "true")
             Program.Ctl(Of Button)(jc, "btnPlay").PerformClick()
             Assert.True(Program.PumpUntil(Function() Program.Status(jc, name) = "Running", 60))
             Program.Ctl(Of Button)(jc, "btnStop").PerformClick()

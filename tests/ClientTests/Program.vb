@@ -135,11 +135,11 @@ Friend Class Program
     End Sub
 
     ''' <summary>
-    ''' Signs on (see SignOnTo), designs a sequence job of one program step running sh -c script, saves it as name in the
-    ''' Jobs folder and builds it (menu Build), and hands back job control, which the build opened, with the job's row
-    ''' selected. A run is let through the job's validation.
+    ''' Signs on (see SignOnTo), designs a sequence job of program steps, each running sh -c with its script and connected
+    ''' to the next, saves it as name in the Jobs folder and builds it (menu Build), and hands back job control, which the
+    ''' build opened, with the job's row selected. A run is let through the job's validation.
     ''' </summary>
-    Public Function BuildJob(ByVal port As Integer, ByVal name As String, ByVal script As String) As CRClient.JobControlForm
+    Public Function BuildJob(ByVal port As Integer, ByVal name As String, ByVal ParamArray scripts() As String) As CRClient.JobControlForm
         SignOnTo(port, "administrator", "manager")
         Answer("CRSelectJob", Sub(f) SaveAs(f, name))
         Answer("CompilerValidation", Function(f) FindButton(f, "Run") IsNot Nothing, Sub(f) FindButton(f, "Run").PerformClick())
@@ -148,9 +148,14 @@ Friend Class Program
         Click("FILE_NEW")
         Dim doc As CRClient.XFormDoc = CType(Main.ActiveMdiChild, CRClient.XFormDoc)
         doc.XDoc.JobType = XDoc.CRDocument.XDocument.JobTypes.SequenceJob
-        Dim run As XDoc.CRDocument.ExecCRObjectIcon = CType(DesignTests.Drop(doc, "EXEC", 60, 60), XDoc.CRDocument.ExecCRObjectIcon)
-        run.Command = "/bin/sh"
-        run.CommandLineArguments = "-c """ & script & """"
+        Dim before As XDoc.CRDocument.ExecCRObjectIcon = Nothing
+        For i As Integer = 0 To scripts.Length - 1
+            Dim run As XDoc.CRDocument.ExecCRObjectIcon = CType(DesignTests.Drop(doc, "EXEC", 60 + 200 * i, 60), XDoc.CRDocument.ExecCRObjectIcon)
+            run.Command = "/bin/sh"
+            run.CommandLineArguments = "-c """ & scripts(i) & """"
+            If before IsNot Nothing Then DesignTests.Connect(Me, doc, before, run)
+            before = run
+        Next
         Click("BUILD_EXECUTABLE")
         Dim jc As CRClient.JobControlForm = Main.MdiChildren.OfType(Of CRClient.JobControlForm).Single
         PumpUntil(Function() Row(jc, name) IsNot Nothing)
