@@ -479,14 +479,14 @@ Partial Public Class CRServer
 
 #Region " Other ProcessCommand Events INPUT "
 
-    Private Sub CRServer_ConnectionClosed()
+    Private Sub CRServer_ConnectionClosed() Handles MyBase.ConnectionClosed
 
         Me.Close()
 
     End Sub
 
     Private Sub CRServer_SendError(ByVal sErrMsg As String, ByVal sErrCode As Short, _
-        ByVal sFromFunction As String, ByVal sAttempting As String, ByVal sOther As String)
+        ByVal sFromFunction As String, ByVal sAttempting As String, Optional ByVal sOther As String = "")
 
         Dim newError As New CRServerError()
 

@@ -83,6 +83,7 @@ Namespace DevExpress.XtraEditors
 
     Public Class XtraUserControl
         Inherits UserControl
+        Public ReadOnly Property LookAndFeel As New DevExpress.LookAndFeel.UserLookAndFeel
     End Class
 
     ''' <summary>The tooltip of an editor: its text, or its super tip shown as plain text.</summary>
@@ -257,7 +258,7 @@ Namespace DevExpress.XtraEditors
         End Sub
     End Class
 
-    Public Class TextEdit
+    Partial Public Class TextEdit
         Inherits TextBox
         Public ReadOnly Property Properties As RepositoryItemTextEdit
         Public Event EditValueChanged As EventHandler

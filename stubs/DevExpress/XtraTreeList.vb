@@ -268,8 +268,10 @@ Namespace DevExpress.XtraTreeList
             End Set
         End Property
 
+        ''' <summary>As the tree list has it, the first node is the focused one until another is focused.</summary>
         Public Property FocusedNode As TreeListNode
             Get
+                If SelectedNode Is Nothing AndAlso MyBase.Nodes.Count > 0 Then Return TryCast(MyBase.Nodes(0), TreeListNode)
                 Return TryCast(SelectedNode, TreeListNode)
             End Get
             Set(value As TreeListNode)
@@ -514,6 +516,18 @@ Namespace DevExpress.XtraTreeList.Nodes
         Public ReadOnly Property ParentNode As TreeListNode
             Get
                 Return TryCast(Parent, TreeListNode)
+            End Get
+        End Property
+
+        Public Shadows ReadOnly Property PrevNode As TreeListNode
+            Get
+                Return TryCast(MyBase.PrevNode, TreeListNode)
+            End Get
+        End Property
+
+        Public Shadows ReadOnly Property NextNode As TreeListNode
+            Get
+                Return TryCast(MyBase.NextNode, TreeListNode)
             End Get
         End Property
 

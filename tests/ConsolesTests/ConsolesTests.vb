@@ -102,11 +102,33 @@ Public Class SelsaLiaTests
 
 End Class
 
+''' <summary>The consoles that the scheduler starts with arguments (033, 042) tell a wrong argument list on their output.</summary>
+Public Class ConsoleArgumentsTests
+
+    <Fact>
+    Public Sub BuildSSOlapDatasets_ReportsAReportIdThatIsNoNumber()
+        Dim run As New ConsoleRun("033_BuildSSOlapDatasetsLanreVex", "BuildSSOlapDatasets.exe")
+        run.Start("Stock")
+        Directory.Delete(run.Folder, True)
+        Assert.Contains("<exepath> <ReportId> [RunToRunFor] [TRACE]", run.Output)
+    End Sub
+
+    <Fact>
+    Public Sub UpdateAlertCount_ReportsAMissingCachePath()
+        Dim run As New ConsoleRun("042_UpdateAlertCount", "UpdateAlertCount.exe")
+        run.Start("12 7")
+        Directory.Delete(run.Folder, True)
+        Assert.Contains("<exepath> <ReportId> <AlertUserId> <""CachePath"">", run.Output)
+    End Sub
+
+End Class
+
 ''' <summary>A console program's output folder copied to a temporary folder and its exe run there under Mono.</summary>
 Public Class ConsoleRun
     Public ReadOnly Folder As String
     Private ReadOnly m_Exe As String
     Public Log As String
+    Public Output As String
 
     Public Sub New(ByVal part As String, ByVal exe As String)
         Dim root As String = AppDomain.CurrentDomain.BaseDirectory
@@ -123,69 +145,11 @@ Public Class ConsoleRun
     End Sub
 
     Public Sub Start(ByVal arguments As String)
-        Dim psi As New ProcessStartInfo("mono", """" & m_Exe & """ " & arguments) With {.UseShellExecute = False, .WorkingDirectory = Folder}
+        Dim psi As New ProcessStartInfo("mono", """" & m_Exe & """ " & arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = Folder}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
         Using p As Process = Process.Start(psi)
+            Output = p.StandardOutput.ReadToEnd()
             Assert.True(p.WaitForExit(120000), "the console did not end")
         End Using
-    End Sub
-End Class
-
-''' <summary>A loopback SMTP listener that accepts every message and keeps its text.</summary>
-Public Class SmtpSink
-    Implements IDisposable
-
-    Private ReadOnly m_Listener As New TcpListener(IPAddress.Loopback, 0)
-    Public ReadOnly Mails As New List(Of String)
-
-    Public Sub New()
-        m_Listener.Start()
-        Dim t As New Thread(AddressOf Serve) With {.IsBackground = True}
-        t.Start()
-    End Sub
-
-    Public ReadOnly Property Port As Integer
-        Get
-            Return CType(m_Listener.LocalEndpoint, IPEndPoint).Port
-        End Get
-    End Property
-
-    Public Function MailTo(ByVal address As String) As String
-        SyncLock Mails
-            Return Mails.Single(Function(m) m.Contains("To: " & address))
-        End SyncLock
-    End Function
-
-    Private Sub Serve()
-        Try
-            Do
-                Using c As TcpClient = m_Listener.AcceptTcpClient(), r As New StreamReader(c.GetStream), w As New StreamWriter(c.GetStream) With {.AutoFlush = True, .NewLine = vbCrLf}
-                    w.WriteLine("220 sink")
-                    Dim line As String = r.ReadLine()
-                    Do While line IsNot Nothing AndAlso Not line.ToUpper.StartsWith("QUIT")
-                        If line.ToUpper.StartsWith("DATA") Then
-                            w.WriteLine("354 go on")
-                            Dim mail As New Text.StringBuilder
-                            line = r.ReadLine()
-                            Do Until line Is Nothing OrElse line = "."
-                                mail.AppendLine(line)
-                                line = r.ReadLine()
-                            Loop
-                            SyncLock Mails
-                                Mails.Add(mail.ToString)
-                            End SyncLock
-                        End If
-                        w.WriteLine("250 ok")
-                        line = r.ReadLine()
-                    Loop
-                    w.WriteLine("221 bye")
-                End Using
-            Loop
-        Catch ex As Exception When TypeOf ex Is SocketException OrElse TypeOf ex Is ObjectDisposedException OrElse TypeOf ex Is IOException
-        End Try
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        m_Listener.Stop()
     End Sub
 End Class
