@@ -24,6 +24,31 @@ Namespace CRDocument
             Return lines.ToArray()
         End Function
 
+        ''' <summary>Writes the stream's text, in the given encoding, to FileName (replacing it).</summary>
+        Public Sub WriteMemStreamToFile(ByVal FileName As String, ByVal FileEncoding As System.Text.Encoding, ByVal Stream As MemoryStream)
+            File.WriteAllText(FileName, FileEncoding.GetString(Stream.ToArray()), FileEncoding)
+        End Sub
+
+        ''' <summary>
+        ''' The rows of a fixed-width file (a job's cached output) laid out as the columns of Layout, read through
+        ''' PelmeRix; WrapStrings marks the ends of the text values. The file's lock is waited for up to TimeoutInSeconds.
+        ''' </summary>
+        Public Function GetDataTable(ByVal Layout As DrataRa.CRStructure.CRFileStructure, ByVal FileEncoding As System.Text.Encoding, ByVal FileName As String,
+                                     ByVal TimeoutInSeconds As Long, ByVal WrapStrings As Boolean) As DataTable
+            Dim cols As New PelmeRix.CRTextFiles.CRTextFileStructure
+            For Each f As DrataRa.CRStructure.FileStructure In Layout
+                cols.Add(f.AliasColumnName, f.ActualColumnName, f.IsKey, f.Datatype, f.ColumnSize, f.ColumnDecs)
+            Next
+            Dim text As New PelmeRix.CRTextFiles.CRTextClass(FileName, cols) With {.TextLayout = PelmeRix.CRTextFiles.CRTextClass.LayoutTypes.FixedWidth,
+                .TextEncoding = FileEncoding, .FileTimeout = CInt(TimeoutInSeconds)}
+            If Not text.Initialize(PelmeRix.CRTextFiles.CRTextClass.InitTypes.InitForFileRead) Then Throw New IOException(text.LastError)
+            Try
+                Return text.GetDataTable(WrapStrings)
+            Finally
+                text.Cleanup()
+            End Try
+        End Function
+
     End Class
 
 End Namespace

@@ -365,6 +365,7 @@ Namespace DevExpress.Utils
     Public Enum Trimming
         [Default]
         None
+        EllipsisWord
     End Enum
 
     Public Enum EditorShowMode

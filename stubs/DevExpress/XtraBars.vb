@@ -339,6 +339,15 @@ Namespace DevExpress.XtraBars
             MyBase.New(manager, caption)
         End Sub
 
+        Public Property Down As Boolean
+            Get
+                Return Pressed
+            End Get
+            Set(value As Boolean)
+                Pressed = value
+            End Set
+        End Property
+
         Friend Property Pressed As Boolean
             Get
                 Return m_Pressed
@@ -377,14 +386,6 @@ Namespace DevExpress.XtraBars
         ''' <summary>Check: the button stays down after a click and comes up on the next.</summary>
         Public Property ButtonStyle As BarButtonStyle = BarButtonStyle.Default
 
-        Public Property Down As Boolean
-            Get
-                Return Pressed
-            End Get
-            Set(value As Boolean)
-                Pressed = value
-            End Set
-        End Property
 
         Friend Overrides Sub OnClick(link As BarItemLink)
             If ButtonStyle = BarButtonStyle.Check Then Down = Not Down
