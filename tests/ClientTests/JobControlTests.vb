@@ -1,8 +1,8 @@
 Imports System.IO
 Imports Xunit
 
-' Job control in 011 against the CR server, on a job designed and built from the client: run and stop, the log of
-' the runs, versions, the schedule, compiling and documentation.
+' Job control in 011 against the CR server, on a job designed and built from the client: run and stop (the server
+' stops a sequence job between its steps), and the log of the run in the grouped log viewer.
 <Collection("server")>
 Public Class JobControlTests
     Private ReadOnly S As ServerProcess
@@ -24,7 +24,7 @@ Public Class JobControlTests
                  Sub(f)
                      For Each r As DataGridViewRow In Program.Ctl(Of DataGridView)(f, "LogList").Rows
                          For Each c As DataGridViewCell In r.Cells
-                             shown.Add(CStr(c.FormattedValue))
+                             shown.Add(Convert.ToString(c.Value))
                          Next
                      Next
                      f.Close()
@@ -36,6 +36,7 @@ Public Class JobControlTests
             Program.Ctl(Of Button)(jc, "btnStop").PerformClick()
             Assert.True(Program.PumpUntil(Function() Program.Status(jc, name) = "Stopped", 60))
             Program.Ctl(Of Button)(jc, "btnLogs").PerformClick()
+            Program.PumpUntil(Function() shown.Count > 0, 30)
             Assert.Contains(shown, Function(t) t.Contains("Job " & name & " started"))
         Finally
             p.Stop()

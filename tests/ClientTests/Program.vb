@@ -60,7 +60,14 @@ Friend Class Program
                 m_Answered.Add(f)
                 Dim answer As Action(Of Form) = m_Answers(key)
                 Dim target As Form = f
-                f.BeginInvoke(New MethodInvoker(Sub() answer(target)))
+                f.BeginInvoke(New MethodInvoker(Sub()
+                                                    Try
+                                                        answer(target)
+                                                    Catch ex As Exception   ' kept as a message, the form closed: a test waits for no dialog left open
+                                                        Messages.Add("answer to " & key & " failed: " & ex.ToString)
+                                                        target.Close()
+                                                    End Try
+                                                End Sub))
                 Exit For
             End If
         Next
@@ -81,9 +88,11 @@ Friend Class Program
         Return Nothing
     End Function
 
-    ''' <summary>A form's control (a designer field) by its name.</summary>
+    ''' <summary>A form's control (a designer field) by its name (the field itself where the designer gives no Name).</summary>
     Public Shared Function Ctl(Of T As Control)(ByVal owner As Control, ByVal name As String) As T
-        Return DirectCast(owner.Controls.Find(name, True)(0), T)
+        Dim found() As Control = owner.Controls.Find(name, True)
+        If found.Length > 0 Then Return DirectCast(found(0), T)
+        Return DirectCast(owner.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(owner), T)
     End Function
 
     ''' <summary>
