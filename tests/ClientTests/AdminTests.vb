@@ -1,0 +1,79 @@
+Imports System.IO
+Imports Xunit
+
+' Administration from 011's start (Admin, opened from the View menu) against the CR server: an application domain added
+' in a server folder, and a user created in user management.
+<Collection("server")>
+Public Class AdminTests
+    Private ReadOnly S As ServerProcess
+
+    Public Sub New(ByVal Server As ServerProcess)
+        S = Server
+    End Sub
+
+    ''' <summary>Signs on as the administrator and opens Admin from the View menu.</summary>
+    Private Function OpenAdmin(ByVal p As Program) As CRClient.Admin
+        p.SignOnTo(S.Port, "administrator", "manager")
+        p.Start()
+        Assert.True(Program.PumpUntil(Function() Program.[Global](Of Boolean)("ValidConnection")))
+        p.Click("VIEW_ADMINISTER")
+        Return p.Main.MdiChildren.OfType(Of CRClient.Admin).Single
+    End Function
+
+    <Fact>
+    Public Sub AppDomain_IsAddedInAServerFolder()
+        Dim name As String = "Dom" & Now.ToString("HHmmssfff")
+        Dim folder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name)
+        Directory.CreateDirectory(folder)
+        Dim p As New Program
+        Dim listed As New List(Of String)
+        p.Answer("CreateAppDom", Function(f) Program.Ctl(Of ListBox)(f, "lstAppDomains").Items.Count > 0,
+                 Sub(f)
+                     Dim list As ListBox = Program.Ctl(Of ListBox)(f, "lstAppDomains")
+                     Program.Ctl(Of Button)(f, "cmdAdd").PerformClick()
+                     Program.Ctl(Of TextBox)(f, "txtApplicationDomainName").Text = name
+                     Program.Ctl(Of TextBox)(f, "txtServerPath").Text = folder & "\"
+                     Program.Ctl(Of Button)(f, "cmdApply").PerformClick()
+                     Program.PumpUntil(Function() list.Items.Contains(name) AndAlso Not list.Items.Contains("<New>"), 30)
+                     listed.AddRange(list.Items.Cast(Of String))
+                     f.Close()
+                 End Sub)
+        Try
+            Dim admin As CRClient.Admin = OpenAdmin(p)
+            Program.Raise(Program.Ctl(Of Label)(admin, "lblAppDomains"), "OnClick", EventArgs.Empty)
+            Assert.Contains(name, listed)
+            Dim added As CRAdmin.CRAdmin.CRApplicationDomain = Program.[Global](Of CRAdmin.CRAdmin.CRApplicationDomain())("AppDomains").Single(Function(d) d.m_ApplicationDomainName = name)
+            Assert.Equal(folder & "\", added.m_FilePath)
+            Assert.Equal("administrator", added.m_UserWhoCreated)
+        Finally
+            p.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub User_IsCreated_AndKeptInTheClientsUserRoles()
+        Dim name As String = "user" & Now.ToString("HHmmssfff")
+        Dim p As New Program
+        Dim listed As New List(Of String)
+        ' ready once the lists are in and the second request of the opening (a timer's, 300 ms after) is answered too
+        p.Answer("UserRoles", Function(f) Program.Ctl(Of ListBox)(f, "lstUsers").Items.Count > 0 AndAlso
+                                  Not CType(f.GetType().GetProperty("Timer1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Timer).Enabled AndAlso
+                                  Not Application.OpenForms.OfType(Of PelreTo.PririRia.CRSendAndWaitForm).Any,
+                 Sub(f)
+                     Program.Ctl(Of TextBox)(f, "txtUser_AddUser").Text = name
+                     Program.Ctl(Of TextBox)(f, "txtPwd_AddUser").Text = "secret"
+                     Program.Ctl(Of Button)(f, "btnCreateUser").PerformClick()
+                     listed.AddRange(Program.Ctl(Of ListBox)(f, "lstUsers").Items.Cast(Of String))
+                     Program.Ctl(Of Button)(f, "btnOK").PerformClick()
+                 End Sub)
+        Try
+            Dim admin As CRClient.Admin = OpenAdmin(p)
+            Program.Raise(Program.Ctl(Of Label)(admin, "lblUserAdmin"), "OnClick", EventArgs.Empty)
+            Assert.Contains(p.Messages, Function(m) m.Contains("User Created: " & name))
+            Assert.Contains(name, listed)
+            Assert.False(Program.[Global](Of CRUsersRoles.CRAdmin.CRUsersAndRoleData)("MyUserRoles").Users.Item(name).IsAdmin)
+        Finally
+            p.Stop()
+        End Try
+    End Sub
+End Class
