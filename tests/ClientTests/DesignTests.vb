@@ -38,22 +38,9 @@ Public Class DesignTests
         Dim marker As String = Path.Combine(Path.GetTempPath(), "designed_" & Guid.NewGuid.ToString("N"))
         Dim name As String = "Designed" & Now.ToString("HHmmssfff")
         Dim p As New Program
-        p.SignOnTo(S.Port, "administrator", "manager")
-        p.Answer("CRSelectJob", Sub(f) Program.SaveAs(f, name))
         p.Answer("CompilerValidation", Function(f) Program.FindButton(f, "Run") IsNot Nothing, Sub(f) Program.FindButton(f, "Run").PerformClick())
-        p.Start()
         Try
-            Assert.True(Program.PumpUntil(Function() Program.[Global](Of Boolean)("ValidConnection")))
-            p.Click("FILE_NEW")
-            Dim doc As CRClient.XFormDoc = CType(p.Main.ActiveMdiChild, CRClient.XFormDoc)
-            doc.XDoc.JobType = XDocument.JobTypes.SequenceJob
-            Dim first As ExecCRObjectIcon = CType(Drop(doc, "EXEC", 60, 60), ExecCRObjectIcon)
-            Dim second As ExecCRObjectIcon = CType(Drop(doc, "EXEC", 260, 60), ExecCRObjectIcon)
-            first.Command = "/bin/sh"
-            first.CommandLineArguments = "-c ""echo first > '" & marker & "'"""
-            second.Command = "/bin/sh"
-            second.CommandLineArguments = "-c ""echo second >> '" & marker & "'"""
-            Connect(p, doc, first, second)
+            Dim doc As CRClient.XFormDoc = p.Design(S.Port, name, "echo first > '" & marker & "'", "echo second >> '" & marker & "'")
             Assert.Equal(1, doc.XDoc.ConnectionArray.Count)
 
             p.Click("BUILD_EXECUTABLE")     ' saves first (a new design asks where), then compiles
@@ -62,12 +49,10 @@ Public Class DesignTests
 
             ' run it from job control (Build opened it): the job's row, then Run
             Dim jc As CRClient.JobControlForm = p.Main.MdiChildren.OfType(Of CRClient.JobControlForm).Single
-            Dim jobs As ListView = Program.Ctl(Of ListView)(jc, "JobsList")
-            Assert.True(Program.PumpUntil(Function() jobs.Items.Cast(Of ListViewItem).Any(Function(i) i.Text = name)))
-            Dim row As ListViewItem = jobs.Items.Cast(Of ListViewItem).First(Function(i) i.Text = name)
-            row.Selected = True
+            Assert.True(Program.PumpUntil(Function() Program.Row(jc, name) IsNot Nothing))
+            Program.Row(jc, name).Selected = True
             Program.Ctl(Of Button)(jc, "btnPlay").PerformClick()
-            Assert.True(Program.PumpUntil(Function() jobs.Items.Cast(Of ListViewItem).First(Function(i) i.Text = name).SubItems(1).Text = "Finished", 120))
+            Assert.True(Program.PumpUntil(Function() Program.Status(jc, name) = "Finished", 120))
             Assert.Equal({"first", "second"}, File.ReadAllLines(marker))
         Finally
             p.Stop()

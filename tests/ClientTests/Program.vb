@@ -122,9 +122,11 @@ Friend Class Program
         Return CType(GetType(CRClient.MainForm).Assembly.GetType("CRClient.Globals").GetField(name).GetValue(Nothing), T)
     End Function
 
-    ''' <summary>Runs the main window's menu or toolbar command that this Globals constant names, as its click does.</summary>
+    ''' <summary>Runs the main window's menu or toolbar command that this constant (of Globals, else of MainForm) names,
+    ''' as its click does.</summary>
     Public Sub Click(ByVal command As String)
-        Dim id As Integer = [Global](Of Integer)(command)
+        Dim own As FieldInfo = GetType(CRClient.MainForm).GetField(command, BindingFlags.NonPublic Or BindingFlags.Static)
+        Dim id As Integer = If(own Is Nothing, [Global](Of Integer)(command), CInt(own.GetValue(Nothing)))
         Dim bars As DevExpress.XtraBars.BarManager = CType(Main.GetType().GetProperty("bm", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Main), DevExpress.XtraBars.BarManager)
         bars.Items.First(Function(i) i.Id = id).PerformClick()
     End Sub
@@ -144,14 +146,12 @@ Friend Class Program
     End Sub
 
     ''' <summary>
-    ''' Signs on (see SignOnTo), designs a sequence job of program steps, each running sh -c with its script and connected
-    ''' to the next, saves it as name in the Jobs folder and builds it (menu Build), and hands back job control, which the
-    ''' build opened, with the job's row selected. A run is let through the job's validation.
+    ''' Signs on (see SignOnTo) and designs a sequence job of program steps, each running sh -c with its script and
+    ''' connected to the next; saving it (menu Save or Build) puts it in the Jobs folder as name.
     ''' </summary>
-    Public Function BuildJob(ByVal port As Integer, ByVal name As String, ByVal ParamArray scripts() As String) As CRClient.JobControlForm
+    Public Function Design(ByVal port As Integer, ByVal name As String, ByVal ParamArray scripts() As String) As CRClient.XFormDoc
         SignOnTo(port, "administrator", "manager")
         Answer("CRSelectJob", Sub(f) SaveAs(f, name))
-        Answer("CompilerValidation", Function(f) FindButton(f, "Run") IsNot Nothing, Sub(f) FindButton(f, "Run").PerformClick())
         Start()
         PumpUntil(Function() [Global](Of Boolean)("ValidConnection"))
         Click("FILE_NEW")
@@ -165,6 +165,16 @@ Friend Class Program
             If before IsNot Nothing Then DesignTests.Connect(Me, doc, before, run)
             before = run
         Next
+        Return doc
+    End Function
+
+    ''' <summary>
+    ''' Designs the job (see Design) and builds it (menu Build, which saves it first), and hands back job control, which
+    ''' the build opened, with the job's row selected. A run is let through the job's validation.
+    ''' </summary>
+    Public Function BuildJob(ByVal port As Integer, ByVal name As String, ByVal ParamArray scripts() As String) As CRClient.JobControlForm
+        Answer("CompilerValidation", Function(f) FindButton(f, "Run") IsNot Nothing, Sub(f) FindButton(f, "Run").PerformClick())
+        Design(port, name, scripts)
         Click("BUILD_EXECUTABLE")
         Dim jc As CRClient.JobControlForm = Main.MdiChildren.OfType(Of CRClient.JobControlForm).Single
         PumpUntil(Function() Row(jc, name) IsNot Nothing)

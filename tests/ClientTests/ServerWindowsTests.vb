@@ -1,0 +1,80 @@
+Imports Xunit
+
+' 011's windows on the server's and the client's state, from its start: search jobs, the start page's recent jobs,
+' and the licence shown from Help, About.
+<Collection("server")>
+Public Class ServerWindowsTests
+    Private ReadOnly S As ServerProcess
+
+    Public Sub New(ByVal Server As ServerProcess)
+        S = Server
+    End Sub
+
+    <Fact>
+    Public Sub SearchJobs_FindsASavedDesignByItsText()
+        Dim name As String = "Search" & Now.ToString("HHmmssfff")
+        Dim word As String = "word" & Guid.NewGuid.ToString("N")
+        Dim p As New Program
+        Try
+            p.Design(S.Port, name, "echo " & word)
+            p.Click("FILE_SAVE")
+            p.Click("SERVER_SEARCHJOBS")
+            Dim sj As CRClient.SearchJobs = p.Main.MdiChildren.OfType(Of CRClient.SearchJobs).Single
+            Program.Ctl(Of TextBox)(sj, "txtSearchText").Text = word
+            Program.Ctl(Of RadioButton)(sj, "rdoContains").Checked = True
+            Program.Raise(Program.Ctl(Of LinkLabel)(sj, "llSearch"), "OnLinkClicked", New LinkLabelLinkClickedEventArgs(Nothing))
+            Dim found As DataTable = CType(Program.Ctl(Of Control)(sj, "SearchGrid").GetType().GetProperty("DataSource").GetValue(Program.Ctl(Of Control)(sj, "SearchGrid")), DataTable)
+            Assert.Contains(found.Rows.Cast(Of DataRow), Function(r) CStr(r("JobName")) = name)
+        Finally
+            p.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StartPage_ListsTheSavedDesign_AndOpensIt()
+        Dim name As String = "Recent" & Now.ToString("HHmmssfff")
+        Dim p As New Program
+        Try
+            p.Design(S.Port, name, "true")
+            p.Click("FILE_SAVE")
+            p.Click("FILE_CLOSE")
+            Dim tree As TreeView = Program.Ctl(Of TreeView)(p.Main.MdiChildren.OfType(Of CRClient.HelperWindow).Single, "HelperTree")
+            tree.SelectedNode = tree.Nodes(0).Nodes(0)
+            Assert.Equal(name, tree.SelectedNode.Text)
+            Program.Raise(tree, "OnDoubleClick", EventArgs.Empty)
+            Dim doc As CRClient.XFormDoc = p.Main.MdiChildren.OfType(Of CRClient.XFormDoc).Single
+            Assert.Equal(name, doc.Text)
+            Assert.Equal("-c ""true""", CType(doc.XDoc.CRObjectArray(0), XDoc.CRDocument.ExecCRObjectIcon).CommandLineArguments)
+        Finally
+            p.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ViewLicence_ShowsTheTrialsSerialAndEnd()
+        Dim p As New Program
+        Dim info As String = Nothing
+        p.SignOnTo(S.Port, "administrator", "manager")
+        p.Start()
+        Try
+            Assert.True(Program.PumpUntil(Function() Program.[Global](Of Boolean)("ValidConnection")))
+            p.Answer("Splash", Sub(f)
+                                   Program.Ctl(Of Button)(f, "btnViewLicense").PerformClick()
+                                   f.Close()
+                               End Sub)
+            p.Answer("ViewLicense", Function(f) Program.Ctl(Of Label)(f, "lblInfo").Text.Contains("Serial"),
+                     Sub(f)
+                         info = Program.Ctl(Of Label)(f, "lblInfo").Text
+                         f.Close()
+                     End Sub)
+            p.Click("HELP_ABOUT")
+            Dim lic As New SmartX.VelleRio.RSIUserInfo
+            Assert.True(lic.ReadFile())
+            Assert.Contains("Serial Number: 5028-0131-9456-4788-7445", info)
+            Assert.Contains("Activated: No", info)
+            Assert.Contains("Software will work until: " & lic.KillDate, info)
+        Finally
+            p.Stop()
+        End Try
+    End Sub
+End Class
