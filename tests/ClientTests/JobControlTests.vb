@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 
 ' Job control in 011 against the CR server, on a job designed and built from the client: run and stop (the server
-' stops a sequence job between its steps), and the log of the run in the grouped log viewer.
+' stops a sequence job between its steps), the log of the run in the grouped log viewer; a job compiled again.
 <Collection("server")>
 Public Class JobControlTests
     Private ReadOnly S As ServerProcess
@@ -38,6 +38,23 @@ Public Class JobControlTests
             Program.Ctl(Of Button)(jc, "btnLogs").PerformClick()
             Program.PumpUntil(Function() shown.Count > 0, 30)
             Assert.Contains(shown, Function(t) t.Contains("Job " & name & " started"))
+        Finally
+            p.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Job_IsCompiledFromJobControl_AndItsOpenDesignShowsTheCompileDate()
+        Dim name As String = NewName("Compile")
+        Dim p As New Program With {.Confirm = True}
+        p.Answer("SelectCompilerErrorsByJob", Sub(f) f.Close())
+        Try
+            Dim jc As CRClient.JobControlForm = p.BuildJob(S.Port, name, "true")     ' job control lists the jobs built
+            Dim doc As CRClient.XFormDoc = p.Main.MdiChildren.OfType(Of CRClient.XFormDoc).Single
+            doc.LastCompileDate = ""
+            CType(jc.GetType().GetProperty("mnuCompileJobs", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(jc), MenuItem).PerformClick()
+            Assert.Contains(p.Messages, Function(m) m.Contains("Compilation successful!"))
+            Assert.NotEqual("", doc.LastCompileDate)
         Finally
             p.Stop()
         End Try

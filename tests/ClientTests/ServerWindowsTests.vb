@@ -1,13 +1,30 @@
 Imports Xunit
 
-' 011's windows on the server's and the client's state, from its start: search jobs, the start page's recent jobs,
-' and the licence shown from Help, About.
+' 011's windows on the server's and the client's state, from its start: server statistics, search jobs, the start
+' page's recent jobs, and the licence shown from Help, About.
 <Collection("server")>
 Public Class ServerWindowsTests
     Private ReadOnly S As ServerProcess
 
     Public Sub New(ByVal Server As ServerProcess)
         S = Server
+    End Sub
+
+    <Fact>
+    Public Sub ServerStatistics_ShowTheServersMachineAndProcesses()
+        Dim p As New Program
+        p.SignOnTo(S.Port, "administrator", "manager")
+        p.Start()
+        Try
+            Assert.True(Program.PumpUntil(Function() Program.[Global](Of Boolean)("ValidConnection")))
+            p.Click("SERVER_SERVERSTATISTICS")
+            Dim st As CRClient.ServerStatistics = p.Main.MdiChildren.OfType(Of CRClient.ServerStatistics).Single
+            Assert.True(Program.PumpUntil(Function() Program.Ctl(Of ListView)(st, "lvProcesses").Items.Count > 0, 30))
+            Assert.Equal(UCase(Net.Dns.GetHostName), Program.Ctl(Of Label)(st, "lblServerDNSName").Text)
+            Assert.NotEqual("", Program.Ctl(Of TextBox)(st, "txtServerInfo").Text)
+        Finally
+            p.Stop()
+        End Try
     End Sub
 
     <Fact>
