@@ -1,7 +1,7 @@
 Imports Xunit
 
-' 011's windows on the server's and the client's state, from its start: server statistics, search jobs, the start
-' page's recent jobs, and the licence shown from Help, About.
+' 011's windows on the server's and the client's state, from its start: server statistics, the statistics report
+' of today's runs, search jobs, the start page's recent jobs, and the licence shown from Help, About.
 <Collection("server")>
 Public Class ServerWindowsTests
     Private ReadOnly S As ServerProcess
@@ -22,6 +22,24 @@ Public Class ServerWindowsTests
             Assert.True(Program.PumpUntil(Function() Program.Ctl(Of ListView)(st, "lvProcesses").Items.Count > 0, 30))
             Assert.Equal(UCase(Net.Dns.GetHostName), Program.Ctl(Of Label)(st, "lblServerDNSName").Text)
             Assert.NotEqual("", Program.Ctl(Of TextBox)(st, "txtServerInfo").Text)
+        Finally
+            p.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StatisticsReport_FromTheStartPage_ShowsTodaysRunOnTheTimeline()
+        Dim name As String = "Report" & Now.ToString("HHmmssfff")
+        Dim p As New Program
+        Try
+            Dim jc As CRClient.JobControlForm = p.BuildJob(S.Port, name, "true")
+            Program.Ctl(Of Button)(jc, "btnPlay").PerformClick()
+            Assert.True(Program.PumpUntil(Function() Program.Status(jc, name) = "Finished", 60))
+            Program.Raise(Program.Ctl(Of LinkLabel)(p.Main.MdiChildren.OfType(Of CRClient.HelperWindow).Single, "LinkLabel3"), "OnLinkClicked", New LinkLabelLinkClickedEventArgs(Nothing))
+            Dim rpt As CRClient.StatisticsReport = p.Main.MdiChildren.OfType(Of CRClient.StatisticsReport).Single
+            Dim storage As DevExpress.XtraScheduler.SchedulerStorage = CType(rpt.GetType().GetProperty("SchedulerStorage1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(rpt), DevExpress.XtraScheduler.SchedulerStorage)
+            Dim ids As IEnumerable(Of String) = storage.Resources.Select(Function(r) CStr(r.GetType().GetField("Id", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(r)))
+            Assert.Contains(ids, Function(i) i.EndsWith(name))
         Finally
             p.Stop()
         End Try
