@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 
 ' Job control in 011 against the CR server, on a job designed and built from the client: run and stop (the server
-' stops a sequence job between its steps), the log of the run in the grouped log viewer; a job compiled again.
+' stops a sequence job between its steps), the log of the run in the grouped log viewer; a job compiled again; its documentation.
 <Collection("server")>
 Public Class JobControlTests
     Private ReadOnly S As ServerProcess
@@ -55,6 +55,21 @@ Public Class JobControlTests
             CType(jc.GetType().GetProperty("mnuCompileJobs", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(jc), MenuItem).PerformClick()
             Assert.Contains(p.Messages, Function(m) m.Contains("Compilation successful!"))
             Assert.NotEqual("", doc.LastCompileDate)
+        Finally
+            p.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub JobDocumentation_IsBuiltOnTheServer_AndSaved()
+        Dim name As String = NewName("Doc")
+        Dim saved As String = Path.Combine(Path.GetTempPath(), name & ".html")
+        Dim p As New Program With {.Confirm = True}
+        p.Answer("DialogForm", Sub(f) Program.SaveFileAs(f, saved))
+        Try
+            Dim jc As CRClient.JobControlForm = p.BuildJob(S.Port, name, "echo documented")
+            CType(jc.GetType().GetProperty("mnuDocumentSelectedJobs", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(jc), MenuItem).PerformClick()
+            Assert.Contains(name, File.ReadAllText(saved))
         Finally
             p.Stop()
         End Try

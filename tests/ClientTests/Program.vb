@@ -88,6 +88,20 @@ Friend Class Program
         Return Nothing
     End Function
 
+    ''' <summary>Answers a save file dialog (Mono's): the file name typed, then Save.</summary>
+    Public Shared Sub SaveFileAs(ByVal f As Form, ByVal file As String)
+        Dim boxes As New List(Of ComboBox)
+        Dim walk As Action(Of Control) = Sub(c)
+                                             If TypeOf c Is ComboBox Then boxes.Add(CType(c, ComboBox))
+                                             For Each child As Control In c.Controls
+                                                 walk(child)
+                                             Next
+                                         End Sub
+        walk(f)
+        boxes.First(Function(b) b.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+        FindButton(f, "Save").PerformClick()
+    End Sub
+
     ''' <summary>A form's control (a designer field) by its name (the field itself where the designer gives no Name).</summary>
     Public Shared Function Ctl(Of T As Control)(ByVal owner As Control, ByVal name As String) As T
         Dim found() As Control = owner.Controls.Find(name, True)

@@ -1,7 +1,7 @@
 Imports Xunit
 
 ' 011's windows on the server's and the client's state, from its start: server statistics, the statistics report
-' of today's runs, search jobs, the start page's recent jobs, and the licence shown from Help, About.
+' of today's runs, the backup report, search jobs, the start page's recent jobs, and the licence shown from Help, About.
 <Collection("server")>
 Public Class ServerWindowsTests
     Private ReadOnly S As ServerProcess
@@ -40,6 +40,29 @@ Public Class ServerWindowsTests
             Dim storage As DevExpress.XtraScheduler.SchedulerStorage = CType(rpt.GetType().GetProperty("SchedulerStorage1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(rpt), DevExpress.XtraScheduler.SchedulerStorage)
             Dim ids As IEnumerable(Of String) = storage.Resources.Select(Function(r) CStr(r.GetType().GetField("Id", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(r)))
             Assert.Contains(ids, Function(i) i.EndsWith(name))
+        Finally
+            p.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BackupReport_NamesTheServersFolderAndEachDomainsFolder()
+        Dim p As New Program
+        Dim report As String = Nothing
+        p.SignOnTo(S.Port, "administrator", "manager")
+        p.Answer("WhatToBackupForm", Sub(f)
+                                         report = Program.Ctl(Of TextBox)(f, "txtWhatToBackup").Text
+                                         f.Close()
+                                     End Sub)
+        p.Start()
+        Try
+            Assert.True(Program.PumpUntil(Function() Program.[Global](Of Boolean)("ValidConnection")))
+            p.Click("SERVER_BACKUPREPORT")
+            Dim server As String = Program.[Global](Of String)("CurrentServerPath")
+            Assert.Contains("SERVER PATH: " & vbCrLf & server & vbCrLf, report)
+            For Each d As CRAdmin.CRAdmin.CRApplicationDomain In Program.[Global](Of CRAdmin.CRAdmin.CRApplicationDomain())("AppDomains")
+                Assert.Contains(d.m_ApplicationDomainName & ": " & d.m_FilePath & d.m_ApplicationDomainName & vbCrLf, report)
+            Next
         Finally
             p.Stop()
         End Try
