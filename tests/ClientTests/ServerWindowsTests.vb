@@ -1,7 +1,8 @@
 Imports Xunit
 
 ' 011's windows on the server's and the client's state, from its start: server statistics, the statistics report
-' of today's runs, the backup report, search jobs, the start page's recent jobs, and the licence shown from Help, About.
+' of today's runs (and its CSV export), the backup report, search jobs (and their Excel
+' export), the start page's recent jobs, and the licence shown from Help, About.
 <Collection("server")>
 Public Class ServerWindowsTests
     Private ReadOnly S As ServerProcess
@@ -40,6 +41,11 @@ Public Class ServerWindowsTests
             Dim storage As DevExpress.XtraScheduler.SchedulerStorage = CType(rpt.GetType().GetProperty("SchedulerStorage1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(rpt), DevExpress.XtraScheduler.SchedulerStorage)
             Dim ids As IEnumerable(Of String) = storage.Resources.Select(Function(r) CStr(r.GetType().GetField("Id", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(r)))
             Assert.Contains(ids, Function(i) i.EndsWith(name))
+            ' the runs exported to a CSV file picked in the save dialog
+            Dim csv As String = IO.Path.Combine(IO.Path.GetTempPath(), name & ".csv")
+            p.Answer("DialogForm", Sub(f) Program.SaveFileAs(f, csv))
+            Program.Raise(Program.Ctl(Of LinkLabel)(rpt, "llPrintTimeline"), "OnLinkClicked", New LinkLabelLinkClickedEventArgs(Nothing))
+            Assert.Contains(IO.File.ReadAllLines(csv), Function(l) l.StartsWith(name & ",") AndAlso l.Contains(",Finished,Sequence,"))
         Finally
             p.Stop()
         End Try
@@ -83,6 +89,14 @@ Public Class ServerWindowsTests
             Program.Raise(Program.Ctl(Of LinkLabel)(sj, "llSearch"), "OnLinkClicked", New LinkLabelLinkClickedEventArgs(Nothing))
             Dim found As DataTable = CType(Program.Ctl(Of Control)(sj, "SearchGrid").GetType().GetProperty("DataSource").GetValue(Program.Ctl(Of Control)(sj, "SearchGrid")), DataTable)
             Assert.Contains(found.Rows.Cast(Of DataRow), Function(r) CStr(r("JobName")) = name)
+            ' the results exported to an Excel file picked in the save dialog
+            Dim xls As String = IO.Path.Combine(IO.Path.GetTempPath(), name & ".xls")
+            p.Answer("DialogForm", Sub(f) Program.SaveFileAs(f, xls))
+            Program.Raise(Program.Ctl(Of LinkLabel)(sj, "llExportToExcel"), "OnLinkClicked", New LinkLabelLinkClickedEventArgs(Nothing))
+            Using book As New NPOI.HSSF.UserModel.HSSFWorkbook(IO.File.OpenRead(xls))
+                Dim sheet As NPOI.SS.UserModel.ISheet = book.GetSheetAt(0)
+                Assert.Contains(Enumerable.Range(1, sheet.LastRowNum).SelectMany(Function(r) sheet.GetRow(r).Cells), Function(c) c.ToString = name)
+            End Using
         Finally
             p.Stop()
         End Try
