@@ -188,7 +188,8 @@ Public Class JobMonitorForm
 
         Try
             CRServerConnection = New SmartConnection
-            CRServerConnection.Synchronize(Nothing)
+            ' The reply handlers work this form's controls, so replies are raised on its thread.
+            CRServerConnection.Synchronize(Me)
             CRServerConnection.ConnectTo(m_ServerIP, CInt(m_ServerPort))
             If Not CRServerConnection Is Nothing Then
                 If CRServerConnection.ConnectionValid = False Then
@@ -368,22 +369,22 @@ Public Class JobMonitorForm
                         ' These colours must stay the same as the ones used for new rows below.
                         ' Otherwise a row would change colour after its first refresh.
                         Select Case CRJobStatistics.JobObjStatus
-                            Case CRJobStatistics.StatusTypes.Started
+                            Case CRJobStatistics.StatusTypes.Ready
                                 ColItem2.SubItems(1).BackColor = Color.White
                                 ColItem2.SubItems(1).ForeColor = Color.Black
                             Case CRJobStatistics.StatusTypes.Running
                                 ColItem2.SubItems(1).BackColor = Color.White
                                 ColItem2.SubItems(1).ForeColor = Color.Blue
-                            Case CRJobStatistics.StatusTypes.FailedToStart
+                            Case CRJobStatistics.StatusTypes.Aborted
                                 ColItem2.SubItems(1).BackColor = Color.Red
                                 ColItem2.SubItems(1).ForeColor = Color.White
                             Case CRJobStatistics.StatusTypes.Stopped
                                 ColItem2.SubItems(1).BackColor = Color.White
                                 ColItem2.SubItems(1).ForeColor = Color.Red
-                            Case CRJobStatistics.StatusTypes.Error
+                            Case CRJobStatistics.StatusTypes.Aborted
                                 ColItem2.SubItems(1).BackColor = Color.White
                                 ColItem2.SubItems(1).ForeColor = Color.Black
-                            Case CRJobStatistics.StatusTypes.Completed
+                            Case CRJobStatistics.StatusTypes.Finished
                                 ColItem2.SubItems(1).BackColor = Color.White
                                 ColItem2.SubItems(1).ForeColor = Color.Black
                             Case Else
@@ -403,17 +404,17 @@ Public Class JobMonitorForm
                     ' and the status colour coding is lost.
                     ColItem.UseItemStyleForSubItems = False
                     Select Case CRJobStatistics.JobObjStatus
-                        Case CRJobStatistics.StatusTypes.Started
+                        Case CRJobStatistics.StatusTypes.Ready
                             ColItem.SubItems.Add(CRJobStatistics.JobObjStatus.ToString, Color.Black, Color.White, JobsList.Font)
                         Case CRJobStatistics.StatusTypes.Running
                             ColItem.SubItems.Add(CRJobStatistics.JobObjStatus.ToString, Color.Blue, Color.White, JobsList.Font)
-                        Case CRJobStatistics.StatusTypes.FailedToStart
+                        Case CRJobStatistics.StatusTypes.Aborted
                             ColItem.SubItems.Add(CRJobStatistics.JobObjStatus.ToString, Color.White, Color.Red, JobsList.Font)
                         Case CRJobStatistics.StatusTypes.Stopped
                             ColItem.SubItems.Add(CRJobStatistics.JobObjStatus.ToString, Color.Red, Color.White, JobsList.Font)
-                        Case CRJobStatistics.StatusTypes.Error
+                        Case CRJobStatistics.StatusTypes.Aborted
                             ColItem.SubItems.Add(CRJobStatistics.JobObjStatus.ToString, Color.Black, Color.White, JobsList.Font)
-                        Case CRJobStatistics.StatusTypes.Completed
+                        Case CRJobStatistics.StatusTypes.Finished
                             ColItem.SubItems.Add(CRJobStatistics.JobObjStatus.ToString, Color.Black, Color.White, JobsList.Font)
                         Case Else
                             ColItem.SubItems.Add(CRJobStatistics.JobObjStatus.ToString, Color.Black, Color.White, JobsList.Font)
@@ -620,7 +621,7 @@ Public Class JobMonitorForm
     End Sub
     ''' <summary>
     ''' Nested freeze/unfreeze calls are counted per control, keyed by its hash code. Only the first
-    ''' freeze sends WM_SETREDRAW off, and only the last unfreeze turns redraw back on, repaints the
+    ''' freeze stops the list redrawing (BeginUpdate), and only the last unfreeze resumes it, repaints the
     ''' control and its children, and drops the entry. Every True must be matched by one False.
     ''' </summary>
     Default Public Property FreezePainting(ByVal vControl As System.Windows.Forms.Control) As Boolean
@@ -639,7 +640,7 @@ Public Class JobMonitorForm
             ' still balances.
             If value And vControl.IsHandleCreated And vControl.Visible Then
                 If c.Count = 0 Then
-                    SendMessageAPI(vControl.Handle.ToInt32, WM_SETREDRAW, 0, 0)
+                    CType(vControl, ListView).BeginUpdate()
                 End If
                 c.Count += 1
             End If
@@ -648,7 +649,7 @@ Public Class JobMonitorForm
                 If c.Count = 0 Then Exit Property
                 c.Count -= 1
                 If c.Count = 0 Then
-                    SendMessageAPI(vControl.Handle.ToInt32, WM_SETREDRAW, 1, 0)
+                    CType(vControl, ListView).EndUpdate()
                     vControl.Invalidate(True)
                     mPaintFrozenHT.Remove(vControl.GetHashCode)
                 End If
