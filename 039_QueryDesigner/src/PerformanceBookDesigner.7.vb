@@ -74,9 +74,9 @@ Partial Public Class PerformanceBookDesigner
         ' A width of 1024 or less selects the 800 template, and anything wider selects the 975
         ' template. The panel positions below are tuned to each background image.
         If iWidth <= 1024 Then
-            ' The image is read from the application folder. If the file is missing, FromFile
+            ' The image is read from the application folder. If the file is missing, OpenRead
             ' throws and the layout is not applied.
-            Me.PbDesignerPanel.BackgroundImage = System.Drawing.Image.FromFile(ScreenPath + "PerfBookTemplateClean800.gif")
+            Me.PbDesignerPanel.BackgroundImage = System.Drawing.Image.FromStream(System.IO.File.OpenRead(ScreenPath + "PerfBookTemplateClean800.gif"))
             PbDesignerPanel.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None
             PbDesignerPanel.Height = 455
             P.X = 490 : P.Y = 3 : Me.tabsRight.Location = P
@@ -103,7 +103,7 @@ Partial Public Class PerformanceBookDesigner
             P.X = 291 : P.Y = 3 : Me.btnConfigDropDown.Location = P
             P.X = 313 : P.Y = 3 : Me.btnClearPageFilterList.Location = P
         Else
-            Me.PbDesignerPanel.BackgroundImage = System.Drawing.Image.FromFile(ScreenPath + "PerfBookTemplateClean975.gif")
+            Me.PbDesignerPanel.BackgroundImage = System.Drawing.Image.FromStream(System.IO.File.OpenRead(ScreenPath + "PerfBookTemplateClean975.gif"))
             PbDesignerPanel.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None
             PbDesignerPanel.Height = 550
             P.X = 575 : P.Y = 3 : Me.tabsRight.Location = P
