@@ -50,6 +50,8 @@ Partial Class MainForm
         Me.mnuBooks = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuNewBook = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuBookDesigner = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuSaveBook = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuFlashReports = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuEditors = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuEditorManagement = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuEditorList = New System.Windows.Forms.ToolStripMenuItem
@@ -212,7 +214,7 @@ Partial Class MainForm
         '
         'mnuBooks
         '
-        Me.mnuBooks.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuNewBook, Me.mnuBookDesigner})
+        Me.mnuBooks.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuNewBook, Me.mnuBookDesigner, Me.mnuSaveBook, Me.mnuFlashReports})
         Me.mnuBooks.Name = "mnuBooks"
         Me.mnuBooks.Text = "&Performance Books"
         '
@@ -225,6 +227,16 @@ Partial Class MainForm
         '
         Me.mnuBookDesigner.Name = "mnuBookDesigner"
         Me.mnuBookDesigner.Text = "Performance Book &Designer..."
+        '
+        'mnuSaveBook
+        '
+        Me.mnuSaveBook.Name = "mnuSaveBook"
+        Me.mnuSaveBook.Text = "&Save Performance Book"
+        '
+        'mnuFlashReports
+        '
+        Me.mnuFlashReports.Name = "mnuFlashReports"
+        Me.mnuFlashReports.Text = "&Flash Reports"
         '
         'mnuEditors
         '
@@ -341,6 +353,8 @@ Partial Class MainForm
     Friend WithEvents mnuBooks As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuNewBook As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuBookDesigner As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSaveBook As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFlashReports As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuEditors As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuEditorManagement As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuEditorList As System.Windows.Forms.ToolStripMenuItem

@@ -186,7 +186,7 @@ Public Class MainForm
                 f.LoadDocument(world.WorldXML)
             Case BlueSkyOpenSaveForm.ServerAreas.PerformanceBooks
                 Dim id As Integer = GetObjectIdFromPath(SourcePath, Area)
-                If id >= 0 Then ShowChild(New PerformanceBookDesigner(id, m_WebServiceURL))
+                If id >= 0 Then ShowBookDesigner(id, False)
             Case BlueSkyOpenSaveForm.ServerAreas.Application
                 OpenForecastEvent("", SourcePath)
         End Select
@@ -355,8 +355,40 @@ Public Class MainForm
         If doc IsNot Nothing Then ShowChild(New ForecastErrorReport(doc.ForecastDefinition, m_ForecastConnObject, m_AppSeparator))
     End Sub
 
+    ''' <summary>The book designer works as the signed-on user (its queries run as that user until another is picked).</summary>
+    Private Sub ShowBookDesigner(ByVal BookId As Integer, ByVal IsNewBook As Boolean)
+        Dim f As New PerformanceBookDesigner(BookId, m_WebServiceURL)
+        f.CurrentUserId = m_UserId
+        f.IsNewBookFlag = IsNewBook
+        ShowChild(f)
+    End Sub
+
+    ''' <summary>A name that passes the dialog's checks becomes a book on the server, which opens in the designer.</summary>
     Private Sub mnuNewBook_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuNewBook.Click
-        Call New NewPerformanceBook(m_WebServiceURL).ShowDialog()
+        Dim dlg As New NewPerformanceBook(m_WebServiceURL)
+        dlg.ShowDialog()
+        If Not dlg.Status Then Return
+        Dim book As New CreatePerformanceBook(NewWebService().CreatePerformanceBook(dlg.BookName, dlg.Description, m_UserId, Now.Date.ToShortDateString, GenCert("CreatePerformanceBook")), m_AppSeparator)
+        If book.ReturnType <> ReturnTypes.OK Then
+            bsMessageBox(book.ErrorMessage, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+            Return
+        End If
+        ShowBookDesigner(book.PerformanceBookId, True)
+    End Sub
+
+    ''' <summary>Writes the front book designer's tabs and current report to the server.</summary>
+    Private Sub mnuSaveBook_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSaveBook.Click
+        Dim f As PerformanceBookDesigner = TryCast(ActiveMdiChild, PerformanceBookDesigner)
+        If f IsNot Nothing Then f.Save()
+    End Sub
+
+    ''' <summary>The signed-on user's flash reports: a tab a group, a grid of its lines.</summary>
+    Private Sub mnuFlashReports_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFlashReports.Click
+        Dim f As New System.Windows.Forms.Form With {.Text = "Flash Reports", .Width = 900, .Height = 500}
+        Dim report As New FlashReport(m_WebServiceURL, m_UserName, True) With {.Dock = DockStyle.Fill}
+        f.Controls.Add(report)
+        ShowChild(f)
+        report.RefreshData()
     End Sub
 
     Private Sub mnuBookDesigner_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuBookDesigner.Click

@@ -78,9 +78,10 @@ Namespace DevExpress.Utils
                 m_ForeColor = value : RaiseEvent Changed(Me, EventArgs.Empty)
             End Set
         End Property
+        ''' <summary>The default font until one is set, as the callers build their bold and larger fonts from it.</summary>
         Public Property Font As Font
             Get
-                Return m_Font
+                Return If(m_Font, Control.DefaultFont)
             End Get
             Set(value As Font)
                 m_Font = value : RaiseEvent Changed(Me, EventArgs.Empty)

@@ -127,6 +127,20 @@ Partial Public Class LanreVexWebServices
         Return Ok(CStr(name))
     End Function
 
+    ''' <summary>A new book with a new id (Parsers.CreatePerformanceBook): its record and its tab file, with no tabs yet, in its own folder.</summary>
+    <WebMethod()>
+    Public Function CreatePerformanceBook(ByVal Name As String, ByVal Description As String, ByVal UserId As Integer, ByVal CreateDate As String, ByVal cert As String) As String
+        Try
+            Dim id As Integer = NewId()
+            Exec("INSERT INTO OBJECTS (OBJECT_ID, OBJECT_TYPE, PATH, NAME, DESCRIPTION, OWNER_ID, CREATED_DATE) VALUES (@p0, 'PERFORMANCEBOOK', @p1, @p2, @p3, @p4, @p5)",
+                 id, "/PerformanceBooks/PB" & id & "/Tabs.xml", Name, Description, UserId, CreateDate)
+            Dim written As String = WriteFileOf(id, "<tabs />")
+            Return If(written.StartsWith("[OK]"), Ok(CStr(id)), written)
+        Catch ex As Exception
+            Return Err(ex.Message)
+        End Try
+    End Function
+
     ''' <summary>Records a report of the books at the file picked for it (its Location) with a new id (Parsers.CreatePerformanceBookReportRecord).</summary>
     <WebMethod()>
     Public Function CreatePerformanceBookReportRecord(ByVal Name As String, ByVal Description As String, ByVal Location As String, ByVal URL As String,

@@ -1,0 +1,86 @@
+Imports System.Windows.Forms
+Imports QueryDesigner
+Imports Xunit
+
+''' <summary>039's performance books from the main window: a new book, its designer, its save; the flash reports.</summary>
+Public Class BooksTests
+    Implements IClassFixture(Of ServiceFixture)
+
+    Private ReadOnly S As ServiceFixture
+
+    Public Sub New(ByVal fixture As ServiceFixture)
+        S = fixture
+    End Sub
+
+    ''' <summary>Opens the new-book dialog from the menu and answers it with a name.</summary>
+    Private Shared Sub NewBook(ByVal m As MainForm, ByVal name As String)
+        AnswerNext(Of NewPerformanceBook)(
+            Sub(dlg)
+                Field(Of TextBox)(dlg, "txtName").Text = name
+                Field(Of TextBox)(dlg, "txtDescription").Text = "by region"
+                Field(Of Button)(dlg, "btnOK").PerformClick()
+                If dlg.Visible Then Field(Of Button)(dlg, "btnCancel").PerformClick()
+            End Sub)
+        Field(Of ToolStripMenuItem)(m, "mnuNewBook").PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub NewBook_OpensInTheDesignerAndItsTabsAreSavedFromTheMenu()
+        Dim name As String = "Sales" & Guid.NewGuid.ToString("N").Substring(0, 6)
+        Dim messages = Answer()
+        Using m = SignOn(S)
+            NewBook(m, name)
+            Dim d As PerformanceBookDesigner = Nothing
+            Assert.True(PumpUntil(Function()
+                                      d = m.MdiChildren.OfType(Of PerformanceBookDesigner).FirstOrDefault
+                                      Return d IsNot Nothing
+                                  End Function, 30), String.Join("; ", messages))
+            PumpUntil(Function() d.BookName = name, 10)
+            Assert.Equal(name, d.BookName)
+            AnswerNext(Of NorteVo.GetNameForm)(
+                Sub(f)
+                    Field(Of TextBox)(f, "txtName").Text = "Regions"
+                    Field(Of Button)(f, "btnOK").PerformClick()
+                End Sub)
+            Field(Of ToolStripItem)(d, "btnAddTab").PerformClick()
+            Field(Of ToolStripMenuItem)(m, "mnuSaveBook").PerformClick()
+            Dim tabs = New NorteVo.Parsers.GetPerformanceBooksTabs(S.Proxy().ReadPerformanceBookTabFile(d.Id, "c"), S.Sep).TabsXML
+            Assert.Contains("<tab name=""Regions""", tabs)
+        End Using
+        Assert.Empty(messages)
+    End Sub
+
+    <Fact>
+    Public Sub NewBook_ANameThatIsBlankHasSpacesOrIsTakenMakesNoBook()
+        S.AddDocument("PERFORMANCEBOOK", "/PerformanceBooks/Taken.XML", "Taken", S.AdminId)
+        Dim before As Integer = S.Proxy().GetPerformanceBooks("c").Tables(0).Rows.Count
+        Dim messages = Answer()
+        Using m = SignOn(S)
+            For Each name As String In {"", "North East", "TAKEN"}
+                NewBook(m, name)
+            Next
+            Assert.Empty(m.MdiChildren.OfType(Of PerformanceBookDesigner))
+        End Using
+        Assert.Equal(before, S.Proxy().GetPerformanceBooks("c").Tables(0).Rows.Count)
+        Assert.Equal(3, messages.Count)
+        Assert.Equal("Please enter a name for this Performance Book", messages(0))
+        Assert.StartsWith("Performance Book Reports are XML files", messages(1))
+        Assert.Equal("A book with the name ""TAKEN"" already exists. Please choose another name", messages(2))
+    End Sub
+
+    <Fact>
+    Public Sub FlashReports_ShowATabAGroupWithTheUsersLines()
+        S.Exec("INSERT INTO FLASH_REPORTS (GROUP_NAME, GROUP_ORDINAL, USER_NAME, INDICATOR, DESCRIPTION, FROM_VALUE, TO_VALUE) VALUES" &
+               " ('Sales', 2, 'admin', 40, 'Orders', '10', '12'), ('Stock', 1, 'admin', 20, 'On hand', '9', '7'), ('Stock', 1, 'other', 10, 'Hidden', '1', '0')")
+        Dim messages = Answer()
+        Using m = SignOn(S)
+            Field(Of ToolStripMenuItem)(m, "mnuFlashReports").PerformClick()
+            Dim report As FlashReport = m.MdiChildren.SelectMany(Function(f) f.Controls.OfType(Of FlashReport)).Single
+            Dim tabs = Field(Of DevExpress.XtraTab.XtraTabControl)(report, "Tabs")
+            Assert.Equal({"Stock", "Sales"}, From p As DevExpress.XtraTab.XtraTabPage In tabs.TabPages Select p.Text)
+            Dim lines = DirectCast(Field(Of DevExpress.XtraGrid.GridControl)(report, "grd").DataSource, DataTable)
+            Assert.Equal({"On hand"}, From r As DataRow In lines.Rows Select r("DESCRIPTION"))
+        End Using
+        Assert.Empty(messages)
+    End Sub
+End Class
