@@ -1,0 +1,55 @@
+Imports System.Windows.Forms
+Imports QueryDesigner
+Imports Xunit
+
+''' <summary>039's VMI console from the main window, on the NorteNix tables it reads, made in MariaDB (the stand-in's settings name it).</summary>
+Public Class VMITests
+    Implements IClassFixture(Of ServiceFixture)
+
+    Private ReadOnly S As ServiceFixture
+
+    Public Sub New(ByVal fixture As ServiceFixture)
+        S = fixture
+        Exec("CREATE TABLE IF NOT EXISTS VMI_PARAMETERS (PARAMETER_NAME VARCHAR(60) PRIMARY KEY, PARAMETER_VALUE VARCHAR(200))")
+        Exec("CREATE TABLE IF NOT EXISTS VMI_SUMMARY (CUSTOMER_ID VARCHAR(40), PROCESS_DATE DATETIME, PCT_COMPLETE INT, PCT_VALID DECIMAL(9,2)," &
+             " NUM_FILES_RCVD INT, NUM_RECS_RCVD INT, IS_VALID_TO_PROCESS CHAR(1), SENT_TO_VMI DATETIME, WRITTEN CHAR(1))")
+        Exec("CREATE TABLE IF NOT EXISTS VMI_QUEUE_PROCESS (CUSTOMER_ID VARCHAR(40), SUBMITTED_BY VARCHAR(40), DATE_SUBMITTED DATETIME," &
+             " STATUS VARCHAR(20), DATE_COMPLETED DATETIME, ORDINAL INT, PROCESS_DATE DATETIME)")
+        Exec("REPLACE INTO VMI_PARAMETERS VALUES ('VMI_SUMMARY_SHOW_MAX_DAYS', '30'), ('VMI_QUEUE_SHOW_MAX_DAYS', '30')")
+    End Sub
+
+    <Fact>
+    Public Sub Console_ShowsTheRecentLoadsAndTheQueueOfTheNorteNixDatabase()
+        Dim customer As String = NewTableName()
+        Exec("INSERT INTO VMI_SUMMARY VALUES ('" & customer & "', NOW(), 150, 87.5, 2, 1234, 'Y', NULL, 'N')," &
+             " ('" & customer & "', NOW() - INTERVAL 90 DAY, 100, 100, 1, 1, 'N', NULL, 'Y')")
+        Exec("INSERT INTO VMI_QUEUE_PROCESS VALUES ('" & customer & "', 'admin', NOW(), 'Queued', NULL, 7, CURDATE())")
+        Dim messages = Answer()
+        Using m = SignOn(S)
+            Field(Of ToolStripMenuItem)(m, "mnuVMIConsole").PerformClick()
+            Dim f As VMIConsoleMain = m.MdiChildren.OfType(Of VMIConsoleMain).Single
+            Dim loads = DirectCast(Field(Of DevExpress.XtraGrid.GridControl)(f, "grd").DataSource, DataTable).Select("CUSTOMER_ID = '" & customer & "'")
+            Assert.Equal({"150|87.50%|2|1,234|Yes"}, From r In loads Select String.Join("|", r("PCT_COMPLETE"), r("PCT_VALID"), r("NUM_FILES_RCVD"), r("NUM_RECS_RCVD"), r("IS_VALID_TO_PROCESS")))
+            Dim queue = DirectCast(Field(Of DevExpress.XtraGrid.GridControl)(f, "grdProcesses").DataSource, DataTable).Select("CUSTOMER_ID = '" & customer & "'")
+            Assert.Equal({"Queued|7"}, From r In queue Select r("STATUS") & "|" & r("ORDINAL"))
+            Assert.Contains(customer, Field(Of DevExpress.XtraEditors.ComboBoxEdit)(f, "cboCustomers").Properties.Items.Cast(Of Object).Select(Function(o) CStr(o)))
+        End Using
+        Assert.Empty(messages)
+    End Sub
+
+    <Fact>
+    Public Sub Console_AMissingParameterIsToldAndTheQueueShowsItsLast30Days()
+        Dim customer As String = NewTableName()
+        Exec("DELETE FROM VMI_PARAMETERS WHERE PARAMETER_NAME = 'VMI_QUEUE_SHOW_MAX_DAYS'")
+        Exec("INSERT INTO VMI_QUEUE_PROCESS VALUES ('" & customer & "', 'admin', NOW() - INTERVAL 20 DAY, 'Done', NULL, 1, NULL)," &
+             " ('" & customer & "', 'admin', NOW() - INTERVAL 40 DAY, 'Done', NULL, 2, NULL)")
+        Dim messages = Answer()
+        Using m = SignOn(S)
+            Field(Of ToolStripMenuItem)(m, "mnuVMIConsole").PerformClick()
+            Dim f As VMIConsoleMain = m.MdiChildren.OfType(Of VMIConsoleMain).Single
+            Dim queue = DirectCast(Field(Of DevExpress.XtraGrid.GridControl)(f, "grdProcesses").DataSource, DataTable).Select("CUSTOMER_ID = '" & customer & "'")
+            Assert.Equal({1}, From r In queue Select CInt(r("ORDINAL")))
+        End Using
+        Assert.Equal({"Parameter Name does not exist in VMI_PARAMETERS table: [VMI_QUEUE_SHOW_MAX_DAYS]"}, messages)
+    End Sub
+End Class
