@@ -41,11 +41,12 @@ Public Class EditorsTests
     End Sub
 
     ''' <summary>An editor of every column of the table, ID its key, saved on the server for admin as the configuration dialog saves it.</summary>
-    Private Function SaveEditor(ByVal table As String, Optional ByVal identities As Integer = 0) As String
+    Private Function SaveEditor(ByVal table As String, Optional ByVal identities As Integer = 0, Optional ByVal sqliteFile As String = Nothing) As String
         Dim c As New GenericTableEditorConfig With {.Id = New NorteVo.Parsers.GetUniqueId(S.Proxy().GetUniqueId("c"), S.Sep).UID, .ConfigName = table,
             .TableNameToUpdate = table, .TableSourceSQL = "SELECT ID, NAME, QTY FROM " & table, .ConnectionType = "DIRECT", .AllowAddRows = True,
             .Connection = New DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.MySQL,
                 .Server = "127.0.0.1", .Catalog = "crtest", .UserName = "crtest", .Password = "crtest", .DefaultDateFormat = "yyyy-MM-dd"}}
+        If sqliteFile IsNot Nothing Then c.Connection = New DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.SqlLite, .Server = sqliteFile, .DefaultDateFormat = "yyyy-MM-dd"}
         For Each f As String In {"ID", "NAME", "QTY"}
             c.Fields.Add(New GenericTableEditorField With {.FieldName = f, .Caption = f, .IsKeyField = f = "ID", .IsEditable = True, .Width = 75,
                 .GradientType = "Horizontal", .IsIdentity = identities > 0 AndAlso f <> "NAME" AndAlso (f = "ID" OrElse identities > 1),
@@ -146,6 +147,41 @@ Public Class EditorsTests
         End Using
         Assert.Equal(70, CInt(Scalar("SELECT QTY FROM " & table & " WHERE ID = 2")))
         Assert.Equal("washer", Scalar("SELECT NAME FROM " & table & " WHERE ID = 3"))
+    End Sub
+
+    <Fact>
+    Public Sub Runtime_AnEditorOfASQLiteTablePickedFromTheListSavesItsRows()
+        Dim table As String = NewTableName(), file As String = IO.Path.Combine(S.Folder, table & ".db")
+        Using c As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & file), cmd As New Mono.Data.Sqlite.SqliteCommand(
+                "CREATE TABLE " & table & " (ID INTEGER PRIMARY KEY, NAME TEXT, QTY INTEGER); INSERT INTO " & table & " VALUES (1, 'bolt', 5)", c)
+            c.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        SaveEditor(table, sqliteFile:=file)
+        Dim messages = Answer()
+        Using m = SignOn(S)
+            AnswerNext(Of SelectEditorList)(
+                Sub(dlg)
+                    Dim view = Field(Of DevExpress.XtraGrid.Views.Grid.GridView)(dlg, "GridView1")
+                    For i As Integer = 0 To view.RowCount - 1
+                        If CStr(view.GetRowCellValue(i, "EDITOR_NAME")) = table Then view.FocusedRowHandle = i
+                    Next
+                    Field(Of DevExpress.XtraEditors.SimpleButton)(dlg, "btnOK").PerformClick()
+                End Sub)
+            Field(Of ToolStripMenuItem)(m, "mnuEditorList").PerformClick()
+            Dim ed As GenericTableDataEditor = Nothing
+            Assert.True(PumpUntil(Function()
+                                      ed = m.MdiChildren.OfType(Of GenericTableDataEditor).FirstOrDefault
+                                      Return ed IsNot Nothing AndAlso ed.GridData IsNot Nothing
+                                  End Function, 30), String.Join("; ", messages))
+            ed.GridData.Rows(0)("NAME") = "hex bolt"
+            Assert.True(ed.Save(), String.Join("; ", messages))
+            ed.CloseHard()
+        End Using
+        Using c As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & file), cmd As New Mono.Data.Sqlite.SqliteCommand("SELECT NAME FROM " & table, c)
+            c.Open()
+            Assert.Equal("hex bolt", cmd.ExecuteScalar())
+        End Using
     End Sub
 
     <Fact>
