@@ -24,6 +24,17 @@ Public Class BooksTests
         Field(Of ToolStripMenuItem)(m, "mnuNewBook").PerformClick()
     End Sub
 
+    ''' <summary>Names the report's file in the books' reports once the dialog has loaded its folders, and the report after it.</summary>
+    Private Shared Sub PickReportFile(ByVal f As NorteVo.BlueSkyOpenSaveForm)
+        If Field(Of DevExpress.XtraTreeList.TreeList)(f, "DirTree").Nodes.Count = 0 Then
+            AnswerNext(Of NorteVo.BlueSkyOpenSaveForm)(AddressOf PickReportFile)
+            Return
+        End If
+        Field(Of TextBox)(f, "txtFileName").Text = "Margin"
+        AnswerNext(Of NewPerformanceBookReport)(Sub(r) Field(Of DevExpress.XtraEditors.SimpleButton)(r, "btnOK").PerformClick())
+        Field(Of Button)(f, "btnOK").PerformClick()
+    End Sub
+
     <Fact>
     Public Sub NewBook_OpensInTheDesignerAndItsTabsAreSavedFromTheMenu()
         Dim name As String = "Sales" & Guid.NewGuid.ToString("N").Substring(0, 6)
@@ -46,6 +57,17 @@ Public Class BooksTests
             Field(Of ToolStripMenuItem)(m, "mnuSaveBook").PerformClick()
             Dim tabs = New NorteVo.Parsers.GetPerformanceBooksTabs(S.Proxy().ReadPerformanceBookTabFile(d.Id, "c"), S.Sep).TabsXML
             Assert.Contains("<tab name=""Regions""", tabs)
+
+            ' A new report of the tab: its file picked in the books' reports, its name given.
+            AnswerNext(Of NewOrExistingReport)(Sub(f) Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnOK").PerformClick())
+            AnswerNext(Of NorteVo.BlueSkyOpenSaveForm)(AddressOf PickReportFile)
+            Field(Of ToolStripItem)(d, "btnAddReport").PerformClick()
+            Dim report As DataRow = S.Proxy().GetPerformanceBookReports("c").Tables(0).Select("RPT_NAME = 'Margin'").Single
+            tabs = New NorteVo.Parsers.GetPerformanceBooksTabs(S.Proxy().ReadPerformanceBookTabFile(d.Id, "c"), S.Sep).TabsXML
+            Assert.Contains("<report name=""Margin"" id=""" & report("RPT_ID") & """", tabs)
+            Dim saved As New PBLib.ELDENIA.PerformanceBooks.PBReport
+            saved.DeserializeFromText(New NorteVo.Parsers.GetPerformanceBookReport(S.Proxy().ReadPerformanceBookReportFile(CInt(report("RPT_ID")), "c"), S.Sep).ReportXML)
+            Assert.Equal("Margin", saved.Document.name)
         End Using
         Assert.Empty(messages)
     End Sub
