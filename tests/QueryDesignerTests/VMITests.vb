@@ -38,6 +38,39 @@ Public Class VMITests
     End Sub
 
     <Fact>
+    Public Sub RemoveLoads_DeletesTheChosenLoadsDetailAndHeader()
+        Exec("CREATE TABLE IF NOT EXISTS VMI_HOLD_HEADER (LOAD_ID INT, CUSTOMER_ID VARCHAR(40))")
+        Exec("CREATE TABLE IF NOT EXISTS VMI_HOLD_DETAIL (LOAD_ID INT, REC_DATE DATETIME, CUSTOMER_ID VARCHAR(40), FILENAME VARCHAR(80))")
+        Dim gone As String = NewTableName(), kept As String = NewTableName()
+        For Each c As String In {gone, kept}
+            Exec("INSERT INTO VMI_HOLD_HEADER VALUES (5, '" & c & "')")
+            Exec("INSERT INTO VMI_HOLD_DETAIL VALUES (5, CURDATE(), '" & c & "', 'in.csv'), (5, CURDATE(), '" & c & "', 'in.csv')")
+        Next
+        Dim messages = Answer(yes:=True)
+        Dim chosen() As String = Nothing
+        Using m = SignOn(S)
+            Field(Of ToolStripMenuItem)(m, "mnuVMIConsole").PerformClick()
+            Dim f As VMIConsoleMain = m.MdiChildren.OfType(Of VMIConsoleMain).Single
+            AnswerNext(Of VMIRemoveLoads)(
+                Sub(dlg)
+                    Dim view = Field(Of DevExpress.XtraGrid.Views.Grid.GridView)(dlg, "GridView1")
+                    For i As Integer = 0 To view.RowCount - 1
+                        If CStr(view.GetRowCellValue(i, "CUSTOMER_ID")) = gone Then view.FocusedRowHandle = i
+                    Next
+                    chosen = (From i In view.GetSelectedRows Select CStr(view.GetRowCellValue(i, "CUSTOMER_ID"))).ToArray
+                    AnswerNext(Of ViewText)(Sub(log) log.Close())
+                    Field(Of DevExpress.XtraEditors.SimpleButton)(dlg, "btnRemoveLoads").PerformClick()
+                    dlg.Close()
+                End Sub)
+            Click(Field(Of DevExpress.XtraNavBar.NavBarItem)(f, "nbDeleteLoads"))
+        End Using
+        Assert.Equal({gone}, chosen)
+        Assert.Equal({"0 0", "1 2"}, From c In {gone, kept} Select Scalar("SELECT COUNT(*) FROM VMI_HOLD_HEADER WHERE CUSTOMER_ID = '" & c & "'") & " " &
+                                                                   Scalar("SELECT COUNT(*) FROM VMI_HOLD_DETAIL WHERE CUSTOMER_ID = '" & c & "'"))
+        Assert.Single(messages)
+    End Sub
+
+    <Fact>
     Public Sub Console_AMissingParameterIsToldAndTheQueueShowsItsLast30Days()
         Dim customer As String = NewTableName()
         Exec("DELETE FROM VMI_PARAMETERS WHERE PARAMETER_NAME = 'VMI_QUEUE_SHOW_MAX_DAYS'")
