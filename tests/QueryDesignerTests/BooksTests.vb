@@ -73,6 +73,43 @@ Public Class BooksTests
     End Sub
 
     <Fact>
+    Public Sub Designer_PropertiesRenameTheBookAndPickedProfilesAreItsFilters()
+        Dim profile As String = "East" & Guid.NewGuid.ToString("N").Substring(0, 6)
+        S.Exec("INSERT INTO PROFILES (PROFILE_NAME, WORLD_ID, COLUMN_NAME, OPERATOR, VALUE1) VALUES (@p0, 1, 'REGION', '=', 'EAST')", profile)
+        Dim messages = Answer()
+        Using m = SignOn(S)
+            NewBook(m, "Profiled" & Guid.NewGuid.ToString("N").Substring(0, 6))
+            Dim d As PerformanceBookDesigner = Nothing
+            PumpUntil(Function()
+                          d = m.MdiChildren.OfType(Of PerformanceBookDesigner).FirstOrDefault
+                          Return d IsNot Nothing
+                      End Function, 30)
+            AnswerNext(Of PerformanceBookProperties)(
+                Sub(f)
+                    Field(Of TextBox)(f, "txtName").Text = "Renamed"
+                    Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnOK").PerformClick()
+                End Sub)
+            Field(Of ToolStripItem)(d, "btnBookProperties").PerformClick()
+            Assert.Equal("Performance Book Designer [Renamed] ", d.Text)
+            Assert.Equal("Renamed", New NorteVo.Parsers.GetPerformanceBookName(S.Proxy().GetPerformanceBookName(d.Id, "c"), S.Sep).BookName)
+
+            AnswerNext(Of PerformanceBookFilters)(
+                Sub(f)
+                    Dim available = Field(Of ListBox)(f, "alProfiles")
+                    available.SelectedIndex = available.Items.IndexOf(profile)
+                    Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnSelectOneP").PerformClick()
+                    Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnOK").PerformClick()
+                End Sub)
+            Field(Of ToolStripItem)(d, "btnBookFilters").PerformClick()
+            Dim current = Field(Of ToolStripDropDownItem)(d, "btnCurrentBookFilter")
+            Assert.Equal({profile}, From i As ToolStripItem In current.DropDownItems Select i.Text)
+            Dim onServer = S.Proxy().GetProfilesForPerformanceBook(d.Id, "c").Tables(0)
+            Assert.Equal({profile}, From r As DataRow In onServer.Rows Select CStr(r("PROFILE_NAME")))
+        End Using
+        Assert.Empty(messages)
+    End Sub
+
+    <Fact>
     Public Sub NewBook_ANameThatIsBlankHasSpacesOrIsTakenMakesNoBook()
         S.AddDocument("PERFORMANCEBOOK", "/PerformanceBooks/Taken.XML", "Taken", S.AdminId)
         Dim before As Integer = S.Proxy().GetPerformanceBooks("c").Tables(0).Rows.Count
