@@ -38,6 +38,38 @@ Public Class VMITests
     End Sub
 
     <Fact>
+    Public Sub MatchAnalysis_SplitsTheCustomersItemLocationsIntoArrivedAndMissing_TheExportStopsAtTheRefusedLicence()
+        Exec("CREATE TABLE IF NOT EXISTS vmi_item_org (CUSTOMER VARCHAR(40), JMSITEM VARCHAR(20), VMILOCATION VARCHAR(20), ACTIVE CHAR(1), SEASONAL CHAR(1))")
+        Exec("CREATE TABLE IF NOT EXISTS VW_VMI_HOLD_DENORMALIZED (CUSTOMER_ID VARCHAR(40), ITEM_NUMBER VARCHAR(20), VMI_LOCATION VARCHAR(20), PROCESS_DATE DATE)")
+        Exec("CREATE OR REPLACE VIEW vw_vmi_item_org_console AS SELECT * FROM vmi_item_org")
+        Dim customer As String = NewTableName()
+        Exec("INSERT INTO VMI_SUMMARY VALUES ('" & customer & "', CURDATE(), 50, 50, 1, 1, 'N', NULL, 'N')")
+        Exec("INSERT INTO vmi_item_org VALUES ('" & customer & "', 'A1', 'L1', 'Y', 'N'), ('" & customer & "', 'B2', 'L2', 'Y', 'N'), ('" & customer & "', 'C3', 'L3', 'N', 'N')")
+        Exec("INSERT INTO VW_VMI_HOLD_DENORMALIZED VALUES ('" & customer & "', 'A1', 'L1', CURDATE()), ('" & customer & "', 'A1', 'L1', CURDATE())")
+        Dim messages = Answer()
+        Dim xls As String = IO.Path.Combine(S.Folder, customer & ".xls")
+        Using m = SignOn(S)
+            Field(Of ToolStripMenuItem)(m, "mnuVMIConsole").PerformClick()
+            Dim f As VMIConsoleMain = m.MdiChildren.OfType(Of VMIConsoleMain).Single
+            Dim summary = Field(Of DevExpress.XtraGrid.Views.Grid.GridView)(f, "gvSummary")
+            For i As Integer = 0 To summary.RowCount - 1
+                If CStr(summary.GetRowCellValue(i, "CUSTOMER_ID")) = customer Then summary.FocusedRowHandle = i
+            Next
+            Field(Of ToolStripMenuItem)(f, "mnuAnalyzeMissingData").PerformClick()
+            Dim a As VMIItemLocMatchAnalysis = Application.OpenForms.OfType(Of VMIItemLocMatchAnalysis).Single
+            Dim rows = Function(grid As String) DirectCast(Field(Of DevExpress.XtraGrid.GridControl)(a, grid).DataSource, DataTable)
+            Assert.True(PumpUntil(Function() rows("grdFullList") IsNot Nothing, 20), String.Join("; ", messages))
+            Assert.Equal({"FOUND A1 L1"}, From r As DataRow In rows("grdFound").Rows Select r("Indicator") & " " & r("ITEM_NUMBER") & " " & r("VMI_LOCATION"))
+            Assert.Equal({"MISSING B2 L2", "MISSING C3 L3"}, From r As DataRow In rows("grdNotFound").Rows Select r("Indicator") & " " & r("ITEM_NUMBER") & " " & r("VMI_LOCATION"))
+            Assert.Equal(3, rows("grdFullList").Rows.Count)
+            Assert.False(a.ExportRawData(xls))
+            a.Close()
+        End Using
+        Assert.False(IO.File.Exists(xls))
+        Assert.Equal({"Sheet1: Cannot find license 'Aspose.Cells.lic'."}, messages)
+    End Sub
+
+    <Fact>
     Public Sub RemoveLoads_DeletesTheChosenLoadsDetailAndHeader()
         Exec("CREATE TABLE IF NOT EXISTS VMI_HOLD_HEADER (LOAD_ID INT, CUSTOMER_ID VARCHAR(40))")
         Exec("CREATE TABLE IF NOT EXISTS VMI_HOLD_DETAIL (LOAD_ID INT, REC_DATE DATETIME, CUSTOMER_ID VARCHAR(40), FILENAME VARCHAR(80))")
