@@ -68,6 +68,17 @@ Public Class BooksTests
             Dim saved As New PBLib.ELDENIA.PerformanceBooks.PBReport
             saved.DeserializeFromText(New NorteVo.Parsers.GetPerformanceBookReport(S.Proxy().ReadPerformanceBookReportFile(CInt(report("RPT_ID")), "c"), S.Sep).ReportXML)
             Assert.Equal("Margin", saved.Document.name)
+
+            ' The report's first pie colour picked, saved with the book.
+            AnswerNext(Of PerformanceBookColorPicker)(
+                Sub(f)
+                    f.cPieColorFrom1 = "#FF0010"
+                    Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnOK").PerformClick()
+                End Sub)
+            Field(Of ToolStripItem)(d, "btnDefineReportColors").PerformClick()
+            Field(Of ToolStripMenuItem)(m, "mnuSaveBook").PerformClick()
+            saved.DeserializeFromText(New NorteVo.Parsers.GetPerformanceBookReport(S.Proxy().ReadPerformanceBookReportFile(CInt(report("RPT_ID")), "c"), S.Sep).ReportXML)
+            Assert.Equal("0xFF0010", saved.Document.palettes.pieSeries(0).fromValue)
         End Using
         Assert.Empty(messages)
     End Sub
