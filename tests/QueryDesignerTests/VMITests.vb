@@ -15,7 +15,13 @@ Public Class VMITests
              " NUM_FILES_RCVD INT, NUM_RECS_RCVD INT, IS_VALID_TO_PROCESS CHAR(1), SENT_TO_VMI DATETIME, WRITTEN CHAR(1))")
         Exec("CREATE TABLE IF NOT EXISTS VMI_QUEUE_PROCESS (CUSTOMER_ID VARCHAR(40), SUBMITTED_BY VARCHAR(40), DATE_SUBMITTED DATETIME," &
              " STATUS VARCHAR(20), DATE_COMPLETED DATETIME, ORDINAL INT, PROCESS_DATE DATETIME)")
-        Exec("REPLACE INTO VMI_PARAMETERS VALUES ('VMI_SUMMARY_SHOW_MAX_DAYS', '30'), ('VMI_QUEUE_SHOW_MAX_DAYS', '30')")
+        Exec("CREATE TABLE IF NOT EXISTS VMI_HOLD_HEADER (LOAD_ID INT, CUSTOMER_ID VARCHAR(40), PROCESS_DATE DATE, ORIG_DUNS VARCHAR(20)," &
+             " VMI_LOCATION VARCHAR(20), ORIG_GTIN VARCHAR(20), ITEM_NUMBER VARCHAR(20))")
+        Exec("CREATE TABLE IF NOT EXISTS VMI_HOLD_DETAIL (REC_ID INT AUTO_INCREMENT PRIMARY KEY, LOAD_ID INT, REC_DATE DATE, CUSTOMER_ID VARCHAR(40)," &
+             " FILENAME VARCHAR(80), PROCESS_DATE DATE, QUANTITY INT)")
+        Exec("CREATE TABLE IF NOT EXISTS VMI_DUNS_LOOKUP (DUNS_NUMBER VARCHAR(20), VMI_LOCATION VARCHAR(20))")
+        Exec("CREATE TABLE IF NOT EXISTS VMI_ITEM_LOOKUP (ITEM_NUMBER VARCHAR(20))")
+        Exec("REPLACE INTO VMI_PARAMETERS VALUES ('VMI_SUMMARY_SHOW_MAX_DAYS', '30'), ('VMI_QUEUE_SHOW_MAX_DAYS', '30'), ('VMI_DETAIL_DISPLAY_TYPE', 'ALL')")
     End Sub
 
     <Fact>
@@ -35,6 +41,33 @@ Public Class VMITests
             Assert.Contains(customer, Field(Of DevExpress.XtraEditors.ComboBoxEdit)(f, "cboCustomers").Properties.Items.Cast(Of Object).Select(Function(o) CStr(o)))
         End Using
         Assert.Empty(messages)
+    End Sub
+
+    <Fact>
+    Public Sub Details_OfALoadOpenFromTheConsoleAndAnEditIsSavedWhenTheyClose()
+        Dim customer As String = NewTableName()
+        Exec("INSERT INTO VMI_SUMMARY VALUES ('" & customer & "', CURDATE(), 100, 100, 1, 2, 'Y', NULL, 'N')")
+        Exec("INSERT INTO VMI_HOLD_HEADER (LOAD_ID, CUSTOMER_ID, PROCESS_DATE, ORIG_DUNS, VMI_LOCATION, ORIG_GTIN, ITEM_NUMBER) VALUES (8, '" & customer & "', CURDATE(), 'D1', 'L1', 'G1', 'A1')")
+        Exec("INSERT INTO VMI_HOLD_DETAIL (LOAD_ID, REC_DATE, CUSTOMER_ID, FILENAME, PROCESS_DATE, QUANTITY) VALUES (8, CURDATE(), '" & customer & "', 'in.csv', CURDATE(), 4), (8, CURDATE(), '" & customer & "', 'in.csv', CURDATE(), 6)")
+        Dim messages = Answer(yes:=True)
+        Using m = SignOn(S)
+            Field(Of ToolStripMenuItem)(m, "mnuVMIConsole").PerformClick()
+            Dim f As VMIConsoleMain = m.MdiChildren.OfType(Of VMIConsoleMain).Single
+            Dim summary = Field(Of DevExpress.XtraGrid.Views.Grid.GridView)(f, "gvSummary")
+            For i As Integer = 0 To summary.RowCount - 1
+                If CStr(summary.GetRowCellValue(i, "CUSTOMER_ID")) = customer Then summary.FocusedRowHandle = i
+            Next
+            Raise(Field(Of Control)(f, "grd"), "OnDoubleClick")
+            Dim d As VMIConsoleDetails = m.MdiChildren.OfType(Of VMIConsoleDetails).Single
+            Dim header = DirectCast(Field(Of DevExpress.XtraGrid.GridControl)(d, "grdHeader").DataSource, DataTable)
+            Dim detail = DirectCast(Field(Of DevExpress.XtraGrid.GridControl)(d, "grdDetail").DataSource, DataTable)
+            Assert.Equal({"A1"}, From r As DataRow In header.Rows Select r("ITEM_NUMBER"))
+            Assert.Equal({4, 6}, From r As DataRow In detail.Rows Select CInt(r("QUANTITY")))
+            header.Rows(0)("ITEM_NUMBER") = "A2"
+            d.Close()
+        End Using
+        Assert.Equal("A2", Scalar("SELECT ITEM_NUMBER FROM VMI_HOLD_HEADER WHERE CUSTOMER_ID = '" & customer & "'"))
+        Assert.Equal({"You have uncommitted changes in the data, would you like to save these changes before refreshing from the database?"}, messages)
     End Sub
 
     <Fact>
@@ -71,12 +104,10 @@ Public Class VMITests
 
     <Fact>
     Public Sub RemoveLoads_DeletesTheChosenLoadsDetailAndHeader()
-        Exec("CREATE TABLE IF NOT EXISTS VMI_HOLD_HEADER (LOAD_ID INT, CUSTOMER_ID VARCHAR(40))")
-        Exec("CREATE TABLE IF NOT EXISTS VMI_HOLD_DETAIL (LOAD_ID INT, REC_DATE DATETIME, CUSTOMER_ID VARCHAR(40), FILENAME VARCHAR(80))")
         Dim gone As String = NewTableName(), kept As String = NewTableName()
         For Each c As String In {gone, kept}
-            Exec("INSERT INTO VMI_HOLD_HEADER VALUES (5, '" & c & "')")
-            Exec("INSERT INTO VMI_HOLD_DETAIL VALUES (5, CURDATE(), '" & c & "', 'in.csv'), (5, CURDATE(), '" & c & "', 'in.csv')")
+            Exec("INSERT INTO VMI_HOLD_HEADER (LOAD_ID, CUSTOMER_ID) VALUES (5, '" & c & "')")
+            Exec("INSERT INTO VMI_HOLD_DETAIL (LOAD_ID, REC_DATE, CUSTOMER_ID, FILENAME) VALUES (5, CURDATE(), '" & c & "', 'in.csv'), (5, CURDATE(), '" & c & "', 'in.csv')")
         Next
         Dim messages = Answer(yes:=True)
         Dim chosen() As String = Nothing
