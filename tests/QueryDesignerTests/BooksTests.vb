@@ -35,6 +35,13 @@ Public Class BooksTests
         Field(Of Button)(f, "btnOK").PerformClick()
     End Sub
 
+    ''' <summary>Drops a data grid on the top left quadrant, as from the designer's tool box.</summary>
+    Private Shared Sub DropGrid(ByVal d As PerformanceBookDesigner)
+        Dim topLeft = Field(Of Panel)(d, "pTopLeft")
+        topLeft.GetType.GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(topLeft,
+            New Object() {New DragEventArgs(New DataObject("DATAGRID"), 0, 0, 0, DragDropEffects.Link, DragDropEffects.Link)})
+    End Sub
+
     <Fact>
     Public Sub NewBook_OpensInTheDesignerAndItsTabsAreSavedFromTheMenu()
         Dim name As String = "Sales" & Guid.NewGuid.ToString("N").Substring(0, 6)
@@ -79,8 +86,25 @@ Public Class BooksTests
             Field(Of ToolStripMenuItem)(m, "mnuSaveBook").PerformClick()
             saved.DeserializeFromText(New NorteVo.Parsers.GetPerformanceBookReport(S.Proxy().ReadPerformanceBookReportFile(CInt(report("RPT_ID")), "c"), S.Sep).ReportXML)
             Assert.Equal("0xFF0010", saved.Document.palettes.pieSeries(0).fromValue)
+
+            ' The report's quadrants stand empty; the top left one, double-clicked, opens the quadrant wizard, which
+            ' wants a query picked, and a grid dropped on it is refused.
+            Dim stayed As Boolean
+            AnswerNext(Of PerformanceBookQuadrantWizard)(
+                Sub(w)
+                    Dim wiz = Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1")
+                    Field(Of DevExpress.XtraEditors.RadioGroup)(w, "rdoNewOrExistingQuery").SelectedIndex = 2
+                    Dim first As VIS.Gui.Wizard.WizardPage = wiz.Page
+                    wiz.Next()
+                    stayed = wiz.Page Is first
+                    wiz.Cancel()
+                End Sub)
+            Dim quadrant = Field(Of Panel)(d, "pTopLeft").Controls.OfType(Of QuadrantObject).Single
+            Raise(Field(Of Control)(quadrant, "TextBox"), "OnDoubleClick")
+            Assert.True(stayed)
+            DropGrid(d)
         End Using
-        Assert.Empty(messages)
+        Assert.Equal({"Please select a Query", "Information Object already exists in this quadrant.  To change this object, simply double-click it and modify it in the Wizard."}, messages)
     End Sub
 
     <Fact>
@@ -118,6 +142,22 @@ Public Class BooksTests
             Assert.Equal({profile}, From r As DataRow In onServer.Rows Select CStr(r("PROFILE_NAME")))
         End Using
         Assert.Empty(messages)
+    End Sub
+
+    <Fact>
+    Public Sub Quadrants_ADropIsRefusedUntilTheBookHasAReport()
+        Dim messages = Answer()
+        Using m = SignOn(S)
+            NewBook(m, "Quads" & Guid.NewGuid.ToString("N").Substring(0, 6))
+            Dim d As PerformanceBookDesigner = Nothing
+            PumpUntil(Function()
+                          d = m.MdiChildren.OfType(Of PerformanceBookDesigner).FirstOrDefault
+                          Return d IsNot Nothing
+                      End Function, 30)
+            DropGrid(d)
+            Assert.Empty(Field(Of Panel)(d, "pTopLeft").Controls)
+        End Using
+        Assert.Equal({"You must first create a report.  Right-click on the Tab, and select Add Report"}, messages)
     End Sub
 
     <Fact>
