@@ -27,6 +27,11 @@ Partial Class MainForm
         Me.mnuExit = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuWorlds = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuWorldDesigner = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuOpenWorld = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuSaveWorld = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuSaveWorldAs = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuImportWorld = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuExportWorld = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuQueries = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuQueryWizard = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuQueryBuilder = New System.Windows.Forms.ToolStripMenuItem
@@ -47,6 +52,7 @@ Partial Class MainForm
         Me.mnuForecastPriceLists = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuForecastUsers = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuForecastErrorReport = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuForecastAddItems = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuBooks = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuNewBook = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuBookDesigner = New System.Windows.Forms.ToolStripMenuItem
@@ -100,7 +106,7 @@ Partial Class MainForm
         '
         'mnuWorlds
         '
-        Me.mnuWorlds.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuWorldDesigner})
+        Me.mnuWorlds.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuWorldDesigner, Me.mnuOpenWorld, Me.mnuSaveWorld, Me.mnuSaveWorldAs, Me.mnuImportWorld, Me.mnuExportWorld})
         Me.mnuWorlds.Name = "mnuWorlds"
         Me.mnuWorlds.Text = "&Worlds"
         '
@@ -108,6 +114,31 @@ Partial Class MainForm
         '
         Me.mnuWorldDesigner.Name = "mnuWorldDesigner"
         Me.mnuWorldDesigner.Text = "&World Designer"
+        '
+        'mnuOpenWorld
+        '
+        Me.mnuOpenWorld.Name = "mnuOpenWorld"
+        Me.mnuOpenWorld.Text = "&Open World..."
+        '
+        'mnuSaveWorld
+        '
+        Me.mnuSaveWorld.Name = "mnuSaveWorld"
+        Me.mnuSaveWorld.Text = "&Save World"
+        '
+        'mnuSaveWorldAs
+        '
+        Me.mnuSaveWorldAs.Name = "mnuSaveWorldAs"
+        Me.mnuSaveWorldAs.Text = "Save World &As..."
+        '
+        'mnuImportWorld
+        '
+        Me.mnuImportWorld.Name = "mnuImportWorld"
+        Me.mnuImportWorld.Text = "&Import World File..."
+        '
+        'mnuExportWorld
+        '
+        Me.mnuExportWorld.Name = "mnuExportWorld"
+        Me.mnuExportWorld.Text = "&Export World File..."
         '
         'mnuQueries
         '
@@ -178,7 +209,7 @@ Partial Class MainForm
         '
         'mnuForecasts
         '
-        Me.mnuForecasts.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuStartPage, Me.mnuOpenForecast, Me.mnuForecastGenerate, Me.mnuForecastPriceLists, Me.mnuForecastUsers, Me.mnuForecastErrorReport})
+        Me.mnuForecasts.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuStartPage, Me.mnuOpenForecast, Me.mnuForecastGenerate, Me.mnuForecastAddItems, Me.mnuForecastPriceLists, Me.mnuForecastUsers, Me.mnuForecastErrorReport})
         Me.mnuForecasts.Name = "mnuForecasts"
         Me.mnuForecasts.Text = "Fore&casts"
         '
@@ -211,6 +242,11 @@ Partial Class MainForm
         '
         Me.mnuForecastErrorReport.Name = "mnuForecastErrorReport"
         Me.mnuForecastErrorReport.Text = "&Error Report"
+        '
+        'mnuForecastAddItems
+        '
+        Me.mnuForecastAddItems.Name = "mnuForecastAddItems"
+        Me.mnuForecastAddItems.Text = "&Add Items..."
         '
         'mnuBooks
         '
@@ -330,6 +366,11 @@ Partial Class MainForm
     Friend WithEvents mnuExit As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuWorlds As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuWorldDesigner As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuOpenWorld As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSaveWorld As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSaveWorldAs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuImportWorld As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuExportWorld As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuQueries As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuQueryWizard As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuQueryBuilder As System.Windows.Forms.ToolStripMenuItem
@@ -350,6 +391,7 @@ Partial Class MainForm
     Friend WithEvents mnuForecastPriceLists As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuForecastUsers As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuForecastErrorReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuForecastAddItems As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuBooks As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuNewBook As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuBookDesigner As System.Windows.Forms.ToolStripMenuItem

@@ -451,7 +451,8 @@ Namespace DevExpress.XtraEditors
                 Return Value
             End Get
             Set(v As Date)
-                Value = v
+                ' An unset date (Date.MinValue) is below what the picker holds: it shows the earliest it can.
+                Value = If(v < MinDate, MinDate, If(v > MaxDate, MaxDate, v))
             End Set
         End Property
 
@@ -524,6 +525,18 @@ Namespace DevExpress.XtraEditors
 
         Public Shadows ReadOnly Property Items As CheckedListBoxItemCollection
         Friend Adding As Boolean
+        Private m_BorderStyle As DevExpress.XtraEditors.Controls.BorderStyles
+
+        ''' <summary>The DevExpress border style; the list shows no border or a sunken one.</summary>
+        Public Shadows Property BorderStyle As DevExpress.XtraEditors.Controls.BorderStyles
+            Get
+                Return m_BorderStyle
+            End Get
+            Set(value As DevExpress.XtraEditors.Controls.BorderStyles)
+                m_BorderStyle = value
+                MyBase.BorderStyle = If(value = DevExpress.XtraEditors.Controls.BorderStyles.NoBorder, System.Windows.Forms.BorderStyle.None, System.Windows.Forms.BorderStyle.Fixed3D)
+            End Set
+        End Property
 
         Friend ReadOnly Property BaseItems As CheckedListBox.ObjectCollection
             Get
@@ -536,7 +549,8 @@ Namespace DevExpress.XtraEditors
             Dim item As CheckedListBoxItem = TryCast(MyBase.Items(ice.Index), CheckedListBoxItem)
             If item IsNot Nothing AndAlso Not item.Enabled AndAlso Not Adding Then ice.NewValue = ice.CurrentValue
             If item IsNot Nothing Then item.CheckState = ice.NewValue
-            RaiseEvent ItemCheck(Me, New Controls.ItemCheckEventArgs(ice.Index, ice.NewValue))
+            ' An item added in its check state is no check by the user: no ItemCheck.
+            If Not Adding Then RaiseEvent ItemCheck(Me, New Controls.ItemCheckEventArgs(ice.Index, ice.NewValue))
         End Sub
     End Class
 

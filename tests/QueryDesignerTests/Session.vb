@@ -7,22 +7,8 @@ Friend Module Session
 
     Public Const MariaDB As String = "Server=127.0.0.1;Database=crtest;Uid=crtest;Pwd=crtest"
 
-    ''' <summary>
-    ''' The test host is no QueryDesigner.exe: the web-service client swaps the configuration system before the ADO.NET
-    ''' providers are first read, so those of this assembly's config (the ones QueryDesigner.exe.config registers) are
-    ''' added to the table that DbProviderFactories keeps.
-    ''' </summary>
-    Private Sub AddProviders()
-        Common.DbProviderFactories.GetFactoryClasses()
-        Dim table = DirectCast(GetType(Common.DbProviderFactories).GetField("_providerTable", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), DataTable)
-        For Each a In XDocument.Load(AppDomain.CurrentDomain.SetupInformation.ConfigurationFile).<configuration>.<system.data>.<DbProviderFactories>.<add>
-            If table.Select("InvariantName = '" & a.@invariant & "'").Length = 0 Then table.Rows.Add(a.@name, a.@description, a.@invariant, a.@type)
-        Next
-    End Sub
-
     ''' <summary>The main window of a user signed on through the sign-on form.</summary>
     Function SignOn(ByVal S As ServiceFixture, Optional ByVal user As String = "admin", Optional ByVal password As String = "admin") As MainForm
-        AddProviders()
         Using f As New SignOnForm
             f.Show()
             Field(Of Control)(f, "txtServer").Text = New Uri(S.Url).Authority
@@ -30,6 +16,7 @@ Friend Module Session
             Field(Of Control)(f, "txtPassword").Text = password
             Field(Of Button)(f, "btnOK").PerformClick()
             Dim m As New MainForm(f.SignOn)
+            AddHandler m.Disposed, Sub() m_Messages = Nothing
             m.Show()
             Return m
         End Using
@@ -51,8 +38,8 @@ Friend Module Session
     Private m_Answerer As Timer
 
     ''' <summary>
-    ''' Answers every message box that opens from now on (Yes to a question when yes is set, else No or OK) and keeps
-    ''' its text in the list returned; a later call starts a new list.
+    ''' Answers every message box that opens from now on until the signed-on main window closes (Yes to a question when
+    ''' yes is set, else No or OK) and keeps its text in the list returned; a later call starts a new list.
     ''' </summary>
     Function Answer(Optional ByVal yes As Boolean = False) As List(Of String)
         m_Messages = New List(Of String)
@@ -60,6 +47,7 @@ Friend Module Session
         If m_Answerer Is Nothing Then
             m_Answerer = New Timer With {.Interval = 100}
             AddHandler m_Answerer.Tick, Sub()
+                                            If m_Messages Is Nothing Then Exit Sub
                                             For Each f As System.Windows.Forms.Form In Application.OpenForms
                                                 Dim mb As NorteVo.bsMsgBox = TryCast(f, NorteVo.bsMsgBox)
                                                 If mb IsNot Nothing AndAlso mb.Visible Then

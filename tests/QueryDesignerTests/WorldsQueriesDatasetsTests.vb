@@ -1,0 +1,448 @@
+Imports System.Data
+Imports System.IO
+Imports System.Windows.Forms
+Imports MySqlConnector
+Imports Npgsql
+Imports NorteVo
+Imports QueryDesigner.Documents
+Imports QueryDesigner.QueryDesignObjects
+Imports ZENTAVIOLogViewer = QueryDesigner.ZENTAVIOLogViewer
+Imports Xunit
+Imports FileStructure = DBInstance.DatabaseClasses.FileStructure
+
+''' <summary>039's worlds, queries and datasets as its windows run them, against the web-service stand-in and, for a
+''' dataset, the CR job server: a world designed on MariaDB, a query on PostgreSQL built with a user's profile, the quick
+''' query wizard, a dataset of two SQLite queries joined over its cache, the Office add-in's run of a saved dataset, a
+''' local ODBC query loaded into the cache, and the error paths the code checks.</summary>
+Public Class WorldsQueriesDatasetsTests
+    Implements IClassFixture(Of ServiceFixture)
+
+    Private ReadOnly S As ServiceFixture
+    Private Const MariaDB As String = "Server=127.0.0.1;Database=crtest;Uid=crtest;Pwd=crtest"
+    Private Const PostgreSQL As String = "Host=127.0.0.1;Database=crtest;Username=crtest;Password=crtest"
+
+    Public Sub New(ByVal fixture As ServiceFixture)
+        S = fixture
+    End Sub
+
+    Private Shared Function Unique() As String
+        Return "QW" & Guid.NewGuid.ToString("N").Substring(0, 8).ToUpper
+    End Function
+
+    ''' <summary>Customers 1 Acme (North), 2 Bolt (South), 3 Cog (North); orders of 5 and 2 (Acme), 7 (Bolt), 1 (Cog).</summary>
+    Private Const Rows As String = "INSERT INTO {0}C VALUES (1, 'Acme', 'North'), (2, 'Bolt', 'South'), (3, 'Cog', 'North');" &
+        " INSERT INTO {0}O VALUES (10, 1, 5), (11, 1, 2), (12, 2, 7), (13, 3, 1)"
+    Private Const Tables As String = "CREATE TABLE {0}C (ID INT PRIMARY KEY, NAME VARCHAR(20), REGION VARCHAR(10));" &
+        " CREATE TABLE {0}O (ID INT PRIMARY KEY, CUSTOMER_ID INT, QTY INT)"
+
+    Private Shared Sub OnMariaDB(ByVal sql As String)
+        Using c As New MySqlConnection(MariaDB), cmd As New MySqlCommand(sql, c)
+            c.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Private Shared Sub OnPostgreSQL(ByVal sql As String)
+        Using c As New NpgsqlConnection(PostgreSQL), cmd As New NpgsqlCommand(sql, c)
+            c.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ''' <summary>A handler of a window, run as the click on its control runs it.</summary>
+    Private Shared Sub ClickOn(ByVal owner As Object, ByVal handler As String)
+        Dim m = owner.GetType.GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        m.Invoke(owner, {owner, If(m.GetParameters()(1).ParameterType Is GetType(EventArgs), EventArgs.Empty, Nothing)})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>A world of the customers and orders tables of a database (columns as the database wizard reads them),
+    ''' the orders joined to their customer, saved on the server as the Worlds menu saves it.</summary>
+    Private Function SaveWorld(ByVal name As String, ByVal connection As Global.DBInstance.DatabaseClasses.ConnectionObject) As ERDocument
+        Using f As New WorldDesigner With {.WebServiceURL = S.Url}
+            f.Show()
+            Dim world As ERDocument = f.Document
+            world.WorldName = name
+            world.Id = New Parsers.GetUniqueId(S.Proxy().GetUniqueId("c"), S.Sep).UID
+            ' The tables as a drop from the database tree adds them.
+            For Each t As String In {name & "C", name & "O"}
+                Dim dbi As New BrasaZa.DatabaseClasses.DBInstance(connection.BuildConnectString(False), connection.ConnectionType)
+                dbi.Connect()
+                Dim tbl As New BrasaZa.DatabaseClasses.TableObject With {.TableName = t, .SimpleTableName = t, .CanonicalTableName = t,
+                    .OriginalConnection = connection.Clone, .FileStructure = dbi.GetTableSchema(t)}
+                dbi.Close()
+                ' The default aggregations the database wizard gives the tables of the database tree.
+                For Each k As FileStructure In tbl.FileStructure
+                    k.DefaultAggregation = If(k.GetGenericDataType = FileStructure.GenericDataTypes.Number, FileStructure.DefaultAggrFunctions.SUM, FileStructure.DefaultAggrFunctions.GROUP)
+                Next
+                world.AddTableObject(tbl, 0, 0, Drawing.Color.Gray)
+            Next
+            ' PostgreSQL names its columns in lower case.
+            Dim column = Function(t As Integer, c As String) (From k As FileStructure In world.Tables(t).Table.FileStructure Where k.SimpleColumnName.ToUpper = c Select k.SimpleColumnName).First
+            world.AddJoin(world.Tables(1), column(1, "CUSTOMER_ID"), world.Tables(0), column(0, "ID"))
+            ' A folder of every field, the fields dropped in as from the tables' lists.
+            Dim tree = Field(Of DevExpress.XtraTreeList.TreeList)(f, "WorldTree")
+            tree.FocusedNode = f.GetParentNode("Folders")
+            ClickOn(f, "btnNewFolder_Click")
+            Dim folder = f.GetParentNode("Folders").Nodes(0)
+            Dim pt = tree.PointToScreen(New Drawing.Point(folder.Bounds.X + 5, folder.Bounds.Y + 3))
+            For Each t As TableDesignObject In world.Tables
+                For Each k As FileStructure In t.Table.FileStructure
+                    Dim text As String = k.Id & BrasaZa.Globals.MyTagDelimiter(0) & k.QueryId & BrasaZa.Globals.MyTagDelimiter(0) & k.SimpleColumnName
+                    f.GetType.GetMethod("WorldTree_DragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f,
+                        {tree, New DragEventArgs(New DataObject(DataFormats.Text, text), 0, pt.X, pt.Y, DragDropEffects.Copy, DragDropEffects.Copy)})
+                Next
+            Next
+            f.SyncronizeObjects()
+            Assert.Equal("[OK]", S.Proxy().SaveWorld(world.Id, S.Home & "\World\" & name & ".XML", world.SerializeToXMLText, False, name, "", S.AdminId, "", "c"))
+            Return world
+        End Using
+    End Function
+
+    ''' <summary>A query's field as the query builder's tree tags it: the world's field id and its alias.column.</summary>
+    Private Shared Function QueryField(ByVal world As ERDocument, ByVal table As Integer, ByVal column As String, ByVal action As String) As WorldTreeNode
+        Dim fs As FileStructure = world.Tables(table).Table.FileStructure.GetBySimpleColumnName(column)
+        Return New WorldTreeNode With {.NodeText = column, .NodeAction = action, .NodeTag = fs.Id & BrasaZa.Globals.MyTagDelimiter(0) & fs.QueryId}
+    End Function
+
+    <Fact>
+    Public Sub WorldDesigner_TablesOfTheDatabaseWizardJoinedSavedAndOpenedAgain()
+        Dim name As String = Unique()
+        OnMariaDB(String.Format(Tables, name))
+        Dim messages = AnswerMessageBoxes()
+        Try
+            Dim xml As String
+            Using f As New WorldDesigner With {.WebServiceURL = S.Url}
+                f.Show()
+                ' The reverse-engineering button's database wizard: MariaDB, its catalog, the two tables.
+                AnswerNext(Of BrasaZa.DatabaseWizard)(
+                    Sub(w)
+                        Dim wiz = Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1")
+                        Field(Of RadioButton)(w, "rdoMySQL").Checked = True
+                        wiz.Next()
+                        Field(Of Control)(w, "txtServer").Text = "127.0.0.1"
+                        Field(Of Control)(w, "txtUserName").Text = "crtest"
+                        Field(Of Control)(w, "txtPassword").Text = "crtest"
+                        Field(Of Control)(w, "txtCatalog").Text = "crtest"
+                        wiz.Next()
+                        Dim catalogs = Field(Of DevExpress.XtraEditors.ListBoxControl)(w, "lstCatalogs")
+                        catalogs.SelectedIndex = catalogs.FindStringExact("crtest")
+                        wiz.Next()
+                        Dim lst = Field(Of DevExpress.XtraEditors.ListBoxControl)(w, "lstTables")
+                        lst.SetSelected(lst.FindStringExact("crtest." & name & "C"), True)
+                        lst.SetSelected(lst.FindStringExact("crtest." & name & "O"), True)
+                        wiz.Next()
+                        wiz.Next()
+                    End Sub)
+                ClickOn(f, "btnReverseEngineer_Click")
+                Dim doc As ERDocument = f.Document
+                Assert.True(2 = doc.Tables.Count, String.Join("; ", messages))
+                Dim customers = doc.Tables.GetTableBySimpleTableName(name & "C"), orders = doc.Tables.GetTableBySimpleTableName(name & "O")
+                ' A field dropped on another field draws the join.
+                doc.AddJoin(orders, "CUSTOMER_ID", customers, "ID")
+                f.SyncronizeObjects()
+                doc.Id = New Parsers.GetUniqueId(S.Proxy().GetUniqueId("c"), S.Sep).UID
+                doc.WorldName = name
+                Assert.Equal("[OK]", S.Proxy().SaveWorld(doc.Id, S.Home & "\World\" & name & ".XML", doc.SerializeToXMLText, False, name, "", S.AdminId, "", "c"))
+            End Using
+            xml = New Parsers.GetWorld(S.Proxy().GetWorld(S.Home & "\World\" & name & ".XML", False, "c"), S.Sep).WorldXML
+            Using g As New WorldDesigner With {.WebServiceURL = S.Url}
+                g.Show()
+                g.LoadDocument(xml)
+                Dim doc As ERDocument = g.Document
+                Assert.Equal({name & "C", name & "O"}, From t As TableDesignObject In doc.Tables Order By t.Table.SimpleTableName Select t.Table.SimpleTableName)
+                Dim c = doc.Tables.GetTableBySimpleTableName(name & "C"), o = doc.Tables.GetTableBySimpleTableName(name & "O")
+                Assert.Equal(1, doc.Joins.Count)
+                Assert.Equal({o.Alias, c.Alias}, {doc.Joins(0).FromTableAlias, doc.Joins(0).ToTableAlias})
+                Assert.Equal({"ID", "NAME", "REGION"}, From k As FileStructure In c.Table.FileStructure Select k.SimpleColumnName)
+                Assert.Equal({"ID", "CUSTOMER_ID", "QTY"}, o.FieldsListBox.Items.Cast(Of Object).Select(Function(i) CStr(i)))
+            End Using
+        Finally
+            OnMariaDB("DROP TABLE " & name & "O; DROP TABLE " & name & "C")
+        End Try
+    End Sub
+
+    Private Function NewUserWithProfile(ByVal world As ERDocument, ByVal column As String, ByVal value As String) As Integer
+        Dim user As Integer = CInt(S.Exec("INSERT INTO USERS (USER_NAME, PASSWORD) VALUES (@p0, 'x'); SELECT last_insert_rowid()", "u" & world.WorldName))
+        Dim role As Integer = CInt(S.Exec("INSERT INTO ROLES (ROLE_NAME, OBJECT_ADMINISTRATOR, OBJECT_DESIGNER, OBJECT_USER) VALUES (@p0, 0, 0, 1); SELECT last_insert_rowid()", "r" & world.WorldName))
+        S.Exec("INSERT INTO USER_ROLES VALUES (@p0, @p1)", user, role)
+        Dim profile As Integer = CInt(S.Exec("INSERT INTO PROFILES (PROFILE_NAME, WORLD_ID, TABLE_NAME, TABLE_ALIAS, COLUMN_NAME, OPERATOR, VALUE1) VALUES" &
+                                             " (@p0, @p1, @p2, @p3, @p4, '=', @p5); SELECT last_insert_rowid()", "p" & world.WorldName, world.Id,
+                                             world.Tables(0).Table.SimpleTableName, world.Tables(0).Alias, column, value))
+        S.Exec("INSERT INTO PROFILE_MEMBERS (PROFILE_ID, ROLE_ID) VALUES (@p0, @p1)", profile, role)
+        Return user
+    End Function
+
+    <Fact>
+    Public Sub Query_SavedOpenedBuiltWithTheUsersProfileAndRunOnItsWorld()
+        Dim name As String = Unique().ToLower
+        OnPostgreSQL(String.Format(Tables & "; " & Rows, name))
+        Try
+            Dim world As ERDocument = SaveWorld(name, New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.PostgreSQL,
+                .Server = "127.0.0.1", .Catalog = "crtest", .UserName = "crtest", .Password = "crtest"})
+            Dim ivan As Integer = NewUserWithProfile(world, "region", "'North'")
+            Dim query As New QueryDocument With {.Id = New Parsers.GetUniqueId(S.Proxy().GetUniqueId("c"), S.Sep).UID, .QueryName = name, .SourceId = world.Id,
+                .SourceType = QueryDocument.SourceTypes.WORLD, .SourceBindingLocale = QueryDocument.SourceLocale.WebService}
+            query.SelectedTree.Nodes.Add(QueryField(world, 0, "name", "GROUP"))
+            query.SelectedTree.Nodes.Add(QueryField(world, 1, "qty", "GROUP"))
+            Dim path As String = S.Home & "\Queries\" & name & ".XML"
+            S.Proxy().SaveQuery(query.Id, world.Id, "WORLD", path, query.SerializeToXMLText, False, name, "", S.AdminId, "", "c")
+
+            Dim mgr As New QueryDocumentManager
+            mgr.LoadDocument(New Parsers.GetQuery(S.Proxy().GetQuery(path, False, "c"), S.Sep).QueryXML)
+            Dim sql As String = mgr.BuildSQL(mgr.Document, S.Url, ivan, "u" & name, Nothing, False)
+            Dim c As String = world.Tables(0).Alias, o As String = world.Tables(1).Alias
+            Assert.Equal(String.Format("SELECT {0}.name as ""name"",{1}.qty as ""qty"" FROM {2}O {1}  INNER JOIN {2}C {0} ON {1}.customer_id = {0}.id" &
+                                       " WHERE ({0}.region = 'North') GROUP BY {0}.name,{1}.qty", c, o, name), sql)
+            Dim rows As DataTable = S.Proxy().RunQueryViaWorld(world.Id, sql, 60, "c").Tables(0)
+            Assert.Equal({"Acme:2", "Acme:5", "Cog:1"}, From r As DataRow In rows.Rows Select v = r(0) & ":" & r(1) Order By v)
+        Finally
+            OnPostgreSQL(String.Format("DROP TABLE {0}O; DROP TABLE {0}C", name))
+        End Try
+    End Sub
+
+    ''' <summary>The CR job server as a user starts it: 020's window on the service's ZENTAVIO port, its Run button clicked.</summary>
+    Private Function StartJobServer() As CRServer.CRServerForm
+        Dim ini As New CRServerInit.CR.CRServerInitFile
+        ini.ConfigSettings.DefaultPort = S.ZentavioPort.ToString
+        ini.ConfigSettings.AutoStart = False
+        ini.WriteConfigFile()
+        ini.Cleanup()
+        Dim server As New CRServer.CRServerForm
+        server.Show()
+        ClickOn(server, "lblRun_Click")
+        Return server
+    End Function
+
+    ''' <summary>A world query of some columns of one table, as the dataset builder's query wizard hands it to the canvas.</summary>
+    Private Function WorldQuery(ByVal world As ERDocument, ByVal table As Integer, ByVal ParamArray columns() As String) As QueryDocument
+        Dim q As New QueryDocument With {.QueryName = world.Tables(table).Table.SimpleTableName, .SourceId = world.Id,
+            .SourceType = QueryDocument.SourceTypes.WORLD, .SourceBindingLocale = QueryDocument.SourceLocale.WebService}
+        For Each c As String In columns
+            q.SelectedTree.Nodes.Add(QueryField(world, table, c, "GROUP"))
+        Next
+        Return q
+    End Function
+
+    <Fact>
+    Public Sub DatasetBuilder_TwoQueriesCompiledAndRunOnTheJobServerJoinedOverTheirCache()
+        Dim name As String = Unique()
+        Dim dbFile As String = Path.Combine(S.Folder, name & ".db")
+        Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & dbFile), cmd As New Mono.Data.Sqlite.SqliteCommand(String.Format(Tables & "; " & Rows, name), cn)
+            cn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim world As ERDocument = SaveWorld(name, New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.SqlLite, .Server = dbFile})
+        Dim cache As String = Path.Combine(S.Folder, "cache" & name) & "/"
+        Directory.CreateDirectory(cache)
+        Dim messages = AnswerMessageBoxes()
+        Dim server As CRServer.CRServerForm = StartJobServer()
+        Try
+            Using b As New QueryDesigner.DataSetBuilder(S.Url, S.AdminId, "admin") With {.CachePath = cache, .JobName = name}
+                b.Show()
+                ' Two world queries put on the canvas, the orders joined to their customer.
+                ClickOn(b, "btnNewQuery_ItemClick")
+                ClickOn(b, "btnNewQuery_ItemClick")
+                Dim doc As DatasetDocument = b.DatasetDoc
+                Dim customers As DatasetQuery = doc.DatasetArray(0), orders As DatasetQuery = doc.DatasetArray(1)
+                customers.QueryDoc = WorldQuery(world, 0, "NAME", "ID")
+                orders.QueryDoc = WorldQuery(world, 1, "CUSTOMER_ID", "QTY")
+                doc.AddConnector(orders, customers)
+                Dim join = doc.ConnectionArray(0)
+                join.JoinType = cLine.JoinTypes.InnerJoin
+                join.DatasetQueryJoinObject.Add(New DataSetQueryJoin With {.FromField = "CUSTOMER_ID", .ToField = "ID"})
+
+                ClickOn(b, "btnExecuteDataset_ItemClick")
+                Assert.True(PumpUntil(Function() b.LastResultsDataTable IsNot Nothing OrElse messages.Count > 0, 120), "no results")
+                Assert.True(b.LastResultsDataTable IsNot Nothing, String.Join("; ", messages))
+                Assert.Equal({"q2_CUSTOMER_ID", "q2_QTY", "q1_NAME", "q1_ID"}, From c As DataColumn In b.LastResultsDataTable.Columns Select c.ColumnName)
+                Assert.Equal({"1:2:Acme:1", "1:5:Acme:1", "2:7:Bolt:2", "3:1:Cog:3"}, From r As DataRow In b.LastResultsDataTable.Rows Select v = String.Join(":", r.ItemArray) Order By v)
+
+                ' A run cancelled while its job runs, as the report windows cancel it: nothing is brought down. (Each run
+                ' is named anew: the last run's folder is cleaned up on the server while the next one starts.)
+                b.JobName = name & "b"
+                ClickOn(b, "btnExecuteDataset_ItemClick")
+                Field(Of DatasetDocumentManager)(b, "dsDocMgr").CancelExecuteDataset()
+                Assert.True(PumpUntil(Function() messages.Count > 0, 120), "no message")
+                Assert.Equal({"The workbook run was cancelled at the request of the user..."}, messages)
+                messages.Clear()
+
+                ' A job that fails on the server (its table is gone) brings no cache down, and says so.
+                Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & dbFile), cmd As New Mono.Data.Sqlite.SqliteCommand("DROP TABLE " & name & "C", cn)
+                    cn.Open()
+                    cmd.ExecuteNonQuery()
+                End Using
+                doc.DownloadZENTAVIOLog = True
+                b.JobName = name & "c"
+                ClickOn(b, "btnExecuteDataset_ItemClick")
+                Assert.True(PumpUntil(Function() messages.Count > 0, 120), "no message")
+                Assert.Equal({"No data returned, please see the Log for the job status"}, messages)
+                ' The job's log in the ZENTAVIO log viewer: the failing query's entry, its text shown once focused.
+                Dim shown As String = Nothing
+                AnswerNext(Of ZENTAVIOLogViewer)(
+                    Sub(v)
+                        Dim view = Field(Of DevExpress.XtraGrid.Views.Grid.GridView)(v, "GridView1")
+                        For i As Integer = 0 To view.RowCount - 1
+                            If CStr(view.GetDataRow(i)("LogEventMessage")).Contains("q1 failed") Then view.FocusedRowHandle = i
+                        Next
+                        shown = Field(Of Control)(v, "txtLogText").Text
+                        v.Close()
+                    End Sub)
+                ClickOn(b, "btnViewLastLog_ItemClick")
+                Assert.Contains("no such table", shown)
+            End Using
+        Finally
+            ClickOn(server, "lblStop_Click")
+            server.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ErrorPaths_AnEmptyWorldHasNoConnectionToChangeAndAQueryWithNoFieldsTellsTheDatabasesError()
+        Dim messages = AnswerMessageBoxes()
+        Using f As New WorldDesigner With {.WebServiceURL = S.Url}
+            f.Show()
+            ClickOn(f, "btnDBConnection_Click")
+            Assert.True(PumpUntil(Function() messages.Count > 0, 10))
+            Assert.Equal("No tables exist in this World.  Please add at least one table first", messages(0))
+        End Using
+
+        Dim name As String = Unique()
+        OnMariaDB(String.Format(Tables & "; " & Rows, name))
+        Try
+            SaveWorld(name, New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.MySQL,
+                .Server = "127.0.0.1", .Catalog = "crtest", .UserName = "crtest", .Password = "crtest"})
+            messages = AnswerMessageBoxes()
+            Using host As New Form With {.Width = 900, .Height = 700}
+                Dim qb As New QueryDesigner.WorldQueryBuilder(S.Home & "\World\" & name & ".XML", QueryDocument.SourceLocale.WebService, Nothing) With {
+                    .Dock = DockStyle.Fill, .WebServiceDescriptor = S.Url, .AppSeparator = S.Sep, .RunAsUserId = S.AdminId, .RunAsUserName = "admin"}
+                host.Controls.Add(qb)
+                host.Show()
+                Application.DoEvents()
+                ' The run's timeout question answered, the query of no fields run on the world's database.
+                AnswerNext(Of QueryDesigner.NoteAndAskMaxTimeout)(Sub(d) ClickOn(d, "OkButton_Click"))
+                ClickOn(qb, "btnExecuteQuery_Click")
+                Assert.True(PumpUntil(Function() messages.Count > 0, 60), "no message")
+                Assert.Contains("error in your SQL syntax", messages(0))
+            End Using
+        Finally
+            OnMariaDB("DROP TABLE " & name & "O; DROP TABLE " & name & "C")
+        End Try
+    End Sub
+
+    ''' <summary>A private step of a window that takes no arguments (the wizard's page step).</summary>
+    Private Shared Sub Run(ByVal owner As Object, ByVal method As String)
+        owner.GetType.GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(owner, Nothing)
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub QuickQueryWizard_AWorldsFieldsPickedThroughItsPagesToRunIt()
+        Dim name As String = Unique()
+        OnMariaDB(String.Format(Tables & "; " & Rows, name))
+        Try
+            SaveWorld(name, New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.MySQL,
+                .Server = "127.0.0.1", .Catalog = "crtest", .UserName = "crtest", .Password = "crtest"})
+            Dim signOn As New ValidateUserHelper
+            Assert.True(signOn.ValidateBlueSkyUser(S.Url, "admin", "admin", ""))
+            Using f As New QueryDesigner.QuickQueryWizardForm(Nothing, S.Url, S.AdminId, "admin", signOn.WorldsUserCanAccess)
+                f.Show()
+                Dim qb = f.QueryBuilder
+                Dim find = Function(tree As DevExpress.XtraTreeList.TreeList, text As String)
+                               Dim all As New List(Of DevExpress.XtraTreeList.Nodes.TreeListNode)
+                               Dim walk As Action(Of DevExpress.XtraTreeList.Nodes.TreeListNodes) = Sub(ns)
+                                                                                                      For Each n As DevExpress.XtraTreeList.Nodes.TreeListNode In ns
+                                                                                                          all.Add(n)
+                                                                                                          walk(n.Nodes)
+                                                                                                      Next
+                                                                                                  End Sub
+                               walk(tree.Nodes)
+                               Return all.First(Function(n) n.GetDisplayText(0) = text)
+                           End Function
+                Dim worlds = Field(Of DevExpress.XtraTreeList.TreeList)(qb, "WorldsDirTree")
+                worlds.FocusedNode = find(worlds, name & ".XML")
+                Run(f, "MoveNext")
+                Dim fields = Field(Of DevExpress.XtraTreeList.TreeList)(qb, "WorldTree")
+                For Each column As String In {"Name", "Qty"}
+                    fields.FocusedNode = find(fields, column)
+                    ClickOn(qb, "btnMoveOneRight_Click")
+                Next
+                ' Past the two pages of easy conditions to the Finished page, and Run it.
+                Run(f, "MoveNext")
+                Run(f, "MoveNext")
+                Run(f, "MoveNext")
+                Assert.Equal("tpFinished", Field(Of DevExpress.XtraTab.XtraTabControl)(qb, "XtraTabControl1").SelectedTabPage.Name)
+                ClickOn(qb, "btnSaveAndRunButton_Click")
+                Assert.Equal(QueryDesigner.QuickQueryWizardForm.ReturnTypes.SaveAndRun, f.ReturnType)
+                Dim sql As String = Text.RegularExpressions.Regex.Replace(Field(Of Control)(qb, "SQLEditor").Text, "\s+", " ").Trim
+                Assert.Equal(String.Format("SELECT a.NAME as ""NAME"", b.QTY as ""QTY"" FROM {0}O b INNER JOIN {0}C a ON b.CUSTOMER_ID = a.ID GROUP BY a.NAME, b.QTY", name), sql)
+            End Using
+        Finally
+            OnMariaDB("DROP TABLE " & name & "O; DROP TABLE " & name & "C")
+        End Try
+    End Sub
+
+    ''' <summary>The Office add-in's host part: the framework made and initialised for the signed-on user, a dataset
+    ''' saved on the server (one query of a PostgreSQL world) run by its id, its rows handed back.</summary>
+    <Fact>
+    Public Sub OfficeAddIn_TheHostRunsASavedDatasetByItsId()
+        Dim name As String = Unique().ToLower
+        OnPostgreSQL(String.Format(Tables & "; " & Rows, name))
+        Try
+            Dim world As ERDocument = SaveWorld(name, New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.PostgreSQL,
+                .Server = "127.0.0.1", .Catalog = "crtest", .UserName = "crtest", .Password = "crtest"})
+            Dim dataset As New DatasetDocument With {.Id = New Parsers.GetUniqueId(S.Proxy().GetUniqueId("c"), S.Sep).UID, .Description = name}
+            dataset.DatasetArray.Add(New DatasetQuery With {.DatasetQueryType = DatasetQuery.DatasetQueryTypes.World, .Alias = "q1", .Name = "Customers", .Tag = "q1",
+                                                          .QueryDoc = WorldQuery(world, 0, "name", "region")})
+            Dim path As String = S.Home & "\Datasets\" & name & ".XML"
+            Assert.Equal("[OK]", S.Proxy().SaveDataset(dataset.Id, path, New DatasetDocumentManager With {.Document = dataset}.SerializeToText, False, name, "MsOffice", S.AdminId, "", "c"))
+
+            Dim messages = AnswerMessageBoxes()
+            Dim server As CRServer.CRServerForm = StartJobServer()
+            Try
+                Dim addin As New QueryDesigner.BlueSkyOffice.BlueSkyOfficeAddInFramework(S.Url, 60000, "admin", S.Sep)
+                Assert.True(addin.Initialize())
+                Dim result = addin.RunDatasetQuery(dataset.Id)
+                Assert.True(result.ReturnType = QueryDesigner.BlueSkyOffice.DatasetResult.ReturnTypes.Saved, result.ErrorString & String.Join("; ", messages))
+                Assert.Equal({"Acme:North", "Bolt:South", "Cog:North"}, From r As DataRow In result.ResultsTable.Rows Select v = String.Join(":", r.ItemArray) Order By v)
+                addin.Cleanup()
+            Finally
+                ClickOn(server, "lblStop_Click")
+                server.Dispose()
+            End Try
+        Finally
+            OnPostgreSQL(String.Format("DROP TABLE {0}O; DROP TABLE {0}C", name))
+        End Try
+    End Sub
+
+    ''' <summary>A dataset's local ODBC query (MariaDB through unixODBC and its driver, as the local-query wizard's ODBC
+    ''' kind connects) loaded into the dataset's cache as a run does, in the table of its alias.</summary>
+    <Fact>
+    Public Sub LocalDataSource_AnOdbcQueryIsLoadedIntoTheCache()
+        Dim name As String = Unique()
+        OnMariaDB(String.Format(Tables & "; " & Rows, name))
+        ' The test's own DSN, in the user DSN file unixODBC reads (ODBCINI); the driver is Debian's odbc-mariadb.
+        Dim ini As String = Path.Combine(S.Folder, "odbc.ini")
+        File.WriteAllText(ini, "[" & name & "]" & vbLf & "Driver=MariaDB Unicode" & vbLf & "Server=127.0.0.1" & vbLf & "Database=crtest" & vbLf & "User=crtest" & vbLf & "Password=crtest" & vbLf)
+        Environment.SetEnvironmentVariable("ODBCINI", ini)
+        Try
+            Dim query As New DatasetQuery With {.DatasetQueryType = DatasetQuery.DatasetQueryTypes.ODBC, .Alias = "q2", .Name = "Orders"}
+            query.LocalDataObject = New BrasaZa.DatabaseClasses.LocalDataSourceObject With {.Name = "Orders", .SQLStatement = "SELECT CUSTOMER_ID, QTY FROM " & name & "O",
+                .ConnObject = New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.Odbc},
+                .ConnectionString = "DSN=" & name}
+            Dim dataset As New DatasetDocument
+            dataset.DatasetArray.Add(query)
+            Dim cache As String = Path.Combine(S.Folder, "local" & name & ".db")
+            Dim errors As String = ""
+            Assert.True(New DatasetDocumentManager With {.Document = dataset}.ExecuteLocalDataSources(cache, errors))
+            Assert.Equal("", errors)
+            Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & cache), cmd As New Mono.Data.Sqlite.SqliteCommand("SELECT group_concat(CUSTOMER_ID || ':' || QTY) FROM (SELECT * FROM q2 ORDER BY QTY)", cn)
+                cn.Open()
+                Assert.Equal("3:1,1:2,1:5,2:7", cmd.ExecuteScalar())
+            End Using
+        Finally
+            OnMariaDB("DROP TABLE " & name & "O; DROP TABLE " & name & "C")
+        End Try
+    End Sub
+
+End Class
