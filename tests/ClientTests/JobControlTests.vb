@@ -1,0 +1,77 @@
+Imports System.IO
+Imports Xunit
+
+' Job control in 011 against the CR server, on a job designed and built from the client: run and stop (the server
+' stops a sequence job between its steps), the log of the run in the grouped log viewer; a job compiled again; its documentation.
+<Collection("server")>
+Public Class JobControlTests
+    Private ReadOnly S As ServerProcess
+
+    Public Sub New(ByVal Server As ServerProcess)
+        S = Server
+    End Sub
+
+    Private Shared Function NewName(ByVal kind As String) As String
+        Return kind & Now.ToString("HHmmssfff")
+    End Function
+
+    <Fact>
+    Public Sub RunningJob_IsStopped_AndTheLogShowsTheRun()
+        Dim name As String = NewName("Stop")
+        Dim p As New Program With {.Confirm = True}
+        Dim shown As New List(Of String)
+        p.Answer("GroupedLogViewer", Function(f) Program.Ctl(Of DataGridView)(f, "LogList").RowCount > 0,
+                 Sub(f)
+                     For Each r As DataGridViewRow In Program.Ctl(Of DataGridView)(f, "LogList").Rows
+                         For Each c As DataGridViewCell In r.Cells
+                             shown.Add(Convert.ToString(c.Value))
+                         Next
+                     Next
+                     f.Close()
+                 End Sub)
+        Try
+            Dim jc As CRClient.JobControlForm = p.BuildJob(S.Port, name, "sleep 15", "true")
+            Program.Ctl(Of Button)(jc, "btnPlay").PerformClick()
+            Assert.True(Program.PumpUntil(Function() Program.Status(jc, name) = "Running", 60))
+            Program.Ctl(Of Button)(jc, "btnStop").PerformClick()
+            Assert.True(Program.PumpUntil(Function() Program.Status(jc, name) = "Stopped", 60))
+            Program.Ctl(Of Button)(jc, "btnLogs").PerformClick()
+            Program.PumpUntil(Function() shown.Count > 0, 30)
+            Assert.Contains(shown, Function(t) t.Contains("Job " & name & " started"))
+        Finally
+            p.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Job_IsCompiledFromJobControl_AndItsOpenDesignShowsTheCompileDate()
+        Dim name As String = NewName("Compile")
+        Dim p As New Program With {.Confirm = True}
+        p.Answer("SelectCompilerErrorsByJob", Sub(f) f.Close())
+        Try
+            Dim jc As CRClient.JobControlForm = p.BuildJob(S.Port, name, "true")     ' job control lists the jobs built
+            Dim doc As CRClient.XFormDoc = p.Main.MdiChildren.OfType(Of CRClient.XFormDoc).Single
+            doc.LastCompileDate = ""
+            CType(jc.GetType().GetProperty("mnuCompileJobs", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(jc), MenuItem).PerformClick()
+            Assert.Contains(p.Messages, Function(m) m.Contains("Compilation successful!"))
+            Assert.NotEqual("", doc.LastCompileDate)
+        Finally
+            p.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub JobDocumentation_IsBuiltOnTheServer_AndSaved()
+        Dim name As String = NewName("Doc")
+        Dim saved As String = Path.Combine(Path.GetTempPath(), name & ".html")
+        Dim p As New Program With {.Confirm = True}
+        p.Answer("DialogForm", Sub(f) Program.SaveFileAs(f, saved))
+        Try
+            Dim jc As CRClient.JobControlForm = p.BuildJob(S.Port, name, "echo documented")
+            CType(jc.GetType().GetProperty("mnuDocumentSelectedJobs", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(jc), MenuItem).PerformClick()
+            Assert.Contains(name, File.ReadAllText(saved))
+        Finally
+            p.Stop()
+        End Try
+    End Sub
+End Class
