@@ -1,0 +1,196 @@
+Imports System.Windows.Forms
+Imports QueryDesigner
+Imports Xunit
+
+''' <summary>039's performance books from the main window: a new book, its designer, its save; the flash reports.</summary>
+Public Class BooksTests
+    Implements IClassFixture(Of ServiceFixture)
+
+    Private ReadOnly S As ServiceFixture
+
+    Public Sub New(ByVal fixture As ServiceFixture)
+        S = fixture
+    End Sub
+
+    ''' <summary>Opens the new-book dialog from the menu and answers it with a name.</summary>
+    Private Shared Sub NewBook(ByVal m As MainForm, ByVal name As String)
+        AnswerNext(Of NewPerformanceBook)(
+            Sub(dlg)
+                Field(Of TextBox)(dlg, "txtName").Text = name
+                Field(Of TextBox)(dlg, "txtDescription").Text = "by region"
+                Field(Of Button)(dlg, "btnOK").PerformClick()
+                If dlg.Visible Then Field(Of Button)(dlg, "btnCancel").PerformClick()
+            End Sub)
+        Field(Of ToolStripMenuItem)(m, "mnuNewBook").PerformClick()
+    End Sub
+
+    ''' <summary>Names the report's file in the books' reports once the dialog has loaded its folders, and the report after it.</summary>
+    Private Shared Sub PickReportFile(ByVal f As NorteVo.BlueSkyOpenSaveForm)
+        If Field(Of DevExpress.XtraTreeList.TreeList)(f, "DirTree").Nodes.Count = 0 Then
+            AnswerNext(Of NorteVo.BlueSkyOpenSaveForm)(AddressOf PickReportFile)
+            Return
+        End If
+        Field(Of TextBox)(f, "txtFileName").Text = "Margin"
+        AnswerNext(Of NewPerformanceBookReport)(Sub(r) Field(Of DevExpress.XtraEditors.SimpleButton)(r, "btnOK").PerformClick())
+        Field(Of Button)(f, "btnOK").PerformClick()
+    End Sub
+
+    ''' <summary>Drops a data grid on the top left quadrant, as from the designer's tool box.</summary>
+    Private Shared Sub DropGrid(ByVal d As PerformanceBookDesigner)
+        Dim topLeft = Field(Of Panel)(d, "pTopLeft")
+        topLeft.GetType.GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(topLeft,
+            New Object() {New DragEventArgs(New DataObject("DATAGRID"), 0, 0, 0, DragDropEffects.Link, DragDropEffects.Link)})
+    End Sub
+
+    <Fact>
+    Public Sub NewBook_OpensInTheDesignerAndItsTabsAreSavedFromTheMenu()
+        Dim name As String = "Sales" & Guid.NewGuid.ToString("N").Substring(0, 6)
+        Dim messages = Answer()
+        Using m = SignOn(S)
+            NewBook(m, name)
+            Dim d As PerformanceBookDesigner = Nothing
+            Assert.True(PumpUntil(Function()
+                                      d = m.MdiChildren.OfType(Of PerformanceBookDesigner).FirstOrDefault
+                                      Return d IsNot Nothing
+                                  End Function, 30), String.Join("; ", messages))
+            PumpUntil(Function() d.BookName = name, 10)
+            Assert.Equal(name, d.BookName)
+            AnswerNext(Of NorteVo.GetNameForm)(
+                Sub(f)
+                    Field(Of TextBox)(f, "txtName").Text = "Regions"
+                    Field(Of Button)(f, "btnOK").PerformClick()
+                End Sub)
+            Field(Of ToolStripItem)(d, "btnAddTab").PerformClick()
+            Field(Of ToolStripMenuItem)(m, "mnuSaveBook").PerformClick()
+            Dim tabs = New NorteVo.Parsers.GetPerformanceBooksTabs(S.Proxy().ReadPerformanceBookTabFile(d.Id, "c"), S.Sep).TabsXML
+            Assert.Contains("<tab name=""Regions""", tabs)
+
+            ' A new report of the tab: its file picked in the books' reports, its name given.
+            AnswerNext(Of NewOrExistingReport)(Sub(f) Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnOK").PerformClick())
+            AnswerNext(Of NorteVo.BlueSkyOpenSaveForm)(AddressOf PickReportFile)
+            Field(Of ToolStripItem)(d, "btnAddReport").PerformClick()
+            Dim report As DataRow = S.Proxy().GetPerformanceBookReports("c").Tables(0).Select("RPT_NAME = 'Margin'").Single
+            tabs = New NorteVo.Parsers.GetPerformanceBooksTabs(S.Proxy().ReadPerformanceBookTabFile(d.Id, "c"), S.Sep).TabsXML
+            Assert.Contains("<report name=""Margin"" id=""" & report("RPT_ID") & """", tabs)
+            Dim saved As New PBLib.ELDENIA.PerformanceBooks.PBReport
+            saved.DeserializeFromText(New NorteVo.Parsers.GetPerformanceBookReport(S.Proxy().ReadPerformanceBookReportFile(CInt(report("RPT_ID")), "c"), S.Sep).ReportXML)
+            Assert.Equal("Margin", saved.Document.name)
+
+            ' The report's first pie colour picked, saved with the book.
+            AnswerNext(Of PerformanceBookColorPicker)(
+                Sub(f)
+                    f.cPieColorFrom1 = "#FF0010"
+                    Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnOK").PerformClick()
+                End Sub)
+            Field(Of ToolStripItem)(d, "btnDefineReportColors").PerformClick()
+            Field(Of ToolStripMenuItem)(m, "mnuSaveBook").PerformClick()
+            saved.DeserializeFromText(New NorteVo.Parsers.GetPerformanceBookReport(S.Proxy().ReadPerformanceBookReportFile(CInt(report("RPT_ID")), "c"), S.Sep).ReportXML)
+            Assert.Equal("0xFF0010", saved.Document.palettes.pieSeries(0).fromValue)
+
+            ' The report's quadrants stand empty; the top left one, double-clicked, opens the quadrant wizard, which
+            ' wants a query picked, and a grid dropped on it is refused.
+            Dim stayed As Boolean
+            AnswerNext(Of PerformanceBookQuadrantWizard)(
+                Sub(w)
+                    Dim wiz = Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1")
+                    Field(Of DevExpress.XtraEditors.RadioGroup)(w, "rdoNewOrExistingQuery").SelectedIndex = 2
+                    Dim first As VIS.Gui.Wizard.WizardPage = wiz.Page
+                    wiz.Next()
+                    stayed = wiz.Page Is first
+                    wiz.Cancel()
+                End Sub)
+            Dim quadrant = Field(Of Panel)(d, "pTopLeft").Controls.OfType(Of QuadrantObject).Single
+            Raise(Field(Of Control)(quadrant, "TextBox"), "OnDoubleClick")
+            Assert.True(stayed)
+            DropGrid(d)
+        End Using
+        Assert.Equal({"Please select a Query", "Information Object already exists in this quadrant.  To change this object, simply double-click it and modify it in the Wizard."}, messages)
+    End Sub
+
+    <Fact>
+    Public Sub Designer_PropertiesRenameTheBookAndPickedProfilesAreItsFilters()
+        Dim profile As String = "East" & Guid.NewGuid.ToString("N").Substring(0, 6)
+        S.Exec("INSERT INTO PROFILES (PROFILE_NAME, WORLD_ID, COLUMN_NAME, OPERATOR, VALUE1) VALUES (@p0, 1, 'REGION', '=', 'EAST')", profile)
+        Dim messages = Answer()
+        Using m = SignOn(S)
+            NewBook(m, "Profiled" & Guid.NewGuid.ToString("N").Substring(0, 6))
+            Dim d As PerformanceBookDesigner = Nothing
+            PumpUntil(Function()
+                          d = m.MdiChildren.OfType(Of PerformanceBookDesigner).FirstOrDefault
+                          Return d IsNot Nothing
+                      End Function, 30)
+            AnswerNext(Of PerformanceBookProperties)(
+                Sub(f)
+                    Field(Of TextBox)(f, "txtName").Text = "Renamed"
+                    Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnOK").PerformClick()
+                End Sub)
+            Field(Of ToolStripItem)(d, "btnBookProperties").PerformClick()
+            Assert.Equal("Performance Book Designer [Renamed] ", d.Text)
+            Assert.Equal("Renamed", New NorteVo.Parsers.GetPerformanceBookName(S.Proxy().GetPerformanceBookName(d.Id, "c"), S.Sep).BookName)
+
+            AnswerNext(Of PerformanceBookFilters)(
+                Sub(f)
+                    Dim available = Field(Of ListBox)(f, "alProfiles")
+                    available.SelectedIndex = available.Items.IndexOf(profile)
+                    Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnSelectOneP").PerformClick()
+                    Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnOK").PerformClick()
+                End Sub)
+            Field(Of ToolStripItem)(d, "btnBookFilters").PerformClick()
+            Dim current = Field(Of ToolStripDropDownItem)(d, "btnCurrentBookFilter")
+            Assert.Equal({profile}, From i As ToolStripItem In current.DropDownItems Select i.Text)
+            Dim onServer = S.Proxy().GetProfilesForPerformanceBook(d.Id, "c").Tables(0)
+            Assert.Equal({profile}, From r As DataRow In onServer.Rows Select CStr(r("PROFILE_NAME")))
+        End Using
+        Assert.Empty(messages)
+    End Sub
+
+    <Fact>
+    Public Sub Quadrants_ADropIsRefusedUntilTheBookHasAReport()
+        Dim messages = Answer()
+        Using m = SignOn(S)
+            NewBook(m, "Quads" & Guid.NewGuid.ToString("N").Substring(0, 6))
+            Dim d As PerformanceBookDesigner = Nothing
+            PumpUntil(Function()
+                          d = m.MdiChildren.OfType(Of PerformanceBookDesigner).FirstOrDefault
+                          Return d IsNot Nothing
+                      End Function, 30)
+            DropGrid(d)
+            Assert.Empty(Field(Of Panel)(d, "pTopLeft").Controls)
+        End Using
+        Assert.Equal({"You must first create a report.  Right-click on the Tab, and select Add Report"}, messages)
+    End Sub
+
+    <Fact>
+    Public Sub NewBook_ANameThatIsBlankHasSpacesOrIsTakenMakesNoBook()
+        S.AddDocument("PERFORMANCEBOOK", "/PerformanceBooks/Taken.XML", "Taken", S.AdminId)
+        Dim before As Integer = S.Proxy().GetPerformanceBooks("c").Tables(0).Rows.Count
+        Dim messages = Answer()
+        Using m = SignOn(S)
+            For Each name As String In {"", "North East", "TAKEN"}
+                NewBook(m, name)
+            Next
+            Assert.Empty(m.MdiChildren.OfType(Of PerformanceBookDesigner))
+        End Using
+        Assert.Equal(before, S.Proxy().GetPerformanceBooks("c").Tables(0).Rows.Count)
+        Assert.Equal(3, messages.Count)
+        Assert.Equal("Please enter a name for this Performance Book", messages(0))
+        Assert.StartsWith("Performance Book Reports are XML files", messages(1))
+        Assert.Equal("A book with the name ""TAKEN"" already exists. Please choose another name", messages(2))
+    End Sub
+
+    <Fact>
+    Public Sub FlashReports_ShowATabAGroupWithTheUsersLines()
+        S.Exec("INSERT INTO FLASH_REPORTS (GROUP_NAME, GROUP_ORDINAL, USER_NAME, INDICATOR, DESCRIPTION, FROM_VALUE, TO_VALUE) VALUES" &
+               " ('Sales', 2, 'admin', 40, 'Orders', '10', '12'), ('Stock', 1, 'admin', 20, 'On hand', '9', '7'), ('Stock', 1, 'other', 10, 'Hidden', '1', '0')")
+        Dim messages = Answer()
+        Using m = SignOn(S)
+            Field(Of ToolStripMenuItem)(m, "mnuFlashReports").PerformClick()
+            Dim report As FlashReport = m.MdiChildren.SelectMany(Function(f) f.Controls.OfType(Of FlashReport)).Single
+            Dim tabs = Field(Of DevExpress.XtraTab.XtraTabControl)(report, "Tabs")
+            Assert.Equal({"Stock", "Sales"}, From p As DevExpress.XtraTab.XtraTabPage In tabs.TabPages Select p.Text)
+            Dim lines = DirectCast(Field(Of DevExpress.XtraGrid.GridControl)(report, "grd").DataSource, DataTable)
+            Assert.Equal({"On hand"}, From r As DataRow In lines.Rows Select r("DESCRIPTION"))
+        End Using
+        Assert.Empty(messages)
+    End Sub
+End Class
