@@ -220,29 +220,65 @@ Public Class CRManagementFunctions
 
         Dim D1 As Long, D2 As Long, N1 As Long, N2 As Long
 
-        ' The processes, their memory and processor time come from System.Diagnostics (WMI is Windows-only): two
-        ' samples a second apart, the processor time and the clock both in 100 ns units as WMI's raw counters were.
+        'get a new management object collection for processes...
+        m_queryCollection = getWMICollection("SELECT * FROM Win32_Process")
         Dim strProcessID As String
-        For Each prc As Process In Process.GetProcesses()
+        For Each objWMI_Instance As ManagementObject In m_queryCollection
+            'iterate through each process instance and grab
+            'the each process's id...
             Dim dmlProcess As New CRProcessInfo()
-            dmlProcess.processName = prc.ProcessName
-            dmlProcess.processID = prc.Id.ToString()
+            dmlProcess.processName = CType(objWMI_Instance("Name"), String)
+            ' The ID is kept as a string because the performance samples below are matched back to
+            ' these entries by IDProcess.ToString().
+            dmlProcess.processID = objWMI_Instance("ProcessID").ToString()
+            dmlProcess.processParentID = objWMI_Instance("ParentProcessID").ToString()
+            'now add the process instance to the collection...
             m_processColl.Add(dmlProcess)
         Next
-        For pass As Integer = 1 To 2
-            If pass = 2 Then System.Threading.Thread.Sleep(1000)
-            For Each prc As Process In Process.GetProcesses()
-                ' A process that ends, or whose times cannot be read, keeps the samples it has.
-                Try
-                    strProcessID = prc.Id.ToString()
-                    If pass = 1 Then
-                        m_processColl.SetCPUAndMemory1(strProcessID, prc.WorkingSet64 \ 1024, prc.TotalProcessorTime.Ticks, Now.Ticks)
-                    Else
-                        m_processColl.SetCPUAndMemory2(strProcessID, prc.WorkingSet64 \ 1024, prc.TotalProcessorTime.Ticks, Now.Ticks)
-                    End If
-                Catch
-                End Try
-            Next
+
+        'get the current memory allocation for each process
+        'and update the collection as you iterate through 
+        'the process collection...
+        m_queryCollection = getWMICollection("SELECT * FROM Win32_PerfRawData_PerfProc_Process")
+        Dim ProcessMemory As Long
+        For Each objWMI_Instance As ManagementObject In m_queryCollection
+            'iterate through each process instance and grab
+            'the each process's memory usage in Kilobytes...
+            ProcessMemory = Long.Parse(objWMI_Instance("WorkingSet").ToString())
+
+            ' Assigning the Double quotient to a Long rounds to the nearest even integer on a tie.
+            ' 1,536 bytes gives 1.5, stored as 2. 2,560 bytes gives 2.5, stored as 2.
+            ProcessMemory = ProcessMemory / 1024
+
+            N1 = Long.Parse(objWMI_Instance("PercentProcessorTime").ToString())
+
+            D1 = Long.Parse(objWMI_Instance("Timestamp_Sys100NS").ToString())
+
+            'get the processID of the current process...
+            strProcessID = objWMI_Instance("IDProcess").ToString()
+
+            'now, update the processcollection's corresponding 
+            'process object with the current process memory allocation...
+            m_processColl.SetCPUAndMemory1(strProcessID, ProcessMemory, N1, D1)
+        Next
+
+        'Sleep a second then do it again so we can calculate percentages
+        System.Threading.Thread.Sleep(1000)
+
+        m_queryCollection = getWMICollection("SELECT * FROM Win32_PerfRawData_PerfProc_Process")
+
+        For Each objWMI_Instance As ManagementObject In m_queryCollection
+            'iterate through each process instance and grab
+            'the each process's memory usage in Kilobytes...
+            ProcessMemory = Long.Parse(objWMI_Instance("WorkingSet").ToString())
+            ProcessMemory = ProcessMemory / 1024
+            N2 = Long.Parse(objWMI_Instance("PercentProcessorTime").ToString())
+            D2 = Long.Parse(objWMI_Instance("Timestamp_Sys100NS").ToString())
+            'get the processID of the current process...
+            strProcessID = objWMI_Instance("IDProcess").ToString()
+            'now, update the processcollection's corresponding 
+            'process object with the current process memory allocation...
+            m_processColl.SetCPUAndMemory2(strProcessID, ProcessMemory, N2, D2)
         Next
 
         'Now calculate the percentage
@@ -314,19 +350,92 @@ Public Class CRManagementFunctions
         'the final output string...
         Dim strOutput As New System.Text.StringBuilder
 
-        ' The machine's details as .NET gives them (WMI is Windows-only).
-        strOutput.Append("Operating System: " & Environment.OSVersion.VersionString & strNewline)
-        strOutput.Append("Version: " & Environment.OSVersion.Version.ToString() & strNewline)
-        strOutput.Append("Computer Name: " & Environment.MachineName & strNewline)
-        strOutput.Append(strNewline)
-        strOutput.Append("System Type: " & If(Environment.Is64BitOperatingSystem, "x64-based", "x86-based") & strNewline)
-        strOutput.Append("Domain: " & Environment.UserDomainName & strNewline)
-        strOutput.Append("User Name: " & Environment.UserName & strNewline)
-        strOutput.Append(strNewline)
-        strOutput.Append("Processors: " & Environment.ProcessorCount & strNewline)
-        strOutput.Append(strNewline)
-        strOutput.Append("Time Zone: " & TimeZone.CurrentTimeZone.StandardName & strNewline)
-        strOutput.Append(strNewline)
+        'get and format the operating system info...
+        m_queryCollection = getWMICollection("SELECT * FROM Win32_OperatingSystem")
+        For Each objWMI_Instance In m_queryCollection
+            ' Each field has its own Try, so a missing or failing property drops only its own line
+            ' and the rest of the report is still built.
+            Try : strOutput.Append("Operating System: " + objWMI_Instance("Caption") + strNewline) : Catch : End Try
+            Try : strOutput.Append("Version: " + objWMI_Instance("Version") + strNewline) : Catch : End Try
+            Try : strOutput.Append("Manufacturer: " + objWMI_Instance("Manufacturer") + strNewline) : Catch : End Try
+            Try : strOutput.Append("Computer Name: " + objWMI_Instance("csname") + strNewline) : Catch : End Try
+            Try : strOutput.Append("Windows Directory: " + objWMI_Instance("WindowsDirectory") + strNewline) : Catch : End Try
+            Try : strOutput.Append("Serial Number: " + objWMI_Instance("SerialNumber") + strNewline) : Catch : End Try
+            strOutput.Append(strNewline)
+        Next
+
+        'get and format the computer system info...
+        m_queryCollection = getWMICollection("SELECT * FROM Win32_ComputerSystem")
+        For Each objWMI_Instance In m_queryCollection
+            Try : strOutput.Append("Computer Manufacturer: " + objWMI_Instance("Manufacturer") + strNewline) : Catch : End Try
+            Try : strOutput.Append("Computer Model: " + objWMI_Instance("model") + strNewline) : Catch : End Try
+            Try : strOutput.Append("System Type: " + objWMI_Instance("SystemType") + strNewline) : Catch : End Try
+            Try : strOutput.Append("Domain: " + objWMI_Instance("Domain") + strNewline) : Catch : End Try
+            Try : strOutput.Append("User Name: " + objWMI_Instance("UserName") + strNewline) : Catch : End Try
+            strOutput.Append(strNewline)
+        Next
+
+        'get and format the processor info...
+        m_queryCollection = getWMICollection("SELECT * FROM Win32_processor")
+        For Each objWMI_Instance In m_queryCollection
+            Try : strOutput.Append("Manufacturer: " + objWMI_Instance("Manufacturer") + strNewline) : Catch : End Try
+            Try : strOutput.Append("Computer Processor: " + objWMI_Instance("Caption") + strNewline) : Catch : End Try
+            Try
+                ' MaxClockSpeed below 1000 is printed as is with "Mhz". Otherwise it is divided by
+                ' 1000, so 2400 prints as "2.4 Ghz".
+                If Integer.Parse(objWMI_Instance("MaxClockSpeed").ToString()) < 1000 Then
+                    strBuff = Integer.Parse(objWMI_Instance("MaxClockSpeed").ToString()) & " Mhz"
+                Else
+                    strBuff = (Integer.Parse(objWMI_Instance("MaxClockSpeed").ToString()) / 1000) & " Ghz"
+                End If
+                strOutput.Append("CPU Speed: " + strBuff + strNewline)
+            Catch
+            End Try
+            strOutput.Append(strNewline)
+        Next
+
+        'get and format the memory configuration...
+        m_queryCollection = getWMICollection("SELECT * FROM Win32_LogicalMemoryConfiguration")
+        For Each objWMI_Instance In m_queryCollection
+            Try
+                ' The value is divided by 1024 and grouped with commas. 2,097,152 prints as
+                ' "2,048K".
+                total = Long.Parse(objWMI_Instance("TotalPageFileSpace").ToString()) / 1024
+                strBuff = Format(total, "###,##0") + "K"
+                strOutput.Append("Total Page File Space: " & strBuff & strNewline)
+            Catch
+            End Try
+
+            Try
+                total = Long.Parse(objWMI_Instance("TotalVirtualMemory").ToString()) / 1024
+                strBuff = Format(total, "###,##0") + "K"
+                strOutput.Append("Total Virtual Memory: " & strBuff & strNewline)
+            Catch
+            End Try
+
+            Try
+                total = Long.Parse(objWMI_Instance("TotalPhysicalMemory").ToString()) / 1024
+                strBuff = Format(total, "###,##0") + "K"
+                strOutput.Append("Total Physical Memory: " & strBuff & strNewline)
+            Catch
+            End Try
+            strOutput.Append(strNewline)
+        Next
+
+        'get and format the bios info...
+        m_queryCollection = getWMICollection("SELECT * FROM Win32_bios")
+        For Each objWMI_Instance In m_queryCollection
+            Try : strOutput.Append("BIOS: " + objWMI_Instance("Caption") + strNewline) : Catch : End Try
+            Try : strOutput.Append("BIOS Version: " + objWMI_Instance("version") + strNewline) : Catch : End Try
+            strOutput.Append(strNewline)
+        Next
+
+        'get and format the timezone info...
+        m_queryCollection = getWMICollection("SELECT * FROM Win32_timezone")
+        For Each objWMI_Instance In m_queryCollection
+            Try : strOutput.Append("Time Zone: " + objWMI_Instance("Caption") + strNewline) : Catch : End Try
+            strOutput.Append(strNewline)
+        Next
 
         'finally, return the info to the user...
         Return strOutput.ToString()
