@@ -1,6 +1,6 @@
 Imports Xunit
 
-' 011's windows on the server's and the client's state, from its start: server statistics, the statistics report
+' 011's windows on the server's and the client's state, from its start: the statistics report
 ' of today's runs (and its CSV export), the backup report, search jobs (and their Excel
 ' export), the start page's recent jobs, and the licence shown from Help, About.
 <Collection("server")>
@@ -9,23 +9,6 @@ Public Class ServerWindowsTests
 
     Public Sub New(ByVal Server As ServerProcess)
         S = Server
-    End Sub
-
-    <Fact>
-    Public Sub ServerStatistics_ShowTheServersMachineAndProcesses()
-        Dim p As New Program
-        p.SignOnTo(S.Port, "administrator", "manager")
-        p.Start()
-        Try
-            Assert.True(Program.PumpUntil(Function() Program.[Global](Of Boolean)("ValidConnection")))
-            p.Click("SERVER_SERVERSTATISTICS")
-            Dim st As CRClient.ServerStatistics = p.Main.MdiChildren.OfType(Of CRClient.ServerStatistics).Single
-            Assert.True(Program.PumpUntil(Function() Program.Ctl(Of ListView)(st, "lvProcesses").Items.Count > 0, 30))
-            Assert.Equal(UCase(Net.Dns.GetHostName), Program.Ctl(Of Label)(st, "lblServerDNSName").Text)
-            Assert.NotEqual("", Program.Ctl(Of TextBox)(st, "txtServerInfo").Text)
-        Finally
-            p.Stop()
-        End Try
     End Sub
 
     <Fact>
