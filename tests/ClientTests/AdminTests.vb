@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 
 ' Administration from 011's start (Admin, opened from the View menu) against the CR server: an application domain added
-' in a server folder, and a user created in user management.
+' in a server folder, a user created in user management, a function saved in the code store.
 <Collection("server")>
 Public Class AdminTests
     Private ReadOnly S As ServerProcess
@@ -72,6 +72,32 @@ Public Class AdminTests
             Assert.Contains(p.Messages, Function(m) m.Contains("User Created: " & name))
             Assert.Contains(name, listed)
             Assert.False(Program.[Global](Of CRUsersRoles.CRAdmin.CRUsersAndRoleData)("MyUserRoles").Users.Item(name).IsAdmin)
+        Finally
+            p.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CodeStoreFunction_IsSavedOnTheServer_AndListed()
+        Dim fn As String = "Upper" & Now.ToString("HHmmssfff")
+        Dim p As New Program
+        Dim listed As New List(Of String)
+        p.Answer("CodeStoreAdmin", Function(f) Program.FindButton(f, "New") IsNot Nothing AndAlso Not Application.OpenForms.OfType(Of PelreTo.PririRia.CRSendAndWaitForm).Any,
+                 Sub(f)
+                                       Dim fld As Func(Of String, Control) = Function(n) CType(f.GetType().GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Control)
+                                       Program.FindButton(f, "New").PerformClick()
+                                       fld("m_Name").Text = fn
+                                       fld("m_Return").Text = "String"      ' (every job's build compiles the code store)
+                                       fld("m_Params").Text = "s As String"
+                                       fld("m_Code").Text = "Return s.ToUpper()"
+                                       Program.FindButton(f, "Save").PerformClick()
+                                       listed.AddRange(CType(fld("m_List"), ListBox).Items.Cast(Of Object).Select(Function(i) CStr(i.GetType().GetProperty("FunctionName").GetValue(i))))
+                                       f.Close()
+                                   End Sub)
+        Try
+            Dim admin As CRClient.Admin = OpenAdmin(p)
+            Program.Raise(Program.Ctl(Of LinkLabel)(admin, "llCodeStore"), "OnLinkClicked", New LinkLabelLinkClickedEventArgs(Nothing))
+            Assert.Contains(fn, listed)
         Finally
             p.Stop()
         End Try

@@ -1,8 +1,8 @@
 Imports System.IO
 Imports Xunit
 
-' Job control in 011 against the CR server, on a job designed and built from the client: run and stop (the server
-' stops a sequence job between its steps), the log of the run in the grouped log viewer; a job compiled again; its documentation.
+' Job control in 011 against the CR server, on jobs designed and built from the client: run and stop (the server
+' stops a sequence job between its steps), the log of the run in the grouped log viewer, compile, documentation, delete.
 <Collection("server")>
 Public Class JobControlTests
     Private ReadOnly S As ServerProcess
@@ -10,6 +10,11 @@ Public Class JobControlTests
     Public Sub New(ByVal Server As ServerProcess)
         S = Server
     End Sub
+
+    ''' <summary>An entry of job control's context menus.</summary>
+    Private Shared Function Menu(ByVal jc As CRClient.JobControlForm, ByVal name As String) As MenuItem
+        Return CType(jc.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(jc), MenuItem)
+    End Function
 
     Private Shared Function NewName(ByVal kind As String) As String
         Return kind & Now.ToString("HHmmssfff")
@@ -52,7 +57,7 @@ Public Class JobControlTests
             Dim jc As CRClient.JobControlForm = p.BuildJob(S.Port, name, "true")     ' job control lists the jobs built
             Dim doc As CRClient.XFormDoc = p.Main.MdiChildren.OfType(Of CRClient.XFormDoc).Single
             doc.LastCompileDate = ""
-            CType(jc.GetType().GetProperty("mnuCompileJobs", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(jc), MenuItem).PerformClick()
+            Menu(jc, "mnuCompileJobs").PerformClick()
             Assert.Contains(p.Messages, Function(m) m.Contains("Compilation successful!"))
             Assert.NotEqual("", doc.LastCompileDate)
         Finally
@@ -68,8 +73,24 @@ Public Class JobControlTests
         p.Answer("DialogForm", Sub(f) Program.SaveFileAs(f, saved))
         Try
             Dim jc As CRClient.JobControlForm = p.BuildJob(S.Port, name, "echo documented")
-            CType(jc.GetType().GetProperty("mnuDocumentSelectedJobs", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(jc), MenuItem).PerformClick()
+            Menu(jc, "mnuDocumentSelectedJobs").PerformClick()
             Assert.Contains(name, File.ReadAllText(saved))
+        Finally
+            p.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Job_IsDeleted_FromTheListAndTheServer()
+        Dim name As String = NewName("Delete")
+        Dim p As New Program With {.Confirm = True}
+        Dim domain As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SharedDomain")
+        Try
+            Dim jc As CRClient.JobControlForm = p.BuildJob(S.Port, name, "true")
+            Assert.NotEmpty(Directory.GetFiles(domain, name & ".*", SearchOption.AllDirectories))
+            Menu(jc, "mnuDeleteJob").PerformClick()      ' the list's context menu (its button is hidden)
+            Assert.True(Program.PumpUntil(Function() Program.Row(jc, name) Is Nothing, 30))
+            Assert.Empty(Directory.GetFiles(domain, name & ".*", SearchOption.AllDirectories))
         Finally
             p.Stop()
         End Try
