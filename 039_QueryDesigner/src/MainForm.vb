@@ -65,6 +65,15 @@ Public Class MainForm
         ac.Cleanup()
     End Sub
 
+    ''' <summary>
+    ''' The forecast entries follow the front window when their menu opens: Mono raises no Activated for a child that
+    ''' comes to the front because another closed or from the Window list, and the entries stayed as the last one left them.
+    ''' </summary>
+    Private Sub mnuForecasts_DropDownOpening(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuForecasts.DropDownOpening
+        Dim doc As ForecastDocumentUI = ActiveForecast()
+        UpdateMainInterface(doc, doc IsNot Nothing AndAlso doc.IsOwner)
+    End Sub
+
     Private Sub ShowChild(ByVal f As System.Windows.Forms.Form)
         f.MdiParent = Me
         f.Show()
@@ -128,6 +137,7 @@ Public Class MainForm
     Private Sub UpdateMainInterface(ByVal sender As Object, ByVal IsOwner As Boolean)
         Dim forecastOpen As Boolean = TypeOf sender Is ForecastDocumentUI
         mnuForecastGenerate.Enabled = forecastOpen AndAlso IsOwner
+        mnuForecastAddItems.Enabled = forecastOpen AndAlso IsOwner
         mnuForecastUsers.Enabled = forecastOpen AndAlso IsOwner
         mnuForecastPriceLists.Enabled = forecastOpen
         mnuForecastErrorReport.Enabled = forecastOpen
@@ -184,9 +194,10 @@ Public Class MainForm
                 End If
                 Dim f As WorldDesigner = NewWorldDesigner()
                 f.LoadDocument(world.WorldXML)
+                f.Tag = SourcePath
             Case BlueSkyOpenSaveForm.ServerAreas.PerformanceBooks
                 Dim id As Integer = GetObjectIdFromPath(SourcePath, Area)
-                If id >= 0 Then ShowChild(New PerformanceBookDesigner(id, m_WebServiceURL))
+                If id >= 0 Then ShowBookDesigner(id, False)
             Case BlueSkyOpenSaveForm.ServerAreas.Application
                 OpenForecastEvent("", SourcePath)
         End Select
@@ -225,7 +236,20 @@ Public Class MainForm
         Close()
     End Sub
 
+    ''' <summary>040's database tree, docked at the left while world designers are open: its tables are dragged onto a
+    ''' world's diagram.</summary>
+    Private m_DatabaseTree As BrasaZa.DBTreeView
+
+    ''' <summary>A world designer; its Tag keeps the world's server path once it has one.</summary>
     Private Function NewWorldDesigner() As WorldDesigner
+        If m_DatabaseTree Is Nothing Then
+            m_DatabaseTree = New BrasaZa.DBTreeView With {.Dock = DockStyle.Left, .Width = 280}
+            Dim split As New Splitter With {.Dock = DockStyle.Left}
+            Controls.Add(m_DatabaseTree)
+            Controls.Add(split)
+            Controls.SetChildIndex(m_DatabaseTree, 0)
+            Controls.SetChildIndex(split, 0)
+        End If
         Dim f As New WorldDesigner
         f.WebServiceURL = m_WebServiceURL
         ShowChild(f)
@@ -234,6 +258,61 @@ Public Class MainForm
 
     Private Sub mnuWorldDesigner_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuWorldDesigner.Click
         NewWorldDesigner()
+    End Sub
+
+    Private Sub mnuOpenWorld_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuOpenWorld.Click
+        Dim worldPath As String = SelectServerPath(BlueSkyOpenSaveForm.ServerAreas.World)
+        If worldPath <> "" Then OpenFileEvent(worldPath, BlueSkyOpenSaveForm.ServerAreas.World)
+    End Sub
+
+    Private Sub mnuSaveWorld_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSaveWorld.Click
+        Dim f As WorldDesigner = TryCast(ActiveMdiChild, WorldDesigner)
+        If f IsNot Nothing Then SaveWorld(f, TryCast(f.Tag, String))
+    End Sub
+
+    Private Sub mnuSaveWorldAs_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSaveWorldAs.Click
+        Dim f As WorldDesigner = TryCast(ActiveMdiChild, WorldDesigner)
+        If f IsNot Nothing Then SaveWorld(f, Nothing)
+    End Sub
+
+    ''' <summary>Saves the designer's world on the server at WorldPath; with none, asks where and gives the world a new id.</summary>
+    Private Sub SaveWorld(ByVal f As WorldDesigner, ByVal WorldPath As String)
+        Dim ws As LanreVex.LanreVexWebServices = NewWebService()
+        Dim doc As ERDocument = f.Document
+        If String.IsNullOrEmpty(WorldPath) Then
+            Dim dlg As New BlueSkyOpenSaveForm(BlueSkyOpenSaveForm.DialogTypes.SaveAs, m_WebServiceURL)
+            dlg.CurrentUserId = m_UserId
+            dlg.CurrentUserName = m_UserName
+            dlg.SelectedArea = BlueSkyOpenSaveForm.ServerAreas.World
+            dlg.ShowDialog()
+            If Not dlg.Status Then Return
+            WorldPath = dlg.FullPath
+            Dim uid As New GetUniqueId(ws.GetUniqueId(GenCert("GetUniqueId")), m_AppSeparator)
+            If uid.ReturnType <> ReturnTypes.OK Then
+                bsMessageBox(uid.ErrorMessage, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+                Return
+            End If
+            doc.Id = uid.UID
+            If doc.WorldName Is Nothing OrElse doc.WorldName.Trim = "" OrElse doc.WorldName = "Untitled" Then doc.WorldName = IO.Path.GetFileNameWithoutExtension(WorldPath)
+        End If
+        f.SyncronizeObjects()
+        Dim reply As New SaveQuery(ws.SaveWorld(doc.Id, WorldPath, doc.SerializeToXMLText(), False, doc.WorldName, doc.Description, m_UserId, Now.ToShortDateString, GenCert("SaveWorld")), m_AppSeparator)
+        If reply.ReturnType <> ReturnTypes.OK Then
+            bsMessageBox(reply.ErrorMessage, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+            Return
+        End If
+        f.Tag = WorldPath
+        f.WorldNameChanged(doc.WorldName)
+    End Sub
+
+    Private Sub mnuImportWorld_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuImportWorld.Click
+        Dim dlg As New OpenFileDialog With {.Filter = "XML Files (*.xml)|*.xml|All files (*.*)|*.*", .CheckFileExists = True}
+        If dlg.ShowDialog() = DialogResult.OK Then NewWorldDesigner().ImportWorld(dlg.FileName)
+    End Sub
+
+    Private Sub mnuExportWorld_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuExportWorld.Click
+        Dim f As WorldDesigner = TryCast(ActiveMdiChild, WorldDesigner)
+        If f IsNot Nothing Then f.ExportWorld()
     End Sub
 
     Private Sub mnuQueryWizard_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuQueryWizard.Click
@@ -334,10 +413,21 @@ Public Class MainForm
     Private Sub mnuForecastGenerate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuForecastGenerate.Click
         Dim doc As ForecastDocumentUI = ActiveForecast()
         If doc Is Nothing Then Return
-        Dim f As New ForecastBuilderUI(doc.ForecastDefinition, m_ForecastConnObject, ForecastGlobals.RunTypes.Generate)
+        ' The document's own generator (ForecastGeneratorRw, its _FORECAST rows); ForecastBuilderUI's generator rebuilds
+        ' that table in the column layout of the workbooks' forecasts.
+        Dim f As New ForecastBuilderUIrw(doc.ForecastDefinition, m_ForecastConnObject, ForecastGlobals.RunTypes.Generate)
         f.StartOnLoad = True
         f.ShowDialog()
         doc.ReloadData(True, True)
+    End Sub
+
+    ''' <summary>New items (ForecastAddItems) go into the forecast in the front window, one row for each of its date buckets.</summary>
+    Private Sub mnuForecastAddItems_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuForecastAddItems.Click
+        Dim doc As ForecastDocumentUI = ActiveForecast()
+        If doc Is Nothing Then Return
+        Dim f As New ForecastAddItems(doc.ForecastDefinition, m_ForecastConnObject)
+        f.ShowDialog()
+        If f.Status Then doc.ReloadData(True, True)
     End Sub
 
     Private Sub mnuForecastPriceLists_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuForecastPriceLists.Click
@@ -355,8 +445,40 @@ Public Class MainForm
         If doc IsNot Nothing Then ShowChild(New ForecastErrorReport(doc.ForecastDefinition, m_ForecastConnObject, m_AppSeparator))
     End Sub
 
+    ''' <summary>The book designer works as the signed-on user (its queries run as that user until another is picked).</summary>
+    Private Sub ShowBookDesigner(ByVal BookId As Integer, ByVal IsNewBook As Boolean)
+        Dim f As New PerformanceBookDesigner(BookId, m_WebServiceURL)
+        f.CurrentUserId = m_UserId
+        f.IsNewBookFlag = IsNewBook
+        ShowChild(f)
+    End Sub
+
+    ''' <summary>A name that passes the dialog's checks becomes a book on the server, which opens in the designer.</summary>
     Private Sub mnuNewBook_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuNewBook.Click
-        Call New NewPerformanceBook(m_WebServiceURL).ShowDialog()
+        Dim dlg As New NewPerformanceBook(m_WebServiceURL)
+        dlg.ShowDialog()
+        If Not dlg.Status Then Return
+        Dim book As New CreatePerformanceBook(NewWebService().CreatePerformanceBook(dlg.BookName, dlg.Description, m_UserId, Now.Date.ToShortDateString, GenCert("CreatePerformanceBook")), m_AppSeparator)
+        If book.ReturnType <> ReturnTypes.OK Then
+            bsMessageBox(book.ErrorMessage, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+            Return
+        End If
+        ShowBookDesigner(book.PerformanceBookId, True)
+    End Sub
+
+    ''' <summary>Writes the front book designer's tabs and current report to the server.</summary>
+    Private Sub mnuSaveBook_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSaveBook.Click
+        Dim f As PerformanceBookDesigner = TryCast(ActiveMdiChild, PerformanceBookDesigner)
+        If f IsNot Nothing Then f.Save()
+    End Sub
+
+    ''' <summary>The signed-on user's flash reports: a tab a group, a grid of its lines.</summary>
+    Private Sub mnuFlashReports_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFlashReports.Click
+        Dim f As New System.Windows.Forms.Form With {.Text = "Flash Reports", .Width = 900, .Height = 500}
+        Dim report As New FlashReport(m_WebServiceURL, m_UserName, True) With {.Dock = DockStyle.Fill}
+        f.Controls.Add(report)
+        ShowChild(f)
+        report.RefreshData()
     End Sub
 
     Private Sub mnuBookDesigner_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuBookDesigner.Click

@@ -1,0 +1,378 @@
+Imports System.IO
+Imports System.Data
+Imports System.ComponentModel
+Imports Xunit
+Imports QueryDesigner
+Imports ConnectionObject = DBInstance.DatabaseClasses.ConnectionObject
+Imports ConnectionTypes = DBInstance.DatabaseClasses.ConnectionTypes
+Imports Xunit.Abstractions
+
+' The test classes run in the order of their names. Once a sign-on has called the web service, Mono reads the
+' configuration through its web configuration, without this assembly's DbProviderFactories (the SQLite provider), so
+' the forecast tests run before the start's sign-on test.
+<Assembly: TestCollectionOrderer("QueryDesignerTests.ByNameOrderer", "QueryDesignerTests")>
+
+Public Class ByNameOrderer
+    Implements ITestCollectionOrderer
+
+    Public Function OrderTestCollections(ByVal testCollections As IEnumerable(Of ITestCollection)) As IEnumerable(Of ITestCollection) Implements ITestCollectionOrderer.OrderTestCollections
+        Return testCollections.OrderBy(Function(c) c.DisplayName)
+    End Function
+End Class
+
+''' <summary>
+''' 039's forecasting over the FpLib engine stand-in: ForecastLogic, the generator of the forecast document
+''' (ForecastGeneratorRw) with its reforecast, events and added items, the price list functions and pricing errors,
+''' and the user management's data slices, on sales series made here in SQLite (a trend, a season, an intermittent
+''' item, a promoted one, 36 months from January 2022) with the forecast database's CALENDAR script that ships with 039.
+''' </summary>
+Public Class ForecastTests
+    Implements IDisposable, IClassFixture(Of ForecastTests.Service)
+
+    ''' <summary>The web-service stand-in (the forecast owner and shares), started after the provider registrations of
+    ''' this assembly's config are read: once the web service has been called, Mono reads the configuration through its
+    ''' web configuration, which does not hold them.</summary>
+    Public Class Service
+        Inherits ServiceFixture
+        Shared Sub New()
+            Common.DbProviderFactories.GetFactoryClasses()
+        End Sub
+    End Class
+
+    Private ReadOnly m_Dir As String = Path.Combine(Path.GetTempPath(), "qdfc" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly m_Shown As List(Of String)
+
+    Private ReadOnly S As ServiceFixture
+
+    Public Sub New(ByVal fixture As Service)
+        S = fixture
+        Directory.CreateDirectory(m_Dir)
+        m_Shown = AnswerMessageBoxes()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Data.SQLite.SQLiteConnection.ClearAllPools()
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+        Try
+            Directory.Delete(m_Dir, True)
+        Catch ex As IOException
+        End Try
+    End Sub
+
+    Private Function Sqlite(ByVal name As String, ByVal sql As String) As ConnectionObject
+        Dim c As New ConnectionObject With {.ConnectionType = ConnectionTypes.SqlLite, .Server = Path.Combine(m_Dir, name), .DefaultDateFormat = "yyyy-MM-dd"}
+        Using cn As New Data.SQLite.SQLiteConnection("Data Source=" & c.Server), cmd As New Data.SQLite.SQLiteCommand(sql, cn)
+            cn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Return c
+    End Function
+
+    ''' <summary>Units of month m; dollars are 2.5 a unit. The trend's half units keep SQLite from dividing whole
+    ''' numbers as integers in the price list's dollars per unit.</summary>
+    Private Shared Function Sales(ByVal product As String, ByVal m As Integer) As Double
+        Select Case product
+            Case "TREND" : Return 100.5 + 5 * m
+            Case "SEASON" : Return 200 + 80 * Math.Sin(2 * Math.PI * m / 12)
+            Case "PLAIN" : Return 100
+            Case "PROMO" : Return If(m = 2 OrElse m = 15 OrElse m = 26, 150, 100)
+            Case Else : Return If(m Mod 4 = 1, 12, 0)
+        End Select
+    End Function
+
+    ''' <summary>A forecast over the SALES table of months 0 to months-1 of the given items, grouped by customer and product.</summary>
+    Private Function Definition(ByVal months As Integer, ByVal ParamArray products() As String) As ForecastDefinition
+        Dim sql As New Text.StringBuilder("CREATE TABLE SALES (CUSTOMER VARCHAR(20), PRODUCT VARCHAR(20), SALEDATE DATETIME, UNITS DECIMAL(16,4), DOLLARS DECIMAL(16,4));")
+        For m As Integer = 0 To months - 1
+            For Each p As String In products
+                sql.AppendFormat(Globalization.CultureInfo.InvariantCulture, "INSERT INTO SALES VALUES ('C1', '{0}', '{1:yyyy-MM-dd}', {2}, {3});", p, New Date(2022, 1, 1).AddMonths(m), Sales(p, m), Sales(p, m) * 2.5)
+            Next
+        Next
+        Dim fc As ConnectionObject = Sqlite("forecast.db", File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ForecastCalendar.sqlite.sql")))
+        Dim def As New ForecastDefinition(fc)
+        def.ForecastConnectionObject = fc
+        def.ConnectionType = ForecastDefinition.DataSourceConnectionTypes.LocalDataSource
+        def.LDS = New BrasaZa.DatabaseClasses.LocalDataSourceObject
+        def.LDS.ConnObject = Sqlite("sales.db", sql.ToString)
+        def.LDS.SQLStatement = "SELECT CUSTOMER, PRODUCT, SALEDATE, UNITS, DOLLARS FROM SALES"
+        def.GroupFields.Add("CUSTOMER")
+        def.GroupFields.Add("PRODUCT")
+        def.DateField = "SALEDATE"
+        def.CustomerIdField = "CUSTOMER"
+        def.ProductIdField = "PRODUCT"
+        def.SalesUnitsField = "UNITS"
+        def.SalesDollarsField = "DOLLARS"
+        def.UserName = "admin"
+        Return def
+    End Function
+
+    ''' <summary>Loads the history and generates the forecast as ForecastBuilderUIrw's Generate run does.</summary>
+    Private Function NewGenerator(ByVal def As ForecastDefinition) As ForecastGeneratorRw
+        Dim gen As New ForecastGeneratorRw(def, def.ForecastConnectionObject, def.UserName)
+        gen.RebuildForecastTable(False)
+        gen.LoadHistory(Worker(), Nothing)
+        gen.GenerateForecast(Worker(), ForecastGlobals.RunTypes.Generate, "", Date.MinValue)
+        Return gen
+    End Function
+
+    Private Shared Function Worker() As BackgroundWorker
+        Return New BackgroundWorker With {.WorkerReportsProgress = True, .WorkerSupportsCancellation = True}
+    End Function
+
+    ''' <summary>The rows of one data type by item, in date order, as the forecast document reads them.</summary>
+    Private Function Rows(ByVal gen As ForecastGeneratorRw, Optional ByVal dataType As String = "Forecast") As Dictionary(Of String, List(Of DataRow))
+        Dim errs As String = ""
+        Dim dt As DataTable = gen.GetForecastDataForEditor("", errs)
+        Assert.Equal("", If(errs, ""))
+        Assert.Empty(m_Shown)
+        Dim result As New Dictionary(Of String, List(Of DataRow))
+        For Each r As DataRow In dt.Select("DATATYPE = '" & dataType & "'", "PRODUCTID, DATEBUCKET")
+            If Not result.ContainsKey(CStr(r("PRODUCTID"))) Then result(CStr(r("PRODUCTID"))) = New List(Of DataRow)
+            result(CStr(r("PRODUCTID"))).Add(r)
+        Next
+        Return result
+    End Function
+
+    ''' <summary>The forecast's document on the web service, owned by admin (each test's forecast database starts its ids anew).</summary>
+    Private Sub OwnedByAdmin(ByVal def As ForecastDefinition)
+        S.Exec("INSERT OR REPLACE INTO OBJECTS (OBJECT_ID, OBJECT_TYPE, PATH, NAME, OWNER_ID) VALUES (@p0, 'APPLICATIONDOC', @p1, 'Plan', @p2)",
+               CInt(def.Id.Substring(1)), "/Applications/DEMANDPLANNING/admin/Plan" & def.Id & ".xml", S.AdminId)
+    End Sub
+
+    ''' <summary>Generates the forecast; the forecast units by item.</summary>
+    Private Function Generate(ByVal def As ForecastDefinition) As Dictionary(Of String, List(Of Double))
+        Dim gen As ForecastGeneratorRw = NewGenerator(def)
+        Dim result As Dictionary(Of String, List(Of Double)) = Rows(gen).ToDictionary(Function(p) p.Key, Function(p) p.Value.Select(Function(r) CDbl(r("UNITS"))).ToList())
+        gen.CleanUp()
+        Return result
+    End Function
+
+    ''' <summary>Each item gets twelve months of forecast from its own history: the trend goes on, the season comes
+    ''' round again, the intermittent item keeps its total.</summary>
+    <Fact>
+    Public Sub GeneratorForecastsEachItemFromItsHistory()
+        Dim f As Dictionary(Of String, List(Of Double)) = Generate(Definition(36, "TREND", "SEASON", "INTERM"))
+        Assert.Equal(3, f.Count)
+        For m As Integer = 0 To 11
+            Assert.Equal(Sales("TREND", 36 + m), f("TREND")(m), 1)
+            Assert.Equal(Sales("SEASON", 36 + m), f("SEASON")(m), 1)
+        Next
+        Assert.Equal(36, f("INTERM").Sum, 0)
+    End Sub
+
+    ''' <summary>Five months of history are padded with zeros to a full year before they reach the model; an empty
+    ''' source gives no forecast and no error.</summary>
+    <Fact>
+    Public Sub GeneratorPadsAShortSeriesAndSkipsAnEmptyOne()
+        Dim f As Dictionary(Of String, List(Of Double)) = Generate(Definition(5, "TREND"))
+        Assert.Equal(12, f("TREND").Count)
+        Assert.True(f("TREND").TrueForAll(Function(v) v >= 0))
+        Dispose()
+        Directory.CreateDirectory(m_Dir)
+        Assert.Empty(Generate(Definition(0, "TREND")))
+    End Sub
+
+    ''' <summary>Reforecasting a selection from a date (the document's "Generate forecast data for this selection")
+    ''' forecasts that item from its history before the date and leaves the other items alone; the latest history
+    ''' date, which the document checks the date against, is the item's last month.</summary>
+    <Fact>
+    Public Sub ReforecastOfASelectionFromADateUsesTheHistoryBeforeIt()
+        Dim gen As ForecastGeneratorRw = NewGenerator(Definition(36, "TREND", "SEASON"))
+        Assert.Equal(New Date(2024, 12, 1), gen.GetLatestHistoryDate("PRODUCT = 'TREND'"))
+        gen.GenerateForecast(Worker(), ForecastGlobals.RunTypes.ReGenerate, "PRODUCT = 'TREND'", New Date(2023, 1, 1))
+        Dim f As Dictionary(Of String, List(Of DataRow)) = Rows(gen)
+        gen.CleanUp()
+        Dim trend2023 As List(Of DataRow) = f("TREND").FindAll(Function(r) CDate(r("DATEBUCKET")).Year = 2023)
+        Assert.Equal(12, trend2023.Count)
+        For m As Integer = 0 To 11
+            Assert.Equal(Sales("TREND", 12 + m), CDbl(trend2023(m)("UNITS")), 1)
+        Next
+        Assert.True(f("SEASON").TrueForAll(Function(r) CDate(r("DATEBUCKET")).Year = 2025))
+    End Sub
+
+    ''' <summary>Events: a promotion that lifted an item by 50 in the months marked with an event (managed as the
+    ''' document's Manage Events saves them) lifts the forecast month marked with it, and only that item's.</summary>
+    <Fact>
+    Public Sub AnEventLiftsTheForecastMonthItMarksForItsItemOnly()
+        Dim def As ForecastDefinition = Definition(36, "PLAIN", "PROMO")
+        Dim gen As ForecastGeneratorRw = NewGenerator(def)
+        Sqlite("forecast.db", String.Format("INSERT INTO {0}_FORECAST (CUSTOMER, PRODUCT, BSDP_JUL_DATE_GROUPING, BSDP_DATE_GROUPING, DATA_TYPE, RECORD_ID, EVENT_ID)" &
+               " SELECT CUSTOMER, PRODUCT, BSDP_JUL_DATE_GROUPING, BSDP_DATE_GROUPING, 'Event', RECORD_ID + 100000, 0 FROM {0}_FORECAST WHERE DATA_TYPE IN ('History', 'Forecast')", def.Id))
+        Dim errs As String = ""
+        Dim marks As DataTable = gen.GetEventsDataForEditor("", Date.MinValue, Date.MaxValue, errs)
+        For Each r As DataRow In marks.Rows
+            If CStr(r("PRODUCT")) = "PROMO" AndAlso {New Date(2022, 3, 1), New Date(2023, 4, 1), New Date(2024, 3, 1), New Date(2025, 4, 1)}.Contains(CDate(r("BSDP_DATE_GROUPING"))) Then r("EVENT_ID") = 1
+        Next
+        Assert.True(gen.UpdateEventData(marks, errs), errs)
+        gen.GenerateForecast(Worker(), ForecastGlobals.RunTypes.Generate, "", Date.MinValue)
+        Dim f As Dictionary(Of String, List(Of DataRow)) = Rows(gen)
+        gen.CleanUp()
+        For m As Integer = 0 To 11
+            Assert.Equal(If(m = 3, 150, 100), CDbl(f("PROMO")(m)("UNITS")), 1)
+            Assert.Equal(100, CDbl(f("PLAIN")(m)("UNITS")), 1)
+        Next
+    End Sub
+
+    ''' <summary>Save: an adjustment line added in the forecast document is saved into the month it belongs to, in the
+    ''' form the generator writes months, so the error report and the start page, which select and group by month,
+    ''' count it there.</summary>
+    <Fact>
+    Public Sub ASavedAdjustmentLineCountsInItsMonth()
+        Dim def As ForecastDefinition = Definition(24, "TREND")
+        NewGenerator(def).CleanUp()
+        OwnedByAdmin(def)
+        def.WebServiceURL = S.Url
+        def.UserId = S.AdminId
+        Using doc As New ForecastDocumentUI(def, def.ForecastConnectionObject, S.Sep)
+            doc.Show()
+            Dim lines As DataTable = Nothing
+            Assert.True(PumpUntil(Function()
+                                      lines = Field(Of DataTable)(doc, "m_DataTable")
+                                      Return lines IsNot Nothing AndAlso lines.PrimaryKey.Length > 0
+                                  End Function, 30))
+            Dim adj As DataRow = lines.NewRow()
+            adj.ItemArray = lines.Select("DATATYPE = 'Forecast'", "DATEBUCKET")(0).ItemArray
+            adj("DATATYPE") = ForecastDocumentUI.AdjustmentPrefix & "Allocation Adjustment"
+            adj("UNITS") = 10D
+            adj("RECORDID") = -1
+            adj("PK__RECORD_ID") = -1
+            lines.Rows.Add(adj)
+            doc.SaveData()
+        End Using
+        Dim months As New DataTable
+        Using cn As New Data.SQLite.SQLiteConnection("Data Source=" & def.ForecastConnectionObject.Server),
+              da As New Data.SQLite.SQLiteDataAdapter("SELECT DATA_TYPE, SUM(UNITS) FROM " & def.Id & "_FORECAST WHERE BSDP_DATE_GROUPING = '2024-01-01' GROUP BY DATA_TYPE ORDER BY DATA_TYPE", cn)
+            da.Fill(months)
+        End Using
+        Assert.Equal({"   > Allocation Adjustment", "Forecast"}, months.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+        Assert.Equal(10D, CDec(months.Rows(0)(1)))
+        Assert.Empty(m_Shown)
+    End Sub
+
+    ''' <summary>Add Items: an item entered in ForecastAddItems goes into the forecast with a row for each of its date
+    ''' buckets; an item the forecast already holds is refused, and nothing is added until it is taken out.</summary>
+    <Fact>
+    Public Sub AddItemsPutsANewItemIntoEachDateBucket()
+        Dim def As ForecastDefinition = Definition(24, "TREND")
+        Dim gen As ForecastGeneratorRw = NewGenerator(def)
+        Using f As New ForecastAddItems(def, def.ForecastConnectionObject)
+            f.Show()
+            Dim items As DataTable = Field(Of DataTable)(f, "m_DataTable")
+            Dim added As DataRow = items.Rows(0)
+            added("CUSTOMER") = "C1"
+            added("PRODUCT") = "NEWITEM"
+            Dim known As DataRow = items.Rows.Add()
+            known("CUSTOMER") = "C1"
+            known("PRODUCT") = "TREND"
+            Dim ok As DevExpress.XtraEditors.SimpleButton = Find(Of DevExpress.XtraEditors.SimpleButton)(f, "btnOK")
+            ok.PerformClick()
+            Assert.True(PumpUntil(Function() m_Shown.Count > 0, 10))
+            Assert.Equal({"OK", "Record already exists"}, {added("STATUS"), known("STATUS")})
+            Assert.False(f.Status)
+            m_Shown.Clear()
+            known.Delete()
+            ok.PerformClick()
+            Assert.True(f.Status)
+        End Using
+        Dim rowsAfter As Dictionary(Of String, List(Of DataRow)) = Rows(gen)
+        gen.CleanUp()
+        Assert.Equal(rowsAfter("TREND").Select(Function(r) r("DATEBUCKET")), rowsAfter("NEWITEM").Select(Function(r) r("DATEBUCKET")))
+    End Sub
+
+    ''' <summary>User management: the owner limits a user the forecast is shared with to some customers; that user's
+    ''' WHERE (which the document, the start page and the error report add to their queries) keeps to them, and the
+    ''' owner, known to the web service, is not limited.</summary>
+    <Fact>
+    Public Sub ASharedUserIsLimitedToTheValuesTheOwnerChose()
+        Dim def As ForecastDefinition = Definition(12, "TREND")
+        Generate(def)
+        OwnedByAdmin(def)
+        Dim owner As New ForecastDataSlicesFunctions(S.Url, S.Sep, def.ForecastConnectionObject, "admin", S.AdminId)
+        owner.DataSlices.SetValues(def.Id, 2, "planner", "CUSTOMER", New ArrayList From {"C1", "C2"})
+        owner.SaveData(def.Id, "2")
+        owner.Cleanup()
+        Dim planner As New ForecastDataSlicesFunctions(S.Url, S.Sep, def.ForecastConnectionObject, "planner", 2)
+        planner.LoadData(def.Id, 2)
+        Assert.Equal("(CUSTOMER IN ('C1', 'C2'))", planner.BuildWHEREClause(def.Id, 2, "planner"))
+        Assert.Equal("", planner.BuildWHEREClause(def.Id, S.AdminId, "admin"))
+        planner.Cleanup()
+        Assert.Empty(m_Shown)
+    End Sub
+
+    Private Shared Function RunModel(ByVal model As ForecastLogic.ForecastModels, ByVal history() As Double, ByVal exsm As ForecastLogic.ExponentialSmoothingTypes, ByVal vsm As ForecastLogic.VerySimpleModelTypes, ByRef log As String) As Double()
+        Dim fl As New ForecastLogic With {.SampleSize = history.Length, .Horizon = 12}
+        fl.InitializeArrays()
+        fl.SetHistoryArrayValues(history)
+        fl.SetTheModel(model, exsm, vsm, 10D, 0D, 0D, ForecastLogic.CurveFitTypes.Automatic)
+        fl.RunTheForecast()
+        log = fl.BuildLog()
+        Return fl.GetForecastedData()
+    End Function
+
+    ''' <summary>The model chosen reaches the engine: Holt continues a trend and says so in its log; the very simple
+    ''' "same as last year plus 10 percent" model gives last year's values raised by a tenth.</summary>
+    <Fact>
+    Public Sub ForecastLogicRunsTheChosenModel()
+        Dim log As String = ""
+        Dim trend() As Double = Enumerable.Range(0, 24).Select(Function(m) Sales("TREND", m)).ToArray()
+        Dim f() As Double = RunModel(ForecastLogic.ForecastModels.ExponentialSmoothing, trend, ForecastLogic.ExponentialSmoothingTypes.Holt, 0, log)
+        Assert.Equal(Sales("TREND", 24), f(0), 1)
+        Assert.Equal(Sales("TREND", 35), f(11), 1)
+        Assert.Contains("Mode: HOLT", log)
+
+        Dim season() As Double = Enumerable.Range(0, 24).Select(Function(m) Sales("SEASON", m)).ToArray()
+        f = RunModel(ForecastLogic.ForecastModels.VerySimpleModel, season, 0, ForecastLogic.VerySimpleModelTypes.SameAsLastYearPlusPercent, log)
+        For m As Integer = 0 To 11
+            Assert.Equal(season(12 + m) * 1.1, f(m), 1)
+        Next
+        Assert.Contains("Very Simple", log)
+    End Sub
+
+    ''' <summary>History set before the arrays are made is refused, as the code checks.</summary>
+    <Fact>
+    Public Sub ForecastLogicRefusesHistoryBeforeItsArrays()
+        Dim ex As Exception = Assert.Throws(Of Exception)(Sub() Call New ForecastLogic().SetHistoryArrayValues(New Double() {1, 2, 3}))
+        Assert.Equal("History Array has not been initialized", ex.Message)
+    End Sub
+
+    ''' <summary>A price list made from the forecast's history prices each customer and item at its mean dollars per
+    ''' unit over the range the code gives it (2000 to 2020); a date outside it has no price, and is a pricing error.</summary>
+    <Fact>
+    Public Sub PriceListFromHistoryPricesEachItem()
+        Dim def As ForecastDefinition = Definition(12, "TREND", "SEASON", "INTERM")
+        Generate(def)
+        Dim pl As New PriceListFunctions(def.ForecastConnectionObject)
+        pl.Connect()
+        Assert.Equal(3, pl.GenerateFromHistory("FROMHISTORY", def))
+        Assert.True(pl.DoesPriceListExist("FROMHISTORY"))
+        Assert.Equal(3, pl.CountOf("FROMHISTORY"))
+        pl.LoadLookupTable("FROMHISTORY")
+        Dim p As PriceClass = pl.GetPrice("c1", "trend", New Date(2015, 6, 1))
+        Assert.Equal(2.5D, p.SellingPrice)
+        Assert.Null(pl.GetPrice("c1", "trend", New Date(2023, 6, 1)))
+
+        ' Save As copies a list under a new name; Delete removes only that one.
+        Assert.Equal(3, pl.DuplicatePriceList("FROMHISTORY", "PROMO"))
+        pl.DeletePriceList("FROMHISTORY")
+        Assert.Equal(New ArrayList From {"PROMO"}, pl.GetUniquePriceListNames())
+        pl.Cleanup()
+
+        ' Pricing errors: a forecast shown in dollars is priced cell by cell; a month the list does not cover becomes
+        ' 0 and is reported.
+        def.PriceList = "PROMO"
+        def.LastMeasureSelected = "Dollars"
+        Dim dt As New DataTable("FORECAST")
+        dt.Columns.Add("CUSTOMER")
+        dt.Columns.Add("PRODUCT")
+        dt.Columns.Add("20150101", GetType(Decimal))
+        dt.Columns.Add("20230101", GetType(Decimal))
+        dt.Rows.Add("C1", "TREND", 10D, 10D)
+        Dim gen As New ForecastGenerator(def, def.ForecastConnectionObject)
+        Dim errors As DataTable = gen.ApplyMeasureConversion(dt, New ArrayList From {"20150101", "20230101"}, Worker(), True)
+        gen.CleanUp()
+        Assert.Equal(New Object() {"C1", "TREND", 25D, 0D}, dt.Rows(0).ItemArray)
+        Assert.Equal(New Object() {"C1", "TREND", New Date(2023, 1, 1), "No Price record found, unable to calculate dollars"}, errors.Rows.Cast(Of DataRow).Single().ItemArray)
+    End Sub
+
+End Class
