@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 
 ' Administration from 011's start (Admin, opened from the View menu) against the CR server: an application domain added
-' in a server folder, a user created in user management, a function saved in the code store.
+' in a server folder, a user created in user management, a function saved in the code store, the start window option.
 <Collection("server")>
 Public Class AdminTests
     Private ReadOnly S As ServerProcess
@@ -100,6 +100,33 @@ Public Class AdminTests
             Assert.Contains(fn, listed)
         Finally
             p.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StartWindowOption_IsKeptForTheNextStart()
+        Dim p As New Program
+        Try
+            Dim admin As CRClient.Admin = OpenAdmin(p)
+            Dim opt As DevExpress.XtraEditors.RadioGroup = Program.Ctl(Of DevExpress.XtraEditors.RadioGroup)(admin, "rdoOnAppStartupStartWindow")
+            opt.SelectedIndex = 1       ' do not open the start window
+            p.Stop()
+            Dim again As New Program
+            again.SignOnTo(S.Port, "administrator", "manager")
+            again.Start()
+            Assert.True(Program.PumpUntil(Function() Program.[Global](Of Boolean)("ValidConnection")))
+            Application.DoEvents()
+            Assert.Empty(again.Main.MdiChildren.OfType(Of CRClient.HelperWindow))
+            again.Click("VIEW_ADMINISTER")
+            Program.Ctl(Of DevExpress.XtraEditors.RadioGroup)(again.Main.MdiChildren.OfType(Of CRClient.Admin).Single, "rdoOnAppStartupStartWindow").SelectedIndex = 0
+            again.Stop()
+            Assert.True(New CRAppConfig.CR.CRConfigFile().ConfigSettings.ShowStartup)
+        Finally
+            p.Stop()
+            Dim cfg As New CRAppConfig.CR.CRConfigFile      ' the other tests start with the start window
+            cfg.ConfigSettings.ShowStartup = True
+            cfg.WriteConfigFile()
+            cfg.Cleanup()
         End Try
     End Sub
 End Class
