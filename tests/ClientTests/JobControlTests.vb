@@ -2,7 +2,8 @@ Imports System.IO
 Imports Xunit
 
 ' Job control in 011 against the CR server, on jobs designed and built from the client: run and stop (the server
-' stops a sequence job between its steps), the log of the run in the grouped log viewer, compile, documentation, delete.
+' stops a sequence job between its steps), the log of the run in the grouped log viewer, the monitor of a running
+' ETL job (its own connection), compile, documentation, delete.
 <Collection("server")>
 Public Class JobControlTests
     Private ReadOnly S As ServerProcess
@@ -91,6 +92,31 @@ Public Class JobControlTests
             Menu(jc, "mnuDeleteJob").PerformClick()      ' the list's context menu (its button is hidden)
             Assert.True(Program.PumpUntil(Function() Program.Row(jc, name) Is Nothing, 30))
             Assert.Empty(Directory.GetFiles(domain, name & ".*", SearchOption.AllDirectories))
+        Finally
+            p.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RunningEtlJob_IsMonitoredStepByStep()
+        Dim name As String = NewName("Monitor")
+        Dim p As New Program
+        p.Answer("CompilerValidation", Function(f) Program.FindButton(f, "Run") IsNot Nothing, Sub(f) Program.FindButton(f, "Run").PerformClick())
+        Try
+            Dim doc As CRClient.XFormDoc = p.Design(S.Port, name, "sleep 10")
+            doc.XDoc.JobType = XDoc.CRDocument.XDocument.JobTypes.ETL
+            p.Click("BUILD_EXECUTABLE")
+            Dim jc As CRClient.JobControlForm = p.Main.MdiChildren.OfType(Of CRClient.JobControlForm).Single
+            Assert.True(Program.PumpUntil(Function() Program.Row(jc, name) IsNot Nothing))
+            Program.Row(jc, name).Selected = True
+            Program.Ctl(Of Button)(jc, "btnPlay").PerformClick()
+            Assert.True(Program.PumpUntil(Function() Program.Status(jc, name) = "Running", 60))
+            Program.Ctl(Of Button)(jc, "btnMonitor").PerformClick()
+            Dim monitor As CRClient.JobMonitorForm = Application.OpenForms.OfType(Of CRClient.JobMonitorForm).Single
+            Dim steps As ListView = Program.Ctl(Of ListView)(monitor, "JobsList")
+            Assert.True(Program.PumpUntil(Function() steps.Items.Count > 0, 30))
+            Assert.Contains(steps.Items.Cast(Of ListViewItem), Function(i) i.Text = "EXEC 1")
+            monitor.Close()
         Finally
             p.Stop()
         End Try
