@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 
 ' Administration from 011's start (Admin, opened from the View menu) against the CR server: an application domain added
-' in a server folder, and a user created in user management.
+' in a server folder, a user created in user management, a function saved in the code store, the start window option.
 <Collection("server")>
 Public Class AdminTests
     Private ReadOnly S As ServerProcess
@@ -74,6 +74,59 @@ Public Class AdminTests
             Assert.False(Program.[Global](Of CRUsersRoles.CRAdmin.CRUsersAndRoleData)("MyUserRoles").Users.Item(name).IsAdmin)
         Finally
             p.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CodeStoreFunction_IsSavedOnTheServer_AndListed()
+        Dim fn As String = "Upper" & Now.ToString("HHmmssfff")
+        Dim p As New Program
+        Dim listed As New List(Of String)
+        p.Answer("CodeStoreAdmin", Function(f) Program.FindButton(f, "New") IsNot Nothing AndAlso Not Application.OpenForms.OfType(Of PelreTo.PririRia.CRSendAndWaitForm).Any,
+                 Sub(f)
+                                       Dim fld As Func(Of String, Control) = Function(n) CType(f.GetType().GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Control)
+                                       Program.FindButton(f, "New").PerformClick()
+                                       fld("m_Name").Text = fn
+                                       fld("m_Return").Text = "String"      ' (every job's build compiles the code store)
+                                       fld("m_Params").Text = "s As String"
+                                       fld("m_Code").Text = "Return s.ToUpper()"
+                                       Program.FindButton(f, "Save").PerformClick()
+                                       listed.AddRange(CType(fld("m_List"), ListBox).Items.Cast(Of Object).Select(Function(i) CStr(i.GetType().GetProperty("FunctionName").GetValue(i))))
+                                       f.Close()
+                                   End Sub)
+        Try
+            Dim admin As CRClient.Admin = OpenAdmin(p)
+            Program.Raise(Program.Ctl(Of LinkLabel)(admin, "llCodeStore"), "OnLinkClicked", New LinkLabelLinkClickedEventArgs(Nothing))
+            Assert.Contains(fn, listed)
+        Finally
+            p.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StartWindowOption_IsKeptForTheNextStart()
+        Dim p As New Program
+        Try
+            Dim admin As CRClient.Admin = OpenAdmin(p)
+            Dim opt As DevExpress.XtraEditors.RadioGroup = Program.Ctl(Of DevExpress.XtraEditors.RadioGroup)(admin, "rdoOnAppStartupStartWindow")
+            opt.SelectedIndex = 1       ' do not open the start window
+            p.Stop()
+            Dim again As New Program
+            again.SignOnTo(S.Port, "administrator", "manager")
+            again.Start()
+            Assert.True(Program.PumpUntil(Function() Program.[Global](Of Boolean)("ValidConnection")))
+            Application.DoEvents()
+            Assert.Empty(again.Main.MdiChildren.OfType(Of CRClient.HelperWindow))
+            again.Click("VIEW_ADMINISTER")
+            Program.Ctl(Of DevExpress.XtraEditors.RadioGroup)(again.Main.MdiChildren.OfType(Of CRClient.Admin).Single, "rdoOnAppStartupStartWindow").SelectedIndex = 0
+            again.Stop()
+            Assert.True(New CRAppConfig.CR.CRConfigFile().ConfigSettings.ShowStartup)
+        Finally
+            p.Stop()
+            Dim cfg As New CRAppConfig.CR.CRConfigFile      ' the other tests start with the start window
+            cfg.ConfigSettings.ShowStartup = True
+            cfg.WriteConfigFile()
+            cfg.Cleanup()
         End Try
     End Sub
 End Class
