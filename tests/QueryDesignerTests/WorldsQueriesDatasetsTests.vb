@@ -445,4 +445,78 @@ Public Class WorldsQueriesDatasetsTests
         End Try
     End Sub
 
+    ''' <summary>The server's open/save dialog answered as a user does: the area's root folder, a file name, OK.</summary>
+    Private Shared Sub AnswerServerDialog(ByVal fileName As String)
+        AnswerNext(Of BlueSkyOpenSaveForm)(
+            Sub(d)
+                Dim tree = Field(Of DevExpress.XtraTreeList.TreeList)(d, "DirTree")
+                PumpUntil(Function() tree.Nodes.Count > 0)
+                tree.FocusedNode = tree.Nodes(0)
+                Field(Of Control)(d, "txtFileName").Text = fileName
+                ClickOn(d, "btnOK_Click")
+            End Sub)
+    End Sub
+
+    ''' <summary>The Published Queries window: a saved query picked in the server's open dialog and published, then
+    ''' exported to the performance books' XML data file on the server.</summary>
+    <Fact>
+    Public Sub PublishedQueries_AQueryPublishedAndExportedToPerformanceBookXML()
+        Dim name As String = Unique()
+        OnMariaDB(String.Format(Tables & "; " & Rows, name))
+        Try
+            Dim world As ERDocument = SaveWorld(name, New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.MySQL,
+                .Server = "127.0.0.1", .Catalog = "crtest", .UserName = "crtest", .Password = "crtest"})
+            Dim query As QueryDocument = WorldQuery(world, 0, "NAME", "REGION")
+            query.Id = New Parsers.GetUniqueId(S.Proxy().GetUniqueId("c"), S.Sep).UID
+            query.QueryName = name
+            S.Proxy().SaveQuery(query.Id, world.Id, "WORLD", S.Home & "\Queries\" & name & ".XML", query.SerializeToXMLText, False, name, "", S.AdminId, "", "c")
+            Dim messages = AnswerMessageBoxes()
+            Using f As New QueryDesigner.PublishedQueriesForm(S.Url, S.Sep, False, S.AdminId, "admin", True)
+                f.Show()
+                Dim list = Field(Of ListBox)(f, "lstQueries")
+                Assert.DoesNotContain(name, list.Items.Cast(Of String))
+                AnswerServerDialog(name & ".XML")
+                ClickOn(f, "btnPublish_Click")
+                Assert.Contains(name, list.Items.Cast(Of String))
+                list.SelectedItem = name
+                AnswerNext(Of QueryDesigner.NoteAndAskMaxTimeout)(Sub(d) ClickOn(d, "OkButton_Click"))
+                ClickOn(f, "btnGenerate_Click")
+                Assert.True(PumpUntil(Function() messages.Count > 0, 60), "no message")
+                Assert.Equal("Query has completed!" & vbCrLf & "Rows Affected: 3" & vbCrLf, messages(0))
+            End Using
+        Finally
+            OnMariaDB("DROP TABLE " & name & "O; DROP TABLE " & name & "C")
+        End Try
+    End Sub
+
+    ''' <summary>A world's roles: a role of the store given to the saved world through the role selector.</summary>
+    <Fact>
+    Public Sub WorldDesigner_ARoleGivenToTheSavedWorld()
+        Dim name As String = Unique()
+        OnMariaDB(String.Format(Tables, name))
+        Try
+            Dim world As ERDocument = SaveWorld(name, New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.MySQL,
+                .Server = "127.0.0.1", .Catalog = "crtest", .UserName = "crtest", .Password = "crtest"})
+            S.Exec("INSERT INTO ROLES (ROLE_NAME, OBJECT_ADMINISTRATOR, OBJECT_DESIGNER, OBJECT_USER) VALUES (@p0, 0, 0, 1)", "r" & name)
+            Dim messages = AnswerMessageBoxes()
+            Using f As New WorldDesigner With {.WebServiceURL = S.Url}
+                f.Show()
+                f.LoadDocument(New Parsers.GetWorld(S.Proxy().GetWorld(S.Home & "\World\" & name & ".XML", False, "c"), S.Sep).WorldXML)
+                AnswerNext(Of QueryDesigner.SelectSecurityObject)(
+                    Sub(d)
+                        Dim lv = Field(Of ListView)(d, "lvObjects")
+                        PumpUntil(Function() lv.Items.Cast(Of ListViewItem).Any(Function(i) i.Text = "r" & name), 20)
+                        lv.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "r" & name).Selected = True
+                        ClickOn(d, "btnOK_Click")
+                    End Sub)
+                ClickOn(f, "AddRoleToolStripMenuItem_Click")
+                Assert.Empty(messages)
+                Assert.Equal({"r" & name}, From n As DevExpress.XtraTreeList.Nodes.TreeListNode In f.GetParentNode("Roles").Nodes Select CStr(n(0)))
+            End Using
+            Assert.Equal({"r" & name}, From r As DataRow In S.Proxy().GetRolesForWorld(world.Id, "c").Tables(0).Rows Select CStr(r("ROLE_NAME")))
+        Finally
+            OnMariaDB("DROP TABLE " & name & "O; DROP TABLE " & name & "C")
+        End Try
+    End Sub
+
 End Class
