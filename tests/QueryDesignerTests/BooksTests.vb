@@ -24,15 +24,33 @@ Public Class BooksTests
         Field(Of ToolStripMenuItem)(m, "mnuNewBook").PerformClick()
     End Sub
 
-    ''' <summary>Names the report's file in the books' reports once the dialog has loaded its folders, and the report after it.</summary>
-    Private Shared Sub PickReportFile(ByVal f As NorteVo.BlueSkyOpenSaveForm)
-        If Field(Of DevExpress.XtraTreeList.TreeList)(f, "DirTree").Nodes.Count = 0 Then
-            AnswerNext(Of NorteVo.BlueSkyOpenSaveForm)(AddressOf PickReportFile)
-            Return
-        End If
-        Field(Of TextBox)(f, "txtFileName").Text = "Margin"
-        AnswerNext(Of NewPerformanceBookReport)(Sub(r) Field(Of DevExpress.XtraEditors.SimpleButton)(r, "btnOK").PerformClick())
-        Field(Of Button)(f, "btnOK").PerformClick()
+    ''' <summary>Answers the next server file dialog: once it has loaded its folders, names the file in its area, runs then
+    ''' (the answers to what the choice opens) and presses OK.</summary>
+    Private Shared Sub PickFile(ByVal name As String, ByVal after As Action)
+        AnswerNext(Of NorteVo.BlueSkyOpenSaveForm)(
+            Sub(f)
+                If Field(Of DevExpress.XtraTreeList.TreeList)(f, "DirTree").Nodes.Count = 0 Then
+                    PickFile(name, after)
+                    Return
+                End If
+                Field(Of TextBox)(f, "txtFileName").Text = name
+                after()
+                Field(Of Button)(f, "btnOK").PerformClick()
+            End Sub)
+    End Sub
+
+    ''' <summary>A tab Regions added and saved with the book, and a report of it, its file picked in the books' reports.</summary>
+    Private Shared Sub AddTabAndReport(ByVal m As MainForm, ByVal d As PerformanceBookDesigner, ByVal report As String)
+        AnswerNext(Of NorteVo.GetNameForm)(
+            Sub(f)
+                Field(Of TextBox)(f, "txtName").Text = "Regions"
+                Field(Of Button)(f, "btnOK").PerformClick()
+            End Sub)
+        Field(Of ToolStripItem)(d, "btnAddTab").PerformClick()
+        Field(Of ToolStripMenuItem)(m, "mnuSaveBook").PerformClick()
+        AnswerNext(Of NewOrExistingReport)(Sub(f) Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnOK").PerformClick())
+        PickFile(report, Sub() AnswerNext(Of NewPerformanceBookReport)(Sub(r) Field(Of DevExpress.XtraEditors.SimpleButton)(r, "btnOK").PerformClick()))
+        Field(Of ToolStripItem)(d, "btnAddReport").PerformClick()
     End Sub
 
     ''' <summary>Drops a data grid on the top left quadrant, as from the designer's tool box.</summary>
@@ -55,22 +73,11 @@ Public Class BooksTests
                                   End Function, 30), String.Join("; ", messages))
             PumpUntil(Function() d.BookName = name, 10)
             Assert.Equal(name, d.BookName)
-            AnswerNext(Of NorteVo.GetNameForm)(
-                Sub(f)
-                    Field(Of TextBox)(f, "txtName").Text = "Regions"
-                    Field(Of Button)(f, "btnOK").PerformClick()
-                End Sub)
-            Field(Of ToolStripItem)(d, "btnAddTab").PerformClick()
-            Field(Of ToolStripMenuItem)(m, "mnuSaveBook").PerformClick()
+            ' A tab saved with the book, and a new report of the tab: its file picked in the books' reports, its name given.
+            AddTabAndReport(m, d, "Margin")
+            Dim report As DataRow = S.Proxy().GetPerformanceBookReports("c").Tables(0).Select("RPT_NAME = 'Margin'").Single
             Dim tabs = New NorteVo.Parsers.GetPerformanceBooksTabs(S.Proxy().ReadPerformanceBookTabFile(d.Id, "c"), S.Sep).TabsXML
             Assert.Contains("<tab name=""Regions""", tabs)
-
-            ' A new report of the tab: its file picked in the books' reports, its name given.
-            AnswerNext(Of NewOrExistingReport)(Sub(f) Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnOK").PerformClick())
-            AnswerNext(Of NorteVo.BlueSkyOpenSaveForm)(AddressOf PickReportFile)
-            Field(Of ToolStripItem)(d, "btnAddReport").PerformClick()
-            Dim report As DataRow = S.Proxy().GetPerformanceBookReports("c").Tables(0).Select("RPT_NAME = 'Margin'").Single
-            tabs = New NorteVo.Parsers.GetPerformanceBooksTabs(S.Proxy().ReadPerformanceBookTabFile(d.Id, "c"), S.Sep).TabsXML
             Assert.Contains("<report name=""Margin"" id=""" & report("RPT_ID") & """", tabs)
             Dim saved As New PBLib.ELDENIA.PerformanceBooks.PBReport
             saved.DeserializeFromText(New NorteVo.Parsers.GetPerformanceBookReport(S.Proxy().ReadPerformanceBookReportFile(CInt(report("RPT_ID")), "c"), S.Sep).ReportXML)
@@ -105,6 +112,59 @@ Public Class BooksTests
             DropGrid(d)
         End Using
         Assert.Equal({"Please select a Query", "Information Object already exists in this quadrant.  To change this object, simply double-click it and modify it in the Wizard."}, messages)
+    End Sub
+
+    <Fact>
+    Public Sub QuadrantWizard_AnExistingQueryPickedRunsIntoTheBooksDataFile()
+        ' A world on PostgreSQL and a query of its customers' names and order quantities, saved on the server.
+        Dim name As String = WorldsQueriesDatasetsTests.Unique().ToLower
+        WorldsQueriesDatasetsTests.OnPostgreSQL(String.Format(WorldsQueriesDatasetsTests.Tables & "; " & WorldsQueriesDatasetsTests.Rows, name))
+        Try
+            Dim world = New WorldsQueriesDatasetsTests(S).SaveWorld(name, New Global.DBInstance.DatabaseClasses.ConnectionObject With {
+                .ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.PostgreSQL, .Server = "127.0.0.1", .Catalog = "crtest", .UserName = "crtest", .Password = "crtest"})
+            Dim query As New QueryDesigner.Documents.QueryDocument With {.Id = New NorteVo.Parsers.GetUniqueId(S.Proxy().GetUniqueId("c"), S.Sep).UID, .QueryName = name,
+                .SourceId = world.Id, .SourceType = QueryDesigner.Documents.QueryDocument.SourceTypes.WORLD, .SourceBindingLocale = QueryDesigner.Documents.QueryDocument.SourceLocale.WebService}
+            query.SelectedTree.Nodes.Add(WorldsQueriesDatasetsTests.QueryField(world, 0, "name", "GROUP"))
+            query.SelectedTree.Nodes.Add(WorldsQueriesDatasetsTests.QueryField(world, 1, "qty", "GROUP"))
+            S.Proxy().SaveQuery(query.Id, world.Id, "WORLD", S.Home & "\Queries\" & name & ".XML", query.SerializeToXMLText, False, name, "", S.AdminId, "", "c")
+
+            Dim messages = Answer()
+            Using m = SignOn(S)
+                NewBook(m, "Pies" & name)
+                Dim d As PerformanceBookDesigner = Nothing
+                PumpUntil(Function()
+                              d = m.MdiChildren.OfType(Of PerformanceBookDesigner).FirstOrDefault
+                              Return d IsNot Nothing
+                          End Function, 30)
+                AddTabAndReport(m, d, "Pie" & name)
+                ' The empty top left quadrant double-clicked: the wizard opens the existing query picked among the
+                ' queries, saves it and runs it into the books' data file.
+                Dim written As String = Nothing
+                AnswerNext(Of PerformanceBookQuadrantWizard)(
+                    Sub(w)
+                        Dim wiz = Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1")
+                        Field(Of DevExpress.XtraEditors.RadioGroup)(w, "rdoNewOrExistingQuery").SelectedIndex = 2
+                        PickFile(name, Sub() Return)
+                        Field(Of DevExpress.XtraEditors.SimpleButton)(w, "btnSelectQueryFirstPage").PerformClick()
+                        wiz.Next()
+                        wiz.Next()
+                        AnswerNext(Of NoteAndAskMaxTimeout)(Sub(t) Field(Of DevExpress.XtraEditors.SimpleButton)(t, "btnOkButton").PerformClick())
+                        Field(Of DevExpress.XtraEditors.SimpleButton)(w, "btnRunQueryAndGenerate").PerformClick()
+                        written = Field(Of Control)(w, "lblQueryBuildStatus").Text
+                        wiz.Cancel()
+                    End Sub)
+                Dim quadrant = Field(Of Panel)(d, "pTopLeft").Controls.OfType(Of QuadrantObject).Single
+                Raise(Field(Of Control)(quadrant, "TextBox"), "OnDoubleClick")
+                Assert.Equal("Written: 4", written)
+            End Using
+            Assert.Empty(messages)
+            Dim file As String = S.Home & "/PerformanceBooks/DataSets/" & name & ".XML"
+            Dim data As DataSet = New QueryDesigner.Documents.QueryDocumentManager().DataSetFromPerformanceBookDataFile(
+                S.Proxy().ReadFromTextFile(file, "ISO-8859-1", "c"), S.Proxy().ReadFromTextFile(file.ToUpper.Replace(".XML", ".XSD"), "ISO-8859-1", "c"))
+            Assert.Equal({"Acme:2", "Acme:5", "Bolt:7", "Cog:1"}, From r As DataRow In data.Tables(0).Rows Select v = r(0) & ":" & r(1) Order By v)
+        Finally
+            WorldsQueriesDatasetsTests.OnPostgreSQL(String.Format("DROP TABLE {0}O; DROP TABLE {0}C", name))
+        End Try
     End Sub
 
     <Fact>

@@ -25,14 +25,14 @@ Public Class WorldsQueriesDatasetsTests
         S = fixture
     End Sub
 
-    Private Shared Function Unique() As String
+    Friend Shared Function Unique() As String
         Return "QW" & Guid.NewGuid.ToString("N").Substring(0, 8).ToUpper
     End Function
 
     ''' <summary>Customers 1 Acme (North), 2 Bolt (South), 3 Cog (North); orders of 5 and 2 (Acme), 7 (Bolt), 1 (Cog).</summary>
-    Private Const Rows As String = "INSERT INTO {0}C VALUES (1, 'Acme', 'North'), (2, 'Bolt', 'South'), (3, 'Cog', 'North');" &
+    Friend Const Rows As String = "INSERT INTO {0}C VALUES (1, 'Acme', 'North'), (2, 'Bolt', 'South'), (3, 'Cog', 'North');" &
         " INSERT INTO {0}O VALUES (10, 1, 5), (11, 1, 2), (12, 2, 7), (13, 3, 1)"
-    Private Const Tables As String = "CREATE TABLE {0}C (ID INT PRIMARY KEY, NAME VARCHAR(20), REGION VARCHAR(10));" &
+    Friend Const Tables As String = "CREATE TABLE {0}C (ID INT PRIMARY KEY, NAME VARCHAR(20), REGION VARCHAR(10));" &
         " CREATE TABLE {0}O (ID INT PRIMARY KEY, CUSTOMER_ID INT, QTY INT)"
 
     Private Shared Sub OnMariaDB(ByVal sql As String)
@@ -42,7 +42,7 @@ Public Class WorldsQueriesDatasetsTests
         End Using
     End Sub
 
-    Private Shared Sub OnPostgreSQL(ByVal sql As String)
+    Friend Shared Sub OnPostgreSQL(ByVal sql As String)
         Using c As New NpgsqlConnection(PostgreSQL), cmd As New NpgsqlCommand(sql, c)
             c.Open()
             cmd.ExecuteNonQuery()
@@ -58,7 +58,7 @@ Public Class WorldsQueriesDatasetsTests
 
     ''' <summary>A world of the customers and orders tables of a database (columns as the database wizard reads them),
     ''' the orders joined to their customer, saved on the server as the Worlds menu saves it.</summary>
-    Private Function SaveWorld(ByVal name As String, ByVal connection As Global.DBInstance.DatabaseClasses.ConnectionObject) As ERDocument
+    Friend Function SaveWorld(ByVal name As String, ByVal connection As Global.DBInstance.DatabaseClasses.ConnectionObject) As ERDocument
         Using f As New WorldDesigner With {.WebServiceURL = S.Url}
             f.Show()
             Dim world As ERDocument = f.Document
@@ -100,7 +100,7 @@ Public Class WorldsQueriesDatasetsTests
     End Function
 
     ''' <summary>A query's field as the query builder's tree tags it: the world's field id and its alias.column.</summary>
-    Private Shared Function QueryField(ByVal world As ERDocument, ByVal table As Integer, ByVal column As String, ByVal action As String) As WorldTreeNode
+    Friend Shared Function QueryField(ByVal world As ERDocument, ByVal table As Integer, ByVal column As String, ByVal action As String) As WorldTreeNode
         Dim fs As FileStructure = world.Tables(table).Table.FileStructure.GetBySimpleColumnName(column)
         Return New WorldTreeNode With {.NodeText = column, .NodeAction = action, .NodeTag = fs.Id & BrasaZa.Globals.MyTagDelimiter(0) & fs.QueryId}
     End Function
