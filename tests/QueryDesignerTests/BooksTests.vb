@@ -115,7 +115,7 @@ Public Class BooksTests
     End Sub
 
     <Fact>
-    Public Sub QuadrantWizard_AnExistingQueryPickedRunsIntoTheBooksDataFile()
+    Public Sub QuadrantWizard_AnExistingQueryPickedRunsIntoTheBooksDataFileAndNoRunNoNextPage()
         ' A world on PostgreSQL and a query of its customers' names and order quantities, saved on the server.
         Dim name As String = WorldsQueriesDatasetsTests.Unique().ToLower
         WorldsQueriesDatasetsTests.OnPostgreSQL(String.Format(WorldsQueriesDatasetsTests.Tables & "; " & WorldsQueriesDatasetsTests.Rows, name))
@@ -139,7 +139,7 @@ Public Class BooksTests
                 AddTabAndReport(m, d, "Pie" & name)
                 ' The empty top left quadrant double-clicked: the wizard opens the existing query picked among the
                 ' queries, saves it and runs it into the books' data file.
-                Dim written As String = Nothing
+                Dim written As String = Nothing, stayed As Boolean
                 AnswerNext(Of PerformanceBookQuadrantWizard)(
                     Sub(w)
                         Dim wiz = Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1")
@@ -148,6 +148,10 @@ Public Class BooksTests
                         Field(Of DevExpress.XtraEditors.SimpleButton)(w, "btnSelectQueryFirstPage").PerformClick()
                         wiz.Next()
                         wiz.Next()
+                        ' Not run yet: the save page keeps the wizard.
+                        Dim save As VIS.Gui.Wizard.WizardPage = wiz.Page
+                        wiz.Next()
+                        stayed = wiz.Page Is save
                         AnswerNext(Of NoteAndAskMaxTimeout)(Sub(t) Field(Of DevExpress.XtraEditors.SimpleButton)(t, "btnOkButton").PerformClick())
                         Field(Of DevExpress.XtraEditors.SimpleButton)(w, "btnRunQueryAndGenerate").PerformClick()
                         written = Field(Of Control)(w, "lblQueryBuildStatus").Text
@@ -156,8 +160,9 @@ Public Class BooksTests
                 Dim quadrant = Field(Of Panel)(d, "pTopLeft").Controls.OfType(Of QuadrantObject).Single
                 Raise(Field(Of Control)(quadrant, "TextBox"), "OnDoubleClick")
                 Assert.Equal("Written: 4", written)
+                Assert.True(stayed)
             End Using
-            Assert.Empty(messages)
+            Assert.Equal({"No data.  Please make sure your query is correct, and click the Run the query and Generate the output file button"}, messages)
             Dim file As String = S.Home & "/PerformanceBooks/DataSets/" & name & ".XML"
             Dim data As DataSet = New QueryDesigner.Documents.QueryDocumentManager().DataSetFromPerformanceBookDataFile(
                 S.Proxy().ReadFromTextFile(file, "ISO-8859-1", "c"), S.Proxy().ReadFromTextFile(file.ToUpper.Replace(".XML", ".XSD"), "ISO-8859-1", "c"))
