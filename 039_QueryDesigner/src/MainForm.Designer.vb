@@ -58,13 +58,22 @@ Partial Class MainForm
         Me.mnuAlerts = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuAlertsConfiguration = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuWindow = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuReport = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuReportDataset = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuReportRun = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuReportStop = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuReportPrintPreview = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuReportExport = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuReportImport = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuReportPackage = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuReportLog = New System.Windows.Forms.ToolStripMenuItem
         Me.MenuStrip1.SuspendLayout()
         Me.StatusStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile, Me.mnuWorlds, Me.mnuQueries, Me.mnuWorkbooks, Me.mnuForecasts, Me.mnuBooks, Me.mnuEditors, Me.mnuVMI, Me.mnuAlerts, Me.mnuWindow})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile, Me.mnuWorlds, Me.mnuQueries, Me.mnuWorkbooks, Me.mnuReport, Me.mnuForecasts, Me.mnuBooks, Me.mnuEditors, Me.mnuVMI, Me.mnuAlerts, Me.mnuWindow})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.MdiWindowListItem = Me.mnuWindow
         Me.MenuStrip1.Name = "MenuStrip1"
@@ -264,6 +273,52 @@ Partial Class MainForm
         Me.mnuAlertsConfiguration.Name = "mnuAlertsConfiguration"
         Me.mnuAlertsConfiguration.Text = "&Alerts Configuration"
         '
+        'mnuReport
+        '
+        Me.mnuReport.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuReportDataset, Me.mnuReportRun, Me.mnuReportStop, Me.mnuReportPrintPreview, Me.mnuReportExport, Me.mnuReportImport, Me.mnuReportPackage, Me.mnuReportLog})
+        Me.mnuReport.Name = "mnuReport"
+        Me.mnuReport.Text = "&Report"
+        '
+        'mnuReportDataset
+        '
+        Me.mnuReportDataset.Name = "mnuReportDataset"
+        Me.mnuReportDataset.Text = "&Dataset..."
+        '
+        'mnuReportRun
+        '
+        Me.mnuReportRun.Name = "mnuReportRun"
+        Me.mnuReportRun.Text = "&Run"
+        '
+        'mnuReportStop
+        '
+        Me.mnuReportStop.Name = "mnuReportStop"
+        Me.mnuReportStop.Text = "S&top"
+        '
+        'mnuReportPrintPreview
+        '
+        Me.mnuReportPrintPreview.Name = "mnuReportPrintPreview"
+        Me.mnuReportPrintPreview.Text = "Print Pre&view..."
+        '
+        'mnuReportExport
+        '
+        Me.mnuReportExport.Name = "mnuReportExport"
+        Me.mnuReportExport.Text = "E&xport Report File..."
+        '
+        'mnuReportImport
+        '
+        Me.mnuReportImport.Name = "mnuReportImport"
+        Me.mnuReportImport.Text = "&Import Report File..."
+        '
+        'mnuReportPackage
+        '
+        Me.mnuReportPackage.Name = "mnuReportPackage"
+        Me.mnuReportPackage.Text = "Create Workbook &Package..."
+        '
+        'mnuReportLog
+        '
+        Me.mnuReportLog.Name = "mnuReportLog"
+        Me.mnuReportLog.Text = "Job &Log..."
+        '
         'mnuWindow
         '
         Me.mnuWindow.Name = "mnuWindow"
@@ -349,4 +404,13 @@ Partial Class MainForm
     Friend WithEvents mnuAlerts As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuAlertsConfiguration As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuWindow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuReportDataset As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuReportRun As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuReportStop As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuReportPrintPreview As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuReportExport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuReportImport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuReportPackage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuReportLog As System.Windows.Forms.ToolStripMenuItem
 End Class

@@ -270,10 +270,14 @@ Public Class MainForm
         ShowReport(New PivotReportForm(m_WebServiceURL, m_UserId, BlueSkyOlapReport.ConnectivityTypes.Online, BlueSkyOlapReport.InitModes.NewReport, BlueSkyOlapReport.BlueSkyOlapReportTypes.User))
     End Sub
 
+    ''' <summary>A report window opens with the signed-on user as its user.</summary>
     Private Sub ShowReport(ByVal f As System.Windows.Forms.Form)
         If TypeOf f Is GridReportForm Then
             AddHandler CType(f, GridReportForm).UpdateMainStatus, AddressOf UpdateMainProgress
         End If
+        Dim r As Object = f
+        r.CurrentUserName = m_UserName
+        r.ReportDoc.CurrentUserName = m_UserName
         ShowChild(f)
     End Sub
 
@@ -384,6 +388,56 @@ Public Class MainForm
 
     Private Sub mnuAlertsConfiguration_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAlertsConfiguration.Click
         ShowChild(New AlertsConfiguration(m_WebServiceURL, m_AppSeparator, m_UserName))
+    End Sub
+
+#End Region
+
+#Region "Report menu: the front report window's own work"
+
+    ''' <summary>The front window when it is a grid or pivot report (both offer the same public work), else Nothing.</summary>
+    Private Function ActiveReport() As Object
+        If TypeOf ActiveMdiChild Is GridReportForm OrElse TypeOf ActiveMdiChild Is PivotReportForm Then Return ActiveMdiChild
+        Return Nothing
+    End Function
+
+    Private Sub mnuReportDataset_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuReportDataset.Click
+        Dim r As Object = ActiveReport()
+        If r IsNot Nothing Then r.ShowDatasetBuilder(m_WorldsUserCanAccess)
+    End Sub
+
+    Private Sub mnuReportRun_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuReportRun.Click
+        Dim r As Object = ActiveReport()
+        If r IsNot Nothing Then r.RunReport()
+    End Sub
+
+    Private Sub mnuReportStop_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuReportStop.Click
+        Dim r As Object = ActiveReport()
+        If r IsNot Nothing Then r.StopReport()
+    End Sub
+
+    Private Sub mnuReportPrintPreview_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuReportPrintPreview.Click
+        Dim r As Object = ActiveReport()
+        If r IsNot Nothing Then r.Print(r.GetCurrentViewName(), True)
+    End Sub
+
+    Private Sub mnuReportExport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuReportExport.Click
+        Dim r As Object = ActiveReport()
+        If r IsNot Nothing Then r.Export()
+    End Sub
+
+    Private Sub mnuReportImport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuReportImport.Click
+        Dim r As Object = ActiveReport()
+        If r IsNot Nothing Then r.Import()
+    End Sub
+
+    Private Sub mnuReportPackage_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuReportPackage.Click
+        Dim r As Object = ActiveReport()
+        If r IsNot Nothing Then r.CreateWorkbookPackage(m_UserName)
+    End Sub
+
+    Private Sub mnuReportLog_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuReportLog.Click
+        Dim r As Object = ActiveReport()
+        If r IsNot Nothing Then r.ShowZENTAVIOLog()
     End Sub
 
 #End Region
