@@ -385,7 +385,8 @@ Namespace DevExpress.XtraGrid.Views.Base
 
         Friend Function GetDisplayText(rowHandle As Integer, column As GridColumn, value As Object) As String
             Dim text As String = ""
-            Dim fmt As String = column.DisplayFormat.FormatString
+            ' A format string counts only with a format type: with FormatType None no formatting is done.
+            Dim fmt As String = If(column.DisplayFormat.FormatType = FormatType.None, "", column.DisplayFormat.FormatString)
             If value IsNot Nothing AndAlso Not TypeOf value Is DBNull Then
                 Try
                     If fmt.Contains("{0") Then

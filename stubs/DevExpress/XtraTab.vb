@@ -136,12 +136,13 @@ Namespace DevExpress.XtraTab
             End Get
         End Property
 
+        ''' <summary>Where the page headers stand: the tab alignment of the same name (the two enums number their members apart).</summary>
         Public Property HeaderLocation As TabHeaderLocation
             Get
-                Return CType(CInt(Alignment), TabHeaderLocation)
+                Return CType([Enum].Parse(GetType(TabHeaderLocation), Alignment.ToString), TabHeaderLocation)
             End Get
             Set(value As TabHeaderLocation)
-                Alignment = CType(CInt(value), TabAlignment)
+                Alignment = CType([Enum].Parse(GetType(TabAlignment), value.ToString), TabAlignment)
             End Set
         End Property
 
