@@ -47,6 +47,16 @@ Namespace DevExpress.XtraEditors
             AddHandler Appearance.Changed, Sub() Appearance.ApplyTo(Me)
         End Sub
 
+        ''' <summary>The selected item's value: in a list filled with items (no data source), the item itself.</summary>
+        Public Shadows Property SelectedValue As Object
+            Get
+                Return If(DataSource Is Nothing, SelectedItem, MyBase.SelectedValue)
+            End Get
+            Set(value As Object)
+                If DataSource Is Nothing Then SelectedItem = value Else MyBase.SelectedValue = value
+            End Set
+        End Property
+
         ''' <summary>With a DrawItem handler the list draws its own items.</summary>
         Protected Overrides Sub OnHandleCreated(e As EventArgs)
             If DrawItemEvent IsNot Nothing Then DrawMode = DrawMode.OwnerDrawFixed

@@ -52,7 +52,7 @@ Namespace QueryDesignObjects
             End With
 
             Try
-                Provider = New Microsoft.VisualBasic.VBCodeProvider
+                Provider = New RoslynVBCodeProvider
                 Results = Provider.CompileAssemblyFromSource(cp, CodeBuilder)
             Catch ex As System.Exception
 

@@ -215,7 +215,7 @@ Partial Public Class PivotReportForm
 
         Dim results As System.CodeDom.Compiler.CompilerResults
         Try
-            Dim compiler As New Microsoft.VisualBasic.VBCodeProvider
+            Dim compiler As New RoslynVBCodeProvider
             results = compiler.CompileAssemblyFromSource(cparams, strProgram)
         Catch ex As Exception
             Return ex.Message
