@@ -61,6 +61,7 @@ Partial Class MainForm
         Me.mnuReport = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuReportDataset = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuReportRun = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuReportSave = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuReportStop = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuReportPrintPreview = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuReportExport = New System.Windows.Forms.ToolStripMenuItem
@@ -275,7 +276,7 @@ Partial Class MainForm
         '
         'mnuReport
         '
-        Me.mnuReport.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuReportDataset, Me.mnuReportRun, Me.mnuReportStop, Me.mnuReportPrintPreview, Me.mnuReportExport, Me.mnuReportImport, Me.mnuReportPackage, Me.mnuReportLog})
+        Me.mnuReport.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuReportDataset, Me.mnuReportRun, Me.mnuReportSave, Me.mnuReportStop, Me.mnuReportPrintPreview, Me.mnuReportExport, Me.mnuReportImport, Me.mnuReportPackage, Me.mnuReportLog})
         Me.mnuReport.Name = "mnuReport"
         Me.mnuReport.Text = "&Report"
         '
@@ -288,6 +289,11 @@ Partial Class MainForm
         '
         Me.mnuReportRun.Name = "mnuReportRun"
         Me.mnuReportRun.Text = "&Run"
+        '
+        'mnuReportSave
+        '
+        Me.mnuReportSave.Name = "mnuReportSave"
+        Me.mnuReportSave.Text = "&Save Workbook..."
         '
         'mnuReportStop
         '
@@ -407,6 +413,7 @@ Partial Class MainForm
     Friend WithEvents mnuReport As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuReportDataset As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuReportRun As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuReportSave As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuReportStop As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuReportPrintPreview As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuReportExport As System.Windows.Forms.ToolStripMenuItem

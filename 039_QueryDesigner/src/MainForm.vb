@@ -189,6 +189,8 @@ Public Class MainForm
                 If id >= 0 Then ShowChild(New PerformanceBookDesigner(id, m_WebServiceURL))
             Case BlueSkyOpenSaveForm.ServerAreas.Application
                 OpenForecastEvent("", SourcePath)
+            Case BlueSkyOpenSaveForm.ServerAreas.OlapReports
+                OpenServerReport(SourcePath)
         End Select
     End Sub
 
@@ -274,6 +276,9 @@ Public Class MainForm
     Private Sub ShowReport(ByVal f As System.Windows.Forms.Form)
         If TypeOf f Is GridReportForm Then
             AddHandler CType(f, GridReportForm).UpdateMainStatus, AddressOf UpdateMainProgress
+            AddHandler CType(f, GridReportForm).SaveEvent, AddressOf SaveReport
+        Else
+            AddHandler CType(f, PivotReportForm).SaveEvent, AddressOf SaveReport
         End If
         Dim r As Object = f
         r.CurrentUserName = m_UserName
@@ -306,8 +311,29 @@ Public Class MainForm
         End If
     End Sub
 
+    ''' <summary>A workbook of the server's OLAP reports area opens in the window of its layout and keeps its path.</summary>
+    Private Sub OpenServerReport(ByVal ReportPath As String)
+        Dim rpt As New GetOlapReport(NewWebService().GetOlapReport(ReportPath, False, GenCert("GetOlapReport")), m_AppSeparator)
+        If rpt.ReturnType <> ReturnTypes.OK Then
+            bsMessageBox(rpt.ErrorMessage, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+            Return
+        End If
+        Dim f As Object
+        If New ValtaTecOlapReportManager().DeserializeFromText(rpt.ReportXML).LayoutType = BlueSkyOlapReport.LayoutTypes.GRID Then
+            f = New GridReportForm(m_WebServiceURL, m_UserId, BlueSkyOlapReport.ConnectivityTypes.Online, BlueSkyOlapReport.InitModes.ExistingReport, BlueSkyOlapReport.BlueSkyOlapReportTypes.User)
+        Else
+            f = New PivotReportForm(m_WebServiceURL, m_UserId, BlueSkyOlapReport.ConnectivityTypes.Online, BlueSkyOlapReport.InitModes.ExistingReport, BlueSkyOlapReport.BlueSkyOlapReportTypes.User)
+        End If
+        ShowReport(f)
+        f.CurrentWorkbookPath = ReportPath
+        Dim askToRun As Boolean
+        f.LoadDocument(rpt.ReportXML, m_WebServiceURL, m_UserName, m_UserId, "", False, BlueSkyOlapReport.ConnectivityTypes.Online, askToRun)
+    End Sub
+
     Private Sub mnuSharedWorkbooks_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSharedWorkbooks.Click
-        Call New OpenSharedWorkbooks(m_WebServiceURL, m_UserName).ShowDialog()
+        Dim dlg As New OpenSharedWorkbooks(m_WebServiceURL, m_UserName)
+        dlg.ShowDialog()
+        If dlg.Status Then OpenServerReport(dlg.SelectedValue)
     End Sub
 
     Private Sub mnuOlapShares_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuOlapShares.Click
@@ -408,6 +434,39 @@ Public Class MainForm
     Private Sub mnuReportRun_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuReportRun.Click
         Dim r As Object = ActiveReport()
         If r IsNot Nothing Then r.RunReport()
+    End Sub
+
+    Private Sub mnuReportSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuReportSave.Click
+        Dim r As Object = ActiveReport()
+        If r IsNot Nothing Then SaveReport(r)
+    End Sub
+
+    ''' <summary>
+    ''' A report window's workbook goes to the server's OLAP reports area. One not yet there gets its name and place
+    ''' from the save dialog and a new id, with the signed-on user as owner; the window keeps its path for the next save.
+    ''' </summary>
+    Private Sub SaveReport(ByVal pr As Object)
+        Dim r As Object = pr
+        Dim doc As BlueSkyOlapReport = r.ReportDoc
+        Dim ws As LanreVex.LanreVexWebServices = NewWebService()
+        If String.IsNullOrEmpty(r.CurrentWorkbookPath) Then
+            Dim dlg As New BlueSkyOpenSaveForm(BlueSkyOpenSaveForm.DialogTypes.SaveDialog, m_WebServiceURL)
+            dlg.CurrentUserId = m_UserId
+            dlg.CurrentUserName = m_UserName
+            dlg.SelectedArea = BlueSkyOpenSaveForm.ServerAreas.OlapReports
+            dlg.ShowDialog()
+            If Not dlg.Status Then Return
+            r.CurrentWorkbookPath = dlg.FullPath
+            doc.ReportName = dlg.FileNameNoExtension
+            doc.ReportId = New GetUniqueId(ws.GetUniqueId(GenCert("GetUniqueId")), m_AppSeparator).UID
+            doc.Owner = m_UserName
+            doc.OwnerId = m_UserId
+        End If
+        r.SaveCurrentView()
+        doc.LayoutType = If(TypeOf pr Is GridReportForm, BlueSkyOlapReport.LayoutTypes.GRID, BlueSkyOlapReport.LayoutTypes.OLAP)
+        Dim xml As String = New ValtaTecOlapReportManager With {.ReportDocument = doc}.SerializeToText()
+        Dim res As New SaveQuery(ws.SaveOlapReport(doc.ReportId, r.CurrentWorkbookPath, xml, False, doc.ReportName, doc.ReportDescription, doc.Owner, GenCert("SaveOlapReport")), m_AppSeparator)
+        If res.ReturnType <> ReturnTypes.OK Then bsMessageBox(res.ErrorMessage, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
     End Sub
 
     Private Sub mnuReportStop_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuReportStop.Click

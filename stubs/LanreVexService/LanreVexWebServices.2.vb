@@ -263,6 +263,20 @@ Partial Public Class LanreVexWebServices
         Return DeleteDocument(QueryId, QueryPath)
     End Function
 
+    ''' <summary>A workbook saved by its owner (a user name) into the OLAP reports area.</summary>
+    <WebMethod()>
+    Public Function SaveOlapReport(ByVal ReportId As Integer, ByVal ReportPath As String, ByVal ReportXML As String, ByVal Compressed As Boolean, ByVal ReportName As String,
+                                   ByVal ReportDescription As String, ByVal Owner As String, ByVal cert As String) As String
+        Dim ownerId As Object = Scalar("SELECT USER_ID FROM USERS WHERE USER_NAME = @p0", Owner)
+        If ownerId Is Nothing Then Return Err("No user " & Owner)
+        Return SaveDocument("OLAPREPORT", ReportId, ReportPath, ReportXML, Compressed, ReportName, ReportDescription, CInt(ownerId), Now.ToString("s"))
+    End Function
+
+    <WebMethod()>
+    Public Function GetOlapReport(ByVal ReportPath As String, ByVal Compressed As Boolean, ByVal cert As String) As String
+        Return ReadDocument(ReportPath, Compressed)
+    End Function
+
     <WebMethod()>
     Public Function DeleteOlapReport(ByVal ReportId As Integer, ByVal ReportPath As String, ByVal Owner As String, ByVal cert As String) As String
         Return DeleteDocument(ReportId, ReportPath)
