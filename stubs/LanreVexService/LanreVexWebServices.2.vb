@@ -1,8 +1,9 @@
 ' Stand-in for the LanreVex web service, the explorer's methods (041 BlueSkyOpenSaveForm and the designers): the
-' document folders per area under the data folder (World, Queries, PerformanceBooks, Reports, Files, OlapReports\<owner>,
-' MSOfficeQueries\<owner>, ...), the documents' ids, owners and sources in the store, worlds and queries, shares,
-' descriptions, world versions and the KPI spreadsheet package. The program's own code does its part of the work: 041's
-' BlueSkyDirectory builds the trees, 041's SolreVio compresses, 006's VersioningGroup keeps the versions.
+' document folders per area under the data folder (World, Queries, PerformanceBooks, Reports, Files,
+' BlueSkyReports\Olap\<owner> for the OLAP reports, where the shared-workbook lists look for them, MSOfficeQueries\<owner>,
+' ...), the documents' ids, owners and sources in the store, worlds and queries, shares, descriptions, world versions and
+' the KPI spreadsheet package. The program's own code does its part of the work: 041's BlueSkyDirectory builds the
+' trees, 041's SolreVio compresses, 006's VersioningGroup keeps the versions.
 Imports System.IO.Compression
 Imports System.Web.Services
 
@@ -24,7 +25,7 @@ Partial Public Class LanreVexWebServices
 
     <WebMethod()>
     Public Function GetOlapReportsDirectoryTree(ByVal Owner As String, ByVal Compressed As Boolean, ByVal cert As String) As String
-        Return Tree(Full("OlapReports/" & Owner), Compressed)
+        Return Tree(Full("BlueSkyReports/Olap/" & Owner), Compressed)
     End Function
 
     <WebMethod()>
@@ -64,7 +65,7 @@ Partial Public Class LanreVexWebServices
 
     <WebMethod()>
     Public Function CreateFolderInOlapReports(ByVal Owner As String, ByVal BaseRelativePath As String, ByVal FolderName As String, ByVal cert As String) As String
-        Return MakeFolder("OlapReports/" & Owner & "/" & BaseRelativePath & "/" & FolderName)
+        Return MakeFolder("BlueSkyReports/Olap/" & Owner & "/" & BaseRelativePath & "/" & FolderName)
     End Function
 
     <WebMethod()>
@@ -84,7 +85,7 @@ Partial Public Class LanreVexWebServices
 
     <WebMethod()>
     Public Function RemoveFolderInOlapReports(ByVal Owner As String, ByVal RelativeFolderToRemove As String, ByVal cert As String) As String
-        Return DropFolder("OlapReports/" & Owner & "/" & RelativeFolderToRemove)
+        Return DropFolder("BlueSkyReports/Olap/" & Owner & "/" & RelativeFolderToRemove)
     End Function
 
     <WebMethod()>
@@ -350,7 +351,7 @@ Partial Public Class LanreVexWebServices
     ''' of Applications\<name> for "APP:<name>".</summary>
     <WebMethod()>
     Public Function GetMetadataDescriptions(ByVal Area As String, ByVal Owner As String, ByVal cert As String) As DataSet
-        Dim folder As String = Rel(If(Area = "OlapReports" OrElse Area = "MSOfficeQueries", Area & "/" & Owner, If(Area.StartsWith("APP:"), "Applications/" & Area.Substring(4), Area)))
+        Dim folder As String = Rel(If(Area = "OlapReports", "BlueSkyReports/Olap/" & Owner, If(Area = "MSOfficeQueries", Area & "/" & Owner, If(Area.StartsWith("APP:"), "Applications/" & Area.Substring(4), Area))))
         Return Rows("METADATA", "SELECT OBJECT_ID AS ID, NAME, DESCRIPTION, @p1 || PATH AS LOCATION FROM OBJECTS WHERE PATH LIKE @p0 || '/%' ORDER BY PATH", folder, Home())
     End Function
 

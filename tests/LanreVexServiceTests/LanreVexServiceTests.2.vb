@@ -329,7 +329,7 @@ Partial Public Class LanreVexServiceTests
         Dim ws = S.Proxy()
         Dim lena As Integer = NewUser("lena"), mona As Integer = NewUser("mona"), role As Integer = NewRole("Analysts")
         S.Exec("INSERT INTO USER_ROLES VALUES (@p0, @p1)", mona, role)
-        Dim workbook As Integer = S.AddDocument("OLAPREPORT", "/OlapReports/admin/Margins.XML", "Margins", S.AdminId)
+        Dim workbook As Integer = S.AddDocument("OLAPREPORT", "/BlueSkyReports/Olap/admin/Margins.XML", "Margins", S.AdminId)
         Dim dataset As Integer = S.AddDocument("DATASET", "/SPDatasets/admin/Margins.XML", "MarginSet", S.AdminId)
         ' Each kind the share dialog shares, by user-or-role ids, read back as the dialog lists it.
         For Each kind As String In {"Alert", "Dataset", "Editor", "Dashboard", "Widget", "ApplicationDoc"}
@@ -361,7 +361,7 @@ Partial Public Class LanreVexServiceTests
     <Fact>
     Public Sub Alerts_SavedAndReadBackOnTheirWorkbook()
         Dim ws = S.Proxy()
-        Dim workbook As Integer = S.AddDocument("OLAPREPORT", "/OlapReports/admin/LowStock.XML", "LowStock", S.AdminId)
+        Dim workbook As Integer = S.AddDocument("OLAPREPORT", "/BlueSkyReports/Olap/admin/LowStock.XML", "LowStock", S.AdminId)
         Assert.Empty(ws.GetAlertRecord(workbook, "c").Tables("ALERT").Rows)
         Assert.Equal("TRUE", S.Fields(ws.SaveAlert(workbook, "Low stock", "Below minimum", "Y", "N", "Y", 2, "Stock", "c"))(1))
         ws.SaveAlert(workbook, "Low stock", "Below reorder point", "Y", "N", "N", 3, "Stock", "c")
