@@ -22,6 +22,9 @@ Public Class ServiceFixture
     Public ReadOnly ZentavioPort As Integer
 
     Public Sub New()
+        ' The ADO.NET providers of the test's config are read before the first web-service call: after it, Mono reads
+        ' configuration through the web configuration system, which does not hold them.
+        Data.Common.DbProviderFactories.GetFactoryClasses()
         Dim source As String = AppDomain.CurrentDomain.BaseDirectory
         Do Until Directory.Exists(Path.Combine(source, "stubs", "LanreVexService"))
             source = Path.GetDirectoryName(source)
