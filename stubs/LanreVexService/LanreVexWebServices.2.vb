@@ -324,10 +324,11 @@ Partial Public Class LanreVexWebServices
 
 #Region "Shares, descriptions, recent workbooks, KPI package"
 
-    ''' <summary>The documents of a type shared with a user, by name or through a role, each once (the explorer keys them by LOCATION).</summary>
+    ''' <summary>The documents of a type shared with a user, by name or through a role, each once (the explorer keys them by
+    ''' LOCATION: the home and the document's path in the backslash form from which the shared lists cut the home's area).</summary>
     Private Function Shares(ByVal tableName As String, ByVal objectType As String, ByVal user As String, Optional ByVal appName As String = Nothing,
                             Optional ByVal idColumn As String = "ID") As DataSet
-        Return Rows(tableName, "SELECT DISTINCT O.OBJECT_ID AS " & idColumn & ", O.NAME, O.DESCRIPTION, O.GROUP_NAME, U.USER_NAME AS OWNER, @p2 || O.PATH AS LOCATION" &
+        Return Rows(tableName, "SELECT DISTINCT O.OBJECT_ID AS " & idColumn & ", O.NAME, O.DESCRIPTION, O.GROUP_NAME, U.USER_NAME AS OWNER, @p2 || REPLACE(O.PATH, '/', '\') AS LOCATION" &
             " FROM SHARES S JOIN OBJECTS O ON O.OBJECT_ID = S.OBJECT_ID LEFT JOIN USERS U ON U.USER_ID = O.OWNER_ID WHERE O.OBJECT_TYPE = @p1" &
             " AND " & SharedWithUser & " AND (@p3 IS NULL OR S.APP_NAME = @p3) ORDER BY O.NAME", user, objectType, Home(), appName)
     End Function

@@ -226,8 +226,8 @@ Partial Public Class LanreVexServiceTests
         S.Exec("INSERT INTO SHARES (OBJECT_ID, SHARED_WITH, SHARED_BY) VALUES (@p0, @p1, @p2)", dataset, "Buyers", "admin")
         S.Exec("INSERT INTO SHARES (OBJECT_ID, SHARED_WITH, SHARED_BY, APP_NAME) VALUES (@p0, @p1, @p2, @p3)", doc, "bob", "admin", "Forecast")
         S.Exec("INSERT INTO SHARES (OBJECT_ID, SHARED_WITH) VALUES (@p0, @p1)", report, "Buyers")
-        Assert.Equal({S.Home & "/BlueSkyReports/Olap/admin/Stock.XML"}, Names(ws.GetOlapReportSharesBySharedWith("bob", "c"), "OLAPREPORTSHARES", "LOCATION"))
-        Assert.Equal({S.Home & "/SPDatasets/Stock.XML"}, Names(ws.GetDatasetSharesBySharedWith("bob", "c"), "DATASETSHARES", "LOCATION"))
+        Assert.Equal({S.Home & "\BlueSkyReports\Olap\admin\Stock.XML"}, Names(ws.GetOlapReportSharesBySharedWith("bob", "c"), "OLAPREPORTSHARES", "LOCATION"))
+        Assert.Equal({S.Home & "\SPDatasets\Stock.XML"}, Names(ws.GetDatasetSharesBySharedWith("bob", "c"), "DATASETSHARES", "LOCATION"))
         Assert.Equal({"Plan"}, Names(ws.GetApplicationDocSharesBySharedWith("bob", "Forecast", "c"), "APPLICATIONDOCSHARES", "NAME"))
         Assert.Empty(Names(ws.GetApplicationDocSharesBySharedWith("bob", "Other", "c"), "APPLICATIONDOCSHARES", "NAME"))
 

@@ -55,8 +55,9 @@ Public Class ReportTests
                                     If f.GetType.Name = "DialogForm" AndAlso f.Visible Then
                                         tm.Stop()
                                         Dim owner As Object = Field(Of Object)(f, "owner")
-                                        Field(Of ComboBox)(owner, "fileNameComboBox").Text = path
-                                        Field(Of Button)(owner, "openSaveButton").PerformClick()
+                                        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+                                        CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(owner), ComboBox).Text = path
+                                        CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(owner), Button).PerformClick()
                                         Exit For
                                     End If
                                 Next
@@ -94,18 +95,21 @@ Public Class ReportTests
         Return dataset
     End Function
 
-    ''' <summary>The CR job server as a user starts it: 020's window on the service's ZENTAVIO port, Run clicked.</summary>
-    Private Function StartJobServer() As CRServer.CRServerForm
+    Private Shared m_JobServer As CRServer.CRServerForm
+
+    ''' <summary>The CR job server as a user starts it: 020's window on the service's ZENTAVIO port, Run clicked; started
+    ''' once for the class (a server stopped in the process does not start again on its port).</summary>
+    Private Sub StartJobServer()
+        If m_JobServer IsNot Nothing Then Return
         Dim ini As New CRServerInit.CR.CRServerInitFile
         ini.ConfigSettings.DefaultPort = S.ZentavioPort.ToString
         ini.ConfigSettings.AutoStart = False
         ini.WriteConfigFile()
         ini.Cleanup()
-        Dim server As New CRServer.CRServerForm
-        server.Show()
-        server.GetType.GetMethod("lblRun_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(server, {server, EventArgs.Empty})
-        Return server
-    End Function
+        m_JobServer = New CRServer.CRServerForm
+        m_JobServer.Show()
+        m_JobServer.GetType.GetMethod("lblRun_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(m_JobServer, {m_JobServer, EventArgs.Empty})
+    End Sub
 
     ''' <summary>A new report window of the menu entry given, on the sales dataset, run through the job server.</summary>
     Private Function RunNewReport(ByVal main As MainForm, ByVal entry As String) As Object
@@ -133,7 +137,7 @@ Public Class ReportTests
     ''' text, a new view becomes a tab, and the saved workbook is found in the OLAP reports area under its name and id.</summary>
     <Fact>
     Public Sub GridReport_RunsOnTheJobServerExportsAndIsSaved()
-        Dim server As CRServer.CRServerForm = StartJobServer()
+        StartJobServer()
         Dim main As MainForm = SignOn()
         Try
             Dim r As GridReportForm = DirectCast(RunNewReport(main, "mnuNewGridReport"), GridReportForm)
@@ -149,15 +153,141 @@ Public Class ReportTests
             Assert.Contains("Export has completed!", boxes.FirstOrDefault)
             Assert.Equal({"q1_REGION" & vbTab & "q1_QTY", """North""" & vbTab & "10"}, File.ReadAllLines(csv).Take(2))
 
-            SaveReport(main, "Margins")
-            Dim id As Integer = CInt(S.Fields(S.Proxy().GetOlapReportIdFromPath(S.Home & "\BlueSkyReports\Olap\admin\Margins.XML", "c"))(1))
+            Dim name As String = "Margins" & Guid.NewGuid.ToString("N")
+            SaveReport(main, name)
+            Dim id As Integer = CInt(S.Fields(S.Proxy().GetOlapReportIdFromPath(S.Home & "\BlueSkyReports\Olap\admin\" & name & ".XML", "c"))(1))
             Assert.Equal(id, r.ReportDoc.ReportId)
-            Assert.Contains("<ReportName>Margins</ReportName>", S.Fields(S.Proxy().GetOlapReport(S.Home & "\BlueSkyReports\Olap\admin\Margins.XML", False, "c"))(1))
+            Assert.Contains("<ReportName>" & name & "</ReportName>", S.Fields(S.Proxy().GetOlapReport(S.Home & "\BlueSkyReports\Olap\admin\" & name & ".XML", False, "c"))(1))
         Finally
             main.Dispose()
-            server.GetType.GetMethod("lblStop_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(server, {server, EventArgs.Empty})
-            server.Dispose()
         End Try
+    End Sub
+
+    ''' <summary>A workbook package needs a run's cache ("No cached data found" before the first run); made after the
+    ''' run with a password and without file export, it opens again only with that password, shows the run's rows and
+    ''' offers no export.</summary>
+    <Fact>
+    Public Sub WorkbookPackage_OpensOnlyWithItsPassword()
+        StartJobServer()
+        Dim main As MainForm = SignOn()
+        Try
+            Menu(main, "mnuNewGridReport")
+            Dim r As GridReportForm = DirectCast(main.ActiveMdiChild, GridReportForm)
+            r.ReportDoc.DatasetObject = SalesDataset()
+            SaveReport(main, "Stock" & Guid.NewGuid.ToString("N"))
+            Dim boxes = AnswerMessageBoxes()
+            Menu(main, "mnuReportPackage")
+            Assert.Equal({"No cached data found. Please run this Workbook first, then try again"}, boxes)
+
+            Menu(main, "mnuReportRun")
+            Assert.True(PumpUntil(Function() r.ReportDoc.DatasetResults IsNot Nothing AndAlso r.ReportDoc.DatasetResults.Rows.Count = 3, 120))
+            Dim dss As String = Path.Combine(S.Folder, "stock" & Guid.NewGuid.ToString("N") & ".dss")
+            AnswerNext(Of QueryDesigner.DSSConfigOptionsForm)(Sub(o)
+                                                    Field(Of Control)(o, "txtPassword").Text = "secret"
+                                                    Field(Of DevExpress.XtraEditors.CheckEdit)(o, "chkCanExport").Checked = False
+                                                    AnswerFileDialog(dss)
+                                                    Field(Of DevExpress.XtraEditors.SimpleButton)(o, "btnOK").PerformClick()
+                                                End Sub)
+            boxes = AnswerMessageBoxes()
+            Menu(main, "mnuReportPackage")
+            Assert.Empty(boxes)
+            Assert.True(File.Exists(dss))
+
+            boxes = AnswerMessageBoxes()
+            AnswerFileDialog(dss)
+            AnswerNext(Of QueryDesigner.DSSGetPassword)(Sub(p)
+                                              AnswerNext(Of QueryDesigner.DSSGetPassword)(Sub(p2)
+                                                                                Field(Of Control)(p2, "txtPassword").Text = "secret"
+                                                                                Field(Of DevExpress.XtraEditors.SimpleButton)(p2, "btnOK").PerformClick()
+                                                                            End Sub)
+                                              Field(Of Control)(p, "txtPassword").Text = "Secret"
+                                              Field(Of DevExpress.XtraEditors.SimpleButton)(p, "btnOK").PerformClick()
+                                          End Sub)
+            Menu(main, "mnuOpenWorkbookPackage")
+            Assert.Equal({"Invalid Password"}, boxes)
+            Dim opened As GridReportForm = DirectCast(main.ActiveMdiChild, GridReportForm)
+            Assert.NotSame(r, opened)
+            Assert.Equal(3, opened.GridView.RowCount)
+            Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Never, Field(Of DevExpress.XtraBars.BarItem)(opened, "btnExport").Visibility)
+        Finally
+            main.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>A saved workbook shared with another user from the Workbooks menu is recorded for that user and is
+    ''' listed among the workbooks shared with them.</summary>
+    <Fact>
+    Public Sub OlapShare_ListsTheWorkbookForTheUserItIsSharedWith()
+        S.Exec("INSERT INTO USERS (USER_NAME, PASSWORD) VALUES ('bob', 'x')")
+        Dim main As MainForm = SignOn()
+        Try
+            Menu(main, "mnuNewGridReport")
+            SaveReport(main, "Shared")
+            AnswerNext(Of BlueSkyOpenSaveForm)(Sub(dlg)
+                                                   PumpUntil(Function() Field(Of DevExpress.XtraTreeList.TreeList)(dlg, "DirTree").Selection.Count > 0, 30)
+                                                   Field(Of Control)(dlg, "txtFileName").Text = "Shared.XML"
+                                                   AnswerNext(Of QueryDesigner.BlueSkyOlapShares)(Sub(sh)
+                                                                                        PumpUntil(Function() Field(Of ListBox)(sh, "alAvailable").Items.Contains("bob"), 30)
+                                                                                        Field(Of ListBox)(sh, "alAvailable").SelectedItem = "bob"
+                                                                                        Field(Of DevExpress.XtraEditors.SimpleButton)(sh, "btnSelectOneR").PerformClick()
+                                                                                        Field(Of DevExpress.XtraEditors.SimpleButton)(sh, "btnOK").PerformClick()
+                                                                                    End Sub)
+                                                   Field(Of DevExpress.XtraEditors.SimpleButton)(dlg, "btnOK").PerformClick()
+                                               End Sub)
+            Menu(main, "mnuOlapShares")
+            Dim shares As DataTable = S.Proxy().GetOlapReportSharesBySharedWith("bob", "c").Tables(0)
+            Assert.Equal({"Shared"}, shares.Rows.Cast(Of DataRow).Select(Function(row) CStr(row("NAME"))))
+            Using list As New QueryDesigner.OpenSharedWorkbooks(S.Url, "bob")
+                list.Show()
+                Dim tree = Field(Of DevExpress.XtraTreeList.TreeList)(list, "FilesTree")
+                Assert.Equal("Shared", tree.Nodes(0).Nodes(0).Nodes(0).GetValue(0))
+            End Using
+        Finally
+            main.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>The alert e-mail settings are kept by the CR server and read back; a user's alert e-mail, built from the
+    ''' alert rows and the HTML templates, goes through the CR server to the SMTP server set; no user chosen is told.</summary>
+    <Fact>
+    Public Sub AlertEmail_GoesThroughTheJobServerToTheMailServer()
+        StartJobServer()
+        Dim main As MainForm = SignOn()
+        Using smtp As New SmtpSink()
+            Try
+                Dim reportId As Integer = S.AddDocument("OLAPREPORT", "/BlueSkyReports/Olap/admin/LowStock.XML", "LowStock", S.AdminId)
+                S.Exec("UPDATE USERS SET EMAIL = 'admin@example.com' WHERE USER_ID = @p0", S.AdminId)
+                S.Exec("INSERT INTO ALERT_USER_DETAIL (REPORT_ID, USER_ID, CATEGORY, CATEGORY_NAME, RECORD_COUNT, ALERT_TEXT, LAST_RAN_ON) VALUES (@p0, @p1, 1, 'Stock', '5', 'Nuts below minimum', '20261215')", reportId, S.AdminId)
+                Menu(main, "mnuAlertsConfiguration")
+                Dim f As Form = main.ActiveMdiChild
+                Assert.True(PumpUntil(Function() Field(Of TextBox)(f, "txtHeaderHTML").Text <> "", 60))
+                Field(Of TextBox)(f, "txtSMTPServer").Text = "127.0.0.1"
+                Field(Of TextBox)(f, "txtPort").Text = CStr(smtp.Port)
+                Field(Of TextBox)(f, "txtSender").Text = "alerts@example.com"
+                Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnOK").PerformClick()
+
+                Menu(main, "mnuAlertsConfiguration")
+                f = main.ActiveMdiChild
+                Assert.True(PumpUntil(Function() Field(Of TextBox)(f, "txtSMTPServer").Text = "127.0.0.1", 60))
+                Dim users = Field(Of DevExpress.XtraEditors.ComboBoxEdit)(f, "cboUsers")
+                Dim boxes = AnswerMessageBoxes()
+                users.Text = ""
+                Field(Of DevExpress.XtraTab.XtraTabControl)(f, "XtraTabControl1").SelectedTabPageIndex = 1
+                Assert.Equal({"Please enter or select a user"}, boxes)
+                users.SelectedItem = "admin"
+                AnswerNext(Of GetNameForm)(Sub(n)
+                                               Field(Of TextBox)(n, "txtName").Text = "admin@example.com"
+                                               Field(Of Button)(n, "btnOK").PerformClick()
+                                           End Sub)
+                Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnEmailThisTo").PerformClick()
+                Assert.True(PumpUntil(Function() smtp.Mails.Count > 0, 30))
+                Dim mail As String = smtp.MailTo("admin@example.com")
+                Assert.Contains("Nuts below minimum", mail)
+                Assert.Contains("From: alerts@example.com", mail)
+            Finally
+                main.Dispose()
+                End Try
+        End Using
     End Sub
 
 End Class
