@@ -1,8 +1,9 @@
 ' Stand-in for the LanreVex web service, the explorer's methods (041 BlueSkyOpenSaveForm and the designers): the
-' document folders per area under the data folder (World, Queries, PerformanceBooks, Reports, Files, OlapReports\<owner>,
-' MSOfficeQueries\<owner>, ...), the documents' ids, owners and sources in the store, worlds and queries, shares,
-' descriptions, world versions and the KPI spreadsheet package. The program's own code does its part of the work: 041's
-' BlueSkyDirectory builds the trees, 041's SolreVio compresses, 006's VersioningGroup keeps the versions.
+' document folders per area under the data folder (World, Queries, PerformanceBooks, Reports, Files,
+' BlueSkyReports\Olap\<owner> for the OLAP reports, where the shared-workbook lists look for them, MSOfficeQueries\<owner>,
+' ...), the documents' ids, owners and sources in the store, worlds and queries, shares, descriptions, world versions and
+' the KPI spreadsheet package. The program's own code does its part of the work: 041's BlueSkyDirectory builds the
+' trees, 041's SolreVio compresses, 006's VersioningGroup keeps the versions.
 Imports System.IO.Compression
 Imports System.Web.Services
 
@@ -24,7 +25,7 @@ Partial Public Class LanreVexWebServices
 
     <WebMethod()>
     Public Function GetOlapReportsDirectoryTree(ByVal Owner As String, ByVal Compressed As Boolean, ByVal cert As String) As String
-        Return Tree(Full("OlapReports/" & Owner), Compressed)
+        Return Tree(Full("BlueSkyReports/Olap/" & Owner), Compressed)
     End Function
 
     <WebMethod()>
@@ -64,7 +65,7 @@ Partial Public Class LanreVexWebServices
 
     <WebMethod()>
     Public Function CreateFolderInOlapReports(ByVal Owner As String, ByVal BaseRelativePath As String, ByVal FolderName As String, ByVal cert As String) As String
-        Return MakeFolder("OlapReports/" & Owner & "/" & BaseRelativePath & "/" & FolderName)
+        Return MakeFolder("BlueSkyReports/Olap/" & Owner & "/" & BaseRelativePath & "/" & FolderName)
     End Function
 
     <WebMethod()>
@@ -84,7 +85,7 @@ Partial Public Class LanreVexWebServices
 
     <WebMethod()>
     Public Function RemoveFolderInOlapReports(ByVal Owner As String, ByVal RelativeFolderToRemove As String, ByVal cert As String) As String
-        Return DropFolder("OlapReports/" & Owner & "/" & RelativeFolderToRemove)
+        Return DropFolder("BlueSkyReports/Olap/" & Owner & "/" & RelativeFolderToRemove)
     End Function
 
     <WebMethod()>
@@ -268,6 +269,20 @@ Partial Public Class LanreVexWebServices
         Return DeleteDocument(QueryId, QueryPath)
     End Function
 
+    ''' <summary>A workbook saved by its owner (a user name) into the OLAP reports area.</summary>
+    <WebMethod()>
+    Public Function SaveOlapReport(ByVal ReportId As Integer, ByVal ReportPath As String, ByVal ReportXML As String, ByVal Compressed As Boolean, ByVal ReportName As String,
+                                   ByVal ReportDescription As String, ByVal Owner As String, ByVal cert As String) As String
+        Dim ownerId As Object = Scalar("SELECT USER_ID FROM USERS WHERE USER_NAME = @p0", Owner)
+        If ownerId Is Nothing Then Return Err("No user " & Owner)
+        Return SaveDocument("OLAPREPORT", ReportId, ReportPath, ReportXML, Compressed, ReportName, ReportDescription, CInt(ownerId), Now.ToString("s"))
+    End Function
+
+    <WebMethod()>
+    Public Function GetOlapReport(ByVal ReportPath As String, ByVal Compressed As Boolean, ByVal cert As String) As String
+        Return ReadDocument(ReportPath, Compressed)
+    End Function
+
     <WebMethod()>
     Public Function DeleteOlapReport(ByVal ReportId As Integer, ByVal ReportPath As String, ByVal Owner As String, ByVal cert As String) As String
         Return DeleteDocument(ReportId, ReportPath)
@@ -314,10 +329,11 @@ Partial Public Class LanreVexWebServices
 
 #Region "Shares, descriptions, recent workbooks, KPI package"
 
-    ''' <summary>The documents of a type shared with a user, by name or through a role, each once (the explorer keys them by LOCATION).</summary>
+    ''' <summary>The documents of a type shared with a user, by name or through a role, each once (the explorer keys them by
+    ''' LOCATION: the home and the document's path in the backslash form from which the shared lists cut the home's area).</summary>
     Private Function Shares(ByVal tableName As String, ByVal objectType As String, ByVal user As String, Optional ByVal appName As String = Nothing,
                             Optional ByVal idColumn As String = "ID") As DataSet
-        Return Rows(tableName, "SELECT DISTINCT O.OBJECT_ID AS " & idColumn & ", O.NAME, O.DESCRIPTION, O.GROUP_NAME, U.USER_NAME AS OWNER, @p2 || O.PATH AS LOCATION" &
+        Return Rows(tableName, "SELECT DISTINCT O.OBJECT_ID AS " & idColumn & ", O.NAME, O.DESCRIPTION, O.GROUP_NAME, U.USER_NAME AS OWNER, @p2 || REPLACE(O.PATH, '/', '\') AS LOCATION" &
             " FROM SHARES S JOIN OBJECTS O ON O.OBJECT_ID = S.OBJECT_ID LEFT JOIN USERS U ON U.USER_ID = O.OWNER_ID WHERE O.OBJECT_TYPE = @p1" &
             " AND " & SharedWithUser & " AND (@p3 IS NULL OR S.APP_NAME = @p3) ORDER BY O.NAME", user, objectType, Home(), appName)
     End Function
@@ -341,7 +357,7 @@ Partial Public Class LanreVexWebServices
     ''' of Applications\<name> for "APP:<name>".</summary>
     <WebMethod()>
     Public Function GetMetadataDescriptions(ByVal Area As String, ByVal Owner As String, ByVal cert As String) As DataSet
-        Dim folder As String = Rel(If(Area = "OlapReports" OrElse Area = "MSOfficeQueries", Area & "/" & Owner, If(Area.StartsWith("APP:"), "Applications/" & Area.Substring(4), Area)))
+        Dim folder As String = Rel(If(Area = "OlapReports", "BlueSkyReports/Olap/" & Owner, If(Area = "MSOfficeQueries", Area & "/" & Owner, If(Area.StartsWith("APP:"), "Applications/" & Area.Substring(4), Area))))
         Return Rows("METADATA", "SELECT OBJECT_ID AS ID, NAME, DESCRIPTION, @p1 || PATH AS LOCATION FROM OBJECTS WHERE PATH LIKE @p0 || '/%' ORDER BY PATH", folder, Home())
     End Function
 
