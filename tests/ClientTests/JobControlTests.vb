@@ -121,4 +121,28 @@ Public Class JobControlTests
             p.Stop()
         End Try
     End Sub
+    <Fact>
+    Public Sub AppDomainPicked_ItsJobsFoldersAreBrowsed()
+        Dim name As String = NewName("Folder")
+        Directory.CreateDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SharedDomain", "Jobs", name, "Inner"))
+        Dim p As New Program
+        Try
+            p.SignOnTo(S.Port, "administrator", "manager")
+            p.Start()
+            Assert.True(Program.PumpUntil(Function() Program.[Global](Of Boolean)("ValidConnection")))
+            p.Click("VIEW_JOBCONTROL")
+            Dim jc As CRClient.JobControlForm = p.Main.MdiChildren.OfType(Of CRClient.JobControlForm).Single
+            Dim domains As ComboBox = Program.Ctl(Of ComboBox)(jc, "cboAppDomains")
+            Assert.True(Program.PumpUntil(Function() domains.Items.Contains("SharedDomain")))
+            domains.SelectedIndex = domains.FindStringExact("SharedDomain")
+            Dim tree As TreeView = Program.Ctl(Of TreeView)(jc, "JobsTree")
+            Dim folder As Func(Of TreeNode) = Function() tree.Nodes(0).Nodes.Cast(Of TreeNode).FirstOrDefault(Function(n) n.Text = name)
+            Assert.True(Program.PumpUntil(Function() tree.Nodes.Count > 0 AndAlso folder() IsNot Nothing, 30))
+            folder().Expand()                                                  ' its folders are asked of the server
+            Assert.True(Program.PumpUntil(Function() folder().Nodes.Cast(Of TreeNode).Any(Function(n) n.Text = "Inner"), 30))
+            Assert.Equal("Jobs\" & name, tree.SelectedNode.FullPath)
+        Finally
+            p.Stop()
+        End Try
+    End Sub
 End Class
