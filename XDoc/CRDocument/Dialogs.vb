@@ -178,7 +178,9 @@ Namespace CRDocument
         End Sub
 
         Private Sub LoadLayout()
-            Dim msg As New CRSimpleMessage(m_Name.Text) With {.UDF1 = m_Version.Text, .UDF2 = m_File.Text, .UDF3 = m_Domain.Text}
+            ' The server reads the layout from the folder in UDF1 and checks first that UDF2, the layout's file in it, exists.
+            Dim folder As String = If(m_File.Text.EndsWith("\"), m_File.Text, m_File.Text & "\")
+            Dim msg As New CRSimpleMessage(m_Name.Text) With {.UDF1 = folder, .UDF2 = folder & m_Name.Text & ".xml", .UDF3 = m_Domain.Text}
             m_Data = TryCast(AskServer(m_Conn, m_Wait, "ADMIN_GETFSMETADATA", msg, "PROCESSMETADATARETURN"), CRFileStructureMetaData)
             Dim t As New DataTable
             For Each c As String In {"Column", "Actual", "Type", "Size", "Decimals", "Key"}

@@ -129,4 +129,38 @@ Public Class AdminTests
             cfg.Cleanup()
         End Try
     End Sub
+    <Fact>
+    Public Sub FileStructureLayout_IsSavedInTheRepository_AndLoadedBack()
+        Dim name As String = "Layout" & Now.ToString("HHmmssfff")
+        Dim folder As String = Path.Combine(Path.GetTempPath(), name)
+        Directory.CreateDirectory(folder)
+        Dim p As New Program
+        Dim loaded As New List(Of String)
+        p.Answer("FSMetaData", Sub(f)
+                                   Dim fld As Func(Of String, Control) = Function(n) CType(f.GetType().GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Control)
+                                   fld("m_Domain").Text = "SharedDomain"
+                                   fld("m_Name").Text = name
+                                   fld("m_Version").Text = "1"
+                                   fld("m_File").Text = folder & "\"
+                                   Program.FindButton(f, "Load").PerformClick()        ' none yet: an empty layout
+                                   Dim grid As DataGridView = CType(fld("m_Grid"), DataGridView)
+                                   CType(grid.DataSource, DataTable).Rows.Add("ID", "id", "Integer", "0", "0", "True")
+                                   Program.FindButton(f, "Save").PerformClick()
+                                   CType(grid.DataSource, DataTable).Rows.Clear()
+                                   Program.FindButton(f, "Load").PerformClick()
+                                   For Each r As DataRow In CType(grid.DataSource, DataTable).Rows
+                                       loaded.Add(String.Join("|", r.ItemArray))
+                                   Next
+                                   f.Close()
+                               End Sub)
+        Try
+            Dim admin As CRClient.Admin = OpenAdmin(p)
+            Program.Raise(Program.Ctl(Of LinkLabel)(admin, "llFileStructureMetaData"), "OnLinkClicked", New LinkLabelLinkClickedEventArgs(Nothing))
+            Assert.Contains(p.Messages, Function(m) m.Contains("Saved."))
+            Assert.Equal({"ID|id|Integer|0|0|True"}, loaded)
+        Finally
+            p.Stop()
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
 End Class
