@@ -58,4 +58,38 @@ Public Class DesignTests
             p.Stop()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub StepClicked_IsEditedInThePropertiesPane_AndSavedSo()
+        Dim name As String = "Props" & Now.ToString("HHmmssfff")
+        Dim p As New Program
+        Try
+            Dim doc As CRClient.XFormDoc = p.Design(S.Port, name, "true")
+            Dim run As ExecCRObjectIcon = CType(doc.XDoc.CRObjectArray(0), ExecCRObjectIcon)
+            Dim pic As Label = Picture(doc, run)
+            Program.Raise(pic, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+            Program.Raise(pic, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+            Dim grid As DevExpress.XtraVerticalGrid.PropertyGridControl = Program.Ctl(Of DevExpress.XtraVerticalGrid.PropertyGridControl)(Program.Ctl(Of Control)(doc, "Properties"), "PropertyGrid1")
+            Assert.Same(run, grid.SelectedObject)
+            Dim root As GridItem = grid.SelectedGridItem
+            Do While root.Parent IsNot Nothing
+                root = root.Parent
+            Loop
+            Dim items As New List(Of GridItem)
+            Dim walk As Action(Of GridItem) = Sub(g)
+                                                  items.Add(g)
+                                                  For Each c As GridItem In g.GridItems
+                                                      walk(c)
+                                                  Next
+                                              End Sub
+            walk(root)
+            items.First(Function(g) g.Label = "Command").Select()
+            grid.EditingValue = "/usr/bin/env"                     ' typed in the pane's editor
+            Assert.Equal("/usr/bin/env", run.Command)
+            p.Click("FILE_SAVE")
+            Assert.Contains("/usr/bin/env", File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SharedDomain", "Jobs", name & ".xml")))
+        Finally
+            p.Stop()
+        End Try
+    End Sub
 End Class
