@@ -112,4 +112,67 @@ Partial Public Class ReportTests
         End Try
     End Sub
 
+    ''' <summary>A run workbook's report file exported into the user's local cache opens again from File, Open Local
+    ''' Cache Report (the report's cache folder, beside its CACHE.DB), in a grid window with the rows of the run.</summary>
+    <Fact>
+    Public Sub LocalCacheReport_OpensTheExportedWorkbookWithItsRows()
+        StartJobServer()
+        Dim main As MainForm = SignOn()
+        Try
+            Menu(main, "mnuNewGridReport")
+            Dim r As GridReportForm = DirectCast(main.ActiveMdiChild, GridReportForm)
+            r.ReportDoc.DatasetObject = SalesDataset()
+            Dim name As String = "Local" & Guid.NewGuid.ToString("N")
+            SaveReport(main, name)
+            Menu(main, "mnuReportRun")
+            Assert.True(PumpUntil(Function() r.GridView.RowCount = 3, 120))
+            Dim rpt As String = Path.Combine(r.ReportDoc.BuildCurrentCacheDatabasePath("admin").Replace("\", "/"), name & ".rpt")
+            AnswerFileDialog(rpt)
+            Menu(main, "mnuReportExport")
+            Assert.True(File.Exists(rpt))
+            Dim boxes = AnswerMessageBoxes()
+
+            AnswerNext(Of QueryDesigner.OpenLocalCacheReport)(Sub(dlg)
+                                                                  Dim tree = Field(Of DevExpress.XtraTreeList.TreeList)(dlg, "FilesTree")
+                                                                  Dim folder = tree.Nodes(0).Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).First(Function(n) CStr(n.GetValue(0)).StartsWith(name))
+                                                                  Dim node = folder.Nodes(0)
+                                                                  tree.SetFocusedNode(node)
+                                                                  Field(Of SimpleButton)(dlg, "btnOpen").PerformClick()
+                                                              End Sub)
+            boxes = AnswerMessageBoxes()
+            Menu(main, "mnuOpenLocalCacheReport")
+            Dim opened As GridReportForm = DirectCast(main.ActiveMdiChild, GridReportForm)
+            Assert.NotSame(r, opened)
+            Assert.True(PumpUntil(Function() opened.GridView.RowCount = 3, 60))
+            Assert.Empty(boxes)
+            Assert.Equal(name, opened.ReportDoc.ReportName)
+        Finally
+            main.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>The image snapshot (Copy Chart to Clipboard) asks chart, grid or both; the grid is captured and put
+    ''' on the clipboard with no error (Mono's clipboard keeps the image object, which the code disposes after, so
+    ''' it cannot be read back here).</summary>
+    <Fact>
+    Public Sub ImageSnapshot_PutsTheGridOnTheClipboard()
+        StartJobServer()
+        Dim main As MainForm = SignOn()
+        Try
+            Dim r As GridReportForm = DirectCast(RunNewReport(main, "mnuNewGridReport"), GridReportForm)
+            Clipboard.Clear()
+            Dim asked As Boolean
+            AnswerNext(Of QueryDesigner.ImageSnapshotQuestion)(Sub(q)
+                                                                   asked = True
+                                                                   Field(Of SimpleButton)(q, "btnGrid").PerformClick()
+                                                               End Sub)
+            Dim boxes = AnswerMessageBoxes()
+            Button(r, "btnCopyChartToClipboard").PerformClick()
+            Assert.Empty(boxes)
+            Assert.True(asked)
+        Finally
+            main.Dispose()
+        End Try
+    End Sub
+
 End Class
