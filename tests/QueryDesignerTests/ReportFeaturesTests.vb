@@ -175,4 +175,77 @@ Partial Public Class ReportTests
         End Try
     End Sub
 
+    ''' <summary>A query shared from the Excel add-in with a role is recorded for that role, and the role's users are
+    ''' told by e-mail (through the service's mail server) when the owner answers Yes.</summary>
+    <Fact>
+    Public Sub ShareDialog_SharedWithARoleTellsItsUsersByEmail()
+        Dim name As String = "Q" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim id As Integer = S.AddDocument("DATASET", "/Datasets/" & name & ".XML", name, S.AdminId)
+        Dim carol As Integer = CInt(S.Exec("INSERT INTO USERS (USER_NAME, PASSWORD, EMAIL) VALUES (@p0, 'x', @p1); SELECT last_insert_rowid()", "c" & name, "carol@example.com"))
+        Dim role As Integer = CInt(S.Exec("INSERT INTO ROLES (ROLE_NAME, OBJECT_ADMINISTRATOR, OBJECT_DESIGNER, OBJECT_USER) VALUES (@p0, 0, 0, 1); SELECT last_insert_rowid()", "r" & name))
+        S.Exec("INSERT INTO USER_ROLES VALUES (@p0, @p1)", carol, role)
+        ' FormHelpers' box closer, once another test has started it, would close the question before Session's answerer says Yes.
+        Dim closer = CType(GetType(ReportTests).Assembly.GetType("QueryDesignerTests.FormHelpers").GetField("m_Answerer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), Timer)
+        If closer IsNot Nothing Then closer.Stop()
+        Try
+            Dim messages = Answer(yes:=True)
+            Using smtp As New SmtpSink(S.SmtpPort), main As MainForm = Session.SignOn(S)
+                Dim addin As New QueryDesigner.BlueSkyOffice.BlueSkyOfficeAddInFramework(S.Url, 60000, "admin", S.Sep)
+                Assert.True(addin.Initialize())
+                AnswerNext(Of QueryDesigner.ShareObjectForm)(Sub(sf)
+                                                                 Field(Of RadioGroup)(sf, "rdoUsersRoles").SelectedIndex = 1
+                                                                 Field(Of ListBox)(sf, "alAvailable").SelectedItem = "r" & name
+                                                                 Field(Of SimpleButton)(sf, "btnSelectOneR").PerformClick()
+                                                                 Field(Of SimpleButton)(sf, "btnOK").PerformClick()
+                                                             End Sub)
+                addin.ShowShareDialog(id)
+                addin.Cleanup()
+                Assert.Equal({"Would you like to send a notification e-mail to the new user's that you've shared this Bluesky Excel Builder Query with?"}, messages)
+                Assert.Contains("r" & name, From r As Data.DataRow In S.Proxy().GetUserRolesSharedWithDataset(id, "c").Tables(0).Rows Select CStr(r("USER_ROLE_NAME")))
+                Assert.True(PumpUntil(Function() smtp.Mails.Count > 0, 30))
+                Assert.Contains("BlueSky - New Shared Bluesky Excel Builder Query: " & name, smtp.MailTo("carol@example.com"))
+            End Using
+        Finally
+            If closer IsNot Nothing Then closer.Start()
+        End Try
+    End Sub
+
+    ''' <summary>Roles given to a new performance book from its designer's Roles button are kept for the book and shown
+    ''' again as its roles when the window opens once more.</summary>
+    <Fact>
+    Public Sub RoleAssignment_TheBooksRolesFromTheDesignerAreKept()
+        Dim name As String = "B" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        S.Exec("INSERT INTO ROLES (ROLE_NAME, OBJECT_ADMINISTRATOR, OBJECT_DESIGNER, OBJECT_USER) VALUES (@p0, 0, 0, 1)", "r" & name)
+        Dim main As MainForm = SignOn()
+        Try
+            AnswerNext(Of QueryDesigner.NewPerformanceBook)(Sub(dlg)
+                                                                Field(Of TextBox)(dlg, "txtName").Text = name
+                                                                Field(Of Button)(dlg, "btnOK").PerformClick()
+                                                            End Sub)
+            Menu(main, "mnuNewBook")
+            Dim d As QueryDesigner.PerformanceBookDesigner = Nothing
+            Assert.True(PumpUntil(Function()
+                                      d = main.MdiChildren.OfType(Of QueryDesigner.PerformanceBookDesigner).FirstOrDefault
+                                      Return d IsNot Nothing
+                                  End Function, 30))
+            Dim boxes = AnswerMessageBoxes()
+            AnswerNext(Of NorteVo.RoleAssignment)(Sub(ra)
+                                                      Field(Of ListBox)(ra, "alRoles").SelectedItem = "r" & name
+                                                      Field(Of SimpleButton)(ra, "btnSelectOneR").PerformClick()
+                                                      Field(Of SimpleButton)(ra, "btnOK").PerformClick()
+                                                  End Sub)
+            Field(Of ToolStripButton)(d, "btnRoles").PerformClick()
+            Dim kept As New List(Of String)
+            AnswerNext(Of NorteVo.RoleAssignment)(Sub(ra)
+                                                      kept.AddRange(Field(Of ListBox)(ra, "slRoles").Items.Cast(Of String))
+                                                      Field(Of SimpleButton)(ra, "btnCancel").PerformClick()
+                                                  End Sub)
+            Field(Of ToolStripButton)(d, "btnRoles").PerformClick()
+            Assert.Empty(boxes)
+            Assert.Equal({"r" & name}, kept)
+        Finally
+            main.Dispose()
+        End Try
+    End Sub
+
 End Class
