@@ -248,4 +248,35 @@ Partial Public Class ReportTests
         End Try
     End Sub
 
+    ''' <summary>Summary Variation (the pivot grid's cell menu; the grid report has none) adds a data field over the
+    ''' focused cell's field that shows each column's change from the one before, under the caption given.</summary>
+    <Fact>
+    Public Sub PivotReport_SummaryVariationAddsTheChangeFromTheColumnBefore()
+        StartJobServer()
+        Dim main As MainForm = SignOn()
+        Try
+            Dim r As PivotReportForm = DirectCast(RunNewReport(main, "mnuNewPivotReport"), PivotReportForm)
+            Dim grd = Field(Of DevExpress.XtraPivotGrid.PivotGridControl)(r, "grd")
+            Dim fieldOf = Function(n As String) grd.Fields.Cast(Of DevExpress.XtraPivotGrid.PivotGridField).First(Function(f) f.FieldName = n)
+            fieldOf("q1_REGION").Area = DevExpress.XtraPivotGrid.PivotArea.ColumnArea
+            fieldOf("q1_QTY").Area = DevExpress.XtraPivotGrid.PivotArea.DataArea
+            grd.Cells.FocusedCell = New Drawing.Point(0, 0)
+            Dim boxes = AnswerMessageBoxes()
+            AnswerNext(Of QueryDesigner.BlueSkyOlapReportSummaryVariation)(Sub(t)
+                                                                                Field(Of Control)(t, "txtHeaderCaption").Text = "Change"
+                                                                                Field(Of ComboBoxEdit)(t, "cboCalculationType").SelectedIndex = 1
+                                                                                Field(Of SimpleButton)(t, "btnOK").PerformClick()
+                                                                            End Sub)
+            Field(Of ToolStripMenuItem)(r, "mnuSummaryVariation").PerformClick()
+            Assert.Empty(boxes)
+            Dim change = grd.Fields.Cast(Of DevExpress.XtraPivotGrid.PivotGridField).Last
+            Assert.Equal("Change", change.Caption)
+            Assert.Equal(DevExpress.Data.PivotGrid.PivotSummaryDisplayType.AbsoluteVariation, change.SummaryDisplayType)
+            Dim changes = Enumerable.Range(0, grd.Cells.ColumnCount).Select(Function(x) grd.Cells.GetCellInfo(x, 0)).Where(Function(c) c.DataField Is change)
+            Assert.Equal({"", "-3", "-4"}, changes.Take(3).Select(Function(c) c.DisplayText))
+        Finally
+            main.Dispose()
+        End Try
+    End Sub
+
 End Class
