@@ -585,6 +585,7 @@ Public Class MainForm
             doc.OwnerId = m_UserId
         End If
         r.SaveCurrentView()
+        r.SyncronizeStickyNotes()
         doc.LayoutType = If(TypeOf pr Is GridReportForm, BlueSkyOlapReport.LayoutTypes.GRID, BlueSkyOlapReport.LayoutTypes.OLAP)
         Dim xml As String = New ValtaTecOlapReportManager With {.ReportDocument = doc}.SerializeToText()
         Dim res As New SaveQuery(ws.SaveOlapReport(doc.ReportId, r.CurrentWorkbookPath, xml, False, doc.ReportName, doc.ReportDescription, doc.Owner, GenCert("SaveOlapReport")), m_AppSeparator)

@@ -881,11 +881,19 @@ Namespace Controls
         Private Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
 
         ''' <summary>
-        ''' Win32 caret hiding is cumulative: each HideCaret must be matched by a ShowCaret before
-        ''' the caret appears again.
+        ''' The caret calls in Windows Forms terms (user32 is not to be had): a text box shows its caret
+        ''' while it has the focus, so the caret is hidden by moving the focus from the box to the note.
         ''' </summary>
-        Public Declare Auto Function HideCaret Lib "user32.dll" (ByVal hwnd As IntPtr) As Integer
-        Public Declare Auto Function ShowCaret Lib "user32.dll" (ByVal hwnd As IntPtr) As Integer
+        Public Shared Function HideCaret(ByVal hwnd As IntPtr) As Integer
+            Dim box As Control = Control.FromHandle(hwnd)
+            If box Is Nothing OrElse Not box.Focused Then Return 0
+            box.Parent.Focus()
+            Return 1
+        End Function
+        Public Shared Function ShowCaret(ByVal hwnd As IntPtr) As Integer
+            Dim box As Control = Control.FromHandle(hwnd)
+            Return If(box IsNot Nothing AndAlso box.Focused, 1, 0)
+        End Function
 
     End Class
 End Namespace
