@@ -22,9 +22,12 @@ Partial Public Class LanreVexWebServices
         Return PathReply(WorldId)
     End Function
 
+    ''' <summary>Parsers.GetQueryPath: the query's path in the form from which the books cut the home's Queries\ folder.</summary>
     <WebMethod()>
     Public Function GetQueryPath(ByVal QueryId As Integer, ByVal cert As String) As String
-        Return PathReply(QueryId)
+        Dim docPath As String = ObjectPath(QueryId)
+        If docPath Is Nothing Then Return Err("No document with id " & QueryId)
+        Return Ok(Shown(docPath))
     End Function
 
     <WebMethod()>
@@ -39,7 +42,7 @@ Partial Public Class LanreVexWebServices
         Dim dt As DataTable = Rows("SOURCE", "SELECT Q.SOURCE_ID, S.PATH, Q.SOURCE_TYPE FROM OBJECTS Q JOIN OBJECTS S ON S.OBJECT_ID = Q.SOURCE_ID" &
             " WHERE Q.OBJECT_ID = @p0 AND Q.OBJECT_TYPE = 'QUERY'", QueryId).Tables(0)
         If dt.Rows.Count = 0 Then Return Err("No query with id " & QueryId & " on a recorded source")
-        Return Ok(CStr(dt.Rows(0)(0)), Full(CStr(dt.Rows(0)(1))), CStr(dt.Rows(0)(2)))
+        Return Ok(CStr(dt.Rows(0)(0)), Shown(CStr(dt.Rows(0)(1))), CStr(dt.Rows(0)(2)))
     End Function
 
 #End Region

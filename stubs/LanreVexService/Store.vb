@@ -97,6 +97,12 @@ Friend Module Store
         Return resolved
     End Function
 
+    ''' <summary>A document's full path in the form from which the callers cut the home's folders: the home, then the
+    ''' path relative to it in backslash form ("/srv/App_Data\Queries\A.XML": GetBlueSkyHomes' home and "\Queries\").</summary>
+    Public Function Shown(ByVal anyPath As String) As String
+        Return Home() & Rel(anyPath).Replace("/", "\")
+    End Function
+
     Public Function Hash(ByVal password As String) As String
         Using sha As SHA256 = SHA256.Create()
             Return Convert.ToBase64String(sha.ComputeHash(Text.Encoding.UTF8.GetBytes(password)))

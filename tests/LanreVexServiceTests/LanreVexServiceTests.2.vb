@@ -71,9 +71,9 @@ Partial Public Class LanreVexServiceTests
         Dim query As Integer = SaveQueryOn(world, "PlantOutput")
         Dim worldPath As String = New Parsers.GetWorldPath(ws.GetWorldPath(world, "c"), S.Sep).WorldPath
         Assert.Equal(S.Home & "/World/Floor.XML", worldPath)
-        Assert.Equal(S.Home & "/Queries/PlantOutput.XML", New Parsers.GetQueryPath(ws.GetQueryPath(query, "c"), S.Sep).QueryPath)
+        Assert.Equal(S.Home & "\Queries\PlantOutput.XML", New Parsers.GetQueryPath(ws.GetQueryPath(query, "c"), S.Sep).QueryPath)
         Dim source As New Parsers.GetSourceFromQuery(ws.GetSourceFromQuery(query, "c"), S.Sep)
-        Assert.Equal({worldPath, "WORLD"}, {source.SourcePath, source.SourceType})
+        Assert.Equal({S.Home & "\World\Floor.XML", "WORLD"}, {source.SourcePath, source.SourceType})
         Assert.Equal(worldPath, ws.GetWorldRecord(world, "c").Tables("WORLD").Rows(0)("LOCATION"))
         Dim rows As DataTable = ws.RunQueryViaWorld(world, "SELECT LINE, QTY FROM OUTPUT ORDER BY LINE", 60, "c").Tables(0)
         Assert.Equal({"A:5", "B:7"}, From r As DataRow In rows.Rows Select r("LINE") & ":" & r("QTY"))

@@ -114,9 +114,9 @@ Public Class BooksTests
         Assert.Equal({"Please select a Query", "Information Object already exists in this quadrant.  To change this object, simply double-click it and modify it in the Wizard."}, messages)
     End Sub
 
-    <Fact>
-    Public Sub QuadrantWizard_AnExistingQueryPickedRunsIntoTheBooksDataFileAndNoRunNoNextPage()
-        ' A world on PostgreSQL and a query of its customers' names and order quantities, saved on the server.
+    ''' <summary>A world on PostgreSQL and a query of its customers' names and order quantities saved on the server, and
+    ''' a signed-on user's new book with a tab and a report: runs the body with the query's name, then drops the tables.</summary>
+    Private Sub WithQueryAndBook(ByVal body As Action(Of String, MainForm, PerformanceBookDesigner))
         Dim name As String = WorldsQueriesDatasetsTests.Unique().ToLower
         WorldsQueriesDatasetsTests.OnPostgreSQL(String.Format(WorldsQueriesDatasetsTests.Tables & "; " & WorldsQueriesDatasetsTests.Rows, name))
         Try
@@ -127,8 +127,6 @@ Public Class BooksTests
             query.SelectedTree.Nodes.Add(WorldsQueriesDatasetsTests.QueryField(world, 0, "name", "GROUP"))
             query.SelectedTree.Nodes.Add(WorldsQueriesDatasetsTests.QueryField(world, 1, "qty", "GROUP"))
             S.Proxy().SaveQuery(query.Id, world.Id, "WORLD", S.Home & "\Queries\" & name & ".XML", query.SerializeToXMLText, False, name, "", S.AdminId, "", "c")
-
-            Dim messages = Answer()
             Using m = SignOn(S)
                 NewBook(m, "Pies" & name)
                 Dim d As PerformanceBookDesigner = Nothing
@@ -137,39 +135,98 @@ Public Class BooksTests
                               Return d IsNot Nothing
                           End Function, 30)
                 AddTabAndReport(m, d, "Pie" & name)
-                ' The empty top left quadrant double-clicked: the wizard opens the existing query picked among the
-                ' queries, saves it and runs it into the books' data file.
-                Dim written As String = Nothing, stayed As Boolean
-                AnswerNext(Of PerformanceBookQuadrantWizard)(
-                    Sub(w)
-                        Dim wiz = Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1")
-                        Field(Of DevExpress.XtraEditors.RadioGroup)(w, "rdoNewOrExistingQuery").SelectedIndex = 2
-                        PickFile(name, Sub() Return)
-                        Field(Of DevExpress.XtraEditors.SimpleButton)(w, "btnSelectQueryFirstPage").PerformClick()
-                        wiz.Next()
-                        wiz.Next()
-                        ' Not run yet: the save page keeps the wizard.
-                        Dim save As VIS.Gui.Wizard.WizardPage = wiz.Page
-                        wiz.Next()
-                        stayed = wiz.Page Is save
-                        AnswerNext(Of NoteAndAskMaxTimeout)(Sub(t) Field(Of DevExpress.XtraEditors.SimpleButton)(t, "btnOkButton").PerformClick())
-                        Field(Of DevExpress.XtraEditors.SimpleButton)(w, "btnRunQueryAndGenerate").PerformClick()
-                        written = Field(Of Control)(w, "lblQueryBuildStatus").Text
-                        wiz.Cancel()
-                    End Sub)
-                Dim quadrant = Field(Of Panel)(d, "pTopLeft").Controls.OfType(Of QuadrantObject).Single
-                Raise(Field(Of Control)(quadrant, "TextBox"), "OnDoubleClick")
-                Assert.Equal("Written: 4", written)
-                Assert.True(stayed)
+                body(name, m, d)
             End Using
-            Assert.Equal({"No data.  Please make sure your query is correct, and click the Run the query and Generate the output file button"}, messages)
-            Dim file As String = S.Home & "/PerformanceBooks/DataSets/" & name & ".XML"
-            Dim data As DataSet = New QueryDesigner.Documents.QueryDocumentManager().DataSetFromPerformanceBookDataFile(
-                S.Proxy().ReadFromTextFile(file, "ISO-8859-1", "c"), S.Proxy().ReadFromTextFile(file.ToUpper.Replace(".XML", ".XSD"), "ISO-8859-1", "c"))
-            Assert.Equal({"Acme:2", "Acme:5", "Bolt:7", "Cog:1"}, From r As DataRow In data.Tables(0).Rows Select v = r(0) & ":" & r(1) Order By v)
         Finally
             WorldsQueriesDatasetsTests.OnPostgreSQL(String.Format("DROP TABLE {0}O; DROP TABLE {0}C", name))
         End Try
+    End Sub
+
+    ''' <summary>In the quadrant wizard, the existing query of that name picked among the queries, and the wizard on to
+    ''' its save page.</summary>
+    Private Shared Sub PickQuery(ByVal w As PerformanceBookQuadrantWizard, ByVal name As String)
+        Field(Of DevExpress.XtraEditors.RadioGroup)(w, "rdoNewOrExistingQuery").SelectedIndex = 2
+        PickFile(name, Sub() Return)
+        Field(Of DevExpress.XtraEditors.SimpleButton)(w, "btnSelectQueryFirstPage").PerformClick()
+        Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1").Next()
+        Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1").Next()
+    End Sub
+
+    ''' <summary>The query run into the books' data file from the wizard's save page; gives back the run's status line.</summary>
+    Private Shared Function RunQuery(ByVal w As PerformanceBookQuadrantWizard) As String
+        AnswerNext(Of NoteAndAskMaxTimeout)(Sub(t) Field(Of DevExpress.XtraEditors.SimpleButton)(t, "btnOkButton").PerformClick())
+        Field(Of DevExpress.XtraEditors.SimpleButton)(w, "btnRunQueryAndGenerate").PerformClick()
+        Return Field(Of Control)(w, "lblQueryBuildStatus").Text
+    End Function
+
+    ''' <summary>The report's top left quadrant double-clicked and its wizard answered.</summary>
+    Private Shared Function OpenWizard(ByVal d As PerformanceBookDesigner, ByVal answer As Action(Of PerformanceBookQuadrantWizard)) As QuadrantObject
+        AnswerNext(answer)
+        Dim quadrant = Field(Of Panel)(d, "pTopLeft").Controls.OfType(Of QuadrantObject).Single
+        Raise(Field(Of Control)(quadrant, "TextBox"), "OnDoubleClick")
+        Return quadrant
+    End Function
+
+    ''' <summary>The top left quadrant made a pie of the query's quantities by name through its wizard.</summary>
+    Private Shared Function FillQuadrant(ByVal d As PerformanceBookDesigner, ByVal name As String) As QuadrantObject
+        Return OpenWizard(d, Sub(w)
+                                 Dim wiz = Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1")
+                                 PickQuery(w, name)
+                                 RunQuery(w)
+                                 wiz.Next()
+                                 Dim columns As DataColumnCollection = w.QuadrantComponent.ObjectData.Columns
+                                 Field(Of Control)(w, "txtXAxis").Text = columns(0).ColumnName
+                                 Field(Of Control)(w, "txtYAxis").Text = columns(1).ColumnName
+                                 Do While w.Visible
+                                     wiz.Next()
+                                 Loop
+                             End Sub)
+    End Function
+
+    ''' <summary>The rows a quadrant's grid shows, as name:quantity.</summary>
+    Private Shared Function Shown(ByVal quadrant As QuadrantObject) As IEnumerable(Of String)
+        Dim rows = DirectCast(Field(Of DataGridView)(quadrant, "Grid").DataSource, DataTable)
+        Return From r As DataRow In rows.Rows Select v = CStr(r(0) & ":" & r(1)) Order By v
+    End Function
+
+    <Fact>
+    Public Sub QuadrantWizard_AnExistingQueryPickedRunsIntoTheBooksDataFileAndNoRunNoNextPage()
+        Dim messages = Answer()
+        WithQueryAndBook(
+            Sub(name, m, d)
+                ' The empty top left quadrant double-clicked: the wizard opens the existing query picked among the
+                ' queries, saves it and runs it into the books' data file.
+                Dim written As String = Nothing, stayed As Boolean
+                OpenWizard(d, Sub(w)
+                                  Dim wiz = Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1")
+                                  PickQuery(w, name)
+                                  ' Not run yet: the save page keeps the wizard.
+                                  Dim save As VIS.Gui.Wizard.WizardPage = wiz.Page
+                                  wiz.Next()
+                                  stayed = wiz.Page Is save
+                                  written = RunQuery(w)
+                                  wiz.Cancel()
+                              End Sub)
+                Assert.Equal("Written: 4", written)
+                Assert.True(stayed)
+                Dim file As String = S.Home & "/PerformanceBooks/DataSets/" & name & ".XML"
+                Dim data As DataSet = New QueryDesigner.Documents.QueryDocumentManager().DataSetFromPerformanceBookDataFile(
+                    S.Proxy().ReadFromTextFile(file, "ISO-8859-1", "c"), S.Proxy().ReadFromTextFile(file.ToUpper.Replace(".XML", ".XSD"), "ISO-8859-1", "c"))
+                Assert.Equal({"Acme:2", "Acme:5", "Bolt:7", "Cog:1"}, From r As DataRow In data.Tables(0).Rows Select v = r(0) & ":" & r(1) Order By v)
+            End Sub)
+        Assert.Equal({"No data.  Please make sure your query is correct, and click the Run the query and Generate the output file button"}, messages)
+    End Sub
+
+    <Fact>
+    Public Sub Quadrant_TheWizardFinishedFillsItFromTheBooksDataFile()
+        Dim messages = Answer()
+        WithQueryAndBook(
+            Sub(name, m, d)
+                Dim quadrant = FillQuadrant(d, name)
+                Assert.Equal({"Acme:2", "Acme:5", "Bolt:7", "Cog:1"}, Shown(quadrant))
+                Assert.Equal("pie", quadrant.Quadrant.chart.chartType)
+            End Sub)
+        Assert.Empty(messages)
     End Sub
 
     <Fact>
