@@ -230,6 +230,137 @@ Public Class BooksTests
     End Sub
 
     <Fact>
+    Public Sub Quadrant_ZoomShowsItsRowsInAWindowOfItsOwn()
+        WithQueryAndBook(
+            Sub(name, m, d)
+                Dim quadrant = FillQuadrant(d, name)
+                Raise(Field(Of Control)(quadrant, "btnZoom"), "OnClick")
+                Dim zoom = Application.OpenForms.OfType(Of PerformanceBookQuadrantZoom).Single
+                Try
+                    Dim zoomed = Field(Of Panel)(zoom, "pnlControl").Controls.OfType(Of QuadrantObject).Single
+                    Assert.NotSame(quadrant, zoomed)
+                    Assert.Equal({"Acme:2", "Acme:5", "Bolt:7", "Cog:1"}, Shown(zoomed))
+                Finally
+                    zoom.Close()
+                End Try
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Quadrant_PropertiesShowItsQueryAndWorldUnderTheHomeAndRetitleIt()
+        Dim messages = Answer()
+        WithQueryAndBook(
+            Sub(name, m, d)
+                Dim quadrant = FillQuadrant(d, name)
+                Dim query As String = Nothing, world As String = Nothing
+                AnswerNext(Of QuadrantProperties)(
+                    Sub(f)
+                        query = Field(Of Label)(f, "lblMainQueryValue").Text
+                        world = Field(Of Label)(f, "lblMainQueryWorldValue").Text
+                        Field(Of TextBox)(f, "txtTitle").Text = "Orders by customer"
+                        Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnOK").PerformClick()
+                    End Sub)
+                Field(Of ToolStripMenuItem)(quadrant, "PropertiesToolStripMenuItem").PerformClick()
+                Assert.Equal({"Queries\" & name & ".XML", "World\" & name & ".XML"}, {query, world})
+                Assert.Equal("Orders by customer", quadrant.Quadrant.title.label)
+            End Sub)
+        Assert.Empty(messages)
+    End Sub
+
+    <Fact>
+    Public Sub FieldFormats_AFieldMadeNumericIsSavedWithTheReportAndItsHeaderShown()
+        WithQueryAndBook(
+            Sub(name, m, d)
+                Dim quadrant = FillQuadrant(d, name)
+                Dim qty As String = quadrant.ObjectData.Columns(1).ColumnName
+                AnswerNext(Of PerformanceBooksFieldFormats)(
+                    Sub(f)
+                        Dim fields = Field(Of ListBox)(f, "lstFields")
+                        fields.SelectedIndex = fields.Items.IndexOf(qty)
+                        Field(Of ComboBox)(f, "DataType").Text = "numeric"
+                        Field(Of NumericUpDown)(f, "Precision").Value = 2
+                        Field(Of TextBox)(f, "ColumnHeader").Text = "Quantity"
+                        Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnOK").PerformClick()
+                    End Sub)
+                Field(Of ToolStripItem)(d, "btnDataFormats").PerformClick()
+                Dim titles As New List(Of String)
+                For Each c As PBLib.ELDENIA.PerformanceBooks.Reports.dataColumn In quadrant.Quadrant.dataGrid
+                    titles.Add(c.fieldName & " " & c.title)
+                Next
+                Assert.Contains(qty & " Quantity", titles)
+                Field(Of ToolStripMenuItem)(m, "mnuSaveBook").PerformClick()
+                Dim report As DataRow = S.Proxy().GetPerformanceBookReports("c").Tables(0).Select("RPT_NAME = 'Pie" & name & "'").Single
+                Dim saved As New PBLib.ELDENIA.PerformanceBooks.PBReport
+                saved.DeserializeFromText(New NorteVo.Parsers.GetPerformanceBookReport(S.Proxy().ReadPerformanceBookReportFile(CInt(report("RPT_ID")), "c"), S.Sep).ReportXML)
+                Dim formats As New List(Of String)
+                For Each c As PBLib.ELDENIA.PerformanceBooks.Reports.column In saved.Document.format
+                    formats.Add(c.field & " " & c.dataType & " " & c.precision)
+                Next
+                Assert.Equal({qty & " numeric 2"}, formats)
+            End Sub)
+    End Sub
+
+    ''' <summary>The quadrant's own filter list made from the query's first field through the drop-down wizard, Bolt
+    ''' picked as its default.</summary>
+    Private Shared Sub AddFilterList(ByVal quadrant As QuadrantObject, ByVal name As String)
+        AnswerNext(Of PerformanceBookQuadrantWizard)(
+            Sub(w)
+                Dim wiz = Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1")
+                Field(Of DevExpress.XtraEditors.RadioGroup)(w, "rdoNewOrExistingQuery").SelectedIndex = 2
+                PickFile(name, Sub() Return)
+                Field(Of DevExpress.XtraEditors.SimpleButton)(w, "btnSelectQueryFirstPage").PerformClick()
+                wiz.Next()
+                AnswerNext(Of NoteAndAskMaxTimeout)(Sub(t) Field(Of DevExpress.XtraEditors.SimpleButton)(t, "btnOkButton").PerformClick())
+                wiz.Next()
+                Field(Of ComboBox)(w, "cboDropDownList").SelectedItem = "Bolt"
+                Do While w.Visible
+                    wiz.Next()
+                Loop
+            End Sub)
+        Raise(Field(Of Control)(quadrant, "btnConfigDropDown"), "OnClick")
+    End Sub
+
+    <Fact>
+    Public Sub Filters_TheQuadrantsFilterListShowsTheRowsOfThePickedValue()
+        Dim messages = Answer()
+        WithQueryAndBook(
+            Sub(name, m, d)
+                Dim quadrant = FillQuadrant(d, name)
+                AddFilterList(quadrant, name)
+                Dim list = Field(Of DevExpress.XtraEditors.ComboBoxEdit)(quadrant, "ChartFilterList")
+                Assert.Equal({"Bolt:7"}, Shown(quadrant))
+                list.SelectedIndex = list.Properties.Items.IndexOf("Cog")
+                Assert.Equal({"Cog:1"}, Shown(quadrant))
+            End Sub)
+        Assert.Empty(messages)
+    End Sub
+
+    <Fact>
+    Public Sub ProducersConsumers_AQuadrantThatNoLongerConsumesItsFilterListShowsAllItsRows()
+        Dim messages = Answer()
+        WithQueryAndBook(
+            Sub(name, m, d)
+                Dim quadrant = FillQuadrant(d, name)
+                ' No filter list yet: nothing produces events.
+                Raise(Field(Of Control)(quadrant, "btnConfigureEvents"), "OnClick")
+                AddFilterList(quadrant, name)
+                Dim offered As String = Nothing
+                AnswerNext(Of PerformanceBooksProducersConsumers)(
+                    Sub(f)
+                        offered = String.Join(",", f.Consumers.Rows(0).ItemArray)
+                        f.Consumers.Rows(0)("CONSUME") = False
+                        Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnOK").PerformClick()
+                    End Sub)
+                Raise(Field(Of Control)(quadrant, "btnConfigureEvents"), "OnClick")
+                Assert.Equal(quadrant.ObjectData.Columns(0).ColumnName & ",True,Bolt", offered)
+                Assert.Equal(0, quadrant.Consumers.Count)
+                Assert.Equal({"Acme:2", "Acme:5", "Bolt:7", "Cog:1"}, Shown(quadrant))
+            End Sub)
+        Assert.Single(messages)
+        Assert.StartsWith("There are currently no Information Objects configured to produce events.", messages(0))
+    End Sub
+
+    <Fact>
     Public Sub Designer_PropertiesRenameTheBookAndPickedProfilesAreItsFilters()
         Dim profile As String = "East" & Guid.NewGuid.ToString("N").Substring(0, 6)
         S.Exec("INSERT INTO PROFILES (PROFILE_NAME, WORLD_ID, COLUMN_NAME, OPERATOR, VALUE1) VALUES (@p0, 1, 'REGION', '=', 'EAST')", profile)
