@@ -361,6 +361,21 @@ Public Class BooksTests
     End Sub
 
     <Fact>
+    Public Sub ColorPicker_ThePickedPieColoursPaintTheFilledQuadrant()
+        WithQueryAndBook(
+            Sub(name, m, d)
+                Dim quadrant = FillQuadrant(d, name)
+                AnswerNext(Of PerformanceBookColorPicker)(
+                    Sub(f)
+                        f.cPieColorTo1 = "#00FF00"
+                        Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnOK").PerformClick()
+                    End Sub)
+                Field(Of ToolStripItem)(d, "btnDefineReportColors").PerformClick()
+                Assert.Equal(Drawing.Color.FromArgb(0, 255, 0).ToArgb, quadrant.ChartControl.PaletteRepository("BlueSkyDefault").Item(0).Color.ToArgb)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Designer_PropertiesRenameTheBookAndPickedProfilesAreItsFilters()
         Dim profile As String = "East" & Guid.NewGuid.ToString("N").Substring(0, 6)
         S.Exec("INSERT INTO PROFILES (PROFILE_NAME, WORLD_ID, COLUMN_NAME, OPERATOR, VALUE1) VALUES (@p0, 1, 'REGION', '=', 'EAST')", profile)
