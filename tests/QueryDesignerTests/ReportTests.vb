@@ -247,6 +247,42 @@ Public Class ReportTests
         End Try
     End Sub
 
+    ''' <summary>A pivot report's field, filtered to two of its values: its header menu's Create Custom Group opens the
+    ''' groups editor on those values, where a group column is added.</summary>
+    <Fact>
+    Public Sub GroupsEditor_OpensFromAPivotFieldsMenuOnItsValues()
+        StartJobServer()
+        Dim main As MainForm = SignOn()
+        Try
+            Dim r As PivotReportForm = DirectCast(RunNewReport(main, "mnuNewPivotReport"), PivotReportForm)
+            Dim region = Field(Of DevExpress.XtraPivotGrid.PivotGridControl)(r, "grd").Fields.Cast(Of DevExpress.XtraPivotGrid.PivotGridField).First(Function(f) f.FieldName.EndsWith("REGION"))
+            region.FilterValues.ValuesIncluded = {"North", "West"}
+            Dim menu As New DevExpress.Utils.Menu.DXPopupMenu
+            Dim args = Activator.CreateInstance(GetType(DevExpress.XtraPivotGrid.PivotGridMenuEventArgs), BindingFlags.Instance Or BindingFlags.NonPublic, Nothing,
+                                                {DevExpress.XtraPivotGrid.PivotGridMenuType.Header, menu, region, Nothing}, Nothing)
+            r.GetType.GetMethod("grd_ShowMenu", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(r, {r, args})
+            Dim keys As String() = Nothing, added As String = Nothing
+            AnswerNext(Of QueryDesigner.GroupsEditor)(
+                Sub(g)
+                    PumpUntil(Function() Field(Of DevExpress.XtraGrid.GridControl)(g, "grd").DataSource IsNot Nothing, 30)
+                    keys = DirectCast(Field(Of DevExpress.XtraGrid.GridControl)(g, "grd").DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(row) CStr(row("KEY_VALUE"))).ToArray
+                    AnswerNext(Of QueryDesigner.GroupsAddColumnDialog)(
+                        Sub(d)
+                            Field(Of Control)(d, "txtColumnName").Text = "Zone"
+                            Field(Of DevExpress.XtraEditors.SimpleButton)(d, "btnOK").PerformClick()
+                        End Sub)
+                    Field(Of DevExpress.XtraEditors.SimpleButton)(g, "btnAddColumn").PerformClick()
+                    added = Field(Of DevExpress.XtraGrid.Views.Grid.GridView)(g, "GridView1").Columns("GROUP1_VALUE").Caption
+                    Field(Of DevExpress.XtraEditors.SimpleButton)(g, "btnOK").PerformClick()
+                End Sub)
+            menu.Items.Cast(Of DevExpress.Utils.Menu.DXMenuItem).Single(Function(i) i.Caption = "Create Custom Group").PerformClick()
+            Assert.Equal({"North", "West"}, keys)
+            Assert.Equal("Zone", added)
+        Finally
+            main.Dispose()
+        End Try
+    End Sub
+
     ''' <summary>The alert e-mail settings are kept by the CR server and read back; a user's alert e-mail, built from the
     ''' alert rows and the HTML templates, goes through the CR server to the SMTP server set; no user chosen is told.</summary>
     <Fact>

@@ -577,6 +577,10 @@ Partial Public Class PivotReportForm
             item.BeginGroup = True
             popupMenu.Items.Add(item)
 
+            item = New DXMenuItem("Create Custom Group", AddressOf CreateCustomGroup_Click)
+            item.Tag = e
+            popupMenu.Items.Add(item)
+
             If showFunctionMenu Then
 
                 item = New DXMenuItem("Edit Function", AddressOf EditFunctionMenuItem)
