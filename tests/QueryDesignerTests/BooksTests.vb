@@ -167,7 +167,7 @@ Public Class BooksTests
         Return quadrant
     End Function
 
-    ''' <summary>The top left quadrant made a pie of the query's quantities by name through its wizard.</summary>
+    ''' <summary>The top left quadrant made a pie chart of the query's quantities by name through its wizard.</summary>
     Private Shared Function FillQuadrant(ByVal d As PerformanceBookDesigner, ByVal name As String) As QuadrantObject
         Return OpenWizard(d, Sub(w)
                                  Dim wiz = Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1")
@@ -175,8 +175,11 @@ Public Class BooksTests
                                  RunQuery(w)
                                  wiz.Next()
                                  Dim columns As DataColumnCollection = w.QuadrantComponent.ObjectData.Columns
-                                 Field(Of Control)(w, "txtXAxis").Text = columns(0).ColumnName
-                                 Field(Of Control)(w, "txtYAxis").Text = columns(1).ColumnName
+                                 For Each axis In {"txtXAxis", "txtYAxis"}
+                                     Field(Of Control)(w, axis).Text = columns(If(axis = "txtXAxis", 0, 1)).ColumnName
+                                     Raise(Field(Of Control)(w, axis), "OnLostFocus")
+                                 Next
+                                 Field(Of DevExpress.XtraEditors.RadioGroup)(w, "rdoDefaultViewType").SelectedIndex = 0
                                  Do While w.Visible
                                      wiz.Next()
                                  Loop
@@ -224,7 +227,8 @@ Public Class BooksTests
             Sub(name, m, d)
                 Dim quadrant = FillQuadrant(d, name)
                 Assert.Equal({"Acme:2", "Acme:5", "Bolt:7", "Cog:1"}, Shown(quadrant))
-                Assert.Equal("pie", quadrant.Quadrant.chart.chartType)
+                Assert.Equal({"pie", "chart"}, {quadrant.Quadrant.chart.chartType, quadrant.Quadrant.Default})
+                Assert.True(Field(Of Control)(quadrant, "RuntimeChart").Visible)
             End Sub)
         Assert.Empty(messages)
     End Sub
