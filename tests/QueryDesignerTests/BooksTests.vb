@@ -304,9 +304,9 @@ Public Class BooksTests
             End Sub)
     End Sub
 
-    ''' <summary>The quadrant's own filter list made from the query's first field through the drop-down wizard, Bolt
-    ''' picked as its default.</summary>
-    Private Shared Sub AddFilterList(ByVal quadrant As QuadrantObject, ByVal name As String)
+    ''' <summary>A filter list (the quadrant's own, or the page's) made from the query's first field through the
+    ''' drop-down wizard that its button opens, Bolt picked as its default.</summary>
+    Private Shared Sub AddFilterList(ByVal owner As Control, ByVal name As String)
         AnswerNext(Of PerformanceBookQuadrantWizard)(
             Sub(w)
                 Dim wiz = Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1")
@@ -321,7 +321,7 @@ Public Class BooksTests
                     wiz.Next()
                 Loop
             End Sub)
-        Raise(Field(Of Control)(quadrant, "btnConfigDropDown"), "OnClick")
+        Raise(Field(Of Control)(owner, "btnConfigDropDown"), "OnClick")
     End Sub
 
     <Fact>
@@ -335,6 +335,25 @@ Public Class BooksTests
                 Assert.Equal({"Bolt:7"}, Shown(quadrant))
                 list.SelectedIndex = list.Properties.Items.IndexOf("Cog")
                 Assert.Equal({"Cog:1"}, Shown(quadrant))
+            End Sub)
+        Assert.Empty(messages)
+    End Sub
+
+    <Fact>
+    Public Sub Filters_ThePageFilterListFiltersTheQuadrantsThatConsumeIt()
+        Dim messages = Answer()
+        WithQueryAndBook(
+            Sub(name, m, d)
+                Dim quadrant = FillQuadrant(d, name)
+                AddFilterList(d, name)
+                Assert.Equal(4, Shown(quadrant).Count)
+                AnswerNext(Of PerformanceBooksProducersConsumers)(
+                    Sub(f)
+                        f.Consumers.Rows(0)("CONSUME") = True
+                        Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnOK").PerformClick()
+                    End Sub)
+                Raise(Field(Of Control)(quadrant, "btnConfigureEvents"), "OnClick")
+                Assert.Equal({"Bolt:7"}, Shown(quadrant))
             End Sub)
         Assert.Empty(messages)
     End Sub
