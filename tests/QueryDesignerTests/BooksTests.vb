@@ -229,6 +229,17 @@ Public Class BooksTests
                 Assert.Equal({"Acme:2", "Acme:5", "Bolt:7", "Cog:1"}, Shown(quadrant))
                 Assert.Equal({"pie", "chart"}, {quadrant.Quadrant.chart.chartType, quadrant.Quadrant.Default})
                 Assert.True(Field(Of Control)(quadrant, "RuntimeChart").Visible)
+                ' Saved, closed and opened again from the Designer menu: the quadrant loads its rows again.
+                Field(Of ToolStripMenuItem)(m, "mnuSaveBook").PerformClick()
+                d.Close()
+                PickFile("PB" & d.Id & "\Tabs.xml", Sub() Return)
+                Field(Of ToolStripMenuItem)(m, "mnuBookDesigner").PerformClick()
+                Dim reopened As PerformanceBookDesigner = Nothing
+                PumpUntil(Function()
+                              reopened = m.MdiChildren.OfType(Of PerformanceBookDesigner).FirstOrDefault
+                              Return reopened IsNot Nothing AndAlso Field(Of Panel)(reopened, "pTopLeft").Controls.OfType(Of QuadrantObject).Any(Function(q) q.ObjectData IsNot Nothing)
+                          End Function, 30)
+                Assert.Equal({"Acme:2", "Acme:5", "Bolt:7", "Cog:1"}, Shown(Field(Of Panel)(reopened, "pTopLeft").Controls.OfType(Of QuadrantObject).Single))
             End Sub)
         Assert.Empty(messages)
     End Sub
