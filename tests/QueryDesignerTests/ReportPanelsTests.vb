@@ -4,6 +4,7 @@ Imports System.Windows.Forms
 Imports DevExpress.XtraPivotGrid
 Imports QueryDesigner.QueryDesignObjects
 Imports MainForm = QueryDesigner.MainForm
+Imports NorteVo
 Imports Xunit
 
 ''' <summary>039's pivot report window and its panels (cell summation, sticky notes, chart) and Data Cube Management,
@@ -34,7 +35,8 @@ Partial Public Class ReportTests
         End Try
     End Sub
 
-    ''' <summary>Selected pivot cells are summed in the status bar, the grand total left out.</summary>
+    ''' <summary>Selected pivot cells are summed in the status bar, the grand total left out and the focused cell
+    ''' counted once, also when it lies outside the selection.</summary>
     <Fact>
     Public Sub PivotCellSelection_SumsTheSelectedValueCells()
         StartJobServer()
@@ -44,7 +46,10 @@ Partial Public Class ReportTests
             Dim grd = Field(Of PivotGridControl)(r, "grd")
             grd.Cells.FocusedCell = New Point(0, 0)
             grd.Cells.MultiSelection.SetSelection({New Point(0, 0), New Point(0, 1), New Point(0, 3)})
-            Assert.Equal("Sum = 17.00     Average = 8.50     Count = 2", Field(Of DevExpress.XtraBars.BarItem)(r, "lblSummation").Caption)
+            Dim summation = Field(Of DevExpress.XtraBars.BarItem)(r, "lblSummation")
+            Assert.Equal("Sum = 17.00     Average = 8.50     Count = 2", summation.Caption)
+            grd.Cells.MultiSelection.SetSelection({New Point(0, 1), New Point(0, 2)})
+            Assert.Equal("Sum = 20.00     Average = 6.67     Count = 3", summation.Caption)
         Finally
             main.Dispose()
         End Try
@@ -101,7 +106,7 @@ Partial Public Class ReportTests
     End Sub
 
     ''' <summary>Data Cube Management lists a group's queries and their log; running the group exports its query and
-    ''' the refreshed log shows the rows.</summary>
+    ''' the refreshed log shows the rows; a new group may not take a group's name in another case.</summary>
     <Fact>
     Public Sub DataCubes_AGroupRunsAndItsLogShowsTheRows()
         Dim main As MainForm = SignOn()
@@ -122,6 +127,14 @@ Partial Public Class ReportTests
                                       Return log.Items(0).SubItems(4).Text = "FINISHED"
                                   End Function, 30))
             Assert.Equal("3", log.Items(0).SubItems(8).Text)
+
+            boxes = AnswerMessageBoxes()
+            AnswerNext(Of GetNameForm)(Sub(n)
+                                           Field(Of TextBox)(n, "txtName").Text = "default"
+                                           Field(Of Button)(n, "btnOK").PerformClick()
+                                       End Sub)
+            Field(Of ToolStripMenuItem)(f, "AddQueryToNewGroupToolStripButton").PerformClick()
+            Assert.Equal({"That group name already exists. Please enter a new Group name"}, boxes)
         Finally
             main.Dispose()
         End Try
