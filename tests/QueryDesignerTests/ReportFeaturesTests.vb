@@ -255,11 +255,9 @@ Partial Public Class ReportTests
         StartJobServer()
         Dim main As MainForm = SignOn()
         Try
-            Dim r As PivotReportForm = DirectCast(RunNewReport(main, "mnuNewPivotReport"), PivotReportForm)
+            Dim r As PivotReportForm = RunSalesPivot(main)
             Dim grd = Field(Of DevExpress.XtraPivotGrid.PivotGridControl)(r, "grd")
-            Dim fieldOf = Function(n As String) grd.Fields.Cast(Of DevExpress.XtraPivotGrid.PivotGridField).First(Function(f) f.FieldName = n)
-            fieldOf("q1_REGION").Area = DevExpress.XtraPivotGrid.PivotArea.ColumnArea
-            fieldOf("q1_QTY").Area = DevExpress.XtraPivotGrid.PivotArea.DataArea
+            grd.Fields("q1_REGION").Area = DevExpress.XtraPivotGrid.PivotArea.ColumnArea
             grd.Cells.FocusedCell = New Drawing.Point(0, 0)
             Dim boxes = AnswerMessageBoxes()
             AnswerNext(Of QueryDesigner.BlueSkyOlapReportSummaryVariation)(Sub(t)
