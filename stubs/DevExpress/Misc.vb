@@ -305,10 +305,28 @@ Namespace DevExpress.XtraPrinting
             Next
         End Sub
 
-        ''' <summary>Opens the printing system's preview window on the document.</summary>
+        ''' <summary>Opens the printing system's preview window on the document; its Page Setup button sets the link's
+        ''' paper, orientation and margins and shows the pages again.</summary>
         Public Sub ShowPreview()
             Dim dlg As PrintPreviewDialog = If(PrintingSystem Is Nothing, New PrintPreviewDialog, PrintingSystem.PreviewFormEx)
             dlg.Document = MakeDocument()
+            ' Beside Mono's Close button and page number on the preview's tool bar.
+            Dim bar As ToolBar = dlg.Controls.OfType(Of ToolBar).First
+            Dim setup As New Button With {.Text = "Page Setup", .Left = bar.Controls.OfType(Of Button).First.Right + 6, .Top = 2, .Width = 80, .Height = 20}
+            bar.Controls.Add(setup)
+            dlg.Width += setup.Width
+            AddHandler setup.Click, Sub()
+                                            Using ps As New PageSetupDialog With {.Document = dlg.Document}
+                                                If ps.ShowDialog(dlg) <> DialogResult.OK Then Return
+                                                Dim page As System.Drawing.Printing.PageSettings = dlg.Document.DefaultPageSettings
+                                                Landscape = page.Landscape
+                                                PaperKind = page.PaperSize.Kind
+                                                Margins.Left = page.Margins.Left : Margins.Right = page.Margins.Right
+                                                Margins.Top = page.Margins.Top : Margins.Bottom = page.Margins.Bottom
+                                            End Using
+                                            dlg.Document = MakeDocument()
+                                            dlg.PrintPreviewControl.InvalidatePreview()
+                                        End Sub
             dlg.ShowDialog()
         End Sub
     End Class

@@ -57,6 +57,8 @@ Friend Module FormHelpers
 
     Private m_Seen As List(Of String)
     Private m_Answerer As Timer
+    ''' <summary>While this holds, the closer leaves the boxes to another answerer (039's Session.Answer).</summary>
+    Friend StandAside As Func(Of Boolean) = Function() False
 
     ''' <summary>
     ''' Closes every message box that opens from now on and keeps its text in the list returned
@@ -67,6 +69,7 @@ Friend Module FormHelpers
         If m_Answerer Is Nothing Then
             m_Answerer = New Timer With {.Interval = 100}
             AddHandler m_Answerer.Tick, Sub()
+                                            If StandAside() Then Exit Sub
                                             For Each f As Form In Application.OpenForms
                                                 Dim mb As NorteVo.bsMsgBox = TryCast(f, NorteVo.bsMsgBox)
                                                 If mb IsNot Nothing AndAlso mb.Visible Then

@@ -112,6 +112,44 @@ Partial Public Class ReportTests
         End Try
     End Sub
 
+    ''' <summary>Report, Print Preview shows the grid's pages on the installed printer; landscape picked in the preview's
+    ''' Page Setup is kept for the view with its title as the page header, saved with the workbook and back when it opens.</summary>
+    <Fact>
+    Public Sub GridReport_PrintPreviewKeepsThePrintSettingsWithTheWorkbook()
+        StartJobServer()
+        Dim main As MainForm = SignOn()
+        Try
+            Dim r As GridReportForm = DirectCast(RunNewReport(main, "mnuNewGridReport"), GridReportForm)
+            Dim boxes = AnswerMessageBoxes()
+            AnswerNext(Of PrintPreviewDialog)(Sub(p)
+                                                  Dim tm As New Timer With {.Interval = 100}
+                                                  AddHandler tm.Tick, Sub()
+                                                                          ' Mono's page setup dialog.
+                                                                          Dim ps = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Name = "DialogForm" AndAlso f.Visible)
+                                                                          If ps Is Nothing Then Return
+                                                                          tm.Stop()
+                                                                          Find(Of RadioButton)(ps, "radio_landscape").Checked = True
+                                                                          FindButton(ps, "OK").PerformClick()
+                                                                      End Sub
+                                                  tm.Start()
+                                                  FindButton(p, "Page Setup").PerformClick()
+                                                  p.Close()
+                                              End Sub)
+            Menu(main, "mnuReportPrintPreview")
+            Assert.Empty(boxes)
+            Dim view As String = r.GetCurrentViewName()
+            Dim name As String = "Print" & Guid.NewGuid.ToString("N")
+            SaveReport(main, name)
+            main.GetType.GetMethod("OpenServerReport", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, {S.Home & "\BlueSkyReports\Olap\admin\" & name & ".XML"})
+            Dim opened As GridReportForm = DirectCast(main.ActiveMdiChild, GridReportForm)
+            Assert.NotSame(r, opened)
+            Dim kept = opened.ReportDoc.Views.GetPrinterSettings(view)
+            Assert.Equal({"True", view}, {kept.Landscape.ToString, kept.HeaderCenter})
+        Finally
+            main.Dispose()
+        End Try
+    End Sub
+
     ''' <summary>A run workbook's report file exported into the user's local cache opens again from File, Open Local
     ''' Cache Report (the report's cache folder, beside its CACHE.DB), in a grid window with the rows of the run.</summary>
     <Fact>
@@ -184,30 +222,23 @@ Partial Public Class ReportTests
         Dim carol As Integer = CInt(S.Exec("INSERT INTO USERS (USER_NAME, PASSWORD, EMAIL) VALUES (@p0, 'x', @p1); SELECT last_insert_rowid()", "c" & name, "carol@example.com"))
         Dim role As Integer = CInt(S.Exec("INSERT INTO ROLES (ROLE_NAME, OBJECT_ADMINISTRATOR, OBJECT_DESIGNER, OBJECT_USER) VALUES (@p0, 0, 0, 1); SELECT last_insert_rowid()", "r" & name))
         S.Exec("INSERT INTO USER_ROLES VALUES (@p0, @p1)", carol, role)
-        ' FormHelpers' box closer, once another test has started it, would close the question before Session's answerer says Yes.
-        Dim closer = CType(GetType(ReportTests).Assembly.GetType("QueryDesignerTests.FormHelpers").GetField("m_Answerer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), Timer)
-        If closer IsNot Nothing Then closer.Stop()
-        Try
-            Dim messages = Answer(yes:=True)
-            Using smtp As New SmtpSink(S.SmtpPort), main As MainForm = Session.SignOn(S)
-                Dim addin As New QueryDesigner.BlueSkyOffice.BlueSkyOfficeAddInFramework(S.Url, 60000, "admin", S.Sep)
-                Assert.True(addin.Initialize())
-                AnswerNext(Of QueryDesigner.ShareObjectForm)(Sub(sf)
-                                                                 Field(Of RadioGroup)(sf, "rdoUsersRoles").SelectedIndex = 1
-                                                                 Field(Of ListBox)(sf, "alAvailable").SelectedItem = "r" & name
-                                                                 Field(Of SimpleButton)(sf, "btnSelectOneR").PerformClick()
-                                                                 Field(Of SimpleButton)(sf, "btnOK").PerformClick()
-                                                             End Sub)
-                addin.ShowShareDialog(id)
-                addin.Cleanup()
-                Assert.Equal({"Would you like to send a notification e-mail to the new user's that you've shared this Bluesky Excel Builder Query with?"}, messages)
-                Assert.Contains("r" & name, From r As Data.DataRow In S.Proxy().GetUserRolesSharedWithDataset(id, "c").Tables(0).Rows Select CStr(r("USER_ROLE_NAME")))
-                Assert.True(PumpUntil(Function() smtp.Mails.Count > 0, 30))
-                Assert.Contains("BlueSky - New Shared Bluesky Excel Builder Query: " & name, smtp.MailTo("carol@example.com"))
-            End Using
-        Finally
-            If closer IsNot Nothing Then closer.Start()
-        End Try
+        Dim messages = Answer(yes:=True)
+        Using smtp As New SmtpSink(S.SmtpPort), main As MainForm = Session.SignOn(S)
+            Dim addin As New QueryDesigner.BlueSkyOffice.BlueSkyOfficeAddInFramework(S.Url, 60000, "admin", S.Sep)
+            Assert.True(addin.Initialize())
+            AnswerNext(Of QueryDesigner.ShareObjectForm)(Sub(sf)
+                                                             Field(Of RadioGroup)(sf, "rdoUsersRoles").SelectedIndex = 1
+                                                             Field(Of ListBox)(sf, "alAvailable").SelectedItem = "r" & name
+                                                             Field(Of SimpleButton)(sf, "btnSelectOneR").PerformClick()
+                                                             Field(Of SimpleButton)(sf, "btnOK").PerformClick()
+                                                         End Sub)
+            addin.ShowShareDialog(id)
+            addin.Cleanup()
+            Assert.Equal({"Would you like to send a notification e-mail to the new user's that you've shared this Bluesky Excel Builder Query with?"}, messages)
+            Assert.Contains("r" & name, From r As Data.DataRow In S.Proxy().GetUserRolesSharedWithDataset(id, "c").Tables(0).Rows Select CStr(r("USER_ROLE_NAME")))
+            Assert.True(PumpUntil(Function() smtp.Mails.Count > 0, 30))
+            Assert.Contains("BlueSky - New Shared Bluesky Excel Builder Query: " & name, smtp.MailTo("carol@example.com"))
+        End Using
     End Sub
 
     ''' <summary>Roles given to a new performance book from its designer's Roles button are kept for the book and shown

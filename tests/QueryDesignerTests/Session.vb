@@ -39,12 +39,14 @@ Friend Module Session
 
     ''' <summary>
     ''' Answers every message box that opens from now on until the signed-on main window closes (Yes to a question when
-    ''' yes is set, else No or OK) and keeps its text in the list returned; a later call starts a new list.
+    ''' yes is set, else No or OK) and keeps its text in the list returned; a later call starts a new list. FormHelpers'
+    ''' box closer stands aside meanwhile.
     ''' </summary>
     Function Answer(Optional ByVal yes As Boolean = False) As List(Of String)
         m_Messages = New List(Of String)
         m_Yes = yes
         If m_Answerer Is Nothing Then
+            StandAside = Function() m_Messages IsNot Nothing
             m_Answerer = New Timer With {.Interval = 100}
             AddHandler m_Answerer.Tick, Sub()
                                             If m_Messages Is Nothing Then Exit Sub
