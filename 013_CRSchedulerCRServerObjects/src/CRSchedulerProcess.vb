@@ -141,7 +141,9 @@ Public Class CRSchedulerProcess
         Dim myProcess As Process
         Try
             myProcess = New Process
-            myProcess.StartInfo.FileName = m_Command
+            ' Job paths are written with '\' (a workbook's BuildSSOlapDatasets.exe): a program started from such a path on Mono
+            ' takes the wrong folder for its own, and cannot load what lies beside it.
+            myProcess.StartInfo.FileName = m_Command.Replace("\"c, IO.Path.DirectorySeparatorChar)
             myProcess.StartInfo.Arguments = m_CommandLineArgs
             myProcess.StartInfo.UseShellExecute = True
             myProcess.Start()

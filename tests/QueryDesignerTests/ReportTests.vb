@@ -104,6 +104,7 @@ Public Class ReportTests
         Dim ini As New CRServerInit.CR.CRServerInitFile
         ini.ConfigSettings.DefaultPort = S.ZentavioPort.ToString
         ini.ConfigSettings.AutoStart = False
+        ini.ConfigSettings.BlueSkyEnterpriseWebServiceURL = S.Url
         ini.WriteConfigFile()
         ini.Cleanup()
         m_JobServer = New CRServer.CRServerForm
@@ -288,6 +289,49 @@ Public Class ReportTests
                 main.Dispose()
                 End Try
         End Using
+    End Sub
+
+    ''' <summary>A saved workbook scheduled from its Alerts window (once, this day, at the next minute) is compiled to the
+    ''' server's scheduled workbooks and its schedule stored by the CR server, where the window looks it up; at that minute
+    ''' 019's scheduler starts 033's rebuild of the workbook, which runs it for its owner (its trace counts the rows).</summary>
+    <Fact>
+    Public Sub Schedule_IsStoredOnTheJobServerAndRunsTheWorkbookAtItsTime()
+        StartJobServer()
+        Dim main As MainForm = SignOn()
+        Dim scheduler As New CRSchService.CRSchService
+        Try
+            Dim r As GridReportForm = DirectCast(RunNewReport(main, "mnuNewGridReport"), GridReportForm)
+            Dim name As String = "Nightly" & Guid.NewGuid.ToString("N")
+            SaveReport(main, name)
+            If Now.Second > 45 Then Threading.Thread.Sleep((61 - Now.Second) * 1000)
+            Dim runAt As Date = Now.AddMinutes(1)
+            AnswerNext(Of QueryDesigner.AlertWizard)(Sub(w)
+                                                         Dim plan = Field(Of NorteVo.BlueSkyScheduler.SchedulerInterface)(w, "SchedulerInt")
+                                                         Field(Of RadioButton)(plan, "rdoOn").Checked = True
+                                                         Field(Of DevExpress.XtraEditors.DateEdit)(plan, "cboOnDate").DateTime = runAt.Date
+                                                         Field(Of DevExpress.XtraEditors.TimeEdit)(plan, "txtRunAt").Time = runAt
+                                                         AnswerNext(Of QueryDesigner.BSParametersMgmtForm)(Sub(p) Field(Of DevExpress.XtraEditors.SimpleButton)(p, "btnOK").PerformClick())
+                                                         Field(Of DevExpress.XtraEditors.SimpleButton)(w, "btnOK").PerformClick()
+                                                     End Sub)
+            Dim boxes = AnswerMessageBoxes()
+            Field(Of DevExpress.XtraBars.BarButtonItem)(r, "btnAlert").PerformClick()
+            Assert.Equal({"Schedule saved successfully"}, boxes)
+
+            Dim olap As String = S.Proxy().zentavioGetScheduledOlapWorkingPath("c")
+            Dim err As String = Nothing
+            Dim stored = S.Proxy().zentavioGetSchedule(name, "DATASET", "admin", olap & "CRScheduler.xml", err, "c")
+            Assert.Equal(r.ReportDoc.ReportId & " TRACE", stored.SchedulerObj.JobParameters)
+            Assert.EndsWith("BuildSSOlapDatasets.exe", stored.SchedulerObj.JobPath)
+
+            Dim trace As String = olap & "Trace\BuildSSOlapDatasets" & r.ReportDoc.ReportId & ".log"
+            File.Delete(trace)
+            scheduler.GetType.GetMethod("OnStart", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(scheduler, {New String() {}})
+            Assert.True(PumpUntil(Function() File.Exists(trace) AndAlso File.ReadAllText(trace).Contains("Finished Process"), 240))
+            Assert.Contains("Record Count = 3", File.ReadAllText(trace))
+        Finally
+            scheduler.GetType.GetMethod("OnStop", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(scheduler, Nothing)
+            main.Dispose()
+        End Try
     End Sub
 
 End Class

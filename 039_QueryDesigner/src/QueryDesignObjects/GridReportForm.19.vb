@@ -507,7 +507,7 @@ Partial Public Class GridReportForm
                                 SInfo.SchedulerObj.JobName = StoredSchedulerObject.SchedulerObj.JobName
                                 SInfo.SchedulerObj.JobPath = SDPath & "BuildSSOlapDatasets.exe"
                                 SInfo.SchedulerObj.JobParameters = Me.m_Report.ReportId.ToString & " TRACE"
-                                SInfo.SchedulerObj.JobType = StoredSchedulerObject.SchedulerObj.JobType
+                                SInfo.SchedulerObj.JobType = "DATASET"
                                 SInfo.SchedulerObj.ScheduledBy = StoredSchedulerObject.SchedulerObj.ScheduledBy
                                 SInfo.SchedulerObj.ScheduleId = StoredSchedulerObject.SchedulerObj.ScheduleId
                                 SInfo.SchedulerObj.cboOnDate = StoredSchedulerObject.SchedulerObj.cboOnDate

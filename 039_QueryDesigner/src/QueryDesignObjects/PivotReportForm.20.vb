@@ -294,7 +294,7 @@ Partial Public Class PivotReportForm
                                 ' The job receives the report id followed by TRACE. For report 42,
                                 ' this gives "42 TRACE".
                                 SchedulerInt.SchedulerObj.JobParameters = Me.m_Report.ReportId.ToString & " TRACE"
-                                SchedulerInt.SchedulerObj.JobType = BSSchedulerObj.SchedulerObj.JobType
+                                SchedulerInt.SchedulerObj.JobType = "DATASET"
                                 SchedulerInt.SchedulerObj.ScheduledBy = BSSchedulerObj.SchedulerObj.ScheduledBy
                                 SchedulerInt.SchedulerObj.ScheduleId = BSSchedulerObj.SchedulerObj.ScheduleId
                                 SchedulerInt.SchedulerObj.cboOnDate = BSSchedulerObj.SchedulerObj.cboOnDate
