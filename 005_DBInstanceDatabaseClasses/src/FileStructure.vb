@@ -153,6 +153,8 @@ Public Class FileStructure
             Dim fmt As String = If(DateFormat Is Nothing OrElse DateFormat.Trim = "", "yyyy-MM-dd HH:mm:ss", DateFormat)
             Return "'" & CDate(Value).ToString(fmt, Globalization.CultureInfo.InvariantCulture) & "'"
         End If
+        ' A date column's value held as text (a caller's ToShortDateString) goes in the connection's date format too.
+        If TypeOf Value Is String AndAlso IsDateType AndAlso IsDate(Value) Then Return PrepForSQL(CDate(Value), ConnectionType, DateFormat)
         If TypeOf Value Is Byte() Then
             Dim hex As String = BitConverter.ToString(CType(Value, Byte())).Replace("-", "")
             If ConnectionType = ConnectionTypes.PostgreSQL Then Return "decode('" & hex & "', 'hex')"

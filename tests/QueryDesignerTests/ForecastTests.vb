@@ -250,6 +250,36 @@ Public Class ForecastTests
         Assert.Empty(m_Shown)
     End Sub
 
+    ''' <summary>The comments forum of a forecast cell (the document's context menu, Comment): a comment posted there is
+    ''' listed under its author, and listed again when the forum opens anew on that cell.</summary>
+    <Fact>
+    Public Sub ACommentPostedOnACellIsListedAgainInItsForum()
+        Dim def As ForecastDefinition = Definition(24, "TREND")
+        NewGenerator(def).CleanUp()
+        OwnedByAdmin(def)
+        def.WebServiceURL = S.Url
+        def.UserId = S.AdminId
+        Using doc As New ForecastDocumentUI(def, def.ForecastConnectionObject, S.Sep)
+            doc.Show()
+            Assert.True(PumpUntil(Function() Field(Of CellAttributes)(doc, "m_CellAttr") IsNot Nothing, 30))
+            Field(Of DevExpress.XtraPivotGrid.PivotGridControl)(doc, "grd").Cells.FocusedCell = New Drawing.Point(0, 0)
+            Dim listed As New List(Of String)
+            For Each post As String In {"Promotion in May", Nothing}
+                AnswerNext(Of CommentsForum)(Sub(f)
+                                                 If post IsNot Nothing Then
+                                                     Field(Of Windows.Forms.Control)(f, "txtComment").Text = post
+                                                     Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnAddComment").PerformClick()
+                                                 End If
+                                                 listed = DirectCast(Field(Of DevExpress.XtraGrid.GridControl)(f, "grd").DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("USERNAME")) & ": " & CStr(r("MCOMMENT"))).ToList
+                                                 f.Close()
+                                             End Sub)
+                Field(Of Windows.Forms.ToolStripMenuItem)(doc, "CommentToolStripMenuItem").PerformClick()
+                Assert.Equal({"admin: Promotion in May"}, listed)
+            Next
+        End Using
+        Assert.Empty(m_Shown)
+    End Sub
+
     ''' <summary>Add Items: an item entered in ForecastAddItems goes into the forecast with a row for each of its date
     ''' buckets; an item the forecast already holds is refused, and nothing is added until it is taken out.</summary>
     <Fact>
