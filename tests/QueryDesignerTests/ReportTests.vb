@@ -334,4 +334,39 @@ Public Class ReportTests
         End Try
     End Sub
 
+    ''' <summary>The Report menu's log: before a run there is none to show; after a run with the workbook's option to fetch
+    ''' the log, the log viewer lists the job server's log of the run (the dataset's query and its rows).</summary>
+    <Fact>
+    Public Sub RunLog_ListsTheJobServersLogOfTheRun()
+        StartJobServer()
+        Dim main As MainForm = SignOn()
+        Try
+            Menu(main, "mnuNewGridReport")
+            Dim r As GridReportForm = DirectCast(main.ActiveMdiChild, GridReportForm)
+            Dim boxes = AnswerMessageBoxes()
+            Menu(main, "mnuReportLog")
+            Assert.Equal({"There is no log available at this time. Please execute this Dataset first, then you can view the resulting log"}, boxes)
+
+            ' The log of a run is fetched when the workbook's options ask for it.
+            AnswerNext(Of QueryDesigner.WorkbookOptions)(Sub(o)
+                                                             o.DownloadZENTAVIOLog = True
+                                                             Field(Of DevExpress.XtraEditors.SimpleButton)(o, "btnOK").PerformClick()
+                                                         End Sub)
+            Field(Of DevExpress.XtraBars.BarButtonItem)(r, "btnConfigureChart").PerformClick()
+            r.ReportDoc.DatasetObject = SalesDataset()
+            Menu(main, "mnuReportRun")
+            Assert.True(PumpUntil(Function() r.ReportDoc.DatasetResults IsNot Nothing AndAlso r.ReportDoc.DatasetResults.Rows.Count = 3, 120))
+            Dim rows As New List(Of String)
+            AnswerNext(Of QueryDesigner.ZENTAVIOLogViewer)(Sub(v)
+                                                               rows = DirectCast(Field(Of DevExpress.XtraGrid.GridControl)(v, "grd").DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(row) CStr(row("LogEventType")) & " " & CStr(row("LogEventMessage"))).ToList
+                                                               v.Close()
+                                                           End Sub)
+            Menu(main, "mnuReportLog")
+            Assert.Contains("Informational Dataset Sales finished", rows)
+            Assert.Contains(rows, Function(row) row.StartsWith("Informational Query q1: ") AndAlso row.EndsWith(": 3 rows"))
+        Finally
+            main.Dispose()
+        End Try
+    End Sub
+
 End Class
