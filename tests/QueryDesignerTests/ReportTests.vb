@@ -339,6 +339,7 @@ Public Class ReportTests
             Dim r As GridReportForm = DirectCast(RunNewReport(main, "mnuNewGridReport"), GridReportForm)
             Dim name As String = "Nightly" & Guid.NewGuid.ToString("N")
             SaveReport(main, name)
+            ' The next minute, still ahead when the scheduler reads the schedule after the compile.
             If Now.Second > 45 Then Threading.Thread.Sleep((61 - Now.Second) * 1000)
             Dim runAt As Date = Now.AddMinutes(1)
             AnswerNext(Of QueryDesigner.AlertWizard)(Sub(w)
