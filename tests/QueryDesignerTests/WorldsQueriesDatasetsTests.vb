@@ -415,6 +415,49 @@ Public Class WorldsQueriesDatasetsTests
         End Try
     End Sub
 
+    ''' <summary>The Office add-in's Save As and Open of a dataset through the server's dialog in the datasets area: a
+    ''' saved dataset copied under a new name, that copy picked in the Open dialog among the area's files and run.</summary>
+    <Fact>
+    Public Sub OfficeAddIn_ADatasetSavedAsAndOpenedThroughTheServerDialog()
+        Dim name As String = Unique().ToLower
+        OnPostgreSQL(String.Format(Tables & "; " & Rows, name))
+        Try
+            Dim world As ERDocument = SaveWorld(name, New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.PostgreSQL,
+                .Server = "127.0.0.1", .Catalog = "crtest", .UserName = "crtest", .Password = "crtest"})
+            Dim dataset As New DatasetDocument With {.Id = New Parsers.GetUniqueId(S.Proxy().GetUniqueId("c"), S.Sep).UID, .Description = name}
+            dataset.DatasetArray.Add(New DatasetQuery With {.DatasetQueryType = DatasetQuery.DatasetQueryTypes.World, .Alias = "q1", .Name = "Customers", .Tag = "q1",
+                                                          .QueryDoc = WorldQuery(world, 0, "name", "region")})
+            Assert.Equal("[OK]", S.Proxy().SaveDataset(dataset.Id, S.Home & "\SPDatasets\" & name & ".XML", New DatasetDocumentManager With {.Document = dataset}.SerializeToText, False, name, "MsOffice", S.AdminId, "", "c"))
+
+            Dim messages = AnswerMessageBoxes()
+            Dim server As CRServer.CRServerForm = StartJobServer()
+            Try
+                Dim addin As New QueryDesigner.BlueSkyOffice.BlueSkyOfficeAddInFramework(S.Url, 60000, "admin", S.Sep)
+                Assert.True(addin.Initialize())
+                AnswerServerDialog(name & "copy")
+                Dim copy = addin.SaveAs(dataset.Id)
+                Assert.True(copy.ReturnType = QueryDesigner.BlueSkyOffice.DatasetResult.ReturnTypes.Saved, copy.ErrorString & String.Join("; ", messages))
+                Assert.EndsWith("SPDatasets\" & name & "copy.XML", copy.DatasetPath)
+
+                ' Open: the copy among the area's files, run as the add-in's question offers it.
+                Dim listed As New List(Of String)
+                AnswerServerDialog(name & "copy.XML", listed)
+                AnswerNext(Of QueryDesigner.AddinAskOpenOrRun)(Sub(d) ClickOn(d, "btnRunTheQuery_Click"))
+                Dim opened = addin.OpenDataset(-1, False)
+                Assert.True(opened.ReturnType = QueryDesigner.BlueSkyOffice.DatasetResult.ReturnTypes.Saved, opened.ErrorString & String.Join("; ", messages))
+                Assert.Equal(copy.DatasetId, opened.DatasetId)
+                Assert.Contains(name & "copy", listed)
+                Assert.Equal({"Acme:North", "Bolt:South", "Cog:North"}, From r As DataRow In opened.ResultsTable.Rows Select v = String.Join(":", r.ItemArray) Order By v)
+                addin.Cleanup()
+            Finally
+                ClickOn(server, "lblStop_Click")
+                server.Dispose()
+            End Try
+        Finally
+            OnPostgreSQL(String.Format("DROP TABLE {0}O; DROP TABLE {0}C", name))
+        End Try
+    End Sub
+
     ''' <summary>A dataset's local ODBC query (MariaDB through unixODBC and its driver, as the local-query wizard's ODBC
     ''' kind connects) loaded into the dataset's cache as a run does, in the table of its alias.</summary>
     <Fact>
@@ -445,12 +488,21 @@ Public Class WorldsQueriesDatasetsTests
         End Try
     End Sub
 
-    ''' <summary>The server's open/save dialog answered as a user does: the area's root folder, a file name, OK.</summary>
-    Private Shared Sub AnswerServerDialog(ByVal fileName As String)
+    ''' <summary>The server's open/save dialog answered as a user does once its folders are listed (Mono shows it
+    ''' while its Load still runs): the area's root folder, a file name, OK.</summary>
+    Private Shared Sub AnswerServerDialog(ByVal fileName As String, Optional ByVal listed As List(Of String) = Nothing)
         AnswerNext(Of BlueSkyOpenSaveForm)(
             Sub(d)
                 Dim tree = Field(Of DevExpress.XtraTreeList.TreeList)(d, "DirTree")
-                PumpUntil(Function() tree.Nodes.Count > 0)
+                If tree.Nodes.Count = 0 Then
+                    AnswerServerDialog(fileName, listed)
+                    Exit Sub
+                End If
+                ' The names its file list shows.
+                Dim files = Field(Of DevExpress.XtraGrid.Views.Grid.GridView)(d, "GridView1")
+                For i As Integer = 0 To files.RowCount - 1
+                    If listed IsNot Nothing Then listed.Add(CStr(files.GetDataRow(i)("Name")))
+                Next
                 tree.FocusedNode = tree.Nodes(0)
                 Field(Of Control)(d, "txtFileName").Text = fileName
                 ClickOn(d, "btnOK_Click")
