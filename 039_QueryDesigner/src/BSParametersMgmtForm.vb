@@ -688,7 +688,7 @@ keep_loopin:
         Dim language As String
         Dim WebService As NorteVo.LanreVex.ConnectionObject
         Dim WSAttempt As New BrasaZa.DatabaseClasses.DBInstance
-        Dim ServerVersion As String = ""
+        Dim ServerVersion As String = "ANSI"
         Dim rs As DataSet
         Dim rtnval As String = Nothing
         Dim PingResponse As String = ""

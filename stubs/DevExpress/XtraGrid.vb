@@ -1003,6 +1003,9 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Public Sub New(container As IContainer)
             container.Add(Me)
         End Sub
+        Public Sub New(grid As GridControl)
+            SetGridControl(grid)
+        End Sub
 
         Public ReadOnly Property Appearance As New ViewAppearances
         Public ReadOnly Property OptionsMenu As New GridOptionsMenu

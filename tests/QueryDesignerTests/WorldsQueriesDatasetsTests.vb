@@ -458,6 +458,79 @@ Public Class WorldsQueriesDatasetsTests
         End Try
     End Sub
 
+    ''' <summary>The list of values answered once it lists its rows (Mono shows it before its Load makes its view):
+    ''' the values it offers kept, the row of the value picked, OK.</summary>
+    Private Shared Sub AnswerListOfValues(ByVal value As String, ByVal offered As List(Of String))
+        AnswerNext(Of QueryDesigner.LOVSelectionForm)(
+            Sub(l)
+                Dim list = Field(Of DevExpress.XtraGrid.Views.Grid.GridView)(l, "gView")
+                If list Is Nothing Then
+                    AnswerListOfValues(value, offered)
+                    Exit Sub
+                End If
+                For i As Integer = 0 To list.RowCount - 1
+                    offered.Add(CStr(list.GetDataRow(i)(0)))
+                    If offered(i) = value Then list.FocusedRowHandle = i
+                Next
+                ClickOn(l, "btnOK_Click")
+            End Sub)
+    End Sub
+
+    ''' <summary>A list of values in a query's condition: the dataset builder's query opened from its icon, its condition
+    ''' on the dataset's parameter Region, run from the query builder; the parameter's value picked from the list that
+    ''' the parameter's LOV query (the regions of the MariaDB world) brings back, and the query's rows filtered by it.</summary>
+    <Fact>
+    Public Sub QueryBuilder_AParameterOfItsConditionTakesAValuePickedFromItsListOfValues()
+        Dim name As String = Unique()
+        OnMariaDB(String.Format(Tables & "; " & Rows, name))
+        Try
+            Dim world As ERDocument = SaveWorld(name, New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.MySQL,
+                .Server = "127.0.0.1", .Catalog = "crtest", .UserName = "crtest", .Password = "crtest"})
+            Dim messages = AnswerMessageBoxes()
+            Dim offered As New List(Of String), rows As DataTable = Nothing
+            Using b As New QueryDesigner.DataSetBuilder(S.Url, S.AdminId, "admin")
+                b.Show()
+                ClickOn(b, "btnNewQuery_ItemClick")
+                Dim doc As DatasetDocument = b.DatasetDoc
+                ' The parameter and its list of values, as the parameters window's Define stores them.
+                doc.Parameters.AddOrUpdateParameter("Region", "")
+                Dim lov As QueryDocument = WorldQuery(world, 0, "REGION")
+                lov.QueryName = "Region"
+                doc.LOVQueries.UpdateQueryByName("Region", lov)
+                Dim query As DatasetQuery = doc.DatasetArray(0)
+                query.QueryDoc = WorldQuery(world, 0, "NAME")
+                query.QueryDoc.Conditions.Add(New Conditions With {.ConditionName = "Region", .Enabled = True,
+                    .ActualSQL = world.Tables(0).Alias & ".REGION IN (<CRP>Region</CRP>)"})
+
+                AnswerNext(Of QueryDesigner.DatasetQueryWizard)(
+                    Sub(w)
+                        Dim qb = Field(Of QueryDesigner.WorldQueryBuilder)(w, "qb")
+                        AnswerNext(Of QueryDesigner.NoteAndAskMaxTimeout)(Sub(d) ClickOn(d, "OkButton_Click"))
+                        AnswerNext(Of QueryDesigner.BSParametersMgmtForm)(
+                            Sub(p)
+                                ' The value's button: the list of values run on the world's database, North picked.
+                                AnswerNext(Of QueryDesigner.NoteAndAskMaxTimeout)(Sub(d) ClickOn(d, "OkButton_Click"))
+                                AnswerListOfValues("North", offered)
+                                ClickOn(p, "rpItemButtonEdit_ButtonClick")
+                                ClickOn(p, "btnOK_Click")
+                            End Sub)
+                        ' Next, from the wizard's first page to the query builder.
+                        Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1").Next()
+                        ClickOn(qb, "btnExecuteQuery_Click")
+                        PumpUntil(Function() qb.LastQueryResults IsNot Nothing OrElse messages.Count > 0, 60)
+                        rows = qb.LastQueryResults
+                        w.Close()
+                    End Sub)
+                ClickOn(query, "Icon_DoubleClick")
+            End Using
+            Assert.True(rows IsNot Nothing, String.Join("; ", messages))
+            Assert.Equal({"North", "South"}, From v In offered Order By v)
+            Assert.Equal({"Acme", "Cog"}, From r As DataRow In rows.Rows Select v = CStr(r(0)) Order By v)
+        Finally
+            OnMariaDB("DROP TABLE " & name & "O; DROP TABLE " & name & "C")
+        End Try
+    End Sub
+
     ''' <summary>A dataset's local ODBC query (MariaDB through unixODBC and its driver, as the local-query wizard's ODBC
     ''' kind connects) loaded into the dataset's cache as a run does, in the table of its alias.</summary>
     <Fact>
