@@ -531,6 +531,72 @@ Public Class WorldsQueriesDatasetsTests
         End Try
     End Sub
 
+    ''' <summary>A scheduled dataset: a workbook run and saved from the main window, its dataset compiled to the job
+    ''' server's scheduled workbooks and its schedule stored there as the workbook's schedule stores them, the scheduled job
+    ''' run after a customer was added; the workbook opened again from the server reads the scheduled job's cache.</summary>
+    <Fact>
+    Public Sub ScheduledDataset_AWorkbookOpenedReadsTheCacheOfItsScheduledRun()
+        Dim name As String = Unique()
+        Dim dbFile As String = Path.Combine(S.Folder, name & ".db")
+        Dim onFile = Sub(sql As String)
+                         Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & dbFile), cmd As New Mono.Data.Sqlite.SqliteCommand(sql, cn)
+                             cn.Open()
+                             cmd.ExecuteNonQuery()
+                         End Using
+                     End Sub
+        onFile(String.Format(Tables & "; " & Rows, name))
+        Dim world As ERDocument = SaveWorld(name, New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.SqlLite, .Server = dbFile})
+        Dim messages = AnswerMessageBoxes()
+        Dim server As CRServer.CRServerForm = StartJobServer()
+        Dim main As QueryDesigner.MainForm = SignOn(S)
+        Try
+            ' The workbook: a grid report of the customers' query, run and saved in the OLAP reports area.
+            Field(Of ToolStripMenuItem)(main, "mnuNewGridReport").PerformClick()
+            Dim r As GridReportForm = DirectCast(main.ActiveMdiChild, GridReportForm)
+            Dim dataset As New DatasetDocument With {.DesignName = name}
+            dataset.DatasetArray.Add(New DatasetQuery With {.DatasetQueryType = DatasetQuery.DatasetQueryTypes.World, .Alias = "q1", .Name = name, .QueryDoc = WorldQuery(world, 0, "NAME", "REGION")})
+            r.ReportDoc.DatasetObject = dataset
+            Field(Of ToolStripMenuItem)(main, "mnuReportRun").PerformClick()
+            Assert.True(PumpUntil(Function() r.ReportDoc.DatasetResults IsNot Nothing AndAlso r.ReportDoc.DatasetResults.Rows.Count = 3, 120), String.Join("; ", messages))
+            AnswerServerDialog(name)
+            Field(Of ToolStripMenuItem)(main, "mnuReportSave").PerformClick()
+            Dim doc As BlueSkyOlapReport = r.ReportDoc
+            Dim path As String = DirectCast(r, Object).CurrentWorkbookPath
+
+            ' Scheduled as the workbook's schedule does it: compiled to the scheduled folder, the schedule stored.
+            Dim ws = S.Proxy()
+            Dim errors As String = Nothing
+            Assert.True(doc.DatasetManager.CompileScheduledDataset(doc.ReportId, doc.ReportName, doc.Owner, doc.Owner, doc.OwnerId, S.Url, S.Sep, False, errors, False,
+                                                                   BeldeTia.LorsaBex.VISServer.CompileToLocations.SCHEDULED), errors)
+            Dim olap As String = ws.zentavioGetScheduledOlapWorkingPath("c")
+            Assert.Equal("OK", ws.zentavioSaveSchedule(New NorteVo.LanreVex.SchedulerObject With {.JobName = name, .SchedulerPath = olap & "CRScheduler.xml",
+                .SchedulerObj = New NorteVo.LanreVex.Schedule With {.JobName = name, .JobType = "DATASET", .ScheduledBy = "admin", .JobPath = ws.zentavioGetZENTAVIOServerPath("c") & "BuildSSOlapDatasets.exe",
+                                                                    .JobParameters = doc.ReportId & " TRACE", .rdoEvery = True, .lstDays = "1111111", .txtMinutes = 60, .txtRunAt = Now, .NextRun = Now.AddHours(1)}}, "c"))
+            r.Close()
+
+            ' The scheduled run of the owner's job, after a new customer came in.
+            onFile("INSERT INTO " & name & "C VALUES (4, 'Dyno', 'East')")
+            Dim job As String = doc.DatasetManager.JobEXEFile, status As String = doc.DatasetManager.JobStatusFile, err As String = Nothing
+            Assert.StartsWith(olap & "admin\" & name & "\", job)
+            ws.zentavioRunProgramAndNoWait(job, "", "c")
+            Assert.True(PumpUntil(Function()
+                                      Dim st = ws.zentavioGetJobStatusInFile("ZENTAVIODatasetJob", status, err, "c")
+                                      Return st IsNot Nothing AndAlso st.JobStatus1 = NorteVo.LanreVex.JobStatusTypes.Finished
+                                  End Function, 120), err)
+
+            ' Opened from the server's OLAP reports: the scheduled cache is read, with the new customer.
+            main.GetType.GetMethod("OpenFileEvent", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, {path, BlueSkyOpenSaveForm.ServerAreas.OlapReports})
+            Dim opened As GridReportForm = DirectCast(main.ActiveMdiChild, GridReportForm)
+            Assert.NotSame(r, opened)
+            Assert.True(PumpUntil(Function() opened.ReportDoc.DatasetResults IsNot Nothing, 60), String.Join("; ", messages))
+            Assert.Equal({"Acme:North", "Bolt:South", "Cog:North", "Dyno:East"}, From row As DataRow In opened.ReportDoc.DatasetResults.Rows Select v = String.Join(":", row.ItemArray) Order By v)
+        Finally
+            main.Dispose()
+            ClickOn(server, "lblStop_Click")
+            server.Dispose()
+        End Try
+    End Sub
+
     ''' <summary>A dataset's local ODBC query (MariaDB through unixODBC and its driver, as the local-query wizard's ODBC
     ''' kind connects) loaded into the dataset's cache as a run does, in the table of its alias.</summary>
     <Fact>
