@@ -104,6 +104,7 @@ Public Class ReportTests
         Dim ini As New CRServerInit.CR.CRServerInitFile
         ini.ConfigSettings.DefaultPort = S.ZentavioPort.ToString
         ini.ConfigSettings.AutoStart = False
+        ini.ConfigSettings.BlueSkyEnterpriseWebServiceURL = S.Url
         ini.WriteConfigFile()
         ini.Cleanup()
         m_JobServer = New CRServer.CRServerForm
@@ -324,6 +325,85 @@ Public Class ReportTests
                 main.Dispose()
                 End Try
         End Using
+    End Sub
+
+    ''' <summary>A saved workbook scheduled from its Alerts window (once, this day, at the next minute) is compiled to the
+    ''' server's scheduled workbooks and its schedule stored by the CR server, where the window looks it up; at that minute
+    ''' 019's scheduler starts 033's rebuild of the workbook, which runs it for its owner (its trace counts the rows).</summary>
+    <Fact>
+    Public Sub Schedule_IsStoredOnTheJobServerAndRunsTheWorkbookAtItsTime()
+        StartJobServer()
+        Dim main As MainForm = SignOn()
+        Dim scheduler As New CRSchService.CRSchService
+        Try
+            Dim r As GridReportForm = DirectCast(RunNewReport(main, "mnuNewGridReport"), GridReportForm)
+            Dim name As String = "Nightly" & Guid.NewGuid.ToString("N")
+            SaveReport(main, name)
+            ' The next minute, still ahead when the scheduler reads the schedule after the compile.
+            If Now.Second > 45 Then Threading.Thread.Sleep((61 - Now.Second) * 1000)
+            Dim runAt As Date = Now.AddMinutes(1)
+            AnswerNext(Of QueryDesigner.AlertWizard)(Sub(w)
+                                                         Dim plan = Field(Of NorteVo.BlueSkyScheduler.SchedulerInterface)(w, "SchedulerInt")
+                                                         Field(Of RadioButton)(plan, "rdoOn").Checked = True
+                                                         Field(Of DevExpress.XtraEditors.DateEdit)(plan, "cboOnDate").DateTime = runAt.Date
+                                                         Field(Of DevExpress.XtraEditors.TimeEdit)(plan, "txtRunAt").Time = runAt
+                                                         AnswerNext(Of QueryDesigner.BSParametersMgmtForm)(Sub(p) Field(Of DevExpress.XtraEditors.SimpleButton)(p, "btnOK").PerformClick())
+                                                         Field(Of DevExpress.XtraEditors.SimpleButton)(w, "btnOK").PerformClick()
+                                                     End Sub)
+            Dim boxes = AnswerMessageBoxes()
+            Field(Of DevExpress.XtraBars.BarButtonItem)(r, "btnAlert").PerformClick()
+            Assert.Equal({"Schedule saved successfully"}, boxes)
+
+            Dim olap As String = S.Proxy().zentavioGetScheduledOlapWorkingPath("c")
+            Dim err As String = Nothing
+            Dim stored = S.Proxy().zentavioGetSchedule(name, "DATASET", "admin", olap & "CRScheduler.xml", err, "c")
+            Assert.Equal(r.ReportDoc.ReportId & " TRACE", stored.SchedulerObj.JobParameters)
+            Assert.EndsWith("BuildSSOlapDatasets.exe", stored.SchedulerObj.JobPath)
+
+            Dim trace As String = olap & "Trace\BuildSSOlapDatasets" & r.ReportDoc.ReportId & ".log"
+            File.Delete(trace)
+            scheduler.GetType.GetMethod("OnStart", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(scheduler, {New String() {}})
+            Assert.True(PumpUntil(Function() File.Exists(trace) AndAlso File.ReadAllText(trace).Contains("Finished Process"), 240))
+            Assert.Contains("Record Count = 3", File.ReadAllText(trace))
+        Finally
+            scheduler.GetType.GetMethod("OnStop", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(scheduler, Nothing)
+            main.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>The Report menu's log: before a run there is none to show; after a run with the workbook's option to fetch
+    ''' the log, the log viewer lists the job server's log of the run (the dataset's query and its rows).</summary>
+    <Fact>
+    Public Sub RunLog_ListsTheJobServersLogOfTheRun()
+        StartJobServer()
+        Dim main As MainForm = SignOn()
+        Try
+            Menu(main, "mnuNewGridReport")
+            Dim r As GridReportForm = DirectCast(main.ActiveMdiChild, GridReportForm)
+            Dim boxes = AnswerMessageBoxes()
+            Menu(main, "mnuReportLog")
+            Assert.Equal({"There is no log available at this time. Please execute this Dataset first, then you can view the resulting log"}, boxes)
+
+            ' The log of a run is fetched when the workbook's options ask for it.
+            AnswerNext(Of QueryDesigner.WorkbookOptions)(Sub(o)
+                                                             o.DownloadZENTAVIOLog = True
+                                                             Field(Of DevExpress.XtraEditors.SimpleButton)(o, "btnOK").PerformClick()
+                                                         End Sub)
+            Field(Of DevExpress.XtraBars.BarButtonItem)(r, "btnConfigureChart").PerformClick()
+            r.ReportDoc.DatasetObject = SalesDataset()
+            Menu(main, "mnuReportRun")
+            Assert.True(PumpUntil(Function() r.ReportDoc.DatasetResults IsNot Nothing AndAlso r.ReportDoc.DatasetResults.Rows.Count = 3, 120))
+            Dim rows As New List(Of String)
+            AnswerNext(Of QueryDesigner.ZENTAVIOLogViewer)(Sub(v)
+                                                               rows = DirectCast(Field(Of DevExpress.XtraGrid.GridControl)(v, "grd").DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(row) CStr(row("LogEventType")) & " " & CStr(row("LogEventMessage"))).ToList
+                                                               v.Close()
+                                                           End Sub)
+            Menu(main, "mnuReportLog")
+            Assert.Contains("Informational Dataset Sales finished", rows)
+            Assert.Contains(rows, Function(row) row.StartsWith("Informational Query q1: ") AndAlso row.EndsWith(": 3 rows"))
+        Finally
+            main.Dispose()
+        End Try
     End Sub
 
 End Class

@@ -415,6 +415,188 @@ Public Class WorldsQueriesDatasetsTests
         End Try
     End Sub
 
+    ''' <summary>The Office add-in's Save As and Open of a dataset through the server's dialog in the datasets area: a
+    ''' saved dataset copied under a new name, that copy picked in the Open dialog among the area's files and run.</summary>
+    <Fact>
+    Public Sub OfficeAddIn_ADatasetSavedAsAndOpenedThroughTheServerDialog()
+        Dim name As String = Unique().ToLower
+        OnPostgreSQL(String.Format(Tables & "; " & Rows, name))
+        Try
+            Dim world As ERDocument = SaveWorld(name, New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.PostgreSQL,
+                .Server = "127.0.0.1", .Catalog = "crtest", .UserName = "crtest", .Password = "crtest"})
+            Dim dataset As New DatasetDocument With {.Id = New Parsers.GetUniqueId(S.Proxy().GetUniqueId("c"), S.Sep).UID, .Description = name}
+            dataset.DatasetArray.Add(New DatasetQuery With {.DatasetQueryType = DatasetQuery.DatasetQueryTypes.World, .Alias = "q1", .Name = "Customers", .Tag = "q1",
+                                                          .QueryDoc = WorldQuery(world, 0, "name", "region")})
+            Assert.Equal("[OK]", S.Proxy().SaveDataset(dataset.Id, S.Home & "\SPDatasets\" & name & ".XML", New DatasetDocumentManager With {.Document = dataset}.SerializeToText, False, name, "MsOffice", S.AdminId, "", "c"))
+
+            Dim messages = AnswerMessageBoxes()
+            Dim server As CRServer.CRServerForm = StartJobServer()
+            Try
+                Dim addin As New QueryDesigner.BlueSkyOffice.BlueSkyOfficeAddInFramework(S.Url, 60000, "admin", S.Sep)
+                Assert.True(addin.Initialize())
+                AnswerServerDialog(name & "copy")
+                Dim copy = addin.SaveAs(dataset.Id)
+                Assert.True(copy.ReturnType = QueryDesigner.BlueSkyOffice.DatasetResult.ReturnTypes.Saved, copy.ErrorString & String.Join("; ", messages))
+                Assert.EndsWith("SPDatasets\" & name & "copy.XML", copy.DatasetPath)
+
+                ' Open: the copy among the area's files, run as the add-in's question offers it.
+                Dim listed As New List(Of String)
+                AnswerServerDialog(name & "copy.XML", listed)
+                AnswerNext(Of QueryDesigner.AddinAskOpenOrRun)(Sub(d) ClickOn(d, "btnRunTheQuery_Click"))
+                Dim opened = addin.OpenDataset(-1, False)
+                Assert.True(opened.ReturnType = QueryDesigner.BlueSkyOffice.DatasetResult.ReturnTypes.Saved, opened.ErrorString & String.Join("; ", messages))
+                Assert.Equal(copy.DatasetId, opened.DatasetId)
+                Assert.Contains(name & "copy", listed)
+                Assert.Equal({"Acme:North", "Bolt:South", "Cog:North"}, From r As DataRow In opened.ResultsTable.Rows Select v = String.Join(":", r.ItemArray) Order By v)
+                addin.Cleanup()
+            Finally
+                ClickOn(server, "lblStop_Click")
+                server.Dispose()
+            End Try
+        Finally
+            OnPostgreSQL(String.Format("DROP TABLE {0}O; DROP TABLE {0}C", name))
+        End Try
+    End Sub
+
+    ''' <summary>The list of values answered once it lists its rows (Mono shows it before its Load makes its view):
+    ''' the values it offers kept, the row of the value picked, OK.</summary>
+    Private Shared Sub AnswerListOfValues(ByVal value As String, ByVal offered As List(Of String))
+        AnswerNext(Of QueryDesigner.LOVSelectionForm)(
+            Sub(l)
+                Dim list = Field(Of DevExpress.XtraGrid.Views.Grid.GridView)(l, "gView")
+                If list Is Nothing Then
+                    AnswerListOfValues(value, offered)
+                    Exit Sub
+                End If
+                For i As Integer = 0 To list.RowCount - 1
+                    offered.Add(CStr(list.GetDataRow(i)(0)))
+                    If offered(i) = value Then list.FocusedRowHandle = i
+                Next
+                ClickOn(l, "btnOK_Click")
+            End Sub)
+    End Sub
+
+    ''' <summary>A list of values in a query's condition: the dataset builder's query opened from its icon, its condition
+    ''' on the dataset's parameter Region, run from the query builder; the parameter's value picked from the list that
+    ''' the parameter's LOV query (the regions of the MariaDB world) brings back, and the query's rows filtered by it.</summary>
+    <Fact>
+    Public Sub QueryBuilder_AParameterOfItsConditionTakesAValuePickedFromItsListOfValues()
+        Dim name As String = Unique()
+        OnMariaDB(String.Format(Tables & "; " & Rows, name))
+        Try
+            Dim world As ERDocument = SaveWorld(name, New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.MySQL,
+                .Server = "127.0.0.1", .Catalog = "crtest", .UserName = "crtest", .Password = "crtest"})
+            Dim messages = AnswerMessageBoxes()
+            Dim offered As New List(Of String), rows As DataTable = Nothing
+            Using b As New QueryDesigner.DataSetBuilder(S.Url, S.AdminId, "admin")
+                b.Show()
+                ClickOn(b, "btnNewQuery_ItemClick")
+                Dim doc As DatasetDocument = b.DatasetDoc
+                ' The parameter and its list of values, as the parameters window's Define stores them.
+                doc.Parameters.AddOrUpdateParameter("Region", "")
+                Dim lov As QueryDocument = WorldQuery(world, 0, "REGION")
+                lov.QueryName = "Region"
+                doc.LOVQueries.UpdateQueryByName("Region", lov)
+                Dim query As DatasetQuery = doc.DatasetArray(0)
+                query.QueryDoc = WorldQuery(world, 0, "NAME")
+                query.QueryDoc.Conditions.Add(New Conditions With {.ConditionName = "Region", .Enabled = True,
+                    .ActualSQL = world.Tables(0).Alias & ".REGION IN (<CRP>Region</CRP>)"})
+
+                AnswerNext(Of QueryDesigner.DatasetQueryWizard)(
+                    Sub(w)
+                        Dim qb = Field(Of QueryDesigner.WorldQueryBuilder)(w, "qb")
+                        AnswerNext(Of QueryDesigner.NoteAndAskMaxTimeout)(Sub(d) ClickOn(d, "OkButton_Click"))
+                        AnswerNext(Of QueryDesigner.BSParametersMgmtForm)(
+                            Sub(p)
+                                ' The value's button: the list of values run on the world's database, North picked.
+                                AnswerNext(Of QueryDesigner.NoteAndAskMaxTimeout)(Sub(d) ClickOn(d, "OkButton_Click"))
+                                AnswerListOfValues("North", offered)
+                                ClickOn(p, "rpItemButtonEdit_ButtonClick")
+                                ClickOn(p, "btnOK_Click")
+                            End Sub)
+                        ' Next, from the wizard's first page to the query builder.
+                        Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1").Next()
+                        ClickOn(qb, "btnExecuteQuery_Click")
+                        PumpUntil(Function() qb.LastQueryResults IsNot Nothing OrElse messages.Count > 0, 60)
+                        rows = qb.LastQueryResults
+                        w.Close()
+                    End Sub)
+                ClickOn(query, "Icon_DoubleClick")
+            End Using
+            Assert.True(rows IsNot Nothing, String.Join("; ", messages))
+            Assert.Equal({"North", "South"}, From v In offered Order By v)
+            Assert.Equal({"Acme", "Cog"}, From r As DataRow In rows.Rows Select v = CStr(r(0)) Order By v)
+        Finally
+            OnMariaDB("DROP TABLE " & name & "O; DROP TABLE " & name & "C")
+        End Try
+    End Sub
+
+    ''' <summary>A scheduled dataset: a workbook run and saved from the main window, its dataset compiled to the job
+    ''' server's scheduled workbooks and its schedule stored there as the workbook's schedule stores them, the scheduled job
+    ''' run after a customer was added; the workbook opened again from the server reads the scheduled job's cache.</summary>
+    <Fact>
+    Public Sub ScheduledDataset_AWorkbookOpenedReadsTheCacheOfItsScheduledRun()
+        Dim name As String = Unique()
+        Dim dbFile As String = Path.Combine(S.Folder, name & ".db")
+        Dim onFile = Sub(sql As String)
+                         Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & dbFile), cmd As New Mono.Data.Sqlite.SqliteCommand(sql, cn)
+                             cn.Open()
+                             cmd.ExecuteNonQuery()
+                         End Using
+                     End Sub
+        onFile(String.Format(Tables & "; " & Rows, name))
+        Dim world As ERDocument = SaveWorld(name, New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.SqlLite, .Server = dbFile})
+        Dim messages = AnswerMessageBoxes()
+        Dim server As CRServer.CRServerForm = StartJobServer()
+        Dim main As QueryDesigner.MainForm = SignOn(S)
+        Try
+            ' The workbook: a grid report of the customers' query, run and saved in the OLAP reports area.
+            Field(Of ToolStripMenuItem)(main, "mnuNewGridReport").PerformClick()
+            Dim r As GridReportForm = DirectCast(main.ActiveMdiChild, GridReportForm)
+            Dim dataset As New DatasetDocument With {.DesignName = name}
+            dataset.DatasetArray.Add(New DatasetQuery With {.DatasetQueryType = DatasetQuery.DatasetQueryTypes.World, .Alias = "q1", .Name = name, .QueryDoc = WorldQuery(world, 0, "NAME", "REGION")})
+            r.ReportDoc.DatasetObject = dataset
+            Field(Of ToolStripMenuItem)(main, "mnuReportRun").PerformClick()
+            Assert.True(PumpUntil(Function() r.ReportDoc.DatasetResults IsNot Nothing AndAlso r.ReportDoc.DatasetResults.Rows.Count = 3, 120), String.Join("; ", messages))
+            AnswerServerDialog(name)
+            Field(Of ToolStripMenuItem)(main, "mnuReportSave").PerformClick()
+            Dim doc As BlueSkyOlapReport = r.ReportDoc
+            Dim path As String = DirectCast(r, Object).CurrentWorkbookPath
+
+            ' Scheduled as the workbook's schedule does it: compiled to the scheduled folder, the schedule stored.
+            Dim ws = S.Proxy()
+            Dim errors As String = Nothing
+            Assert.True(doc.DatasetManager.CompileScheduledDataset(doc.ReportId, doc.ReportName, doc.Owner, doc.Owner, doc.OwnerId, S.Url, S.Sep, False, errors, False,
+                                                                   BeldeTia.LorsaBex.VISServer.CompileToLocations.SCHEDULED), errors)
+            Dim olap As String = ws.zentavioGetScheduledOlapWorkingPath("c")
+            Assert.Equal("OK", ws.zentavioSaveSchedule(New NorteVo.LanreVex.SchedulerObject With {.JobName = name, .SchedulerPath = olap & "CRScheduler.xml",
+                .SchedulerObj = New NorteVo.LanreVex.Schedule With {.JobName = name, .JobType = "DATASET", .ScheduledBy = "admin", .JobPath = ws.zentavioGetZENTAVIOServerPath("c") & "BuildSSOlapDatasets.exe",
+                                                                    .JobParameters = doc.ReportId & " TRACE", .rdoEvery = True, .lstDays = "1111111", .txtMinutes = 60, .txtRunAt = Now, .NextRun = Now.AddHours(1)}}, "c"))
+            r.Close()
+
+            ' The scheduled run of the owner's job, after a new customer came in.
+            onFile("INSERT INTO " & name & "C VALUES (4, 'Dyno', 'East')")
+            Dim job As String = doc.DatasetManager.JobEXEFile, status As String = doc.DatasetManager.JobStatusFile, err As String = Nothing
+            Assert.StartsWith(olap & "admin\" & name & "\", job)
+            ws.zentavioRunProgramAndNoWait(job, "", "c")
+            Assert.True(PumpUntil(Function()
+                                      Dim st = ws.zentavioGetJobStatusInFile("ZENTAVIODatasetJob", status, err, "c")
+                                      Return st IsNot Nothing AndAlso st.JobStatus1 = NorteVo.LanreVex.JobStatusTypes.Finished
+                                  End Function, 120), err)
+
+            ' Opened from the server's OLAP reports: the scheduled cache is read, with the new customer.
+            main.GetType.GetMethod("OpenFileEvent", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, {path, BlueSkyOpenSaveForm.ServerAreas.OlapReports})
+            Dim opened As GridReportForm = DirectCast(main.ActiveMdiChild, GridReportForm)
+            Assert.NotSame(r, opened)
+            Assert.True(PumpUntil(Function() opened.ReportDoc.DatasetResults IsNot Nothing, 60), String.Join("; ", messages))
+            Assert.Equal({"Acme:North", "Bolt:South", "Cog:North", "Dyno:East"}, From row As DataRow In opened.ReportDoc.DatasetResults.Rows Select v = String.Join(":", row.ItemArray) Order By v)
+        Finally
+            main.Dispose()
+            ClickOn(server, "lblStop_Click")
+            server.Dispose()
+        End Try
+    End Sub
+
     ''' <summary>A dataset's local ODBC query (MariaDB through unixODBC and its driver, as the local-query wizard's ODBC
     ''' kind connects) loaded into the dataset's cache as a run does, in the table of its alias.</summary>
     <Fact>
@@ -445,12 +627,21 @@ Public Class WorldsQueriesDatasetsTests
         End Try
     End Sub
 
-    ''' <summary>The server's open/save dialog answered as a user does: the area's root folder, a file name, OK.</summary>
-    Private Shared Sub AnswerServerDialog(ByVal fileName As String)
+    ''' <summary>The server's open/save dialog answered as a user does once its folders are listed (Mono shows it
+    ''' while its Load still runs): the area's root folder, a file name, OK.</summary>
+    Private Shared Sub AnswerServerDialog(ByVal fileName As String, Optional ByVal listed As List(Of String) = Nothing)
         AnswerNext(Of BlueSkyOpenSaveForm)(
             Sub(d)
                 Dim tree = Field(Of DevExpress.XtraTreeList.TreeList)(d, "DirTree")
-                PumpUntil(Function() tree.Nodes.Count > 0)
+                If tree.Nodes.Count = 0 Then
+                    AnswerServerDialog(fileName, listed)
+                    Exit Sub
+                End If
+                ' The names its file list shows.
+                Dim files = Field(Of DevExpress.XtraGrid.Views.Grid.GridView)(d, "GridView1")
+                For i As Integer = 0 To files.RowCount - 1
+                    If listed IsNot Nothing Then listed.Add(CStr(files.GetDataRow(i)("Name")))
+                Next
                 tree.FocusedNode = tree.Nodes(0)
                 Field(Of Control)(d, "txtFileName").Text = fileName
                 ClickOn(d, "btnOK_Click")
