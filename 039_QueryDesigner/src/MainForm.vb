@@ -317,8 +317,20 @@ Public Class MainForm
         If f IsNot Nothing Then f.ExportWorld()
     End Sub
 
+    ''' <summary>The quick query as the Office host runs it (the wizard, the dataset builder when asked for, the offer to
+    ''' save it in the datasets area, the run); the run's rows open in a grid report window over its dataset.</summary>
     Private Sub mnuQueryWizard_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuQueryWizard.Click
-        Call New QuickQueryWizardForm(Nothing, m_WebServiceURL, m_UserId, m_UserName, m_WorldsUserCanAccess).ShowDialog()
+        Dim addin As New BlueSkyOffice.BlueSkyOfficeAddInFramework(m_WebServiceURL, NorteVo.Globals.GetWebServiceTimeoutMilliSeconds(), m_UserName, m_AppSeparator)
+        addin.Initialize()
+        Dim result As BlueSkyOffice.DatasetResult = addin.NewDataset()
+        If result.ResultsTable IsNot Nothing Then
+            Dim f As New GridReportForm(m_WebServiceURL, m_UserId, BlueSkyOlapReport.ConnectivityTypes.Online, BlueSkyOlapReport.InitModes.NewReport, BlueSkyOlapReport.BlueSkyOlapReportTypes.User)
+            ShowReport(f)
+            f.ReportDoc.DatasetObject = addin.Document
+            f.ReportDoc.DatasetResults = result.ResultsTable
+            f.Grid.DataSource = result.ResultsTable
+        End If
+        addin.Cleanup()
     End Sub
 
     Private Sub mnuQueryBuilder_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuQueryBuilder.Click

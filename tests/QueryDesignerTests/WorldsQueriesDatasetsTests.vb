@@ -336,6 +336,37 @@ Public Class WorldsQueriesDatasetsTests
         Application.DoEvents()
     End Sub
 
+    ''' <summary>The quick query wizard's pages walked as a user does: the world picked, its Name and Qty fields moved
+    ''' over, past the conditions to the Finished page, and Save and Run clicked.</summary>
+    Private Shared Sub PickNameAndQtyToRun(ByVal f As QueryDesigner.QuickQueryWizardForm, ByVal name As String)
+        Dim qb = f.QueryBuilder
+        Dim find = Function(tree As DevExpress.XtraTreeList.TreeList, text As String)
+                       Dim all As New List(Of DevExpress.XtraTreeList.Nodes.TreeListNode)
+                       Dim walk As Action(Of DevExpress.XtraTreeList.Nodes.TreeListNodes) = Sub(ns)
+                                                                                              For Each n As DevExpress.XtraTreeList.Nodes.TreeListNode In ns
+                                                                                                  all.Add(n)
+                                                                                                  walk(n.Nodes)
+                                                                                              Next
+                                                                                          End Sub
+                       walk(tree.Nodes)
+                       Return all.First(Function(n) n.GetDisplayText(0) = text)
+                   End Function
+        Dim worlds = Field(Of DevExpress.XtraTreeList.TreeList)(qb, "WorldsDirTree")
+        worlds.FocusedNode = find(worlds, name & ".XML")
+        Run(f, "MoveNext")
+        Dim fields = Field(Of DevExpress.XtraTreeList.TreeList)(qb, "WorldTree")
+        For Each column As String In {"Name", "Qty"}
+            fields.FocusedNode = find(fields, column)
+            ClickOn(qb, "btnMoveOneRight_Click")
+        Next
+        ' Past the two pages of easy conditions to the Finished page, and Run it.
+        Run(f, "MoveNext")
+        Run(f, "MoveNext")
+        Run(f, "MoveNext")
+        Assert.Equal("tpFinished", Field(Of DevExpress.XtraTab.XtraTabControl)(qb, "XtraTabControl1").SelectedTabPage.Name)
+        ClickOn(qb, "btnSaveAndRunButton_Click")
+    End Sub
+
     <Fact>
     Public Sub QuickQueryWizard_AWorldsFieldsPickedThroughItsPagesToRunIt()
         Dim name As String = Unique()
@@ -347,37 +378,42 @@ Public Class WorldsQueriesDatasetsTests
             Assert.True(signOn.ValidateBlueSkyUser(S.Url, "admin", "admin", ""))
             Using f As New QueryDesigner.QuickQueryWizardForm(Nothing, S.Url, S.AdminId, "admin", signOn.WorldsUserCanAccess)
                 f.Show()
+                PickNameAndQtyToRun(f, name)
                 Dim qb = f.QueryBuilder
-                Dim find = Function(tree As DevExpress.XtraTreeList.TreeList, text As String)
-                               Dim all As New List(Of DevExpress.XtraTreeList.Nodes.TreeListNode)
-                               Dim walk As Action(Of DevExpress.XtraTreeList.Nodes.TreeListNodes) = Sub(ns)
-                                                                                                      For Each n As DevExpress.XtraTreeList.Nodes.TreeListNode In ns
-                                                                                                          all.Add(n)
-                                                                                                          walk(n.Nodes)
-                                                                                                      Next
-                                                                                                  End Sub
-                               walk(tree.Nodes)
-                               Return all.First(Function(n) n.GetDisplayText(0) = text)
-                           End Function
-                Dim worlds = Field(Of DevExpress.XtraTreeList.TreeList)(qb, "WorldsDirTree")
-                worlds.FocusedNode = find(worlds, name & ".XML")
-                Run(f, "MoveNext")
-                Dim fields = Field(Of DevExpress.XtraTreeList.TreeList)(qb, "WorldTree")
-                For Each column As String In {"Name", "Qty"}
-                    fields.FocusedNode = find(fields, column)
-                    ClickOn(qb, "btnMoveOneRight_Click")
-                Next
-                ' Past the two pages of easy conditions to the Finished page, and Run it.
-                Run(f, "MoveNext")
-                Run(f, "MoveNext")
-                Run(f, "MoveNext")
-                Assert.Equal("tpFinished", Field(Of DevExpress.XtraTab.XtraTabControl)(qb, "XtraTabControl1").SelectedTabPage.Name)
-                ClickOn(qb, "btnSaveAndRunButton_Click")
                 Assert.Equal(QueryDesigner.QuickQueryWizardForm.ReturnTypes.SaveAndRun, f.ReturnType)
                 Dim sql As String = Text.RegularExpressions.Regex.Replace(Field(Of Control)(qb, "SQLEditor").Text, "\s+", " ").Trim
                 Assert.Equal(String.Format("SELECT a.NAME as ""NAME"", b.QTY as ""QTY"" FROM {0}O b INNER JOIN {0}C a ON b.CUSTOMER_ID = a.ID GROUP BY a.NAME, b.QTY", name), sql)
             End Using
         Finally
+            OnMariaDB("DROP TABLE " & name & "O; DROP TABLE " & name & "C")
+        End Try
+    End Sub
+
+    ''' <summary>The Worlds menu's quick query as the main window hands it on: the wizard walked to Save and Run, the
+    ''' query saved in the datasets area when the user says Yes, run on the job server, its rows in a grid report window.</summary>
+    <Fact>
+    Public Sub QuickQueryWizard_FromTheMenuSavedAndItsRowsShownInTheMainWindow()
+        Dim name As String = Unique()
+        OnMariaDB(String.Format(Tables & "; " & Rows, name))
+        Dim server As CRServer.CRServerForm = StartJobServer()
+        Dim main As QueryDesigner.MainForm = Nothing
+        Try
+            SaveWorld(name, New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.MySQL,
+                .Server = "127.0.0.1", .Catalog = "crtest", .UserName = "crtest", .Password = "crtest"})
+            main = SignOn(S)
+            Dim messages = Answer(True)
+            AnswerNext(Of QueryDesigner.QuickQueryWizardForm)(Sub(f) PickNameAndQtyToRun(f, name))
+            AnswerServerDialog(name)
+            Field(Of ToolStripMenuItem)(main, "mnuQueryWizard").PerformClick()
+            Dim r = TryCast(main.ActiveMdiChild, GridReportForm)
+            Assert.True(r IsNot Nothing, String.Join("; ", messages))
+            Assert.Equal({"Acme:2", "Acme:5", "Bolt:7", "Cog:1"}, From row As DataRow In DirectCast(r.Grid.DataSource, DataTable).Rows Select v = String.Join(":", row.ItemArray) Order By v)
+            Dim saved As DatasetDocument = r.ReportDoc.DatasetObject
+            Assert.EndsWith("SPDatasets/" & name & ".XML", New Parsers.GetDatasetPath(S.Proxy().GetDatasetPath(saved.Id, "c"), S.Sep).DatasetPath.Replace("\", "/"))
+        Finally
+            If main IsNot Nothing Then main.Dispose()
+            ClickOn(server, "lblStop_Click")
+            server.Dispose()
             OnMariaDB("DROP TABLE " & name & "O; DROP TABLE " & name & "C")
         End Try
     End Sub
