@@ -632,38 +632,29 @@ Namespace Controls
         End Sub
         Private Sub TopSizer_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TopSizer.MouseDown
             If e.Button = Windows.Forms.MouseButtons.Left Then
-                ReleaseCapture()
-                ' ReleaseCapture drops the mouse capture the panel took on mouse down, and the
-                ' faked WM_NCLBUTTONDOWN with HTCAPTION makes Windows treat the press as a drag on
-                ' a title bar, so the system moves the whole note until the button is released.
-                ' Each move raises Move, which raises RepaintObjects.
-                SendMessage(Me.Handle, WM_NCLBUTTONDOWN, HTCAPTION, 0)
+                ControlDrag.Start(Me, sender, e)
             End If
         End Sub
         Private Sub LeftSizer_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LeftSizer.MouseDown
             If e.Button = System.Windows.Forms.MouseButtons.Left Then
-                ReleaseCapture()
-                SendMessage(Me.Handle, WM_NCLBUTTONDOWN, HTCAPTION, 0)
+                ControlDrag.Start(Me, sender, e)
             End If
         End Sub
         Private Sub RightSizer_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RightSizer.MouseDown
             If e.Button = Windows.Forms.MouseButtons.Left Then
-                ReleaseCapture()
-                SendMessage(Me.Handle, WM_NCLBUTTONDOWN, HTCAPTION, 0)
+                ControlDrag.Start(Me, sender, e)
             End If
         End Sub
         Private Sub BottomSizer_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles BottomSizer.MouseDown
             If e.Button = System.Windows.Forms.MouseButtons.Left Then
-                ReleaseCapture()
-                SendMessage(Me.Handle, WM_NCLBUTTONDOWN, HTCAPTION, 0)
+                ControlDrag.Start(Me, sender, e)
             End If
         End Sub
 
         Private Sub Header_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Header.MouseDown
             ShowSizers(True)
             If e.Button = Windows.Forms.MouseButtons.Left Then
-                ReleaseCapture()
-                SendMessage(Me.Handle, WM_NCLBUTTONDOWN, HTCAPTION, 0)
+                ControlDrag.Start(Me, sender, e)
             End If
         End Sub
 

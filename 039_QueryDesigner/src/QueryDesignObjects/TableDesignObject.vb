@@ -686,39 +686,32 @@ Namespace QueryDesignObjects
     End Sub
     'Move events.
     Private Sub TopSizer_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TopSizer.MouseDown
-        ' ReleaseCapture must come first. The pressed panel holds mouse capture, and the system
-        ' move loop would not get the mouse while it does. The same pair is used on every border
-        ' panel, so any edge moves the whole box.
+        ' The same drag is used on every border panel, so any edge moves the whole box.
         If e.Button = Windows.Forms.MouseButtons.Left Then
-            ReleaseCapture()
-            SendMessage(Me.Handle, WM_NCLBUTTONDOWN, HTCAPTION, 0)
+            ControlDrag.Start(Me, sender, e)
         End If
     End Sub
 
     Private Sub LeftSizer_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles LeftSizer.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Left Then
-            ReleaseCapture()
-            SendMessage(Me.Handle, WM_NCLBUTTONDOWN, HTCAPTION, 0)
+            ControlDrag.Start(Me, sender, e)
         End If
     End Sub
 
     Private Sub RightSizer_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RightSizer.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Left Then
-            ReleaseCapture()
-            SendMessage(Me.Handle, WM_NCLBUTTONDOWN, HTCAPTION, 0)
+            ControlDrag.Start(Me, sender, e)
         End If
     End Sub
 
     Private Sub BottomSizer_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles BottomSizer.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Left Then
-            ReleaseCapture()
-            SendMessage(Me.Handle, WM_NCLBUTTONDOWN, HTCAPTION, 0)
+            ControlDrag.Start(Me, sender, e)
         End If
     End Sub
     ''' <summary>
     ''' m_Document must be set before the header is pressed. Every table in the document is
-    ''' deselected so that exactly one shows sizers. TableSelected is raised before the move starts,
-    ''' because SendMessage with a caption hit only returns once the user lets go.
+    ''' deselected so that exactly one shows sizers. TableSelected is raised before the move starts.
     ''' </summary>
     Private Sub Header_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Header.MouseDown
         Dim t As TableDesignObject
@@ -733,8 +726,7 @@ Namespace QueryDesignObjects
         RaiseEvent TableSelected(Me)
 
         If e.Button = Windows.Forms.MouseButtons.Left Then
-            ReleaseCapture()
-            SendMessage(Me.Handle, WM_NCLBUTTONDOWN, HTCAPTION, 0)
+            ControlDrag.Start(Me, sender, e)
         End If
     End Sub
 
