@@ -11,10 +11,10 @@ Partial Public Class LanreVexWebServices
 #Region "Paths, records and sources"
 
     ''' <summary>"[OK]&lt;sep&gt;full path" of a recorded document (Parsers.GetWorldPath, GetQueryPath, GetPathFromObjectId, ...).</summary>
-    Private Function PathReply(ByVal id As Integer) As String
+    Private Function PathReply(ByVal id As Integer, Optional ByVal shownForm As Boolean = False) As String
         Dim docPath As String = ObjectPath(id)
         If docPath Is Nothing Then Return Err("No document with id " & id)
-        Return Ok(Full(docPath))
+        Return Ok(If(shownForm, Shown(docPath), Full(docPath)))
     End Function
 
     <WebMethod()>
@@ -25,9 +25,7 @@ Partial Public Class LanreVexWebServices
     ''' <summary>Parsers.GetQueryPath: the query's path in the form from which the books cut the home's Queries\ folder.</summary>
     <WebMethod()>
     Public Function GetQueryPath(ByVal QueryId As Integer, ByVal cert As String) As String
-        Dim docPath As String = ObjectPath(QueryId)
-        If docPath Is Nothing Then Return Err("No document with id " & QueryId)
-        Return Ok(Shown(docPath))
+        Return PathReply(QueryId, True)
     End Function
 
     <WebMethod()>

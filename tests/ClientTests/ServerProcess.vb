@@ -14,10 +14,7 @@ Public Class ServerProcess
     Private ReadOnly m_Server As Process
 
     Public Sub New()
-        Dim probe As New TcpListener(IPAddress.Loopback, 0)
-        probe.Start()
-        Port = CType(probe.LocalEndpoint, IPEndPoint).Port
-        probe.Stop()
+        Port = FreePort()
         Dim ini As New CRServerInit.CR.CRServerInitFile
         ini.ConfigSettings.DefaultPort = Port.ToString
         ini.ConfigSettings.AutoStart = True
@@ -26,10 +23,23 @@ Public Class ServerProcess
         Dim info As New ProcessStartInfo("mono", "CRServer.exe") With {.UseShellExecute = False, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory}
         info.EnvironmentVariables("MONO_IOMAP") = "all"
         m_Server = Process.Start(info)
-        Dim until As Date = Now.AddSeconds(60)
+        WaitForListener(Port, 60)
+    End Sub
+
+    ''' <summary>A loopback port that nothing listens on now.</summary>
+    Friend Shared Function FreePort() As Integer
+        Dim probe As New TcpListener(IPAddress.Loopback, 0)
+        probe.Start()
+        FreePort = CType(probe.LocalEndpoint, IPEndPoint).Port
+        probe.Stop()
+    End Function
+
+    ''' <summary>Waits until a server accepts connections on the port.</summary>
+    Friend Shared Sub WaitForListener(ByVal port As Integer, ByVal seconds As Integer)
+        Dim until As Date = Now.AddSeconds(seconds)
         Do
             Try
-                Using c As New TcpClient("127.0.0.1", Port)
+                Using c As New TcpClient("127.0.0.1", port)
                 End Using
                 Exit Do
             Catch ex As SocketException

@@ -1,6 +1,4 @@
 Imports System.IO
-Imports System.Net
-Imports System.Net.Sockets
 Imports Xunit
 
 ''' <summary>
@@ -15,10 +13,7 @@ Public Class ServiceProcess
     Private ReadOnly m_Lock As String = Path.Combine(Path.GetTempPath(), "CRService" & Guid.NewGuid.ToString("N") & ".lock")
 
     Public Sub New()
-        Dim probe As New TcpListener(IPAddress.Loopback, 0)
-        probe.Start()
-        Port = CType(probe.LocalEndpoint, IPEndPoint).Port
-        probe.Stop()
+        Port = ServerProcess.FreePort()
         Dim ini As New CRServerInit.CR.CRServerInitFile
         ini.Cleanup()
         ini.ConfigFilePath = Dir & "BlueSkyConfig.xml"
@@ -29,17 +24,7 @@ Public Class ServiceProcess
         Dim start As New ProcessStartInfo("mono-service", "-l:" & m_Lock & " -d:" & Dir & " CRService.exe") With {.UseShellExecute = False}
         start.EnvironmentVariables("MONO_IOMAP") = "all"
         Process.Start(start).WaitForExit()
-        Dim until As Date = Now.AddSeconds(90)
-        Do
-            Try
-                Using c As New TcpClient("127.0.0.1", Port)
-                End Using
-                Exit Do
-            Catch ex As SocketException
-                If Now > until Then Throw
-                Threading.Thread.Sleep(250)
-            End Try
-        Loop
+        ServerProcess.WaitForListener(Port, 90)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
