@@ -47,6 +47,9 @@ Public Module Host
             Dim status As Integer, contentType As String = Nothing
             Dim reply() As Byte = app.Process(req.HttpMethod, page, query, headers.ToArray, body.ToArray, status, contentType)
             ctx.Response.StatusCode = status
+            ' One request a connection: Mono's HttpListener drops a kept-alive connection after 15 idle seconds, which
+            ' races a client reusing it ("Connection reset by peer").
+            ctx.Response.KeepAlive = False
             If contentType IsNot Nothing Then ctx.Response.ContentType = contentType
             ctx.Response.OutputStream.Write(reply, 0, reply.Length)
         Catch ex As Exception
