@@ -54,9 +54,16 @@ Public Module Host
             ctx.Response.OutputStream.Write(reply, 0, reply.Length)
         Catch ex As Exception
             Console.Error.WriteLine(ex.ToString)
-            ctx.Response.StatusCode = 500
+            Try
+                ctx.Response.StatusCode = 500
+            Catch ' the reply had begun when it failed (the client gone): the connection is dropped below
+            End Try
         Finally
-            ctx.Response.Close()
+            Try
+                ctx.Response.Close()
+            Catch
+                ctx.Response.Abort()
+            End Try
         End Try
     End Sub
 
