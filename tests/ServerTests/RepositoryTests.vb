@@ -135,4 +135,25 @@ Public Class RepositoryTests
             Directory.Delete(folder.Replace("\", "/"), True)
         End Try
     End Sub
+
+    ''' <summary>A job designed in a folder whose name holds a dot is built under its own name and runs.</summary>
+    <Fact>
+    Public Sub JobInAFolderWithADotInItsPathBuildsAndRuns()
+        Dim d As New XDoc.CRDocument.XDocument With {.DesignName = "Dotted", .AppDomain = "SharedDomain", .JobType = XDoc.CRDocument.XDocument.JobTypes.SequenceJob}
+        CType(d.AddCRObjectIcon(Nothing, Nothing, False, "EXEC", 40, 20), XDoc.CRDocument.ExecCRObjectIcon).Command = "/bin/true"
+        Dim c As VISServer = S.Connect()
+        Dim folder As String = c.GetJobsPath("SharedDomain") & "\suite.v" & Guid.NewGuid.ToString("N").Substring(0, 6) & "\"
+        Try
+            Directory.CreateDirectory(folder.Replace("\", "/"))
+            JobControlTests.SaveAndCompile(S, folder, d)
+            Assert.True(File.Exists((folder & "crj_Dotted\Dotted.exe").Replace("\", "/")))
+            Assert.True(c.RunJob("Dotted", "SharedDomain"))
+            JobControlTests.WaitFor(c, "Dotted", "Finished")
+        Finally
+            c.Close()
+            Dim gone As New CRSimpleMessage(folder & "crj_Dotted\Dotted.exe") With {.UDF1 = "SharedDomain", .UDF2 = "Dotted"}
+            S.Ask("ADMIN_DELETEJOB", gone, "PROCESSDELETEJOBRETURN")
+            Directory.Delete(folder.Replace("\", "/"), True)
+        End Try
+    End Sub
 End Class

@@ -414,8 +414,6 @@ Namespace CRAdmin
         If FullJobPathAndName Is "" Then Return ""
 
         Try
-            ' InStr gives the 1-based position of the first dot, or 0 if there is none.
-            XLoc = InStr(FullJobPathAndName, ".")
             JobName = FullJobPathAndName
             For J = JobName.Length - 1 To 0 Step -1
                 If JobName(J) = CChar("\") OrElse JobName(J) = IO.Path.DirectorySeparatorChar Then
@@ -423,8 +421,9 @@ Namespace CRAdmin
                     Exit For
                 End If
             Next
-            ' If there is no dot, or a dot appears in a folder before the file name, the length
-            ' comes out negative. Substring then throws, and the result is "".
+            ' InStr gives the 1-based position of the first dot of the file name, or 0 if there is none.
+            XLoc = InStr(SlashLoc + 2, FullJobPathAndName, ".")
+            ' If there is no dot, the length comes out negative. Substring then throws, and the result is "".
             JobName = FullJobPathAndName.Substring(SlashLoc + 1, XLoc - 1 - (SlashLoc + 1))
         Catch ex As Exception
             JobName = ""
