@@ -98,10 +98,22 @@ Public Class AdminRequestTests
         Assert.Empty(RolesOf(bob))
     End Sub
 
-    ''' <summary>011's server statistics: Mono has no WMI, so the server answers with its error.</summary>
+    ''' <summary>011's server statistics: this machine's processes (one started here, with its id and memory) and system.</summary>
     <Fact>
-    Public Sub ServerInfoAnswersWithTheServersErrorWhereThereIsNoWmi()
-        Dim ex = Assert.Throws(Of InvalidOperationException)(Function() S.Ask("ADMIN_GETSERVERINFO", Nothing, "PROCESSGETSERVERINFO"))
-        Assert.StartsWith("The method or operation is not implemented", ex.Message)
+    Public Sub ServerInfoHoldsThisMachinesProcessesAndSystem()
+        Using sleeper As Process = Process.Start("sleep", "60")
+            Try
+                Dim info = CType(S.Ask("ADMIN_GETSERVERINFO", Nothing, "PROCESSGETSERVERINFO"), CRManagement.CRManagementTools.CRSystemInfoObject)
+                Dim mine = info.ProcessInformation.Cast(Of CRManagement.CRManagementTools.CRProcessInfo).Single(Function(p) p.processID = sleeper.Id.ToString)
+                Assert.Equal("sleep", mine.processName)
+                Assert.Equal(Process.GetCurrentProcess.Id.ToString, mine.processParentID)
+                Dim rss As String = File.ReadAllLines("/proc/" & sleeper.Id & "/status").Single(Function(l) l.StartsWith("VmRSS:"))
+                Assert.Equal(rss.Split({" "c, ChrW(9)}, StringSplitOptions.RemoveEmptyEntries)(1), mine.processBytes.ToString)     ' KB
+                Assert.Contains("Computer Name: " & Environment.MachineName & Environment.NewLine, info.SystemInformation)
+                Assert.Equal(Environment.MachineName.ToUpper, info.DNSName)
+            Finally
+                sleeper.Kill()
+            End Try
+        End Using
     End Sub
 End Class
