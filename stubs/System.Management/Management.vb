@@ -15,7 +15,7 @@ Public Class ManagementScope
 End Class
 
 Public Class ObjectQuery
-    Public ReadOnly QueryString As String
+    Friend ReadOnly QueryString As String
 
     Public Sub New(ByVal query As String)
         QueryString = query
