@@ -385,7 +385,7 @@ Public Class GetParametersForm
 
     '  12/2007
     '  Return OK of it passes, then process the radio button selection
-    Private Function ProcessSaveJobParameters(ByVal obj As Object) As Boolean
+    Protected Function ProcessSaveJobParameters(ByVal obj As Object) As Boolean
         Dim status As Boolean
 
         status = False

@@ -36,6 +36,7 @@ Namespace Global.XDoc.CRDocument
                 dlg.SendOnShowDialog = True
                 dlg.ExpectedReturnCommand = "PROCESSSAVEJOBPARAMETERS"
                 dlg.ShowDialog()
+                If Not dlg.TimedOutFlag AndAlso TypeOf dlg.ReturnObject Is CRProcessCommand Then ProcessSaveJobParameters(CType(dlg.ReturnObject, CRProcessCommand).ObjectToProcess)
                 dlg.Reset(m_Conn, m_Wait)
                 dlg.UnHookEvents()
                 dlg.Dispose()
