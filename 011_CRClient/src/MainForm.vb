@@ -44,7 +44,7 @@ Public Class MainForm
         For Each t As Object() In {New Object() {TB_NEW, "New"}, New Object() {TB_OPEN, "Open"}, New Object() {TB_SAVE, "Save"},
                                    New Object() {TB_JOBCONTROL, "Job Control"}, New Object() {TB_DESIGNER, "Designer"}, New Object() {TB_ADMINISTRATOR, "Administer"},
                                    New Object() {TB_LINE, "Connect Steps"}, New Object() {TB_ZOOM, "Small Icons"}, New Object() {TB_PROPERTIES, "Properties"},
-                                   New Object() {TB_BUILDEXECUTABLE, "Build"}}
+                                   New Object() {TB_BUILDEXECUTABLE, "Build"}, New Object() {TB_VIEWDATA, "View Data"}}
             Dim b As New BarButtonItem(bm, CStr(t(1))) With {.Id = CInt(t(0))}
             tools.ItemLinks.Add(b)
             If b.Id = TB_LINE Then mnuLine = b
@@ -336,17 +336,50 @@ Public Class MainForm
         jobs.Add(New UploadCompiledJob With {.FilePath = rdo.FilePath, .AppDomain = rdo.AppDomainName, .AppDomainPath = ad.m_FilePath,
                                              .CompileAsEXE = True, .JobName = rdo.JobName, .JobType = rdo.JobType})
         ShowJobControl()
-        Dim result As CompilationReturnObject = JobControl.CompileJob(MyConnection, ServerWaitTime, jobs)
-        If result Is Nothing Then
-            MsgBox("The server returned no compile result.", MsgBoxStyle.Exclamation, "Build")
-        ElseIf result.CompileErrors IsNot Nothing AndAlso (result.CompileErrors.HasErrors OrElse result.CompileErrors.HasWarnings) Then
-            Dim all As New CompilationReturnObjects
-            all.Add(result)
-            Call New XDoc.CRDocument.SelectCompilerErrorsByJob(all).ShowDialog(Me)
-        Else
+        If Compiled(JobControl.CompileJob(MyConnection, ServerWaitTime, jobs), True) Then
             doc.LastCompileDate = Format(Now, "MMM dd, yyyy - hh:mm:ss tt")
             doc.RepaintObjects()
         End If
+    End Sub
+
+    ''' <summary>False, the compile errors shown, when the server compiled with errors (or with warnings, when they
+    ''' count) or returned no result.</summary>
+    Private Function Compiled(ByVal result As CompilationReturnObject, ByVal warningsCount As Boolean) As Boolean
+        If result Is Nothing Then
+            MsgBox("The server returned no compile result.", MsgBoxStyle.Exclamation, "Build")
+            Return False
+        End If
+        If result.CompileErrors Is Nothing OrElse Not (result.CompileErrors.HasErrors OrElse (warningsCount AndAlso result.CompileErrors.HasWarnings)) Then Return True
+        Dim all As New CompilationReturnObjects
+        all.Add(result)
+        Call New XDoc.CRDocument.SelectCompilerErrorsByJob(all).ShowDialog(Me)
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' View Data: the rows of the table selected in the design, read on the server by a cache job that is named after
+    ''' the design and compiled there in its folder of the server's cache (FILEIO_UPLOADCOMPILEDCACHEJOB), then paged
+    ''' by CRDataViewer, whose first request starts the job, in the table's column layout.
+    ''' </summary>
+    Private Sub ViewData(ByVal doc As XFormDoc, ByVal table As XDoc.CRDocument.DatabaseCRObjectIcon)
+        Dim name As String = doc.XDoc.DesignName
+        Dim dir As String = CurrentServerCachePath & name & "\"
+        Dim gen As New XDoc.CRDocument.CRCompiler With {.Document = doc.XDoc, .InstanceLocation = XDoc.CRDocument.CRCompiler.InstanceLocations.Client,
+                                                       .CacheObject = table, .CacheFile = dir & name & ".cache"}
+        Dim tmp As String = ClientTempDirectory & name & ".vb"
+        If Not gen.GenerateCode(tmp, "", XDoc.CRDocument.CRCompiler.CodeTypes.Cache, dir & name & "JobStatus.xml", "") Then
+            MsgBox(gen.ErrorString, MsgBoxStyle.Exclamation, "View Data")
+            Return
+        End If
+        Dim job As New UploadCompiledJob With {.JobName = name, .JobType = "Job", .CompileAsEXE = True, .FilePath = dir & name & ".vb",
+                                               .CompiledFilePath = dir & name & ".exe", .MemStream = New MemoryStream(File.ReadAllBytes(tmp))}
+        Dim reply As CRProcessCommand = Ask("FILEIO_UPLOADCOMPILEDCACHEJOB", job, "PROCESSUPLOADCOMPILEDJOB")
+        If reply Is Nothing OrElse Not Compiled(TryCast(reply.ObjectToProcess, CompilationReturnObject), False) Then Return
+        Dim viewer As New CRDataViewer With {.MdiParent = Me, .Description = name & ": " & table.Name, .DesignName = name, .CachePath = dir,
+                                             .CacheFile = gen.CacheFile, .ExeFile = job.CompiledFilePath, .JobStatusFile = dir & name & "JobStatus.xml",
+                                             .JobControlFile = dir & name & "Ctrl.crf", .JobLogFile = dir & name & "Log.crf",
+                                             .JobStatisticsFile = dir & name & "Stats.crf", .BlockSize = 500, .ColumnLayout = table.ColumnLayout}
+        viewer.Show()
     End Sub
 
     ''' <summary>Sends one request and waits for its reply; Nothing on a timeout or a server error (shown).</summary>
@@ -400,6 +433,9 @@ Public Class MainForm
                 If doc IsNot Nothing Then doc.XDoc.LineButtonStatus = mnuLine.Down
             Case BUILD_EXECUTABLE, TB_BUILDEXECUTABLE
                 If doc IsNot Nothing Then BuildDesign(doc)
+            Case TB_VIEWDATA
+                Dim table As XDoc.CRDocument.DatabaseCRObjectIcon = If(doc Is Nothing, Nothing, TryCast(doc.GetSelectedObject(), XDoc.CRDocument.DatabaseCRObjectIcon))
+                If table IsNot Nothing Then ViewData(doc, table)
             Case SERVER_CONNECT
                 SignOn()
             Case SERVER_SERVERSTATISTICS

@@ -21,6 +21,8 @@ Namespace CRDocument
         End Enum
         Public Enum CodeTypes
             JobFramework
+            ''' <summary>A cache job (View Data): the rows of CacheObject's table into CacheFile.</summary>
+            Cache
         End Enum
 
         Public Property Document() As XDocument
@@ -32,6 +34,9 @@ Namespace CRDocument
         Public Property SAPLicense() As String = ""
         Public Property LastCodeRun() As String = ""
         Public Property ErrorString() As String = ""
+        ''' <summary>A cache job's table, and the file on the server that it writes the table's rows to.</summary>
+        Public Property CacheObject() As DatabaseCRObjectIcon
+        Public Property CacheFile() As String = ""
 
         Private m_Code As StringBuilder
 
@@ -110,7 +115,7 @@ Namespace CRDocument
             Try
                 If Document Is Nothing Then Throw New InvalidOperationException("No design to compile.")
                 m_Code = New StringBuilder
-                WriteProgram(CodeStoreFile, StatusFilePath)
+                WriteProgram(CodeStoreFile, StatusFilePath, CodeType)
                 LastCodeRun = m_Code.ToString
                 Dim io As New xDocumentIO
                 io.DumpTextToFile(VBFileName, LastCodeRun)
@@ -136,7 +141,7 @@ Namespace CRDocument
             Return "Step_" & New String((o.Tag).Select(Function(c) If(Char.IsLetterOrDigit(c), c, "_"c)).ToArray)
         End Function
 
-        Private Sub WriteProgram(ByVal CodeStoreFile As String, ByVal StatusFilePath As String)
+        Private Sub WriteProgram(ByVal CodeStoreFile As String, ByVal StatusFilePath As String, ByVal CodeType As CodeTypes)
             Dim d As XDocument = Document
             L("' Job " & d.DesignName & ": generated from its design by the job compiler.")
             L("Option Strict Off")
@@ -160,6 +165,12 @@ Namespace CRDocument
             L("    Private CurrentStepType As String = """"")
             L("    Private StepRows As Long")
             L("")
+            If CodeType = CodeTypes.Cache Then
+                WriteCacheRun()
+                L(RuntimeHelpers)
+                L("End Class")
+                Exit Sub
+            End If
             L("#Region ""Global code""")
             L(d.GlobalVarCode)
             L("#End Region")
@@ -230,6 +241,53 @@ Namespace CRDocument
             L("        WriteLog(CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.Informational, ""Job "" & JobName & "" finished"")")
             L("        SetStatus(CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Finished, CRAdmin.CRAdmin.CRJobStatusFunctions.UpdateFromToFlag.UpdateTo)")
             L("        Return 0")
+            L("    End Function")
+            L("")
+        End Sub
+
+        ''' <summary>
+        ''' A cache job's run: the rows of CacheObject's table (its SELECT, else the whole table) written to CacheFile
+        ''' one line each, every column of the step's layout padded or cut to its size, the lines parted by CR LF in code
+        ''' page 1252 (as the server's cache reader and the viewer read them). The rows written so far are counted in
+        ''' the statistics line "Temporary Cache File" (what the server pages by) every 100 rows; the job ends Ready, the
+        ''' state in which the server hands the whole file out (Finished and Aborted are answered with no rows).
+        ''' </summary>
+        Private Sub WriteCacheRun()
+            Dim t As DatabaseCRObjectIcon = CacheObject
+            Dim cols As New List(Of String) From {""""""}
+            For Each f As FileStructure In t.ColumnLayout
+                cols.Add("Fixed(row(" & Q(If(f.ActualColumnName <> "", f.ActualColumnName, f.AliasColumnName)) & "), " & f.ColumnSize & ")")
+            Next
+            L("    Public Function Run() As Integer")
+            L("        SetControlFlag(1)")
+            L("        SetStatus(CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Running, CRAdmin.CRAdmin.CRJobStatusFunctions.UpdateFromToFlag.UpdateFrom)")
+            L("        CurrentStep = ""Temporary Cache File"" : CurrentStepType = " & Q(t.DragType))
+            L("        Try")
+            L("            Using w As New IO.StreamWriter(" & Q(CacheFile) & ", False, Text.Encoding.GetEncoding(1252)), cn As DbConnection = OpenConnection(" &
+              Q(t.DatabaseType) & ", " & Q(t.ConnectString) & "), cmd As DbCommand = cn.CreateCommand()")
+            L("                cmd.CommandText = " & Q(If(t.SQLSelect.Trim <> "", t.SQLSelect, "SELECT * FROM " & t.TableName)))
+            L("                Using rd As DbDataReader = cmd.ExecuteReader()")
+            L("                    While rd.Read()")
+            L("                        Dim row As Object = RowOf(rd)")
+            L("                        w.Write(If(StepRows = 0, """", vbCrLf) & " & String.Join(" & ", cols) & ")")
+            L("                        StepRows += 1")
+            L("                        If StepRows Mod 100 = 0 Then w.Flush() : StepStatistics(CRAdmin.CRAdmin.CRJobStatistics.StatusTypes.Running)")
+            L("                    End While")
+            L("                End Using")
+            L("            End Using")
+            L("            StepStatistics(CRAdmin.CRAdmin.CRJobStatistics.StatusTypes.Finished)")
+            L("            SetStatus(CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Ready, CRAdmin.CRAdmin.CRJobStatusFunctions.UpdateFromToFlag.UpdateTo)")
+            L("            Return 0")
+            L("        Catch ex As Exception")
+            L("            WriteLog(CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.Error, ""Reading "" & " & Q(t.Name) & " & "" failed: "" & ex.Message)")
+            L("            SetStatus(CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Aborted, CRAdmin.CRAdmin.CRJobStatusFunctions.UpdateFromToFlag.UpdateTo)")
+            L("            Return 1")
+            L("        End Try")
+            L("    End Function")
+            L("")
+            L("    Private Shared Function Fixed(ByVal value As Object, ByVal size As Integer) As String")
+            L("        Dim s As String = If(value Is Nothing, """", Convert.ToString(value)).Replace(vbCr, "" "").Replace(vbLf, "" "")")
+            L("        Return If(s.Length > size, s.Substring(0, size), s.PadRight(size))")
             L("    End Function")
             L("")
         End Sub

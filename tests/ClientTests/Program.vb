@@ -187,8 +187,13 @@ Friend Class Program
     ''' the build opened, with the job's row selected. A run is let through the job's validation.
     ''' </summary>
     Public Function BuildJob(ByVal port As Integer, ByVal name As String, ByVal ParamArray scripts() As String) As CRClient.JobControlForm
-        Answer("CompilerValidation", Function(f) FindButton(f, "Run") IsNot Nothing, Sub(f) FindButton(f, "Run").PerformClick())
         Design(port, name, scripts)
+        Return Build(name)
+    End Function
+
+    ''' <summary>Builds the open design name as BuildJob does.</summary>
+    Public Function Build(ByVal name As String) As CRClient.JobControlForm
+        Answer("CompilerValidation", Function(f) FindButton(f, "Run") IsNot Nothing, Sub(f) FindButton(f, "Run").PerformClick())
         Click("BUILD_EXECUTABLE")
         Dim jc As CRClient.JobControlForm = Main.MdiChildren.OfType(Of CRClient.JobControlForm).Single
         PumpUntil(Function() Row(jc, name) IsNot Nothing)
