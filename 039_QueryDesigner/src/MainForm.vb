@@ -152,17 +152,97 @@ Public Class MainForm
         Dim fdf As New ForecastDefinitionFile
         Dim def As ForecastDefinition = fdf.DeserializeFromText(doc.ApplicationDocXML)
         fdf.Cleanup()
+        SetForecastContext(def, ForecastPath)
+
+        Dim f As New ForecastDocumentUI(def, m_ForecastConnObject, m_AppSeparator)
+        AddHandler f.UpdateMainProgress, AddressOf UpdateMainProgress
+        AddHandler f.UpdateMainInterfaceMenuOptions, AddressOf UpdateMainInterface
+        ShowChild(f)
+    End Sub
+
+    ''' <summary>A definition works with the forecast database, the web service and the signed-on user.</summary>
+    Private Sub SetForecastContext(ByVal def As ForecastDefinition, ByVal ForecastPath As String)
         def.ForecastConnectionObject = m_ForecastConnObject
         def.CurrentFileName = ForecastPath
         def.WebServiceURL = m_WebServiceURL
         def.UserName = m_UserName
         def.UserId = m_UserId
         def.SetEncryptedPassword(m_Password)
+    End Sub
 
-        Dim f As New ForecastDocumentUI(def, m_ForecastConnObject, m_AppSeparator)
-        AddHandler f.UpdateMainProgress, AddressOf UpdateMainProgress
-        AddHandler f.UpdateMainInterfaceMenuOptions, AddressOf UpdateMainInterface
-        ShowChild(f)
+    ''' <summary>
+    ''' The grid report's Forecast Wizard. A report without a forecast gets a new definition over its dataset (its world
+    ''' query runs through the web service, a local query on its own connection); the wizard picks its fields from the
+    ''' columns of that source, ForecastBuilderUI generates it and the report shows it in its demand-planning layout.
+    ''' </summary>
+    Private Sub RunForecastWizard(ByVal sender As GridReportForm)
+        Dim def As ForecastDefinition = sender.ForecastDefinition
+        If def Is Nothing Then
+            If sender.ReportDoc.DatasetObject Is Nothing OrElse sender.ReportDoc.DatasetObject.DatasetArray.Count = 0 Then Return
+            def = New ForecastDefinition(m_ForecastConnObject)
+            def.Dataset = sender.ReportDoc.DatasetObject
+            Dim q As DatasetQuery = def.Dataset.DatasetArray(0)
+            If q.DatasetQueryType = DatasetQuery.DatasetQueryTypes.World Then
+                def.ConnectionType = ForecastDefinition.DataSourceConnectionTypes.BlueSkyEnterprise
+            Else
+                def.ConnectionType = ForecastDefinition.DataSourceConnectionTypes.LocalDataSource
+                def.LDS = q.LocalDataObject
+            End If
+            SetForecastContext(def, sender.ReportDoc.ReportName)
+        End If
+        Dim wiz As New ForecastWizard(def, SourceColumns(def))
+        wiz.ShowDialog()
+        If Not wiz.Status Then Return
+        sender.ForecastDefinition = def
+        sender.ForecastDbConnectionObject = m_ForecastConnObject
+        RunForecastBuilder(sender, ForecastGlobals.RunTypes.Generate)
+    End Sub
+
+    ''' <summary>The columns of a forecast's data source as its generators read them (ForecastGenerator.BuildStagingTable):
+    ''' the world query's schema from the web service, or the local query's from its own connection.</summary>
+    Private Function SourceColumns(ByVal def As ForecastDefinition) As IEnumerable(Of String)
+        Dim fsc As DBInstance.DatabaseClasses.FileStructureCollection
+        If def.ConnectionType = ForecastDefinition.DataSourceConnectionTypes.BlueSkyEnterprise Then
+            Dim qdm As New QueryDocumentManager
+            qdm.BuildSQL(def.Dataset.DatasetArray(0).QueryDoc, def.WebServiceURL, def.UserId, def.UserName, Nothing, True)
+            fsc = qdm.QuerySchema
+        Else
+            Dim dbi As New BrasaZa.DatabaseClasses.DBInstance(def.LDS.ConnObject.BuildConnectString(), def.LDS.ConnObject.ConnectionType)
+            dbi.Connect()
+            fsc = dbi.GetQuerySchema(def.LDS.SQLStatement, def.LDS.ConnObject.GetDBTypeMappingName())
+            dbi.Close()
+        End If
+        Return From fs As DBInstance.DatabaseClasses.FileStructure In fsc Select fs.SimpleColumnName
+    End Function
+
+    ''' <summary>The report's forecast again, in the measure just picked (the definition holds it).</summary>
+    Private Sub ReloadForecast(ByVal sender As GridReportForm, ByVal NewShowIn As String, ByVal CurrentShowIn As String)
+        RunForecastBuilder(sender, ForecastGlobals.RunTypes.LoadExisting)
+        sender.ForecastDefinition.PreviousMeasureSelected = NewShowIn
+    End Sub
+
+    ''' <summary>
+    ''' ForecastBuilderUI generates or reads the report's forecast and hands it to the report, which loads it as its
+    ''' results; the demand-planning layout and the grid's forecast handlers are set up the first time only.
+    ''' </summary>
+    Private Sub RunForecastBuilder(ByVal r As GridReportForm, ByVal RunType As ForecastGlobals.RunTypes)
+        Dim b As New ForecastBuilderUI(r.ForecastDefinition, m_ForecastConnObject, RunType) With {.StartOnLoad = True, .AutoClose = True}
+        AddHandler b.RefreshInterfaceEvent,
+            Sub(def As ForecastDefinition, data As DataSet, logs As Hashtable, tree As DataTable, errs As DataTable)
+                If data Is Nothing Then Return
+                Dim first As Boolean = Not r.ConfigureForDemandPlanning
+                r.ConfigureForDemandPlanning = True
+                r.ModelLogHash = logs
+                r.ForecastTreeGroupData = tree
+                r.LoadForecast(New ValtaTecOlapReportManager With {.ReportDocument = r.ReportDoc}.SerializeToText(), def.Id, data)
+                If first Then
+                    r.ConfigureUIForDemandPlanning()
+                    r.SetupDemandPlanningGridEventHandlers()
+                End If
+                r.FillPriceList(def.PriceList)
+                r.SetForecastMeasureEditValue(def.LastMeasureSelected)
+            End Sub
+        b.ShowDialog()
     End Sub
 
     Private Sub ShareEvent(ByVal ServerPath As String, ByVal Area As BlueSkyOpenSaveForm.ServerAreas)
@@ -368,6 +448,9 @@ Public Class MainForm
         If TypeOf f Is GridReportForm Then
             AddHandler CType(f, GridReportForm).UpdateMainStatus, AddressOf UpdateMainProgress
             AddHandler CType(f, GridReportForm).SaveEvent, AddressOf SaveReport
+            AddHandler CType(f, GridReportForm).RunForecastWizard, AddressOf RunForecastWizard
+            AddHandler CType(f, GridReportForm).ReloadForecast, AddressOf ReloadForecast
+            CType(f, GridReportForm).btnForecastWizard.Visibility = DevExpress.XtraBars.BarItemVisibility.Always
         Else
             AddHandler CType(f, PivotReportForm).SaveEvent, AddressOf SaveReport
         End If

@@ -574,9 +574,10 @@ Namespace DevExpress.XtraBars
                 fill()
                 AddHandler cb.DropDown, Sub() fill()
                 cb.Text = m_EditValue & ""
+                ' The repository item's handlers get the in-place editor, a ComboBoxEdit holding the choice, as sender.
                 AddHandler cb.SelectedIndexChanged, Sub()
                                                         UserChanged(cb.SelectedItem)
-                                                        Edit.RaiseSelectedIndexChanged(Me)
+                                                        Edit.RaiseSelectedIndexChanged(New DevExpress.XtraEditors.ComboBoxEdit With {.EditValue = cb.SelectedItem})
                                                     End Sub
                 t = cb
             Else
