@@ -157,7 +157,27 @@ Public Class MainForm
         Dim f As New ForecastDocumentUI(def, m_ForecastConnObject, m_AppSeparator)
         AddHandler f.UpdateMainProgress, AddressOf UpdateMainProgress
         AddHandler f.UpdateMainInterfaceMenuOptions, AddressOf UpdateMainInterface
+        AddHandler f.RunWizard, AddressOf RunWizard
         ShowChild(f)
+    End Sub
+
+    ''' <summary>The forecast document's wizard: the same dialog on its definition, then the document's generator
+    ''' (ForecastBuilderUIrw) builds it again and the document reloads.</summary>
+    Private Sub RunWizard(ByVal sender As Object)
+        Dim doc As ForecastDocumentUI = CType(sender, ForecastDocumentUI)
+        Dim wiz As New ForecastWizard(doc.ForecastDefinition, SourceColumns(doc.ForecastDefinition))
+        wiz.ShowDialog()
+        If Not wiz.Status Then Return
+        GenerateForecastDocument(doc.ForecastDefinition)
+        doc.ReloadData(True, True)
+    End Sub
+
+    ''' <summary>The document's own generator (ForecastGeneratorRw, its _FORECAST rows); ForecastBuilderUI's generator
+    ''' builds that table in the column layout of the workbooks' forecasts.</summary>
+    Private Sub GenerateForecastDocument(ByVal def As ForecastDefinition)
+        Dim f As New ForecastBuilderUIrw(def, m_ForecastConnObject, ForecastGlobals.RunTypes.Generate)
+        f.StartOnLoad = True
+        f.ShowDialog()
     End Sub
 
     ''' <summary>A definition works with the forecast database, the web service and the signed-on user.</summary>
@@ -538,11 +558,7 @@ Public Class MainForm
     Private Sub mnuForecastGenerate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuForecastGenerate.Click
         Dim doc As ForecastDocumentUI = ActiveForecast()
         If doc Is Nothing Then Return
-        ' The document's own generator (ForecastGeneratorRw, its _FORECAST rows); ForecastBuilderUI's generator rebuilds
-        ' that table in the column layout of the workbooks' forecasts.
-        Dim f As New ForecastBuilderUIrw(doc.ForecastDefinition, m_ForecastConnObject, ForecastGlobals.RunTypes.Generate)
-        f.StartOnLoad = True
-        f.ShowDialog()
+        GenerateForecastDocument(doc.ForecastDefinition)
         doc.ReloadData(True, True)
     End Sub
 
