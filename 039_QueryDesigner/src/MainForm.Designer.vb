@@ -53,6 +53,7 @@ Partial Class MainForm
         Me.mnuForecastUsers = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuForecastErrorReport = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuForecastAddItems = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuSaveForecast = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuBooks = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuNewBook = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuBookDesigner = New System.Windows.Forms.ToolStripMenuItem
@@ -219,7 +220,7 @@ Partial Class MainForm
         '
         'mnuForecasts
         '
-        Me.mnuForecasts.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuStartPage, Me.mnuOpenForecast, Me.mnuForecastGenerate, Me.mnuForecastAddItems, Me.mnuForecastPriceLists, Me.mnuForecastUsers, Me.mnuForecastErrorReport})
+        Me.mnuForecasts.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuStartPage, Me.mnuOpenForecast, Me.mnuSaveForecast, Me.mnuForecastGenerate, Me.mnuForecastAddItems, Me.mnuForecastPriceLists, Me.mnuForecastUsers, Me.mnuForecastErrorReport})
         Me.mnuForecasts.Name = "mnuForecasts"
         Me.mnuForecasts.Text = "Fore&casts"
         '
@@ -257,6 +258,11 @@ Partial Class MainForm
         '
         Me.mnuForecastAddItems.Name = "mnuForecastAddItems"
         Me.mnuForecastAddItems.Text = "&Add Items..."
+        '
+        'mnuSaveForecast
+        '
+        Me.mnuSaveForecast.Name = "mnuSaveForecast"
+        Me.mnuSaveForecast.Text = "Sa&ve Forecast"
         '
         'mnuBooks
         '
@@ -453,6 +459,7 @@ Partial Class MainForm
     Friend WithEvents mnuForecastUsers As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuForecastErrorReport As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuForecastAddItems As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSaveForecast As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuBooks As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuNewBook As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuBookDesigner As System.Windows.Forms.ToolStripMenuItem

@@ -83,9 +83,9 @@ Public Class MainForm
         Return New LanreVex.LanreVexWebServices With {.Url = m_WebServiceURL, .Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()}
     End Function
 
-    ''' <summary>Asks for a server path in one area; "" when cancelled.</summary>
-    Private Function SelectServerPath(ByVal Area As BlueSkyOpenSaveForm.ServerAreas) As String
-        Dim dlg As New BlueSkyOpenSaveForm(BlueSkyOpenSaveForm.DialogTypes.OpenDialog, m_WebServiceURL)
+    ''' <summary>Asks for a server path in one area (to open, or to save as); "" when cancelled.</summary>
+    Private Function SelectServerPath(ByVal Area As BlueSkyOpenSaveForm.ServerAreas, Optional ByVal DialogType As BlueSkyOpenSaveForm.DialogTypes = BlueSkyOpenSaveForm.DialogTypes.OpenDialog) As String
+        Dim dlg As New BlueSkyOpenSaveForm(DialogType, m_WebServiceURL)
         dlg.CurrentUserId = m_UserId
         dlg.CurrentUserName = m_UserName
         dlg.SelectedArea = Area
@@ -158,6 +158,7 @@ Public Class MainForm
         AddHandler f.UpdateMainProgress, AddressOf UpdateMainProgress
         AddHandler f.UpdateMainInterfaceMenuOptions, AddressOf UpdateMainInterface
         AddHandler f.RunWizard, AddressOf RunWizard
+        AddHandler f.Closing, AddressOf ForecastClosing
         ShowChild(f)
     End Sub
 
@@ -178,6 +179,64 @@ Public Class MainForm
         Dim f As New ForecastBuilderUIrw(def, m_ForecastConnObject, ForecastGlobals.RunTypes.Generate)
         f.StartOnLoad = True
         f.ShowDialog()
+    End Sub
+
+    ''' <summary>
+    ''' A forecast document with changes asks to be saved before it closes, as its own closing asks, so that its host
+    ''' writes the definition when ForecastDocumentUI.Save says so; its own closing then asks no more. Cancel keeps it open.
+    ''' </summary>
+    Private Sub ForecastClosing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+        Dim doc As ForecastDocumentUI = CType(sender, ForecastDocumentUI)
+        If doc.AlreadyAskedToSaveFlag OrElse Not doc.IsSaveNecessary() Then Return
+        Select Case bsMessageBox("Save Changes?", bsMsgBox.Buttons.YesNoCancel, bsMsgBox.MsgBoxStyle.Question, "Save?")
+            Case bsMsgBox.ReturnValues.Cancel
+                e.Cancel = True
+                Return
+            Case bsMsgBox.ReturnValues.Yes
+                SaveForecast(doc)
+        End Select
+        doc.AlreadyAskedToSaveFlag = True
+    End Sub
+
+    ''' <summary>ForecastDocumentUI.Save writes the forecast's data and view; when it returns True the definition is the
+    ''' host's to write.</summary>
+    Private Sub SaveForecast(ByVal doc As ForecastDocumentUI)
+        If doc.Save(False) Then StoreForecast(doc.ForecastDefinition)
+    End Sub
+
+    ''' <summary>
+    ''' The definition's XML (ForecastDefinitionFile) goes to the server's applications area under its path, as the
+    ''' application document whose id is the forecast's number (the start page and the documents read F&lt;id&gt;_FORECAST).
+    ''' </summary>
+    Private Function StoreForecast(ByVal def As ForecastDefinition) As Boolean
+        Dim fdf As New ForecastDefinitionFile(def)
+        Dim xml As String = fdf.SerializeToText()
+        fdf.Cleanup()
+        Dim res As New SaveQuery(NewWebService().SaveApplicationDoc(CInt(def.Id.Substring(1)), SystemAppId, def.CurrentFileName, xml, False,
+            IO.Path.GetFileNameWithoutExtension(def.CurrentFileName), "", m_UserId, def.CreatedDate, GenCert("SaveApplicationDoc")), m_AppSeparator)
+        If res.ReturnType <> ReturnTypes.OK Then
+            bsMessageBox(res.ErrorMessage, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+            Return False
+        End If
+        def.IsDirty = False
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' A forecast the wizard made in a grid report is saved under a name in the user's forecasts; the forecast document's
+    ''' generator then builds its table in place of the report's and it opens as a forecast document.
+    ''' </summary>
+    Private Sub SaveNewForecast(ByVal def As ForecastDefinition)
+        Dim forecastPath As String = SelectServerPath(BlueSkyOpenSaveForm.ServerAreas.Application, BlueSkyOpenSaveForm.DialogTypes.SaveAs)
+        If forecastPath = "" Then Return
+        def.CurrentFileName = forecastPath
+        If Not StoreForecast(def) Then Return
+        With New ForecastGenerator(def, m_ForecastConnObject)
+            .DropForecastTables()
+            .CleanUp()
+        End With
+        GenerateForecastDocument(def)
+        OpenForecastEvent("", forecastPath)
     End Sub
 
     ''' <summary>A definition works with the forecast database, the web service and the signed-on user.</summary>
@@ -560,6 +619,18 @@ Public Class MainForm
         If doc Is Nothing Then Return
         GenerateForecastDocument(doc.ForecastDefinition)
         doc.ReloadData(True, True)
+    End Sub
+
+    ''' <summary>The front forecast document is saved; a forecast the wizard made in the front grid report is saved as a
+    ''' new forecast document.</summary>
+    Private Sub mnuSaveForecast_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSaveForecast.Click
+        Dim doc As ForecastDocumentUI = ActiveForecast()
+        Dim r As GridReportForm = TryCast(ActiveMdiChild, GridReportForm)
+        If doc IsNot Nothing Then
+            SaveForecast(doc)
+        ElseIf r IsNot Nothing AndAlso r.ForecastDefinition IsNot Nothing Then
+            SaveNewForecast(r.ForecastDefinition)
+        End If
     End Sub
 
     ''' <summary>New items (ForecastAddItems) go into the forecast in the front window, one row for each of its date buckets.</summary>

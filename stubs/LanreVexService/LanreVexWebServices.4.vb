@@ -43,6 +43,16 @@ Partial Public Class LanreVexWebServices
         Return OwnerReply(DatasetId)
     End Function
 
+    ''' <summary>An application document (a forecast definition) with its record under its application's name; its id is
+    ''' the caller's (a forecast's number) unless another document holds it.</summary>
+    <WebMethod()>
+    Public Function SaveApplicationDoc(ByVal DocumentId As Integer, ByVal AppName As String, ByVal ApplicationDocPath As String, ByVal DocumentXML As String, ByVal Compressed As Boolean,
+                                       ByVal Description As String, ByVal Tag As String, ByVal UserId As Integer, ByVal CreatedDate As String, ByVal cert As String) As String
+        Dim reply As String = SaveDocument("APPLICATIONDOC", DocumentId, ApplicationDocPath, DocumentXML, Compressed, Path.GetFileNameWithoutExtension(ApplicationDocPath.Replace("\", "/")), Description, UserId, CreatedDate)
+        Exec("UPDATE OBJECTS SET APP_NAME = @p1 WHERE PATH = @p0", Rel(ApplicationDocPath), AppName)
+        Return reply
+    End Function
+
     <WebMethod()>
     Public Function GetApplicationDoc(ByVal DocumentPath As String, ByVal Compressed As Boolean, ByVal cert As String) As String
         Return ReadDocument(DocumentPath, Compressed)
