@@ -54,6 +54,8 @@ Partial Class MainForm
         Me.mnuForecastErrorReport = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuForecastAddItems = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuSaveForecast = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuPublishForecast = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuEventsSetup = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuBooks = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuNewBook = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuBookDesigner = New System.Windows.Forms.ToolStripMenuItem
@@ -220,7 +222,7 @@ Partial Class MainForm
         '
         'mnuForecasts
         '
-        Me.mnuForecasts.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuStartPage, Me.mnuOpenForecast, Me.mnuSaveForecast, Me.mnuForecastGenerate, Me.mnuForecastAddItems, Me.mnuForecastPriceLists, Me.mnuForecastUsers, Me.mnuForecastErrorReport})
+        Me.mnuForecasts.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuStartPage, Me.mnuOpenForecast, Me.mnuSaveForecast, Me.mnuForecastGenerate, Me.mnuForecastAddItems, Me.mnuForecastPriceLists, Me.mnuForecastUsers, Me.mnuForecastErrorReport, Me.mnuPublishForecast, Me.mnuEventsSetup})
         Me.mnuForecasts.Name = "mnuForecasts"
         Me.mnuForecasts.Text = "Fore&casts"
         '
@@ -263,6 +265,16 @@ Partial Class MainForm
         '
         Me.mnuSaveForecast.Name = "mnuSaveForecast"
         Me.mnuSaveForecast.Text = "Sa&ve Forecast"
+        '
+        'mnuPublishForecast
+        '
+        Me.mnuPublishForecast.Name = "mnuPublishForecast"
+        Me.mnuPublishForecast.Text = "P&ublish Forecast..."
+        '
+        'mnuEventsSetup
+        '
+        Me.mnuEventsSetup.Name = "mnuEventsSetup"
+        Me.mnuEventsSetup.Text = "E&vents Setup..."
         '
         'mnuBooks
         '
@@ -460,6 +472,8 @@ Partial Class MainForm
     Friend WithEvents mnuForecastErrorReport As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuForecastAddItems As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuSaveForecast As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPublishForecast As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEventsSetup As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuBooks As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuNewBook As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuBookDesigner As System.Windows.Forms.ToolStripMenuItem

@@ -158,6 +158,7 @@ Public Class MainForm
         AddHandler f.UpdateMainProgress, AddressOf UpdateMainProgress
         AddHandler f.UpdateMainInterfaceMenuOptions, AddressOf UpdateMainInterface
         AddHandler f.RunWizard, AddressOf RunWizard
+        AddHandler f.DoExceleration, AddressOf DoExceleration
         AddHandler f.Closing, AddressOf ForecastClosing
         ShowChild(f)
     End Sub
@@ -237,6 +238,15 @@ Public Class MainForm
         End With
         GenerateForecastDocument(def)
         OpenForecastEvent("", forecastPath)
+    End Sub
+
+    ''' <summary>The document's export to a spreadsheet: its pivot grid as ExportFilesForExceleration writes it, kept where
+    ''' the user says.</summary>
+    Private Sub DoExceleration(ByVal sender As Object)
+        Dim xls As String = "", img As String = ""
+        If Not CType(sender, ForecastDocumentUI).ExportFilesForExceleration(True, False, xls, img) Then Return
+        Dim dlg As New SaveFileDialog With {.Filter = "Excel files (*.xls)|*.xls", .FileName = IO.Path.GetFileName(xls)}
+        If dlg.ShowDialog() = DialogResult.OK Then IO.File.Copy(xls, dlg.FileName, True)
     End Sub
 
     ''' <summary>A definition works with the forecast database, the web service and the signed-on user.</summary>
@@ -631,6 +641,43 @@ Public Class MainForm
         ElseIf r IsNot Nothing AndAlso r.ForecastDefinition IsNot Nothing Then
             SaveNewForecast(r.ForecastDefinition)
         End If
+    End Sub
+
+    ''' <summary>
+    ''' The front grid report's forecast (ForecastGenerator's tables) is published where PublishForecastLocation says: into
+    ''' the forecast's own data source (its local connection, or the world's that its query ran on), or into the NorteNix
+    ''' database that the web service names, as the VMI console reads it.
+    ''' </summary>
+    Private Sub mnuPublishForecast_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPublishForecast.Click
+        Dim r As GridReportForm = TryCast(ActiveMdiChild, GridReportForm)
+        If r Is Nothing OrElse r.ForecastDefinition Is Nothing Then Return
+        Dim def As ForecastDefinition = r.ForecastDefinition
+        Dim location As New PublishForecastLocation
+        location.ShowDialog()
+        If Not location.Status Then Return
+        Dim lds As New BrasaZa.DatabaseClasses.LocalDataSourceObject
+        If location.Selection = PublishForecastLocation.SelectionResults.NorteNix Then
+            Dim ws As LanreVex.LanreVexWebServices = NewWebService()
+            lds.ConnectionString = ws.GetSystemSetting("NorteNixConnectString", GenCert("GetSystemSetting"))
+            lds.ConnObject.ConnectionType = VMIConsoleMain.GetNorteNixDBType(ws.GetSystemSetting("NorteNixDatabaseType", GenCert("GetSystemSetting")))
+        Else
+            lds.ConnObject = If(def.ConnectionType = ForecastDefinition.DataSourceConnectionTypes.LocalDataSource, def.LDS.ConnObject, def.Dataset.DatasetArray(0).QueryDoc.RuntimeConnectionObj)
+            lds.ConnectionString = lds.ConnObject.BuildConnectString()
+        End If
+        Dim gen As New ForecastGenerator(def, m_ForecastConnObject)
+        AddHandler gen.ProgressEvent, Sub(value As Integer, caption As String) UpdateMainProgress(caption, value)
+        gen.PublishForecast(IO.Path.GetFileNameWithoutExtension(def.CurrentFileName), lds)
+        gen.CleanUp()
+    End Sub
+
+    ''' <summary>The event types a forecast's months can be marked with, kept in the forecast database.</summary>
+    Private Sub mnuEventsSetup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuEventsSetup.Click
+        Dim gen As New ForecastGeneratorRw(Nothing, m_ForecastConnObject, m_UserName)
+        Dim types As DataTable = gen.GetEventTypesDataForEditor()
+        gen.CleanUp()
+        Call New EventsSetupForm(m_ForecastConnObject, m_ForecastConnObject.DefaultDateFormat, BrasaZa.GenericTableDataEditor.SourceTypes.DataTable, types,
+                                 "FCST_EVENTS", "", False, "Events Setup", "The events that a forecast's months can be marked with",
+                                 New ArrayList From {"EVENT_ID"}, New ArrayList From {"EVENT_ID"}, Nothing, Nothing, Nothing, "", "", False, True, False, False, m_UserName).ShowDialog()
     End Sub
 
     ''' <summary>New items (ForecastAddItems) go into the forecast in the front window, one row for each of its date buckets.</summary>

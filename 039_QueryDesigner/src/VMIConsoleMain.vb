@@ -796,7 +796,7 @@ Public Class VMIConsoleMain
     ''' Matching ignores case. Unrecognised names fall back to Internal, and ORACLE maps to
     ''' OracleNative. dbTypeString must not be Nothing, because ToUpper is called on it.
     ''' </summary>
-    Private Function GetNorteNixDBType(ByVal dbTypeString As String) As DBInstance.DatabaseClasses.ConnectionTypes
+    Friend Shared Function GetNorteNixDBType(ByVal dbTypeString As String) As DBInstance.DatabaseClasses.ConnectionTypes
         Dim retVal As DBInstance.DatabaseClasses.ConnectionTypes = DBInstance.DatabaseClasses.ConnectionTypes.Internal
         Dim strNorteNixDBType As String = dbTypeString.ToUpper()
 
