@@ -225,7 +225,8 @@ Public Class MainForm
 
     ''' <summary>
     ''' A forecast the wizard made in a grid report is saved under a name in the user's forecasts; the forecast document's
-    ''' generator then builds its table in place of the report's and it opens as a forecast document.
+    ''' generator then builds its forecast and models tables in place of the report's (same names, other columns) and it
+    ''' opens as a forecast document.
     ''' </summary>
     Private Sub SaveNewForecast(ByVal def As ForecastDefinition)
         Dim forecastPath As String = SelectServerPath(BlueSkyOpenSaveForm.ServerAreas.Application, BlueSkyOpenSaveForm.DialogTypes.SaveAs)
@@ -234,6 +235,7 @@ Public Class MainForm
         If Not StoreForecast(def) Then Return
         With New ForecastGenerator(def, m_ForecastConnObject)
             .DropForecastTables()
+            .DropModelsTable()
             .CleanUp()
         End With
         GenerateForecastDocument(def)
