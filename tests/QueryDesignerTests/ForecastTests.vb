@@ -21,10 +21,11 @@ Public Class ByNameOrderer
 End Class
 
 ''' <summary>
-''' 039's forecasting over the FpLib engine stand-in: ForecastLogic, the generator of the forecast document
+''' 039's forecasting over the FpLib engine stand-in: ForecastLogic, the rules of the forecast document's generator
 ''' (ForecastGeneratorRw) with its reforecast, events and added items, the price list functions and pricing errors,
 ''' and the user management's data slices, on sales series made here in SQLite (a trend, a season, an intermittent
-''' item, a promoted one, 36 months from January 2022) with the forecast database's CALENDAR script that ships with 039.
+''' item, a promoted one, 36 months from January 2022) with the forecast database's CALENDAR script that ships with 039;
+''' a forecast from the program's start through the Forecast Wizard is in ForecastWizardTests.vb.
 ''' </summary>
 Public Class ForecastTests
     Implements IDisposable, IClassFixture(Of ForecastTests.Service)
@@ -134,10 +135,11 @@ Public Class ForecastTests
         Return result
     End Function
 
-    ''' <summary>The forecast's document on the web service, owned by admin (each test's forecast database starts its ids anew).</summary>
+    ''' <summary>The forecast's document on the web service, owned by admin, stored as the main window stores it (under
+    ''' the forecast's number; each test's forecast database starts its ids anew).</summary>
     Private Sub OwnedByAdmin(ByVal def As ForecastDefinition)
-        S.Exec("INSERT OR REPLACE INTO OBJECTS (OBJECT_ID, OBJECT_TYPE, PATH, NAME, OWNER_ID) VALUES (@p0, 'APPLICATIONDOC', @p1, 'Plan', @p2)",
-               CInt(def.Id.Substring(1)), "/Applications/DEMANDPLANNING/admin/Plan" & def.Id & ".xml", S.AdminId)
+        def.CurrentFileName = S.Home & "/Applications/DEMANDPLANNING/admin/Plan" & def.Id & ".xml"
+        Assert.Equal("[OK]", S.Proxy().SaveApplicationDoc(CInt(def.Id.Substring(1)), "DEMANDPLANNING", def.CurrentFileName, New ForecastDefinitionFile(def).SerializeToText(), False, "Plan", "", S.AdminId, "", "c"))
     End Sub
 
     ''' <summary>Generates the forecast; the forecast units by item.</summary>
@@ -147,19 +149,6 @@ Public Class ForecastTests
         gen.CleanUp()
         Return result
     End Function
-
-    ''' <summary>Each item gets twelve months of forecast from its own history: the trend goes on, the season comes
-    ''' round again, the intermittent item keeps its total.</summary>
-    <Fact>
-    Public Sub GeneratorForecastsEachItemFromItsHistory()
-        Dim f As Dictionary(Of String, List(Of Double)) = Generate(Definition(36, "TREND", "SEASON", "INTERM"))
-        Assert.Equal(3, f.Count)
-        For m As Integer = 0 To 11
-            Assert.Equal(Sales("TREND", 36 + m), f("TREND")(m), 1)
-            Assert.Equal(Sales("SEASON", 36 + m), f("SEASON")(m), 1)
-        Next
-        Assert.Equal(36, f("INTERM").Sum, 0)
-    End Sub
 
     ''' <summary>Five months of history are padded with zeros to a full year before they reach the model; an empty
     ''' source gives no forecast and no error.</summary>

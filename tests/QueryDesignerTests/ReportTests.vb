@@ -48,7 +48,7 @@ Public Class ReportTests
     End Sub
 
     ''' <summary>Answers the next file dialog (Mono's own form) with a path.</summary>
-    Private Shared Sub AnswerFileDialog(ByVal path As String)
+    Friend Shared Sub AnswerFileDialog(ByVal path As String)
         Dim tm As New Timer With {.Interval = 100}
         AddHandler tm.Tick, Sub()
                                 For Each f As Form In Application.OpenForms

@@ -202,7 +202,7 @@ Public Class WorldsQueriesDatasetsTests
     End Sub
 
     ''' <summary>The CR job server as a user starts it: 020's window on the service's ZENTAVIO port, its Run button clicked.</summary>
-    Private Function StartJobServer() As CRServer.CRServerForm
+    Friend Function StartJobServer() As CRServer.CRServerForm
         Dim ini As New CRServerInit.CR.CRServerInitFile
         ini.ConfigSettings.DefaultPort = S.ZentavioPort.ToString
         ini.ConfigSettings.AutoStart = False
@@ -336,9 +336,9 @@ Public Class WorldsQueriesDatasetsTests
         Application.DoEvents()
     End Sub
 
-    ''' <summary>The quick query wizard's pages walked as a user does: the world picked, its Name and Qty fields moved
-    ''' over, past the conditions to the Finished page, and Save and Run clicked.</summary>
-    Private Shared Sub PickNameAndQtyToRun(ByVal f As QueryDesigner.QuickQueryWizardForm, ByVal name As String)
+    ''' <summary>The quick query wizard's pages walked as a user does: the world picked, its fields moved over (Name and
+    ''' Qty unless others are given), past the conditions to the Finished page, and Save and Run clicked.</summary>
+    Friend Shared Sub PickNameAndQtyToRun(ByVal f As QueryDesigner.QuickQueryWizardForm, ByVal name As String, ByVal ParamArray columns() As String)
         Dim qb = f.QueryBuilder
         Dim find = Function(tree As DevExpress.XtraTreeList.TreeList, text As String)
                        Dim all As New List(Of DevExpress.XtraTreeList.Nodes.TreeListNode)
@@ -355,7 +355,7 @@ Public Class WorldsQueriesDatasetsTests
         worlds.FocusedNode = find(worlds, name & ".XML")
         Run(f, "MoveNext")
         Dim fields = Field(Of DevExpress.XtraTreeList.TreeList)(qb, "WorldTree")
-        For Each column As String In {"Name", "Qty"}
+        For Each column As String In If(columns.Length > 0, columns, {"Name", "Qty"})
             fields.FocusedNode = find(fields, column)
             ClickOn(qb, "btnMoveOneRight_Click")
         Next
@@ -665,7 +665,7 @@ Public Class WorldsQueriesDatasetsTests
 
     ''' <summary>The server's open/save dialog answered as a user does once its folders are listed (Mono shows it
     ''' while its Load still runs): the area's root folder, a file name, OK.</summary>
-    Private Shared Sub AnswerServerDialog(ByVal fileName As String, Optional ByVal listed As List(Of String) = Nothing)
+    Friend Shared Sub AnswerServerDialog(ByVal fileName As String, Optional ByVal listed As List(Of String) = Nothing)
         AnswerNext(Of BlueSkyOpenSaveForm)(
             Sub(d)
                 Dim tree = Field(Of DevExpress.XtraTreeList.TreeList)(d, "DirTree")
