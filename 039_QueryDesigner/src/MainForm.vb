@@ -314,7 +314,8 @@ Public Class MainForm
 
     ''' <summary>
     ''' ForecastBuilderUI generates or reads the report's forecast and hands it to the report, which loads it as its
-    ''' results; the demand-planning layout and the grid's forecast handlers are set up the first time only.
+    ''' results; the first time it loads it as a new workbook of the report's name (the views kept for the report's own
+    ''' columns do not fit the forecast's), and the demand-planning layout and the grid's forecast handlers are set up.
     ''' </summary>
     Private Sub RunForecastBuilder(ByVal r As GridReportForm, ByVal RunType As ForecastGlobals.RunTypes)
         Dim b As New ForecastBuilderUI(r.ForecastDefinition, m_ForecastConnObject, RunType) With {.StartOnLoad = True, .AutoClose = True}
@@ -325,7 +326,10 @@ Public Class MainForm
                 r.ConfigureForDemandPlanning = True
                 r.ModelLogHash = logs
                 r.ForecastTreeGroupData = tree
-                r.LoadForecast(New ValtaTecOlapReportManager With {.ReportDocument = r.ReportDoc}.SerializeToText(), def.Id, data)
+                Dim workbook As BlueSkyOlapReport = r.ReportDoc
+                If first Then workbook = New BlueSkyOlapReport(m_WebServiceURL, m_UserId, m_UserName, BlueSkyOlapReport.ConnectivityTypes.Online,
+                    BlueSkyOlapReport.InitModes.NewReport, BlueSkyOlapReport.BlueSkyOlapReportTypes.User) With {.ReportName = r.ReportDoc.ReportName}
+                r.LoadForecast(New ValtaTecOlapReportManager With {.ReportDocument = workbook}.SerializeToText(), def.Id, data)
                 If first Then
                     r.ConfigureUIForDemandPlanning()
                     r.SetupDemandPlanningGridEventHandlers()

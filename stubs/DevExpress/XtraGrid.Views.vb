@@ -326,7 +326,7 @@ Namespace DevExpress.XtraGrid.Views.Base
             Return If(TryCast(column, GridColumn), Columns.ColumnByFieldName(column & ""))
         End Function
 
-        ''' <summary>One column for each column of the grid's DataTable (or DataView), in its order.</summary>
+        ''' <summary>One column for each column of the grid's DataTable (or DataView), in its order; the grid shows them.</summary>
         Public Overrides Sub PopulateColumns()
             Dim dt As DataTable = DataTable
             If dt Is Nothing Then Return
@@ -334,6 +334,7 @@ Namespace DevExpress.XtraGrid.Views.Base
             For Each c As DataColumn In dt.Columns
                 Columns.Add(New GridColumn With {.Name = "col" & c.ColumnName, .FieldName = c.ColumnName, .Caption = c.Caption, .VisibleIndex = Columns.Count})
             Next
+            If GridControl IsNot Nothing Then GridControl.ApplyColumns()
         End Sub
 
         ''' <summary>The value in the row of the column given as a GridColumn or a field name.</summary>
