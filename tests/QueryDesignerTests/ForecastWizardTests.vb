@@ -153,6 +153,7 @@ Partial Public Class ForecastTests
             Field(Of ToolStripMenuItem)(main, "mnuPublishForecast").PerformClick()
             Assert.Contains(messages, Function(msg) msg.StartsWith("Publish Completed!"))
             Assert.Equal("36 6132.0000", CStr(Scalar("SELECT CONCAT(COUNT(*), ' ', SUM(UNITS)) FROM BLUESKY_PUBLISHED_FORECASTS WHERE FORECAST_NAME = '" & name & "'")))
+            Exec("DELETE FROM BLUESKY_PUBLISHED_FORECASTS WHERE FORECAST_NAME = '" & name & "'")
 
             ' Saved in the user's forecasts, it opens as a forecast document (history and forecast of each item).
             Dim status As New List(Of String)
