@@ -83,9 +83,9 @@ Public Class MainForm
         Return New LanreVex.LanreVexWebServices With {.Url = m_WebServiceURL, .Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()}
     End Function
 
-    ''' <summary>Asks for a server path in one area; "" when cancelled.</summary>
-    Private Function SelectServerPath(ByVal Area As BlueSkyOpenSaveForm.ServerAreas) As String
-        Dim dlg As New BlueSkyOpenSaveForm(BlueSkyOpenSaveForm.DialogTypes.OpenDialog, m_WebServiceURL)
+    ''' <summary>Asks for a server path in one area (to open, or to save as); "" when cancelled.</summary>
+    Private Function SelectServerPath(ByVal Area As BlueSkyOpenSaveForm.ServerAreas, Optional ByVal DialogType As BlueSkyOpenSaveForm.DialogTypes = BlueSkyOpenSaveForm.DialogTypes.OpenDialog) As String
+        Dim dlg As New BlueSkyOpenSaveForm(DialogType, m_WebServiceURL)
         dlg.CurrentUserId = m_UserId
         dlg.CurrentUserName = m_UserName
         dlg.SelectedArea = Area
@@ -152,17 +152,192 @@ Public Class MainForm
         Dim fdf As New ForecastDefinitionFile
         Dim def As ForecastDefinition = fdf.DeserializeFromText(doc.ApplicationDocXML)
         fdf.Cleanup()
+        SetForecastContext(def, ForecastPath)
+
+        Dim f As New ForecastDocumentUI(def, m_ForecastConnObject, m_AppSeparator)
+        AddHandler f.UpdateMainProgress, AddressOf UpdateMainProgress
+        AddHandler f.UpdateMainInterfaceMenuOptions, AddressOf UpdateMainInterface
+        AddHandler f.RunWizard, AddressOf RunWizard
+        AddHandler f.DoExceleration, AddressOf DoExceleration
+        AddHandler f.Closing, AddressOf ForecastClosing
+        ShowChild(f)
+    End Sub
+
+    ''' <summary>The forecast document's wizard: the same dialog on its definition, then the document's generator
+    ''' (ForecastBuilderUIrw) builds it again and the document reloads.</summary>
+    Private Sub RunWizard(ByVal sender As Object)
+        Dim doc As ForecastDocumentUI = CType(sender, ForecastDocumentUI)
+        Dim wiz As New ForecastWizard(doc.ForecastDefinition, SourceColumns(doc.ForecastDefinition))
+        wiz.ShowDialog()
+        If Not wiz.Status Then Return
+        GenerateForecastDocument(doc.ForecastDefinition)
+        doc.ReloadData(True, True)
+    End Sub
+
+    ''' <summary>The document's own generator (ForecastGeneratorRw, its _FORECAST rows); ForecastBuilderUI's generator
+    ''' builds that table in the column layout of the workbooks' forecasts.</summary>
+    Private Sub GenerateForecastDocument(ByVal def As ForecastDefinition)
+        Dim f As New ForecastBuilderUIrw(def, m_ForecastConnObject, ForecastGlobals.RunTypes.Generate)
+        f.StartOnLoad = True
+        f.ShowDialog()
+    End Sub
+
+    ''' <summary>
+    ''' A forecast document with changes asks to be saved before it closes, as its own closing asks, so that its host
+    ''' writes the definition when ForecastDocumentUI.Save says so; its own closing then asks no more. Cancel keeps it open.
+    ''' </summary>
+    Private Sub ForecastClosing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+        Dim doc As ForecastDocumentUI = CType(sender, ForecastDocumentUI)
+        If doc.AlreadyAskedToSaveFlag OrElse Not doc.IsSaveNecessary() Then Return
+        Select Case bsMessageBox("Save Changes?", bsMsgBox.Buttons.YesNoCancel, bsMsgBox.MsgBoxStyle.Question, "Save?")
+            Case bsMsgBox.ReturnValues.Cancel
+                e.Cancel = True
+                Return
+            Case bsMsgBox.ReturnValues.Yes
+                SaveForecast(doc)
+        End Select
+        doc.AlreadyAskedToSaveFlag = True
+    End Sub
+
+    ''' <summary>ForecastDocumentUI.Save writes the forecast's data and view; when it returns True the definition is the
+    ''' host's to write.</summary>
+    Private Sub SaveForecast(ByVal doc As ForecastDocumentUI)
+        If doc.Save(False) Then StoreForecast(doc.ForecastDefinition)
+    End Sub
+
+    ''' <summary>
+    ''' The definition's XML (ForecastDefinitionFile) goes to the server's applications area under its path, as the
+    ''' application document whose id is the forecast's number (the start page and the documents read F&lt;id&gt;_FORECAST).
+    ''' </summary>
+    Private Function StoreForecast(ByVal def As ForecastDefinition) As Boolean
+        Dim fdf As New ForecastDefinitionFile(def)
+        Dim xml As String = fdf.SerializeToText()
+        fdf.Cleanup()
+        Dim res As New SaveQuery(NewWebService().SaveApplicationDoc(CInt(def.Id.Substring(1)), SystemAppId, def.CurrentFileName, xml, False,
+            IO.Path.GetFileNameWithoutExtension(def.CurrentFileName), "", m_UserId, def.CreatedDate, GenCert("SaveApplicationDoc")), m_AppSeparator)
+        If res.ReturnType <> ReturnTypes.OK Then
+            bsMessageBox(res.ErrorMessage, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+            Return False
+        End If
+        def.IsDirty = False
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' A forecast the wizard made in a grid report is saved under a name in the user's forecasts; the forecast document's
+    ''' generator then builds its forecast and models tables in place of the report's (same names, other columns) and it
+    ''' opens as a forecast document.
+    ''' </summary>
+    Private Sub SaveNewForecast(ByVal def As ForecastDefinition)
+        Dim forecastPath As String = SelectServerPath(BlueSkyOpenSaveForm.ServerAreas.Application, BlueSkyOpenSaveForm.DialogTypes.SaveAs)
+        If forecastPath = "" Then Return
+        def.CurrentFileName = forecastPath
+        If Not StoreForecast(def) Then Return
+        With New ForecastGenerator(def, m_ForecastConnObject)
+            .DropForecastTables()
+            .DropModelsTable()
+            .CleanUp()
+        End With
+        GenerateForecastDocument(def)
+        OpenForecastEvent("", forecastPath)
+    End Sub
+
+    ''' <summary>The document's export to a spreadsheet: its pivot grid as ExportFilesForExceleration writes it, kept where
+    ''' the user says.</summary>
+    Private Sub DoExceleration(ByVal sender As Object)
+        Dim xls As String = "", img As String = ""
+        If Not CType(sender, ForecastDocumentUI).ExportFilesForExceleration(True, False, xls, img) Then Return
+        Dim dlg As New SaveFileDialog With {.Filter = "Excel files (*.xls)|*.xls", .FileName = IO.Path.GetFileName(xls)}
+        If dlg.ShowDialog() = DialogResult.OK Then IO.File.Copy(xls, dlg.FileName, True)
+    End Sub
+
+    ''' <summary>A definition works with the forecast database, the web service and the signed-on user.</summary>
+    Private Sub SetForecastContext(ByVal def As ForecastDefinition, ByVal ForecastPath As String)
         def.ForecastConnectionObject = m_ForecastConnObject
         def.CurrentFileName = ForecastPath
         def.WebServiceURL = m_WebServiceURL
         def.UserName = m_UserName
         def.UserId = m_UserId
         def.SetEncryptedPassword(m_Password)
+    End Sub
 
-        Dim f As New ForecastDocumentUI(def, m_ForecastConnObject, m_AppSeparator)
-        AddHandler f.UpdateMainProgress, AddressOf UpdateMainProgress
-        AddHandler f.UpdateMainInterfaceMenuOptions, AddressOf UpdateMainInterface
-        ShowChild(f)
+    ''' <summary>
+    ''' The grid report's Forecast Wizard. A report without a forecast gets a new definition over its dataset (its world
+    ''' query runs through the web service, a local query on its own connection); the wizard picks its fields from the
+    ''' columns of that source, ForecastBuilderUI generates it and the report shows it in its demand-planning layout.
+    ''' </summary>
+    Private Sub RunForecastWizard(ByVal sender As GridReportForm)
+        Dim def As ForecastDefinition = sender.ForecastDefinition
+        If def Is Nothing Then
+            If sender.ReportDoc.DatasetObject Is Nothing OrElse sender.ReportDoc.DatasetObject.DatasetArray.Count = 0 Then Return
+            def = New ForecastDefinition(m_ForecastConnObject)
+            def.Dataset = sender.ReportDoc.DatasetObject
+            Dim q As DatasetQuery = def.Dataset.DatasetArray(0)
+            If q.DatasetQueryType = DatasetQuery.DatasetQueryTypes.World Then
+                def.ConnectionType = ForecastDefinition.DataSourceConnectionTypes.BlueSkyEnterprise
+            Else
+                def.ConnectionType = ForecastDefinition.DataSourceConnectionTypes.LocalDataSource
+                def.LDS = q.LocalDataObject
+            End If
+            SetForecastContext(def, sender.ReportDoc.ReportName)
+        End If
+        Dim wiz As New ForecastWizard(def, SourceColumns(def))
+        wiz.ShowDialog()
+        If Not wiz.Status Then Return
+        sender.ForecastDefinition = def
+        sender.ForecastDbConnectionObject = m_ForecastConnObject
+        RunForecastBuilder(sender, ForecastGlobals.RunTypes.Generate)
+    End Sub
+
+    ''' <summary>The columns of a forecast's data source as its generators read them (ForecastGenerator.BuildStagingTable):
+    ''' the world query's schema from the web service, or the local query's from its own connection.</summary>
+    Private Function SourceColumns(ByVal def As ForecastDefinition) As IEnumerable(Of String)
+        Dim fsc As DBInstance.DatabaseClasses.FileStructureCollection
+        If def.ConnectionType = ForecastDefinition.DataSourceConnectionTypes.BlueSkyEnterprise Then
+            Dim qdm As New QueryDocumentManager
+            qdm.BuildSQL(def.Dataset.DatasetArray(0).QueryDoc, def.WebServiceURL, def.UserId, def.UserName, Nothing, True)
+            fsc = qdm.QuerySchema
+        Else
+            Dim dbi As New BrasaZa.DatabaseClasses.DBInstance(def.LDS.ConnObject.BuildConnectString(), def.LDS.ConnObject.ConnectionType)
+            dbi.Connect()
+            fsc = dbi.GetQuerySchema(def.LDS.SQLStatement, def.LDS.ConnObject.GetDBTypeMappingName())
+            dbi.Close()
+        End If
+        Return From fs As DBInstance.DatabaseClasses.FileStructure In fsc Select fs.SimpleColumnName
+    End Function
+
+    ''' <summary>The report's forecast again, in the measure just picked (the definition holds it).</summary>
+    Private Sub ReloadForecast(ByVal sender As GridReportForm, ByVal NewShowIn As String, ByVal CurrentShowIn As String)
+        RunForecastBuilder(sender, ForecastGlobals.RunTypes.LoadExisting)
+        sender.ForecastDefinition.PreviousMeasureSelected = NewShowIn
+    End Sub
+
+    ''' <summary>
+    ''' ForecastBuilderUI generates or reads the report's forecast and hands it to the report, which loads it as its
+    ''' results; the first time it loads it as a new workbook of the report's name (the views kept for the report's own
+    ''' columns do not fit the forecast's), and the demand-planning layout and the grid's forecast handlers are set up.
+    ''' </summary>
+    Private Sub RunForecastBuilder(ByVal r As GridReportForm, ByVal RunType As ForecastGlobals.RunTypes)
+        Dim b As New ForecastBuilderUI(r.ForecastDefinition, m_ForecastConnObject, RunType) With {.StartOnLoad = True, .AutoClose = True}
+        AddHandler b.RefreshInterfaceEvent,
+            Sub(def As ForecastDefinition, data As DataSet, logs As Hashtable, tree As DataTable, errs As DataTable)
+                If data Is Nothing Then Return
+                Dim first As Boolean = Not r.ConfigureForDemandPlanning
+                r.ConfigureForDemandPlanning = True
+                r.ModelLogHash = logs
+                r.ForecastTreeGroupData = tree
+                Dim workbook As BlueSkyOlapReport = r.ReportDoc
+                If first Then workbook = New BlueSkyOlapReport(m_WebServiceURL, m_UserId, m_UserName, BlueSkyOlapReport.ConnectivityTypes.Online,
+                    BlueSkyOlapReport.InitModes.NewReport, BlueSkyOlapReport.BlueSkyOlapReportTypes.User) With {.ReportName = r.ReportDoc.ReportName}
+                r.LoadForecast(New ValtaTecOlapReportManager With {.ReportDocument = workbook}.SerializeToText(), def.Id, data)
+                If first Then
+                    r.ConfigureUIForDemandPlanning()
+                    r.SetupDemandPlanningGridEventHandlers()
+                End If
+                r.FillPriceList(def.PriceList)
+                r.SetForecastMeasureEditValue(def.LastMeasureSelected)
+            End Sub
+        b.ShowDialog()
     End Sub
 
     Private Sub ShareEvent(ByVal ServerPath As String, ByVal Area As BlueSkyOpenSaveForm.ServerAreas)
@@ -368,6 +543,9 @@ Public Class MainForm
         If TypeOf f Is GridReportForm Then
             AddHandler CType(f, GridReportForm).UpdateMainStatus, AddressOf UpdateMainProgress
             AddHandler CType(f, GridReportForm).SaveEvent, AddressOf SaveReport
+            AddHandler CType(f, GridReportForm).RunForecastWizard, AddressOf RunForecastWizard
+            AddHandler CType(f, GridReportForm).ReloadForecast, AddressOf ReloadForecast
+            CType(f, GridReportForm).btnForecastWizard.Visibility = DevExpress.XtraBars.BarItemVisibility.Always
         Else
             AddHandler CType(f, PivotReportForm).SaveEvent, AddressOf SaveReport
         End If
@@ -455,12 +633,57 @@ Public Class MainForm
     Private Sub mnuForecastGenerate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuForecastGenerate.Click
         Dim doc As ForecastDocumentUI = ActiveForecast()
         If doc Is Nothing Then Return
-        ' The document's own generator (ForecastGeneratorRw, its _FORECAST rows); ForecastBuilderUI's generator rebuilds
-        ' that table in the column layout of the workbooks' forecasts.
-        Dim f As New ForecastBuilderUIrw(doc.ForecastDefinition, m_ForecastConnObject, ForecastGlobals.RunTypes.Generate)
-        f.StartOnLoad = True
-        f.ShowDialog()
+        GenerateForecastDocument(doc.ForecastDefinition)
         doc.ReloadData(True, True)
+    End Sub
+
+    ''' <summary>The front forecast document is saved; a forecast the wizard made in the front grid report is saved as a
+    ''' new forecast document.</summary>
+    Private Sub mnuSaveForecast_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSaveForecast.Click
+        Dim doc As ForecastDocumentUI = ActiveForecast()
+        Dim r As GridReportForm = TryCast(ActiveMdiChild, GridReportForm)
+        If doc IsNot Nothing Then
+            SaveForecast(doc)
+        ElseIf r IsNot Nothing AndAlso r.ForecastDefinition IsNot Nothing Then
+            SaveNewForecast(r.ForecastDefinition)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The front grid report's forecast (ForecastGenerator's tables) is published where PublishForecastLocation says: into
+    ''' the forecast's own data source (its local connection, or the world's that its query ran on), or into the NorteNix
+    ''' database that the web service names, as the VMI console reads it.
+    ''' </summary>
+    Private Sub mnuPublishForecast_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPublishForecast.Click
+        Dim r As GridReportForm = TryCast(ActiveMdiChild, GridReportForm)
+        If r Is Nothing OrElse r.ForecastDefinition Is Nothing Then Return
+        Dim def As ForecastDefinition = r.ForecastDefinition
+        Dim location As New PublishForecastLocation
+        location.ShowDialog()
+        If Not location.Status Then Return
+        Dim lds As New BrasaZa.DatabaseClasses.LocalDataSourceObject
+        If location.Selection = PublishForecastLocation.SelectionResults.NorteNix Then
+            Dim ws As LanreVex.LanreVexWebServices = NewWebService()
+            lds.ConnectionString = ws.GetSystemSetting("NorteNixConnectString", GenCert("GetSystemSetting"))
+            lds.ConnObject.ConnectionType = VMIConsoleMain.GetNorteNixDBType(ws.GetSystemSetting("NorteNixDatabaseType", GenCert("GetSystemSetting")))
+        Else
+            lds.ConnObject = If(def.ConnectionType = ForecastDefinition.DataSourceConnectionTypes.LocalDataSource, def.LDS.ConnObject, def.Dataset.DatasetArray(0).QueryDoc.RuntimeConnectionObj)
+            lds.ConnectionString = lds.ConnObject.BuildConnectString()
+        End If
+        Dim gen As New ForecastGenerator(def, m_ForecastConnObject)
+        AddHandler gen.ProgressEvent, Sub(value As Integer, caption As String) UpdateMainProgress(caption, value)
+        gen.PublishForecast(IO.Path.GetFileNameWithoutExtension(def.CurrentFileName), lds)
+        gen.CleanUp()
+    End Sub
+
+    ''' <summary>The event types a forecast's months can be marked with, kept in the forecast database.</summary>
+    Private Sub mnuEventsSetup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuEventsSetup.Click
+        Dim gen As New ForecastGeneratorRw(Nothing, m_ForecastConnObject, m_UserName)
+        Dim types As DataTable = gen.GetEventTypesDataForEditor()
+        gen.CleanUp()
+        Call New EventsSetupForm(m_ForecastConnObject, m_ForecastConnObject.DefaultDateFormat, BrasaZa.GenericTableDataEditor.SourceTypes.DataTable, types,
+                                 "FCST_EVENTS", "", False, "Events Setup", "The events that a forecast's months can be marked with",
+                                 New ArrayList From {"EVENT_ID"}, New ArrayList From {"EVENT_ID"}, Nothing, Nothing, Nothing, "", "", False, True, False, False, m_UserName).ShowDialog()
     End Sub
 
     ''' <summary>New items (ForecastAddItems) go into the forecast in the front window, one row for each of its date buckets.</summary>
