@@ -16,6 +16,8 @@ Public Class ScheduledReportTests
 
     Public Sub New(ByVal fixture As ServiceFixture)
         S = fixture
+        ' 039's own calls to the web service wait as long as the proxy's (see ServiceFixture.Proxy).
+        Globals.SetWebServiceTimeoutSeconds(300)
     End Sub
 
     ''' <summary>A workbook over a world of an SQLite file: its dataset (one query of the world's table OUTPUT, the lines A
@@ -147,7 +149,8 @@ Public Class JobServer
         Dim psi As New ProcessStartInfo("mono-service", "--no-daemon -l:" & Path.Combine(m_Folder, "CRService.lock") & " -d:" & m_Folder & " CRService.exe") With {.UseShellExecute = False}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
         m_Process = Process.Start(psi)
-        For i As Integer = 1 To 120
+        ' Started in a new folder, the server listens only after waiting about 31 seconds for its CRImports.xml.
+        For i As Integer = 1 To 360
             Try
                 Using c As New Net.Sockets.TcpClient("127.0.0.1", service.ZentavioPort)
                     Exit For

@@ -69,8 +69,10 @@ Public Class ServiceFixture
         Return port
     End Function
 
+    ''' <summary>The stand-in's proxy; a call that reaches a CR job server started in a new folder waits out its first start
+    ''' (about 31 seconds for each settings file it finds missing, CRImports.xml and CRAssemblies.xml, before it writes one).</summary>
     Public Function Proxy() As LanreVexWebServices
-        Return New LanreVexWebServices With {.Url = Url, .Timeout = 60000}
+        Return New LanreVexWebServices With {.Url = Url, .Timeout = 300000}
     End Function
 
     ''' <summary>The fields of an "[OK]&lt;sep&gt;..." reply, as NorteVo.Parsers split them.</summary>
