@@ -398,23 +398,23 @@ Public Class CRManagementFunctions
         m_queryCollection = getWMICollection("SELECT * FROM Win32_LogicalMemoryConfiguration")
         For Each objWMI_Instance In m_queryCollection
             Try
-                ' The value is divided by 1024 and grouped with commas. 2,097,152 prints as
-                ' "2,048K".
-                total = Long.Parse(objWMI_Instance("TotalPageFileSpace").ToString()) / 1024
+                ' The value (WMI gives kilobytes) is grouped with commas. 2,097,152 prints as
+                ' "2,097,152K".
+                total = Long.Parse(objWMI_Instance("TotalPageFileSpace").ToString())
                 strBuff = Format(total, "###,##0") + "K"
                 strOutput.Append("Total Page File Space: " & strBuff & strNewline)
             Catch
             End Try
 
             Try
-                total = Long.Parse(objWMI_Instance("TotalVirtualMemory").ToString()) / 1024
+                total = Long.Parse(objWMI_Instance("TotalVirtualMemory").ToString())
                 strBuff = Format(total, "###,##0") + "K"
                 strOutput.Append("Total Virtual Memory: " & strBuff & strNewline)
             Catch
             End Try
 
             Try
-                total = Long.Parse(objWMI_Instance("TotalPhysicalMemory").ToString()) / 1024
+                total = Long.Parse(objWMI_Instance("TotalPhysicalMemory").ToString())
                 strBuff = Format(total, "###,##0") + "K"
                 strOutput.Append("Total Physical Memory: " & strBuff & strNewline)
             Catch

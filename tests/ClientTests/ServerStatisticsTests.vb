@@ -30,6 +30,9 @@ Public Class ServerStatisticsTests
             Assert.Equal(Environment.MachineName.ToUpper, Program.Ctl(Of Label)(stats, "lblServerDNSName").Text)
             Assert.Contains("Computer Name: " & Environment.MachineName, Program.Ctl(Of TextBox)(stats, "txtServerInfo").Text)
             Assert.Contains("Computer Name: " & Environment.MachineName, Program.Ctl(Of TextBox)(stats, "txtClientInfo").Text)
+            Dim memTotal As String = File.ReadAllLines("/proc/meminfo").Single(Function(l) l.StartsWith("MemTotal:")).Split({" "c}, StringSplitOptions.RemoveEmptyEntries)(1)
+            Assert.Contains("Total Physical Memory: " & Format(CLng(memTotal), "###,##0") & "K", Program.Ctl(Of TextBox)(stats, "txtServerInfo").Text)
+            Assert.Contains("Total Physical Memory: " & Format(CLng(memTotal), "###,##0") & "K", Program.Ctl(Of TextBox)(stats, "txtClientInfo").Text)
         Finally
             p.Stop()
             sleeper.Kill()
