@@ -251,7 +251,7 @@ Partial Public Class CRServer
                 ' ignore errors if the scheduler can't be notified.
             Finally
                 If Not servControll Is Nothing Then
-                    servControll.Close()
+                    Try : servControll.Close() : Catch : End Try    ' Close throws where the service cannot be had
                     servControll = Nothing
                 End If
             End Try
@@ -359,7 +359,7 @@ Partial Public Class CRServer
                 ' ignore errors if the scheduler can't be notified.
             Finally
                 If Not s Is Nothing Then
-                    s.Close()
+                    Try : s.Close() : Catch : End Try    ' Close throws where the service cannot be had
                     s = Nothing
                 End If
             End Try
@@ -425,7 +425,7 @@ Partial Public Class CRServer
                 ' ignore errors if the scheduler can't be notified.
             Finally
                 If Not s Is Nothing Then
-                    s.Close()
+                    Try : s.Close() : Catch : End Try    ' Close throws where the service cannot be had
                     s = Nothing
                 End If
             End Try

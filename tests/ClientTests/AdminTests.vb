@@ -51,6 +51,51 @@ Public Class AdminTests
     End Sub
 
     <Fact>
+    Public Sub AppDomain_IsAddedMovedAndDeleted_WithNoErrorBox()
+        Dim name As String = "Dom" & Now.ToString("HHmmssfff")
+        Dim folder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name)
+        Directory.CreateDirectory(folder)
+        Dim p As New Program
+        Dim server As String = Nothing, moved As String = Nothing
+        Dim domain As Func(Of CRAdmin.CRAdmin.CRApplicationDomain) = Function() Program.[Global](Of CRAdmin.CRAdmin.CRApplicationDomain())("AppDomains").FirstOrDefault(Function(d) d.m_ApplicationDomainName = name)
+        p.Answer("ServerFileDialog", Sub(f)
+                                         Dim tree As TreeView = f.Controls.OfType(Of TreeView).Single
+                                         tree.SelectedNode = tree.Nodes(0)     ' the server's own folder
+                                         server = tree.SelectedNode.FullPath & "\"
+                                         Program.FindButton(f, "OK").PerformClick()
+                                     End Sub)
+        p.Answer("CreateAppDom", Function(f) Program.Ctl(Of ListBox)(f, "lstAppDomains").Items.Count > 0,
+                 Sub(f)
+                     Dim list As ListBox = Program.Ctl(Of ListBox)(f, "lstAppDomains")
+                     Program.Ctl(Of Button)(f, "cmdAdd").PerformClick()
+                     Program.Ctl(Of TextBox)(f, "txtApplicationDomainName").Text = name
+                     Program.Ctl(Of TextBox)(f, "txtServerPath").Text = folder & "\"
+                     Program.Ctl(Of Button)(f, "cmdApply").PerformClick()
+                     Program.PumpUntil(Function() list.Items.Contains(name) AndAlso Not list.Items.Contains("<New>"), 30)
+                     p.Confirm = True       ' the warnings of a path change and of a delete answered Yes
+                     list.SelectedItem = name
+                     Program.Ctl(Of Button)(f, "cmdGetPath").PerformClick()
+                     Program.Ctl(Of Button)(f, "cmdApply").PerformClick()
+                     Program.PumpUntil(Function() domain() IsNot Nothing AndAlso domain().m_FilePath = server, 30)
+                     moved = domain().m_FilePath
+                     list.SelectedItem = name
+                     Program.Ctl(Of Button)(f, "cmdDelete").PerformClick()
+                     Program.PumpUntil(Function() p.Messages.Any(Function(m) m.Contains("physical files were not removed")), 30)
+                     Program.PumpUntil(Function() False, 3)     ' an error would come right behind the list
+                     f.Close()
+                 End Sub)
+        Try
+            Dim admin As CRClient.Admin = OpenAdmin(p)
+            Program.Raise(Program.Ctl(Of Label)(admin, "lblAppDomains"), "OnClick", EventArgs.Empty)
+            Assert.Equal(server, moved)
+            Assert.Null(domain())
+            Assert.DoesNotContain(p.Messages, Function(m) m.Contains("Error Message:"))
+        Finally
+            p.Stop()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub User_IsCreated_AndKeptInTheClientsUserRoles()
         Dim name As String = "user" & Now.ToString("HHmmssfff")
         Dim p As New Program
