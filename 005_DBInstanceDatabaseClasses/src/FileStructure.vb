@@ -16,7 +16,7 @@ Public Class FileStructure
     Public Tag As Object = Nothing
     ''' <summary>The query designer's field id (unique within a world; -1 until given) and its "alias.column" id.</summary>
     Public Id As Integer = -1
-    Public QueryId As String = ""
+    Public QueryId As String
     Public IsForeignKey As Boolean = False
     Public ShortDescription As String = ""
     ''' <summary>A calculated column: Calculation holds its SQL expression.</summary>

@@ -746,4 +746,62 @@ Public Class WorldsQueriesDatasetsTests
         End Try
     End Sub
 
+    ''' <summary>A world's calculated column: added in the World Designer (Qty10 = the orders' QTY * 10) and the world
+    ''' saved; in Queries > Query Builder... the world picked, Qty10 moved into the query and run: its rows are the
+    ''' computed values.</summary>
+    <Fact>
+    Public Sub QueryBuilder_AWorldsCalculatedColumnRunsWithItsExpression()
+        Dim name As String = Unique()
+        OnMariaDB(String.Format(Tables & "; " & Rows, name))
+        Dim main As QueryDesigner.MainForm = Nothing
+        Try
+            SaveWorld(name, New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.MySQL,
+                .Server = "127.0.0.1", .Catalog = "crtest", .UserName = "crtest", .Password = "crtest"})
+            Dim path As String = S.Home & "\World\" & name & ".XML"
+            Using f As New WorldDesigner With {.WebServiceURL = S.Url}
+                f.Show()
+                f.LoadDocument(New Parsers.GetWorld(S.Proxy().GetWorld(path, False, "c"), S.Sep).WorldXML)
+                Dim world As ERDocument = f.Document
+                Field(Of DevExpress.XtraTreeList.TreeList)(f, "WorldTree").FocusedNode = f.GetParentNode("Folders").Nodes(0)
+                AnswerNext(Of GetNameForm)(Sub(d)
+                                               d.Value = "Qty10"
+                                               ClickOn(d, "btnOK_Click")
+                                           End Sub)
+                AnswerNext(Of QueryDesigner.CalculatedColumnEditor)(Sub(d)
+                                                                        d.CalculatedColumnSQL = world.Tables.GetTableBySimpleTableName(name & "O").Alias & ".QTY * 10"
+                                                                        ClickOn(d, "btnOK_Click")
+                                                                    End Sub)
+                ClickOn(f, "btnCreateCalculatedColumn_Click")
+                f.SyncronizeObjects()
+                Assert.Equal("[OK]", S.Proxy().SaveWorld(world.Id, path, world.SerializeToXMLText, False, name, "", S.AdminId, "", "c"))
+            End Using
+            main = SignOn(S)
+            Dim messages = Answer()
+            Dim rows As DataTable = Nothing
+            AnswerNext(Of QueryDesigner.DatasetQueryWizard)(
+                Sub(w)
+                    AnswerServerDialog(name & ".XML")
+                    ClickOn(w, "btnSelectWorld_Click")
+                    Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1").Next()
+                    Dim qb = Field(Of QueryDesigner.WorldQueryBuilder)(w, "qb")
+                    Dim tree = Field(Of DevExpress.XtraTreeList.TreeList)(qb, "WorldTree")
+                    tree.FocusedNode = tree.FindNodeByFieldValue("World", "Qty10")
+                    ClickOn(qb, "btnMoveOneRight_Click")
+                    ' The results page, where Execute is.
+                    Field(Of DevExpress.XtraTab.XtraTabControl)(qb, "XtraTabControl1").SelectedTabPage = Field(Of DevExpress.XtraTab.XtraTabPage)(qb, "tpViewResults")
+                    AnswerNext(Of QueryDesigner.NoteAndAskMaxTimeout)(Sub(d) ClickOn(d, "OkButton_Click"))
+                    ClickOn(qb, "btnExecuteQuery_Click")
+                    PumpUntil(Function() qb.LastQueryResults IsNot Nothing OrElse messages.Count > 0, 60)
+                    rows = qb.LastQueryResults
+                    w.Close()
+                End Sub)
+            Field(Of ToolStripMenuItem)(main, "mnuQueryBuilder").PerformClick()
+            Assert.True(rows IsNot Nothing, String.Join("; ", messages))
+            Assert.Equal({10, 20, 50, 70}, From r As DataRow In rows.Rows Select v = CInt(r("Qty10")) Order By v)
+        Finally
+            If main IsNot Nothing Then main.Dispose()
+            OnMariaDB("DROP TABLE " & name & "O; DROP TABLE " & name & "C")
+        End Try
+    End Sub
+
 End Class

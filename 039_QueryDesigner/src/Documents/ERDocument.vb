@@ -505,10 +505,10 @@ Public Class ERDocument
             End If
         End If
 
-        ' When a field's default aggregation is anything other than SUM or GROUP, the parent tag
+        ' When a field's default aggregation is anything other than SUM, GROUP or AsDefined, the parent tag
         ' is rewritten to wrap the column in it. For example, the query id a.PRICE becomes
         ' AVG(a.PRICE), so dragging the field itself applies its default.
-        If Not DefaultAggrValue.Trim = "" AndAlso Not DefaultAggrValue = FileStructure.DefaultAggrFunctions.SUM.ToString And Not DefaultAggrValue = FileStructure.DefaultAggrFunctions.GROUP.ToString Then
+        If Not DefaultAggrValue.Trim = "" AndAlso Not DefaultAggrValue = FileStructure.DefaultAggrFunctions.SUM.ToString And Not DefaultAggrValue = FileStructure.DefaultAggrFunctions.GROUP.ToString And Not DefaultAggrValue = FileStructure.DefaultAggrFunctions.AsDefined.ToString Then
             ParentNode.Tag = fieldId & BrasaZa.Globals.MyTagDelimiter(0) & CStr(DefaultAggrValue) & "(" & q_Id & ")" & BrasaZa.Globals.MyTagDelimiter(0) & alias_value
         End If
 
