@@ -549,7 +549,8 @@ Namespace DevExpress.XtraPivotGrid
             End Set
         End Property
 
-        ''' <summary>The type of the field's values: the data source column's, the unbound type's, or Object.</summary>
+        ''' <summary>The type of the field's values: the data source column's, the unbound type's, or Object; a date column
+        ''' grouped by a part of its dates (year, month, ...) holds the type of that part, as GetFieldValue hands it back.</summary>
         Public ReadOnly Property DataType As Type
             Get
                 Select Case m_UnboundType
@@ -561,6 +562,9 @@ Namespace DevExpress.XtraPivotGrid
                     Case DevExpress.Data.UnboundColumnType.Object : Return GetType(Object)
                 End Select
                 Dim t As Type = If(m_Grid Is Nothing, Nothing, m_Grid.SourceType(m_FieldName))
+                If t Is GetType(DateTime) AndAlso m_GroupInterval <> PivotGroupInterval.Default AndAlso m_GroupInterval <> PivotGroupInterval.Date Then
+                    Return PivotEngine.GroupValue(Date.MinValue, m_GroupInterval).GetType()
+                End If
                 Return If(t, GetType(Object))
             End Get
         End Property

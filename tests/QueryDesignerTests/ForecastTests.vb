@@ -269,6 +269,66 @@ Public Class ForecastTests
         Assert.Empty(m_Shown)
     End Sub
 
+    ''' <summary>A comment posted on one item's forecast month is that cell's alone: the forum of the next month and that of
+    ''' the other item's same month list nothing, and so it stays once the document is saved and opened again from the
+    ''' server.</summary>
+    <Fact>
+    Public Sub ACommentIsListedOnItsOwnCellOnlyAlsoAfterTheDocumentIsReopened()
+        Dim def As ForecastDefinition = Definition(24, "TREND", "PLAIN")
+        NewGenerator(def).CleanUp()
+        OwnedByAdmin(def)
+        def.WebServiceURL = S.Url
+        def.UserId = S.AdminId
+        Dim forums = Function(doc As ForecastDocumentUI, post As String) As List(Of String)()
+                         Assert.True(PumpUntil(Function() Field(Of CellAttributes)(doc, "m_CellAttr") IsNot Nothing, 30))
+                         Dim grd = Field(Of DevExpress.XtraPivotGrid.PivotGridControl)(doc, "grd")
+                         Dim product = grd.Fields("PRODUCTID"), month = grd.Fields.Cast(Of DevExpress.XtraPivotGrid.PivotGridField).First(Function(f) f.Name = "fieldDATEBUCKET")
+                         ' The month cells of the forecast lines: TREND's first and second, PLAIN's first.
+                         Dim cells = (From c In Enumerable.Range(0, grd.Cells.ColumnCount) From r In Enumerable.Range(0, grd.Cells.RowCount)
+                                      Let i = grd.Cells.GetCellInfo(c, r)
+                                      Where i.ColumnField Is month AndAlso i.RowField IsNot Nothing AndAlso i.RowField.FieldName = "DATATYPE" AndAlso CStr(i.GetFieldValue(i.RowField)) = "Forecast"
+                                      Select P = New Drawing.Point(c, r), Item = CStr(i.GetFieldValue(product))).ToList
+                         Dim trend = cells.First(Function(x) x.Item = "TREND").P
+                         Dim listed As New List(Of List(Of String))
+                         For Each cell As Drawing.Point In {trend, cells.First(Function(x) x.Item = "TREND" AndAlso x.P.X > trend.X).P, cells.First(Function(x) x.Item = "PLAIN" AndAlso x.P.X = trend.X).P}
+                             grd.Cells.FocusedCell = cell
+                             AnswerNext(Of CommentsForum)(Sub(f)
+                                                              If post IsNot Nothing Then
+                                                                  Field(Of Windows.Forms.Control)(f, "txtComment").Text = post
+                                                                  Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnAddComment").PerformClick()
+                                                              End If
+                                                              listed.Add(DirectCast(Field(Of DevExpress.XtraGrid.GridControl)(f, "grd").DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("MCOMMENT"))).ToList)
+                                                              f.Close()
+                                                          End Sub)
+                             Field(Of Windows.Forms.ToolStripMenuItem)(doc, "CommentToolStripMenuItem").PerformClick()
+                             post = Nothing
+                         Next
+                         Return listed.ToArray
+                     End Function
+        Using doc As New ForecastDocumentUI(def, def.ForecastConnectionObject, S.Sep)
+            doc.Show()
+            Dim listed = forums(doc, "Promotion in May")
+            Assert.Equal({"Promotion in May"}, listed(0))
+            Assert.Empty(listed(1))
+            Assert.Empty(listed(2))
+            Assert.True(doc.Save(False))
+        End Using
+        OwnedByAdmin(def)
+        Dim saved As ForecastDefinition = New ForecastDefinitionFile().DeserializeFromText(New NorteVo.Parsers.GetApplicationDoc(S.Proxy().GetApplicationDoc(def.CurrentFileName, False, "c"), S.Sep).ApplicationDocXML)
+        saved.ForecastConnectionObject = def.ForecastConnectionObject
+        saved.WebServiceURL = S.Url
+        saved.UserId = S.AdminId
+        saved.UserName = "admin"
+        Using doc As New ForecastDocumentUI(saved, saved.ForecastConnectionObject, S.Sep)
+            doc.Show()
+            Dim listed = forums(doc, Nothing)
+            Assert.Equal({"Promotion in May"}, listed(0))
+            Assert.Empty(listed(1))
+            Assert.Empty(listed(2))
+        End Using
+        Assert.Empty(m_Shown)
+    End Sub
+
     ''' <summary>Add Items: an item entered in ForecastAddItems goes into the forecast with a row for each of its date
     ''' buckets; an item the forecast already holds is refused, and nothing is added until it is taken out.</summary>
     <Fact>
