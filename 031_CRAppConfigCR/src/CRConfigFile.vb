@@ -178,7 +178,10 @@ Public Class CRConfigFile
                Try
                    ' On success the stream stays open and locked in infile_stream until Cleanup
                    ' runs.
-                   infile_stream = New FileStream(m_Filename, fm, fa, FileShare.None)
+                   ' Create is opened as OpenOrCreate and emptied once the lock is held: Mono empties a file that
+                   ' another handle has locked before it refuses the open
+                   infile_stream = New FileStream(m_Filename, If(fm = FileMode.Create, FileMode.OpenOrCreate, fm), fa, FileShare.None)
+                   If fm = FileMode.Create Then infile_stream.SetLength(0)
                    bok = True
                    inhandle = False
                Catch ex As Exception

@@ -258,6 +258,7 @@ Namespace DevExpress.XtraEditors
         Public ReadOnly Property Properties As RepositoryItemRadioGroup
         Private m_SelectedIndex As Integer = -1
         Private m_PendingValue As Object
+        Private m_Building As Boolean
 
         Public Sub New()
             Properties = New RepositoryItemRadioGroup(Me, AddressOf BuildButtons)
@@ -273,7 +274,10 @@ Namespace DevExpress.XtraEditors
                 AddHandler rb.CheckedChanged, Sub(s, e) If rb.Checked Then SelectedIndex = idx
                 Controls.Add(rb)
             Next
+            ' the new buttons show the value given before them; adding items raises no SelectedIndexChanged
+            m_Building = True
             If m_PendingValue IsNot Nothing Then EditValue = m_PendingValue
+            m_Building = False
         End Sub
 
         Public Property SelectedIndex As Integer
@@ -286,7 +290,7 @@ Namespace DevExpress.XtraEditors
                 For Each rb As RadioButton In Controls
                     rb.Checked = (CInt(rb.Tag) = value)
                 Next
-                RaiseEvent SelectedIndexChanged(Me, EventArgs.Empty)
+                If Not m_Building Then RaiseEvent SelectedIndexChanged(Me, EventArgs.Empty)
             End Set
         End Property
 

@@ -130,6 +130,33 @@ Public Class AdminTests
         End Try
     End Sub
     <Fact>
+    Public Sub Options_AreShownAsSaved_WhenAdministerOpensAgain()
+        Dim p As New Program
+        Try
+            Dim admin As CRClient.Admin = OpenAdmin(p)
+            Program.Ctl(Of DevExpress.XtraEditors.RadioGroup)(admin, "rdoOnAppStartupStartWindow").SelectedIndex = 1   ' hide the start window
+            Program.Ctl(Of DevExpress.XtraEditors.RadioGroup)(admin, "rdoObjectDoubleClick").SelectedIndex = 1         ' open the properties window
+            admin.Close()
+            p.Click("VIEW_ADMINISTER")
+            Dim again As CRClient.Admin = p.Main.MdiChildren.OfType(Of CRClient.Admin).Single
+            Assert.NotSame(admin, again)
+            Assert.Equal(1, Program.Ctl(Of DevExpress.XtraEditors.RadioGroup)(again, "rdoOnAppStartupStartWindow").SelectedIndex)
+            Assert.Equal(1, Program.Ctl(Of DevExpress.XtraEditors.RadioGroup)(again, "rdoObjectDoubleClick").SelectedIndex)
+            Dim cfg As New CRAppConfig.CR.CRConfigFile
+            Assert.False(cfg.ConfigSettings.ShowStartup)
+            Assert.False(cfg.ConfigSettings.ObjectDblClickOpensColumnLayout)
+            cfg.Cleanup()
+        Finally
+            p.Stop()
+            Dim cfg As New CRAppConfig.CR.CRConfigFile      ' the other tests start with the defaults
+            cfg.ConfigSettings.ShowStartup = True
+            cfg.ConfigSettings.ObjectDblClickOpensColumnLayout = True
+            cfg.WriteConfigFile()
+            cfg.Cleanup()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub FileStructureLayout_IsSavedInTheRepository_AndLoadedBack()
         Dim name As String = "Layout" & Now.ToString("HHmmssfff")
         Dim folder As String = Path.Combine(Path.GetTempPath(), name)
