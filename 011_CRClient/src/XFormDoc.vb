@@ -50,6 +50,11 @@ Public Class XFormDoc
         ' valid from construction on.
         XDoc = New XDoc.CRDocument.XDocument("Untitled", WorkArea, PropForm, MyConnection, Globals.ServerWaitTime, Globals.MyCurrentRoles)
         Me.XDoc.CurrentUserName = CurrentUsername
+        ' An edit in the docked properties pane changes the design, as one in the design's property form does.
+        AddHandler Properties.PropertyGrid1.PropertyValueChanged, Sub()
+                                                                       XDoc.DocumentChanged = True
+                                                                       RepaintObjects()
+                                                                   End Sub
         Text = "Untitled"
     End Sub
 

@@ -92,4 +92,46 @@ Public Class DesignTests
             p.Stop()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub ArgumentsTypedInThePropertiesPane_AreBuilt_AndClosingAsksToSave()
+        Dim marker As String = Path.Combine(Path.GetTempPath(), "pane_" & Guid.NewGuid.ToString("N"))
+        Dim name As String = "Pane" & Now.ToString("HHmmssfff")
+        Dim p As New Program
+        Try
+            Dim doc As CRClient.XFormDoc = p.Design(S.Port, name, "echo first > '" & marker & "'")
+            p.Click("FILE_SAVE")
+            p.Click("VIEW_PROPERTIES")
+            Dim run As ExecCRObjectIcon = CType(doc.XDoc.CRObjectArray(0), ExecCRObjectIcon)
+            Dim pic As Label = Picture(doc, run)
+            Program.Raise(pic, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+            Program.Raise(pic, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+            Dim grid As DevExpress.XtraVerticalGrid.PropertyGridControl = Program.Ctl(Of DevExpress.XtraVerticalGrid.PropertyGridControl)(Program.Ctl(Of Control)(doc, "Properties"), "PropertyGrid1")
+            ' the arguments' row picked in the pane, the text typed in its editor and Enter pressed
+            Dim type As Action(Of String) = Sub(text)
+                                                Dim root As GridItem = grid.SelectedGridItem
+                                                Do While root.Parent IsNot Nothing
+                                                    root = root.Parent
+                                                Loop
+                                                root.GridItems("Program").GridItems("CommandLineArguments").Select()
+                                                Dim view As Control = grid.Controls(0).Controls(0)       ' Mono's grid view (in the grid's border) and its editor
+                                                Dim editor As TextBox = view.Controls(0).Controls.OfType(Of TextBox).Single
+                                                editor.Text = text
+                                                GetType(Control).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(editor, New Object() {Keys.Enter})
+                                            End Sub
+            type("-c ""echo second > '" & marker & "'""")
+            Dim jc As CRClient.JobControlForm = p.Build(name)
+            Program.Ctl(Of Button)(jc, "btnPlay").PerformClick()
+            Assert.True(Program.PumpUntil(Function() Program.Status(jc, name) = "Finished", 120))
+            Assert.Equal({"second"}, File.ReadAllLines(marker))
+
+            doc.Activate()      ' back to the design from job control
+            Application.DoEvents()
+            type("-c ""echo third > '" & marker & "'""")
+            doc.Close()
+            Assert.Contains(p.Messages, Function(m) m.Contains("Save Changes to " & name & "?"))
+        Finally
+            p.Stop()
+        End Try
+    End Sub
 End Class
