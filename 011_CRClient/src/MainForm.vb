@@ -26,6 +26,8 @@ Public Class MainForm
     ''' <summary>Where each open design stands on the server.</summary>
     Private ReadOnly DesignFiles As New Dictionary(Of XFormDoc, RemoteDesignObject)
     Private m_ConnInfo As CRConnObject
+    ''' <summary>The option "object double-click opens column layout" (CRConfig.xml; Admin changes it).</summary>
+    Private DblClickOpensLayout As Boolean = True
     Private ReadOnly m_ConnInfoArrived As New Threading.ManualResetEvent(False)
 
     Public Sub New()
@@ -73,6 +75,7 @@ Public Class MainForm
         Dim cfg As New CRAppConfig.CR.CRConfigFile
         ServerWaitTime = cfg.ConfigSettings.ServerTimeout
         ClientShowStartup = cfg.ConfigSettings.ShowStartup
+        DblClickOpensLayout = cfg.ConfigSettings.ObjectDblClickOpensColumnLayout
         cfg.Cleanup()
         ClientTempDirectory = Path.Combine(Path.GetTempPath(), "CRClient") & "\"
         Directory.CreateDirectory(ClientTempDirectory)
@@ -247,6 +250,8 @@ Public Class MainForm
             doc.XDoc = loaded
             doc.Text = loaded.DesignName
         End If
+        doc.XDoc.ObjectDblClickOpensColumnLayout = DblClickOpensLayout
+        AddHandler doc.XDoc.OpenColumnLayout, Sub(t) Call New ColumnLayoutWindow(Me, doc, t).ShowDialog(doc)
         AddHandler doc.SetZoom, Sub(s, c) mnuZoom.Down = c
         AddHandler doc.SetConnector, Sub(s, c) mnuLine.Down = c
         AddHandler doc.OpenDesign, Sub(p) OpenDesign(p)
@@ -383,7 +388,7 @@ Public Class MainForm
     End Sub
 
     ''' <summary>Sends one request and waits for its reply; Nothing on a timeout or a server error (shown).</summary>
-    Private Function Ask(ByVal command As String, ByVal payload As Object, ByVal expected As String) As CRProcessCommand
+    Friend Function Ask(ByVal command As String, ByVal payload As Object, ByVal expected As String) As CRProcessCommand
         Dim w As New CRSendAndWaitForm(MyConnection, ServerWaitTime)
         Dim cmd As New CRProcessCommand(command, CRProcessCommand.CRCommandState.Request)
         cmd.ObjectToProcess = payload
@@ -466,6 +471,13 @@ Public Class MainForm
 
     Private Sub Helper_HelperWindowOpenJob(ByVal JobDesignName As String, ByVal JobDesignPath As String) Handles Helper.HelperWindowOpenJob
         If JobDesignPath IsNot Nothing AndAlso JobDesignPath <> "" Then OpenDesign(JobDesignPath)
+    End Sub
+
+    Private Sub AdminForm_ObjectDoubleClickOptionChanged(ByVal val As Boolean) Handles AdminForm.ObjectDoubleClickOptionChanged
+        DblClickOpensLayout = val
+        For Each doc As XFormDoc In MdiChildren.OfType(Of XFormDoc)()
+            doc.XDoc.ObjectDblClickOpensColumnLayout = val
+        Next
     End Sub
 
     Private Sub JobControl_OpenDesign(ByVal JobXMLPath As String, ByVal AppDomainName As String) Handles JobControl.OpenDesign

@@ -41,11 +41,11 @@ Namespace CRDocument
             Dim store As New Button With {.Text = "Code Store...", .AutoSize = True, .Visible = ShowCodeStore}
             AddHandler ok.Click, Sub()
                                      Status = True
-                                     Hide()
+                                     DialogResult = DialogResult.OK
                                  End Sub
             AddHandler cancel.Click, Sub()
                                          Status = False
-                                         Hide()
+                                         DialogResult = DialogResult.Cancel
                                      End Sub
             AddHandler store.Click, Sub() RaiseEvent CodeStoreClick()
             bar.Controls.AddRange({cancel, ok, store, m_Expression})

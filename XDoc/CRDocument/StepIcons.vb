@@ -16,7 +16,7 @@ Namespace CRDocument
         <Category("Connection"), Description("Provider invariant name: System.Data.SQLite, MySql.Data.MySqlClient, Npgsql, System.Data.Odbc")>
         Public Property DatabaseType() As String = "System.Data.SQLite"
         <Category("Connection")> Public Property ConnectString() As String = ""
-        <Category("SQL"), Description("Statements, one per line or separated by ';'")>
+        <Category("Statements"), Description("Statements, one per line or separated by ';'")>
         Public Property SQL() As String = ""
         Friend Overrides ReadOnly Property RunsAfter() As Boolean
             Get

@@ -23,6 +23,8 @@ Namespace CRDocument
         Public Event CodeStoreClicked()
         Public Event ConnectorAttached()
         Public Event OpenDesignEvent(ByVal sender As BATCHJobCRObjectIcon)
+        ''' <summary>A table step was double-clicked while ObjectDblClickOpensColumnLayout is on.</summary>
+        Public Event OpenColumnLayout(ByVal sender As DatabaseCRObjectIcon)
         Public Event Invalidate()
         Public Event RefreshProperties(ByVal obj As Object, ByVal ShowIfDown As Boolean, ByVal TheCaption As String)
         Public Event RepaintObjects()
@@ -112,6 +114,8 @@ Namespace CRDocument
         <Browsable(False), XmlIgnore()> Public Property Connection() As SmartConnection
         <Browsable(False), XmlIgnore()> Public Property ServerWaitTime() As Integer = 600
         <Browsable(False), XmlIgnore()> Public Property CurrentRoles() As ArrayList
+        ''' <summary>The client's option: a double-click on a table step opens its column layout, not its property form.</summary>
+        <Browsable(False), XmlIgnore()> Public Property ObjectDblClickOpensColumnLayout() As Boolean
 #End Region
 
 #Region "Steps"
@@ -343,6 +347,9 @@ Namespace CRDocument
             Dim o As CRObjectIcon = CType(CType(sender, Label).Tag, CRObjectIcon)
             If TypeOf o Is BATCHJobCRObjectIcon Then
                 RaiseEvent OpenDesignEvent(CType(o, BATCHJobCRObjectIcon))
+            ElseIf ObjectDblClickOpensColumnLayout AndAlso TypeOf o Is DatabaseCRObjectIcon Then
+                SelectCRObject(o, False)
+                RaiseEvent OpenColumnLayout(CType(o, DatabaseCRObjectIcon))
             Else
                 SelectCRObject(o, True)
                 ShowPropertyForm(o)

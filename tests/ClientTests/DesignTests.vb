@@ -33,6 +33,29 @@ Public Class DesignTests
         Program.Raise(from, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, onto.Left - from.Left + 5, onto.Top - from.Top + 5, 0))
     End Sub
 
+    ''' <summary>Types a value into the properties pane's row of this label for a step clicked on the canvas.</summary>
+    Friend Shared Sub Type(ByVal doc As CRClient.XFormDoc, ByVal icon As CRObjectIcon, ByVal label As String, ByVal value As String)
+        Dim pic As Label = Picture(doc, icon)
+        Program.Raise(pic, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        Program.Raise(pic, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        Dim grid As DevExpress.XtraVerticalGrid.PropertyGridControl = Program.Ctl(Of DevExpress.XtraVerticalGrid.PropertyGridControl)(Program.Ctl(Of Control)(doc, "Properties"), "PropertyGrid1")
+        Assert.Same(icon, grid.SelectedObject)
+        Dim root As GridItem = grid.SelectedGridItem
+        Do While root.Parent IsNot Nothing
+            root = root.Parent
+        Loop
+        Dim items As New List(Of GridItem)
+        Dim walk As Action(Of GridItem) = Sub(g)
+                                              items.Add(g)
+                                              For Each c As GridItem In g.GridItems
+                                                  walk(c)
+                                              Next
+                                          End Sub
+        walk(root)
+        items.First(Function(g) g.Label = label).Select()
+        grid.EditingValue = value
+    End Sub
+
     <Fact>
     Public Sub DesignedJob_IsSavedCompiledAndRuns()
         Dim marker As String = Path.Combine(Path.GetTempPath(), "designed_" & Guid.NewGuid.ToString("N"))
@@ -66,25 +89,7 @@ Public Class DesignTests
         Try
             Dim doc As CRClient.XFormDoc = p.Design(S.Port, name, "true")
             Dim run As ExecCRObjectIcon = CType(doc.XDoc.CRObjectArray(0), ExecCRObjectIcon)
-            Dim pic As Label = Picture(doc, run)
-            Program.Raise(pic, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
-            Program.Raise(pic, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
-            Dim grid As DevExpress.XtraVerticalGrid.PropertyGridControl = Program.Ctl(Of DevExpress.XtraVerticalGrid.PropertyGridControl)(Program.Ctl(Of Control)(doc, "Properties"), "PropertyGrid1")
-            Assert.Same(run, grid.SelectedObject)
-            Dim root As GridItem = grid.SelectedGridItem
-            Do While root.Parent IsNot Nothing
-                root = root.Parent
-            Loop
-            Dim items As New List(Of GridItem)
-            Dim walk As Action(Of GridItem) = Sub(g)
-                                                  items.Add(g)
-                                                  For Each c As GridItem In g.GridItems
-                                                      walk(c)
-                                                  Next
-                                              End Sub
-            walk(root)
-            items.First(Function(g) g.Label = "Command").Select()
-            grid.EditingValue = "/usr/bin/env"                     ' typed in the pane's editor
+            Type(doc, run, "Command", "/usr/bin/env")              ' typed in the pane's editor
             Assert.Equal("/usr/bin/env", run.Command)
             p.Click("FILE_SAVE")
             Assert.Contains("/usr/bin/env", File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SharedDomain", "Jobs", name & ".xml")))

@@ -159,17 +159,23 @@ Friend Class Program
         FindButton(f, "OK").PerformClick()
     End Sub
 
-    ''' <summary>
-    ''' Signs on (see SignOnTo) and designs a sequence job of program steps, each running sh -c with its script and
-    ''' connected to the next; saving it (menu Save or Build) puts it in the Jobs folder as name.
-    ''' </summary>
-    Public Function Design(ByVal port As Integer, ByVal name As String, ByVal ParamArray scripts() As String) As CRClient.XFormDoc
+    ''' <summary>Signs on (see SignOnTo) and opens a new design (an ETL job, as a new design is); saving it (menu Save or
+    ''' Build) puts it in the Jobs folder as name.</summary>
+    Public Function NewDesign(ByVal port As Integer, ByVal name As String) As CRClient.XFormDoc
         SignOnTo(port, "administrator", "manager")
         Answer("CRSelectJob", Sub(f) SaveAs(f, name))
         Start()
         PumpUntil(Function() [Global](Of Boolean)("ValidConnection"))
         Click("FILE_NEW")
-        Dim doc As CRClient.XFormDoc = CType(Main.ActiveMdiChild, CRClient.XFormDoc)
+        Return CType(Main.ActiveMdiChild, CRClient.XFormDoc)
+    End Function
+
+    ''' <summary>
+    ''' Opens a new design (see NewDesign) of a sequence job of program steps, each running sh -c with its script and
+    ''' connected to the next.
+    ''' </summary>
+    Public Function Design(ByVal port As Integer, ByVal name As String, ByVal ParamArray scripts() As String) As CRClient.XFormDoc
+        Dim doc As CRClient.XFormDoc = NewDesign(port, name)
         doc.XDoc.JobType = XDoc.CRDocument.XDocument.JobTypes.SequenceJob
         Dim before As XDoc.CRDocument.ExecCRObjectIcon = Nothing
         For i As Integer = 0 To scripts.Length - 1
