@@ -50,7 +50,7 @@ Public Class ColumnLayoutWindow
         Next
         Join.HideCodeColumn = m_Inputs.Count = 0
         Join.HideJoin = m_Inputs.Count = 0
-        Show(m_Layout)
+        ShowLayout(m_Layout)
         Dim bar As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .Height = 34, .FlowDirection = FlowDirection.RightToLeft}
         Dim ok As New Button With {.Text = "OK", .DialogResult = DialogResult.OK}
         Dim cancel As New Button With {.Text = "Cancel", .DialogResult = DialogResult.Cancel}
@@ -73,7 +73,7 @@ Public Class ColumnLayoutWindow
         End Using
     End Function
 
-    Private Overloads Sub Show(ByVal layout As CRFileStructure)
+    Private Sub ShowLayout(ByVal layout As CRFileStructure)
         m_Layout = layout
         Join.FileStructure = layout
         Join.JoinFileStructure = layout
@@ -99,7 +99,7 @@ Public Class ColumnLayoutWindow
         Dim list As New CRImportTableMetaDataList With {.DataType = kind, .ConnString = m_Step.ConnectString, .FromSQLStatement = m_Step.SQLSelect}
         list.TableList.Add(m_Step.TableName)
         Dim reply As CRProcessCommand = m_Main.Ask("ADMIN_IMPORTDBTABLE", list, "PROCESSIMPORTDBTABLE")
-        If reply IsNot Nothing Then Show(CType(CType(reply.ObjectToProcess, CRSimpleMessage).Obj, CRFileStructure))
+        If reply IsNot Nothing Then ShowLayout(CType(CType(reply.ObjectToProcess, CRSimpleMessage).Obj, CRFileStructure))
     End Sub
 
     Private Sub Join_JoinIconClick(ByVal sender As Object) Handles Join.JoinIconClick

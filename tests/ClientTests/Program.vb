@@ -73,9 +73,10 @@ Friend Class Program
         Next
     End Sub
 
+    ''' <summary>Closes the client, still answering what its closing asks (a failed test may leave a design unsaved).</summary>
     Public Sub [Stop]()
-        m_Watch.Stop()
         If Not Main.IsDisposed Then Main.Close()
+        m_Watch.Stop()
     End Sub
 
     ''' <summary>The first visible, enabled button with this text (access keys aside) under parent.</summary>
