@@ -292,7 +292,10 @@ Namespace DevExpress.XtraTab
                     m_Owner = TryCast(Parent, TabControl)
                     If m_Owner IsNot Nothing Then
                         m_Index = m_Owner.TabPages.IndexOf(Me)
+                        Dim selected As Boolean = m_Owner.SelectedTab Is Me
                         m_Owner.TabPages.Remove(Me)
+                        ' The page that takes the selected place is shown (the TabControl leaves it hidden).
+                        If selected AndAlso m_Owner.SelectedTab IsNot Nothing Then CType(m_Owner.SelectedTab, Control).Visible = True
                     End If
                 ElseIf m_Owner IsNot Nothing AndAlso Not m_Owner.TabPages.Contains(Me) Then
                     ' Back in its place among the pages shown: after the shown pages that stand before it.

@@ -167,22 +167,28 @@ Public Class BooksTests
         Return quadrant
     End Function
 
+    ''' <summary>From the save page of a run query to the wizard's end: a pie chart of the query's second column by its
+    ''' first.</summary>
+    Private Shared Sub FinishAsPie(ByVal w As PerformanceBookQuadrantWizard)
+        Dim wiz = Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1")
+        wiz.Next()
+        Dim columns As DataColumnCollection = w.QuadrantComponent.ObjectData.Columns
+        For Each axis In {"txtXAxis", "txtYAxis"}
+            Field(Of Control)(w, axis).Text = columns(If(axis = "txtXAxis", 0, 1)).ColumnName
+            Raise(Field(Of Control)(w, axis), "OnLostFocus")
+        Next
+        Field(Of DevExpress.XtraEditors.RadioGroup)(w, "rdoDefaultViewType").SelectedIndex = 0
+        Do While w.Visible
+            wiz.Next()
+        Loop
+    End Sub
+
     ''' <summary>The top left quadrant made a pie chart of the query's quantities by name through its wizard.</summary>
     Private Shared Function FillQuadrant(ByVal d As PerformanceBookDesigner, ByVal name As String) As QuadrantObject
         Return OpenWizard(d, Sub(w)
-                                 Dim wiz = Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1")
                                  PickQuery(w, name)
                                  RunQuery(w)
-                                 wiz.Next()
-                                 Dim columns As DataColumnCollection = w.QuadrantComponent.ObjectData.Columns
-                                 For Each axis In {"txtXAxis", "txtYAxis"}
-                                     Field(Of Control)(w, axis).Text = columns(If(axis = "txtXAxis", 0, 1)).ColumnName
-                                     Raise(Field(Of Control)(w, axis), "OnLostFocus")
-                                 Next
-                                 Field(Of DevExpress.XtraEditors.RadioGroup)(w, "rdoDefaultViewType").SelectedIndex = 0
-                                 Do While w.Visible
-                                     wiz.Next()
-                                 Loop
+                                 FinishAsPie(w)
                              End Sub)
     End Function
 
@@ -240,6 +246,56 @@ Public Class BooksTests
                               Return reopened IsNot Nothing AndAlso Field(Of Panel)(reopened, "pTopLeft").Controls.OfType(Of QuadrantObject).Any(Function(q) q.ObjectData IsNot Nothing)
                           End Function, 30)
                 Assert.Equal({"Acme:2", "Acme:5", "Bolt:7", "Cog:1"}, Shown(Field(Of Panel)(reopened, "pTopLeft").Controls.OfType(Of QuadrantObject).Single))
+            End Sub)
+        Assert.Empty(messages)
+    End Sub
+
+    ''' <summary>A tab added and, with no save between, a report added under it; then the top left quadrant's wizard
+    ''' builds a new query: the world picked, its query builder's columns page showing, the world's name and quantity
+    ''' moved into the query, the query saved and run, the quadrant filled with its rows.</summary>
+    <Fact>
+    Public Sub QuadrantWizard_ANewQueryBuiltOfTheWorldsFieldsFillsTheQuadrant()
+        Dim messages = Answer()
+        WithQueryAndBook(
+            Sub(name, m, d)
+                AnswerNext(Of NorteVo.GetNameForm)(
+                    Sub(f)
+                        Field(Of TextBox)(f, "txtName").Text = "Products"
+                        Field(Of Button)(f, "btnOK").PerformClick()
+                    End Sub)
+                Field(Of ToolStripItem)(d, "btnAddTab").PerformClick()
+                AnswerNext(Of NewOrExistingReport)(Sub(f) Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnOK").PerformClick())
+                PickFile("Items" & name, Sub() AnswerNext(Of NewPerformanceBookReport)(Sub(r) Field(Of DevExpress.XtraEditors.SimpleButton)(r, "btnOK").PerformClick()))
+                Field(Of ToolStripItem)(d, "btnAddReport").PerformClick()
+                Assert.Empty(messages)
+
+                Dim quadrant = OpenWizard(d, Sub(w)
+                                                 Dim wiz = Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1")
+                                                 Field(Of DevExpress.XtraEditors.RadioGroup)(w, "rdoNewOrExistingQuery").SelectedIndex = 0
+                                                 PickFile(name, Sub() Return)
+                                                 Field(Of DevExpress.XtraEditors.SimpleButton)(w, "btnSelectWorld").PerformClick()
+                                                 wiz.Next()
+                                                 Dim qb = Field(Of WorldQueryBuilder)(w, "qb")
+                                                 Dim fields = Field(Of DevExpress.XtraTreeList.TreeList)(qb, "WorldTree")
+                                                 Dim all As New List(Of DevExpress.XtraTreeList.Nodes.TreeListNode)
+                                                 Dim walk As Action(Of DevExpress.XtraTreeList.Nodes.TreeListNodes) = Sub(ns)
+                                                                                                                        For Each n As DevExpress.XtraTreeList.Nodes.TreeListNode In ns
+                                                                                                                            all.Add(n)
+                                                                                                                            walk(n.Nodes)
+                                                                                                                        Next
+                                                                                                                    End Sub
+                                                 walk(fields.Nodes)
+                                                 For Each column As String In {"name", "qty"}
+                                                     fields.FocusedNode = all.First(Function(n) n.GetDisplayText(0).ToLower = column)
+                                                     Field(Of DevExpress.XtraEditors.SimpleButton)(qb, "btnMoveOneRight").PerformClick()
+                                                 Next
+                                                 wiz.Next()
+                                                 PickFile("New" & name, Sub() Return)
+                                                 Field(Of DevExpress.XtraEditors.SimpleButton)(w, "btnSaveQuery").PerformClick()
+                                                 RunQuery(w)
+                                                 FinishAsPie(w)
+                                             End Sub)
+                Assert.Equal({"Acme:2", "Acme:5", "Bolt:7", "Cog:1"}, Shown(quadrant))
             End Sub)
         Assert.Empty(messages)
     End Sub
