@@ -683,7 +683,8 @@ Public Class MainForm
         gen.CleanUp()
         Call New EventsSetupForm(m_ForecastConnObject, m_ForecastConnObject.DefaultDateFormat, BrasaZa.GenericTableDataEditor.SourceTypes.DataTable, types,
                                  "FCST_EVENTS", "", False, "Events Setup", "The events that a forecast's months can be marked with",
-                                 New ArrayList From {"EVENT_ID"}, New ArrayList From {"EVENT_ID"}, Nothing, Nothing, Nothing, "", "", False, True, False, False, m_UserName).ShowDialog()
+                                 New ArrayList From {"EVENT_ID"}, New ArrayList From {"EVENT_ID"}, Nothing, Nothing,
+                                 New BrasaZa.GridFieldDefaultValueCollection From {New BrasaZa.GridFieldDefaultValue("EVENT_ID", "NEGATIVESEQUENCE")}, "", "", False, True, False, False, m_UserName).ShowDialog()
     End Sub
 
     ''' <summary>New items (ForecastAddItems) go into the forecast in the front window, one row for each of its date buckets.</summary>

@@ -267,6 +267,7 @@ Namespace DevExpress.XtraGrid
 
         Protected Overrides Sub OnCellValueChanged(e As DataGridViewCellEventArgs)
             MyBase.OnCellValueChanged(e)
+            If e.RowIndex >= 0 AndAlso e.RowIndex = CurrentCellAddress.Y Then m_RowEdited = True
             Dim view As ColumnView = ColumnViewOf
             Dim gc As GridColumn = ViewColumn(e.ColumnIndex)
             If view IsNot Nothing AndAlso gc IsNot Nothing AndAlso e.RowIndex >= 0 Then view.RaiseCellValueChanged(e.RowIndex, gc, Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
@@ -344,17 +345,67 @@ Namespace DevExpress.XtraGrid
             If Not e.Handled Then MyBase.OnKeyDown(e)
         End Sub
 
-        ''' <summary>An edited or new row is offered to the view's ValidateRow before it is left; Valid False keeps it.</summary>
+        ''' <summary>An edited or new row is offered to the view's ValidateRow before it is left (SetCurrentCellAddressCore:
+        ''' Mono's DataGridView raises no RowValidating); Valid False keeps it.</summary>
         Protected Overrides Sub OnRowValidating(e As DataGridViewCellCancelEventArgs)
             MyBase.OnRowValidating(e)
             Dim view As GridView = TryCast(m_MainView, GridView)
-            If view Is Nothing OrElse e.RowIndex < 0 OrElse e.RowIndex >= Rows.Count OrElse Not IsCurrentRowDirty Then Return
+            If view Is Nothing OrElse e.RowIndex < 0 OrElse e.RowIndex >= Rows.Count Then Return
             Dim drv As DataRowView = TryCast(Rows(e.RowIndex).DataBoundItem, DataRowView)
             If drv Is Nothing Then Return
             Dim args As New ValidateRowEventArgs(e.RowIndex, drv)
             view.RaiseValidateRow(args)
             Rows(e.RowIndex).ErrorText = If(args.Valid, "", args.ErrorText)
             If Not args.Valid Then e.Cancel = True
+        End Sub
+
+        Private m_RowEdited As Boolean
+
+        ''' <summary>The current cell leaves an edited row only once its edit is ended and the row validated; the new item
+        ''' row is entered with the binding's position on the last row, so that the position does not move the cell.</summary>
+        Protected Overrides Function SetCurrentCellAddressCore(columnIndex As Integer, rowIndex As Integer, setAnchorCellAddress As Boolean, validateCurrentCell As Boolean, throughMouseClick As Boolean) As Boolean
+            Dim row As Integer = CurrentCellAddress.Y
+            If rowIndex < 0 Then
+                m_RowEdited = False
+            ElseIf row >= 0 AndAlso rowIndex <> row Then
+                If IsCurrentCellInEditMode AndAlso Not EndEdit() Then Return False
+                If m_RowEdited Then
+                    Dim args As New DataGridViewCellCancelEventArgs(CurrentCellAddress.X, row)
+                    OnRowValidating(args)
+                    If args.Cancel Then Return False
+                    m_RowEdited = False
+                End If
+            End If
+            Dim cm As CurrencyManager = If(DataSource Is Nothing, Nothing, TryCast(BindingContext(DataSource, DataMember), CurrencyManager))
+            If rowIndex >= 0 AndAlso rowIndex = NewRowIndex AndAlso cm IsNot Nothing AndAlso cm.Count > 0 Then cm.Position = cm.Count - 1
+            Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
+        End Function
+
+        ''' <summary>Entering the new item row adds nothing yet (Mono's DataGridView adds the list's new row twice there
+        ''' and loses the first).</summary>
+        Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
+            If DataSource Is Nothing Then MyBase.OnUserAddedRow(e)
+        End Sub
+
+        ''' <summary>An edit begun in the new item row adds a row to the table the grid shows and goes on in that row.</summary>
+        Protected Overrides Sub OnCellBeginEdit(e As DataGridViewCellCancelEventArgs)
+            Dim cm As CurrencyManager = If(DataSource Is Nothing, Nothing, TryCast(BindingContext(DataSource, DataMember), CurrencyManager))
+            Dim dv As DataView = If(cm Is Nothing, Nothing, TryCast(cm.List, DataView))
+            If dv Is Nothing OrElse e.RowIndex <> NewRowIndex Then
+                MyBase.OnCellBeginEdit(e)
+                Return
+            End If
+            e.Cancel = True
+            Dim added As DataRow = dv.Table.NewRow()
+            dv.Table.Rows.Add(added)
+            cm.Refresh()
+            For Each r As DataGridViewRow In Rows
+                If Not r.IsNewRow AndAlso DirectCast(r.DataBoundItem, DataRowView).Row Is added Then
+                    CurrentCell = r.Cells(e.ColumnIndex)
+                    BeginEdit(True)
+                    Return
+                End If
+            Next
         End Sub
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
@@ -1069,6 +1120,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Dim g As GridControl = GridControl
             Dim ob As GridOptionsBehavior = m_OptionsBehavior, ov As GridOptionsView = m_OptionsView, os As GridOptionsSelection = m_OptionsSelection
             g.ReadOnly = Not ob.Editable OrElse ob.ReadOnly
+            ' A new item row (drawn last whatever its position) takes the rows the user adds.
+            g.AllowUserToAddRows = ov.NewItemRowPosition <> NewItemRowPosition.None AndAlso ob.AllowAddRows <> DefaultBoolean.False AndAlso Not g.ReadOnly
             g.RowHeadersVisible = ov.ShowIndicator
             g.ColumnHeadersVisible = ov.ShowColumnHeaders
             If ColumnPanelRowHeight > 0 Then

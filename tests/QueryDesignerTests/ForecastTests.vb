@@ -203,6 +203,78 @@ Public Class ForecastTests
         Next
     End Sub
 
+    ''' <summary>The Events Setup editor (Forecasts menu), answered once its Load, which pumps messages, is over.</summary>
+    Private Shared Sub AnswerEventsSetup(ByVal answer As Action(Of EventsSetupForm))
+        AnswerNext(Of EventsSetupForm)(Sub(f)
+                                           If Not CBool(GetType(BrasaZa.GenericTableDataEditor).GetField("m_AlreadyInitialized", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f)) Then
+                                               AnswerEventsSetup(answer)
+                                               Return
+                                           End If
+                                           answer(f)
+                                       End Sub)
+    End Sub
+
+    ''' <summary>Events Setup from the main window: an event type typed into the editor's new row and saved is listed
+    ''' when the editor opens again, and an item's Manage Events marks a month with it.</summary>
+    <Fact>
+    Public Sub EventsSetup_ATypeAddedInItsNewRowIsListedAgainAndMarksAMonthOfAnItem()
+        Dim def As ForecastDefinition = Definition(24, "PLAIN", "PROMO")
+        NewGenerator(def).CleanUp()
+        OwnedByAdmin(def)
+        def.WebServiceURL = S.Url
+        def.UserId = S.AdminId
+        UseForecastDatabase(def.ForecastConnectionObject)
+        Try
+            Using main As MainForm = SignOn(S)
+                AnswerEventsSetup(Sub(f)
+                                      Dim grd = Field(Of DevExpress.XtraGrid.GridControl)(f, "grd")
+                                      Dim name As Integer = grd.Columns.Cast(Of Windows.Forms.DataGridViewColumn).Single(Function(c) c.DataPropertyName = "EVENT_NAME").Index
+                                      grd.Focus()
+                                      grd.CurrentCell = grd.Rows(grd.NewRowIndex).Cells(name)
+                                      grd.BeginEdit(True)
+                                      grd.EditingControl.Text = "Holiday"
+                                      grd.EndEdit()
+                                      grd.CurrentCell = grd.Rows(0).Cells(name)
+                                      Session.Click(Field(Of DevExpress.XtraNavBar.NavBarItem)(f, "nbSave"))
+                                      f.Close()
+                                  End Sub)
+                Field(Of Windows.Forms.ToolStripMenuItem)(main, "mnuEventsSetup").PerformClick()
+                Dim listed As New List(Of String)
+                AnswerEventsSetup(Sub(f)
+                                      listed.AddRange(f.GridData.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("EVENT_NAME"))))
+                                      f.Close()
+                                  End Sub)
+                Field(Of Windows.Forms.ToolStripMenuItem)(main, "mnuEventsSetup").PerformClick()
+                Assert.Contains("Holiday", listed)
+
+                Using doc As New ForecastDocumentUI(def, def.ForecastConnectionObject, S.Sep)
+                    doc.Show()
+                    Assert.True(PumpUntil(Function() doc.GridData IsNot Nothing AndAlso doc.GridData.PrimaryKey.Length > 0, 30))
+                    AnswerNext(Of ForecastManageEvents)(
+                        Sub(f)
+                            Try
+                                ' The right click on the item's first month: its menu offers the event types.
+                                ValueMenu(f, Function(h) h.ValueInfo.Field.Area = DevExpress.XtraPivotGrid.PivotArea.ColumnArea, "Holiday").PerformClick()
+                                Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnOK").PerformClick()
+                            Finally
+                                If f.Visible Then f.Close()
+                            End Try
+                        End Sub)
+                    ItemMenu(doc, "PROMO", "Manage Events").PerformClick()
+                End Using
+            End Using
+            Using cn As New Data.SQLite.SQLiteConnection("Data Source=" & def.ForecastConnectionObject.Server),
+                  cmd As New Data.SQLite.SQLiteCommand(String.Format("SELECT GROUP_CONCAT(DISTINCT a.PRODUCT || ' ' || b.EVENT_NAME) FROM {0}_FORECAST a INNER JOIN FCST_EVENTS b ON b.EVENT_ID = a.EVENT_ID WHERE a.EVENT_ID > 0", def.Id), cn)
+                cn.Open()
+                Assert.Equal("PROMO Holiday", CStr(cmd.ExecuteScalar()))
+            End Using
+        Finally
+            File.Delete(m_Conf)
+            If File.Exists(Path.Combine(m_Dir, "conf.xml")) Then File.Copy(Path.Combine(m_Dir, "conf.xml"), m_Conf)
+        End Try
+        Assert.Empty(m_Shown)
+    End Sub
+
     ''' <summary>Save: an adjustment line added in the forecast document is saved into the month it belongs to, in the
     ''' form the generator writes months, so the error report and the start page, which select and group by month,
     ''' count it there.</summary>

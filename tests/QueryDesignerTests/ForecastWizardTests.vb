@@ -17,11 +17,11 @@ Partial Public Class ForecastTests
 
     Private ReadOnly m_Conf As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "conf.xml")
 
-    ''' <summary>The forecast database beside the program (conf.xml, given back as it was when the test ends): SQLite,
-    ''' with the CALENDAR script that ships with 039.</summary>
-    Private Sub UseForecastDatabase()
+    ''' <summary>The forecast database beside the program (conf.xml, given back as it was when the test ends): the one
+    ''' given, else SQLite with the CALENDAR script that ships with 039.</summary>
+    Private Sub UseForecastDatabase(Optional ByVal fc As ConnectionObject = Nothing)
         If File.Exists(m_Conf) Then File.Copy(m_Conf, Path.Combine(m_Dir, "conf.xml"))
-        Dim fc As ConnectionObject = Sqlite("forecast.db", File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ForecastCalendar.sqlite.sql")))
+        If fc Is Nothing Then fc = Sqlite("forecast.db", File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ForecastCalendar.sqlite.sql")))
         Dim sc As New ForecastServerConfigFile
         sc.ConfigSettings.ForecastDbType = "SQLite"
         sc.ConfigSettings.ForecastServer = fc.Server
@@ -59,18 +59,24 @@ Partial Public Class ForecastTests
 
     ''' <summary>An entry of the menu of an item's row value in a forecast document's grid, as a right click there shows it.</summary>
     Private Shared Function ItemMenu(ByVal doc As ForecastDocumentUI, ByVal item As String, ByVal entry As String) As DevExpress.Utils.Menu.DXMenuItem
-        Dim grd = Field(Of DevExpress.XtraPivotGrid.PivotGridControl)(doc, "grd")
+        Return ValueMenu(doc, Function(h) Object.Equals(h.ValueInfo.Value, item), entry)
+    End Function
+
+    ''' <summary>An entry of the menu of the first field value that fits in a window's pivot grid, as a right click there
+    ''' shows it.</summary>
+    Private Shared Function ValueMenu(ByVal owner As System.Windows.Forms.Form, ByVal fits As Func(Of DevExpress.XtraPivotGrid.PivotGridHitInfo, Boolean), ByVal entry As String) As DevExpress.Utils.Menu.DXMenuItem
+        Dim grd = Field(Of DevExpress.XtraPivotGrid.PivotGridControl)(owner, "grd")
         Dim hit As DevExpress.XtraPivotGrid.PivotGridHitInfo = Nothing
         For y As Integer = 0 To grd.Height Step 5
             For x As Integer = 0 To grd.Width Step 10
                 Dim h = grd.CalcHitInfo(New Drawing.Point(x, y))
-                If hit Is Nothing AndAlso h.ValueInfo IsNot Nothing AndAlso Object.Equals(h.ValueInfo.Value, item) Then hit = h
+                If hit Is Nothing AndAlso h.ValueInfo IsNot Nothing AndAlso fits(h) Then hit = h
             Next
         Next
         Dim menu As New DevExpress.Utils.Menu.DXPopupMenu
         Dim args = Activator.CreateInstance(GetType(DevExpress.XtraPivotGrid.PivotGridMenuEventArgs), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing,
                                             {DevExpress.XtraPivotGrid.PivotGridMenuType.FieldValue, menu, hit.ValueInfo.Field, hit}, Nothing)
-        doc.GetType.GetMethod("grd_ShowMenu", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(doc, {grd, args})
+        owner.GetType.GetMethod("grd_ShowMenu", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(owner, {grd, args})
         Return menu.Items.Cast(Of DevExpress.Utils.Menu.DXMenuItem).Single(Function(i) i.Caption = entry)
     End Function
 
@@ -187,19 +193,12 @@ Partial Public Class ForecastTests
             doc = Loaded(main)
             Assert.Equal(6, doc.ForecastDefinition.Horizon)
 
-            ' Event types (Forecasts > Events Setup) in the forecast database; the editor is answered once its Load, which
-            ' pumps messages, is over.
-            Dim setUp As Action = Nothing
-            setUp = Sub() AnswerNext(Of EventsSetupForm)(Sub(f)
-                                                             If Not CBool(GetType(BrasaZa.GenericTableDataEditor).GetField("m_AlreadyInitialized", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f)) Then
-                                                                 setUp()
-                                                                 Return
-                                                             End If
-                                                             f.GridData.Rows.Add(0, 0, "Promotion", "A price promotion")
-                                                             f.Save()
-                                                             f.Close()
-                                                         End Sub)
-            setUp()
+            ' Event types (Forecasts > Events Setup) in the forecast database.
+            AnswerEventsSetup(Sub(f)
+                                  f.GridData.Rows.Add(0, 0, "Promotion", "A price promotion")
+                                  f.Save()
+                                  f.Close()
+                              End Sub)
             Field(Of ToolStripMenuItem)(main, "mnuEventsSetup").PerformClick()
             Using cn As New Data.SQLite.SQLiteConnection("Data Source=" & Path.Combine(m_Dir, "forecast.db")), cmd As New Data.SQLite.SQLiteCommand("SELECT EVENT_ID FROM FCST_EVENTS WHERE EVENT_NAME = 'Promotion'", cn)
                 cn.Open()
