@@ -17,6 +17,8 @@ Partial Public Class GenericDataSourceWizard
         m_Catalogs = New ArrayList
         m_DisplayServer = ""
         m_OrigTablesList = New ArrayList
+        ' The favourites panel starts folded.
+        ddFavs.SwitchStatus()
     End Sub
 
     ''' <summary>Setting it loads the object into the controls.</summary>

@@ -59,6 +59,96 @@ Partial Public Class GenericDataSourceWizard
 
 #Region " Wizard Pages "
 
+    ''' <summary>
+    ''' Excel and Access go on to the file page, every other type to the connection page, with the fields of its type
+    ''' shown (MySQL's as SQL Server's) and the ODBC DSNs or OLE DB providers listed.
+    ''' </summary>
+    Private Sub DBTypePage_CloseFromNext(ByVal sender As Object, ByVal e As VIS.Gui.Wizard.PageEventArgs) Handles DBTypePage.CloseFromNext
+        Dim noDriver As Boolean = rdoMSSQL.Checked Or rdoMySQL.Checked Or rdoOracle.Checked
+        lblDriver.Visible = Not noDriver
+        cboDrivers.Visible = Not noDriver
+        ' A hidden field is also cleared so its old value is not copied into a favourite.
+        If noDriver Then cboDrivers.Text = ""
+        lblServer.Visible = Not rdoODBC.Checked
+        txtServer.Visible = Not rdoODBC.Checked
+        If rdoODBC.Checked Then txtServer.Text = ""
+        If rdoExcel.Checked Or rdoAccess.Checked Then
+            chkExcelHasColumnHeaders.Visible = rdoExcel.Checked
+            chkReadIntermixedColumnsAsText.Visible = rdoExcel.Checked
+            lblDatabasePassword.Visible = rdoAccess.Checked
+            txtAccessDatabasePassword.Visible = rdoAccess.Checked
+            e.Page = FileConnectionPage
+        Else
+            e.Page = ConnectionInfoPage
+        End If
+        cboDrivers.Items.Clear()
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            If rdoODBC.Checked Then
+                Dim odbc As New DatabaseClasses.ODBCHelper
+                If odbc.BuildDSNDataTable Then
+                    For Each row As DataRow In odbc.DSNDataTable.Rows
+                        If Not IsDBNull(row("DSN_NAME")) Then cboDrivers.Items.Add(row("DSN_NAME"))
+                    Next
+                End If
+            End If
+            If rdoOLEDB.Checked Then
+                Dim oledb As New DatabaseClasses.OLEDBHelper
+                If oledb.BuildDSNDataTable Then
+                    For Each row As DataRow In oledb.ProviderTable.Rows
+                        If Not IsDBNull(row("OLEDB_PROVIDER")) Then cboDrivers.Items.Add(row("OLEDB_PROVIDER"))
+                    Next
+                End If
+            End If
+        Catch ex As Exception
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    Private Sub FileConnectionPage_CloseFromNext(ByVal sender As Object, ByVal e As VIS.Gui.Wizard.PageEventArgs) Handles FileConnectionPage.CloseFromNext
+        e.Page = SelectTablesPage
+        FillTablesList()
+    End Sub
+
+    ''' <summary>A favourite picked in the panel fills the fields that the chosen type shows; its own type is not applied.</summary>
+    Public Sub DBFavorites_ItemSelected(ByVal co As DBFavoritesBookshelf.DBFavoritesObjects.ConnectionObject) Handles Dbf.DBFavorites_ItemSelected
+        If co Is Nothing Then Return
+        If cboDrivers.Visible AndAlso co.Driver IsNot Nothing Then cboDrivers.Text = co.Driver
+        If txtServer.Visible AndAlso co.Server IsNot Nothing Then txtServer.Text = co.Server
+        If txtCatalog.Visible AndAlso co.Catalog IsNot Nothing Then txtCatalog.Text = co.Catalog
+        If co.UserName IsNot Nothing Then txtUserName.Text = co.UserName
+        If co.Password IsNot Nothing Then txtPassword.Text = co.Password
+        If co.OtherParams IsNot Nothing Then txtOtherParams.Text = co.OtherParams
+        ddFavs.SwitchStatus()
+    End Sub
+
+    ''' <summary>The panel's Add keeps the connection page's fields as a favourite, under the name the user confirms.</summary>
+    Public Sub DropDownPanel_Add() Handles Dbf.AddButtonClicked
+        Dim co As New DBFavoritesBookshelf.DBFavoritesObjects.ConnectionObject()
+        If rdoOLEDB.Checked Then co.ConnectionType = DBFavoritesBookshelf.DBFavoritesObjects.ConnectionObject.ConnectionTypes.Oledb
+        If rdoODBC.Checked Then co.ConnectionType = DBFavoritesBookshelf.DBFavoritesObjects.ConnectionObject.ConnectionTypes.Odbc
+        If rdoMSSQL.Checked Then co.ConnectionType = DBFavoritesBookshelf.DBFavoritesObjects.ConnectionObject.ConnectionTypes.MsSql
+        If rdoOracle.Checked Then co.ConnectionType = DBFavoritesBookshelf.DBFavoritesObjects.ConnectionObject.ConnectionTypes.Oracle
+        If rdoMySQL.Checked Then co.ConnectionType = DBFavoritesBookshelf.DBFavoritesObjects.ConnectionObject.ConnectionTypes.MySQL
+        If txtServer.Visible Then co.Server = txtServer.Text
+        If txtCatalog.Visible Then co.Catalog = txtCatalog.Text
+        If cboDrivers.Visible Then co.Driver = cboDrivers.Text
+        co.UserName = txtUserName.Text
+        co.Password = txtPassword.Text
+        co.OtherParams = txtOtherParams.Text
+        co.BuildConnectString()
+
+        Dim gfdb As New GetFavoriteDBName
+        ' An ODBC favourite is named after its DSN, the others after the server and catalog, e.g. "SRV01 - Sales".
+        gfdb.FavoriteDbName = If(rdoODBC.Checked, cboDrivers.Text, txtServer.Text & If(txtCatalog.Text.Trim <> "", " - " & txtCatalog.Text.Trim, ""))
+        gfdb.ShowDialog()
+        If gfdb.Status Then
+            co.ConnectionName = gfdb.FavoriteDbName
+            Dbf.Add(co)
+        End If
+    End Sub
+
     Private Sub SelectDBPage_ShowFromNext(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelectDBPage.ShowFromNext
         lstCatalogs.Select()
     End Sub

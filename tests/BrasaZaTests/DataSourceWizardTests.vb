@@ -29,7 +29,6 @@ Public Class DataSourceWizardTests
         Dim wiz = Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1")
         Field(Of RadioButton)(w, "rdoMySQL").Checked = True
         wiz.Next()
-        wiz.Next()
         Assert.Equal("ConnectionInfoPage", wiz.Page.Name)
         Field(Of Control)(w, "txtServer").Text = "127.0.0.1"
         Field(Of Control)(w, "txtUserName").Text = user
@@ -137,6 +136,48 @@ Public Class DataSourceWizardTests
             wiz.Cancel()
             Assert.False(w.Status)
             Assert.False(w.Visible)
+        End Using
+    End Sub
+
+    ''' <summary>The type page leads Excel to the file page and MySQL straight to the connection page, where a
+    ''' connection kept in the favourites panel fills the page again when it is picked, and connects.</summary>
+    <Fact>
+    Public Sub EachTypeGoesToItsPageAndAFavouriteFillsTheConnectionPage()
+        Dim messages = AnswerMessageBoxes()
+        Dim name As String = "fav " & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Using w As New GenericDataSourceWizard
+            w.LocalDataObject = New DatabaseClasses.LocalDataSourceObject
+            w.Show()
+            Dim wiz = Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1")
+            Field(Of RadioButton)(w, "rdoExcel").Checked = True
+            wiz.Next()
+            Assert.Equal("FileConnectionPage", wiz.Page.Name)
+            wiz.Back()
+            ToConnectionPage(w, "crtest")
+            Assert.False(Field(Of Control)(w, "cboDrivers").Visible)
+
+            Dim panel = Field(Of UserControl)(w, "Dbf")
+            Dim offered As String = Nothing
+            AnswerNext(Of GetFavoriteDBName)(Sub(g)
+                                                 offered = Field(Of Control)(g, "txtName").Text
+                                                 Field(Of Control)(g, "txtName").Text = name
+                                                 Field(Of Button)(g, "btnOK").PerformClick()
+                                             End Sub)
+            Raise(Field(Of Label)(panel, "lblAdd"), "OnClick")
+            Assert.Equal("127.0.0.1 - crtest", offered)
+            Dim boxes As String() = {"txtServer", "txtUserName", "txtPassword", "txtCatalog"}
+            For Each box As String In boxes
+                Field(Of Control)(w, box).Text = ""
+            Next
+
+            Dim list = Field(Of ListView)(panel, "DbList")
+            list.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = name).Selected = True
+            Raise(list, "OnDoubleClick")
+            Assert.Equal({"127.0.0.1", "crtest", "crtest", "crtest"}, boxes.Select(Function(b) Field(Of Control)(w, b).Text))
+            wiz.Next()
+            Assert.True("SelectDBPage" = wiz.Page.Name, wiz.Page.Name & ": " & String.Join("; ", messages))
+            Raise(Field(Of Label)(panel, "lblDelete"), "OnClick")
+            Assert.DoesNotContain(name, list.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
         End Using
     End Sub
 End Class
