@@ -25,6 +25,8 @@ Public Class MainForm
     Private m_TimeoutSeconds As Integer
     Private m_ShowStartup As Boolean
     Private m_ForecastConnObject As ConnectionObject
+    ''' <summary>The server name the user signed on to (the sign-on form keeps it as LastServer); favourites are kept by it.</summary>
+    Private m_ServerName As String
 
     Public Sub New(ByVal SignOn As ValidateUserHelper)
         InitializeComponent()
@@ -43,6 +45,7 @@ Public Class MainForm
         Dim ac As New ForecastAppConfig
         m_TimeoutSeconds = ac.ConfigSettings.ServerTimeout
         m_ShowStartup = ac.ConfigSettings.ShowStartup
+        m_ServerName = ac.ConfigSettings.LastServer
         If ac.ConfigSettings.LastWindowState = FormWindowState.Maximized.ToString Then WindowState = FormWindowState.Maximized
         ac.Cleanup()
 
@@ -399,6 +402,7 @@ Public Class MainForm
         Dim f As New BlueSkyOpenSaveForm(BlueSkyOpenSaveForm.DialogTypes.Browse, m_WebServiceURL)
         f.CurrentUserId = m_UserId
         f.CurrentUserName = m_UserName
+        f.CurrentServerName = m_ServerName
         AddHandler f.OpenFile, AddressOf OpenFileEvent
         AddHandler f.ShareEvent, AddressOf ShareEvent
         AddHandler f.DeleteApplicationFile, AddressOf DeleteFileEvent
@@ -551,6 +555,7 @@ Public Class MainForm
         End If
         Dim r As Object = f
         r.CurrentUserName = m_UserName
+        r.CurrentServerName = m_ServerName
         r.ReportDoc.CurrentUserName = m_UserName
         ShowChild(f)
     End Sub
@@ -807,7 +812,7 @@ Public Class MainForm
         Dim doc As BlueSkyOlapReport = r.ReportDoc
         Dim ws As LanreVex.LanreVexWebServices = NewWebService()
         If String.IsNullOrEmpty(r.CurrentWorkbookPath) Then
-            Dim dlg As New BlueSkyOpenSaveForm(BlueSkyOpenSaveForm.DialogTypes.SaveDialog, m_WebServiceURL)
+            Dim dlg As New BlueSkyOpenSaveForm(BlueSkyOpenSaveForm.DialogTypes.Save, m_WebServiceURL)
             dlg.CurrentUserId = m_UserId
             dlg.CurrentUserName = m_UserName
             dlg.SelectedArea = BlueSkyOpenSaveForm.ServerAreas.OlapReports

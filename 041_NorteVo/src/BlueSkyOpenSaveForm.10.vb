@@ -36,6 +36,8 @@ Partial Public Class BlueSkyOpenSaveForm
         SaveSelectedAreaOnly
         Save
         SaveAs
+        ' A save dialog in which an existing file may be picked too (its callers look up the one picked).
+        SaveDialog
         ' The other names callers use for these dialogs.
         Browse = Explorer
         OpenForm = Open
@@ -44,7 +46,6 @@ Partial Public Class BlueSkyOpenSaveForm
         OpenOrRun = Open
         DOUBLEOPEN = Open
         ImportDialog = Open
-        SaveDialog = Save
         SaveQuery = Save
         DOUBLESAVE = Save
         SaveNew = SaveAs

@@ -508,8 +508,8 @@ Partial Public Class BlueSkyOpenSaveForm
         m_FullPath = m_FullPath.Replace("\\", "\")
       End If
 
-      ' Save dialogs refuse any existing file. A server error or an existing file leaves the
-      ' dialog open with Status still False.
+      ' Save dialogs (but SaveDialog) refuse any existing file. A server error or an existing file
+      ' leaves the dialog open with Status still False.
       If m_DialogType = DialogTypes.Save Or m_DialogType = DialogTypes.SaveAs Or m_DialogType = DialogTypes.SaveSelectedAreaOnly Then
         If ws Is Nothing Then
           ws = New NorteVo.LanreVex.LanreVexWebServices

@@ -386,7 +386,7 @@ Partial Public Class BlueSkyOpenSaveForm
 
             ' Save and SaveAs change no area button and no tab. The area panel is hidden, so the
             ' current area cannot be changed from this dialog.
-            Case DialogTypes.Save  'Save items in database.
+            Case DialogTypes.Save, DialogTypes.SaveDialog  'Save items in database.
                 'Select files from the GRID
                 txtFileName.Focus()
                 btnOK.Text = "Save"

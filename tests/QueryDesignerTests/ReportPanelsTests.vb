@@ -140,4 +140,102 @@ Partial Public Class ReportTests
         End Try
     End Sub
 
+    ''' <summary>Add Query to New Group takes a saved query picked in the Queries area, Add Query puts a second one in
+    ''' the group, and the group's run shows the rows of each in its log.</summary>
+    <Fact>
+    Public Sub DataCubes_AGroupIsMadeOfSavedQueriesAndRuns()
+        Dim main As MainForm = SignOn()
+        Try
+            Dim first = SalesDataset().DatasetArray(0).QueryDoc
+            Dim second = SalesDataset().DatasetArray(0).QueryDoc
+            Dim name As String = "G" & Guid.NewGuid.ToString("N").Substring(0, 8)
+            Menu(main, "mnuDataCubes")
+            Dim f As Form = main.ActiveMdiChild
+            Dim tree = Field(Of DevExpress.XtraTreeList.TreeList)(f, "DirTree")
+            Dim boxes = AnswerMessageBoxes()
+            AnswerNext(Of GetNameForm)(Sub(n)
+                                           Field(Of TextBox)(n, "txtName").Text = name
+                                           Field(Of Button)(n, "btnOK").PerformClick()
+                                       End Sub)
+            WorldsQueriesDatasetsTests.AnswerServerDialog(first.QueryName)
+            Field(Of ToolStripMenuItem)(f, "AddQueryToNewGroupToolStripButton").PerformClick()
+            Dim group = tree.Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).Single(Function(n) CStr(n.GetValue(0)) = name)
+            WorldsQueriesDatasetsTests.AnswerServerDialog(second.QueryName)
+            Field(Of ToolStripMenuItem)(f, "AddQueryToolStripMenuItem").PerformClick()
+            Assert.Equal({"/Queries/" & first.QueryName & ".XML", "/Queries/" & second.QueryName & ".XML"}, group.Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).Select(Function(n) CStr(n.GetValue(0)).Replace("\", "/")))
+            Assert.Empty(boxes)
+
+            tree.FocusedNode = group
+            Field(Of ToolStripMenuItem)(f, "RunToolStripMenuItem").PerformClick()
+            Assert.Equal({"Group process: " & name & " started..."}, boxes)
+            Dim log = Field(Of ListView)(f, "lvObjects")
+            Assert.True(PumpUntil(Function()
+                                      Field(Of ToolStripMenuItem)(f, "RefreshToolStripMenuItem").PerformClick()
+                                      Return log.Items.Count = 2 AndAlso log.Items.Cast(Of ListViewItem).All(Function(i) i.SubItems(4).Text = "FINISHED")
+                                  End Function, 60))
+            Assert.Equal({"3", "3"}, log.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(8).Text))
+        Finally
+            main.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>Answers File > Explorer once its folders are listed: the OLAP reports area (the user's own), the
+    ''' workbook's row, Add to Favorites (OK to the favourites dialog), close.</summary>
+    Private Shared Sub AddToFavoritesInTheExplorer(ByVal name As String)
+        AnswerNext(Of BlueSkyOpenSaveForm)(
+            Sub(x)
+                Dim tree = Field(Of DevExpress.XtraTreeList.TreeList)(x, "DirTree")
+                If tree.Nodes.Count = 0 Then
+                    AddToFavoritesInTheExplorer(name)
+                    Exit Sub
+                End If
+                Field(Of DevExpress.XtraEditors.SimpleButton)(x, "btnOlapReports").PerformClick()
+                tree.FocusedNode = tree.Nodes(0)
+                Dim rows = Field(Of DevExpress.XtraGrid.Views.Grid.GridView)(x, "GridView1")
+                Dim row = Function() Enumerable.Range(-1, rows.RowCount + 1).Last(Function(i) i < 0 OrElse CStr(rows.GetDataRow(i)("Name")).StartsWith(name))
+                PumpUntil(Function() row() >= 0, 30)
+                rows.FocusedRowHandle = row()
+                AnswerNext(Of FavoriteReportsForm)(Sub(d) Field(Of Button)(d, "btnOK").PerformClick())
+                Field(Of ToolStripMenuItem)(x, "AddToFavoritesToolStripMenuItem").PerformClick()
+                x.Close()
+            End Sub)
+    End Sub
+
+    ''' <summary>Add to Favorites from a workbook's row in File > Explorer and from a workbook's own window keeps both
+    ''' in the favourites of the server the user signed on to, which the favourites tree lists with their paths.</summary>
+    <Fact>
+    Public Sub Favorites_WorkbooksAddedFromTheExplorerAndFromTheirWindowAreListed()
+        Dim main As MainForm = SignOn()
+        Dim names As String() = {"Liked" & Guid.NewGuid.ToString("N"), "Loved" & Guid.NewGuid.ToString("N")}
+        Try
+            For Each name As String In names
+                Menu(main, "mnuNewGridReport")
+                DirectCast(main.ActiveMdiChild, GridReportForm).ReportDoc.DatasetObject = SalesDataset()
+                SaveReport(main, name)
+            Next
+            AnswerNext(Of FavoriteReportsForm)(Sub(d)
+                                                   d.Controls.Find("cboGroups", True)(0).Text = "Windows"
+                                                   Field(Of Button)(d, "btnOK").PerformClick()
+                                               End Sub)
+            Field(Of DevExpress.XtraBars.BarButtonItem)(main.ActiveMdiChild, "btnAddToFavorites").PerformClick()
+
+            AddToFavoritesInTheExplorer(names(0))
+            Menu(main, "mnuExplorer")
+
+            Using favs As New FavoritesTree
+                favs.LoadTheTree(New Uri(S.Url).Authority, "admin", "", True)
+                Dim listed = Field(Of DevExpress.XtraTreeList.TreeList)(favs, "FavTree").Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).
+                    SelectMany(Function(g) g.Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).Select(Function(n) CStr(g(0)) & ":" & CType(n.Tag, FavoriteReportObject).ReportPath.Replace("/", "\")))
+                For Each name As String In names
+                    Assert.Contains(If(name = names(0), "Default", "Windows") & ":" & (S.Home & "\BlueSkyReports\Olap\admin\" & name & ".XML").Replace("/", "\"), listed)
+                Next
+            End Using
+        Finally
+            main.Dispose()
+            For Each file As String In IO.Directory.GetFiles(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "ELDENIA"), "Favorites_" & New Uri(S.Url).Authority & "_*")
+                IO.File.Delete(file)
+            Next
+        End Try
+    End Sub
+
 End Class

@@ -681,6 +681,8 @@ Public Class WorldsQueriesDatasetsTests
                 tree.FocusedNode = tree.Nodes(0)
                 Field(Of Control)(d, "txtFileName").Text = fileName
                 ClickOn(d, "btnOK_Click")
+                ' A dialog that refuses the name is cancelled, so that its caller goes on.
+                If d.Visible Then d.Close()
             End Sub)
     End Sub
 
