@@ -84,21 +84,20 @@ Partial Public Class GenericDataSourceWizard
         cboDrivers.Items.Clear()
         Try
             Me.Cursor = Cursors.WaitCursor
+            Dim names As DataTable = Nothing
+            Dim column As String = ""
             If rdoODBC.Checked Then
                 Dim odbc As New DatabaseClasses.ODBCHelper
-                If odbc.BuildDSNDataTable Then
-                    For Each row As DataRow In odbc.DSNDataTable.Rows
-                        If Not IsDBNull(row("DSN_NAME")) Then cboDrivers.Items.Add(row("DSN_NAME"))
-                    Next
-                End If
+                If odbc.BuildDSNDataTable Then names = odbc.DSNDataTable : column = "DSN_NAME"
             End If
             If rdoOLEDB.Checked Then
                 Dim oledb As New DatabaseClasses.OLEDBHelper
-                If oledb.BuildDSNDataTable Then
-                    For Each row As DataRow In oledb.ProviderTable.Rows
-                        If Not IsDBNull(row("OLEDB_PROVIDER")) Then cboDrivers.Items.Add(row("OLEDB_PROVIDER"))
-                    Next
-                End If
+                If oledb.BuildDSNDataTable Then names = oledb.ProviderTable : column = "OLEDB_PROVIDER"
+            End If
+            If names IsNot Nothing Then
+                For Each row As DataRow In names.Rows
+                    If Not IsDBNull(row(column)) Then cboDrivers.Items.Add(row(column))
+                Next
             End If
         Catch ex As Exception
         Finally

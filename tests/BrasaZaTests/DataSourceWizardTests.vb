@@ -139,21 +139,14 @@ Public Class DataSourceWizardTests
         End Using
     End Sub
 
-    ''' <summary>The type page leads Excel to the file page and MySQL straight to the connection page, where a
-    ''' connection kept in the favourites panel fills the page again when it is picked, and connects.</summary>
+    ''' <summary>The type page leads MySQL straight to the connection page, where a connection kept in the favourites
+    ''' panel fills the page again when it is picked, and connects; it leads Excel to the file page.</summary>
     <Fact>
     Public Sub EachTypeGoesToItsPageAndAFavouriteFillsTheConnectionPage()
         Dim messages = AnswerMessageBoxes()
         Dim name As String = "fav " & Guid.NewGuid.ToString("N").Substring(0, 8)
         Using w As New GenericDataSourceWizard
-            w.LocalDataObject = New DatabaseClasses.LocalDataSourceObject
-            w.Show()
-            Dim wiz = Field(Of VIS.Gui.Wizard.Wizard)(w, "Wizard1")
-            Field(Of RadioButton)(w, "rdoExcel").Checked = True
-            wiz.Next()
-            Assert.Equal("FileConnectionPage", wiz.Page.Name)
-            wiz.Back()
-            ToConnectionPage(w, "crtest")
+            Dim wiz = ToConnectionPage(w, "crtest")
             Assert.False(Field(Of Control)(w, "cboDrivers").Visible)
 
             Dim panel = Field(Of UserControl)(w, "Dbf")
@@ -178,6 +171,12 @@ Public Class DataSourceWizardTests
             Assert.True("SelectDBPage" = wiz.Page.Name, wiz.Page.Name & ": " & String.Join("; ", messages))
             Raise(Field(Of Label)(panel, "lblDelete"), "OnClick")
             Assert.DoesNotContain(name, list.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+
+            wiz.Back()
+            wiz.Back()
+            Field(Of RadioButton)(w, "rdoExcel").Checked = True
+            wiz.Next()
+            Assert.Equal("FileConnectionPage", wiz.Page.Name)
         End Using
     End Sub
 End Class
