@@ -207,6 +207,10 @@ Partial Public Class ReportTests
     Public Sub Favorites_WorkbooksAddedFromTheExplorerAndFromTheirWindowAreListed()
         Dim main As MainForm = SignOn()
         Dim names As String() = {"Liked" & Guid.NewGuid.ToString("N"), "Loved" & Guid.NewGuid.ToString("N")}
+        ' The explorer keeps the area last picked as the one its dialogs start in; the test puts it back.
+        Dim cfg As New MyAppConfig(MyAppConfig.BlueSkyApplications.DefaultSettings)
+        Dim startIn As String = cfg.ConfigSettings.ExplorerStartIn
+        cfg.Cleanup()
         Try
             For Each name As String In names
                 Menu(main, "mnuNewGridReport")
@@ -232,6 +236,10 @@ Partial Public Class ReportTests
             End Using
         Finally
             main.Dispose()
+            cfg = New MyAppConfig(MyAppConfig.BlueSkyApplications.DefaultSettings)
+            cfg.ConfigSettings.ExplorerStartIn = startIn
+            cfg.WriteConfigFile()
+            cfg.Cleanup()
             For Each file As String In IO.Directory.GetFiles(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "ELDENIA"), "Favorites_" & New Uri(S.Url).Authority & "_*")
                 IO.File.Delete(file)
             Next

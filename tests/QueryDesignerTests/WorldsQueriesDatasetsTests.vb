@@ -682,7 +682,7 @@ Public Class WorldsQueriesDatasetsTests
                 Field(Of Control)(d, "txtFileName").Text = fileName
                 ClickOn(d, "btnOK_Click")
                 ' A dialog that refuses the name is cancelled, so that its caller goes on.
-                If d.Visible Then d.Close()
+                If Not d.Status Then d.Close()
             End Sub)
     End Sub
 
