@@ -573,10 +573,12 @@ Public Class MainForm
             Dim f As New GridReportForm(m_WebServiceURL, m_UserId, BlueSkyOlapReport.ConnectivityTypes.Online, BlueSkyOlapReport.InitModes.ExistingReport, BlueSkyOlapReport.BlueSkyOlapReportTypes.User)
             ShowReport(f)
             f.LoadDocument(xml, m_WebServiceURL, m_UserName, m_UserId, "", False, BlueSkyOlapReport.ConnectivityTypes.Online, askToRun)
+            OfferToRun(f, askToRun)
         Else
             Dim f As New PivotReportForm(m_WebServiceURL, m_UserId, BlueSkyOlapReport.ConnectivityTypes.Online, BlueSkyOlapReport.InitModes.ExistingReport, BlueSkyOlapReport.BlueSkyOlapReportTypes.User)
             ShowReport(f)
             f.LoadDocument(xml, m_WebServiceURL, m_UserName, m_UserId, "", False, BlueSkyOlapReport.ConnectivityTypes.Online, askToRun)
+            OfferToRun(f, askToRun)
         End If
     End Sub
 
@@ -597,6 +599,12 @@ Public Class MainForm
         f.CurrentWorkbookPath = ReportPath
         Dim askToRun As Boolean
         f.LoadDocument(rpt.ReportXML, m_WebServiceURL, m_UserName, m_UserId, "", False, BlueSkyOlapReport.ConnectivityTypes.Online, askToRun)
+        OfferToRun(f, askToRun)
+    End Sub
+
+    ''' <summary>A workbook opened without results (LoadDocument's AskToRun) asks to be run, and runs as Report > Run runs it.</summary>
+    Private Sub OfferToRun(ByVal r As Object, ByVal askToRun As Boolean)
+        If askToRun AndAlso bsMessageBox("Would you like to run the report?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Run Report?") = bsMsgBox.ReturnValues.Yes Then r.RunReport()
     End Sub
 
     Private Sub mnuSharedWorkbooks_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSharedWorkbooks.Click
