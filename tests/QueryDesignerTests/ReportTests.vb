@@ -371,6 +371,111 @@ Public Class ReportTests
         End Try
     End Sub
 
+    ''' <summary>A saved workbook that was never run, opened by a user it is shared with from Workbooks > Shared Workbooks,
+    ''' asks to be run; on Yes it runs as Report > Run runs it and shows its rows.</summary>
+    <Fact>
+    Public Sub SharedWorkbook_OpenedWithoutResultsRunsOnYes()
+        StartJobServer()
+        Dim name As String = "Reopened" & Guid.NewGuid.ToString("N")
+        Dim main As MainForm = SignOn()
+        Try
+            Menu(main, "mnuNewGridReport")
+            DirectCast(main.ActiveMdiChild, GridReportForm).ReportDoc.DatasetObject = SalesDataset()
+            SaveReport(main, name)
+        Finally
+            main.Dispose()
+        End Try
+        Dim id As Integer = CInt(S.Fields(S.Proxy().GetOlapReportIdFromPath(S.Home & "\BlueSkyReports\Olap\admin\" & name & ".XML", "c"))(1))
+        Dim user As String = "ann" & Guid.NewGuid.ToString("N").Substring(0, 6)
+        Using sha As Security.Cryptography.SHA256 = Security.Cryptography.SHA256.Create()
+            S.Exec("INSERT INTO USERS (USER_NAME, PASSWORD) VALUES (@p0, @p1)", user, Convert.ToBase64String(sha.ComputeHash(Text.Encoding.UTF8.GetBytes("pw"))))
+        End Using
+        S.Exec("INSERT INTO SHARES (OBJECT_ID, SHARED_WITH, SHARED_ON) VALUES (@p0, @p1, @p2)", id, user, Now.ToString("s"))
+        main = Session.SignOn(S, user, "pw")
+        Try
+            Dim boxes = Answer(True)
+            AnswerNext(Of QueryDesigner.OpenSharedWorkbooks)(Sub(list)
+                                                                 Dim tree = Field(Of DevExpress.XtraTreeList.TreeList)(list, "FilesTree")
+                                                                 PumpUntil(Function() tree.Nodes.Count > 0, 30)
+                                                                 tree.SetFocusedNode(tree.Nodes(0).Nodes(0).Nodes(0))
+                                                                 Field(Of DevExpress.XtraEditors.SimpleButton)(list, "btnOpen").PerformClick()
+                                                             End Sub)
+            Menu(main, "mnuSharedWorkbooks")
+            Dim r As GridReportForm = DirectCast(main.ActiveMdiChild, GridReportForm)
+            Assert.Equal(name, r.ReportDoc.ReportName)
+            Assert.True(PumpUntil(Function() r.GridView.RowCount = 3, 120), String.Join("; ", boxes))
+            Assert.Equal("Would you like to run the report?", boxes.First)
+        Finally
+            main.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>020 started from its own bin folder (a copy of it), where the build puts 033 as it puts it beside 032: a
+    ''' saved workbook's Run Alert, for its owner, from its Alerts window, starts 033 there, which runs the workbook for
+    ''' its owner (its trace counts the rows).</summary>
+    <Fact>
+    Public Sub RunAlert_StartsTheWorkbookRebuildBesideTheJobServerInItsOwnFolder()
+        Dim root As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until Directory.Exists(Path.Combine(root, "020_CRServer"))
+            root = Path.GetDirectoryName(root)
+        Loop
+        For Each part As String In {"020_CRServer", "032_CRService"}
+            Assert.True(File.Exists(Path.Combine(root, part, "src", "bin", "Debug", "net48", "BuildSSOlapDatasets.exe")), part)
+        Next
+        ' A stand-in of its own: the job server port of this class's is held by the server in this process.
+        Using svc As New ServiceFixture
+            Dim folder As String = Path.Combine(Path.GetTempPath(), "crserver" & Guid.NewGuid.ToString("N"))
+            Directory.CreateDirectory(folder)
+            For Each f As String In Directory.GetFiles(Path.Combine(root, "020_CRServer", "src", "bin", "Debug", "net48"))
+                File.Copy(f, Path.Combine(folder, Path.GetFileName(f)))
+            Next
+            File.WriteAllText(Path.Combine(folder, "BlueSkyConfig.xml"), "<CRInit><DefaultPort>" & svc.ZentavioPort & "</DefaultPort><AutoStart>true</AutoStart>" &
+                              "<BlueSkyEnterpriseWebServiceURL>" & svc.Url & "</BlueSkyEnterpriseWebServiceURL></CRInit>")
+            Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(folder, "CRServer.exe") & """") With {.UseShellExecute = False, .WorkingDirectory = folder}
+            psi.EnvironmentVariables("MONO_IOMAP") = "all"
+            Dim server As Process = Process.Start(psi)
+            Dim main As MainForm = Nothing
+            Try
+                ' Started in a new folder, the server listens after waiting for its missing settings files.
+                Assert.True(PumpUntil(Function()
+                                          Try
+                                              Using c As New Net.Sockets.TcpClient("127.0.0.1", svc.ZentavioPort)
+                                                  Return True
+                                              End Using
+                                          Catch ex As Net.Sockets.SocketException
+                                              Return False
+                                          End Try
+                                      End Function, 180))
+                Dim t As New ReportTests(svc)
+                main = Session.SignOn(svc)
+                Dim r As GridReportForm = DirectCast(t.RunNewReport(main, "mnuNewGridReport"), GridReportForm)
+                SaveReport(main, "Alerted" & Guid.NewGuid.ToString("N"))
+                Dim boxes = Answer(True)
+                AnswerNext(Of QueryDesigner.AlertWizard)(Sub(w)
+                                                             Dim plan = Field(Of NorteVo.BlueSkyScheduler.SchedulerInterface)(w, "SchedulerInt")
+                                                             Field(Of RadioButton)(plan, "rdoOn").Checked = True
+                                                             Field(Of DevExpress.XtraEditors.DateEdit)(plan, "cboOnDate").DateTime = Today.AddYears(1)
+                                                             Field(Of DevExpress.XtraTab.XtraTabControl)(w, "XtraTabControl1").SelectedTabPage = Field(Of DevExpress.XtraTab.XtraTabPage)(w, "tpRun")
+                                                             Field(Of DevExpress.XtraEditors.SimpleButton)(w, "btnRunAlert").PerformClick()
+                                                             AnswerNext(Of QueryDesigner.BSParametersMgmtForm)(Sub(p) Field(Of DevExpress.XtraEditors.SimpleButton)(p, "btnOK").PerformClick())
+                                                             Field(Of DevExpress.XtraEditors.SimpleButton)(w, "btnOK").PerformClick()
+                                                         End Sub)
+                Field(Of DevExpress.XtraBars.BarButtonItem)(r, "btnAlert").PerformClick()
+                Assert.Contains("Run this Alert for just you?", boxes)
+                Dim trace As String = svc.Proxy().zentavioGetScheduledOlapWorkingPath("c") & "Trace\BuildSSOlapDatasets" & r.ReportDoc.ReportId & ".log"
+                Assert.StartsWith(folder, trace.Replace("\", "/"))
+                Assert.True(PumpUntil(Function() File.Exists(trace) AndAlso File.ReadAllText(trace).Contains("Finished Process"), 240), String.Join("; ", boxes))
+                Assert.Contains("Record Count = 3", File.ReadAllText(trace))
+            Finally
+                If main IsNot Nothing Then main.Dispose()
+                If Not server.HasExited Then server.Kill()
+                server.WaitForExit()
+                server.Dispose()
+                Directory.Delete(folder, True)
+            End Try
+        End Using
+    End Sub
+
     ''' <summary>The Report menu's log: before a run there is none to show; after a run with the workbook's option to fetch
     ''' the log, the log viewer lists the job server's log of the run (the dataset's query and its rows).</summary>
     <Fact>
