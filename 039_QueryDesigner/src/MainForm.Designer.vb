@@ -44,6 +44,7 @@ Partial Class MainForm
         Me.mnuOpenWorkbookPackage = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuOpenLocalCacheReport = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuSharedWorkbooks = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuFavorites = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuOlapShares = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuForecasts = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuStartPage = New System.Windows.Forms.ToolStripMenuItem
@@ -181,7 +182,7 @@ Partial Class MainForm
         '
         'mnuWorkbooks
         '
-        Me.mnuWorkbooks.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuDatasetBuilder, Me.mnuNewGridReport, Me.mnuNewPivotReport, Me.mnuOpenWorkbookPackage, Me.mnuOpenLocalCacheReport, Me.mnuSharedWorkbooks, Me.mnuOlapShares})
+        Me.mnuWorkbooks.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuDatasetBuilder, Me.mnuNewGridReport, Me.mnuNewPivotReport, Me.mnuOpenWorkbookPackage, Me.mnuOpenLocalCacheReport, Me.mnuSharedWorkbooks, Me.mnuFavorites, Me.mnuOlapShares})
         Me.mnuWorkbooks.Name = "mnuWorkbooks"
         Me.mnuWorkbooks.Text = "W&orkbooks"
         '
@@ -214,6 +215,11 @@ Partial Class MainForm
         '
         Me.mnuSharedWorkbooks.Name = "mnuSharedWorkbooks"
         Me.mnuSharedWorkbooks.Text = "S&hared Workbooks..."
+        '
+        'mnuFavorites
+        '
+        Me.mnuFavorites.Name = "mnuFavorites"
+        Me.mnuFavorites.Text = "&Favorites..."
         '
         'mnuOlapShares
         '
@@ -462,6 +468,7 @@ Partial Class MainForm
     Friend WithEvents mnuOpenWorkbookPackage As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuOpenLocalCacheReport As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuSharedWorkbooks As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFavorites As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuOlapShares As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuForecasts As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuStartPage As System.Windows.Forms.ToolStripMenuItem

@@ -618,6 +618,16 @@ Public Class MainForm
         If dlg.Status Then OpenServerReport(dlg.SelectedValue)
     End Sub
 
+    ''' <summary>041's favourites tree of the server signed on to, beside the reports; its Open opens the workbook.</summary>
+    Private Sub mnuFavorites_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuFavorites.Click
+        Dim favs As New FavoritesTree With {.Dock = DockStyle.Fill}
+        AddHandler favs.OpenEvent, Sub(path As String, type As String) OpenServerReport(path)
+        Dim f As New Form With {.Text = "Favorites", .Width = 320, .Height = 420, .ShowInTaskbar = False}
+        f.Controls.Add(favs)
+        favs.LoadTheTree(m_ServerName, m_UserName, "", True)
+        f.Show(Me)
+    End Sub
+
     Private Sub mnuOlapShares_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuOlapShares.Click
         Dim reportPath As String = SelectServerPath(BlueSkyOpenSaveForm.ServerAreas.OlapReports)
         If reportPath <> "" Then ShareEvent(reportPath, BlueSkyOpenSaveForm.ServerAreas.OlapReports)

@@ -202,7 +202,7 @@ Partial Public Class ReportTests
     End Sub
 
     ''' <summary>Add to Favorites from a workbook's row in File > Explorer and from a workbook's own window keeps both
-    ''' in the favourites of the server the user signed on to, which the favourites tree lists with their paths.</summary>
+    ''' in the favourites of the server the user signed on to, which Workbooks > Favorites lists with their paths and opens.</summary>
     <Fact>
     Public Sub Favorites_WorkbooksAddedFromTheExplorerAndFromTheirWindowAreListed()
         Dim main As MainForm = SignOn()
@@ -226,14 +226,21 @@ Partial Public Class ReportTests
             AddToFavoritesInTheExplorer(names(0))
             Menu(main, "mnuExplorer")
 
-            Using favs As New FavoritesTree
-                favs.LoadTheTree(New Uri(S.Url).Authority, "admin", "", True)
-                Dim listed = Field(Of DevExpress.XtraTreeList.TreeList)(favs, "FavTree").Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).
-                    SelectMany(Function(g) g.Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).Select(Function(n) CStr(g(0)) & ":" & CType(n.Tag, FavoriteReportObject).ReportPath.Replace("/", "\")))
-                For Each name As String In names
-                    Assert.Contains(If(name = names(0), "Default", "Windows") & ":" & (S.Home & "\BlueSkyReports\Olap\admin\" & name & ".XML").Replace("/", "\"), listed)
-                Next
-            End Using
+            Menu(main, "mnuFavorites")
+            Dim favs As FavoritesTree = Application.OpenForms.Cast(Of Form).Last.Controls.OfType(Of FavoritesTree).Single
+            Dim tree = Field(Of DevExpress.XtraTreeList.TreeList)(favs, "FavTree")
+            Dim listed = tree.Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode).SelectMany(Function(g) g.Nodes.Cast(Of DevExpress.XtraTreeList.Nodes.TreeListNode))
+            Dim path As Func(Of DevExpress.XtraTreeList.Nodes.TreeListNode, String) = Function(n) CType(n.Tag, FavoriteReportObject).ReportPath.Replace("/", "\")
+            For Each name As String In names
+                Assert.Contains(If(name = names(0), "Default", "Windows") & ":" & (S.Home & "\BlueSkyReports\Olap\admin\" & name & ".XML").Replace("/", "\"),
+                                listed.Select(Function(n) CStr(n.ParentNode(0)) & ":" & path(n)))
+            Next
+            ' Open on the first workbook's favourite opens it in a new window (No to running it).
+            Answer()
+            tree.FocusedNode = listed.First(Function(n) path(n).EndsWith(names(0) & ".XML"))
+            Field(Of ToolStripMenuItem)(favs, "mnuOpen").PerformClick()
+            Application.DoEvents()
+            Assert.EndsWith(names(0) & ".XML", DirectCast(main.ActiveMdiChild, GridReportForm).CurrentWorkbookPath)
         Finally
             main.Dispose()
             cfg = New MyAppConfig(MyAppConfig.BlueSkyApplications.DefaultSettings)
