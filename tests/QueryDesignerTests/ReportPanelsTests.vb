@@ -235,8 +235,8 @@ Partial Public Class ReportTests
                 Assert.Contains(If(name = names(0), "Default", "Windows") & ":" & (S.Home & "\BlueSkyReports\Olap\admin\" & name & ".XML").Replace("/", "\"),
                                 listed.Select(Function(n) CStr(n.ParentNode(0)) & ":" & path(n)))
             Next
-            ' Open on the first workbook's favourite opens it in a new window (No to running it).
-            Answer()
+            ' Open on the first workbook's favourite opens it in a new window (its question to run it closed).
+            AnswerMessageBoxes()
             tree.FocusedNode = listed.First(Function(n) path(n).EndsWith(names(0) & ".XML"))
             Field(Of ToolStripMenuItem)(favs, "mnuOpen").PerformClick()
             Application.DoEvents()
