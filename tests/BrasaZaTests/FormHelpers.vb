@@ -35,12 +35,12 @@ Friend Module FormHelpers
         Return Nothing
     End Function
 
-    ''' <summary>Hands the next form of type T that opens to answer (which closes it).</summary>
+    ''' <summary>Hands the next form of type T that opens to answer (which closes it), once its Load is over.</summary>
     Sub AnswerNext(Of T As Form)(ByVal answer As Action(Of T))
         Dim tm As New Timer With {.Interval = 100}
         AddHandler tm.Tick, Sub()
                                 For Each f As Form In Application.OpenForms
-                                    If TypeOf f Is T AndAlso f.Visible Then
+                                    If TypeOf f Is T AndAlso f.Visible AndAlso Loaded(f) Then
                                         tm.Stop()
                                         answer(DirectCast(f, T))
                                         Exit For
@@ -49,6 +49,13 @@ Friend Module FormHelpers
                             End Sub
         tm.Start()
     End Sub
+
+    ''' <summary>Whether a form's Load has returned: a Load that pumps messages (a status line's DoEvents) shows the form
+    ''' before its rows are there. Mono's Form keeps this in is_loaded.</summary>
+    Private Function Loaded(ByVal f As Form) As Boolean
+        Dim fi As Reflection.FieldInfo = GetType(Form).GetField("is_loaded", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return fi Is Nothing OrElse CBool(fi.GetValue(f))
+    End Function
 
     ''' <summary>Raises a control's protected event method (OnDoubleClick and the like), as a user's action does.</summary>
     Sub Raise(ByVal c As Control, ByVal method As String)

@@ -214,17 +214,6 @@ Public Class ForecastTests
                                        End Sub)
     End Sub
 
-    ''' <summary>An item's Manage Events window, answered once its Load, which pumps messages, has laid out the grid.</summary>
-    Private Shared Sub AnswerManageEvents(ByVal answer As Action(Of ForecastManageEvents))
-        AnswerNext(Of ForecastManageEvents)(Sub(f)
-                                                If Field(Of DevExpress.XtraPivotGrid.PivotGridControl)(f, "grd").Fields.Count = 0 Then
-                                                    AnswerManageEvents(answer)
-                                                    Return
-                                                End If
-                                                answer(f)
-                                            End Sub)
-    End Sub
-
     ''' <summary>Events Setup from the main window: an event type typed into the editor's new row and saved is listed
     ''' when the editor opens again, and an item's Manage Events marks a month with it.</summary>
     <Fact>
@@ -261,7 +250,7 @@ Public Class ForecastTests
                 Using doc As New ForecastDocumentUI(def, def.ForecastConnectionObject, S.Sep)
                     doc.Show()
                     Assert.True(PumpUntil(Function() doc.GridData IsNot Nothing AndAlso doc.GridData.PrimaryKey.Length > 0, 30))
-                    AnswerManageEvents(
+                    AnswerNext(Of ForecastManageEvents)(
                         Sub(f)
                             Try
                                 ' The right click on the item's first month: its menu offers the event types.

@@ -216,12 +216,12 @@ Partial Public Class ForecastTests
                                                  p.GetType.GetMethod("llChangeModel_LinkClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(p, {p, Nothing})
                                              End Sub)
             ItemMenu(doc, "TREND", "Model Information").PerformClick()
-            AnswerManageEvents(Sub(f)
-                                   For Each row As DataRow In Field(Of DataTable)(f, "m_DataTable").Rows
-                                       If CDate(row("BSDP_DATE_GROUPING")).Month = 4 Then row("EVENT_ID") = 2
-                                   Next
-                                   Field(Of SimpleButton)(f, "btnOK").PerformClick()
-                               End Sub)
+            AnswerNext(Of ForecastManageEvents)(Sub(f)
+                                                    For Each row As DataRow In Field(Of DataTable)(f, "m_DataTable").Rows
+                                                        If CDate(row("BSDP_DATE_GROUPING")).Month = 4 Then row("EVENT_ID") = 2
+                                                    Next
+                                                    Field(Of SimpleButton)(f, "btnOK").PerformClick()
+                                                End Sub)
             ItemMenu(doc, "SEASON", "Manage Events").PerformClick()
             AnswerNext(Of ForecastAddItems)(Sub(f)
                                                 Dim items As DataTable = Field(Of DataTable)(f, "m_DataTable")
