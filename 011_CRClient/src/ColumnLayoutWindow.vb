@@ -1,5 +1,3 @@
-Imports System.IO
-Imports System.Runtime.Serialization.Formatters.Binary
 Imports DrataRa.CRStructure
 Imports PelreTo.PririRia
 Imports XDoc.CRDocument
@@ -65,12 +63,11 @@ Public Class ColumnLayoutWindow
     End Sub
 
     Private Shared Function Copy(ByVal layout As CRFileStructure) As CRFileStructure
-        Dim f As New BinaryFormatter
-        Using m As New MemoryStream
-            f.Serialize(m, layout)
-            m.Position = 0
-            Return CType(f.Deserialize(m), CRFileStructure)
-        End Using
+        Dim c As New CRFileStructure
+        For Each f As FileStructure In layout
+            c.Add(f.Duplicate)
+        Next
+        Return c
     End Function
 
     Private Sub ShowLayout(ByVal layout As CRFileStructure)

@@ -203,17 +203,6 @@ Public Class ForecastTests
         Next
     End Sub
 
-    ''' <summary>The Events Setup editor (Forecasts menu), answered once its Load, which pumps messages, is over.</summary>
-    Private Shared Sub AnswerEventsSetup(ByVal answer As Action(Of EventsSetupForm))
-        AnswerNext(Of EventsSetupForm)(Sub(f)
-                                           If Not CBool(GetType(BrasaZa.GenericTableDataEditor).GetField("m_AlreadyInitialized", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f)) Then
-                                               AnswerEventsSetup(answer)
-                                               Return
-                                           End If
-                                           answer(f)
-                                       End Sub)
-    End Sub
-
     ''' <summary>Events Setup from the main window: an event type typed into the editor's new row and saved is listed
     ''' when the editor opens again, and an item's Manage Events marks a month with it.</summary>
     <Fact>
@@ -226,24 +215,24 @@ Public Class ForecastTests
         UseForecastDatabase(def.ForecastConnectionObject)
         Try
             Using main As MainForm = SignOn(S)
-                AnswerEventsSetup(Sub(f)
-                                      Dim grd = Field(Of DevExpress.XtraGrid.GridControl)(f, "grd")
-                                      Dim name As Integer = grd.Columns.Cast(Of Windows.Forms.DataGridViewColumn).Single(Function(c) c.DataPropertyName = "EVENT_NAME").Index
-                                      grd.Focus()
-                                      grd.CurrentCell = grd.Rows(grd.NewRowIndex).Cells(name)
-                                      grd.BeginEdit(True)
-                                      grd.EditingControl.Text = "Holiday"
-                                      grd.EndEdit()
-                                      grd.CurrentCell = grd.Rows(0).Cells(name)
-                                      Session.Click(Field(Of DevExpress.XtraNavBar.NavBarItem)(f, "nbSave"))
-                                      f.Close()
-                                  End Sub)
+                AnswerNext(Of EventsSetupForm)(Sub(f)
+                                                   Dim grd = Field(Of DevExpress.XtraGrid.GridControl)(f, "grd")
+                                                   Dim name As Integer = grd.Columns.Cast(Of Windows.Forms.DataGridViewColumn).Single(Function(c) c.DataPropertyName = "EVENT_NAME").Index
+                                                   grd.Focus()
+                                                   grd.CurrentCell = grd.Rows(grd.NewRowIndex).Cells(name)
+                                                   grd.BeginEdit(True)
+                                                   grd.EditingControl.Text = "Holiday"
+                                                   grd.EndEdit()
+                                                   grd.CurrentCell = grd.Rows(0).Cells(name)
+                                                   Session.Click(Field(Of DevExpress.XtraNavBar.NavBarItem)(f, "nbSave"))
+                                                   f.Close()
+                                               End Sub)
                 Field(Of Windows.Forms.ToolStripMenuItem)(main, "mnuEventsSetup").PerformClick()
                 Dim listed As New List(Of String)
-                AnswerEventsSetup(Sub(f)
-                                      listed.AddRange(f.GridData.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("EVENT_NAME"))))
-                                      f.Close()
-                                  End Sub)
+                AnswerNext(Of EventsSetupForm)(Sub(f)
+                                                   listed.AddRange(f.GridData.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("EVENT_NAME"))))
+                                                   f.Close()
+                                               End Sub)
                 Field(Of Windows.Forms.ToolStripMenuItem)(main, "mnuEventsSetup").PerformClick()
                 Assert.Contains("Holiday", listed)
 

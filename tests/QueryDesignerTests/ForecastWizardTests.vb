@@ -194,11 +194,11 @@ Partial Public Class ForecastTests
             Assert.Equal(6, doc.ForecastDefinition.Horizon)
 
             ' Event types (Forecasts > Events Setup) in the forecast database.
-            AnswerEventsSetup(Sub(f)
-                                  f.GridData.Rows.Add(0, 0, "Promotion", "A price promotion")
-                                  f.Save()
-                                  f.Close()
-                              End Sub)
+            AnswerNext(Of EventsSetupForm)(Sub(f)
+                                               f.GridData.Rows.Add(0, 0, "Promotion", "A price promotion")
+                                               f.Save()
+                                               f.Close()
+                                           End Sub)
             Field(Of ToolStripMenuItem)(main, "mnuEventsSetup").PerformClick()
             Using cn As New Data.SQLite.SQLiteConnection("Data Source=" & Path.Combine(m_Dir, "forecast.db")), cmd As New Data.SQLite.SQLiteCommand("SELECT EVENT_ID FROM FCST_EVENTS WHERE EVENT_NAME = 'Promotion'", cn)
                 cn.Open()
