@@ -384,7 +384,10 @@ Public Class VISServerInterface
         Do Until m_completed = True
             System.Threading.Thread.Sleep(500)
         Loop
-        m_Timer.Enabled = False
+        ' Under the tick's lock: a tick under way stops the timer too, and Mono's Timer.Enabled is not safe across threads
+        SyncLock m_TickLock
+            m_Timer.Enabled = False
+        End SyncLock
 
     End Sub
 
