@@ -151,7 +151,8 @@ Namespace DevExpress.XtraTab
                 Return TryCast(SelectedTab, XtraTabPage)
             End Get
             Set(value As XtraTabPage)
-                If value IsNot Nothing AndAlso MyBase.TabPages.Contains(value) Then SelectedTab = value
+                ' Nothing leaves no page selected until a page is selected again.
+                If value Is Nothing OrElse MyBase.TabPages.Contains(value) Then SelectedTab = value
             End Set
         End Property
 

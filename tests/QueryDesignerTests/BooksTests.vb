@@ -502,6 +502,47 @@ Public Class BooksTests
         Assert.Empty(messages)
     End Sub
 
+    ''' <summary>A new book with five tabs, four on the right strip and the fifth on the left one: once the fifth is
+    ''' clicked, a report added is listed under it and Delete Tab asks about it.</summary>
+    <Fact>
+    Public Sub Tabs_AReportAddedAndDeleteTabAfterTheLeftStripsTabIsClickedGoToThatTab()
+        Dim report As String = "Left" & Guid.NewGuid.ToString("N").Substring(0, 6)
+        Dim messages = Answer()
+        Using m = SignOn(S)
+            NewBook(m, "Strips" & report)
+            Dim d As PerformanceBookDesigner = Nothing
+            PumpUntil(Function()
+                          d = m.MdiChildren.OfType(Of PerformanceBookDesigner).FirstOrDefault
+                          Return d IsNot Nothing
+                      End Function, 30)
+            For Each tab As String In {"Orders", "T2", "T3", "T4", "T5"}
+                AnswerNext(Of NorteVo.GetNameForm)(
+                    Sub(f)
+                        Field(Of TextBox)(f, "txtName").Text = tab
+                        Field(Of Button)(f, "btnOK").PerformClick()
+                    End Sub)
+                Field(Of ToolStripItem)(d, "btnAddTab").PerformClick()
+            Next
+            Dim left = Field(Of DevExpress.XtraTab.XtraTabControl)(d, "tabsLeft")
+            Dim list = Field(Of DevExpress.XtraEditors.ListBoxControl)(d, "lstReports")
+            ' T5 clicked as the mouse does it: pressed on its header, then the click (which opens the tab's report list).
+            Dim clickT5 = Sub()
+                              Dim at = left.GetTabRect(0)
+                              GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(left, {New MouseEventArgs(MouseButtons.Left, 1, at.X + 3, at.Y + 3, 0)})
+                              Raise(left, "OnClick")
+                          End Sub
+            clickT5()
+            AnswerNext(Of NewOrExistingReport)(Sub(f) Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnOK").PerformClick())
+            PickFile(report, Sub() AnswerNext(Of NewPerformanceBookReport)(Sub(r) Field(Of DevExpress.XtraEditors.SimpleButton)(r, "btnOK").PerformClick()))
+            Field(Of ToolStripItem)(d, "btnAddReport").PerformClick()
+            If list.Visible Then clickT5()
+            clickT5()
+            Assert.Equal({report}, From r In list.Items Select name = r.ToString)
+            Field(Of ToolStripItem)(d, "btnDeleteTab").PerformClick()
+        End Using
+        Assert.Equal({"Delete tab: T5?"}, messages)
+    End Sub
+
     <Fact>
     Public Sub Quadrants_ADropIsRefusedUntilTheBookHasAReport()
         Dim messages = Answer()
