@@ -221,7 +221,7 @@ Namespace CRDocument
             End If
             L("            PostJobCode()")
             L("        Catch ex As StopRequestedException")
-            L("            WriteLog(CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.Warning, ""Job "" & JobName & "" stopped on request before "" & CurrentStep)")
+            L("            WriteLog(CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.Warning, ""Job "" & JobName & "" stopped on request at "" & CurrentStep)")
             L("            SetStatus(CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Stopped, CRAdmin.CRAdmin.CRJobStatusFunctions.UpdateFromToFlag.UpdateTo)")
             L("            Return 2")
             L("        Catch ex As Exception")
@@ -272,12 +272,16 @@ Namespace CRDocument
             L("                        w.Write(If(StepRows = 0, """", vbCrLf) & " & String.Join(" & ", cols) & ")")
             L("                        StepRows += 1")
             L("                        If StepRows Mod 100 = 0 Then w.Flush() : StepStatistics(CRAdmin.CRAdmin.CRJobStatistics.StatusTypes.Running)")
+            L("                        If StepRows Mod 100 = 0 AndAlso StopRequested() Then Throw New StopRequestedException()")
             L("                    End While")
             L("                End Using")
             L("            End Using")
             L("            StepStatistics(CRAdmin.CRAdmin.CRJobStatistics.StatusTypes.Finished)")
             L("            SetStatus(CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Ready, CRAdmin.CRAdmin.CRJobStatusFunctions.UpdateFromToFlag.UpdateTo)")
             L("            Return 0")
+            L("        Catch ex As StopRequestedException")
+            L("            SetStatus(CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Stopped, CRAdmin.CRAdmin.CRJobStatusFunctions.UpdateFromToFlag.UpdateTo)")
+            L("            Return 2")
             L("        Catch ex As Exception")
             L("            WriteLog(CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.Error, ""Reading "" & " & Q(t.Name) & " & "" failed: "" & ex.Message)")
             L("            SetStatus(CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Aborted, CRAdmin.CRAdmin.CRJobStatusFunctions.UpdateFromToFlag.UpdateTo)")
@@ -408,6 +412,7 @@ Namespace CRDocument
                 L("                        writers(" & i & ").Write(New Object() {" & String.Join(", ", values) & "})")
             Next
             L("                        rows += 1")
+            L("                        If rows Mod 100 = 0 AndAlso StopRequested() Then Throw New StopRequestedException()")
             L("                    End While")
             L("                End Using")
             L("            End Using")
@@ -475,9 +480,14 @@ Namespace CRDocument
         c.CleanUp()
     End Sub
 
-    ' A control flag other than 1 (what a reset writes) asks the job to stop before its next step.
+    ' A control flag other than 1 (what a reset writes) asks the job to stop: before its next step, or while a step's
+    ' program or row loop runs.
+    Private Function StopRequested() As Boolean
+        Return IO.File.Exists(JobFile(""Ctrl.crf"")) AndAlso New CRAdmin.CRAdmin.CRJobControl(JobFile(""Ctrl.crf""), 0).GetFlag() <> 1
+    End Function
+
     Private Sub BeginStep()
-        If IO.File.Exists(JobFile(""Ctrl.crf"")) AndAlso New CRAdmin.CRAdmin.CRJobControl(JobFile(""Ctrl.crf""), 0).GetFlag() <> 1 Then Throw New StopRequestedException()
+        If StopRequested() Then Throw New StopRequestedException()
         WriteLog(CRAdmin.CRAdmin.CRLogEvent.LogEventTypes.Informational, ""Step "" & CurrentStep & "" started"")
         StepStatistics(CRAdmin.CRAdmin.CRJobStatistics.StatusTypes.Running)
     End Sub
@@ -645,15 +655,25 @@ Namespace CRDocument
             p.StandardInput.Close()
         End If
         If Not wait Then Exit Sub
-        If timeoutSeconds > 0 Then
-            If Not p.WaitForExit(timeoutSeconds * 1000) Then
+        Dim started As Date = Now
+        Do Until p.WaitForExit(500)
+            If StopRequested() Then KillTree(p) : Throw New StopRequestedException()
+            If timeoutSeconds > 0 AndAlso Now >= started.AddSeconds(timeoutSeconds) Then
                 p.Kill()
                 Throw New TimeoutException(command & "" did not end within "" & timeoutSeconds & "" seconds"")
             End If
-        Else
-            p.WaitForExit()
-        End If
+        Loop
         If p.ExitCode <> 0 Then Throw New Exception(command & "" ended with exit code "" & p.ExitCode)
+    End Sub
+
+    ' Ends a program and the programs it started (a shell's commands): Process.Kill ends only the one process. On Unix the
+    ' program is held (SIGSTOP) while its children are ended, so that a shell runs none of its further commands.
+    Private Shared Sub KillTree(ByVal p As Process)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start(""/bin/sh"", ""-c """"kill -STOP "" & p.Id & ""; pkill -KILL -P "" & p.Id & ""; kill -KILL "" & p.Id & """""""").WaitForExit()
+        Else
+            Process.Start(""taskkill"", ""/T /F /PID "" & p.Id).WaitForExit()
+        End If
     End Sub
 
     Private Sub RunShellLines(ByVal lines As String)

@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 
 ' Job control in 011 against the CR server, on jobs designed and built from the client: run and stop (the server
-' stops a sequence job between its steps), the log of the run in the grouped log viewer, the monitor of a running
+' stops a sequence job's running step), the log of the run in the grouped log viewer, the monitor of a running
 ' ETL job (its own connection), compile, documentation, delete.
 <Collection("server")>
 Public Class JobControlTests
@@ -24,6 +24,7 @@ Public Class JobControlTests
     <Fact>
     Public Sub RunningJob_IsStopped_AndTheLogShowsTheRun()
         Dim name As String = NewName("Stop")
+        Dim marker As String = Path.Combine(Path.GetTempPath(), name & ".txt")
         Dim p As New Program With {.Confirm = True}
         Dim shown As New List(Of String)
         p.Answer("GroupedLogViewer", Function(f) Program.Ctl(Of DataGridView)(f, "LogList").RowCount > 0,
@@ -36,11 +37,13 @@ Public Class JobControlTests
                      f.Close()
                  End Sub)
         Try
-            Dim jc As CRClient.JobControlForm = p.BuildJob(S.Port, name, "sleep 15", "true")
+            Dim jc As CRClient.JobControlForm = p.BuildJob(S.Port, name, "echo started > " & marker & "; sleep 60; echo done >> " & marker)
+            Program.Ctl(Of NumericUpDown)(jc, "ctlRefreshEvery").Value = 5     ' its shortest refresh
             Program.Ctl(Of Button)(jc, "btnPlay").PerformClick()
-            Assert.True(Program.PumpUntil(Function() Program.Status(jc, name) = "Running", 60))
-            Program.Ctl(Of Button)(jc, "btnStop").PerformClick()
-            Assert.True(Program.PumpUntil(Function() Program.Status(jc, name) = "Stopped", 60))
+            Assert.True(Program.PumpUntil(Function() Program.Status(jc, name) = "Running" AndAlso File.Exists(marker), 60))
+            Program.Ctl(Of Button)(jc, "btnStop").PerformClick()               ' while its one step runs
+            Assert.True(Program.PumpUntil(Function() Program.Status(jc, name) = "Stopped", 10))
+            Assert.Equal("started", File.ReadAllText(marker).Trim())
             Program.Ctl(Of Button)(jc, "btnLogs").PerformClick()
             Program.PumpUntil(Function() shown.Count > 0, 30)
             Assert.Contains(shown, Function(t) t.Contains("Job " & name & " started"))

@@ -107,7 +107,7 @@ Public Class JobControlTests
             Assert.Contains("Job Orders finished", log)
             Assert.NotNull(c.GetJobStatistics("Orders", "SharedDomain"))
 
-            ' Run again and stop it while its program step sleeps: it stops before its next step.
+            ' Run again and stop it while its program step sleeps: the program is ended and the job stops.
             File.Delete(marker)
             Assert.True(c.RunJob("Orders", "SharedDomain"))
             Threading.Thread.Sleep(500)

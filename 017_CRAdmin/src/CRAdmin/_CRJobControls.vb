@@ -17,7 +17,7 @@ Namespace CRAdmin
 ''' </summary>
 Public Class CRJobControl
 
-    ' The flags the server writes: a running job goes on while its flag is 1 and stops before its next step on any other.
+    ' The flags the server writes: a running job goes on while its flag is 1 and stops on any other, also within a step.
     Public Enum ControlTypes
         Exit_Job = 0
         Reset_Force = 1
