@@ -250,13 +250,17 @@ Namespace CRDocument
         ''' one line each, every column of the step's layout padded or cut to its size, the lines parted by CR LF in code
         ''' page 1252 (as the server's cache reader and the viewer read them). The rows written so far are counted in
         ''' the statistics line "Temporary Cache File" (what the server pages by) every 100 rows; the job ends Ready, the
-        ''' state in which the server hands the whole file out (Finished and Aborted are answered with no rows).
+        ''' state in which the server hands the whole file out (Finished and Aborted are answered with no rows). The
+        ''' columns of no declared length (TextHelperFunctions.Unsized) are padded to the widest of their values, found by
+        ''' a first read, so that every line is as long as the first (the server pages by its length).
         ''' </summary>
         Private Sub WriteCacheRun()
             Dim t As DatabaseCRObjectIcon = CacheObject
-            Dim cols As New List(Of String) From {""""""}
+            Dim cols As New List(Of String) From {""""""}, widest As New List(Of String)
             For Each f As FileStructure In t.ColumnLayout
-                cols.Add("Fixed(row(" & Q(If(f.ActualColumnName <> "", f.ActualColumnName, f.AliasColumnName)) & "), " & f.ColumnSize & ")")
+                Dim v As String = "row(" & Q(If(f.ActualColumnName <> "", f.ActualColumnName, f.AliasColumnName)) & ")"
+                If TextHelperFunctions.Unsized(f) Then widest.Add("wide = Math.Max(wide, Convert.ToString(" & v & ").Length)")
+                cols.Add("Fixed(" & v & ", " & If(TextHelperFunctions.Unsized(f), "wide", CStr(f.ColumnSize)) & ")")
             Next
             L("    Public Function Run() As Integer")
             L("        SetControlFlag(1)")
@@ -266,6 +270,15 @@ Namespace CRDocument
             L("            Using w As New IO.StreamWriter(" & Q(CacheFile) & ", False, Text.Encoding.GetEncoding(1252)), cn As DbConnection = OpenConnection(" &
               Q(t.DatabaseType) & ", " & Q(t.ConnectString) & "), cmd As DbCommand = cn.CreateCommand()")
             L("                cmd.CommandText = " & Q(If(t.SQLSelect.Trim <> "", t.SQLSelect, "SELECT * FROM " & t.TableName)))
+            If widest.Count > 0 Then
+                L("                Dim wide As Integer = 0")
+                L("                Using rd As DbDataReader = cmd.ExecuteReader()")
+                L("                    While rd.Read()")
+                L("                        Dim row As Object = RowOf(rd)")
+                L("                        " & String.Join(" : ", widest))
+                L("                    End While")
+                L("                End Using")
+            End If
             L("                Using rd As DbDataReader = cmd.ExecuteReader()")
             L("                    While rd.Read()")
             L("                        Dim row As Object = RowOf(rd)")

@@ -7,9 +7,9 @@ Imports Infragistics.Win.UltraWinGrid
 ' An ETL job designed in 011 through its windows alone against the CR server: a Run SQL step makes and fills a SQLite
 ' source table and an empty target; each table step gets its columns by a double-click (the column layout window, from
 ' the table on the server); a join reads the source and writes the target, its columns mapped from the source's fields
-' (the key in 028's join dialog, one column by code); built and run, the target's rows are paged by View Data, printed
-' to the preview and exported. Before the job has run, the viewer shows no rows and its log tells why; with Admin's
-' option off, a double-click opens the property form.
+' (the key in 028's join dialog, one column by code); built and run, the target's rows (its name a TEXT column, of no
+' declared length) are paged by View Data, printed to the preview and exported. Before the job has run, the viewer shows
+' no rows and its log tells why; with Admin's option off, a double-click opens the property form.
 <Collection("server")>
 Public Class ViewDataTests
     Private ReadOnly S As ServerProcess
@@ -79,8 +79,8 @@ Public Class ViewDataTests
             ' the file in WAL mode: the join writes the target while it reads the source
             DesignTests.Type(doc, fill, "SQL", "PRAGMA journal_mode=WAL; DROP TABLE IF EXISTS parts; DROP TABLE IF EXISTS stock; " &
                              "CREATE TABLE parts (id INTEGER PRIMARY KEY, name VARCHAR(12), qty INTEGER); " &
-                             "WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 1200) INSERT INTO parts SELECT i, 'part ' || i, i % 7 FROM n; " &
-                             "CREATE TABLE stock (id INTEGER PRIMARY KEY, name VARCHAR(12), qty INTEGER)")
+                             "WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 1200) INSERT INTO parts SELECT i, 'part ' || i || CASE i WHEN 1200 THEN ' ' || replace(hex(zeroblob(150)), '0', 'x') ELSE '' END, i % 7 FROM n; " &
+                             "CREATE TABLE stock (id INTEGER PRIMARY KEY, name TEXT, qty INTEGER)")
             Dim parts As DatabaseCRObjectIcon = CType(DesignTests.Drop(doc, "SQLITE", 60, 200), DatabaseCRObjectIcon)
             Dim stock As DatabaseCRObjectIcon = CType(DesignTests.Drop(doc, "SQLITE", 460, 200), DatabaseCRObjectIcon)
             For Each t As DatabaseCRObjectIcon In {parts, stock}
@@ -134,6 +134,7 @@ Public Class ViewDataTests
                      End Sub
             Program.Raise(DesignTests.Picture(doc, stock), "OnDoubleClick", EventArgs.Empty)
             Assert.Equal({"Return P.id", "", "Return P.qty * 2"}, stock.ColumnLayout.Cast(Of DrataRa.CRStructure.FileStructure).Select(Function(c) c.Code).ToArray)
+            Assert.Equal(Integer.MaxValue, stock.ColumnLayout.Cast(Of DrataRa.CRStructure.FileStructure).ElementAt(1).ColumnSize)   ' TEXT: no declared length
 
             doc.Activate()
             jc = p.Build(name)                                             ' saved (changed) and built again
@@ -152,6 +153,7 @@ Public Class ViewDataTests
             Program.Raise(ug2, "OnKeyUp", New KeyEventArgs(Keys.Down))   ' the last, which takes the remainder too
             Assert.Equal({"501", "part 501", "8", "700"}, {CStr(ug2.Rows(0).Cells("ID").Value).Trim, CStr(ug2.Rows(0).Cells("NAME").Value).Trim,
                                                          CStr(ug2.Rows(0).Cells("QTY").Value).Trim, ug2.Rows.Count.ToString})
+            Assert.Equal("part 1200 " & New String("x"c, 300), CStr(ug2.Rows(699).Cells("NAME").Value).Trim)   ' a TEXT value in full
 
             Program.Ctl(Of Button)(v, "btnPrintPreview").PerformClick()
             Assert.True(previewed)
