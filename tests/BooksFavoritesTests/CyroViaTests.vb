@@ -72,11 +72,17 @@ Public Class CyroViaTests
         pnl.BackColor = Drawing.Color.Red
         frm.Controls.Add(pnl)
         frm.Show()
-        WaitFor(Function() False, 500)
 
         Dim shot As New CyroVia.ScreenshotGenerator
         shot.Window = pnl.Handle
-        Dim bmp As Drawing.Bitmap = shot.Capture()
+        Dim bmp As Drawing.Bitmap = Nothing
+        ' Captured again until the window is on the screen, above the windows of the other test hosts on the same display
+        ' (under load, it is painted late).
+        WaitFor(Function()
+                    frm.BringToFront()
+                    bmp = shot.Capture()
+                    Return bmp.Size = New Drawing.Size(120, 80) AndAlso bmp.GetPixel(60, 40).ToArgb() = Drawing.Color.Red.ToArgb()
+                End Function)
         frm.Close()
         Assert.Equal(New Drawing.Size(120, 80), bmp.Size)
         Assert.Equal(Drawing.Color.Red.ToArgb(), bmp.GetPixel(60, 40).ToArgb())
