@@ -397,7 +397,7 @@ namespace CROLEDB.CROLEDB
 			m_ConnectString = ConnString;
 			
 			// Call the Datatable build function...
-			BuildTableSchema(TableName);
+			if (!BuildTableSchema(TableName)) return null;
 			return m_TableSchemaDataTable;
 		}
 
@@ -408,7 +408,7 @@ namespace CROLEDB.CROLEDB
 			m_ConnectString = ConnString;
 			
 			// call the datatable build function...
-			BuildTableSchema(Source, IsSQLStatement);
+			if (!BuildTableSchema(Source, IsSQLStatement)) return null;
 			return m_TableSchemaDataTable;
 		}
 
