@@ -309,6 +309,7 @@ namespace ValroDex
             ICSharpCode.SharpZipLib.Zip.ZipEntry zipEntry = null;
             FileStream write = null;
             string tmpFile;
+            bool entryFailed = false;
             outdir = "";
             outputDirPath = "";
             outFilepath = "";
@@ -358,7 +359,7 @@ namespace ValroDex
 
                     // Entry file names are joined by plain concatenation, so the folder path must
                     // end with a backslash.
-                    if (!(outputDirPath.Substring(outputDirPath.Length - 1) == @"\"))
+                    if (outputDirPath != "" && !(outputDirPath.Substring(outputDirPath.Length - 1) == @"\"))
                     {
                         outputDirPath = outputDirPath + @"\";
                     }
@@ -421,6 +422,7 @@ namespace ValroDex
                                 // A failed entry is logged and extraction goes on with the next
                                 // entry.
                                 TraceLog("EXCEPTION at WriterEx: " + ex.Message);
+                                entryFailed = true;
                             }
                             finally
                             {
@@ -447,8 +449,8 @@ namespace ValroDex
                     }
 
                     TraceLog("DeleteZipFile = " + Conversions.ToString(cmds.DeleteZipFile));
-                    // The archive is deleted even if some entries failed to extract.
-                    if (cmds.DeleteZipFile == true)
+                    // The archive is kept if any entry failed to extract.
+                    if (cmds.DeleteZipFile == true && !entryFailed)
                     {
                         try
                         {
