@@ -255,7 +255,7 @@ namespace CROLEDB.CROLEDB
 			m_ConnectString = ConnString;
 			
 			// Call the Datatable build function...
-			BuildTableSchema(TableName);
+			if (!BuildTableSchema(TableName)) return null;
 			return m_TableSchemaDataTable;
 		}
 
