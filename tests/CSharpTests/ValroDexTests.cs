@@ -23,11 +23,13 @@ namespace CSharpTests
             Directory.Delete(dir, true);
         }
 
-        private static string Run(string args)
+        private static string Run(string args, string workDir = null)
         {
             string exe = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ValroDex.exe");
             var psi = new ProcessStartInfo("mono", "\"" + exe + "\" " + args);
             psi.UseShellExecute = false;
+            if (workDir != null)
+                psi.WorkingDirectory = workDir;
             psi.RedirectStandardOutput = true;
             psi.EnvironmentVariables["MONO_IOMAP"] = "all";
             using (Process p = Process.Start(psi))
@@ -74,6 +76,22 @@ namespace CSharpTests
             // The entry's folder is dropped and its own extension is kept.
             Assert.Equal("a,b,c", File.ReadAllText(Path.Combine(dest, "report.txt")));
             Assert.False(File.Exists(zip));
+        }
+
+        [Fact]
+        public void Unzip_OfABareFileName_ExtractsBesideIt_AndKeepsTheZipWhenAnEntryFails()
+        {
+            string zip = MakeZip();
+            Run("--cmd=UNZIP --file=job.zip --delzipfile=True", dir);
+            Assert.Equal("a,b,c", File.ReadAllText(Path.Combine(dir, "data.txt")));
+            Assert.False(File.Exists(zip));
+
+            // A folder where the entry's file should go makes the entry fail: the zip is the only copy.
+            MakeZip();
+            string dest = Path.Combine(dir, "out");
+            Directory.CreateDirectory(Path.Combine(dest, "data.txt"));
+            Run("--cmd=UNZIP --file=\"" + zip + "\" --delzipfile=True --destfolder=\"" + dest + "\"");
+            Assert.True(File.Exists(zip));
         }
 
         [Fact]
