@@ -104,8 +104,7 @@ namespace CROLEDB.CROLEDB
 				catch (System.Exception e)
 				{
 					ProjectData.SetProjectError(e);
-					System.Exception excFailed = e;
-					m_ErrorMessage = excFailed.Message;
+					m_ErrorMessage = e.Message;
 					m_NativeError = -1;
 					// After a failure this field stays null, so every later read fails again at
 					// Clear and returns null.
@@ -153,8 +152,7 @@ namespace CROLEDB.CROLEDB
 			}
 			catch (System.Exception excFailed) {
 				ProjectData.SetProjectError(excFailed);
-				System.Exception argexc = excFailed;
-				m_ErrorMessage = argexc.Message;
+				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
 				ProjectData.ClearProjectError();
 			}
@@ -177,8 +175,7 @@ namespace CROLEDB.CROLEDB
 			}
 			catch (System.Exception excFailed) {
 				ProjectData.SetProjectError(excFailed);
-				System.Exception argexc = excFailed;
-				m_ErrorMessage = argexc.Message;
+				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
 				ProjectData.ClearProjectError();
 			}
@@ -200,8 +197,7 @@ namespace CROLEDB.CROLEDB
 			}
 			catch (System.Exception excFailed) {
 				ProjectData.SetProjectError(excFailed);
-				System.Exception argexc = excFailed;
-				m_ErrorMessage = argexc.Message;
+				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
 				ProjectData.ClearProjectError();
 			}
@@ -257,8 +253,7 @@ namespace CROLEDB.CROLEDB
 			}
 			catch (System.Exception excFailed) {
 				ProjectData.SetProjectError(excFailed);
-				System.Exception argexc = excFailed;
-				m_ErrorMessage = argexc.Message;
+				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
 				// A failure part way through keeps the rows added so far. The table may be partial
 				// even though false is returned.
@@ -304,7 +299,6 @@ namespace CROLEDB.CROLEDB
 					}
 					catch (System.Exception e) {
 						ProjectData.SetProjectError(e);
-						System.Exception excFailed = e;
 						ProjectData.ClearProjectError();
 					}
 					try
@@ -315,7 +309,6 @@ namespace CROLEDB.CROLEDB
 					}
 					catch (System.Exception e) {
 						ProjectData.SetProjectError(e);
-						System.Exception excFailed = e;
 						ProjectData.ClearProjectError();
 					}
 					try
@@ -324,7 +317,6 @@ namespace CROLEDB.CROLEDB
 					}
 					catch (System.Exception e) {
 						ProjectData.SetProjectError(e);
-						System.Exception excFailed = e;
 						ProjectData.ClearProjectError();
 					}
 					// Add the progid & version string to our table
@@ -335,8 +327,7 @@ namespace CROLEDB.CROLEDB
 			}
 			catch (System.Exception excFailed) {
 				ProjectData.SetProjectError(excFailed);
-				System.Exception argexc = excFailed;
-				m_ErrorMessage = argexc.Message;
+				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
 				oldpr = null;
 				ProjectData.ClearProjectError();
@@ -371,8 +362,7 @@ namespace CROLEDB.CROLEDB
 			}
 			catch (System.Exception excFailed) {
 				ProjectData.SetProjectError(excFailed);
-				System.Exception argexc = excFailed;
-				m_ErrorMessage = argexc.Message;
+				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
 				status = false;
 				ProjectData.ClearProjectError();
@@ -445,8 +435,7 @@ namespace CROLEDB.CROLEDB
 			}
 			catch (System.Exception e) {
 				ProjectData.SetProjectError(e);
-				System.Exception excFailed = e;
-				m_ErrorMessage = excFailed.Message;
+				m_ErrorMessage = e.Message;
 				m_NativeError = -1;
 				ret = false;
 				ProjectData.ClearProjectError();
@@ -514,8 +503,7 @@ namespace CROLEDB.CROLEDB
 			}
 			catch (System.Exception e) {
 				ProjectData.SetProjectError(e);
-				System.Exception excFailed = e;
-				m_ErrorMessage = excFailed.Message;
+				m_ErrorMessage = e.Message;
 				m_NativeError = -1;
 				ret = false;
 				ProjectData.ClearProjectError();
@@ -566,26 +554,25 @@ namespace CROLEDB.CROLEDB
 			}
 			catch (System.Exception e) {
 				ProjectData.SetProjectError(e);
-				System.Exception excFailed = e;
 				ret = false;
-				if (excFailed != null)
+				if (e != null)
 				{
-					if (excFailed.Message != null)
+					if (e.Message != null)
 					{
-						ErrMsg = excFailed.Message;
+						ErrMsg = e.Message;
 					}
-					if (excFailed.InnerException != null)
+					if (e.InnerException != null)
 					{
-						ErrMsg = ErrMsg + newline + " [" + excFailed.InnerException.Message + "]";
+						ErrMsg = ErrMsg + newline + " [" + e.InnerException.Message + "]";
 					}
-					if (excFailed.StackTrace != null)
+					if (e.StackTrace != null)
 					{
-						ErrMsg = ErrMsg + newline + newline + excFailed.StackTrace;
+						ErrMsg = ErrMsg + newline + newline + e.StackTrace;
 					}
 				}
 				// Also copies the message to ErrorMessage so callers using the property see it,
 				// though without the inner message or stack.
-				m_ErrorMessage = excFailed.Message;
+				m_ErrorMessage = e.Message;
 				m_NativeError = -1;
 				ProjectData.ClearProjectError();
 			}
@@ -639,8 +626,7 @@ namespace CROLEDB.CROLEDB
 			}
 			catch (System.Exception excFailed) {
 				ProjectData.SetProjectError(excFailed);
-				System.Exception argexc = excFailed;
-				m_ErrorMessage = argexc.Message;
+				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
 				dtTable = null;
 				ProjectData.ClearProjectError();
