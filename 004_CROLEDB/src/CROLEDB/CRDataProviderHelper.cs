@@ -147,8 +147,7 @@ namespace CROLEDB.CROLEDB
 			}
 			catch (Exception excFailed) {
 				ProjectData.SetProjectError(excFailed);
-				Exception argexc = excFailed;
-				m_ErrorMessage = argexc.Message;
+				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
 				ProjectData.ClearProjectError();
 			}
@@ -167,8 +166,7 @@ namespace CROLEDB.CROLEDB
 			}
 			catch (Exception excFailed) {
 				ProjectData.SetProjectError(excFailed);
-				Exception argexc = excFailed;
-				m_ErrorMessage = argexc.Message;
+				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
 				ProjectData.ClearProjectError();
 			}
@@ -186,8 +184,7 @@ namespace CROLEDB.CROLEDB
 			}
 			catch (Exception excFailed) {
 				ProjectData.SetProjectError(excFailed);
-				Exception argexc = excFailed;
-				m_ErrorMessage = argexc.Message;
+				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
 				ProjectData.ClearProjectError();
 			}
@@ -232,8 +229,7 @@ namespace CROLEDB.CROLEDB
 			}
 			catch (Exception excFailed) {
 				ProjectData.SetProjectError(excFailed);
-				Exception argexc = excFailed;
-				m_ErrorMessage = argexc.Message;
+				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
 				// Success leaves ErrorCode unchanged, so an earlier -1 persists. Check the return
 				// value.
@@ -290,8 +286,7 @@ namespace CROLEDB.CROLEDB
 			}
 			catch (Exception e) {
 				ProjectData.SetProjectError(e);
-				Exception excFailed = e;
-				m_ErrorMessage = excFailed.Message;
+				m_ErrorMessage = e.Message;
 				m_NativeError = -1;
 				ret = false;
 				ProjectData.ClearProjectError();
@@ -344,8 +339,7 @@ namespace CROLEDB.CROLEDB
 			}
 			catch (Exception excFailed) {
 				ProjectData.SetProjectError(excFailed);
-				Exception argexc = excFailed;
-				m_ErrorMessage = argexc.Message;
+				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
 				// Null signals failure. Callers must check it, or read ErrorCode, before binding.
 				dtTable = null;
