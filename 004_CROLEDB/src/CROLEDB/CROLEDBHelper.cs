@@ -232,8 +232,7 @@ namespace CROLEDB.CROLEDB
 				
 				// Cycle through the subkeys & pass to a function to see if they are OLEDB Providers
 				
-				int loopTo = sSubKeyNames.Length - 1;
-				for (i = 0; i <= loopTo; i++)
+				for (i = 0; i < sSubKeyNames.Length; i++)
 				{
 					
 					// rk is not closed, so each CLSID subkey stays open until finalisation.
@@ -410,7 +409,6 @@ namespace CROLEDB.CROLEDB
 		{
 			OleDbCommand cmd;
 			OleDbConnection cn = null;
-			cmd = null;
 			OleDbDataReader ds = null;
 			string sInput;
 			bool ret = true;
@@ -470,7 +468,6 @@ namespace CROLEDB.CROLEDB
 		{
 			OleDbCommand cmd;
 			OleDbConnection cn = null;
-			cmd = null;
 			OleDbDataReader ds = null;
 			string sInput;
 			bool ret = true;
@@ -536,9 +533,8 @@ namespace CROLEDB.CROLEDB
 		public bool RunDDL(string ConnectString, string Query, ref string ErrMsg)
 		{
 			int RecsAf;
-			OleDbCommand cmd;
+			OleDbCommand cmd = null;
 			OleDbConnection cn = null;
-			cmd = null;
 			string newline = "\r\n";
 			ErrMsg = "";
 			bool ret = true;
@@ -608,17 +604,14 @@ namespace CROLEDB.CROLEDB
 		public DataTable GetDataTable()
 		{
 			OleDbDataAdapter da = null;
-			string sConnect, sSql;
 			DataTable dtTable = null;
 			
 			try
 			{
 				// create the data set command
 				
-				sConnect = m_ConnectString;
-				sSql = m_SqlStatement;
 				// The adapter opens and closes its own connection during Fill.
-				da = new OleDbDataAdapter(sSql, sConnect);
+				da = new OleDbDataAdapter(m_SqlStatement, m_ConnectString);
 				// Loaded rows stay in the Added state instead of Unchanged.
 				da.AcceptChangesDuringFill = false;
 				dtTable = new DataTable();
