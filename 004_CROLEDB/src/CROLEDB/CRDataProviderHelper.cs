@@ -263,7 +263,6 @@ namespace CROLEDB.CROLEDB
 		{
 			OleDbCommand cmd;
 			OleDbConnection cn = null;
-			cmd = null;
 			OleDbDataReader ds = null;
 			string sInput;
 			bool ret = true;
@@ -321,16 +320,13 @@ namespace CROLEDB.CROLEDB
 		public DataTable GetDataTable()
 		{
 			SqlDataAdapter da = null;
-			string sConnect, sSql;
 			DataTable dtTable = null;
 			
 			try
 			{
 				// create the data set command
 				
-				sConnect = m_ConnectString;
-				sSql = m_SqlStatement;
-				da = new SqlDataAdapter(sSql, sConnect);
+				da = new SqlDataAdapter(m_SqlStatement, m_ConnectString);
 				// Filled rows keep the Added state rather than being accepted.
 				da.AcceptChangesDuringFill = false;
 				dtTable = new DataTable();
