@@ -212,7 +212,7 @@ namespace CROLEDB.CROLEDB
 		{
 			// Rows accumulate in m_ProvidersDataTable. Calling this directly without
 			// ProviderTable's Clear adds every provider again as duplicates.
-			DataRow oldpr;
+			DataRow providerRow;
 			int i;
 			RegistryKey hke;
 			string[] sSubKeyNames;
@@ -239,13 +239,13 @@ namespace CROLEDB.CROLEDB
 					RegistryKey rk = hke.OpenSubKey(sSubKeyNames[i], false);
 					
 					// If a provider, add it to our ProvidersDatatable
-					oldpr = SearchKeys(rk);
+					providerRow = SearchKeys(rk);
 					// A null row means either no provider key or a failure inside SearchKeys.
 					// SearchKeys' error then overwrites ErrorCode to -1 while the loop goes on.
-					if (oldpr != null)
+					if (providerRow != null)
 					{
 						iSubKeyCount = (short) (iSubKeyCount + 1);
-						m_ProvidersDataTable.Rows.Add(oldpr);
+						m_ProvidersDataTable.Rows.Add(providerRow);
 					}
 					
 				}
@@ -267,28 +267,28 @@ namespace CROLEDB.CROLEDB
 		{
 			// Returns null unless the key has an "OLE DB Provider" subkey. Missing sub-values
 			// become empty strings rather than failing the whole row.
-			DataRow oldpr;
+			DataRow providerRow;
 			string provname;
 			// with a keyname like "OLE DB Provider".
-			RegistryKey key1;
+			RegistryKey providerKey;
 			string progid = "";
-			string vindependentsta_progid = "";
+			string versionIndependentProgid = "";
 			
 			provname = "";
-			oldpr = null;
+			providerRow = null;
 			// This resets the shared error code on every call, which can hide an earlier failure
 			// from the caller.
 			m_NativeError = 0;
 			try
 			{
-				key1 = key.OpenSubKey("OLE DB Provider");
-				if (key1 != null)
+				providerKey = key.OpenSubKey("OLE DB Provider");
+				if (providerKey != null)
 				{
-					oldpr = m_ProvidersDataTable.NewRow();
+					providerRow = m_ProvidersDataTable.NewRow();
 					// Only the first value name is used, normally the default value. If the
 					// provider key has no values, valuenames[0] throws and leaves all three
 					// strings empty.
-					string[] valuenames = key1.GetValueNames();
+					string[] valuenames = providerKey.GetValueNames();
 					try
 					{
 						// The ProgID subkey is read with the value name taken from the provider
@@ -304,7 +304,7 @@ namespace CROLEDB.CROLEDB
 					{
 						// Same as above: when VersionIndependentProgID is missing, the column
 						// stays an empty string.
-						vindependentsta_progid = Conversions.ToString(key.OpenSubKey("VersionIndependentProgID", false).GetValue(valuenames[0]));
+						versionIndependentProgid = Conversions.ToString(key.OpenSubKey("VersionIndependentProgID", false).GetValue(valuenames[0]));
 					}
 					catch (System.Exception e) {
 						ProjectData.SetProjectError(e);
@@ -319,19 +319,19 @@ namespace CROLEDB.CROLEDB
 						ProjectData.ClearProjectError();
 					}
 					// Add the progid & version string to our table
-					oldpr["PROGID"] = progid;
-					oldpr["VERSION_INDEPENDENT_PROGID"] = vindependentsta_progid;
-					oldpr["OLEDB_PROVIDER"] = provname;
+					providerRow["PROGID"] = progid;
+					providerRow["VERSION_INDEPENDENT_PROGID"] = versionIndependentProgid;
+					providerRow["OLEDB_PROVIDER"] = provname;
 				}
 			}
 			catch (System.Exception excFailed) {
 				ProjectData.SetProjectError(excFailed);
 				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
-				oldpr = null;
+				providerRow = null;
 				ProjectData.ClearProjectError();
 			}
-			return oldpr;
+			return providerRow;
 		}
 
 		// ************************************************************
@@ -409,7 +409,7 @@ namespace CROLEDB.CROLEDB
 		{
 			OleDbCommand cmd;
 			OleDbConnection cn = null;
-			OleDbDataReader ds = null;
+			OleDbDataReader reader = null;
 			string sInput;
 			bool ret = true;
 			
@@ -426,9 +426,9 @@ namespace CROLEDB.CROLEDB
 				cmd.CommandText = sInput;
 				// SchemaOnly returns column metadata without fetching rows, so even large tables
 				// are cheap.
-				ds = cmd.ExecuteReader(CommandBehavior.SchemaOnly);
-				m_TableSchemaDataTable = ds.GetSchemaTable();
-				ds.Close();
+				reader = cmd.ExecuteReader(CommandBehavior.SchemaOnly);
+				m_TableSchemaDataTable = reader.GetSchemaTable();
+				reader.Close();
 				cn.Close();
 			}
 			catch (System.Exception e) {
@@ -442,10 +442,10 @@ namespace CROLEDB.CROLEDB
 			{
 				try
 				{
-					// ds and cn are null when Open or ExecuteReader failed. The resulting
+					// reader and cn are null when Open or ExecuteReader failed. The resulting
 					// exceptions are swallowed here, and double Close on success is likewise
 					// absorbed.
-					ds.Close();
+					reader.Close();
 				}
 				catch (System.Exception e) {
 					ProjectData.SetProjectError(e);
@@ -468,7 +468,7 @@ namespace CROLEDB.CROLEDB
 		{
 			OleDbCommand cmd;
 			OleDbConnection cn = null;
-			OleDbDataReader ds = null;
+			OleDbDataReader reader = null;
 			string sInput;
 			bool ret = true;
 			
@@ -493,9 +493,9 @@ namespace CROLEDB.CROLEDB
 				cmd = new OleDbCommand();
 				cmd.Connection = cn;
 				cmd.CommandText = sInput;
-				ds = cmd.ExecuteReader(CommandBehavior.SchemaOnly);
-				m_TableSchemaDataTable = ds.GetSchemaTable();
-				ds.Close();
+				reader = cmd.ExecuteReader(CommandBehavior.SchemaOnly);
+				m_TableSchemaDataTable = reader.GetSchemaTable();
+				reader.Close();
 				cn.Close();
 			}
 			catch (System.Exception e) {
@@ -509,7 +509,7 @@ namespace CROLEDB.CROLEDB
 			{
 				try
 				{
-					ds.Close();
+					reader.Close();
 				}
 				catch (System.Exception e) {
 					ProjectData.SetProjectError(e);
