@@ -263,7 +263,7 @@ namespace CROLEDB.CROLEDB
 		{
 			OleDbCommand cmd;
 			OleDbConnection cn = null;
-			OleDbDataReader ds = null;
+			OleDbDataReader reader = null;
 			string sInput;
 			bool ret = true;
 			
@@ -278,9 +278,9 @@ namespace CROLEDB.CROLEDB
 				cmd = new OleDbCommand();
 				cmd.Connection = cn;
 				cmd.CommandText = sInput;
-				ds = cmd.ExecuteReader(CommandBehavior.SchemaOnly);
-				m_TableSchemaDataTable = ds.GetSchemaTable();
-				ds.Close();
+				reader = cmd.ExecuteReader(CommandBehavior.SchemaOnly);
+				m_TableSchemaDataTable = reader.GetSchemaTable();
+				reader.Close();
 				cn.Close();
 			}
 			catch (Exception e) {
@@ -295,7 +295,7 @@ namespace CROLEDB.CROLEDB
 				try
 				{
 					// When Open failed these are null. The resulting exceptions are ignored.
-					ds.Close();
+					reader.Close();
 				}
 				catch (Exception e) {
 					ProjectData.SetProjectError(e);
