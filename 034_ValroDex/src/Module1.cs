@@ -2,7 +2,6 @@ using System;
 using System.Data;
 using System.Data.OleDb;
 using System.IO;
-using System.Runtime.CompilerServices;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 using ValroDex;
@@ -275,7 +274,7 @@ namespace ValroDex
             int i = 0;
             try
             {
-                while (System.Runtime.InteropServices.Marshal.ReleaseComObject(RuntimeHelpers.GetObjectValue(Reference)) > 0)
+                while (System.Runtime.InteropServices.Marshal.ReleaseComObject(Reference) > 0)
                 {
                     i = i + 1;
                     if (i > 1000)
@@ -508,7 +507,7 @@ namespace ValroDex
                                 // The value is upper-cased before comparison, so "--cmd=unzip" is
                                 // accepted. Quotes go as in the other values: the quote of a next
                                 // quoted argument ends up here.
-                                s = cmdParameters[i].ToUpper().Replace("CMD=", "").Replace('"'.ToString(), "").Trim();
+                                s = cmdParameters[i].ToUpper().Replace("CMD=", "").Replace("\"", "").Trim();
                                 string sCmd = s.Trim().ToUpper();
                                 if (sCmd == "UNZIP")
                                 {
@@ -531,7 +530,7 @@ namespace ValroDex
                                 // Substring(5) removes the 5-character "FILE=" prefix while
                                 // keeping the original case of the path. All double quotes are
                                 // removed from the value.
-                                s = cmdParameters[i].Substring(5).Replace('"'.ToString(), "");
+                                s = cmdParameters[i].Substring(5).Replace("\"", "");
                                 p.FileName = s.Trim();
                                 TraceLog("cmd.FileName = " + p.FileName);
                                 if (p.FileName.Trim() == "")
@@ -542,7 +541,7 @@ namespace ValroDex
                             // --UZFN
                             if (cmdParameters[i].ToUpper().StartsWith("UZFN="))
                             {
-                                s = cmdParameters[i].Substring(5).Replace('"'.ToString(), "");
+                                s = cmdParameters[i].Substring(5).Replace("\"", "");
                                 p.UnzippedFileName = s.Trim();
                                 TraceLog("cmd.UnzippedFileName = " + p.UnzippedFileName);
                             }
@@ -550,7 +549,7 @@ namespace ValroDex
                             if (cmdParameters[i].ToUpper().StartsWith("DELZIPFILE="))
                             {
                                 // Any value other than TRUE or FALSE leaves the default of false.
-                                s = cmdParameters[i].ToUpper().Replace("DELZIPFILE=", "").Replace('"'.ToString(), "");
+                                s = cmdParameters[i].ToUpper().Replace("DELZIPFILE=", "").Replace("\"", "");
                                 if (s.Trim().ToUpper() == "TRUE")
                                 {
                                     p.DeleteZipFile = true;
@@ -569,21 +568,21 @@ namespace ValroDex
                             {
                                 // The number 11 is the length of "DESTFOLDER=", and 10 below is
                                 // the length of "SHEETNAME=".
-                                s = cmdParameters[i].Substring(11).Replace('"'.ToString(), "");
+                                s = cmdParameters[i].Substring(11).Replace("\"", "");
                                 p.DestinationFolder = s.Trim();
                                 TraceLog("cmd.DestinationFolder = " + p.DestinationFolder);
                             }
                             // --SheetName
                             if (cmdParameters[i].ToUpper().StartsWith("SHEETNAME="))
                             {
-                                s = cmdParameters[i].Substring(10).Replace('"'.ToString(), "");
+                                s = cmdParameters[i].Substring(10).Replace("\"", "");
                                 p.SheetName = s.Trim();
                                 TraceLog("cmd.SheetName = " + p.SheetName);
                             }
                             // --RemoveLines
                             if (cmdParameters[i].ToUpper().StartsWith("REMOVELINES="))
                             {
-                                s = cmdParameters[i].ToUpper().Replace("REMOVELINES=", "").Replace('"'.ToString(), "").Trim();
+                                s = cmdParameters[i].ToUpper().Replace("REMOVELINES=", "").Replace("\"", "").Trim();
                                 // A non-numeric value is dropped silently and the count stays 0.
                                 if (Information.IsNumeric(s))
                                 {
@@ -700,7 +699,7 @@ namespace ValroDex
                 }
 
                 string s;
-                s = "Trace Entry:  " + Conversions.ToString(DateAndTime.Now.ToShortDateString()) + " " + Conversions.ToString(DateAndTime.Now.ToShortTimeString()) + nl;
+                s = "Trace Entry:  " + DateAndTime.Now.ToShortDateString() + " " + DateAndTime.Now.ToShortTimeString() + nl;
                 s = s + "------------------------------------------------------" + nl;
                 w = new StreamWriter(fs);
                 w.WriteLine(s + sOutput + nl + nl);
