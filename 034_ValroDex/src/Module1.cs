@@ -23,7 +23,7 @@ namespace ValroDex
             string tmpCommandLine;
             CommandParameters cmds;
             string nl = "\r\n";
-            string p = "";
+            string p;
             p = AppDomain.CurrentDomain.BaseDirectory;
             // BaseDirectory normally ends with a backslash. The check keeps the log path from
             // losing its separator when it does not.
@@ -226,7 +226,7 @@ namespace ValroDex
                 {
                     // The array is sized to exactly one slot per schema row. For example, 3 rows
                     // gives indices 0 to 2.
-                    sheetNames = new string[dt.Rows.Count - 1 + 1];
+                    sheetNames = new string[dt.Rows.Count];
                 }
 
                 int j = 0;
@@ -303,7 +303,7 @@ namespace ValroDex
             string outFilepath;
             string fileName;
             string extension;
-            string outputDirPath = "";
+            string outputDirPath;
             ICSharpCode.SharpZipLib.Zip.ZipInputStream s = null;
             ICSharpCode.SharpZipLib.Zip.ZipEntry zipEntry = null;
             FileStream write = null;
@@ -402,7 +402,7 @@ namespace ValroDex
                                 // Each entry is copied in 2048-byte chunks. Read returns 0 at the
                                 // end of the current entry, not the end of the archive.
                                 intSize = 2048;
-                                var data = new byte[intSize - 1 + 1];
+                                var data = new byte[intSize];
                                 while (true)
                                 {
                                     intSize = s.Read(data, 0, data.Length);
@@ -495,8 +495,7 @@ namespace ValroDex
                 cmdParameters = CommandLine.Split(pSplitter, System.StringSplitOptions.RemoveEmptyEntries);
                 if (cmdParameters is object && cmdParameters.GetUpperBound(0) >= 0)
                 {
-                    var loopTo = cmdParameters.GetUpperBound(0);
-                    for (i = 0; i <= loopTo; i++)
+                    for (i = 0; i < cmdParameters.Length; i++)
                     {
                         if (cmdParameters[i] == null)
                             cmdParameters[i] = "";
@@ -616,7 +615,6 @@ namespace ValroDex
             string strFileName;
             FileStream fs = null;
             StreamWriter w = null;
-            fs = null;
             nl = "\r\n";
             try
             {
