@@ -23,22 +23,22 @@ namespace ValroDex
             string tmpCommandLine;
             CommandParameters cmds;
             string nl = "\r\n";
-            string p;
-            p = AppDomain.CurrentDomain.BaseDirectory;
+            string logpath;
+            logpath = AppDomain.CurrentDomain.BaseDirectory;
             // BaseDirectory normally ends with a backslash. The check keeps the log path from
             // losing its separator when it does not.
-            if (!((p.Substring(p.Length - 1)) == @"\"))
+            if (!((logpath.Substring(logpath.Length - 1)) == @"\"))
             {
-                p = p + @"\";
+                logpath = logpath + @"\";
             }
 
             // Each run starts with a fresh log. If the delete fails, the old file stays and
             // TraceLog appends to it.
-            if (File.Exists(p + "ValroDex.log") == true)
+            if (File.Exists(logpath + "ValroDex.log") == true)
             {
                 try
                 {
-                    File.Delete(p + "ValroDex.log");
+                    File.Delete(logpath + "ValroDex.log");
                 }
                 catch (Exception ex)
                 {
@@ -304,7 +304,7 @@ namespace ValroDex
             string fileName;
             string extension;
             string outputDirPath;
-            ICSharpCode.SharpZipLib.Zip.ZipInputStream s = null;
+            ICSharpCode.SharpZipLib.Zip.ZipInputStream zipStream = null;
             ICSharpCode.SharpZipLib.Zip.ZipEntry zipEntry = null;
             FileStream write = null;
             string tmpFile;
@@ -365,8 +365,8 @@ namespace ValroDex
 
                     TraceLog("Output folder = " + outputDirPath);
                     TraceLog("Initializing ZipLib...");
-                    s = new ICSharpCode.SharpZipLib.Zip.ZipInputStream(File.OpenRead(cmds.FileName));
-                    while ((zipEntry = s.GetNextEntry()) is object)
+                    zipStream = new ICSharpCode.SharpZipLib.Zip.ZipInputStream(File.OpenRead(cmds.FileName));
+                    while ((zipEntry = zipStream.GetNextEntry()) is object)
                     {
                         // Folder parts of entry names are only logged. Every file lands directly
                         // in outputDirPath, so entries with the same name in different folders
@@ -405,7 +405,7 @@ namespace ValroDex
                                 var data = new byte[intSize];
                                 while (true)
                                 {
-                                    intSize = s.Read(data, 0, data.Length);
+                                    intSize = zipStream.Read(data, 0, data.Length);
                                     if (intSize <= 0)
                                     {
                                         break;
@@ -440,11 +440,11 @@ namespace ValroDex
 
                     // The archive stream must be closed before the delete below, or the file is
                     // still held open.
-                    if (s is object)
+                    if (zipStream is object)
                     {
-                        s.Close();
-                        s.Dispose();
-                        s = null;
+                        zipStream.Close();
+                        zipStream.Dispose();
+                        zipStream = null;
                     }
 
                     TraceLog("DeleteZipFile = " + Conversions.ToString(cmds.DeleteZipFile));
@@ -480,10 +480,10 @@ namespace ValroDex
         /// </summary>
         public static CommandParameters Parse(string CommandLine)
         {
-            CommandParameters p;
+            CommandParameters cmds;
             int i;
             string nl = "\r\n";
-            p = new CommandParameters();
+            cmds = new CommandParameters();
             string[] cmdParameters;
             string[]  pSplitter;
             string s;
@@ -510,17 +510,17 @@ namespace ValroDex
                                 string sCmd = s.Trim().ToUpper();
                                 if (sCmd == "UNZIP")
                                 {
-                                    p.Command = CommandParameters.Commands.UNZIP;
+                                    cmds.Command = CommandParameters.Commands.UNZIP;
                                     TraceLog("cmds.Command = UNZIP");
                                 }
                                 else if (sCmd == "EXCEL")
                                 {
-                                    p.Command = CommandParameters.Commands.EXCEL;
+                                    cmds.Command = CommandParameters.Commands.EXCEL;
                                     TraceLog("cmds.Command = EXCEL");
                                 }
                                 else
                                 {
-                                    p.ErrorMessage = p.ErrorMessage + "-cmd: Invalid command given. Should be UNZIP or EXCEL" + nl;
+                                    cmds.ErrorMessage = cmds.ErrorMessage + "-cmd: Invalid command given. Should be UNZIP or EXCEL" + nl;
                                 }
                             }
                             // --file
@@ -530,19 +530,19 @@ namespace ValroDex
                                 // keeping the original case of the path. All double quotes are
                                 // removed from the value.
                                 s = cmdParameters[i].Substring(5).Replace("\"", "");
-                                p.FileName = s.Trim();
-                                TraceLog("cmd.FileName = " + p.FileName);
-                                if (p.FileName.Trim() == "")
+                                cmds.FileName = s.Trim();
+                                TraceLog("cmd.FileName = " + cmds.FileName);
+                                if (cmds.FileName.Trim() == "")
                                 {
-                                    p.ErrorMessage = p.ErrorMessage + "-file (Filename) value cannot be empty" + nl;
+                                    cmds.ErrorMessage = cmds.ErrorMessage + "-file (Filename) value cannot be empty" + nl;
                                 }
                             }
                             // --UZFN
                             if (cmdParameters[i].ToUpper().StartsWith("UZFN="))
                             {
                                 s = cmdParameters[i].Substring(5).Replace("\"", "");
-                                p.UnzippedFileName = s.Trim();
-                                TraceLog("cmd.UnzippedFileName = " + p.UnzippedFileName);
+                                cmds.UnzippedFileName = s.Trim();
+                                TraceLog("cmd.UnzippedFileName = " + cmds.UnzippedFileName);
                             }
                             // --DELZIPFILE=
                             if (cmdParameters[i].ToUpper().StartsWith("DELZIPFILE="))
@@ -551,15 +551,15 @@ namespace ValroDex
                                 s = cmdParameters[i].ToUpper().Replace("DELZIPFILE=", "").Replace("\"", "");
                                 if (s.Trim().ToUpper() == "TRUE")
                                 {
-                                    p.DeleteZipFile = true;
+                                    cmds.DeleteZipFile = true;
                                 }
 
                                 if (s.Trim().ToUpper() == "FALSE")
                                 {
-                                    p.DeleteZipFile = false;
+                                    cmds.DeleteZipFile = false;
                                 }
 
-                                TraceLog("cmd.DeleteZipFile = " + Conversions.ToString(p.DeleteZipFile));
+                                TraceLog("cmd.DeleteZipFile = " + Conversions.ToString(cmds.DeleteZipFile));
                             }
 
                             // --DestFolder
@@ -568,15 +568,15 @@ namespace ValroDex
                                 // The number 11 is the length of "DESTFOLDER=", and 10 below is
                                 // the length of "SHEETNAME=".
                                 s = cmdParameters[i].Substring(11).Replace("\"", "");
-                                p.DestinationFolder = s.Trim();
-                                TraceLog("cmd.DestinationFolder = " + p.DestinationFolder);
+                                cmds.DestinationFolder = s.Trim();
+                                TraceLog("cmd.DestinationFolder = " + cmds.DestinationFolder);
                             }
                             // --SheetName
                             if (cmdParameters[i].ToUpper().StartsWith("SHEETNAME="))
                             {
                                 s = cmdParameters[i].Substring(10).Replace("\"", "");
-                                p.SheetName = s.Trim();
-                                TraceLog("cmd.SheetName = " + p.SheetName);
+                                cmds.SheetName = s.Trim();
+                                TraceLog("cmd.SheetName = " + cmds.SheetName);
                             }
                             // --RemoveLines
                             if (cmdParameters[i].ToUpper().StartsWith("REMOVELINES="))
@@ -585,8 +585,8 @@ namespace ValroDex
                                 // A non-numeric value is dropped silently and the count stays 0.
                                 if (Information.IsNumeric(s))
                                 {
-                                    p.RemoveFirstXLines = Conversions.ToInteger(s);
-                                    TraceLog("cmd.RemoveFirstXLines = " + Conversions.ToString(p.RemoveFirstXLines));
+                                    cmds.RemoveFirstXLines = Conversions.ToInteger(s);
+                                    TraceLog("cmd.RemoveFirstXLines = " + Conversions.ToString(cmds.RemoveFirstXLines));
                                 }
                             }
                         }
@@ -599,7 +599,7 @@ namespace ValroDex
                 TraceLog("EXCEPTION IN Parse: " + ex.Message);
             }
 
-            return p;
+            return cmds;
         }
 
 
