@@ -76,7 +76,7 @@ namespace CREvalLoader
         private static string ParseException(Exception Ex)
         {
             string ExceptionMessage = "";
-            var LCL = Constants.vbCrLf;
+            var newline = Constants.vbCrLf;
 
             if (Ex != null)
             {
@@ -89,12 +89,12 @@ namespace CREvalLoader
                 {
                     // For example, "Load failed" with inner "Timeout" gives "Load failed", CRLF, "
                     // [Timeout]", then two CRLFs and the stack trace.
-                    ExceptionMessage = ExceptionMessage + LCL + " [" + Ex.InnerException.Message + "]";
+                    ExceptionMessage = ExceptionMessage + newline + " [" + Ex.InnerException.Message + "]";
                 }
 
                 if (Ex.StackTrace != null)
                 {
-                    ExceptionMessage = ExceptionMessage + LCL + LCL + Ex.StackTrace;
+                    ExceptionMessage = ExceptionMessage + newline + newline + Ex.StackTrace;
                 }
             }
 
