@@ -382,7 +382,7 @@ Partial Public Class ForecastGenerator
                 For Each dg In Columns
                     Col = CStr(dg)
                     I += 1
-                    ReturnedDBTypes.Add("E" & CStr(Col))
+                    ReturnedDBTypes.Add("E" & Col)
                 Next
 
                 ' ADD THE HORIZON OTHERS
@@ -392,7 +392,7 @@ Partial Public Class ForecastGenerator
                 For Each dg In Columns
                     Col = CStr(dg)
 
-                    ReturnedDBTypes.Add("E" & CStr(Col))
+                    ReturnedDBTypes.Add("E" & Col)
                 Next
 
             End If
@@ -445,7 +445,7 @@ Partial Public Class ForecastGenerator
                 For Each fs In ac
                     FoundIt = False
                     For Each Col In Columns
-                        If fs.SimpleColumnName.ToUpper = CStr(Col).ToUpper Then
+                        If fs.SimpleColumnName.ToUpper = Col.ToUpper Then
                             FoundIt = True
                             Exit For
                         End If
