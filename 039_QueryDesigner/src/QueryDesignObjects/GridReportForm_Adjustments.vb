@@ -26,7 +26,7 @@ Partial Public Class GridReportForm
         Dim allFilters As String = ""
         Dim fVal As String = ""
         Dim rowHandle As Integer
-        Dim onetwo As Boolean = True
+        Dim IsFirstField As Boolean = True
         Dim addedVal As String = ""
         Dim fldVal As String = ""
         Dim firstScenarioFieldIndex As Integer
@@ -41,8 +41,8 @@ Partial Public Class GridReportForm
                 ' writes all go to the focused row.
                 rowHandle = GridView1.GetRowHandle(GridView1.GetFocusedDataSourceRowIndex)
                 For Each nFieldInGrid In m_ForecastDefinition.GroupFields
-                    If onetwo Then
-                        onetwo = False
+                    If IsFirstField Then
+                        IsFirstField = False
                         addedVal = ""
                     Else
                         addedVal = ", "
@@ -347,7 +347,7 @@ Partial Public Class GridReportForm
         Dim allFilters As String = ""
         Dim fVal As String = ""
         Dim rowHandle As Integer
-        Dim onetwo As Boolean = True
+        Dim IsFirstField As Boolean = True
         Dim addedVal As String = ""
         Dim fldVal As String = ""
         Dim firstScenarioFieldIndex As Integer
@@ -357,8 +357,8 @@ Partial Public Class GridReportForm
                 fName = col.FieldName
                 rowHandle = GridView1.GetRowHandle(GridView1.GetFocusedDataSourceRowIndex)
                 For Each Field In m_ForecastDefinition.GroupFields
-                    If onetwo Then
-                        onetwo = False
+                    If IsFirstField Then
+                        IsFirstField = False
                         addedVal = ""
                     Else
                         addedVal = ", "

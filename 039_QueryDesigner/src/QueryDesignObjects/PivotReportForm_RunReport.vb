@@ -173,8 +173,8 @@ Namespace QueryDesignObjects
 
             Dim resultsRow As Integer = 0
             Dim SaveQT As QueryExecutionTypes = QueryExecutionTypes.EnterpriseWithCache
-            Dim naamt As NoteAndAskMaxTimeout = Nothing
-            Dim tothang As Integer = 180
+            Dim MaxTimeOutDialog As NoteAndAskMaxTimeout = Nothing
+            Dim theTimeOut As Integer = 180
             Dim msg As String = ""
 
             Try
@@ -347,20 +347,20 @@ Namespace QueryDesignObjects
                         ' file exists.
                         If (SaveQT = QueryExecutionTypes.EnterpriseLocal) Or (SaveQT = QueryExecutionTypes.EnterpriseViaWebService) Then
                             Try
-                                tothang = NorteVo.Globals.GetWebServiceRunQueryTimeoutSeconds()
+                                theTimeOut = NorteVo.Globals.GetWebServiceRunQueryTimeoutSeconds()
                                 If Not Globals.DontAskTimeoutFileExists() Then
-                                    naamt = New NoteAndAskMaxTimeout
-                                    naamt.ShowDialog()
+                                    MaxTimeOutDialog = New NoteAndAskMaxTimeout
+                                    MaxTimeOutDialog.ShowDialog()
                                     System.Windows.Forms.Application.DoEvents()
                                     ' Exit Function returns the implicit RunReport value, which is
                                     ' never assigned, so cancelling the timeout dialog returns
                                     ' False even though RunOk is already True.
-                                    If naamt.Status = False Then
+                                    If MaxTimeOutDialog.Status = False Then
                                         m_StopWatch.Stop()
                                         Exit Function
                                     End If
-                                    tothang = naamt.Timeout
-                                    naamt = Nothing
+                                    theTimeOut = MaxTimeOutDialog.Timeout
+                                    MaxTimeOutDialog = Nothing
                                 End If
                                 Cursor = Cursors.WaitCursor
                                 grd.Cursor = Cursors.WaitCursor
@@ -371,9 +371,9 @@ Namespace QueryDesignObjects
                                 ' grid is rebound to whatever DatasetResults already holds.
                                 Select Case m_Report.ReportType
                                     Case BlueSkyOlapReportTypes.User
-                                        m_Report.ExecuteEnterpriseAsLocalDataSet(m_CurUserName, m_Report.CurrentUserId, tothang)
+                                        m_Report.ExecuteEnterpriseAsLocalDataSet(m_CurUserName, m_Report.CurrentUserId, theTimeOut)
                                     Case BlueSkyOlapReportTypes.Group
-                                        m_Report.ExecuteEnterpriseAsLocalDataSet(m_CurUserName, m_Report.OwnerId, tothang)
+                                        m_Report.ExecuteEnterpriseAsLocalDataSet(m_CurUserName, m_Report.OwnerId, theTimeOut)
                                 End Select
                                 ShowLoadingPanel("Loading...")
                                 UpdateStatusWithDoEvents("Loading Workbook Data...", False)
