@@ -751,7 +751,7 @@ Partial Public Class GridReportForm
                                 ' For a repeated field name, the column stays visible if either
                                 ' occurrence shows it, so a hidden duplicate cannot hide a column
                                 ' an earlier one showed.
-                                If col1.Visible Or fk.IsVisible Then fk.IsVisible = True ' Columns with non visible fields are not shoing up. Issue ticket Bug 69146
+                                If col1.Visible Or fk.IsVisible Then fk.IsVisible = True ' Columns with non visible fields are not shoing up.
                             Else
                                 fields.Add(fk.FieldName, fk.FieldName)
                             End If
