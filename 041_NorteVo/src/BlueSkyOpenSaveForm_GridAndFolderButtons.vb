@@ -197,7 +197,7 @@ Partial Public Class BlueSkyOpenSaveForm
 
             If ENFN.Status Then
 
-                FolderName = CStr(ENFN.SelectedFolderName)
+                FolderName = ENFN.SelectedFolderName
                 If FolderName Is Nothing Then FolderName = ""
                 If FolderName.Trim = "" Then
                     Globals.bsMessageBox("Invalid folder name", bsMsgBox.Buttons.OkOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
