@@ -28,7 +28,7 @@ Partial Public Class PerformanceBookDesigner
         Dim FullFileName As String = ""
         Dim CurrentFolderPath As String = ""
         Dim TypeList As String = ""
-        Dim PBades As String = ""
+        Dim relativeReportPath As String = ""
         Dim CurReportId As Integer
         Dim FileName As String
         Dim xCreateReport As NorteVo.Parsers.CreatePerformanceBookReportRecord
@@ -83,15 +83,15 @@ Partial Public Class PerformanceBookDesigner
                 ' The home prefix is stripped without regard to case because both sides are
                 ' upper-cased, so the stored path ends up all upper case. Replace drops every
                 ' occurrence of the home path, not only a leading one.
-                PBades = CurrentFolderPath.ToUpper().Replace(xPBHome.ToUpper(), "")
+                relativeReportPath = CurrentFolderPath.ToUpper().Replace(xPBHome.ToUpper(), "")
                 ' Prefixing ".." makes the path relative to the book home. Example:
                 ' "C:\Books\Home\Reports\A.xml" with home "C:\Books\Home" becomes
                 ' "..\REPORTS\A.XML".
-                PBades = ".." + PBades
+                relativeReportPath = ".." + relativeReportPath
 
                 ' The creation date is sent as a short date string, so its format follows the
                 ' local culture.
-                xInfoObjects = ws.CreatePerformanceBookReportRecord(xReportName, xDescription, CurrentFolderPath, PBades, m_CurUserId, Now.Date.ToShortDateString, NorteVo.Globals.GenCert("CreatePerformanceBookReportRecord"))
+                xInfoObjects = ws.CreatePerformanceBookReportRecord(xReportName, xDescription, CurrentFolderPath, relativeReportPath, m_CurUserId, Now.Date.ToShortDateString, NorteVo.Globals.GenCert("CreatePerformanceBookReportRecord"))
                 xCreateReport = New NorteVo.Parsers.CreatePerformanceBookReportRecord(xInfoObjects, m_AppSeparator)
 
                 ' Any result other than success is shown to the user, and no tab entry is added.
@@ -115,7 +115,7 @@ Partial Public Class PerformanceBookDesigner
                     tabRpt = New PBLib.ELDENIA.PerformanceBooks.TabNavigation.report()
                     tabRpt.name = xReportName
                     tabRpt.id = xCreateReport.ReportId.ToString
-                    tabRpt.url = PBades
+                    tabRpt.url = relativeReportPath
                     ' Add returns the position of the entry within the tab's report list. That
                     ' position becomes the current tab-report index.
                     bookRptIndex = CurTab.reports.Add(tabRpt)
@@ -148,7 +148,7 @@ Partial Public Class PerformanceBookDesigner
         Dim FullFileName As String = ""
         Dim CurrentFolderPath As String = ""
         Dim TypeList As String = ""
-        Dim PBades As String = ""
+        Dim relativeReportPath As String = ""
 
         Dim CurTabName As String
         Dim ObjId As NorteVo.Parsers.GetObjectIdFromPath
@@ -190,8 +190,8 @@ Partial Public Class PerformanceBookDesigner
 
                 ' Same derivation as for a new report: upper-case the path, drop the home path,
                 ' then prefix "..".
-                PBades = FullFileName.ToUpper().Replace(xPBHome.ToUpper(), "")              'remove folder up to that starting with repdev
-                PBades = ".." + PBades
+                relativeReportPath = FullFileName.ToUpper().Replace(xPBHome.ToUpper(), "")              'remove folder up to that starting with repdev
+                relativeReportPath = ".." + relativeReportPath
 
                 CurTabName = GetSelectedTabName()
                 Dim CurTab As PBLib.ELDENIA.PerformanceBooks.TabNavigation.tab = m_Tabs.Document.tabCollection.GetTabByName(CurTabName)
@@ -200,7 +200,7 @@ Partial Public Class PerformanceBookDesigner
                 ' m_Reports before this point.
                 TabRpt.name = m_Reports.Document.name
                 TabRpt.id = m_Reports.Document.id()
-                TabRpt.url = PBades
+                TabRpt.url = relativeReportPath
                 Dim BookRptIndex As Integer = CurTab.reports.Add(TabRpt)
                 ' The report list is hidden once the import finishes.
                 lstReports.Visible = False

@@ -390,34 +390,34 @@ Partial Public Class PerformanceBookDesigner
     End Sub
     Private Sub mnuMoveTabLeft_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMoveTabLeft.Click
         If Not Me.m_RightClickedTabPage Is Nothing Then
-            Dim M_TB_CTRL_ORIG As DevExpress.XtraTab.XtraTabControl = Me.m_RightClickedTabPage.TabControl
-            Dim M_TP_RXED_ORIG As DevExpress.XtraTab.XtraTabPage = Me.m_RightClickedTabPage
+            Dim clickedTabControl As DevExpress.XtraTab.XtraTabControl = Me.m_RightClickedTabPage.TabControl
+            Dim clickedTabPage As DevExpress.XtraTab.XtraTabPage = Me.m_RightClickedTabPage
 
-            If Not M_TB_CTRL_ORIG Is Nothing Then
+            If Not clickedTabControl Is Nothing Then
                 ' The first page cannot move further left.
-                If M_TB_CTRL_ORIG.TabPages.IndexOf(M_TP_RXED_ORIG) > 0 Then
+                If clickedTabControl.TabPages.IndexOf(clickedTabPage) > 0 Then
                     ' Tabs are keyed by their text in tabCollection, so the model is moved by name
                     ' and tab names must be unique within the book.
-                    Me.m_Tabs.Document.tabCollection.MoveUp(M_TP_RXED_ORIG.Text)
-                    M_TB_CTRL_ORIG.TabPages.Move(M_TB_CTRL_ORIG.TabPages.IndexOf(M_TP_RXED_ORIG) - 1, M_TP_RXED_ORIG)
+                    Me.m_Tabs.Document.tabCollection.MoveUp(clickedTabPage.Text)
+                    clickedTabControl.TabPages.Move(clickedTabControl.TabPages.IndexOf(clickedTabPage) - 1, clickedTabPage)
                 End If
             End If
         End If
     End Sub
     Private Sub mnuMoveTabRight_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMoveTabRight.Click
         If Not Me.m_RightClickedTabPage Is Nothing Then
-            Dim M_TB_CTRL_ORIG As DevExpress.XtraTab.XtraTabControl = Me.m_RightClickedTabPage.TabControl
-            Dim M_TP_RXED_ORIG As DevExpress.XtraTab.XtraTabPage = Me.m_RightClickedTabPage
-            Dim M_TP_RXED_DEST As DevExpress.XtraTab.XtraTabPage
+            Dim clickedTabControl As DevExpress.XtraTab.XtraTabControl = Me.m_RightClickedTabPage.TabControl
+            Dim clickedTabPage As DevExpress.XtraTab.XtraTabPage = Me.m_RightClickedTabPage
+            Dim nextTabPage As DevExpress.XtraTab.XtraTabPage
 
-            If Not M_TB_CTRL_ORIG Is Nothing Then
+            If Not clickedTabControl Is Nothing Then
                 ' The last page cannot move further right.
-                If M_TB_CTRL_ORIG.TabPages.IndexOf(M_TP_RXED_ORIG) < (M_TB_CTRL_ORIG.TabPages.Count - 1) Then
-                    M_TP_RXED_DEST = M_TB_CTRL_ORIG.TabPages(M_TB_CTRL_ORIG.TabPages.IndexOf(M_TP_RXED_ORIG) + 1)
-                    Me.m_Tabs.Document.tabCollection.MoveDown(M_TP_RXED_ORIG.Text)
+                If clickedTabControl.TabPages.IndexOf(clickedTabPage) < (clickedTabControl.TabPages.Count - 1) Then
+                    nextTabPage = clickedTabControl.TabPages(clickedTabControl.TabPages.IndexOf(clickedTabPage) + 1)
+                    Me.m_Tabs.Document.tabCollection.MoveDown(clickedTabPage.Text)
                     ' This moves the following page one slot left, which swaps it with the clicked
                     ' page. For pages A,B,C with A clicked, B moves from 1 to 0, giving B,A,C.
-                    M_TB_CTRL_ORIG.TabPages.Move(M_TB_CTRL_ORIG.TabPages.IndexOf(M_TP_RXED_DEST) - 1, M_TP_RXED_DEST)
+                    clickedTabControl.TabPages.Move(clickedTabControl.TabPages.IndexOf(nextTabPage) - 1, nextTabPage)
                 End If
             End If
         End If
@@ -431,11 +431,11 @@ Partial Public Class PerformanceBookDesigner
 
             objForm.ShowDialog()
             If objForm.Status = True Then
-                Dim M_TB_CTRL_ORIG As DevExpress.XtraTab.XtraTabControl = Me.m_RightClickedTabPage.TabControl
+                Dim clickedTabControl As DevExpress.XtraTab.XtraTabControl = Me.m_RightClickedTabPage.TabControl
                 ' The model is renamed first, while the page still carries the old text that
                 ' serves as its key.
                 Me.m_Tabs.Document.tabCollection.Rename(Me.m_RightClickedTabPage.Text, objForm.NewName)
-                M_TB_CTRL_ORIG.TabPages(M_TB_CTRL_ORIG.TabPages.IndexOf(Me.m_RightClickedTabPage)).Text = objForm.NewName
+                clickedTabControl.TabPages(clickedTabControl.TabPages.IndexOf(Me.m_RightClickedTabPage)).Text = objForm.NewName
             End If
 
         End If
