@@ -384,7 +384,7 @@ Partial Public Class WorldQueryBuilder
         'AND POPULATES THE DOCUMENT DIRECTORY TREE
 
         Dim bsdForWorlds As BlueSkyDirectory
-        Dim dirtreResponse As GetDirectoryTree = Nothing
+        Dim dirTreeResponse As GetDirectoryTree = Nothing
         Dim strTree As String
         Dim bd As BlueSkyDirectoryNode
         Dim strSelectedWorldPath As String = ""
@@ -397,11 +397,11 @@ Partial Public Class WorldQueryBuilder
                 ' The directory reply is parsed with m_AppSeparator and deserialised with
                 ' m_UseCompression. Both must match the server's settings.
                 strTree = ws.GetDirectoryTree("World", False, GenCert("GetDirectoryTree"))
-                dirtreResponse = New GetDirectoryTree(strTree, m_AppSeparator)
+                dirTreeResponse = New GetDirectoryTree(strTree, m_AppSeparator)
 
-                If dirtreResponse.ReturnType = ReturnTypes.C_OBJECT_SUCCESS Then
+                If dirTreeResponse.ReturnType = ReturnTypes.C_OBJECT_SUCCESS Then
                     bsdForWorlds = New BlueSkyDirectory
-                    bd = bsdForWorlds.DeserializeFromXMLText(dirtreResponse.XMLString, m_UseCompression)
+                    bd = bsdForWorlds.DeserializeFromXMLText(dirTreeResponse.XMLString, m_UseCompression)
 
 
                     bsdForWorlds.LoadTreeFromBSN(WorldsDirTree, bd, False, "World")
@@ -646,7 +646,6 @@ Partial Public Class WorldQueryBuilder
 
         Dim strResponse As String = ""
         Dim strXMLText As String = ""
-        Dim rc_WID As String = ""
         Dim NewWorldID As Integer = -1
         Dim dwn As GetWorld
         Dim strCompressedXML As String = ""
@@ -743,14 +742,14 @@ Partial Public Class WorldQueryBuilder
 
         'TO MAKE SURE WORLD ID IS CORRECT
         Try
-            Dim rc_GWI As GetObjectIdFromPath
-            Dim idfrpath As String
+            Dim worldIdResult As GetObjectIdFromPath
+            Dim worldIdResponse As String
 
-            idfrpath = ws.GetWorldIdFromPath(WorldPath, GenCert("GetWorldIdFromPath"))
-            rc_GWI = New GetObjectIdFromPath(idfrpath, m_AppSeparator)
+            worldIdResponse = ws.GetWorldIdFromPath(WorldPath, GenCert("GetWorldIdFromPath"))
+            worldIdResult = New GetObjectIdFromPath(worldIdResponse, m_AppSeparator)
 
-            If rc_GWI.ReturnType = ReturnTypes.C_OBJECT_SUCCESS Then
-                NewWorldID = rc_GWI.ID
+            If worldIdResult.ReturnType = ReturnTypes.C_OBJECT_SUCCESS Then
+                NewWorldID = worldIdResult.ID
 
 
                 If NewWorldID <> xDoc.Id Then

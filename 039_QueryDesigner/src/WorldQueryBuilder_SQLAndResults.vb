@@ -239,17 +239,17 @@ Partial Public Class WorldQueryBuilder
 
         Dim pvDialog As BSParametersMgmtForm
 
-        Dim qot As NoteAndAskMaxTimeout = Nothing
+        Dim timeoutDialog As NoteAndAskMaxTimeout = Nothing
         ' A timeout of 60 seconds is replaced by the dialog's value. If the don't-ask file exists,
         ' 120 seconds is used without asking. Closing the dialog with Status False cancels the
         ' run.
         Dim iTimeout As Integer = 60
         If Globals.DontAskTimeoutFileExists = False Then
-            qot = New NoteAndAskMaxTimeout
-            qot.ShowDialog()
-            If qot.Status = False Then Return
-            iTimeout = qot.Timeout
-            qot = Nothing
+            timeoutDialog = New NoteAndAskMaxTimeout
+            timeoutDialog.ShowDialog()
+            If timeoutDialog.Status = False Then Return
+            iTimeout = timeoutDialog.Timeout
+            timeoutDialog = Nothing
         Else
             iTimeout = 120
         End If

@@ -44,7 +44,7 @@ Partial Public Class WorldQueryBuilder
         Dim arrRemove As New ArrayList()
 
         Dim oc As QuickQueryConditionObject
-        Dim ocft As QuickQueryConditionObject.FieldTypes
+        Dim fieldType As QuickQueryConditionObject.FieldTypes
         Dim blnFound As Boolean
         Dim aNode As TreeListNode
         Dim aNodes As ArrayList = GetSelectedEasyConditionTreeNodes()
@@ -99,41 +99,41 @@ Partial Public Class WorldQueryBuilder
                         ' Compute Field Type
                         Select Case aNode.StateImageIndex
                             Case 9
-                                ocft = QuickQueryConditionObject.FieldTypes.NumericValue
+                                fieldType = QuickQueryConditionObject.FieldTypes.NumericValue
 
                             Case 10
-                                ocft = QuickQueryConditionObject.FieldTypes.StringValue
+                                fieldType = QuickQueryConditionObject.FieldTypes.StringValue
 
                             Case 11
-                                ocft = QuickQueryConditionObject.FieldTypes.DateTimeValue
+                                fieldType = QuickQueryConditionObject.FieldTypes.DateTimeValue
 
                             Case 12
-                                ocft = QuickQueryConditionObject.FieldTypes.StringValue
+                                fieldType = QuickQueryConditionObject.FieldTypes.StringValue
 
                             Case 13
-                                ocft = QuickQueryConditionObject.FieldTypes.StringValue
+                                fieldType = QuickQueryConditionObject.FieldTypes.StringValue
 
                             Case 14
-                                ocft = QuickQueryConditionObject.FieldTypes.NumericValue
+                                fieldType = QuickQueryConditionObject.FieldTypes.NumericValue
 
                             Case 15
-                                ocft = QuickQueryConditionObject.FieldTypes.StringValue
+                                fieldType = QuickQueryConditionObject.FieldTypes.StringValue
 
                             Case 16
-                                ocft = QuickQueryConditionObject.FieldTypes.StringValue
+                                fieldType = QuickQueryConditionObject.FieldTypes.StringValue
 
                             Case 17
-                                ocft = QuickQueryConditionObject.FieldTypes.StringValue
+                                fieldType = QuickQueryConditionObject.FieldTypes.StringValue
 
                             Case Else
-                                ocft = QuickQueryConditionObject.FieldTypes.StringValue
+                                fieldType = QuickQueryConditionObject.FieldTypes.StringValue
                         End Select
 
                         ' Column 0 of the node is the editor's caption. The node Tag becomes
                         ' FieldTag, which is the key the matching loops above compare.
                         oc = New QuickQueryConditionObject(CStr(aNode(0)), _
                                                            CStr(aNode.Tag), _
-                                                           ocft, _
+                                                           fieldType, _
                                                            Me.xDoc, _
                                                            Me.m_WebServiceDescriptor)
 

@@ -271,8 +271,8 @@ Partial Public Class WorldQueryBuilder
    End Sub
 
    Private Sub lstCalculatedColumns_ItemCheck(ByVal sender As Object, ByVal e As DevExpress.XtraEditors.Controls.ItemCheckEventArgs) Handles lstCalculatedColumns.ItemCheck
-      Dim ChgeDef As String = lstCalculatedColumns.SelectedItem.Value
-      Dim xCalcField As FileStructure = xQuery.Calculations.GetByActualColumnName(ChgeDef)
+      Dim calcColumnName As String = lstCalculatedColumns.SelectedItem.Value
+      Dim xCalcField As FileStructure = xQuery.Calculations.GetByActualColumnName(calcColumnName)
       If e.state = CheckState.Checked Then
          xCalcField.SelectedForQuery = True
       Else
@@ -323,7 +323,6 @@ Partial Public Class WorldQueryBuilder
    End Sub
 
    Private Sub btnSaveConditionAs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSaveConditionAs.Click
-      Dim ChgDef As Boolean = False
       Dim NewCondName As String
       Dim xOrigConditions As Documents.Conditions
       Dim xNewConditions As Documents.Conditions
