@@ -4,7 +4,7 @@ Imports CRAdmin.CRAdmin
 Imports CRServerInit.CR
 
 ''' <summary>
-''' The requests that 022's VISServer sends and CRServer.2's dispatch names with no handler written: the web-service URL,
+''' The requests that 022's VISServer sends and the dispatch in CRServer_Dispatch names with no handler written: the web-service URL,
 ''' the scheduled OLAP and startup paths, a file's last write date, the job queue, running a program, the alert settings,
 ''' reading and writing a text file and removing a report cache folder. Each answers PROCESS&lt;name&gt; with a
 ''' CRSimpleMessage (the job queue with its DataTable), as VISServer reads it back.
@@ -12,7 +12,7 @@ Imports CRServerInit.CR
 Partial Public Class CRServer
     Inherits SmartConnection
 
-    ''' <summary>The severities CRServer.7 passes as CRServer_SendError's error code.</summary>
+    ''' <summary>The severities CRServer_JobCompileAndReset passes as CRServer_SendError's error code.</summary>
     Private Enum ErrorSeverity As Short
         Normal = 0
     End Enum
