@@ -1,9 +1,10 @@
 ' Stand-in for the LanreVex web service (SOAP, namespace http://tempuri.org/), written from the LanreVexWebServices
 ' proxy's signatures and from how its callers read the replies: "[OK]<sep>field<sep>..." or "[ERROR]<sep>message"
 ' strings (the separator comes from Ping), and DataSets holding one table named as the callers test it.
-' This file: connection, sign-on, users and roles, and the alert consoles' methods. The others: .2 the explorer, .3
-' worlds, queries and query groups, .4 datasets, application documents, editors and performance books, .5 profiles,
-' roles and access rights, .6 shares, alerts, mail and statistics, .7 the ZENTAVIO methods (the CR job server).
+' This file: connection, sign-on, users and roles, and the alert consoles' methods. The others: _Explorer the explorer,
+' _WorldsAndQueries worlds, queries and query groups, _DocumentsAndBooks datasets, application documents, editors and
+' performance books, _Security profiles, roles and access rights, _SharesAndAlerts shares, alerts, mail and statistics,
+' _JobServer the ZENTAVIO methods (the CR job server), _QueryDesignerWork the methods whose work is 039's own code.
 ' Every method takes the caller's per-call token "cert"; the stand-in does not read it.
 Imports System.Web.Services
 
