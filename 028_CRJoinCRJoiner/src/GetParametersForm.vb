@@ -413,7 +413,7 @@ Public Class GetParametersForm
         CleanupAndExit()
     End Sub
 
-    ' add for Bug#2860  - retrieve job parameters exist in .ini file setup from sender to server
+    ' retrieve job parameters exist in .ini file setup from sender to server
     ' 1/11/2006
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         ' Disable first so the request goes out once; the modal ShowDialog below runs its own

@@ -197,7 +197,7 @@ Partial Public Class ForecastGenerator
 
             ' With one group field the loop leaves CommaStr empty. It is set to a comma so
             ' HistoryYear and the bucket columns after it are separated.
-            If Def.GroupFields.Count = 1 Then        ' bug 235: more commas needed when fewer than 2 GroupFields
+            If Def.GroupFields.Count = 1 Then        ' more commas needed when fewer than 2 GroupFields
                CommaStr = ","
             End If
             If FirstPeriod = 1 Then
@@ -778,7 +778,7 @@ Partial Public Class ForecastGenerator
             Next
             ' With one group field CommaStr is still empty after the loop. It is set here so the
             ' FCST columns, RECORD_ID and MODEL_LOG each get a leading comma.
-            If Def.GroupFields.Count = 1 Then        ' bug 235: more commas needed when fewer than 2 GroupFields
+            If Def.GroupFields.Count = 1 Then        ' more commas needed when fewer than 2 GroupFields
                CommaStr = "     ,"
             End If
 

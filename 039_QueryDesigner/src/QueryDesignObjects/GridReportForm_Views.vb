@@ -278,7 +278,7 @@ Partial Public Class GridReportForm
                     ' Sticky notes stay hidden during the restore and are shown again only after
                     ' the chart options are applied.
                     HideStickyNotes()
-                    ClearErroredFunctionsList() 'Fogbugz#1002
+                    ClearErroredFunctionsList()
 
                     sw.Start()
                     ' Display options are reset first, so any option the stored layout does not

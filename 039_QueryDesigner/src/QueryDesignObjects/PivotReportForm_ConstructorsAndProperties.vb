@@ -50,7 +50,7 @@ Partial Public Class PivotReportForm
         m_ErroredFunctions = New Collections.Hashtable
         m_Report = ReportObject
 
-        'Bug 3576 - must overwrite the current owner with the currently logged in user, so when a workbook is saved
+        'Must overwrite the current owner with the currently logged in user, so when a workbook is saved
         'its always "yours"
         m_Report.CurrentUserId = CurrentUserId
         m_Report.CurrentUserName = CurrentUserName
@@ -87,7 +87,7 @@ Partial Public Class PivotReportForm
         m_ErroredFunctions = New Collections.Hashtable
         m_Report = ReportObject
 
-        'Bug 3576 - must overwrite the current owner with the currently logged in user, so when a workbook is saved
+        'Must overwrite the current owner with the currently logged in user, so when a workbook is saved
         'its always "yours"
         m_Report.CurrentUserId = -1
         m_Report.CurrentUserName = ""
