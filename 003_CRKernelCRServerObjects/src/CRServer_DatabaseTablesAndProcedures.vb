@@ -109,8 +109,8 @@ Partial Public Class CRServer
                     p = New PelreTo.PririRia.CRProcessCommand("PROCESSDUPLICATEFSMETADATA", PelreTo.PririRia.CRProcessCommand.CRCommandState.Execute)
                     NC = Nothing
                     NC = New PelreTo.PririRia.CRSimpleMessage("OK")
-                    p.ObjectToProcess = CType(NC, Object)
-                    Me.Send(CType(p, Object))
+                    p.ObjectToProcess = NC
+                    Me.Send(p)
                 Else
                     CRServer_SendError( _
                                         FileStructureMetaDataDC.CurrentErrorMsg, 0, _
@@ -159,8 +159,8 @@ Partial Public Class CRServer
                 ds = OCH.ProviderTable
                 'we then build and send back the list to the client
                 p = New PelreTo.PririRia.CRProcessCommand("PROCESSOLEDBLIST", PelreTo.PririRia.CRProcessCommand.CRCommandState.Execute)
-                p.ObjectToProcess = CType(ds, Object)
-                Me.Send(CType(p, Object))
+                p.ObjectToProcess = ds
+                Me.Send(p)
             Else
                 'there was a problem with the dsn list
                 CRServer_SendError(("(" & Str(OCH.ErrorCode) & ")" & OCH.ErrorMessage), 0, _
@@ -206,8 +206,8 @@ Partial Public Class CRServer
 
             ds = ThisDB.GetTables("*").AsDataTable
             p = New PelreTo.PririRia.CRProcessCommand("PROCESSOLEDBTABLES", PelreTo.PririRia.CRProcessCommand.CRCommandState.Execute)
-            p.ObjectToProcess = CType(ds, Object)
-            Me.Send(CType(p, Object))
+            p.ObjectToProcess = ds
+            Me.Send(p)
 
         Catch ex As Exception
             ' The DSN failed to connect, return an error and then quit.
@@ -252,8 +252,8 @@ Partial Public Class CRServer
             ds = ThisDB.GetTables("*").AsDataTable
 
             p = New PelreTo.PririRia.CRProcessCommand("PROCESSBSDBTABLES", PelreTo.PririRia.CRProcessCommand.CRCommandState.Execute)
-            p.ObjectToProcess = CType(ds, Object)
-            Me.Send(CType(p, Object))
+            p.ObjectToProcess = ds
+            Me.Send(p)
 
         Catch ex As Exception
             ' The DSN failed to connect, return an error and then quit.
@@ -293,8 +293,8 @@ Partial Public Class CRServer
             ds = ThisDB.GetTables("*").AsDataTable
 
             p = New PelreTo.PririRia.CRProcessCommand("PROCESSMYSQLTABLES", PelreTo.PririRia.CRProcessCommand.CRCommandState.Execute)
-            p.ObjectToProcess = CType(ds, Object)
-            Me.Send(CType(p, Object))
+            p.ObjectToProcess = ds
+            Me.Send(p)
 
         Catch ex As Exception
             ' The DSN failed to connect, return an error and then quit.
@@ -334,8 +334,8 @@ Partial Public Class CRServer
             ds = ThisDB.GetTables("*").AsDataTable
 
             p = New PelreTo.PririRia.CRProcessCommand("PROCESSPOSTGRESQLTABLES", PelreTo.PririRia.CRProcessCommand.CRCommandState.Execute)
-            p.ObjectToProcess = CType(ds, Object)
-            Me.Send(CType(p, Object))
+            p.ObjectToProcess = ds
+            Me.Send(p)
 
         Catch ex As Exception
             ' The DSN failed to connect, return an error and then quit.
@@ -375,8 +375,8 @@ Partial Public Class CRServer
             ds = ThisDB.GetTables("*").AsDataTable
 
             p = New PelreTo.PririRia.CRProcessCommand("PROCESSDB2TABLES", PelreTo.PririRia.CRProcessCommand.CRCommandState.Execute)
-            p.ObjectToProcess = CType(ds, Object)
-            Me.Send(CType(p, Object))
+            p.ObjectToProcess = ds
+            Me.Send(p)
 
         Catch ex As Exception
             ' The DSN failed to connect, return an error and then quit.
@@ -416,8 +416,8 @@ Partial Public Class CRServer
             ds = ThisDB.GetTables("*").AsDataTable
 
             p = New PelreTo.PririRia.CRProcessCommand("PROCESSORACLETABLES", PelreTo.PririRia.CRProcessCommand.CRCommandState.Execute)
-            p.ObjectToProcess = CType(ds, Object)
-            Me.Send(CType(p, Object))
+            p.ObjectToProcess = ds
+            Me.Send(p)
 
         Catch ex As Exception
             ' The DSN failed to connect, return an error and then quit.
@@ -461,8 +461,8 @@ Partial Public Class CRServer
             ds = ThisDB.GetTables("*").AsDataTable
 
             p = New PelreTo.PririRia.CRProcessCommand("PROCESSTERADATADBTABLES", PelreTo.PririRia.CRProcessCommand.CRCommandState.Execute)
-            p.ObjectToProcess = CType(ds, Object)
-            Me.Send(CType(p, Object))
+            p.ObjectToProcess = ds
+            Me.Send(p)
 
         Catch ex As Exception
             ' The DSN failed to connect, return an error and then quit.
@@ -511,8 +511,8 @@ Partial Public Class CRServer
             ds = ThisDB.GetProcedures("*")
 
             p = New PelreTo.PririRia.CRProcessCommand("PROCESSREQUESTTERADATAPROCEDURES", PelreTo.PririRia.CRProcessCommand.CRCommandState.Execute)
-            p.ObjectToProcess = CType(ds, Object)
-            Me.Send(CType(p, Object))
+            p.ObjectToProcess = ds
+            Me.Send(p)
 
         Catch ex As Exception
             ' The DSN failed to connect, return an error and then quit.
@@ -568,8 +568,8 @@ Partial Public Class CRServer
             ds = ThisDB.GetProcedureParameters(ProcSchema, ProcName)
 
             p = New PelreTo.PririRia.CRProcessCommand("PROCESSREQUESTTERADATAPROCEDUREPARAMS", PelreTo.PririRia.CRProcessCommand.CRCommandState.Execute)
-            p.ObjectToProcess = CType(ds, Object)
-            Me.Send(CType(p, Object))
+            p.ObjectToProcess = ds
+            Me.Send(p)
 
         Catch ex As Exception
             ' The DSN failed to connect, return an error and then quit.
@@ -628,8 +628,8 @@ Partial Public Class CRServer
             End If
 
             p = New PelreTo.PririRia.CRProcessCommand("PROCESSCREATETERADATAPROCEDURE", PelreTo.PririRia.CRProcessCommand.CRCommandState.Execute)
-            p.ObjectToProcess = CType(ds, Object)
-            Me.Send(CType(p, Object))
+            p.ObjectToProcess = ds
+            Me.Send(p)
 
         Catch ex As Exception
             ' The DSN failed to connect, return an error and then quit.
@@ -686,8 +686,8 @@ Partial Public Class CRServer
             Response = ThisDB.GetTeradataProcedureCode(ProcSchema.Trim & "." & ProcName.Trim)
 
             p = New PelreTo.PririRia.CRProcessCommand("PROCESSGETTERADATAPROCEDURECODE", PelreTo.PririRia.CRProcessCommand.CRCommandState.Execute)
-            p.ObjectToProcess = CType(Response, Object)
-            Me.Send(CType(p, Object))
+            p.ObjectToProcess = Response
+            Me.Send(p)
 
         Catch ex As Exception
             ' The DSN failed to connect, return an error and then quit.
@@ -737,8 +737,8 @@ Partial Public Class CRServer
             ds = ThisDB.GetProcedures("*")
 
             p = New PelreTo.PririRia.CRProcessCommand("PROCESSREQUESTOLEDBPROCEDURES", PelreTo.PririRia.CRProcessCommand.CRCommandState.Execute)
-            p.ObjectToProcess = CType(ds, Object)
-            Me.Send(CType(p, Object))
+            p.ObjectToProcess = ds
+            Me.Send(p)
 
         Catch ex As Exception
             ' The DSN failed to connect, return an error and then quit.
@@ -794,8 +794,8 @@ Partial Public Class CRServer
             ds = ThisDB.GetProcedureParameters(ProcSchema, ProcName)
 
             p = New PelreTo.PririRia.CRProcessCommand("PROCESSREQUESTOLEDBPROCEDUREPARAMS", PelreTo.PririRia.CRProcessCommand.CRCommandState.Execute)
-            p.ObjectToProcess = CType(ds, Object)
-            Me.Send(CType(p, Object))
+            p.ObjectToProcess = ds
+            Me.Send(p)
 
         Catch ex As Exception
             ' The DSN failed to connect, return an error and then quit.
@@ -856,8 +856,8 @@ Partial Public Class CRServer
 
 
             p = New PelreTo.PririRia.CRProcessCommand("PROCESSCREATEOLEDBPROCEDURE", PelreTo.PririRia.CRProcessCommand.CRCommandState.Execute)
-            p.ObjectToProcess = CType(ds, Object)
-            Me.Send(CType(p, Object))
+            p.ObjectToProcess = ds
+            Me.Send(p)
 
         Catch ex As Exception
             ' The DSN failed to connect, return an error and then quit.
@@ -913,8 +913,8 @@ Partial Public Class CRServer
             Response = ThisDB.GetNetezzaProcedureCode(ProcSchema.Trim, ProcName.Trim)
 
             p = New PelreTo.PririRia.CRProcessCommand("PROCESSGETNETEZZAPROCEDURECODE", PelreTo.PririRia.CRProcessCommand.CRCommandState.Execute)
-            p.ObjectToProcess = CType(Response, Object)
-            Me.Send(CType(p, Object))
+            p.ObjectToProcess = Response
+            Me.Send(p)
 
         Catch ex As Exception
             ' The DSN failed to connect, return an error and then quit.
