@@ -577,7 +577,7 @@ Partial Public Class CRServer
                 End If
 
                 jc = New CRAdmin.CRAdmin.CRJobControl(JobControlFile, timeout)
-                jc.SetFlag(1)
+                jc.SetFlag(CRAdmin.CRAdmin.CRJobControl.ControlTypes.Reset_Force)
                 'add log event
                 If LogIt = True Then
                     If IO.File.Exists(JobLogFile) Then

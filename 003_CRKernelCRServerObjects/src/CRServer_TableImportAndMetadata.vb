@@ -28,7 +28,7 @@ Partial Public Class CRServer
         Dim ImportTableMetaData As CRImportTableMetaDataList = Nothing
         fqCatalog = ""
         RetStructure = Nothing
-        Dim ok4 As Boolean
+        Dim bGood As Boolean
         Dim SplitTableName() As String
         Dim theProgressMessage As CRUpdateProgress = Nothing
         Dim Ex1 As Exception
@@ -211,8 +211,8 @@ Partial Public Class CRServer
                     'DO NOT CLOSE CONNECTION. WE CAN BE IMPORTING MULTIPLE TABLES.
                 End If
 
-                ok4 = OMetaData.SaveFileStructureMetaData(aMetaData, ImportTableMetaData.SaveToPath)
-                If Not ok4 Then
+                bGood = OMetaData.SaveFileStructureMetaData(aMetaData, ImportTableMetaData.SaveToPath)
+                If Not bGood Then
                     If Not ImportTableMetaData Is Nothing Then
                         TableSuccess = False
                         If Not ImportTableMetaData.TableList Is Nothing Then
