@@ -137,7 +137,7 @@ Public Class CRSchedulerProcess
     End Sub
 
     Public Function RunNoWait() As Boolean
-        Dim arebooted As Boolean = True
+        Dim result As Boolean = True
         Dim myProcess As Process
         Try
             myProcess = New Process
@@ -148,12 +148,12 @@ Public Class CRSchedulerProcess
             myProcess.StartInfo.UseShellExecute = True
             myProcess.Start()
         Catch e As Exception
-            arebooted = False
+            result = False
             Throw New Exception("An error occurred running " & m_Command & " " & m_CommandLineArgs, e)
         Finally
             myProcess = Nothing
         End Try
-        Return arebooted
+        Return result
     End Function
 
 End Class
