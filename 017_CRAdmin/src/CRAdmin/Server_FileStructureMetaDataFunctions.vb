@@ -21,10 +21,10 @@ Public Class Server_FileStructureMetaDataFunctions
     ''' Version property.
     ''' </summary>
     Public Sub New(ByVal AppDomain As String)
-        Dim asdf As New Server_ApplicationDomainFunctions
-        m_AppDomainStruct = asdf.GetAppDomain(AppDomain)
+        Dim appDomainFunctions As New Server_ApplicationDomainFunctions
+        m_AppDomainStruct = appDomainFunctions.GetAppDomain(AppDomain)
         m_AppDomain = AppDomain
-        asdf = Nothing
+        appDomainFunctions = Nothing
         GetVersion()
         IsLocked = False
     End Sub
