@@ -57,7 +57,7 @@ Partial Public Class CRServer
     Private ClientDOCXTemplateDirectory As String
     Private m_SAPLicense As String
     Public Sub New()
-        Dim o2 As CRServerInitFile = Nothing
+        Dim oServerInitFile As CRServerInitFile = Nothing
         Try
 
             StartupPath = AppDomain.CurrentDomain.BaseDirectory
@@ -100,17 +100,17 @@ Partial Public Class CRServer
 
             '=========================================================================
             Try
-                o2 = New CRServerInitFile
-                o2.ReadConfigfile()
-                If o2.ConfigSettings.CacheDirectory Is Nothing Then
-                    o2.ConfigSettings.CacheDirectory = o2.ConfigSettings.GetDefaultCacheDirectory
+                oServerInitFile = New CRServerInitFile
+                oServerInitFile.ReadConfigfile()
+                If oServerInitFile.ConfigSettings.CacheDirectory Is Nothing Then
+                    oServerInitFile.ConfigSettings.CacheDirectory = oServerInitFile.ConfigSettings.GetDefaultCacheDirectory
                 End If
-                CacheFilesPath = o2.ConfigSettings.CacheDirectory
+                CacheFilesPath = oServerInitFile.ConfigSettings.CacheDirectory
                 If CacheFilesPath Is Nothing Then CacheFilesPath = ""
                 If CacheFilesPath.Trim = "" Then
                     CacheFilesPath = StartupPath & "Cache\"
-                    o2.ConfigSettings.CacheDirectory = CacheFilesPath
-                    o2.WriteConfigFile()
+                    oServerInitFile.ConfigSettings.CacheDirectory = CacheFilesPath
+                    oServerInitFile.WriteConfigFile()
                 End If
                 If Directory.Exists(CacheFilesPath) = False Then
                     Try
@@ -121,25 +121,25 @@ Partial Public Class CRServer
             Catch ex As Exception
                 'Do noting
             Finally
-                If o2 IsNot Nothing Then
-                    o2.Cleanup()
+                If oServerInitFile IsNot Nothing Then
+                    oServerInitFile.Cleanup()
                 End If
-                o2 = Nothing
+                oServerInitFile = Nothing
             End Try
             '=========================================================================
 
             Try
-                o2 = New CRServerInitFile
-                o2.ReadConfigfile()
-                If o2.ConfigSettings.ScheduledOlapReportsPath Is Nothing Then
-                    o2.ConfigSettings.ScheduledOlapReportsPath = o2.ConfigSettings.GetDefaultScheduledOlapReportsDirectory
+                oServerInitFile = New CRServerInitFile
+                oServerInitFile.ReadConfigfile()
+                If oServerInitFile.ConfigSettings.ScheduledOlapReportsPath Is Nothing Then
+                    oServerInitFile.ConfigSettings.ScheduledOlapReportsPath = oServerInitFile.ConfigSettings.GetDefaultScheduledOlapReportsDirectory
                 End If
-                ScheduledOlapReportsPath = o2.ConfigSettings.ScheduledOlapReportsPath
+                ScheduledOlapReportsPath = oServerInitFile.ConfigSettings.ScheduledOlapReportsPath
                 If ScheduledOlapReportsPath Is Nothing Then ScheduledOlapReportsPath = ""
                 If ScheduledOlapReportsPath.Trim = "" Then
                     ScheduledOlapReportsPath = StartupPath & "ScheduledOlapReports\"
-                    o2.ConfigSettings.ScheduledOlapReportsPath = ScheduledOlapReportsPath
-                    o2.WriteConfigFile()
+                    oServerInitFile.ConfigSettings.ScheduledOlapReportsPath = ScheduledOlapReportsPath
+                    oServerInitFile.WriteConfigFile()
                 End If
                 SharedScheduledOlapReportsPath = ScheduledOlapReportsPath & "SharedOlapReports\"
                 If Directory.Exists(ScheduledOlapReportsPath) = False Then
@@ -157,25 +157,25 @@ Partial Public Class CRServer
             Catch ex As Exception
                 'Do noting
             Finally
-                If o2 IsNot Nothing Then
-                    o2.Cleanup()
+                If oServerInitFile IsNot Nothing Then
+                    oServerInitFile.Cleanup()
                 End If
-                o2 = Nothing
+                oServerInitFile = Nothing
             End Try
             '==========================================================================
 
             Try
-                o2 = New CRServerInitFile
-                o2.ReadConfigfile()
-                If o2.ConfigSettings.ReportCacheDirectory Is Nothing Then
-                    o2.ConfigSettings.ReportCacheDirectory = o2.ConfigSettings.GetDefaultReportCacheDirectory
+                oServerInitFile = New CRServerInitFile
+                oServerInitFile.ReadConfigfile()
+                If oServerInitFile.ConfigSettings.ReportCacheDirectory Is Nothing Then
+                    oServerInitFile.ConfigSettings.ReportCacheDirectory = oServerInitFile.ConfigSettings.GetDefaultReportCacheDirectory
                 End If
-                ReportCacheFilesPath = o2.ConfigSettings.ReportCacheDirectory
+                ReportCacheFilesPath = oServerInitFile.ConfigSettings.ReportCacheDirectory
                 If ReportCacheFilesPath Is Nothing Then ReportCacheFilesPath = ""
                 If ReportCacheFilesPath.Trim = "" Then
                     ReportCacheFilesPath = StartupPath & "ReportCache\"
-                    o2.ConfigSettings.ReportCacheDirectory = ReportCacheFilesPath
-                    o2.WriteConfigFile()
+                    oServerInitFile.ConfigSettings.ReportCacheDirectory = ReportCacheFilesPath
+                    oServerInitFile.WriteConfigFile()
                 End If
                 If Directory.Exists(ReportCacheFilesPath) = False Then
                     Try
@@ -186,10 +186,10 @@ Partial Public Class CRServer
             Catch ex As Exception
                 'Do noting
             Finally
-                If o2 IsNot Nothing Then
-                    o2.Cleanup()
+                If oServerInitFile IsNot Nothing Then
+                    oServerInitFile.Cleanup()
                 End If
-                o2 = Nothing
+                oServerInitFile = Nothing
             End Try
             Dim ExecLocations As CRAdmin.CRAdmin.JobExecutionLocationFunctions = Nothing
             Try
@@ -214,10 +214,10 @@ Partial Public Class CRServer
                 Catch
                 End Try
             End If
-            If o2 IsNot Nothing Then
-                If o2.ConfigSettings IsNot Nothing Then
-                    Me.DBBuilderLocation = o2.ConfigSettings.DBBuilderLocation
-                    Me.DBWatermarkLocation = o2.ConfigSettings.DBWatermarkLocation
+            If oServerInitFile IsNot Nothing Then
+                If oServerInitFile.ConfigSettings IsNot Nothing Then
+                    Me.DBBuilderLocation = oServerInitFile.ConfigSettings.DBBuilderLocation
+                    Me.DBWatermarkLocation = oServerInitFile.ConfigSettings.DBWatermarkLocation
                 End If
             End If
             UserRoleFunctions = New CRUsersRoles.CRAdmin.CRUserRoleFunctions(ConfFilesPath & "Users.dat", ConfFilesPath & "Roles.dat", ConfFilesPath & "UserRoles.dat")
@@ -273,9 +273,9 @@ Partial Public Class CRServer
         Catch ex As Exception
 
         Finally
-            If o2 IsNot Nothing Then
-                o2.Cleanup()
-                o2 = Nothing
+            If oServerInitFile IsNot Nothing Then
+                oServerInitFile.Cleanup()
+                oServerInitFile = Nothing
             End If
         End Try
 
