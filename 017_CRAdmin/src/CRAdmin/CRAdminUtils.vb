@@ -563,9 +563,9 @@ Public Class CRParametersCollection
     Public Function ItemData(ByVal p As CRParameter) As CRParameter
         ' If p is not in the list, IndexOf gives -1 and the indexer throws.
         Dim idx As Integer = Me.InnerList.IndexOf(p)
-        Dim job As CRParameter = CType(Me.InnerList(idx), CRParameter)
+        Dim result As CRParameter = CType(Me.InnerList(idx), CRParameter)
 
-        Return job
+        Return result
     End Function
 
     Public Function ItemData(ByVal pName As String) As CRParameter
