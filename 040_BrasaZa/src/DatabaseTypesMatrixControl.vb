@@ -306,8 +306,8 @@ Public Class DatabaseTypesMatrix
 
         'Temp Vars
         Dim TableRowName As String = ""
-        Dim TableRowUdf As String = ""
-        Dim Insp As String = ""
+        Dim TableRowType As String = ""
+        Dim ToFieldType As String = ""
         Dim Sizg As String = ""
         Dim Dec As String = ""
         Dim ErrMsg As String = ""
@@ -340,18 +340,18 @@ Public Class DatabaseTypesMatrix
                             'Does the database have the expected from field
                             If Not IsDBNull(RowData("DBTYPE")) Then
                                 'Is this row the correct from database AND from Type field
-                                TableRowUdf = CStr(RowData("DBTYPE"))
-                                TableRowUdf = nvlUpper(TableRowUdf)
-                                If TableRowUdf = FromFieldType Then
+                                TableRowType = CStr(RowData("DBTYPE"))
+                                TableRowType = nvlUpper(TableRowType)
+                                If TableRowType = FromFieldType Then
                                     'OK We Found The Row That Matches Our From Specs
                                     fDoesFromFieldTypeExistInDB = True
 
                                     'Now Set Temp Vars to Current Row Values
-                                    Insp = ""
+                                    ToFieldType = ""
                                     Sizg = ""
                                     Dec = ""
                                     If Not IsDBNull(RowData(ToDatabase)) Then
-                                        Insp = nvlUpper(CStr(RowData(ToDatabase)))
+                                        ToFieldType = nvlUpper(CStr(RowData(ToDatabase)))
                                     End If
                                     If Not IsDBNull(RowData("INCLSIZING")) Then
                                         Sizg = CStr(RowData("INCLSIZING"))
@@ -366,7 +366,7 @@ Public Class DatabaseTypesMatrix
                                     CsrmConversionInfo.FromDatabase = FromDatabase
                                     CsrmConversionInfo.FromFieldType = FromFieldType
                                     CsrmConversionInfo.ToDatabase = ToDatabase
-                                    CsrmConversionInfo.ToFieldType = Insp
+                                    CsrmConversionInfo.ToFieldType = ToFieldType
                                     CsrmConversionInfo.ToInclDecimals = Dec
                                     CsrmConversionInfo.ToInclSizing = Sizg
 
@@ -391,11 +391,11 @@ Public Class DatabaseTypesMatrix
                                 'Does the database have the expected to field
                                 If Not IsDBNull(RowData("DBTYPE")) Then
                                     'Is this row the correct to database AND to Type field
-                                    TableRowUdf = CStr(RowData("DBTYPE"))
-                                    TableRowUdf = nvlUpper(TableRowUdf)
+                                    TableRowType = CStr(RowData("DBTYPE"))
+                                    TableRowType = nvlUpper(TableRowType)
                                     ' An empty target type matches a target row whose DBTYPE
                                     ' is blank.
-                                    If TableRowUdf = CsrmConversionInfo.ToFieldType Then
+                                    If TableRowType = CsrmConversionInfo.ToFieldType Then
                                         'OK We Found The Row That Matches Our To Specs
                                         Sizg = ""
                                         Dec = ""
