@@ -210,7 +210,6 @@ Public Class CopyTable
 
     Private Sub DoCopyTable()
 
-        Dim ac As String = ""
         Dim FileStructureStr As FileStructureCollection = Nothing
         Dim ConvertedStruct As FileStructureCollection = Nothing
         Dim TableSql As String = ""
@@ -218,7 +217,6 @@ Public Class CopyTable
         Dim SelectSql As String = ""
         Dim ConversionInfo As DbFieldConversionInfo
         Dim errmsg As String = ""
-        Dim h As String = ""
         Dim HoldVal As Object
         Dim dr As DbDataReader = Nothing
         Dim Fs As FileStructure = Nothing
@@ -286,9 +284,6 @@ Public Class CopyTable
             AddLog("Source Mapping: " & m_SourceMapping)
             AddLog("Destination Mapping: " & m_DestMapping)
 
-            ac = m_SourceMapping
-            h = m_DestMapping
-
             AddLog("Reading Source Table Schema")
             FileStructureStr = m_SourceDBI.GetTableSchema(m_TableName)
 
@@ -311,7 +306,7 @@ Public Class CopyTable
                     ' The VARBINARY flag must be set before the type is replaced below, because
                     ' Datatype holds the destination type from then on.
                     If Fs.Datatype = "VARBINARY" Then Fs.ConvertFromBinary = True
-                    ConversionInfo = m_Matrix.GetConversionInfo(ac, Fs.Datatype, h)
+                    ConversionInfo = m_Matrix.GetConversionInfo(m_SourceMapping, Fs.Datatype, m_DestMapping)
                     AddLog("Conversion on Field: " & Fs.SimpleColumnName & " from " & ConversionInfo.FromFieldType & " to " & ConversionInfo.ToFieldType)
                     nvl(ConversionInfo.ToFieldType)
                     ' A blank target type in the matrix keeps the source type unchanged.
