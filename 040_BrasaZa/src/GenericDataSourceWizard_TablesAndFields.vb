@@ -565,7 +565,7 @@ Partial Public Class GenericDataSourceWizard
         Dim maxErrStr As String = ""
         Dim mpr As ParameterReplacement
         Dim sqlstmt As String = ""
-        Dim msx As Integer
+        Dim iTimeout As Integer
         Dim maxMin As NoteAndAskMaxTimeout
 
         Try
@@ -606,7 +606,7 @@ Partial Public Class GenericDataSourceWizard
 
             '**** Ask What amount of time to allow the query to run ****
             maxMin = Nothing
-            msx = 60
+            iTimeout = 60
             ' When the "don't ask" file exists, the limit is fixed at 120 and no dialog appears.
             ' Otherwise the dialog's value replaces the default of 60, and cancelling it ends the
             ' preview before any connection is made.
@@ -614,10 +614,10 @@ Partial Public Class GenericDataSourceWizard
                 maxMin = New NoteAndAskMaxTimeout
                 maxMin.ShowDialog()
                 If maxMin.Status = False Then Exit Sub
-                msx = maxMin.Timeout
+                iTimeout = maxMin.Timeout
                 maxMin = Nothing
             Else
-                msx = 120
+                iTimeout = 120
             End If
 
             '**** Create the DB instance
@@ -648,7 +648,7 @@ Partial Public Class GenericDataSourceWizard
 
             ' This runs with m_ConnectString and the chosen time limit. Failures come back through
             ' maxErrStr, and any non-blank message stops the preview before data is shown.
-            dt = dbo.RunQuery(m_ConnectString, m_ConnectionType, sqlstmt, msx, maxErrStr)
+            dt = dbo.RunQuery(m_ConnectString, m_ConnectionType, sqlstmt, iTimeout, maxErrStr)
             If maxErrStr Is Nothing Then maxErrStr = ""
             If maxErrStr.Trim <> "" Then
                 bsMessageBox(maxErrStr, , , "Error")

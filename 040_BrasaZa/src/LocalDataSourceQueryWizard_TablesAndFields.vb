@@ -624,7 +624,7 @@ Partial Public Class LocalDataSourceQueryWizard
         Dim dbo As DatabaseClasses.DBInstance = Nothing
         Dim dt As DataTable
         Dim maxErrStr As String = ""
-        Dim msx As Integer
+        Dim iTimeout As Integer
         Dim maxMin As NoteAndAskMaxTimeout
 
         Try
@@ -658,22 +658,22 @@ Partial Public Class LocalDataSourceQueryWizard
             If [cstr] <> "" Then m_ConnectString = [cstr]
 
             maxMin = Nothing
-            msx = 60
+            iTimeout = 60
             If Globals.DontAskTimeoutFileExists() = False Then
                 maxMin = New NoteAndAskMaxTimeout
                 maxMin.ShowDialog()
                 If maxMin.Status = False Then Exit Sub
-                msx = maxMin.Timeout
+                iTimeout = maxMin.Timeout
                 maxMin = Nothing
             Else
-                msx = 120
+                iTimeout = 120
             End If
 
             dbo = New DatabaseClasses.DBInstance(m_ConnectString, m_ConnectionType)
             dbo.Connect()
             CreateConnectionObject(dbo)
 
-            dt = dbo.RunQuery(m_ConnectString, m_ConnectionType, txtSQLStatement.Text, msx, maxErrStr)
+            dt = dbo.RunQuery(m_ConnectString, m_ConnectionType, txtSQLStatement.Text, iTimeout, maxErrStr)
             If maxErrStr Is Nothing Then maxErrStr = ""
             If maxErrStr.Trim <> "" Then
                 bsMessageBox(maxErrStr, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Error, "Error")
