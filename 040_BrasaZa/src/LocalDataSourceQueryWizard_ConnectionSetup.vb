@@ -661,9 +661,9 @@ Partial Public Class LocalDataSourceQueryWizard
 
         ' The saved fields are appended to slFields without clearing it first. Assigning
         ' LocalDataObject more than once therefore adds the fields again.
-        Dim xx() As String = m_LocalDataObject.GetSelectedFieldsAsStringArray()
-        If xx IsNot Nothing Then
-            slFields.Items.AddRange(xx)
+        Dim sa() As String = m_LocalDataObject.GetSelectedFieldsAsStringArray()
+        If sa IsNot Nothing Then
+            slFields.Items.AddRange(sa)
         End If
         ' Index 0 means the SQL is generated automatically. Index 1 means the SQL statement in
         ' txtSQLStatement is used as supplied.
