@@ -157,9 +157,9 @@ Public Class FavoritesFile
     Private Function Protect(ByVal InString As String, ByVal EncryptionKey As String) As String
 
         Dim crypt As New Crypto(EncryptionKey)
-        Dim us As String = crypt.EncryptString(InString)
+        Dim retVal As String = crypt.EncryptString(InString)
         crypt = Nothing
-        Return us
+        Return retVal
     End Function
 
     Private Function UnProtect(ByVal InString As String, ByVal EncryptionKey As String) As String
