@@ -118,7 +118,7 @@ Public Class CopyTablesMappings
             ' The leading empty item lets the user clear a cell back to blank.
             dbCombo.Items.Add("")
             For Each CurrentString In listStringValues
-                dbCombo.Items.Add(CType(CurrentString, String))
+                dbCombo.Items.Add(CurrentString)
             Next
             ' Marking the wheel event handled stops the combo from changing its value when the
             ' user scrolls over it.
@@ -132,7 +132,7 @@ Public Class CopyTablesMappings
             TypesCombo.Items.Clear()
             TypesCombo.Items.Add("")
             For Each CurrentString In listStringValues
-                TypesCombo.Items.Add(CType(CurrentString, String))
+                TypesCombo.Items.Add(CurrentString)
             Next
             AddHandler TypesCombo.MouseWheel, AddressOf TypesCombo_MouseWheel
         End If
@@ -146,7 +146,7 @@ Public Class CopyTablesMappings
             YNCombo = New RepositoryItemComboBox
             YNCombo.Items.Clear()
             For Each CurrentString In listStringValues
-                YNCombo.Items.Add(CType(CurrentString, String))
+                YNCombo.Items.Add(CurrentString)
             Next
             AddHandler YNCombo.MouseWheel, AddressOf YNCombo_MouseWheel
         End If
