@@ -352,10 +352,9 @@ Public Class DBTreeView
         If ServerNode Is Nothing Then
             Values = New Object() {DisplayServer, "Database Server"}
             ServerNode = DBTree.AppendNode(Values, ConnectionTypeNode)
-            ' 6 is SERVER_CT_IMAGE_INDEX.
-            ServerNode.StateImageIndex = 6
-            ServerNode.ImageIndex = 6
-            ServerNode.SelectImageIndex = 6
+            ServerNode.StateImageIndex = SERVER_CT_IMAGE_INDEX
+            ServerNode.ImageIndex = SERVER_CT_IMAGE_INDEX
+            ServerNode.SelectImageIndex = SERVER_CT_IMAGE_INDEX
         End If
 
         If Level = TreeLevels.Servers Then Return True
