@@ -309,7 +309,7 @@ Public Class GenericTableEditorConfigFunctions
     ''' an exception sets False, and the error is then shown in a message box.
     ''' </summary>
     Public Function FileExport() As Boolean
-        Dim sFileName As String
+        Dim msg As String
         Dim fileDialog As New SaveFileDialog()
         Dim Success As Boolean = True
 
@@ -328,8 +328,8 @@ Public Class GenericTableEditorConfigFunctions
 
         Catch ex As Exception
             Success = False
-            sFileName = ProcessException(ex, "FileExport")
-            bsMessageBox(sFileName, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+            msg = ProcessException(ex, "FileExport")
+            bsMessageBox(msg, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
         End Try
 
         Return Success
