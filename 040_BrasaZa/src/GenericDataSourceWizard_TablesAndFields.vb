@@ -413,7 +413,7 @@ Partial Public Class GenericDataSourceWizard
     Private Sub btnSelectFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectFile.Click
         Dim fDlg As New OpenFileDialog
         Dim fileName As String = ""
-        Dim ex As EventArgs = Nothing
+        Dim ea As EventArgs = Nothing
         Dim fltrStr As String = ""
 
         Try
