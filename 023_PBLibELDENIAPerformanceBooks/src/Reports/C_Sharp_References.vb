@@ -118,9 +118,9 @@ Namespace Reports
          item1 = Me.columnCollection.Add()
          item1.MakeSchemaCompliant()
       Else
-         Dim next_4 As producerscolumn 
-         For Each next_4 in Me.columnCollection
-           next_4.MakeSchemaCompliant()
+         Dim instance As producerscolumn 
+         For Each instance in Me.columnCollection
+           instance.MakeSchemaCompliant()
          Next
        End If
 		End Sub
@@ -136,9 +136,9 @@ Namespace Reports
       ' The field is read so a list that was never touched stays Nothing and is not created by the
       ' walk.
       If Not Me.__columnCollection Is Nothing Then
-        Dim next_5 As producerscolumn 
-        For Each next_5 in Me.__columnCollection
-          next_5.DepthFirstTraversal(Me, context)
+        Dim instance As producerscolumn 
+        For Each instance in Me.__columnCollection
+          instance.DepthFirstTraversal(Me, context)
         Next
       End If
 		End Sub
@@ -717,9 +717,9 @@ Namespace Reports
          item1 = Me.colorCollection.Add()
          item1.MakeSchemaCompliant()
       Else
-         Dim next_6 As color 
-         For Each next_6 in Me.colorCollection
-           next_6.MakeSchemaCompliant()
+         Dim instance As color 
+         For Each instance in Me.colorCollection
+           instance.MakeSchemaCompliant()
          Next
        End If
 		End Sub
@@ -733,9 +733,9 @@ Namespace Reports
       ' itself.
       RaiseEvent DepthFirstTraversalEvent(Me, parent, context)
       If Not Me.__colorCollection Is Nothing Then
-        Dim next_7 As color 
-        For Each next_7 in Me.__colorCollection
-          next_7.DepthFirstTraversal(Me, context)
+        Dim instance As color 
+        For Each instance in Me.__colorCollection
+          instance.DepthFirstTraversal(Me, context)
         Next
       End If
 		End Sub

@@ -43,9 +43,9 @@ Namespace Reports
     Public Function Remove(ByVal index As Integer) As column
         ' Item throws ArgumentOutOfRangeException for an index outside 0 to Count - 1, before
         ' anything is removed.
-        Dim command As column = Me.columnCollection.Item(index)
-        Remove = command
-        Me.columnCollection.Remove(command)
+        Dim retObj As column = Me.columnCollection.Item(index)
+        Remove = retObj
+        Me.columnCollection.Remove(retObj)
     End Function
     Public Sub Remove(ByVal obj As Object)
         ' An obj that is not a column throws InvalidCastException. A column that is not in the
@@ -94,9 +94,9 @@ Namespace Reports
             Dim temp As column = Me.columnCollection.Add()
             temp.MakeSchemaCompliant()
         Else
-            Dim command As column
-            For Each command In Me.columnCollection
-                command.MakeSchemaCompliant()
+            Dim instance As column
+            For Each instance In Me.columnCollection
+                instance.MakeSchemaCompliant()
             Next
         End If
     End Sub
@@ -157,9 +157,9 @@ End Class
         Me.strokeCollection.Clear()
     End Sub
     Public Function Remove(ByVal index As Integer) As stroke
-        Dim command As stroke = Me.strokeCollection.Item(index)
-        Remove = command
-        Me.strokeCollection.Remove(command)
+        Dim retObj As stroke = Me.strokeCollection.Item(index)
+        Remove = retObj
+        Me.strokeCollection.Remove(retObj)
     End Function
     Public Sub Remove(ByVal obj As Object)
         Me.strokeCollection.Remove(CType(obj, stroke))
@@ -226,9 +226,9 @@ End Class
             Dim temp As stroke = Me.strokeCollection.Add()
             temp.MakeSchemaCompliant()
         Else
-            Dim command As stroke
-            For Each command In Me.strokeCollection
-                command.MakeSchemaCompliant()
+            Dim instance As stroke
+            For Each instance In Me.strokeCollection
+                instance.MakeSchemaCompliant()
             Next
         End If
     End Sub
@@ -539,9 +539,9 @@ End Class
         Me.columnCollection.Clear()
     End Sub
     Public Function Remove(ByVal index As Integer) As overlayeventsproducerscolumn
-        Dim command As overlayeventsproducerscolumn = Me.columnCollection.Item(index)
-        Remove = command
-        Me.columnCollection.Remove(command)
+        Dim retObj As overlayeventsproducerscolumn = Me.columnCollection.Item(index)
+        Remove = retObj
+        Me.columnCollection.Remove(retObj)
     End Function
     Public Sub Remove(ByVal obj As Object)
         Me.columnCollection.Remove(CType(obj, overlayeventsproducerscolumn))
@@ -580,9 +580,9 @@ End Class
             Dim temp As overlayeventsproducerscolumn = Me.columnCollection.Add()
             temp.MakeSchemaCompliant()
         Else
-            Dim command As overlayeventsproducerscolumn
-            For Each command In Me.columnCollection
-                command.MakeSchemaCompliant()
+            Dim instance As overlayeventsproducerscolumn
+            For Each instance In Me.columnCollection
+                instance.MakeSchemaCompliant()
             Next
         End If
     End Sub
@@ -633,9 +633,9 @@ End Class
         Me.columnCollection.Clear()
     End Sub
     Public Function Remove(ByVal index As Integer) As overlayeventsconsumerscolumn
-        Dim command As overlayeventsconsumerscolumn = Me.columnCollection.Item(index)
-        Remove = command
-        Me.columnCollection.Remove(command)
+        Dim retObj As overlayeventsconsumerscolumn = Me.columnCollection.Item(index)
+        Remove = retObj
+        Me.columnCollection.Remove(retObj)
     End Function
     Public Sub Remove(ByVal obj As Object)
         Me.columnCollection.Remove(CType(obj, overlayeventsconsumerscolumn))
@@ -674,9 +674,9 @@ End Class
             Dim temp As overlayeventsconsumerscolumn = Me.columnCollection.Add()
             temp.MakeSchemaCompliant()
         Else
-            Dim command As overlayeventsconsumerscolumn
-            For Each command In Me.columnCollection
-                command.MakeSchemaCompliant()
+            Dim instance As overlayeventsconsumerscolumn
+            For Each instance In Me.columnCollection
+                instance.MakeSchemaCompliant()
             Next
         End If
     End Sub

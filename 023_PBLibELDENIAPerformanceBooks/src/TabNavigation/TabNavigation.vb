@@ -226,9 +226,9 @@ Namespace TabNavigation
             ' This reads the backing field, not the property, so that walking the tree never
             ' creates collections.
             If Not IsNothing(Me.__reportCollection) Then
-                Dim return_type As report
-                For Each return_type In Me.__reportCollection
-                    return_type.DepthFirstTraversal(Me, context)
+                Dim rpt As report
+                For Each rpt In Me.__reportCollection
+                    rpt.DepthFirstTraversal(Me, context)
                 Next
             End If
         End Sub
@@ -373,9 +373,9 @@ Namespace TabNavigation
         Public Sub DepthFirstTraversal(ByVal parent As Object, ByVal context As Object)
             RaiseEvent DepthFirstTraversalEvent(Me, parent, context)
             If Not IsNothing(Me.__tabCollection) Then
-                Dim obj_type As tab
-                For Each obj_type In Me.__tabCollection
-                    obj_type.DepthFirstTraversal(Me, context)
+                Dim tb As tab
+                For Each tb In Me.__tabCollection
+                    tb.DepthFirstTraversal(Me, context)
                 Next
             End If
         End Sub
