@@ -135,7 +135,7 @@ Public Class RSIProcess
     End Function
 
     Public Function RunNoWait() As Boolean
-        Dim arebooted As Boolean = True
+        Dim bRetVal As Boolean = True
         Dim myProcess As Process
         Try
             myProcess = New Process
@@ -150,12 +150,12 @@ Public Class RSIProcess
             End If
             myProcess.Start()
         Catch e As Exception
-            arebooted = False
+            bRetVal = False
             Throw New Exception("An error occurred running " & m_Command & " " & m_CommandLineArgs, e)
         Finally
             myProcess = Nothing
         End Try
-        Return arebooted
+        Return bRetVal
     End Function
 
 End Class
