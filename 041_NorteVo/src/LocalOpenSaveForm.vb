@@ -953,7 +953,7 @@ Public Class LocalOpenSaveForm
         Dim ocnSelected As BlueSkyDirectoryNode = Nothing
         Dim relativeName As String = ""
         Dim sCrLf As String = vbCrLf
-        Dim FileNameToUse As String = ""
+        Dim ext As String = ""
         Dim tn As DevExpress.XtraTreeList.Nodes.TreeListNode
 
         ' This runs first so that a typed "folder\name.xml" moves focus to that folder and leaves
@@ -982,9 +982,9 @@ Public Class LocalOpenSaveForm
             ' A missing extension gets the default. "Plan" becomes "Plan.XML". For "Plan.",
             ' GetExtension returns "", so the trailing dot is stripped first and the result is
             ' also "Plan.XML".
-            FileNameToUse = System.IO.Path.GetExtension(m_FullPath)
-            If FileNameToUse Is Nothing Then FileNameToUse = ""
-            If FileNameToUse.Trim = "" Then
+            ext = System.IO.Path.GetExtension(m_FullPath)
+            If ext Is Nothing Then ext = ""
+            If ext.Trim = "" Then
                 If m_FullPath.EndsWith(".") Then m_FullPath = m_FullPath.Substring(0, m_FullPath.Length - 1)
                 m_FullPath += m_DefaultExtension
             End If

@@ -212,11 +212,11 @@ Public Class LocalOpenSaveFormV2
         End If
     End Sub
     Private Function ResolveDirectory() As Boolean
-        Dim Bfr As BlueSkyDirectory
+        Dim bsd As BlueSkyDirectory
         Dim fname As String
         Dim TreeListNode As DevExpress.XtraTreeList.Nodes.TreeListNode
         Dim status As Boolean = True
-        Bfr = New BlueSkyDirectory
+        bsd = New BlueSkyDirectory
 
         fname = txtFileName.Text
         If InStr(fname, "\") <> 0 Then
@@ -225,7 +225,7 @@ Public Class LocalOpenSaveFormV2
             ' Text with a backslash but no ".xml" is taken as a folder only, and after a match the
             ' file name box is cleared.
             If InStr(fname, ".xml") <> 0 Then
-                Directory = Bfr.ExtractPath(fname)
+                Directory = bsd.ExtractPath(fname)
             Else
                 Directory = fname
             End If
@@ -234,7 +234,7 @@ Public Class LocalOpenSaveFormV2
             If Not Directory.StartsWith("\") Then Directory = "\" & Directory
             If Directory.EndsWith("\") Then Directory = Directory.Substring(0, Directory.Length - 1)
             If InStr(fname, ".xml") <> 0 Then
-                fn = Bfr.ExtractFileName(fname)
+                fn = bsd.ExtractFileName(fname)
             Else
                 fn = ""
             End If
@@ -252,28 +252,28 @@ Public Class LocalOpenSaveFormV2
     End Function
 
     Private Sub LoadDirTree()
-        Dim Bfr As BlueSkyDirectory
+        Dim bsd As BlueSkyDirectory
         Dim e As NorteVo.Parsers.GetDirectoryTree = Nothing
         Dim systemPath As String = ""
         Try
             systemPath = System.AppDomain.CurrentDomain.BaseDirectory
             If systemPath(systemPath.Length - 1) <> "\" Then systemPath &= "\"
-            Bfr = New BlueSkyDirectory
+            bsd = New BlueSkyDirectory
 
             ' The pattern is set only when it is not "*"; otherwise the property is left as
             ' BlueSkyDirectory has it.
-            If m_FileSearchPattern <> "*" Then Bfr.SearchPattern = m_FileSearchPattern
+            If m_FileSearchPattern <> "*" Then bsd.SearchPattern = m_FileSearchPattern
 
             ' Rebuilds the whole tree from disk. Callers that need a folder focused afterwards
             ' must find and focus it after this call.
-            m_BSDirectory = Bfr.GetDirectoryTreeNodesAndFiles(m_WorkingPath)
-            Bfr.LoadTreeFromBSN(Me.DirTree, m_BSDirectory, True, m_DirectoryName)
+            m_BSDirectory = bsd.GetDirectoryTreeNodesAndFiles(m_WorkingPath)
+            bsd.LoadTreeFromBSN(Me.DirTree, m_BSDirectory, True, m_DirectoryName)
 
             ' With an empty tree, the grid keeps its previous data source and the path label stays
             ' as it was.
             If DirTree.Nodes.Count > 0 Then
                 DirTree.Nodes(0).Expanded = True
-                m_DataTable = Bfr.LoadDataTableFromBSN(CType(DirTree.Nodes(0).Tag, BlueSkyDirectoryNode), m_DirectoryName)
+                m_DataTable = bsd.LoadDataTableFromBSN(CType(DirTree.Nodes(0).Tag, BlueSkyDirectoryNode), m_DirectoryName)
                 Me.grd.DataSource = m_DataTable
                 GridView1.Focus()
                 'Notice that the node root is made of two segment, the first segment being a repeat 
@@ -291,13 +291,13 @@ Public Class LocalOpenSaveFormV2
     End Sub
 
     Private Sub DirTree_FocusedNodeChanged(ByVal sender As Object, ByVal e As DevExpress.XtraTreeList.FocusedNodeChangedEventArgs) Handles DirTree.FocusedNodeChanged
-        Dim Bfr As BlueSkyDirectory
+        Dim bsd As BlueSkyDirectory
         Dim treeNode As DevExpress.XtraTreeList.Nodes.TreeListNode = GetSelectedDirectoryNode()
         If treeNode IsNot Nothing Then
-            Bfr = New BlueSkyDirectory
+            bsd = New BlueSkyDirectory
             ' The grid is rebuilt on every focus change, from the node in Selection(0) rather than
             ' e.Node.
-            m_DataTable = Bfr.LoadDataTableFromBSN(CType(treeNode.Tag, BlueSkyDirectoryNode), m_DirectoryName)
+            m_DataTable = bsd.LoadDataTableFromBSN(CType(treeNode.Tag, BlueSkyDirectoryNode), m_DirectoryName)
             Me.grd.DataSource = m_DataTable
             GridView1.Focus()
             ' Column 0 is the "Folders" column.
@@ -644,7 +644,7 @@ Public Class LocalOpenSaveFormV2
         Dim cpoint As System.Drawing.Point = dt.PointToClient(mypt)
         Dim hitInfo As DevExpress.XtraTreeList.TreeListHitInfo
         hitInfo = DirTree.CalcHitInfo(cpoint)
-        Dim Bfr As BlueSkyDirectory = New BlueSkyDirectory
+        Dim bsd As BlueSkyDirectory = New BlueSkyDirectory
         Dim SourceBSN As BlueSkyDirectoryNode
         Dim dir As String
         Dim nodeTLN As DevExpress.XtraTreeList.Nodes.TreeListNode
@@ -665,7 +665,7 @@ Public Class LocalOpenSaveFormV2
                     If nodeTLN IsNot Nothing Then
                         SourceBSN = CType(e.Data.GetData("NorteVo.BlueSkyDirectoryNode"), BlueSkyDirectoryNode)
 
-                        filename = Bfr.ExtractFileName(SourceBSN.FullPath)
+                        filename = bsd.ExtractFileName(SourceBSN.FullPath)
                         SelectedNodeFile = SourceBSN.FullPath
                         dir = CType(nodeTLN.Tag, BlueSkyDirectoryNode).FullPath
                         If dir(dir.Length - 1) <> "\" Then dir &= "\"
