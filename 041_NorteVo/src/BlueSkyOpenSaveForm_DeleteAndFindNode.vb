@@ -719,38 +719,38 @@ Partial Public Class BlueSkyOpenSaveForm
     ''' throws.
     ''' </summary>
     Public Function FindTreeListNode(ByVal FullPath As String) As TreeListNode
-        Dim cgrp As TreeListNode
-        Dim agrp As TreeListNode = Nothing
+        Dim tn As TreeListNode
+        Dim selectedNode As TreeListNode = Nothing
 
-        For Each cgrp In DirTree.Nodes
-            If DirectCast(cgrp.Tag, BlueSkyDirectoryNode).FullPath.ToUpper = FullPath.ToUpper Then
-                agrp = cgrp
+        For Each tn In DirTree.Nodes
+            If DirectCast(tn.Tag, BlueSkyDirectoryNode).FullPath.ToUpper = FullPath.ToUpper Then
+                selectedNode = tn
                 Exit For
             End If
             ' Each node is tested before its children, so a match nearer the root is found first.
-            agrp = Me.FindTreeListNode(FullPath, cgrp)
-            If agrp IsNot Nothing Then Exit For
+            selectedNode = Me.FindTreeListNode(FullPath, tn)
+            If selectedNode IsNot Nothing Then Exit For
         Next
 
-        Return agrp
+        Return selectedNode
     End Function
 
     ''' <summary>
     ''' Searches only the descendants of ParentNode. ParentNode itself is never compared.
     ''' </summary>
     Public Function FindTreeListNode(ByVal FullPath As String, ByVal ParentNode As TreeListNode) As TreeListNode
-        Dim cgrp As TreeListNode
-        Dim agrp As TreeListNode = Nothing
+        Dim tn As TreeListNode
+        Dim selectedNode As TreeListNode = Nothing
 
-        For Each cgrp In ParentNode.Nodes
-            If DirectCast(cgrp.Tag, BlueSkyDirectoryNode).FullPath.ToUpper = FullPath.ToUpper Then
-                agrp = cgrp
+        For Each tn In ParentNode.Nodes
+            If DirectCast(tn.Tag, BlueSkyDirectoryNode).FullPath.ToUpper = FullPath.ToUpper Then
+                selectedNode = tn
                 Exit For
             End If
-            agrp = Me.FindTreeListNode(FullPath, cgrp)
-            If agrp IsNot Nothing Then Exit For
+            selectedNode = Me.FindTreeListNode(FullPath, tn)
+            If selectedNode IsNot Nothing Then Exit For
         Next
-        Return agrp
+        Return selectedNode
 
     End Function
 
