@@ -280,18 +280,18 @@ Public Class SchedulerInterface
     End Sub
     Public Sub BuildStringSchedule()
         Dim s As BSScheduler
-        Dim Fix As BSSchedulerFunctions
+        Dim sf As BSSchedulerFunctions
         Try
             s = BuildSchedulerObject()
             ' A failed build returns Nothing, and the label then keeps its previous text.
             ' Exceptions from BuildScheduleString are swallowed with the same effect.
             If Not s Is Nothing Then
-                Fix = New BSSchedulerFunctions
-                lblStatus.Text = Fix.BuildScheduleString(s)
+                sf = New BSSchedulerFunctions
+                lblStatus.Text = sf.BuildScheduleString(s)
             End If
         Catch ex As Exception
         Finally
-            Fix = Nothing
+            sf = Nothing
             s = Nothing
         End Try
     End Sub
