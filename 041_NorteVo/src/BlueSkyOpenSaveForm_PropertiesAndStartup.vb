@@ -583,8 +583,7 @@ Partial Public Class BlueSkyOpenSaveForm
     LoadDirTree()
     If ParentFullPath Is Nothing Then ParentFullPath = ""
     If ParentFullPath.Trim <> "" Then
-      Dim FilePath As TreeListNode = FindTreeListNode(ParentFullPath)
-      DirTree.SetFocusedNode(FilePath)
+      DirTree.SetFocusedNode(FindTreeListNode(ParentFullPath))
     End If
     m_ItemJustDeleted = ItemDeletedFlag
     txtFileName.Text = ""
@@ -644,10 +643,10 @@ Partial Public Class BlueSkyOpenSaveForm
         filename = ""
       End If
 
-      Dim selectedPath As TreeListNode = FindTreeListNodeByRelativePath(extractedPath)
+      Dim tn As TreeListNode = FindTreeListNodeByRelativePath(extractedPath)
       ' If no node matches, the tree focus and the file name box are left unchanged.
-      If selectedPath IsNot Nothing Then
-        DirTree.FocusedNode = selectedPath
+      If tn IsNot Nothing Then
+        DirTree.FocusedNode = tn
         txtFileName.Text = filename
       End If
 
