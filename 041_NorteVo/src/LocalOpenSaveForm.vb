@@ -851,7 +851,7 @@ Public Class LocalOpenSaveForm
     End Sub
     Private Sub DirTree_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles DirTree.DragDrop
         Dim pointControlCoordinatesInClientCoordinates As Point
-        Dim pointControlCoordinatesInTreeListCoordinates As DevExpress.XtraTreeList.TreeListHitInfo
+        Dim hitInfo As DevExpress.XtraTreeList.TreeListHitInfo
         Dim bsn As BlueSkyDirectoryNode
         Dim TargetPath As String
         Dim tn As DevExpress.XtraTreeList.Nodes.TreeListNode
@@ -859,7 +859,7 @@ Public Class LocalOpenSaveForm
         ' e.X and e.Y are screen coordinates and must be converted to tree client coordinates
         ' before CalcHitInfo can find the node under the pointer.
         pointControlCoordinatesInClientCoordinates = DirTree.PointToClient(New Point(e.X, e.Y))
-        pointControlCoordinatesInTreeListCoordinates = DirTree.CalcHitInfo(pointControlCoordinatesInClientCoordinates)
+        hitInfo = DirTree.CalcHitInfo(pointControlCoordinatesInClientCoordinates)
 
         Dim bs As BlueSkyDirectory = New BlueSkyDirectory
         Dim webServices As NorteVo.LanreVex.LanreVexWebServices = Nothing
@@ -876,7 +876,7 @@ Public Class LocalOpenSaveForm
             ' Only the first reported format is checked, so data offering several formats is
             ' accepted only when this type comes first.
             If dragFormats(0) = "NorteVo.BlueSkyDirectoryNode" Then
-                tn = pointControlCoordinatesInTreeListCoordinates.Node
+                tn = hitInfo.Node
                 If Not tn Is Nothing Then
                     bsn = CType(e.Data.GetData("NorteVo.BlueSkyDirectoryNode"), BlueSkyDirectoryNode)
                     fileName = bs.ExtractFileName(bsn.FullPath)
