@@ -361,8 +361,6 @@ Public Module Globals
         Dim sw As StreamWriter = Nothing
         Dim fs As FileStream = Nothing
 
-        Dim CR_LF As String = Chr(13) & Chr(10)
-
         Try
             sPrefix = AppDomain.CurrentDomain.BaseDirectory
             If sPrefix.Chars(sPrefix.Length - 1) <> "\" Then sPrefix = sPrefix & "\"
@@ -418,7 +416,7 @@ Public Module Globals
             sPrefixSuffix = "*Trace: " & Now.ToShortDateString & " " & sSysTime & " - "
             sw = New StreamWriter(fs)
             ' WriteLine plus two CR LF leaves two blank lines after each entry.
-            sw.WriteLine(sPrefixSuffix + sOutput + CR_LF + CR_LF)
+            sw.WriteLine(sPrefixSuffix + sOutput + vbCrLf + vbCrLf)
             sw.Flush()
             fs.Flush()
 
