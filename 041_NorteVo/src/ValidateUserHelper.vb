@@ -103,7 +103,7 @@ Public Class ValidateUserHelper
         Dim lCode As String = ""
         Dim lRetVal As Boolean = True
         Dim lCount As Integer = 0
-        Dim lBlueSkyDLL As NorteVo.LanreVex.LanreVexWebServices = Nothing
+        Dim lBlueSkyWS As NorteVo.LanreVex.LanreVexWebServices = Nothing
         Dim lObj As Object()
         Dim lPing As Parsers.Ping
         Dim lValidateUserSignon As Parsers.ValidateUserSignon
@@ -114,15 +114,15 @@ Public Class ValidateUserHelper
             m_Password = sPassword
             m_WebServiceURL = sWebServiceURL
 
-            lBlueSkyDLL = New NorteVo.LanreVex.LanreVexWebServices
-            lBlueSkyDLL.Url = sWebServiceURL
-            lBlueSkyDLL.Timeout = GetWebServiceTimeoutMilliSeconds()
+            lBlueSkyWS = New NorteVo.LanreVex.LanreVexWebServices
+            lBlueSkyWS.Url = sWebServiceURL
+            lBlueSkyWS.Timeout = GetWebServiceTimeoutMilliSeconds()
 
             'TEST COMMUNICATION WITH DATABASE
-            lRetStr = lBlueSkyDLL.Ping(GenCert("Ping"))
+            lRetStr = lBlueSkyWS.Ping(GenCert("Ping"))
 
             'TEST COMMUNICATION WITH DATABASE
-            lCode = lBlueSkyDLL.ValidateBasicSettings(GenCert("ValidateBasicSettings"))
+            lCode = lBlueSkyWS.ValidateBasicSettings(GenCert("ValidateBasicSettings"))
             If lRetVal = True Then
                 ' The ping reply has to be parsed first, because the sign-on reply below is split
                 ' using the AppSeparator taken from it.
@@ -132,7 +132,7 @@ Public Class ValidateUserHelper
                     m_UseCompression = lPing.UseCompression
                     m_BlueSkyHome = lPing.BlueSkyHome
 
-                    lRetStr = lBlueSkyDLL.ValidateUserSignon(UserName, Password, GenCert("ValidateUserSignon"))
+                    lRetStr = lBlueSkyWS.ValidateUserSignon(UserName, Password, GenCert("ValidateUserSignon"))
                     lValidateUserSignon = New Parsers.ValidateUserSignon(lRetStr, m_AppSeparator)
                     ' A server error and a rejected password give different messages.
                     If lValidateUserSignon.ReturnType = ReturnTypes.ERROR Then
@@ -156,7 +156,7 @@ Public Class ValidateUserHelper
                         Try
                             ' If this call throws, the flag keeps its previous value instead of
                             ' being reset.
-                            m_IsUserASysAdmin = lBlueSkyDLL.IsUserASysAdmin(UserName, GenCert("IsUserASysAdmin"))
+                            m_IsUserASysAdmin = lBlueSkyWS.IsUserASysAdmin(UserName, GenCert("IsUserASysAdmin"))
                         Catch Ex As Exception
                             'Added code for old BlueSky installs
                             'If the above call fails, that means we are working with an old BlueSky DB
@@ -172,7 +172,7 @@ Public Class ValidateUserHelper
                             ' user is left with an empty list and not the previous one.
                             m_WorldsUserCanAccess = Nothing
                             m_WorldsUserCanAccess = New Hashtable
-                            lObj = lBlueSkyDLL.GetWorldLocationsUserHasAccessTo(UserId, GenCert("GetWorldLocationsUserHasAccessTo"))
+                            lObj = lBlueSkyWS.GetWorldLocationsUserHasAccessTo(UserId, GenCert("GetWorldLocationsUserHasAccessTo"))
                             If lObj Is Nothing = False Then
                                 For lCount = 0 To lObj.GetUpperBound(0)
                                     Try
@@ -209,9 +209,9 @@ Public Class ValidateUserHelper
             lRetVal = False
         Finally
             ' The proxy is disposed on every path, including failures.
-            If lBlueSkyDLL Is Nothing = False Then
-                lBlueSkyDLL.Dispose()
-                lBlueSkyDLL = Nothing
+            If lBlueSkyWS Is Nothing = False Then
+                lBlueSkyWS.Dispose()
+                lBlueSkyWS = Nothing
             End If
         End Try
 
