@@ -950,7 +950,7 @@ Public Class LocalOpenSaveForm
 
     End Sub
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        Dim ocnSelected As BlueSkyDirectoryNode = Nothing
+        Dim bsn As BlueSkyDirectoryNode = Nothing
         Dim relativeName As String = ""
         Dim sCrLf As String = vbCrLf
         Dim ext As String = ""
@@ -968,10 +968,10 @@ Public Class LocalOpenSaveForm
         ' A tree node must be selected here, because its Tag supplies the folder the name is
         ' joined to.
         tn = GetSelectedDirectoryNode()
-        ocnSelected = CType(tn.Tag, BlueSkyDirectoryNode)
+        bsn = CType(tn.Tag, BlueSkyDirectoryNode)
 
-        If Not ocnSelected Is Nothing Then
-            m_FullPath = ocnSelected.FullPath
+        If Not bsn Is Nothing Then
+            m_FullPath = bsn.FullPath
             If m_FullPath.Chars(m_FullPath.Length - 1) <> "\" Then m_FullPath += "\"
             m_FullPath += txtFileName.Text
 
