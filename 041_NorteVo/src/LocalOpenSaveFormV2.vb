@@ -214,7 +214,7 @@ Public Class LocalOpenSaveFormV2
     Private Function ResolveDirectory() As Boolean
         Dim bsd As BlueSkyDirectory
         Dim fname As String
-        Dim TreeListNode As DevExpress.XtraTreeList.Nodes.TreeListNode
+        Dim tn As DevExpress.XtraTreeList.Nodes.TreeListNode
         Dim status As Boolean = True
         bsd = New BlueSkyDirectory
 
@@ -239,11 +239,11 @@ Public Class LocalOpenSaveFormV2
                 fn = ""
             End If
 
-            TreeListNode = FindTreeListNodeByRelativePath(Directory)
+            tn = FindTreeListNodeByRelativePath(Directory)
             ' When no folder matches, the tree and the text box are left as they were. The
             ' function always returns True.
-            If TreeListNode IsNot Nothing Then
-                DirTree.FocusedNode = TreeListNode
+            If tn IsNot Nothing Then
+                DirTree.FocusedNode = tn
                 txtFileName.Text = fn
             End If
         End If
