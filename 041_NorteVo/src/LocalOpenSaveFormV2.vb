@@ -637,11 +637,10 @@ Public Class LocalOpenSaveFormV2
     End Sub
 
     Private Sub DirTree_DragDrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles DirTree.DragDrop
-        Dim dt As DevExpress.XtraTreeList.TreeList = DirTree
         Dim mypt As System.Drawing.Point = New Point(e.X, e.Y)
         ' DragEventArgs gives screen coordinates, but the tree's hit test needs client
         ' coordinates.
-        Dim cpoint As System.Drawing.Point = dt.PointToClient(mypt)
+        Dim cpoint As System.Drawing.Point = DirTree.PointToClient(mypt)
         Dim hitInfo As DevExpress.XtraTreeList.TreeListHitInfo
         hitInfo = DirTree.CalcHitInfo(cpoint)
         Dim bsd As BlueSkyDirectory = New BlueSkyDirectory
@@ -650,8 +649,8 @@ Public Class LocalOpenSaveFormV2
         Dim nodeTLN As DevExpress.XtraTreeList.Nodes.TreeListNode
         Dim formats() As String
         Dim filename As String
-        Dim SelectedNodeFile As String
-        Dim SelectedNodeDirectory As String
+        Dim sourceUncFullPath As String
+        Dim targetFullPath As String
         Dim MovedFilePath As String
         Dim stpWatch As Stopwatch = Nothing
         Dim BlueSkyWS As LanreVex.LanreVexWebServices = Nothing
@@ -666,14 +665,14 @@ Public Class LocalOpenSaveFormV2
                         SourceBSN = CType(e.Data.GetData("NorteVo.BlueSkyDirectoryNode"), BlueSkyDirectoryNode)
 
                         filename = bsd.ExtractFileName(SourceBSN.FullPath)
-                        SelectedNodeFile = SourceBSN.FullPath
+                        sourceUncFullPath = SourceBSN.FullPath
                         dir = CType(nodeTLN.Tag, BlueSkyDirectoryNode).FullPath
                         If dir(dir.Length - 1) <> "\" Then dir &= "\"
                         ' The target keeps the source file name under the drop folder. For
                         ' example, "C:\Work\A\plan.xml" dropped on "C:\Work\B" gives
                         ' "C:\Work\B\plan.xml". The comparison ignores case.
-                        SelectedNodeDirectory = dir & filename
-                        If SelectedNodeFile.ToUpper <> SelectedNodeDirectory.ToUpper Then
+                        targetFullPath = dir & filename
+                        If sourceUncFullPath.ToUpper <> targetFullPath.ToUpper Then
                         End If
 
                     End If
