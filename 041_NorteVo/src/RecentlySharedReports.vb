@@ -425,7 +425,7 @@ Public Class RecentlySharedReports
             adate = DateTime.ParseExact(sdate, "yyyyMMdd", fmtInfo)
             ' In this pattern "/" is the current culture's date separator, so the shown separator
             ' can vary by machine.
-            fdate = CStr(Format(adate, "MM/dd/yyyy"))
+            fdate = Format(adate, "MM/dd/yyyy")
         Catch ex As Exception
             fdate = ""
         End Try
