@@ -481,7 +481,7 @@ Module Globals
 
             If tmpAssemblys Is Nothing = False Then
 
-                Dim sdf As New PelreTo.PririRia.CRSimpleMessage("")
+                Dim simpleMessage As New PelreTo.PririRia.CRSimpleMessage("")
 
                 For Each tmpAssembly In tmpAssemblys
                     ' GAC assemblies are left out of MyCurrentAssemblies, the download and the
@@ -512,10 +512,10 @@ Module Globals
 
                 ' The zip request is sent even when every file is present and Checkedlist is
                 ' empty.
-                sdf.Obj = Checkedlist
+                simpleMessage.Obj = Checkedlist
 
                 cpc = New PelreTo.PririRia.CRProcessCommand("FILEIO_RETURNFILESINZIPFILE", PelreTo.PririRia.CRProcessCommand.CRCommandState.REQUEST)
-                cpc.ObjectToProcess = sdf
+                cpc.ObjectToProcess = simpleMessage
                 sm.SendObject = cpc
                 sm.SendOnShowDialog = True
                 sm.ExpectedReturnCommand = "PROCESSGETFILESINZIPFILE"
@@ -525,10 +525,10 @@ Module Globals
                     If sm.ReturnObject Is Nothing = False Then
                         If TypeOf sm.ReturnObject Is PelreTo.PririRia.CRProcessCommand Then
                             If TypeOf CType(sm.ReturnObject, PelreTo.PririRia.CRProcessCommand).ObjectToProcess Is PelreTo.PririRia.CRSimpleMessage Then
-                                sdf = CType(CType(sm.ReturnObject, PelreTo.PririRia.CRProcessCommand).ObjectToProcess, PelreTo.PririRia.CRSimpleMessage)
-                                If sdf.Obj IsNot Nothing Then
-                                    If TypeOf sdf.Obj Is PelreTo.PririRia.DownloadFileObject Then
-                                        MemStream = CType(sdf.Obj, PelreTo.PririRia.DownloadFileObject)
+                                simpleMessage = CType(CType(sm.ReturnObject, PelreTo.PririRia.CRProcessCommand).ObjectToProcess, PelreTo.PririRia.CRSimpleMessage)
+                                If simpleMessage.Obj IsNot Nothing Then
+                                    If TypeOf simpleMessage.Obj Is PelreTo.PririRia.DownloadFileObject Then
+                                        MemStream = CType(simpleMessage.Obj, PelreTo.PririRia.DownloadFileObject)
                                         If MemStream Is Nothing = False Then
                                             If MemStream.MemStream Is Nothing = False Then
                                                 Try
@@ -848,7 +848,7 @@ Module Globals
     Public Function BuildJobDocumentationHTML(ByVal hndl As IntPtr, ByVal pDoc As XDoc.CRDocument.XDocument) As String
 
         Dim rr As String
-        Dim cmpl2 As XDoc.CRDocument.CRCompiler
+        Dim compiler As XDoc.CRDocument.CRCompiler
         Dim sg As ScreenshotGenerator
         Dim crlf As String = Chr(13) + Chr(10)
         Dim bmp As System.Drawing.Bitmap
@@ -857,8 +857,8 @@ Module Globals
 
         'This takes the screenshot and saves it
         sg = New ScreenshotGenerator
-        cmpl2 = New XDoc.CRDocument.CRCompiler
-        cmpl2.Document = pDoc
+        compiler = New XDoc.CRDocument.CRCompiler
+        compiler.Document = pDoc
 
         Try
 
@@ -924,7 +924,7 @@ Module Globals
             rr = rr & "<table width=""80%"" border=""0"">" & crlf
             Dim CommentColl As XDoc.CRDocument.CRCollectionCRObjectIcon
             Dim RefCommentObj As XDoc.CRDocument.CRObjectIcon
-            CommentColl = cmpl2.BuildCommentsArray
+            CommentColl = compiler.BuildCommentsArray
             If CommentColl Is Nothing = False Then
                 For Each RefCommentObj In CommentColl
                     rr = rr & "  <tr> " & crlf
@@ -964,55 +964,55 @@ Module Globals
             rr = rr & "  </tr>" & crlf
             rr = rr & "</table>" & crlf
 
-            Dim jxc As XDoc.CRDocument.CRCollectionCRObjectIcon
-            Dim jxcnct As XDoc.CRDocument.JoinCRObjectIcon
-            Dim cnct2 As XDoc.CRDocument.Connections
-            Dim trgtobj2 As XDoc.CRDocument.CRObjectIcon
-            Dim thistrg2 As String
-            Dim collx As XDoc.CRDocument.CRCollectionCRObjectIcon
-            Dim coll2 As XDoc.CRDocument.CRCollectionCRObjectIcon
-            Dim candwecollection As XDoc.CRDocument.CRCollectionCRObjectIcon
+            Dim joinObjects As XDoc.CRDocument.CRCollectionCRObjectIcon
+            Dim joinObject As XDoc.CRDocument.JoinCRObjectIcon
+            Dim connection As XDoc.CRDocument.Connections
+            Dim objectIcon As XDoc.CRDocument.CRObjectIcon
+            Dim otherEndTag As String
+            Dim referenceObjects As XDoc.CRDocument.CRCollectionCRObjectIcon
+            Dim outputObjects As XDoc.CRDocument.CRCollectionCRObjectIcon
+            Dim inputObjects As XDoc.CRDocument.CRCollectionCRObjectIcon
             Dim FS As DrataRa.CRStructure.FileStructure
 
-            jxc = cmpl2.BuildXFORMArray
+            joinObjects = compiler.BuildXFORMArray
             ' For each join object, every connection touching it is sorted by line kind. Outputs
-            ' go to coll2, inputs to candwecollection and references to collx, each keyed by the
+            ' go to outputObjects, inputs to inputObjects and references to referenceObjects, each keyed by the
             ' object at the other end.
-            For Each jxcnct In jxc
-                collx = Nothing
-                collx = New XDoc.CRDocument.CRCollectionCRObjectIcon
+            For Each joinObject In joinObjects
+                referenceObjects = Nothing
+                referenceObjects = New XDoc.CRDocument.CRCollectionCRObjectIcon
 
-                coll2 = Nothing
-                coll2 = New XDoc.CRDocument.CRCollectionCRObjectIcon
-                candwecollection = Nothing
-                candwecollection = New XDoc.CRDocument.CRCollectionCRObjectIcon
+                outputObjects = Nothing
+                outputObjects = New XDoc.CRDocument.CRCollectionCRObjectIcon
+                inputObjects = Nothing
+                inputObjects = New XDoc.CRDocument.CRCollectionCRObjectIcon
 
-                For Each cnct2 In pDoc.ConnectionArray
+                For Each connection In pDoc.ConnectionArray
                     ' The neighbour is the end that is not the join object. A connection from the
                     ' join to itself resolves to the join, because the ToCRObject test runs
                     ' second.
-                    If cnct2.FromCRObject = jxcnct.Tag Or cnct2.ToCRObject = jxcnct.Tag Then
-                        If cnct2.FromCRObject = jxcnct.Tag Then
-                            thistrg2 = cnct2.ToCRObject
+                    If connection.FromCRObject = joinObject.Tag Or connection.ToCRObject = joinObject.Tag Then
+                        If connection.FromCRObject = joinObject.Tag Then
+                            otherEndTag = connection.ToCRObject
 
                         End If
-                        If cnct2.ToCRObject = jxcnct.Tag Then
-                            thistrg2 = cnct2.FromCRObject
+                        If connection.ToCRObject = joinObject.Tag Then
+                            otherEndTag = connection.FromCRObject
 
                         End If
-                        trgtobj2 = Nothing
+                        objectIcon = Nothing
                         ' A tag with no matching object gives Nothing, and that connection is
                         ' skipped.
-                        trgtobj2 = pDoc.CRObjectArray.ItemData(thistrg2)
-                        If trgtobj2 Is Nothing = False Then
+                        objectIcon = pDoc.CRObjectArray.ItemData(otherEndTag)
+                        If objectIcon Is Nothing = False Then
                             ' Lines of any other IOType are not documented.
-                            Select Case cnct2.IOType
+                            Select Case connection.IOType
                                 Case XDoc.CRDocument.cLine.cIOTypes.eOutput
-                                    coll2.Add(trgtobj2)
+                                    outputObjects.Add(objectIcon)
                                 Case XDoc.CRDocument.cLine.cIOTypes.eInput
-                                    candwecollection.Add(trgtobj2)
+                                    inputObjects.Add(objectIcon)
                                 Case XDoc.CRDocument.cLine.cIOTypes.eReference
-                                    collx.Add(trgtobj2)
+                                    referenceObjects.Add(objectIcon)
                                 Case Else
                                     'Do nothing
                             End Select
@@ -1023,22 +1023,22 @@ Module Globals
 
                 rr = rr & "<table width=""80%"" border=""0"">" & crlf
                 rr = rr & "  <tr> " & crlf
-                rr = rr & "    <td colspan=""2""><font color=""#000000"" size=""5"" face=""Arial, Helvetica, sans-serif"">Mappings: " & jxcnct.Name & " [" & jxcnct.Alias & "] </font></td>" & crlf
+                rr = rr & "    <td colspan=""2""><font color=""#000000"" size=""5"" face=""Arial, Helvetica, sans-serif"">Mappings: " & joinObject.Name & " [" & joinObject.Alias & "] </font></td>" & crlf
                 rr = rr & "  </tr>" & crlf
 
                 'Output first
                 'Containers (output)
-                For Each trgtobj2 In coll2
+                For Each objectIcon In outputObjects
 
                     rr = rr & "  <tr> " & crlf
-                    rr = rr & "    <td colspan=""2""><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">Output object: " & trgtobj2.Name & " [" & trgtobj2.Alias & "]</font></td>" & crlf
+                    rr = rr & "    <td colspan=""2""><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">Output object: " & objectIcon.Name & " [" & objectIcon.Alias & "]</font></td>" & crlf
                     rr = rr & "  </tr>" & crlf
                     ' Each output column shows its mapping code on the left and the target
                     ' alias.column on the right.
-                    For Each FS In trgtobj2.ColumnLayout
+                    For Each FS In objectIcon.ColumnLayout
                         rr = rr & "  <tr> " & crlf
                         rr = rr & "    <td width ""50%""><font color=""#000000"" size=""2"" face=""Arial, Helvetica, sans-serif"">" & FS.Code.Replace(Chr(10), "<br>").Replace(Chr(9), "&nbsp;&nbsp;&nbsp;&nbsp") & "</font></td>" & crlf
-                        rr = rr & "    <td width ""50%""><font color=""#000000"" size=""2"" face=""Arial, Helvetica, sans-serif"">--> " & trgtobj2.Alias & "." & FS.AliasColumnName & "</font></td>" & crlf
+                        rr = rr & "    <td width ""50%""><font color=""#000000"" size=""2"" face=""Arial, Helvetica, sans-serif"">--> " & objectIcon.Alias & "." & FS.AliasColumnName & "</font></td>" & crlf
                         rr = rr & "  </tr>" & crlf
                     Next
                     rr = rr & BlankHTMLTableRow()
@@ -1052,26 +1052,26 @@ Module Globals
                 rr = rr & "  </tr>" & crlf
 
                 'Input lines
-                For Each trgtobj2 In candwecollection
+                For Each objectIcon In inputObjects
 
                     ' Inputs, then references, then outputs. Outputs therefore appear twice: in
                     ' the mappings table above and here with their full settings.
-                    rr = rr & BuildObjectDocumentation("Input", trgtobj2)
+                    rr = rr & BuildObjectDocumentation("Input", objectIcon)
 
                 Next
 
                 rr = rr & BlankHTMLTableRow()
                 'References
-                For Each trgtobj2 In collx
+                For Each objectIcon In referenceObjects
 
-                    rr = rr & BuildObjectDocumentation("Reference", trgtobj2)
+                    rr = rr & BuildObjectDocumentation("Reference", objectIcon)
 
                 Next
 
                 rr = rr & BlankHTMLTableRow()
-                For Each trgtobj2 In coll2
+                For Each objectIcon In outputObjects
 
-                    rr = rr & BuildObjectDocumentation("Output", trgtobj2)
+                    rr = rr & BuildObjectDocumentation("Output", objectIcon)
 
                 Next
                 rr = rr & BlankHTMLTableRow()
@@ -1079,35 +1079,35 @@ Module Globals
 
                 ' Pre- and post-join code are printed only when non-blank; Nothing and
                 ' whitespace-only text are both skipped.
-                If jxcnct.InternalPreJoinCode Is Nothing = False Then
-                    If jxcnct.InternalPreJoinCode.Trim <> "" Then
+                If joinObject.InternalPreJoinCode Is Nothing = False Then
+                    If joinObject.InternalPreJoinCode.Trim <> "" Then
                         rr = rr & "<table width=""80%"" border=""0"">" & crlf
                         rr = rr & "  <tr> " & crlf
                         rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">Pre-Join Code: </font></td>" & crlf
                         rr = rr & "  </tr>" & crlf
                         rr = rr & "  <tr> " & crlf
-                        rr = rr & "    <td><font color=""#000000"" size=""1"" face=""Courier New, Courier, mono"">" & jxcnct.InternalPreJoinCode.Replace(Chr(10), "<br>").Replace(Chr(9), "&nbsp;&nbsp;&nbsp;&nbsp") & "</font></td>" & crlf
+                        rr = rr & "    <td><font color=""#000000"" size=""1"" face=""Courier New, Courier, mono"">" & joinObject.InternalPreJoinCode.Replace(Chr(10), "<br>").Replace(Chr(9), "&nbsp;&nbsp;&nbsp;&nbsp") & "</font></td>" & crlf
                         rr = rr & "  </tr>" & crlf
                         rr = rr & "</table>"
                     End If
                 End If
 
-                If jxcnct.InternalPostJoinCode Is Nothing = False Then
-                    If jxcnct.InternalPostJoinCode.Trim <> "" Then
+                If joinObject.InternalPostJoinCode Is Nothing = False Then
+                    If joinObject.InternalPostJoinCode.Trim <> "" Then
                         rr = rr & "<table width=""80%"" border=""0"">" & crlf
                         rr = rr & "  <tr> " & crlf
                         rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">Post-Join Code: </font></td>" & crlf
                         rr = rr & "  </tr>" & crlf
                         rr = rr & "  <tr> " & crlf
-                        rr = rr & "    <td><font color=""#000000"" size=""1"" face=""Courier New, Courier, mono"">" & jxcnct.InternalPostJoinCode.Replace(Chr(10), "<br>").Replace(Chr(9), "&nbsp;&nbsp;&nbsp;&nbsp") & "</font></td>" & crlf
+                        rr = rr & "    <td><font color=""#000000"" size=""1"" face=""Courier New, Courier, mono"">" & joinObject.InternalPostJoinCode.Replace(Chr(10), "<br>").Replace(Chr(9), "&nbsp;&nbsp;&nbsp;&nbsp") & "</font></td>" & crlf
                         rr = rr & "  </tr>" & crlf
                         rr = rr & "</table>"
                     End If
                 End If
             Next
 
-            initColl = cmpl2.BuildBatchArray("JobStarts")
-            outcoll = cmpl2.BuildBatchArray("JobFinished")
+            initColl = compiler.BuildBatchArray("JobStarts")
+            outcoll = compiler.BuildBatchArray("JobFinished")
             If initColl Is Nothing = False Then
                 If outcoll Is Nothing = False Then
                     ' The heading is written when either list has items, and only when both lists
@@ -1122,21 +1122,21 @@ Module Globals
 
             End If
 
-            For Each trgtobj2 In initColl
+            For Each objectIcon In initColl
 
-                rr = rr & BuildObjectDocumentation("", trgtobj2)
+                rr = rr & BuildObjectDocumentation("", objectIcon)
                 rr = rr & BlankHTMLTableRow()
             Next
 
-            For Each trgtobj2 In outcoll
+            For Each objectIcon In outcoll
 
-                rr = rr & BuildObjectDocumentation("", trgtobj2)
+                rr = rr & BuildObjectDocumentation("", objectIcon)
                 rr = rr & BlankHTMLTableRow()
             Next
             rr = rr & "</table>"
 
-            initColl = cmpl2.BuildExecsArray("BeforeJob")
-            outcoll = cmpl2.BuildExecsArray("AfterJob")
+            initColl = compiler.BuildExecsArray("BeforeJob")
+            outcoll = compiler.BuildExecsArray("AfterJob")
             If initColl Is Nothing = False Then
                 If outcoll Is Nothing = False Then
                     If initColl.Count > 0 Or outcoll.Count > 0 Then
@@ -1147,15 +1147,15 @@ Module Globals
                     End If
                 End If
             End If
-            For Each trgtobj2 In initColl
+            For Each objectIcon In initColl
 
-                rr = rr & BuildObjectDocumentation("", trgtobj2)
+                rr = rr & BuildObjectDocumentation("", objectIcon)
                 rr = rr & BlankHTMLTableRow()
             Next
 
-            For Each trgtobj2 In outcoll
+            For Each objectIcon In outcoll
 
-                rr = rr & BuildObjectDocumentation("", trgtobj2)
+                rr = rr & BuildObjectDocumentation("", objectIcon)
                 rr = rr & BlankHTMLTableRow()
             Next
             rr = rr & "</table>"
@@ -1960,10 +1960,10 @@ Module Globals
                 rr = rr & BlankHTMLTableRow()
             End If
 
-            Dim cwcdoObj As XDoc.CRDocument.WRLCRObjectIcon
+            Dim wrlObject As XDoc.CRDocument.WRLCRObjectIcon
             ' Assigning the late-bound object to a typed WRLCRObjectIcon lets the following
             ' members bind at compile time. An object of another type fails at this assignment.
-            cwcdoObj = ObjectCopy
+            wrlObject = ObjectCopy
             rr = rr & "  <tr> " & crlf
             rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">User name: </font></td>" & crlf
 
@@ -1973,56 +1973,56 @@ Module Globals
             rr = rr & "  <tr> " & crlf
             rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">DeleteZipFile: </font></td>" & crlf
 
-            rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & cwcdoObj.DeleteZipFile.ToString & "</font></td>" & crlf
+            rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & wrlObject.DeleteZipFile.ToString & "</font></td>" & crlf
             rr = rr & "  </tr>" & crlf
 
             rr = rr & "  <tr> " & crlf
             rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">DataTimeFormat: </font></td>" & crlf
 
-            rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & cwcdoObj.DateTimeFormat & "</font></td>" & crlf
+            rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & wrlObject.DateTimeFormat & "</font></td>" & crlf
             rr = rr & "  </tr>" & crlf
 
             rr = rr & "  <tr> " & crlf
             rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">Execute: </font></td>" & crlf
 
-            rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & cwcdoObj.Execute.ToString & "</font></td>" & crlf
+            rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & wrlObject.Execute.ToString & "</font></td>" & crlf
             rr = rr & "  </tr>" & crlf
 
             rr = rr & "  <tr> " & crlf
             rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">ExecutionOrder: </font></td>" & crlf
 
-            rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & cwcdoObj.ExecutionOrder.ToString & "</font></td>" & crlf
+            rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & wrlObject.ExecutionOrder.ToString & "</font></td>" & crlf
             rr = rr & "  </tr>" & crlf
 
             rr = rr & "  <tr> " & crlf
             rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">IfReportsDontDownload: </font></td>" & crlf
 
-            rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & cwcdoObj.IfReportsDontDownload.ToString & "</font></td>" & crlf
+            rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & wrlObject.IfReportsDontDownload.ToString & "</font></td>" & crlf
             rr = rr & "  </tr>" & crlf
 
             rr = rr & "  <tr> " & crlf
             rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">RenameFile: </font></td>" & crlf
 
-            rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & cwcdoObj.RenameFile.ToString & "</font></td>" & crlf
+            rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & wrlObject.RenameFile.ToString & "</font></td>" & crlf
             rr = rr & "  </tr>" & crlf
 
             rr = rr & "  <tr> " & crlf
             rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">SubmitAndDownloadCheckEvery: </font></td>" & crlf
 
-            rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & cwcdoObj.SubmitAndDownloadCheckEvery.ToString & "</font></td>" & crlf
+            rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & wrlObject.SubmitAndDownloadCheckEvery.ToString & "</font></td>" & crlf
             rr = rr & "  </tr>" & crlf
 
             rr = rr & "  <tr> " & crlf
             rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">SubmitAndDownloadTimeout: </font></td>" & crlf
 
-            rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & cwcdoObj.SubmitAndDownloadTimeout.ToString & "</font></td>" & crlf
+            rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & wrlObject.SubmitAndDownloadTimeout.ToString & "</font></td>" & crlf
             rr = rr & "  </tr>" & crlf
             rr = rr & BlankHTMLTableRow()
 
-            Dim objx As RTL.RetailLinkFileDownload
+            Dim report As RTL.RetailLinkFileDownload
             ' The report list is printed only when Reports is set. An empty list still prints the
             ' heading and separator.
-            If cwcdoObj.Reports Is Nothing = False Then
+            If wrlObject.Reports Is Nothing = False Then
                 rr = rr & "  <tr> " & crlf
                 rr = rr & "    <td colspan=""2""><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">Reports to Download: </font></td>" & crlf
                 rr = rr & "  </tr>" & crlf
@@ -2030,32 +2030,32 @@ Module Globals
                 rr = rr & "    <td colspan=""2""><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">-------------------------------------</font></td>" & crlf
                 rr = rr & "  </tr>" & crlf
                 rr = rr & BlankHTMLTableRow()
-                For Each objx In cwcdoObj.Reports
+                For Each report In wrlObject.Reports
 
                     rr = rr & "  <tr> " & crlf
                     rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">Report Name: </font></td>" & crlf
-                    rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & objx.ReportName & "</font></td>" & crlf
+                    rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & report.ReportName & "</font></td>" & crlf
                     rr = rr & "  </tr>" & crlf
 
                     rr = rr & "  <tr> " & crlf
                     rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">Download Folder: </font></td>" & crlf
-                    rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & objx.DownloadFolder & "</font></td>" & crlf
+                    rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & report.DownloadFolder & "</font></td>" & crlf
                     rr = rr & "  </tr>" & crlf
 
                     rr = rr & "  <tr> " & crlf
                     rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">Unzip: </font></td>" & crlf
-                    rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & objx.AutoUnzipTheFile.ToString & "</font></td>" & crlf
+                    rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & report.AutoUnzipTheFile.ToString & "</font></td>" & crlf
                     rr = rr & "  </tr>" & crlf
 
                     rr = rr & "  <tr> " & crlf
                     rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">Action: </font></td>" & crlf
-                    rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & objx.DownloadType.ToString & "</font></td>" & crlf
+                    rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & report.DownloadType.ToString & "</font></td>" & crlf
                     rr = rr & "  </tr>" & crlf
 
                     rr = rr & "  <tr> " & crlf
                     rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">Prepend: </font></td>" & crlf
 
-                    rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & objx.PrependReportNameWith & "</font></td>" & crlf
+                    rr = rr & "    <td><font color=""#000000"" size=""3"" face=""Arial, Helvetica, sans-serif"">" & report.PrependReportNameWith & "</font></td>" & crlf
                     rr = rr & "  </tr>" & crlf
                     rr = rr & BlankHTMLTableRow()
                 Next
