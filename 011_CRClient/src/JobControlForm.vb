@@ -751,9 +751,9 @@ Public Class JobControlForm
                                         ' Both times become spans counted from tick 0, so their
                                         ' difference is the elapsed time. The text carries no
                                         ' seconds, so the result is always whole minutes.
-                                        Dim vidt As New TimeSpan(RunFromTime.Ticks)
-                                        Dim vadt As New TimeSpan(RunToTime.Ticks)
-                                        RuntimeSpan = vadt.Subtract(vidt)
+                                        Dim runFromSpan As New TimeSpan(RunFromTime.Ticks)
+                                        Dim runToSpan As New TimeSpan(RunToTime.Ticks)
+                                        RuntimeSpan = runToSpan.Subtract(runFromSpan)
                                         lvIFound.SubItems(5).Text = FormattedRuntime(RuntimeSpan)
                                     Else
                                         lvIFound.SubItems(5).Text = ""
@@ -835,9 +835,9 @@ Public Class JobControlForm
                                 If Not (RunFromString.Trim = "") And Not (RunToString.Trim = "") Then
                                     RunFromTime = System.DateTime.ParseExact(RunFromString, "M/d/yyyy h:mm tt", vbpDTF)
                                     RunToTime = System.DateTime.ParseExact(RunToString, "M/d/yyyy h:mm tt", vbpDTF)
-                                    Dim vidt As New TimeSpan(RunFromTime.Ticks)
-                                    Dim vadt As New TimeSpan(RunToTime.Ticks)
-                                    RuntimeSpan = vadt.Subtract(vidt)
+                                    Dim runFromSpan As New TimeSpan(RunFromTime.Ticks)
+                                    Dim runToSpan As New TimeSpan(RunToTime.Ticks)
+                                    RuntimeSpan = runToSpan.Subtract(runFromSpan)
                                     CLVI.SubItems.Add(FormattedRuntime(RuntimeSpan))
                                 Else
                                     CLVI.SubItems.Add("")
