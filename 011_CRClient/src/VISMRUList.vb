@@ -147,37 +147,37 @@ Public Class VISMRUList
     ''' FileShare.ReadWrite lets other instances open the same file at the same time.
     ''' </summary>
     Private Function GetLockedFileHandle(ByVal fm As FileMode, ByVal fa As FileAccess) As Boolean
-        Dim counter As Boolean = True
+        Dim keep_trying As Boolean = True
         Dim timeout As Integer
-        Dim h As Boolean = False
+        Dim success As Boolean = False
 
         timeout = 0
 
-        Do While (counter)
+        Do While (keep_trying)
             Try
                 infile_stream = New FileStream(m_Filename, fm, fa, FileShare.ReadWrite)
-                h = True
-                counter = False
+                success = True
+                keep_trying = False
             Catch ex As Exception
                 infile_stream = Nothing
-                counter = True
+                keep_trying = True
             Finally
-                If Not h Then
+                If Not success Then
                     timeout = timeout + 1
                     System.Threading.Thread.Sleep(1000)
 
                     If timeout > m_Filetimeout Then
-                        counter = False
+                        keep_trying = False
                     End If
                 Else
-                    counter = False
+                    keep_trying = False
                 End If
 
             End Try
         Loop
 
-        If infile_stream Is Nothing Then h = False
-        Return h
+        If infile_stream Is Nothing Then success = False
+        Return success
     End Function
 
 
