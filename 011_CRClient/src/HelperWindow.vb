@@ -8,15 +8,15 @@ Public Class HelperWindow
     ''' Option codes sent through HelperWindowSelection. Listeners compare against these values, so
     ''' renumbering changes what they receive.
     ''' </summary>
-    Private Const NONESEL As Integer = 0
-    Private Const NEWJOB As Integer = 1
-    Private Const OPENJOB As Integer = 2
-    Private Const METADATA As Integer = 3
-    Private Const JOBCONTROL As Integer = 4
-    Private Const ADMINISTRATOR As Integer = 5
-    Private Const SAMPLES As Integer = 6
-    Private Const SETSHOWFLAG As Integer = 7
-    Private Const JOBSTATSRPT As Integer = 8
+    Friend Const NONESEL As Integer = 0
+    Friend Const NEWJOB As Integer = 1
+    Friend Const OPENJOB As Integer = 2
+    Friend Const METADATA As Integer = 3
+    Friend Const JOBCONTROL As Integer = 4
+    Friend Const ADMINISTRATOR As Integer = 5
+    Friend Const SAMPLES As Integer = 6
+    Friend Const SETSHOWFLAG As Integer = 7
+    Friend Const JOBSTATSRPT As Integer = 8
 
     Private m_ShowThisWindow As Boolean
 

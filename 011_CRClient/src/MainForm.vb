@@ -456,16 +456,16 @@ Public Class MainForm
 
     Private Sub Helper_HelperWindowSelection(ByVal sender As Object, ByVal Opt As Integer) Handles Helper.HelperWindowSelection
         Select Case Opt
-            Case 1 : NewDesign()
-            Case 2 : OpenDesignDialog()
-            Case 4 : ShowJobControl()
-            Case 5 : ShowAdmin()
-            Case 7
+            Case HelperWindow.NEWJOB : NewDesign()
+            Case HelperWindow.OPENJOB : OpenDesignDialog()
+            Case HelperWindow.JOBCONTROL : ShowJobControl()
+            Case HelperWindow.ADMINISTRATOR : ShowAdmin()
+            Case HelperWindow.SETSHOWFLAG
                 Dim cfg As New CRAppConfig.CR.CRConfigFile
                 cfg.ConfigSettings.ShowStartup = Helper.ShowThisWindow
                 cfg.WriteConfigFile()
                 cfg.Cleanup()
-            Case 8 : Call New StatisticsReport(MyConnection, MyCurrentRoles) With {.MdiParent = Me}.Show()
+            Case HelperWindow.JOBSTATSRPT : Call New StatisticsReport(MyConnection, MyCurrentRoles) With {.MdiParent = Me}.Show()
         End Select
     End Sub
 
