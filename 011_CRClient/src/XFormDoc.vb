@@ -166,7 +166,7 @@ Public Class XFormDoc
             myBrush = New SolidBrush(Color.LightGray)
             ' JobType 1 is treated as a sequence job here and in WorkArea_Click, matching the
             ' SequenceJob strategy chosen there.
-            If Me.XDoc.JobType = 1 Then
+            If Me.XDoc.JobType = Global.XDoc.CRDocument.XDocument.JobTypes.SequenceJob Then
                 offScreenDC.DrawString("Job Sequence", myFont, myBrush, 5, 5)
             Else
                 offScreenDC.DrawString("ETL Job Design", myFont, myBrush, 5, 5)
@@ -1080,7 +1080,7 @@ Public Class XFormDoc
                     ' Every connector is redrawn, with grab handles on only for the one under the
                     ' pointer. A click on empty canvas clears all handles, so the Delete key then
                     ' removes no connection.
-                    If Me.XDoc.JobType = 1 Then
+                    If Me.XDoc.JobType = Global.XDoc.CRDocument.XDocument.JobTypes.SequenceJob Then
                         Connection.DrawArrow(Connection.LastQuadrant, Global.XDoc.CRDocument.cLine.Strategies.SequenceJob)
                     Else
                         Connection.DrawArrow(Connection.LastQuadrant, Global.XDoc.CRDocument.cLine.Strategies.ETLJobMappingIcons)
@@ -1091,7 +1091,7 @@ Public Class XFormDoc
                     '*** Line Deactivate
                     Connection.ShowGrabHandles = False
 
-                    If Me.XDoc.JobType = 1 Then
+                    If Me.XDoc.JobType = Global.XDoc.CRDocument.XDocument.JobTypes.SequenceJob Then
                         Connection.DrawArrow(Connection.LastQuadrant, Global.XDoc.CRDocument.cLine.Strategies.SequenceJob)
                     Else
                         Connection.DrawArrow(Connection.LastQuadrant, Global.XDoc.CRDocument.cLine.Strategies.ETLJobMappingIcons)
