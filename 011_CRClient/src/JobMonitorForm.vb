@@ -579,7 +579,7 @@ Public Class JobMonitorForm
             End Try
         Else
             ' Connection already gone for some other reason, tell the user and close the form
-            MsgBox("Server has disconnected", 48, "Information")
+            MsgBox("Server has disconnected", MsgBoxStyle.Exclamation, "Information")
             Me.Close()
         End If
         CRGlobalFunctions = Nothing
@@ -689,7 +689,7 @@ Public Class JobMonitorForm
                 m_ClientInfoSent = False
 
                 ' Report to the user that Server is not responding.
-                MsgBox("No response from the Server", 48, "Error")
+                MsgBox("No response from the Server", MsgBoxStyle.Exclamation, "Error")
                 Me.Close()
             End If
 
@@ -710,7 +710,7 @@ Public Class JobMonitorForm
                 If Not m_ValidConnection = True Then
                     ' No valid connection, report to the user that Server is not responding.
                     If m_NoServerResponse = False Then
-                        MsgBox("Server has disconnected", 48, "Information")
+                        MsgBox("Server has disconnected", MsgBoxStyle.Exclamation, "Information")
                         Try
                             CRServerConnection_ConnectionClosed()
 
