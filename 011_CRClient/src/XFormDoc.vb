@@ -518,7 +518,7 @@ Public Class XFormDoc
 
     Private Sub WorkArea_DragDrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs)
         Dim DragType As String
-        Dim Any As Boolean = False
+        Dim SmallIcons As Boolean = False
         Dim OtherMsg As String
         Dim CRO As CRObjectIcon
         Dim SplitChar As String = vbCrLf
@@ -526,7 +526,7 @@ Public Class XFormDoc
         Try
             ' The zoom button's pressed state is passed to AddCRObjectIcon as its third argument.
             ' If the parent is not a MainForm, or the cast fails, it stays False.
-            Any = CType(CType(Me.ParentForm, MainForm).mnuZoom, DevExpress.XtraBars.BarBaseButtonItem).Down
+            SmallIcons = CType(CType(Me.ParentForm, MainForm).mnuZoom, DevExpress.XtraBars.BarBaseButtonItem).Down
         Catch ex As Exception
         End Try
 
@@ -673,7 +673,7 @@ Public Class XFormDoc
            Or DragType = "RUNSQL" Or DragType = "SQLITE" _
            Or DragType = "TDFLSA" Or DragType = "TDMLSA" _
            Or DragType = "NZBULK" Or DragType = "NZBULKSA" Or DragType = "NZSP" Then
-            If Any = False Then
+            If SmallIcons = False Then
                 CRO = Me.XDoc.AddCRObjectIcon(Me.tbLargeIcons, Me.tbSmallIcons, False, DragType, e.X, e.Y)
             Else
                 CRO = Me.XDoc.AddCRObjectIcon(Me.tbLargeIcons, Me.tbSmallIcons, True, DragType, e.X, e.Y)
