@@ -1546,7 +1546,6 @@ Public Class JobControlForm
         Dim CRGF As New CRGlobalFunctions
         Dim msgErr As String
         Dim newLine As String = System.Environment.NewLine
-        Dim Newline1 As String = newLine
         Dim strFullFilePath As String
 
         If m_CurAppDomain Is Nothing Then Exit Sub
@@ -1573,9 +1572,9 @@ Public Class JobControlForm
                             ' form, asking the user to log on again.
                             ServerStatusChanged("Not connected to server")
                             LoopTimer.Enabled = False
-                            msgErr = "Not connected to ValtaTec Integration Studio Server" & Newline1 & Newline1
-                            msgErr = msgErr & "This can be caused by losing network connectivity," & Newline1
-                            msgErr = msgErr & "or a connection to the server was never established" & Newline1
+                            msgErr = "Not connected to ValtaTec Integration Studio Server" & newLine & newLine
+                            msgErr = msgErr & "This can be caused by losing network connectivity," & newLine
+                            msgErr = msgErr & "or a connection to the server was never established" & newLine
                             msgErr = msgErr & "Please verify connectivity, then log on again"
                             MsgBox(msgErr, MsgBoxStyle.Information, "ValtaTec Integration Studio")
                             CloseForm("")
@@ -1941,7 +1940,7 @@ Public Class JobControlForm
     End Sub
 
     Private Sub ShowMonitor()
-        Dim Opt As JobMonitorForm
+        Dim MonitorForm As JobMonitorForm
         Dim CRJW As CRJobWorld
         If m_CurAppDomain Is Nothing Then
             MsgBox("Current Application Domain is null, please select a valid Application Domain", MsgBoxStyle.OkOnly, "Error")
@@ -1968,14 +1967,14 @@ Public Class JobControlForm
                     CRJW = New CRJobWorld(JobName, t_relpath, m_CurAppDomain.m_ApplicationDomainName, m_CurAppDomain.m_FilePath)
                     ' The monitor opens non-modal, using the server details given to this form's
                     ' constructor.
-                    Opt = New JobMonitorForm(m_ServerIP, m_ServerPort, m_User, m_Pwd)
-                    Opt.JobStatisticsFile = CRJW.StatsFileName
-                    Opt.Text = "Job Monitor for: " & JobName
+                    MonitorForm = New JobMonitorForm(m_ServerIP, m_ServerPort, m_User, m_Pwd)
+                    MonitorForm.JobStatisticsFile = CRJW.StatsFileName
+                    MonitorForm.Text = "Job Monitor for: " & JobName
                     JobsList.Focus()
                     JobsList.Items(ItemIndex).Selected = True
                     JobsList.Items(ItemIndex).Focused = True
                     JobsList.Items(ItemIndex).EnsureVisible()
-                    Opt.Show()
+                    MonitorForm.Show()
                     CRJW = Nothing
                 End If
             End If
