@@ -67,7 +67,7 @@ Public Class SearchJobs
 
     Private Sub ProcessAppDomainList(ByVal obj As Object)
         Dim Security As CRSecurityCheck
-        Dim AppName As CRApplicationDomain
+        Dim AppDomain As CRApplicationDomain
         ' The cursor is put back here, whether or not the reply holds a domain list.
         Me.Cursor = Cursors.Default
         ' Any other reply type leaves both the list and AppDomains unchanged.
@@ -78,10 +78,10 @@ Public Class SearchJobs
 
             Me.cboAppDomains.Items.Clear()
 
-            For Each AppName In AppDomains
+            For Each AppDomain In AppDomains
                 ' Only domains where CanUserDesignIn answers Yes are offered, so the user can
                 ' search only areas they may design in.
-                If Security.CanUserDesignIn(AppName.m_ApplicationDomainName) = CRSecurityCheck.SecurityAnswers.Yes Then Me.cboAppDomains.Items.Add(AppName.m_ApplicationDomainName)
+                If Security.CanUserDesignIn(AppDomain.m_ApplicationDomainName) = CRSecurityCheck.SecurityAnswers.Yes Then Me.cboAppDomains.Items.Add(AppDomain.m_ApplicationDomainName)
             Next
 
             Security = Nothing
