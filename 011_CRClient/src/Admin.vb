@@ -117,7 +117,7 @@ Partial Public Class Admin
     End Sub
 
     ''' <summary>
-    ''' Counts the application domains where CanUserDesignIn answers GOOD_GUY, skipping domains
+    ''' Counts the application domains where CanUserDesignIn answers Yes, skipping domains
     ''' whose name is Nothing. For example, three domains with one unnamed and two granted give 2.
     ''' The result is 0 when MyCurrentRoles is Nothing.
     ''' </summary>
@@ -206,7 +206,7 @@ Partial Public Class Admin
                 .Cleanup()
             End With
             With New CRUsersRoles.CRAdmin.CRSecurityCheck(Globals.MyCurrentRoles)
-                ' Only a NOT_DESIGN answer blocks access. Any other answer lets the user through
+                ' Only a No answer blocks access. Any other answer lets the user through
                 ' to the licence check.
                 If .DoesUserHaveAnyDesignCapability = CRUsersRoles.CRAdmin.CRSecurityCheck.SecurityAnswers.No Then
                     MsgBox("You must have Design access to use CodeStore", MsgBoxStyle.Information, "Security")
