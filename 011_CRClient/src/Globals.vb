@@ -163,7 +163,6 @@ Module Globals
         Dim originalstr As String
         Dim exists As Boolean
         Dim newstr As String
-        Dim ReturnStr As String = path
 
         Try
             Dim FileList As ArrayList
@@ -250,7 +249,7 @@ Module Globals
             Next
 
             'Create new file
-            fs = New FileStream(ReturnStr, FileMode.Create, FileAccess.ReadWrite, FileShare.ReadWrite)
+            fs = New FileStream(path, FileMode.Create, FileAccess.ReadWrite, FileShare.ReadWrite)
             sw = New StreamWriter(fs)
             pathStr = ""
             For Each pathStr In FileList
@@ -296,7 +295,6 @@ Module Globals
         Dim FileList As New ArrayList    'Hold a list of files
         Dim readstrings As Boolean
         Dim readstring As String
-        Dim ReturnStr As String = path
 
         'Flag variable will turn on at the end if
         'there was a problem with the file so that
@@ -304,9 +302,9 @@ Module Globals
         'or an exception occurred
         readstrings = False
 
-        If File.Exists(ReturnStr) = True Then
+        If File.Exists(path) = True Then
             Try
-                fs = New FileStream(ReturnStr, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
+                fs = New FileStream(path, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
                 sr = New StreamReader(fs)
                 While sr.Peek > -1
                     readstring = sr.ReadLine
@@ -361,7 +359,7 @@ Module Globals
         Try
             If readstrings = True Then
                 'Either the file did not exist or there was a problem reading it
-                CreateDefaultLibsFile(ReturnStr)
+                CreateDefaultLibsFile(path)
             End If
 
         Catch ex As Exception
@@ -378,11 +376,10 @@ Module Globals
     Sub CreateDefaultLibsFile(ByVal path As String)
         Dim FileList As New ArrayList
         Dim fs As FileStream
-        Dim ReturnStr As String = path
 
         Dim sw As StreamWriter
         Try
-            fs = New FileStream(ReturnStr, FileMode.Create, FileAccess.ReadWrite, FileShare.ReadWrite)
+            fs = New FileStream(path, FileMode.Create, FileAccess.ReadWrite, FileShare.ReadWrite)
             sw = New StreamWriter(fs)
 
             sw.WriteLine("System")
