@@ -336,8 +336,7 @@ Public Class JobControlForm
                     If (myTimedConnection.ReturnObject IsNot Nothing) Then
                         If TypeOf myTimedConnection.ReturnObject Is CRProcessCommand Then
                             If TypeOf CType(myTimedConnection.ReturnObject, CRProcessCommand).ObjectToProcess Is String Then
-                                Dim Msg As String = CType(CType(myTimedConnection.ReturnObject, CRProcessCommand).ObjectToProcess, String)
-                                s = Msg
+                                s = CType(CType(myTimedConnection.ReturnObject, CRProcessCommand).ObjectToProcess, String)
                             End If
                         End If
                     End If
