@@ -43,7 +43,7 @@ Public Class CRSelectJob
     End Sub
 
     Private Sub ServerFileOpenSave_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim h As CRProcessCommand
+        Dim cmd As CRProcessCommand
         m_Status = False
 
         HelpPath = System.AppDomain.CurrentDomain.BaseDirectory
@@ -64,10 +64,10 @@ Public Class CRSelectJob
         ' The reply arrives through ServerResponse and is dispatched in
         ' ServerFileDialog_DataReceived. The wait cursor stays until a reply, a server error
         ' or a closed connection resets it.
-        h = New CRProcessCommand("ADMIN_REQUESTAPPDOMAINLIST", CRProcessCommand.CRCommandState.Request)
-        h.ObjectToProcess = Nothing
+        cmd = New CRProcessCommand("ADMIN_REQUESTAPPDOMAINLIST", CRProcessCommand.CRCommandState.Request)
+        cmd.ObjectToProcess = Nothing
 
-        Call m_SendAndWait.Send(h)
+        Call m_SendAndWait.Send(cmd)
         Me.Cursor = Cursors.WaitCursor
 
     End Sub
