@@ -658,11 +658,11 @@ Module Globals
         If dir(dir.Length - 1) <> "\" Then
             dir = dir & "\"
         End If
-        Dim ReturnStr As String = dir & "tReferences.txt"
+        Dim referencesFile As String = dir & "tReferences.txt"
 
         Dim sw As StreamWriter
         Try
-            fs = New FileStream(ReturnStr, FileMode.Create, FileAccess.ReadWrite, FileShare.ReadWrite)
+            fs = New FileStream(referencesFile, FileMode.Create, FileAccess.ReadWrite, FileShare.ReadWrite)
             sw = New StreamWriter(fs)
 
             For Each eachpath In ReferencedFiles
@@ -711,11 +711,11 @@ Module Globals
             If dir(dir.Length - 1) <> "\" Then
                 dir = dir & "\"
             End If
-            Dim ReturnStr As String = dir & "tReferences.txt"
+            Dim referencesFile As String = dir & "tReferences.txt"
 
-            If File.Exists(ReturnStr) = True Then
+            If File.Exists(referencesFile) = True Then
                 Try
-                    fs = New FileStream(ReturnStr, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
+                    fs = New FileStream(referencesFile, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
                     sr = New StreamReader(fs)
                     While sr.Peek > -1
                         readstring = sr.ReadLine
