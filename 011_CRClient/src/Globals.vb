@@ -425,7 +425,7 @@ Module Globals
         Dim tmpAssemblys As CRAdmin.CRAdmin.CRAssemblyCollection = Nothing
         Dim count As Integer
         Dim cpc As PelreTo.PririRia.CRProcessCommand
-        Dim MemStream As DownloadFileObject
+        Dim dfo As DownloadFileObject
 
         Dim strFilePath As String
         Dim strFileName As String
@@ -525,9 +525,9 @@ Module Globals
                                 simpleMessage = CType(CType(sm.ReturnObject, PelreTo.PririRia.CRProcessCommand).ObjectToProcess, PelreTo.PririRia.CRSimpleMessage)
                                 If simpleMessage.Obj IsNot Nothing Then
                                     If TypeOf simpleMessage.Obj Is PelreTo.PririRia.DownloadFileObject Then
-                                        MemStream = CType(simpleMessage.Obj, PelreTo.PririRia.DownloadFileObject)
-                                        If MemStream Is Nothing = False Then
-                                            If MemStream.MemStream Is Nothing = False Then
+                                        dfo = CType(simpleMessage.Obj, PelreTo.PririRia.DownloadFileObject)
+                                        If dfo Is Nothing = False Then
+                                            If dfo.MemStream Is Nothing = False Then
                                                 Try
                                                     ' The name comes from the current time down to
                                                     ' ten-thousandths of a second: 14 date-time digits
@@ -540,7 +540,7 @@ Module Globals
                                                     ' opened. If this write fails, the error is
                                                     ' swallowed here, and the OpenRead below then fails
                                                     ' into the outer Catch.
-                                                    MemStream.MemStream.WriteTo(fs)
+                                                    dfo.MemStream.WriteTo(fs)
 
                                                 Catch ex As Exception
                                                 Finally
