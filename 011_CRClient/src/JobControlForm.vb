@@ -2023,12 +2023,12 @@ Public Class JobControlForm
                     Dim JobName As String = itm.Text
                     Dim t_relpath As String = m_CurRelativePath
                     CRJW = New CRJobWorld(JobName, t_relpath, m_CurAppDomain.m_ApplicationDomainName, m_CurAppDomain.m_FilePath)
-                    Dim Opt As New Scheduler(CRJW.JobName, CRJW.JobPath, CRJW.SchedulerPath, CRServerConnection, Globals.ServerWaitTime)
+                    Dim SchedulerForm As New Scheduler(CRJW.JobName, CRJW.JobPath, CRJW.SchedulerPath, CRServerConnection, Globals.ServerWaitTime)
                     ' Polling is paused while the modal scheduler works with the same connection.
                     LoopTimer.Enabled = False
-                    Opt.ShowDialog()
+                    SchedulerForm.ShowDialog()
                     LoopTimer.Enabled = True
-                    Opt = Nothing
+                    SchedulerForm = Nothing
                     CRJW = Nothing
                 End If
             End If
