@@ -38,7 +38,7 @@ Public Class frmToolbar
     ''' True only between a left press on a palette button and the next MouseUp. Moves with no
     ''' matching press never start a drag.
     ''' </summary>
-    Private c_blnGrid1LeftMouseDown As Boolean
+    Private c_blnLeftMouseDown As Boolean
     Private PrevX As Integer
     Private PrevY As Integer
 
@@ -51,16 +51,16 @@ Public Class frmToolbar
             Case MouseButtons.Left
                 PrevX = e.X
                 PrevY = e.Y
-                c_blnGrid1LeftMouseDown = True
+                c_blnLeftMouseDown = True
             Case Else
-                c_blnGrid1LeftMouseDown = False
+                c_blnLeftMouseDown = False
         End Select
     End Sub
 
     Private Sub ToolBarMouseMove(ByVal sender As System.Windows.Forms.Button, ByVal e As System.Windows.Forms.MouseEventArgs)
         Select Case e.Button
             Case MouseButtons.Left
-                If c_blnGrid1LeftMouseDown = True Then
+                If c_blnLeftMouseDown = True Then
                     ' The pointer must travel more than 20 pixels on either axis before a drag
                     ' starts, so a plain click with a little jitter stays a click. Example: a
                     ' press at (10,10) and a move to (31,12) gives |21| > 20, which starts the
@@ -190,42 +190,42 @@ Public Class frmToolbar
     ''' press point.
     ''' </summary>
     Private Sub btnXML_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnXML.MouseUp
-        c_blnGrid1LeftMouseDown = False
+        c_blnLeftMouseDown = False
     End Sub
 
     Private Sub btnODBC_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnODBC.MouseUp
-        c_blnGrid1LeftMouseDown = False
+        c_blnLeftMouseDown = False
     End Sub
 
     Private Sub btnComment_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnComment.MouseUp
-        c_blnGrid1LeftMouseDown = False
+        c_blnLeftMouseDown = False
     End Sub
 
     Private Sub btnOLEDB_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnOLEDB.MouseUp
-        c_blnGrid1LeftMouseDown = False
+        c_blnLeftMouseDown = False
     End Sub
 
     Private Sub btnText_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnText.MouseUp
-        c_blnGrid1LeftMouseDown = False
+        c_blnLeftMouseDown = False
     End Sub
 
     Private Sub btnXFORM_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnXFORM.MouseUp
-        c_blnGrid1LeftMouseDown = False
+        c_blnLeftMouseDown = False
     End Sub
 
     Private Sub btnORCL_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnORCL.MouseUp
-        c_blnGrid1LeftMouseDown = False
+        c_blnLeftMouseDown = False
     End Sub
 
     Private Sub btnMSSQL_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnMSSQL.MouseUp
-        c_blnGrid1LeftMouseDown = False
+        c_blnLeftMouseDown = False
     End Sub
 
     Private Sub btnHash_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnHash.MouseUp
-        c_blnGrid1LeftMouseDown = False
+        c_blnLeftMouseDown = False
     End Sub
 
     Private Sub btnExec_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnExec.MouseUp
-        c_blnGrid1LeftMouseDown = False
+        c_blnLeftMouseDown = False
     End Sub
 End Class
