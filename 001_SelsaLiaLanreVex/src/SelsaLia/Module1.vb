@@ -150,6 +150,7 @@ Module Module1
         Dim swCurrent As System.IO.StreamWriter = Nothing
         Dim sPath As String
         Dim nNumberOfFiles As Integer
+        Static bFallbackStarted As Boolean
         Dim sFileName As String
         Dim sNewLine As String = Chr(13).ToString & Chr(10).ToString
 
@@ -179,9 +180,10 @@ Module Module1
             End If
             If fsCurrent Is Nothing Then
                 Try
-                    If System.IO.File.Exists(sFileName) Then
+                    If Not bFallbackStarted AndAlso System.IO.File.Exists(sFileName) Then
                         System.IO.File.Delete(sFileName)
                     End If
+                    bFallbackStarted = True
                 Catch ex As Exception
                 End Try
                 If System.IO.File.Exists(sFileName) = False Then
