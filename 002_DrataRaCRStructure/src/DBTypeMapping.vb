@@ -174,10 +174,10 @@ Public Class DBTypeMappingFunctions
             ' if the file doesn't exist then create new collection
             ' if is does then load it
             If File.Exists(m_Filename) Then
-                ' If an existing file cannot be read, an empty collection is used, so the rewrite
-                ' leaves only this entry in the file.
+                ' If an existing file cannot be read, nothing is written and False is returned,
+                ' so the file keeps its rows.
                 If Not LoadDBTypes() Then
-                    m_DBTypes = New DBTypeMappingCollection
+                    Return False
                 End If
             Else
                 m_DBTypes = New DBTypeMappingCollection
@@ -281,7 +281,8 @@ Public Class DBTypeMappingFunctions
 
 
     ''' <summary>
-    ''' Opens m_Filename with FileShare.None and retries once per second after each failure. With
+    ''' Opens m_Filename with FileShare.None and retries once per second after each failure other
+    ''' than access denied, which stops at once. With
     ''' FileTimeout at 30, the loop stops after the 31st failed attempt, which is about 31 seconds
     ''' of sleeping. On success, infile_stream holds the open stream and the caller must release it
     ''' through Cleanup.
@@ -295,6 +296,10 @@ Public Class DBTypeMappingFunctions
                 infile_stream = New FileStream(m_Filename, fm, fa, FileShare.None)
                 bGotHandle = True
                 gettingHandle = False
+            Catch ex As UnauthorizedAccessException
+                ProcessException(ex, "In DBTypeMappingFunctions->GetLockedFileHandle")
+                infile_stream = Nothing
+                gettingHandle = False
             Catch ex As Exception
                 ' LastError keeps the message of the most recent failed attempt, even when a later
                 ' attempt succeeds.
@@ -302,7 +307,7 @@ Public Class DBTypeMappingFunctions
                 infile_stream = Nothing
                 gettingHandle = True
             Finally
-                If Not bGotHandle Then
+                If Not bGotHandle AndAlso gettingHandle Then
                     'file locked
                     waitTimer = waitTimer + 1
                     Thread.Sleep(1000)
