@@ -262,7 +262,7 @@ Partial Public Class CRServer
         Dim sStartPath As String
         Dim myCPC As CRProcessCommand
         Dim myCSM As CRSimpleMessage
-        Dim myUID As CRAdmin.CRAdmin.CRUniqueId
+        Dim myUID As CRAdmin.CRAdmin.CRUniqueId = Nothing
 
         Dim CRServerInitObj As CRServerInit.CR.CRServerInitFile = Nothing
         Dim lTimeout As Integer = 600
@@ -311,7 +311,10 @@ Partial Public Class CRServer
             CRServer_SendError(FormatEx(Ex), 0, "ProcessGetUniqueID", "c. Attempting to generate a unique identifier", "")
 
         Finally
-
+            If Not myUID Is Nothing Then
+                myUID.Cleanup()
+                myUID = Nothing
+            End If
         End Try
 
     End Sub
@@ -445,6 +448,8 @@ Partial Public Class CRServer
                     myCSM.Obj = CRO
                     myCPC.ObjectToProcess = myCSM
                     Send(myCPC)
+                    'Temp files are not needed when the code did not compile cleanly
+                    myCRE = New CREvaluator.CREvaluationCode.CREvaluatorFunctions(Me.TempFilesPath, lUniqueID)
                 Else
 
                     'we now know that the source code actually compiles, and we have the ID
