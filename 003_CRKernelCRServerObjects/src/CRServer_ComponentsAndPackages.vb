@@ -119,7 +119,8 @@ Partial Public Class CRServer
                                         aList.Add(oDownLoadFileObject)
                                         ReDim bytes(0)
                                     Catch ex As Exception
-
+                                        CRServer_SendError(FormatEx(ex), 0, "ProcessDownloadComponent", "d. Attempting to read component file", "[" & fi.FullName & "]")
+                                        Exit Sub
                                     Finally
                                         If Not (fStream Is Nothing) Then
                                             Try
@@ -187,6 +188,7 @@ Partial Public Class CRServer
                         zip.SetLevel(9)
                         For Each sFilePath In al
                             Dim stream1 As System.IO.FileStream = System.IO.File.OpenRead(sFilePath)
+                            Try
                             Dim buffer(stream1.Length - 1) As Byte
                             stream1.Read(buffer, 0, buffer.Length)
                             Dim zipEntry As New ICSharpCode.SharpZipLib.Zip.ZipEntry(sFilePath)
@@ -195,8 +197,12 @@ Partial Public Class CRServer
                             stream1.Close()
                             zip.PutNextEntry(zipEntry)
                             zip.Write(buffer, 0, buffer.Length)
+                            Finally
+                                stream1.Close()
+                            End Try
                         Next
                     Catch ex As Exception
+                        Throw
                     Finally
                         If Not (zip Is Nothing) Then
                             zip.Finish()
