@@ -238,6 +238,10 @@ Partial Public Class CRServer
 
                     If File.Exists(objNewJob.JobStatusFileName) = False Then
                         Try
+                            If objJobStatusFunctions Is Nothing = False Then
+                                objJobStatusFunctions.Cleanup()
+                                objJobStatusFunctions = Nothing
+                            End If
                             objJobStatusFunctions = New CRJobStatusFunctions(objNewJob.JobStatusFileName, nTimeout)
                             objJobStatusFunctions.AddOrUpdateStatus(objNewJob.JobName, CRJobStatus.StatusTypes.Finished, CRJobStatus.JobTypes.Job, CRJobStatusFunctions.UpdateFromToFlag.UpdateBoth, "", "", "0", objNewJob.RelativePath)
                         Catch
@@ -250,6 +254,10 @@ Partial Public Class CRServer
                     End If
 
                     strError = _ResetJobFiles(objNewJob.JobName, "Job", objNewJob.JobStatusFileName, objNewJob.ControlFileName, objNewJob.LogFileName, objNewJob.StatsFileName, objNewJob.RelativePath, True, False)
+                    If strError <> "OK" Then
+                        CRServer_SendError("Unable to set up the moved job's files.  The original job still exists.", 0, "ProcessMoveJob", "e2. Attempting to Move a Job in ProcessMoveJob", strError)
+                        Exit Sub
+                    End If
 
                     Try
                         objSched = New CRSchedulerFunctions(objNewJob.SchedulerPath, nTimeout)
@@ -289,6 +297,8 @@ Partial Public Class CRServer
                             objSched.AddScheduleRecord(objNewSchedJob)
                         End If
                     Catch ex As Exception
+                        CRServer_SendError("Unable to update the schedule for the moved job.  The original job still exists.", 0, "ProcessMoveJob", "e3. Attempting to Move a Job in ProcessMoveJob", FormatEx(ex))
+                        Exit Sub
                     Finally
                         objSched.Cleanup()
                     End Try
