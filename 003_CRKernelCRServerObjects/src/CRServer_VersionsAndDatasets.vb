@@ -431,6 +431,11 @@ Partial Public Class CRServer
 
                 SaveDirectory = SaveDirectory & JobModifierString & "\" & SuppliedJobName & "\"
 
+                If Not IsPathUnderFolder(SaveDirectory, ScheduledOlapReportsPath) Then
+                    CRServer_SendError("Job path is not inside the scheduled reports folder", 0, "ProcessBuildDataset", "b. Checking for valid job path in ProcessBuildDataset", "")
+                    Exit Sub
+                End If
+
                 If Not Directory.Exists(SaveDirectory) Then
                     Directory.CreateDirectory(SaveDirectory)
 
@@ -442,6 +447,11 @@ Partial Public Class CRServer
                 If SaveDirectory.Chars(SaveDirectory.Length - 1) <> "\"c Then SaveDirectory &= "\"
 
                 SaveDirectory = SaveDirectory & JobModifierString & "\" & JobSecurityString & "\" & SuppliedJobName & "\"
+
+                If Not IsPathUnderFolder(SaveDirectory, SharedScheduledOlapReportsPath) Then
+                    CRServer_SendError("Job path is not inside the shared scheduled reports folder", 0, "ProcessBuildDataset", "b. Checking for valid job path in ProcessBuildDataset", "")
+                    Exit Sub
+                End If
 
                 If Not Directory.Exists(SaveDirectory) Then
                     Directory.CreateDirectory(SaveDirectory)
@@ -763,7 +773,7 @@ Partial Public Class CRServer
 
             CompilerResult = New CRCodeDom(CRJob.FilePath, CRJob.CompiledFilePath, CRJob.CompileAsEXE)
 
-            If Not CurrentAssembly Is Nothing Then
+            If Not CurrentAssemblies.AssemblyCollection Is Nothing Then
                 CompilerResult.AdditionalAssemblies = CurrentAssemblies.AssemblyCollection
             End If
 
