@@ -101,7 +101,7 @@ Partial Public Class CRServer
             For i = 0 To ImportTableMetaData.TableList.Count - 1
                 theProgressMessage.Message = "Importing: " + ImportTableMetaData.TableList.Item(i)
                 Try
-                    incr = CInt((i + 1) / (ImportTableMetaData.TableList.Count - 1) * 100)
+                    incr = CInt((i + 1) / ImportTableMetaData.TableList.Count * 100)
                 Catch Exp As Exception
                     incr = 100
                 End Try
