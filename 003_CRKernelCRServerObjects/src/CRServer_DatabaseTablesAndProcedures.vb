@@ -62,7 +62,7 @@ Partial Public Class CRServer
                 Exit Sub
             End If
 
-            NewMetaFilePath = Path & NewMetaName & ".xml"
+            NewMetaFilePath = Global.System.IO.Path.Combine(Path, NewMetaName & ".xml")
 
             If File.Exists(NewMetaFilePath) Then
                 CRServer_SendError( _
