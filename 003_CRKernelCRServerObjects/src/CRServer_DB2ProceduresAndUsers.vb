@@ -61,7 +61,7 @@ Partial Public Class CRServer
                     End If
                 End If
             Catch ex As Exception
-
+                ErrString = FormatEx(ex)
             End Try
 
             'Now that it is dropped, create it again
@@ -71,6 +71,9 @@ Partial Public Class CRServer
             If bolRetval = True Then
                 'Then find the procedure that was created:
                 ResultsTable = DBI.GetProcedureParameters(SchemaName, ProcName)
+            Else
+                CRServer_SendError("Unable to create DB2 Stored Procedure", 0, "ProcessCreateDB2Procedure", "b. Request to create a DB2 Stored Procedure", ErrString)
+                Exit Sub
             End If
 
             Proc = New CRProcessCommand("PROCESSCREATEDB2PROCEDURE", CRProcessCommand.CRCommandState.Complete)
