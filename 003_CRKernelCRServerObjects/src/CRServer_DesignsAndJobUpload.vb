@@ -87,7 +87,7 @@ Partial Public Class CRServer
                 Return
             End If
 
-            If InStr(folderName.ToUpper(), CacheFilesPath.ToUpper()) > 0 Then
+            If Path.GetFullPath(folderName).ToUpper().StartsWith(Path.GetFullPath(CacheFilesPath).ToUpper()) Then
                 If StopJobAndVerify(ControlFile, StatusFile) = True Then
                     For count = 1 To 10
                         Try
@@ -163,7 +163,7 @@ Partial Public Class CRServer
 
                 File.Delete(FilePath)
 
-                If Directory.Exists(FilePath) = False Then
+                If File.Exists(FilePath) = False Then
                     rtnMessage = New CRSimpleMessage("OK")
                     rpc = New PelreTo.PririRia.CRProcessCommand("FILEIO_FILEREMOVED", PelreTo.PririRia.CRProcessCommand.CRCommandState.REQUEST_VALID)
                     rpc.ObjectToProcess = rtnMessage
@@ -195,6 +195,7 @@ Partial Public Class CRServer
         Dim DirEntries() As String
         Dim DestinationFilePath As String
         Dim Count As Integer
+        Dim SaveAsError As String = ""
 
         If TypeOf (obj) Is PelreTo.PririRia.RemoteDesignObject = False Then
             CRServer_SendError("Expecting RemoteDesignObject", 0, "ProcessSaveDesign", "a. Checking for valid RemoteDesignObject in ProcessSaveDesign", "")
@@ -211,15 +212,6 @@ Partial Public Class CRServer
             '''OK 3.2.0 - Make a parent call to save the JOBSTATUS file
 
             status = ResetJobFiles(objJob.FilePath, objJob.JobName, objJob.JobType, objJob.AppDomainName, False, True)
-
-            If status = "OK" Then
-                mess = New CRSimpleMessage("OK")
-                rpc = New PelreTo.PririRia.CRProcessCommand("PROCESSSAVEDESIGN", PelreTo.PririRia.CRProcessCommand.CRCommandState.REQUEST_VALID)
-                rpc.ObjectToProcess = mess
-                Send(rpc)
-            Else
-                CRServer_SendError("Job saved, however there was an error updating the Job status files", 0, "ProcessSaveDesign", "b. Attempting to update status files on a saved design", status)
-            End If
 
             '7.5.1
             Try
@@ -267,6 +259,7 @@ Partial Public Class CRServer
                                 File.Copy(OldJob.ParameterFileName, bwJob.ParameterFileName, True)
                             End If
                         Catch exop8 As System.Exception
+                            SaveAsError = FormatEx(exop8)
                         End Try
 
                         Try
@@ -298,18 +291,34 @@ Partial Public Class CRServer
                                 Next
                             End If
                         Catch ex1 As System.Exception
+                            SaveAsError = FormatEx(ex1)
                         End Try
 
                     End If
                 End If
             Catch ex2 As System.Exception
+                SaveAsError = FormatEx(ex2)
             Finally
                 objJob.SaveAsFlag = False
             End Try
+
+            If status <> "OK" Then
+                CRServer_SendError("Job saved, however there was an error updating the Job status files", 0, "ProcessSaveDesign", "b. Attempting to update status files on a saved design", status)
+            ElseIf SaveAsError <> "" Then
+                CRServer_SendError("Job saved, however the parameter and settings files of the job it was saved from could not be copied", 0, "ProcessSaveDesign", "d. Attempting to copy job files for saved design", SaveAsError)
+            Else
+                mess = New CRSimpleMessage("OK")
+                rpc = New PelreTo.PririRia.CRProcessCommand("PROCESSSAVEDESIGN", PelreTo.PririRia.CRProcessCommand.CRCommandState.REQUEST_VALID)
+                rpc.ObjectToProcess = mess
+                Send(rpc)
+            End If
         Catch ex As Exception
             CRServer_SendError(FormatEx(ex), 0, "ProcessSaveDesign", "c. Attempting to save design document", "")
         Finally
             objJob = Nothing
+            If fs Is Nothing = False Then
+                fs.Close()
+            End If
             fs = Nothing
             bwJob = Nothing
             OldJob = Nothing
@@ -344,7 +353,7 @@ Partial Public Class CRServer
             line = sr.ReadToEnd()
             fs.Close()
             sr.Close()
-            objJob.MemStream = New MemoryStream(System.Text.Encoding.Default.GetBytes(line))
+            objJob.MemStream = New MemoryStream(enc.GetBytes(line))
 
 
             Try
@@ -522,16 +531,18 @@ Partial Public Class CRServer
             End If
 
             'Hard coded assemblies which must be present at runtime.
-            sqliteCache = New CRAssembly("System.Data.SQLite", "", SQLitePath, False)
-            tmpAssembly = asFns.AssemblyCollection.ItemData("System.Data.SQLite")
-            If tmpAssembly Is Nothing Then
-                asFns.AssemblyCollection.Add(sqliteCache)
-            End If
+            If asFns.AssemblyCollection Is Nothing = False Then
+                sqliteCache = New CRAssembly("System.Data.SQLite", "", SQLitePath, False)
+                tmpAssembly = asFns.AssemblyCollection.ItemData("System.Data.SQLite")
+                If tmpAssembly Is Nothing Then
+                    asFns.AssemblyCollection.Add(sqliteCache)
+                End If
 
-            htmlAssembly = New CRAssembly("HTMLAgilityPack", "", ServerPath & "HTMLAgilityPack.dll", False)
-            tmpAssembly = asFns.AssemblyCollection.ItemData("HTMLAgilityPack")
-            If tmpAssembly Is Nothing Then
-                asFns.AssemblyCollection.Add(htmlAssembly)
+                htmlAssembly = New CRAssembly("HTMLAgilityPack", "", ServerPath & "HTMLAgilityPack.dll", False)
+                tmpAssembly = asFns.AssemblyCollection.ItemData("HTMLAgilityPack")
+                If tmpAssembly Is Nothing Then
+                    asFns.AssemblyCollection.Add(htmlAssembly)
+                End If
             End If
             'End hard coded Assembly handling--------------------------------------------------------------------------------------
 
@@ -556,7 +567,7 @@ Partial Public Class CRServer
             'Done putting JobImage.jpg into EXE Folder----------------------------------------------------------------------------------
 
             crDom = New CRCodeDom(uploadJob.FilePath, uploadJob.CompiledFilePath, uploadJob.CompileAsEXE)
-            If crAssembly Is Nothing = False Then
+            If asFns.AssemblyCollection Is Nothing = False Then
                 crDom.AdditionalAssemblies = asFns.AssemblyCollection
             End If
 
@@ -579,13 +590,23 @@ Partial Public Class CRServer
                     rspo.CompileErrors.HasErrors = True
                 End If
 
+            Else
+                sb = New StringBuilder
+                For Each Message2 In crDom.Output
+                    sb.Append(Message2 & vbCrLf)
+                Next
+                rspo.Output = sb.ToString
+                errorCol.BuildCollection(crDom.Errors)
+                rspo.CompileErrors = errorCol
+                rspo.CompileErrors.HasErrors = True
+                rspo.Status = "ERROR"
             End If
 
             'OK 3.2.0 - Making a parent call to update the job status files.
             UpdateStatus = ResetJobFiles(uploadJob.FilePath, uploadJob.JobName, uploadJob.JobType, uploadJob.AppDomain, False, False)
 
             If UpdateStatus = "OK" Then
-                rspo.Status = "OK"
+                If rspo.Status <> "ERROR" Then rspo.Status = "OK"
             Else
                 compError = New PelreTo.PririRia.CRCompilerError()
                 errorCol.HasWarnings = True
