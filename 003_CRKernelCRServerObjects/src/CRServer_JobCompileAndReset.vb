@@ -77,6 +77,7 @@ Partial Public Class CRServer
                     i = 7
 
                     'locate the appdomain for the job
+                    mycRApplicationDomain = Nothing
                     For Each MyAppDomain In MyServer_ApplicationDomainFunctions.AppDomains
                         If MyAppDomain.m_ApplicationDomainName.ToUpper = THEAPPDOMAIN.ToUpper Then
                             mycRApplicationDomain = MyAppDomain
@@ -85,6 +86,17 @@ Partial Public Class CRServer
                     Next
 
                     i = 8
+
+                    If mycRApplicationDomain Is Nothing Then
+                        ThisObject = New PelreTo.PririRia.CompilationReturnObject
+                        ThisObject.JobName = mycrDocument.DesignName
+                        ThisObject.Status = "ERROR"
+                        ThisObject.CompileErrors = New PelreTo.PririRia.CRCompilerErrorCollection
+                        ThisObject.CompileErrors.HasErrors = True
+                        ThisObject.AdditionalMessages = "Application domain not found: " & THEAPPDOMAIN
+                        CompilationResultObjects.Add(ThisObject)
+                        Continue For
+                    End If
 
                     vWorld = New CRAdmin.CRAdmin.CRJobWorld(MyJob.FilePath, mycRApplicationDomain.m_ApplicationDomainName, mycRApplicationDomain.m_FilePath)
 
@@ -97,6 +109,16 @@ Partial Public Class CRServer
                     JobValidationInfo = ProcessRequestJobValidationInfo(JobValidationInfo, True)
                     If JobValidationInfo IsNot Nothing AndAlso JobValidationInfo.VBImports IsNot Nothing Then
                         mycrDocument.ImportsUsingCode = JobValidationInfo.VBImports
+                    End If
+                    If JobValidationInfo Is Nothing Then
+                        ThisObject = New PelreTo.PririRia.CompilationReturnObject
+                        ThisObject.JobName = vWorld.JobName
+                        ThisObject.Status = "ERROR"
+                        ThisObject.CompileErrors = New PelreTo.PririRia.CRCompilerErrorCollection
+                        ThisObject.CompileErrors.HasErrors = True
+                        ThisObject.AdditionalMessages = "Unable to retrieve job validation information for job: " & vWorld.JobName
+                        CompilationResultObjects.Add(ThisObject)
+                        Continue For
                     End If
 
                     i = 9
@@ -302,9 +324,12 @@ Partial Public Class CRServer
                 Next
             End If
             Dim sqliteAssembly As New CRAdmin.CRAdmin.CRAssembly("System.Data.SQLite", "", xstr, False)
-            Dim xcracssembly As CRAdmin.CRAdmin.CRAssembly = AppDomainFuncs.AssemblyCollection.ItemData("System.Data.SQLite")
-            If xcracssembly Is Nothing Then
-                AppDomainFuncs.AssemblyCollection.Add(sqliteAssembly)
+            Dim xcracssembly As CRAdmin.CRAdmin.CRAssembly = Nothing
+            If AppDomainFuncs.AssemblyCollection IsNot Nothing Then
+                xcracssembly = AppDomainFuncs.AssemblyCollection.ItemData("System.Data.SQLite")
+                If xcracssembly Is Nothing Then
+                    AppDomainFuncs.AssemblyCollection.Add(sqliteAssembly)
+                End If
             End If
 
 
@@ -324,6 +349,11 @@ Partial Public Class CRServer
                 ThisObject.CompileErrors = CompileErrors
                 If InStr(ThisObject.Output, "Error", CompareMethod.Binary) Then ThisObject.CompileErrors.HasErrors = True
                 If InStr(ThisObject.Output, "Fatal", CompareMethod.Binary) Then ThisObject.CompileErrors.HasErrors = True
+            Else
+                CompileErrors.HasErrors = True
+                ThisObject.CompileErrors = CompileErrors
+                ThisObject.Status = "ERROR"
+                ThisObject.AdditionalMessages = "Compilation failed for job: " & thejob.JobName
             End If
 
 
@@ -352,7 +382,7 @@ Partial Public Class CRServer
             End If
             theresult = _ResetJobFiles(thejob.JobName, "Job", thejobstatusfilename, jobcontrolfilename, joblogfilename, jobstatsfilename, "Cache", True, False)
             If theresult = "OK" Then
-                ThisObject.Status = "OK"
+                If ThisObject.Status <> "ERROR" Then ThisObject.Status = "OK"
             Else
                 CompileError = New PelreTo.PririRia.CRCompilerError
                 CompileErrors.HasWarnings = True
