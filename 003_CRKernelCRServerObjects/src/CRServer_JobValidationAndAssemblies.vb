@@ -49,7 +49,7 @@ Partial Public Class CRServer
 
         Dim jw As CRAdmin.CRAdmin.CRJobWorld
         Dim blRet As Boolean
-        Dim jsFunctions As CRAdmin.CRAdmin.CRJobStatusFunctions
+        Dim jsFunctions As CRAdmin.CRAdmin.CRJobStatusFunctions = Nothing
         Dim js As CRAdmin.CRAdmin.CRJobStatus
 
         Dim appPath As String
@@ -120,6 +120,7 @@ Partial Public Class CRServer
                     jwObj.CurrentStatus = "NotCompiled"
                 End If
                 jsFunctions.Cleanup()
+                jsFunctions = Nothing
             End If
 
 
@@ -174,6 +175,10 @@ Partial Public Class CRServer
             If Not cscf Is Nothing Then
                 cscf.Cleanup()
                 cscf = Nothing
+            End If
+            If Not jsFunctions Is Nothing Then
+                jsFunctions.Cleanup()
+                jsFunctions = Nothing
             End If
         End Try
 
@@ -461,7 +466,7 @@ Partial Public Class CRServer
         Dim strRet As String
         Dim reply As PririRia.CRProcessCommand
         Dim oMsg As PririRia.CRSimpleMessage
-        Dim fs As FileStream
+        Dim fs As FileStream = Nothing
         Dim uj As PririRia.UploadCompiledJob = Nothing
 
         If TypeOf (obj) Is PririRia.UploadCompiledJob = False Then
@@ -492,6 +497,11 @@ Partial Public Class CRServer
             uj = Nothing
         Catch ex As Exception
             CRServer_SendError(FormatEx(ex), 0, "ProcessUploadAssembly", "c. Attempting to upload reference assembly", uj.FilePath)
+        Finally
+            If Not fs Is Nothing Then
+                fs.Close()
+                fs = Nothing
+            End If
         End Try
     End Sub
 
