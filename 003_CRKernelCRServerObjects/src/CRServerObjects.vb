@@ -567,7 +567,7 @@ Partial Public Class CRServer
 
         Finally
             dtTableList = Nothing
-            dbInst.Close()
+            If Not dbInst Is Nothing Then dbInst.Close()
             dbInst = Nothing
         End Try
 
