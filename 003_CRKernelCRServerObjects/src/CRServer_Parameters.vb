@@ -268,6 +268,10 @@ Partial Public Class CRServer
 
                 Parameters = CType(csm.Obj, CRParametersCollection)
                 AppDomainParamsLoc = csm.Message
+                If Not IsInAppDomainFolder(AppDomainParamsLoc) Then
+                    CRServer_SendError("Invalid Parameters File location", 0, "ProcessSaveJobParameters", "b. Checking Parameters File location in ProcessSaveJobParameters", AppDomainParamsLoc)
+                    Return
+                End If
 
                 pf = New CRParameterFunctions(AppDomainParamsLoc, TimeOut)
 
@@ -344,6 +348,10 @@ Partial Public Class CRServer
 
                 csm = CType(obj, CRSimpleMessage)
                 AppDomainParamsLoc = csm.Message
+                If Not IsInAppDomainFolder(AppDomainParamsLoc) Then
+                    CRServer_SendError("Invalid Parameters File location", 0, "ProcessSetJobParameter", "b. Checking Parameters File location in ProcessSetJobParameter", AppDomainParamsLoc)
+                    Return
+                End If
                 ParamName = csm.UDF1 'ParamName
                 ParamValue = csm.UDF2 'ParamValue
 
@@ -408,6 +416,10 @@ Partial Public Class CRServer
 
                 csm = CType(obj, CRSimpleMessage)
                 AppDomainParamsLoc = csm.Message
+                If Not IsInAppDomainFolder(AppDomainParamsLoc) Then
+                    CRServer_SendError("Invalid Parameters File location", 0, "ProcessClearParameters", "b. Checking Parameters File location in ProcessClearParameters", AppDomainParamsLoc)
+                    Return
+                End If
 
                 pf = New CRParameterFunctions(AppDomainParamsLoc, TimeOut)
 
@@ -436,6 +448,16 @@ Partial Public Class CRServer
         End If
 
     End Sub
+
+    'A job's parameter file lives under its application domain's folder
+    Private Function IsInAppDomainFolder(ByVal FileName As String) As Boolean
+        Dim adf As New Server_ApplicationDomainFunctions
+        adf.ReadAppDomainFile()
+        For Each ad As CRApplicationDomain In adf.AppDomains
+            If IsPathUnderFolder(FileName, ad.m_FilePath & "\" & ad.m_ApplicationDomainName) Then Return True
+        Next
+        Return False
+    End Function
 
 #End Region
 End Class
