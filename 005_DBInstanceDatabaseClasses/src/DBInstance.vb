@@ -616,6 +616,8 @@ Can:
                             End If
 
                             ' If the column is numeric, store the precision and scale.
+                            NumericPrecision = 0
+                            NumericScale = 0
                             If Not IsDBNull(CurrentRow("NumericPrecision")) Then
                                 NumericPrecision = CurrentRow("NumericPrecision")
                             End If
@@ -1643,7 +1645,7 @@ Can:
             MetaDataTable = m_Connection.GetSchema(CollectionName, Restrictions)
         Else
             Restrictions(SchemaIndex) = ProcedureName
-            MetaDataTable = m_Connection.GetSchema(CollectionName)
+            MetaDataTable = m_Connection.GetSchema(CollectionName, Restrictions)
         End If
 
         Return MetaDataTable
@@ -1708,7 +1710,7 @@ Can:
             MetaDataTable = m_Connection.GetSchema(CollectionName, Restrictions)
         Else
             Restrictions(SchemaIndex) = ProcedureName
-            MetaDataTable = m_Connection.GetSchema(CollectionName)
+            MetaDataTable = m_Connection.GetSchema(CollectionName, Restrictions)
         End If
 
         Return MetaDataTable
@@ -1723,7 +1725,7 @@ Can:
 
         Try
 
-            ' RunQuery, RunNonQuery and RunNonQueryInTransaction also replace m_Factory with the
+            ' RunNonQuery and RunNonQueryInTransaction also replace m_Factory with the
             ' factory of their ConnectionObject. This command therefore comes from whichever
             ' factory was set last, while m_Connection is still the one opened by Connect.
             DbCommand = m_Factory.CreateCommand
@@ -2097,6 +2099,8 @@ Can:
 
             End If
 
+            If WhereClause = "" Then WhereClause = "NULL"
+
             If m_Connection IsNot Nothing Then
 
                 DbCommand1 = m_Connection.CreateCommand
@@ -2313,7 +2317,7 @@ Can:
 
     ''' <summary>
     ''' Opens its own connection from ConnObj.Clone, loads the whole result, and closes the
-    ''' connection again. m_Connection is not touched, but m_Factory is replaced. The method never
+    ''' connection again. m_Connection and m_Factory are not touched. The method never
     ''' throws: on any failure it returns Nothing and puts the exception message in Errors, which
     ''' stays Nothing on success. iTimeout is in seconds, and 0 waits without limit.
     ''' </summary>
@@ -2329,6 +2333,7 @@ Can:
         Dim Temp As String = ""
         Dim RtrnDataTable As DataTable = Nothing
         Dim FactoryIdentifier As String = ""
+        Dim QueryFactory As DbProviderFactory = Nothing
 
         Errors = Nothing
 
@@ -2372,8 +2377,8 @@ Can:
 
             ' GetFactory finds only providers registered in the machine or application
             ' configuration, so a provider that is not installed fails here.
-            m_Factory = DbProviderFactories.GetFactory(FactoryIdentifier)
-            MyConn = m_Factory.CreateConnection
+            QueryFactory = DbProviderFactories.GetFactory(FactoryIdentifier)
+            MyConn = QueryFactory.CreateConnection
             MyConn.ConnectionString = ConnObjNew.BuildConnectString
             MyConn.Open()
 
@@ -2765,9 +2770,8 @@ Can:
                 If DbCommand1 IsNot Nothing Then
 
                     ' The transaction lives on the caller's connection, which this method never
-                    ' closes. If ExecuteNonQuery or Commit fails, the transaction is neither
-                    ' committed nor rolled back here. It stays pending until the caller ends it or
-                    ' closes the connection.
+                    ' closes. If ExecuteNonQuery or Commit fails, the transaction is rolled back
+                    ' here, so the caller's connection is not left with a pending transaction.
                     DbTxn = DBConn.BeginTransaction
                     DbCommand1.Transaction = DbTxn
                     DbCommand1.CommandText = SqlQuery
@@ -2787,6 +2791,13 @@ Can:
             End If
             DbCommand1 = Nothing
 
+            If DbTxn IsNot Nothing Then
+                Try
+                    DbTxn.Rollback()
+                Catch ex1 As Exception
+                End Try
+            End If
+
             Errors = ex.Message
 
         Finally
@@ -2796,6 +2807,11 @@ Can:
                 DbCommand1.Dispose()
             End If
             DbCommand1 = Nothing
+
+            If DbTxn IsNot Nothing Then
+                DbTxn.Dispose()
+            End If
+            DbTxn = Nothing
 
         End Try
 
