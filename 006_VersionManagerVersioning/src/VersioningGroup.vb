@@ -30,18 +30,18 @@ Public Class VersioningGroup
         End If
         m_VersionControlFile = m_VersionFolder & "VersionInfo.xml"
         vFiles = New VersionFiles
+        ' Each retry waits one second, so this is a timeout in seconds with a floor of 30.
+        If FileTimeout < 30 Then
+            m_FileTimeout = 30
+        Else
+            m_FileTimeout = FileTimeout
+        End If
         If Directory.Exists(m_VersionFolder) = False Then
             Directory.CreateDirectory(m_VersionFolder)
             Me.CreateNew()
         End If
         If File.Exists(m_VersionControlFile) = False Then
             Me.CreateNew()
-        End If
-        ' Each retry waits one second, so this is a timeout in seconds with a floor of 30.
-        If FileTimeout < 30 Then
-            m_FileTimeout = 30
-        Else
-            m_FileTimeout = FileTimeout
         End If
 
         'Need to set vStamp, vStampFormatted, vGroupName and vGroupStamp
@@ -168,7 +168,7 @@ Public Class VersioningGroup
                         vFiles.Add(oFile.Clone)
                     End If
                 Next
-                Me.Write()
+                result = Me.Write()
             End If
         Catch ex As Exception
             Throw ex
@@ -196,19 +196,20 @@ Public Class VersioningGroup
                     End If
                 End If
             Next
+        Else
+            ErrorList.Add("Unable to read version information file")
         End If
         Return ErrorList.Count
     End Function
 
     ''' <summary>
-    ''' The delete error is swallowed, so the index entry is dropped even when the file could not be
-    ''' deleted.
+    ''' When the file cannot be deleted, the index entry is kept so a later cleanup can try again.
     ''' </summary>
     Private Sub RemoveVersionFile(ByVal FullPath As String)
         Try
             File.Delete(FullPath)
         Catch ex As Exception
-
+            If File.Exists(FullPath) Then Exit Sub
         End Try
         If Me.Read Then
             vFiles.Remove(FullPath)
@@ -376,9 +377,9 @@ Public Class VersioningGroup
         vFiles = Nothing
         Me.Cleanup()
         Try
-            ' ReadWrite sharing lets other processes keep reading or writing while this one reads.
+            ' Read sharing lets other processes keep reading but keeps writers out while this one reads.
             If Me.GetLockedFileHandle(FileMode.Open, _
-            FileAccess.Read, FileShare.ReadWrite) Then
+            FileAccess.Read, FileShare.Read) Then
                 If Not infile_stream Is Nothing Then
                     Dim reader As System.Xml.Serialization.XmlSerializer = _
                         New System.Xml.Serialization.XmlSerializer( _
