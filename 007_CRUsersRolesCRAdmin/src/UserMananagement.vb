@@ -124,7 +124,9 @@ Public Class CRUserRoleFunctions
             oUser = New CRUser(Username, Pwd, eValidateMe)
             oUser.IsAdmin = IsAdmin
             bRtn = oUsers.Add(oUser)
-            WriteUserFile(oUsers)
+            If (WriteUserFile(oUsers) = False) Then
+                bRtn = False
+            End If
         End If
         Return bRtn
     End Function
@@ -222,6 +224,9 @@ Public Class CRUserRoleFunctions
             If (Pwd.Trim = "") Then
                 'the pwd is blank, so get the user, decrypt the old on, and set it as the new pwd
                 oUser = oUsers.Item(Username)
+                If (IsNothing(oUser) = True) Then
+                    Return bRtn
+                End If
                 Pwd = oUser.GetDecryptedPassword(eValidateMe)
             End If
             bRtn = oUsers.UpdateUser(Username, Pwd, eValidateMe, Company, Email, Dept)
@@ -357,9 +362,11 @@ Public Class CRUserRoleFunctions
         oUsers = ReadUserFile()
         If (IsNothing(oUsers) = False) Then
             oUser = oUsers.Item(Username)
-            sRet = oUser.GetDecryptedPassword(eValidateMe)
-            If (sRet.Chars(0) = ChrW(34)) Then
-                sRet = sRet.Substring(1) 'get rid of quote, if it exists.
+            If (IsNothing(oUser) = False) Then
+                sRet = oUser.GetDecryptedPassword(eValidateMe)
+                If (sRet <> "" AndAlso sRet.Chars(0) = ChrW(34)) Then
+                    sRet = sRet.Substring(1) 'get rid of quote, if it exists.
+                End If
             End If
         End If
         Return sRet
