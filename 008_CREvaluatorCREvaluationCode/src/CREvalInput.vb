@@ -33,7 +33,7 @@ Public Class CREvalParamCollection
 
 #Region "Return a single parameter based on the parameter name"
     Public Function ItemData(ByVal Index As String) As CREvalParam
-        Dim idx As Integer
+        Dim idx As Integer = -1
         Dim tpar As CREvalParam
 
         ' If names repeat, the loop keeps the index of the last match.
@@ -42,6 +42,9 @@ Public Class CREvalParamCollection
                 idx = InnerList.IndexOf(tpar)
             End If
         Next
+        If idx < 0 Then
+            Return Nothing
+        End If
         tpar = CType(InnerList(idx), CREvalParam)
         Return tpar
 
@@ -100,7 +103,7 @@ Public Class CREvalParamCollection
     End Sub
 
     Public Function Remove(ByVal Index As String) As CREvalParam
-        Dim idx As Integer
+        Dim idx As Integer = -1
         Dim tpar As CREvalParam
 
         For Each tpar In InnerList
@@ -109,6 +112,9 @@ Public Class CREvalParamCollection
             End If
         Next
 
+        If idx < 0 Then
+            Return Nothing
+        End If
         tpar = CType(InnerList(idx), CREvalParam)
         If Not tpar Is Nothing Then
             InnerList.Remove(tpar)
@@ -308,8 +314,9 @@ Public Class CRCodeStoreFunctions
 
         'If successful function remove, then write CodeStore items back to file
         If (res = True) Then
-            WriteCodeStoreItems()
+            res = WriteCodeStoreItems()
         End If
+        Me.Cleanup()
 
         Return res
     End Function
@@ -318,6 +325,7 @@ Public Class CRCodeStoreFunctions
 #Region "Function attempts to create/replace the code store item"
     Public Function CreateOrReplaceCodeStoreItem(ByVal cs As CREvaluatorInterface) As Boolean
         Dim idx As Integer = -1
+        Dim res As Boolean = True
 
         ' A Nothing item is treated as nothing to do and reported as success.
         If cs Is Nothing Then
@@ -375,7 +383,7 @@ Public Class CRCodeStoreFunctions
             End If
 
             'Write the new code store item into the code store file
-            Me.WriteCodeStoreItems()
+            res = Me.WriteCodeStoreItems()
 
             'Cleanup.
             m_CodeStoreItems = Nothing
@@ -384,7 +392,7 @@ Public Class CRCodeStoreFunctions
         ' Releases any stream still open, including the case where nothing was written.
         Me.Cleanup()
 
-        Return True
+        Return res
     End Function
 #End Region
 
@@ -550,13 +558,16 @@ Public Class CRCodeStoreItems
 #Region "Return a single parameter based on the parameter name"
     Public Function ItemData(ByVal Index As String) As CREvaluatorInterface
         Dim cs As CREvaluatorInterface
-        Dim idx As Integer
+        Dim idx As Integer = -1
 
         For Each cs In InnerList
             If cs.FunctionName = Index Then
                 idx = InnerList.IndexOf(cs)
             End If
         Next
+        If idx < 0 Then
+            Return Nothing
+        End If
         cs = CType(InnerList(idx), CREvaluatorInterface)
         Return cs
 
