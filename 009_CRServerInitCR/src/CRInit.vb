@@ -116,6 +116,7 @@ Public Class CRServerInitFile
                 Cleanup()
             Else
                 ReadConfigfile = True
+                Cleanup()
             End If
         End Try
 
