@@ -20,6 +20,8 @@ Public Class MainForm
     Private m_StopClicked As Boolean = False
     Private m_IsLoading As Boolean
     Private m_Options As New BrasaZa.CopyTablesOptions
+    Private m_LastSourceDbType As Object
+    Private m_LastDestDbType As Object
 #End Region
 
 #Region "Constructor / Load / Display"
@@ -154,6 +156,11 @@ Public Class MainForm
 
     Private Sub HideShowForDbType()
 
+        Dim sourceTypeChanged As Boolean = Not Object.Equals(cboSourceDatabaseType.EditValue, m_LastSourceDbType)
+        Dim destTypeChanged As Boolean = Not Object.Equals(cboDestDatabaseType.EditValue, m_LastDestDbType)
+        m_LastSourceDbType = cboSourceDatabaseType.EditValue
+        m_LastDestDbType = cboDestDatabaseType.EditValue
+
         btnSourceGetFile.Visible = False
         lblSourceServer.Text = "Server: "
         lblSourceServer.Visible = True
@@ -184,7 +191,7 @@ Public Class MainForm
 
         ' Both sides are first reset to the server-style layout and then adjusted per type. A
         ' change to either database type therefore re-runs both Select blocks. For Access or Excel
-        ' this also resets the other side's driver and Other Params.
+        ' the driver and Other Params are reset only when that side's type has changed.
         Select Case dbHelper.GetConnectionTypeFromDescriptiveName(cboSourceDatabaseType.EditValue)
 
             Case ConnectionTypes.Access
@@ -196,11 +203,13 @@ Public Class MainForm
                 txtSourceCatalog.Text = ""
                 lblSourceCatalog.Visible = False
                 txtSourceCatalog.Visible = False
-                FillOleDbList(Locations.Source)
-                ' Setting EditValue raises cboSourceDrivers_EditValueChanged. For Excel that
-                ' handler fills Other Params before the explicit assignment below runs.
-                cboSourceDrivers.EditValue = "Microsoft Office 12.0 Access Database Engine OLE DB Provider"
-                txtSourceOtherParams.Text = ""
+                If sourceTypeChanged Then
+                    FillOleDbList(Locations.Source)
+                    ' Setting EditValue raises cboSourceDrivers_EditValueChanged. For Excel that
+                    ' handler fills Other Params before the explicit assignment below runs.
+                    cboSourceDrivers.EditValue = "Microsoft Office 12.0 Access Database Engine OLE DB Provider"
+                    txtSourceOtherParams.Text = ""
+                End If
 
             Case ConnectionTypes.Excel
                 btnSourceGetFile.Visible = True
@@ -211,9 +220,11 @@ Public Class MainForm
                 txtSourceCatalog.Text = ""
                 lblSourceCatalog.Visible = False
                 txtSourceCatalog.Visible = False
-                FillOleDbList(Locations.Source)
-                cboSourceDrivers.EditValue = "Microsoft Office 12.0 Access Database Engine OLE DB Provider"
-                txtSourceOtherParams.Text = "Extended Properties=""Excel 12.0;HDR=YES"""
+                If sourceTypeChanged Then
+                    FillOleDbList(Locations.Source)
+                    cboSourceDrivers.EditValue = "Microsoft Office 12.0 Access Database Engine OLE DB Provider"
+                    txtSourceOtherParams.Text = "Extended Properties=""Excel 12.0;HDR=YES"""
+                End If
 
             Case ConnectionTypes.MsSql
                 lblSourceDriver.Text = "Driver: "
@@ -278,9 +289,11 @@ Public Class MainForm
                 txtDestCatalog.Text = ""
                 lblDestCatalog.Visible = False
                 txtDestCatalog.Visible = False
-                FillOleDbList(Locations.Destination)
-                cboDestDrivers.EditValue = "Microsoft Office 12.0 Access Database Engine OLE DB Provider"
-                txtDestOtherParams.Text = ""
+                If destTypeChanged Then
+                    FillOleDbList(Locations.Destination)
+                    cboDestDrivers.EditValue = "Microsoft Office 12.0 Access Database Engine OLE DB Provider"
+                    txtDestOtherParams.Text = ""
+                End If
 
             Case ConnectionTypes.Excel
                 btnDestGetFile.Visible = True
@@ -291,9 +304,11 @@ Public Class MainForm
                 txtDestCatalog.Text = ""
                 lblDestCatalog.Visible = False
                 txtDestCatalog.Visible = False
-                FillOleDbList(Locations.Destination)
-                cboDestDrivers.EditValue = "Microsoft Office 12.0 Access Database Engine OLE DB Provider"
-                txtDestOtherParams.Text = "Extended Properties=""Excel 12.0;HDR=YES"""
+                If destTypeChanged Then
+                    FillOleDbList(Locations.Destination)
+                    cboDestDrivers.EditValue = "Microsoft Office 12.0 Access Database Engine OLE DB Provider"
+                    txtDestOtherParams.Text = "Extended Properties=""Excel 12.0;HDR=YES"""
+                End If
 
             Case ConnectionTypes.MsSql
                 lblDestDriver.Text = "Driver: "
@@ -399,9 +414,8 @@ Public Class MainForm
 
                     For Each tableList In tableQuery
                         ' A SortedList keeps the names in alphabetical order for the list box. The
-                        ' lookup key and the stored key are different properties of the table
-                        ' object.
-                        If dict.Item(tableList.SimpleTableName) Is Nothing Then
+                        ' canonical name is both the lookup key and the stored key.
+                        If dict.Item(tableList.CanonicalTableName) Is Nothing Then
                             dict.Add(key:=tableList.CanonicalTableName, value:=tableList.CanonicalTableName)
                         End If
                     Next
@@ -1007,11 +1021,12 @@ Public Class MainForm
             m_StopClicked = True
             m_CopyTables.StopProcessing()
         Catch ex As Exception
+            ConfigIsRunning(False)
             NorteVo.Globals.bsMessageBox(ex.Message)
         Finally
-            ' This runs in Finally, so Start is enabled again even if StopProcessing throws and
-            ' before CompletedEvent arrives.
-            ConfigIsRunning(False)
+            ' Stop is disabled here. Start is enabled again by CompletedEvent once the copy has
+            ' wound down, or at once above if StopProcessing throws.
+            btnStop.Enabled = False
         End Try
 
     End Sub
@@ -1133,9 +1148,11 @@ Public Class MainForm
                 ' so that it wins over that default.
                 cboSourceDatabaseType.EditValue = dbt
                 cboSourceMappingType.EditValue = fd.SelectedConnection.DatabaseMatrixMapping
-                ' For Access and Excel types this call sets the driver combo and Other Params back
-                ' to their defaults. Those two fields may then differ from the loaded favorite.
+                ' The type change above may have reset the driver combo and Other Params to their
+                ' defaults, so the favorite's values are assigned again after this call.
                 HideShowForDbType()
+                cboSourceDrivers.EditValue = fd.SelectedConnection.Driver
+                txtSourceOtherParams.Text = fd.SelectedConnection.OtherParams
             End If
         Catch ex As Exception
             NorteVo.Globals.bsMessageBox(ex.Message)
@@ -1169,6 +1186,8 @@ Public Class MainForm
                 cboDestDatabaseType.EditValue = dbt
                 cboDestMappingType.EditValue = fd.SelectedConnection.DatabaseMatrixMapping
                 HideShowForDbType()
+                cboDestDrivers.EditValue = fd.SelectedConnection.Driver
+                txtDestOtherParams.Text = fd.SelectedConnection.OtherParams
             End If
 
         Catch ex As Exception
