@@ -112,7 +112,7 @@ Partial Public Class Admin
             End With
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Metadata")
         End Try
     End Sub
 
@@ -232,7 +232,7 @@ Partial Public Class Admin
                 .ShowDialog()
             End With
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Code Store")
         End Try
 
     End Sub
@@ -274,9 +274,10 @@ Partial Public Class Admin
                 End If
 
                 .WriteConfigFile()
-                .Cleanup()
             Catch ex As Exception
 
+            Finally
+                .Cleanup()
             End Try
         End With
     End Sub
