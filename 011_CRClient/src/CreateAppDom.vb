@@ -121,6 +121,7 @@ Public Class CreateAppDom
                     ProcessAppDomainList(CmdIn.ObjectToProcess)
                 Case "PROCESSSERVERERROR"
                     Me.Cursor = Cursors.Default
+                    If m_Modes = Modes.Delete Then m_Modes = Modes.None
                     Call Globals.BuildServerErrorMessage(CmdIn.ObjectToProcess)
                 ' A directory change reply triggers a fresh domain list request.
                 Case "PROCESSDIRECTORYINFO"
@@ -228,7 +229,7 @@ Public Class CreateAppDom
         End If
         '  Add New AppDomain
         If m_Modes = Modes.Add Then
-            Dim invalid As Boolean = False
+            Dim invalid As Boolean = (Me.txtApplicationDomainName.Text.Length() = 0)
             ' A Short index is enough because the name box limits input to 30 characters.
             Dim n As Short
             For n = 0 To Me.txtApplicationDomainName.Text.Length() - 1
