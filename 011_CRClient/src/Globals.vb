@@ -599,6 +599,8 @@ Module Globals
                                                         End Try
                                                     End If
                                                 Loop
+                                                zf.Close()
+                                                zf = Nothing
 
                                                 Try
                                                     If File.Exists(strPath) Then
@@ -2383,10 +2385,11 @@ Module Globals
                     Exit For
                 End If
             Next
-            ' Takes the text from after the last backslash up to the first dot in the whole
-            ' string. With "C:\Jobs\Load.job", pos = 7 and InStr gives 13, so this is Substring(8,
+            ' Takes the text from after the last backslash up to the first dot after that
+            ' backslash. With "C:\Jobs\Load.job", pos = 7 and InStr gives 13, so this is Substring(8,
             ' 13 - 1 - 8) = "Load". "Load.tar.gz" gives "Load". A name with no dot makes num 0,
             ' the length goes negative, and the Catch returns "".
+            num = InStr(pos + 2, FullPathAndName, ".")
             strText = FullPathAndName.Substring(pos + 1, num - 1 - (pos + 1))
             strRetVal = strText
             Return strRetVal
