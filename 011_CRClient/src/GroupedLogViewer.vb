@@ -656,7 +656,7 @@ Public Class GroupedLogViewer
 
                 Case Keys.End  'End
                     LogList.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode, False, False)
-                    LogList.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.LastColumnInGrid, False, False)
+                    LogList.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.LastRowInGrid, False, True)
                     e.Handled = True
 
                 Case Keys.Up  'Up Arrow
