@@ -19,6 +19,7 @@ Public Class HelperWindow
     Friend Const JOBSTATSRPT As Integer = 8
 
     Private m_ShowThisWindow As Boolean
+    Private m_HelpForm As Form
 
     Dim ThePath As String
 
@@ -210,10 +211,13 @@ Public Class HelperWindow
                 If TheTreeNode.Text = "Help System" Then
                     Try
 
-                        NewForm = New Form
-                        NewForm.CreateControl()
-                        NewForm.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
-                        System.Windows.Forms.Help.ShowHelp(NewForm, ThePath & "VISHelp.chm", Windows.Forms.HelpNavigator.TableOfContents)
+                        If m_HelpForm Is Nothing Then
+                            NewForm = New Form
+                            NewForm.CreateControl()
+                            NewForm.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
+                            m_HelpForm = NewForm
+                        End If
+                        System.Windows.Forms.Help.ShowHelp(m_HelpForm, ThePath & "VISHelp.chm", Windows.Forms.HelpNavigator.TableOfContents)
                     Catch ex As Exception
                     End Try
 
@@ -228,6 +232,13 @@ Public Class HelperWindow
         Catch ex As Exception
         End Try
 
+    End Sub
+
+    Private Sub HelperWindow_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        If Not m_HelpForm Is Nothing Then
+            m_HelpForm.Dispose()
+            m_HelpForm = Nothing
+        End If
     End Sub
 
 End Class
