@@ -295,7 +295,7 @@ Public Class JobControlForm
                 Timer1.Enabled = False
             End If
         Catch ex As Exception
-            ProcessException(ex, "Connect")
+            MsgBox(ProcessException(ex, "Connect"), MsgBoxStyle.Exclamation, "Error")
         Finally
 
         End Try
@@ -427,7 +427,7 @@ Public Class JobControlForm
                 End Try
             Next
 
-            If Globals.MyConnection Is Nothing Then
+            If Not ConnectSuccess Then
                 SetServerStatusBarText("Server has disconnected")
                 MsgBox("Unable to auto re-connect to the server, please make sure the server is running, and that you have a valid network connection", MsgBoxStyle.Exclamation, "Error")
             End If
@@ -960,7 +960,7 @@ Public Class JobControlForm
     End Sub
 
     ''' <summary>
-    ''' Builds the Runtime text from the Hours and Minutes parts of the span. For example, 45
+    ''' Builds the Runtime text from the whole hours and the Minutes part of the span. For example, 45
     ''' minutes gives "45 minutes", 1 hour 1 minute gives "1 hour and 1 minute", and 30 seconds
     ''' gives "&lt; 1 min".
     ''' </summary>
@@ -969,12 +969,13 @@ Public Class JobControlForm
         ' Nothing for a TimeSpan is zero, so an exactly zero span takes the else branch and reads
         ' "< 1 minute".
         If ts <> Nothing Then
-            If ts.Hours = 0 And ts.Minutes = 0 Then
+            Dim totalHours As Integer = ts.Days * 24 + ts.Hours
+            If totalHours = 0 And ts.Minutes = 0 Then
                 retString = "< 1 min"
-            ElseIf ts.Hours = 0 And ts.Minutes > 0 Then
+            ElseIf totalHours = 0 And ts.Minutes > 0 Then
                 retString = Microsoft.VisualBasic.Format(ts.Minutes, "#0") + IIf(ts.Minutes > 1, " minutes", " minute")
             Else
-                retString = Microsoft.VisualBasic.Format(ts.Hours, "##0") + IIf(ts.Hours > 1, " hours", " hour") + " and " + Microsoft.VisualBasic.Format(ts.Minutes, "#0") + IIf(ts.Minutes > 1, " minutes", " minute")
+                retString = Microsoft.VisualBasic.Format(totalHours, "##0") + IIf(totalHours > 1, " hours", " hour") + " and " + Microsoft.VisualBasic.Format(ts.Minutes, "#0") + IIf(ts.Minutes > 1, " minutes", " minute")
             End If
         Else
             retString = "< 1 minute"
@@ -1249,7 +1250,12 @@ Public Class JobControlForm
             RemoveHandler m_SendAndWait.ServerTimeout, AddressOf CRServerConnection_TimedOut
             m_SendAndWait = Nothing
         End If
-        Call CRServerConnection_ConnectionClosed()
+        m_InReTryConnect = True
+        If CRServerConnection IsNot Nothing Then
+            RemoveHandler CRServerConnection.ConnectionClosed, AddressOf CRServerConnection_ConnectionClosed
+            CRServerConnection.Disconnect()
+            CRServerConnection = Nothing
+        End If
     End Sub
 
 #End Region
@@ -2394,7 +2400,7 @@ Public Class JobControlForm
                     Dim iCount As Integer = 0
                     For Each MyOutput In Outputs
                         y = y + 1
-                        If Not (MyOutput Is Nothing) Then
+                        If Not (MyOutput Is Nothing) AndAlso MyOutput.CompileErrors IsNot Nothing Then
                             If (MyOutput.CompileErrors.HasErrors) Or (MyOutput.CompileErrors.HasWarnings) Then
                                 iCount = iCount + 1
                             End If
