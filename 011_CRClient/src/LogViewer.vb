@@ -6,6 +6,7 @@ Public Class LogViewer
     Private m_JobName As String
     Private m_JobLogPath As String
     Private ThePath As String
+    Private m_HelpForm As Form
 
     Public Sub New(ByVal JobName As String, ByVal JobLogPath As String, ByVal conn As PelreTo.PririRia.SmartConnection, ByVal WaitTime As Int32)
         MyBase.New()
@@ -263,10 +264,12 @@ Public Class LogViewer
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
         ' Any failure while showing help is ignored.
         Try
-            Dim tempForm As Form = New Form
-            tempForm.CreateControl()
-            tempForm.FormBorderStyle = Windows.Forms.FormBorderStyle.Sizable
-            Help.ShowHelp(tempForm, ThePath & "VISHelp.chm", HelpNavigator.Topic, "Job_Control.htm")
+            If m_HelpForm Is Nothing Then
+                m_HelpForm = New Form
+                m_HelpForm.CreateControl()
+                m_HelpForm.FormBorderStyle = Windows.Forms.FormBorderStyle.Sizable
+            End If
+            Help.ShowHelp(m_HelpForm, ThePath & "VISHelp.chm", HelpNavigator.Topic, "Job_Control.htm")
         Catch ex As Exception
 
         End Try
