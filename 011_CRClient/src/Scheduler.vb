@@ -11,6 +11,7 @@ Public Class Scheduler
     Private m_JobPath As String
     Private m_SchedulerPath As String
     Private HelpPath As String
+    Private m_HelpForm As System.Windows.Forms.Form
 
     Public Sub New(ByVal JobName As String, ByVal JobPath As String, ByVal SchedulerPath As String, ByVal Conn As SmartConnection, ByVal WaitTime As Integer)
         MyBase.New()
@@ -796,6 +797,10 @@ Public Class Scheduler
             m_SendAndWait = Nothing
 
         End If
+        If Not m_HelpForm Is Nothing Then
+            m_HelpForm.Dispose()
+            m_HelpForm = Nothing
+        End If
     End Sub
 
     ''' <summary>
@@ -849,9 +854,12 @@ Public Class Scheduler
         Try
             ' An unshown form only acts as the owner window for the help viewer. Any error while
             ' opening help is swallowed.
-            Dim HelpForm As New System.Windows.Forms.Form
-            HelpForm.CreateControl()
-            HelpForm.FormBorderStyle = FormBorderStyle.Sizable
+            If m_HelpForm Is Nothing OrElse m_HelpForm.IsDisposed Then
+                m_HelpForm = New System.Windows.Forms.Form
+                m_HelpForm.CreateControl()
+                m_HelpForm.FormBorderStyle = FormBorderStyle.Sizable
+            End If
+            Dim HelpForm As System.Windows.Forms.Form = m_HelpForm
             System.Windows.Forms.Help.ShowHelp(HelpForm, HelpPath & "VISHelp.chm", HelpNavigator.Topic, "Scheduling_Jobs.htm")
         Catch ex As Exception
         End Try
