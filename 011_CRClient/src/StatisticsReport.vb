@@ -85,8 +85,12 @@ Public Class StatisticsReport
         End If
         ' This builds the file path as FilePath\DomainName\CRJobStatus.xml. The backslash is added
         ' only when FilePath does not already end in one.
-        Dim sAppDir As String = AppDomains(cboAppDomains.SelectedIndex).m_FilePath
-        Dim sAppDomain As String = AppDomains(cboAppDomains.SelectedIndex).m_ApplicationDomainName
+        Dim iDomain As Integer = 0
+        While AppDomains(iDomain).m_ApplicationDomainName <> CStr(cboAppDomains.SelectedItem)
+            iDomain += 1
+        End While
+        Dim sAppDir As String = AppDomains(iDomain).m_FilePath
+        Dim sAppDomain As String = AppDomains(iDomain).m_ApplicationDomainName
         If Not sAppDir.Substring(sAppDir.Length - 1) = "\" Then
             sAppDir += "\"
         End If
@@ -268,16 +272,16 @@ Public Class StatisticsReport
                             counterOneMinOrLess += 1
                         End If
 
-                        If time.TotalMinutes >= 2 And time.TotalMinutes <= 5 Then
+                        If time.TotalMinutes > 1 And time.TotalMinutes <= 5 Then
                             counterTwoToFive += 1
                         End If
-                        If time.TotalMinutes >= 6 And time.TotalMinutes <= 10 Then
+                        If time.TotalMinutes > 5 And time.TotalMinutes <= 10 Then
                             counterSixToTen += 1
                         End If
-                        If time.TotalMinutes >= 11 And time.TotalMinutes <= 15 Then
+                        If time.TotalMinutes > 10 And time.TotalMinutes <= 15 Then
                             counterElevenToFifteen += 1
                         End If
-                        If time.TotalMinutes >= 16 And time.TotalMinutes <= 20 Then
+                        If time.TotalMinutes > 15 And time.TotalMinutes <= 20 Then
                             counterSixteenToTwenty += 1
                         End If
                         If time.TotalMinutes > 20 Then
@@ -495,8 +499,8 @@ Public Class StatisticsReport
             If Not m_Jsc Is Nothing Then
                 For Each js In m_Jsc
                     sLine = ""
-                    sLine += (js.JobName & ",")
-                    sLine += (js.JobPath & ",")
+                    sLine += (CsvField(js.JobName) & ",")
+                    sLine += (CsvField(js.JobPath) & ",")
                     sLine += (js.JobStatus.ToString & ",")
                     ' The type "Batch" is written as "Sequence"; every other type is written as
                     ' "Job".
@@ -537,4 +541,11 @@ Public Class StatisticsReport
         End Try
 
     End Sub
+
+    Private Function CsvField(ByVal s As String) As String
+        If s Is Nothing OrElse s.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) < 0 Then
+            Return s
+        End If
+        Return """" & s.Replace("""", """""") & """"
+    End Function
 End Class
