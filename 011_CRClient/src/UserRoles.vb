@@ -125,12 +125,12 @@ Public Class UserRoles
                     ' Roles are matched against the combo's text, so the list follows
                     ' cboAppDomains.
                     If GR.AppDomainName = cboAppDomains.Text Then lstAvail.Items.Add(GR.Rolename)
-                    If lstAvail.Items.Count = 0 Then
-                        lstAvail.Items.Add("Administer")
-                        lstAvail.Items.Add("JobControl")
-                        lstAvail.Items.Add("Design")
-                    End If
                 Next
+                If lstAvail.Items.Count = 0 Then
+                    lstAvail.Items.Add("Administer")
+                    lstAvail.Items.Add("JobControl")
+                    lstAvail.Items.Add("Design")
+                End If
             End If
             RebuildTree(URD.UserRoles)
         End If
@@ -616,6 +616,7 @@ Public Class UserRoles
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
+        If tnMain Is Nothing Then Exit Sub
         ' An expanded node is treated as a parent and ignored. A revoke needs a child node, whose
         ' parent's text gives the other name.
         If tnSub.IsExpanded Then Exit Sub
@@ -717,8 +718,9 @@ Public Class UserRoles
         End If
 
         Dim WhoLike As String = CStr(lstUsers.SelectedItem)
-        If WhoLike.Trim = "" Then
+        If WhoLike Is Nothing OrElse WhoLike.Trim = "" Then
             MsgBox("Please select a user from the list that you would like to Create Like...", MsgBoxStyle.Information, "Error")
+            Exit Sub
         End If
         Dim SM As New CRSimpleMessage(WhoLike)
         SM.UDF1 = Me.txtUser_AddUser.Text.Trim
