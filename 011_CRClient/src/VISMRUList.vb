@@ -108,6 +108,7 @@ Public Class VISMRUList
                 Me.Cleanup()
             Else
                 ReadConfigfile = True
+                Me.Cleanup()
             End If
         End Try
 
