@@ -38,6 +38,7 @@ Public Class VersionManager
     Private vFiles As Versioning.VersionFiles
     Private m_JobIsOpen As Boolean
     Private HelpPath As String
+    Private m_HelpForm As Form
 
     ''' <summary>
     ''' The caller sets this before showing the dialog, and it defaults to False. It is read only
@@ -54,7 +55,7 @@ Public Class VersionManager
 
     ''' <summary>
     ''' This acts as a one-shot timer: it is switched off before FillList runs and again in Finally,
-    ''' so the list is requested only once. Any exception that escapes FillList is swallowed here.
+    ''' so the list is requested only once. Any exception that escapes FillList is shown to the user here.
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Try
@@ -66,7 +67,7 @@ Public Class VersionManager
             FillList()
 
         Catch ex As Exception
-            '--- do nothing
+            MsgBox(ex.Message, MsgBoxStyle.Information, "Error")
         Finally
             Timer1.Enabled = False
         End Try
@@ -175,6 +176,13 @@ Public Class VersionManager
 
         End If
 
+    End Sub
+
+    Private Sub VersionManager_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+        If Not (m_HelpForm Is Nothing) Then
+            m_HelpForm.Dispose()
+            m_HelpForm = Nothing
+        End If
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
@@ -440,6 +448,8 @@ Public Class VersionManager
         Dim msg As CRSimpleMessage
         Dim sa As CRSendAndWaitForm = Nothing
 
+        Dim bCreated As Boolean = False
+
         Try
 
             '--- this will force a call back to the service
@@ -470,6 +480,7 @@ Public Class VersionManager
                             ' The create reply carries the refreshed VersionFiles, and the list is
                             ' rebuilt exactly as FillList does it.
                             vFiles = DirectCast(sa.ReturnObject, CRProcessCommand).ObjectToProcess
+                            bCreated = True
                         End If
 
                     End If
@@ -523,7 +534,9 @@ Public Class VersionManager
 
         End If
 
-        MsgBox("New version created!", MsgBoxStyle.Information, "Information")
+        If bCreated Then
+            MsgBox("New version created!", MsgBoxStyle.Information, "Information")
+        End If
 
 
     End Sub
@@ -532,12 +545,15 @@ Public Class VersionManager
 
         '---
         Try
-            ' Help.ShowHelp needs a parent control, so a throwaway form is created and its handle
+            ' Help.ShowHelp needs a parent control, so a hidden form is created once and its handle
             ' forced into existence first. Any failure while opening help is ignored.
-            Dim f As New Form()
-            f.CreateControl()
-            f.FormBorderStyle = FormBorderStyle.Sizable
-            Help.ShowHelp(f, HelpPath + "VISHelp.chm", HelpNavigator.Topic, "Versioning.htm")
+            If m_HelpForm Is Nothing Then
+                Dim f As New Form()
+                f.CreateControl()
+                f.FormBorderStyle = FormBorderStyle.Sizable
+                m_HelpForm = f
+            End If
+            Help.ShowHelp(m_HelpForm, HelpPath + "VISHelp.chm", HelpNavigator.Topic, "Versioning.htm")
         Catch ex As Exception
         End Try
         '---
