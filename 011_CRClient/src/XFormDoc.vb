@@ -149,6 +149,8 @@ Public Class XFormDoc
             ' The back buffer is reallocated whenever the canvas size changes, so a resized window
             ' never blits a stale or clipped bitmap.
             If (offScreenBmp.Width <> WorkArea.Width) Or (offScreenBmp.Height <> WorkArea.Height) Then
+                offScreenDC.Dispose()
+                offScreenBmp.Dispose()
                 ' Set the Back Buffer image
                 offScreenBmp = New Bitmap(WorkArea.Width, WorkArea.Height)
                 ' Get a graphics device for the buffer image
@@ -163,6 +165,7 @@ Public Class XFormDoc
             ' Embedd Application Title in WorkArea
 
             myFont = New Font(Me.Font.FontFamily, 16, FontStyle.Bold)
+            myBrush.Dispose()
             myBrush = New SolidBrush(Color.LightGray)
             ' JobType 1 is treated as a sequence job here and in WorkArea_Click, matching the
             ' SequenceJob strategy chosen there.
@@ -197,6 +200,7 @@ Public Class XFormDoc
 
             Try
                 ' Draw Top Level Labels
+                myFont.Dispose()
                 myFont = New Font(Me.Font.FontFamily, 12, FontStyle.Bold)
                 Dim myWingDings As New Font("Wingdings 2", 12, FontStyle.Bold)
                 ' Job information is stacked upward from 70 pixels above the canvas bottom, 20
@@ -244,10 +248,12 @@ Public Class XFormDoc
                 If hasInfo = True Then
                     offScreenDC.DrawString("Job Information:", myFont, myBrush, 5, PosTop)
                 End If
+                myWingDings.Dispose()
 
                 If Not Me.XDoc.CRObjectArray Is Nothing Then
                     Dim myFont3 As Font
 
+                    myFont.Dispose()
                     myFont = New Font(Me.Font.FontFamily, 6, FontStyle.Regular)
                     myFont3 = New Font(Me.Font.FontFamily, 8, FontStyle.Regular)
 
@@ -414,6 +420,7 @@ Public Class XFormDoc
                         Catch ex As Exception
                         End Try
                     Next
+                    myFont3.Dispose()
 
 
                 End If
@@ -428,7 +435,8 @@ Public Class XFormDoc
             ' The finished buffer is copied to the screen in one DrawImage. Drawing straight to
             ' the panel would flicker as each item appeared.
             myGraphics = WorkArea.CreateGraphics()
-            myGraphics.DrawImage(offScreenBmp, WorkArea.Left, WorkArea.Top)
+            myGraphics.DrawImage(offScreenBmp, 0, 0)
+            myGraphics.Dispose()
         Catch ex As Exception
         Finally
             If Not myFont Is Nothing Then
@@ -499,6 +507,7 @@ Public Class XFormDoc
             End If
             Dim CodeStore As XDoc.CRDocument.CodeStoreAdmin = New XDoc.CRDocument.CodeStoreAdmin(MyConnection, Globals.ServerWaitTime, Globals.MyCurrentRoles)
             CodeStore.ShowDialog()
+            CodeStore.Dispose()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Error")
         End Try
@@ -1037,6 +1046,12 @@ Public Class XFormDoc
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Error")
+        Finally
+            If Not Connection Is Nothing Then
+                Connection.Reset(MyConnection, ServerWaitTime)
+                Connection.UnHookEvents()
+                Connection.Dispose()
+            End If
         End Try
 
     End Sub
@@ -1652,6 +1667,7 @@ Public Class XFormDoc
     Private Sub XFormDoc_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         Dim Result As String
         Dim clsGlobal As New PelreTo.PririRia.CRGlobalFunctions()
+        Dim SaveRequested As Boolean = False
         Try
 
             ' ****************************************************
@@ -1665,6 +1681,7 @@ Public Class XFormDoc
                     If MsgBox("Save Changes to " + Me.XDoc.DesignName + "?", MsgBoxStyle.YesNo, "Save Changes?") = MsgBoxResult.Yes Then
                         ' if yes, save the xml - differnt way of preempting the X while screen is open
                         RaiseEvent OnClosingSave(Me)
+                        SaveRequested = True
                         e.Cancel = True
                         Exit Sub
                     End If
@@ -1705,11 +1722,13 @@ Public Class XFormDoc
         Catch ex As Exception
             Result = ex.Message
         Finally
-            RaiseEvent OnClosingDoc(Me)
             SetCursor(Cursors.Default)
-            ' Set last, so the Deactivate that follows the close skips writing propdock.xml.
-            IsClosing = True
-            e.Cancel = False
+            If Not SaveRequested Then
+                RaiseEvent OnClosingDoc(Me)
+                ' Set last, so the Deactivate that follows the close skips writing propdock.xml.
+                IsClosing = True
+                e.Cancel = False
+            End If
         End Try
 
 
@@ -1792,7 +1811,7 @@ Public Class XFormDoc
 
     Private Sub XFormDoc_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Deactivate
         Try
-            Globals.WasPropertiesUp = Me.dm.ControlPanes(0).IsVisible
+            If Me.IsClosing = False Then Globals.WasPropertiesUp = Me.dm.ControlPanes(0).IsVisible
             ' During close, the layout has already been saved in XFormDoc_Closing, so it is not
             ' written again.
             If Me.IsClosing = False Then SavePropertyDockingInfo()
