@@ -314,10 +314,10 @@ Public Class CRScheduler
             ' Added when the log max out on the first file and have an error.  Then try to use the new log file name
 
             If fs Is Nothing Then
-                ' An existing fallback file is deleted before writing. When the delete
-                ' succeeds, that file holds only the latest message.
+                ' An existing fallback file is deleted before writing once it is over
+                ' 50K, the same limit as the main log.
                 Try
-                    If File.Exists(sStatus) = True Then
+                    If File.Exists(sStatus) = True AndAlso New FileInfo(sStatus).Length > 51200 Then
                         File.Delete(sStatus)
                     End If
                 Catch ex As Exception
@@ -638,6 +638,9 @@ Public Class CRScheduler
             ' after today is taken.
             For Each nDay In dayList
                 If nDay >= curDateTime.Day Then
+                    If nDay > Date.DaysInMonth(curDateTime.Year, curDateTime.Month) Then
+                        Continue For
+                    End If
                     ' if day is same compare the times
                     If nDay = curDateTime.Day Then
 
@@ -658,8 +661,8 @@ Public Class CRScheduler
                 End If
             Next
 
-            ' A day number past the month's length, such as 31 in a 30-day month, makes the
-            ' DateTime constructor throw. The same applies in the next-month branch below.
+            ' A day number past the month's length, such as 31 in a 30-day month, is passed
+            ' over for a later month that has that day.
             If bFound Then
                 ' okay day is in this month
                 nextrunThisWeek = New DateTime(curDateTime.Year, curDateTime.Month, intDayThisWeek, txtRunAt.Hour, txtRunAt.Minute, 0)
@@ -675,6 +678,10 @@ Public Class CRScheduler
                 End If
 
                 intDayThisWeek = dayList(0)
+                While intDayThisWeek <= 31 AndAlso intDayThisWeek > Date.DaysInMonth(intYearThisWeek, intMonthThisWeek)
+                    intMonthThisWeek = intMonthThisWeek Mod 12 + 1
+                    If intMonthThisWeek = 1 Then intYearThisWeek += 1
+                End While
                 nextrunThisWeek = New DateTime(intYearThisWeek, intMonthThisWeek, intDayThisWeek, txtRunAt.Hour, txtRunAt.Minute, 0)
             End If
 
