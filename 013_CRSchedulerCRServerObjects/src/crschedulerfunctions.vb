@@ -72,10 +72,12 @@ Public Class CRSchedulerFunctions
         m_LastError = ""
         Try
             m_Schedule = New CRSchedulerCollection
-            WriteScheduleFile()
+            If Not WriteScheduleFile() Then
+                result = "Error Creating file"
+            End If
             Cleanup()
-            ' WriteScheduleFile reports failure only through its return value, so success is
-            ' judged by whether the file now exists. An existing file is overwritten with an empty
+            ' Success is judged by the return value of WriteScheduleFile and by whether the file
+            ' now exists. An existing file is overwritten with an empty
             ' schedule.
             If Not File.Exists(m_Filename) Then
                 result = "Error Creating file"
@@ -150,7 +152,7 @@ Public Class CRSchedulerFunctions
 
             If Not m_Schedule Is Nothing Then
                 m_Schedule.Add(js)
-                WriteScheduleFile()
+                If Not WriteScheduleFile() Then result = False
                 ' The collection is dropped after writing, so the next operation reloads the file
                 ' and picks up changes made by other processes.
                 m_Schedule = Nothing
@@ -181,7 +183,7 @@ Public Class CRSchedulerFunctions
 
             If Not m_Schedule Is Nothing Then
                 m_Schedule.Remove(JobName)
-                WriteScheduleFile()
+                If Not WriteScheduleFile() Then result = False
                 m_Schedule = Nothing
             End If
         Catch Ex As Exception
@@ -209,7 +211,7 @@ Public Class CRSchedulerFunctions
 
             If Not m_Schedule Is Nothing Then
                 m_Schedule.Remove(JobName, JobType, ScheduledBy)
-                WriteScheduleFile()
+                If Not WriteScheduleFile() Then result = False
                 m_Schedule = Nothing
             End If
         Catch Ex As Exception
@@ -325,7 +327,9 @@ Public Class CRSchedulerFunctions
                 retrying = False
             Catch Ex As Exception
                 infile_stream = Nothing
-                retrying = True
+                ' Only sharing and lock conflicts are worth another attempt.
+                retrying = TypeOf Ex Is IOException AndAlso Not TypeOf Ex Is DirectoryNotFoundException AndAlso Not TypeOf Ex Is FileNotFoundException
+                If Not retrying Then m_LastError = ParseException(Ex)
             Finally
                 If result = False Then
                     counter = counter + 1
