@@ -82,8 +82,12 @@ Public Class DBFavorites
         'Draw glosiness over top of the panel.    
         fillRectangle = New Rectangle(0, 0, pnlHeader.Width - 1, pnlHeader.Height * 0.7)
 
+        myLinearGradientBrush.Dispose()
         myLinearGradientBrush = New Drawing2D.LinearGradientBrush(fillRectangle, Color.FromArgb(255, Color.White), Color.FromArgb(75, Color.White), Drawing2D.LinearGradientMode.Vertical)
         graphicsObj.FillRectangle(myLinearGradientBrush, fillRectangle)
+        myLinearGradientBrush.Dispose()
+        myFont.Dispose()
+        myBrush.Dispose()
     End Sub
 
     Private Sub lblAdd_MouseEnter(sender As System.Object, e As System.EventArgs) Handles lblAdd.MouseEnter
@@ -138,12 +142,16 @@ Public Class DBFavorites
             'Draw glosiness over top of the label.    
             fillRectangle = New Rectangle(0, 0, lblAdd.Width - 1, lblAdd.Height / 2)
 
+            myLinearGradientBrush.Dispose()
             myLinearGradientBrush = New Drawing2D.LinearGradientBrush(fillRectangle, Color.FromArgb(255, Color.White), Color.FromArgb(75, Color.White), Drawing2D.LinearGradientMode.Vertical)
             graphicsObj.FillRectangle(myLinearGradientBrush, fillRectangle)
 
             ' The offsets differ from the X button because this label's font is 15.75 pt against
             ' 9.75 pt.
             graphicsObj.DrawString("+", myFont, myBrush, 0, -3)
+            myLinearGradientBrush.Dispose()
+            myFont.Dispose()
+            myBrush.Dispose()
         End If
 
         ' Pressed uses the reversed Orange to Yellow fill with no gloss, so the button looks
@@ -166,6 +174,9 @@ Public Class DBFavorites
             ControlPaint.DrawBorder3D(graphicsObj, fillRectangle, Border3DStyle.RaisedOuter)
 
             graphicsObj.DrawString("+", myFont, myBrush, 0, -3)
+            myLinearGradientBrush.Dispose()
+            myFont.Dispose()
+            myBrush.Dispose()
 
         End If
 
@@ -215,10 +226,14 @@ Public Class DBFavorites
             'Draw glosiness over top of the label.    
             fillRectangle = New Rectangle(0, 0, lblDelete.Width - 1, lblDelete.Height / 2)
 
+            myLinearGradientBrush.Dispose()
             myLinearGradientBrush = New Drawing2D.LinearGradientBrush(fillRectangle, Color.FromArgb(255, Color.White), Color.FromArgb(75, Color.White), Drawing2D.LinearGradientMode.Vertical)
             graphicsObj.FillRectangle(myLinearGradientBrush, fillRectangle)
 
             graphicsObj.DrawString("X", myFont, myBrush, 4, 2)
+            myLinearGradientBrush.Dispose()
+            myFont.Dispose()
+            myBrush.Dispose()
         End If
 
         If m_RemoveButtonState = ButtonState.MouseClick Then
@@ -239,6 +254,9 @@ Public Class DBFavorites
             ControlPaint.DrawBorder3D(graphicsObj, fillRectangle, Border3DStyle.RaisedOuter)
 
             graphicsObj.DrawString("X", myFont, myBrush, 4, 2)
+            myLinearGradientBrush.Dispose()
+            myFont.Dispose()
+            myBrush.Dispose()
 
         End If
 
