@@ -80,7 +80,7 @@ Namespace DBFavoritesObjects
                 End If
             Catch tmpException
                 RetVal = False
-                m_Favorites = New ConnectionObjectCollection
+                m_Favorites = Nothing
                 Cleanup()
             Finally
                 ' Whatever failed above, Favorites is never left as Nothing after this call.
@@ -90,6 +90,7 @@ Namespace DBFavoritesObjects
                     Cleanup()
                 Else
                     RetVal = True
+                    Cleanup()
                 End If
             End Try
             Return RetVal
