@@ -105,7 +105,7 @@ Namespace CRAdmin
     appStream = New FileStream(Me.m_ServerAppDomainFile, FileMode.CreateNew)
     appXmlSerializer.Serialize(appStream, newDom)
    Catch ex As System.Exception
-
+    Throw
    Finally
     If Not appStream Is Nothing Then
      appStream.Close()
@@ -113,7 +113,7 @@ Namespace CRAdmin
     End If
    End Try
 
-   ' Runs after the stream is closed, so it does not depend on the write having succeeded.
+   ' Runs after the stream is closed, and only when the write succeeded.
    Me.ConfigureAppDomain(newDom(0))    ' one default administrative user
   End Sub
 
@@ -161,6 +161,11 @@ Namespace CRAdmin
    End If
 
    Dim newAppDomain As New CRApplicationDomain
+   ' The path is stored ending in a separator, because its readers join it to the domain name
+   ' without one, e.g. "D:\Data" is stored as "D:\Data\".
+   If sFilePath <> "" AndAlso Not sFilePath.EndsWith("\") AndAlso Not sFilePath.EndsWith("/") Then
+    sFilePath += "\"
+   End If
 
    newAppDomain.m_ApplicationDomainName = AppDomain
    newAppDomain.m_CreatedOn = Now.ToString()
@@ -178,7 +183,12 @@ Namespace CRAdmin
    Me.m_CurrentAppDomains = Nothing
    ' Re-reads the file so that the duplicate check runs against the list on disk, not the cached
    ' one.
-   Me.ReadAppDomainFile()
+   Try
+    Me.ReadAppDomainFile()
+   Catch
+    Me.IsLocked = False
+    Throw
+   End Try
 
    ' check if the domain already exists
 
@@ -204,7 +214,11 @@ Namespace CRAdmin
     appStream = New FileStream(Me.m_ServerAppDomainFile, FileMode.Open)
     appXmlSerializer.Serialize(appStream, Me.m_CurrentAppDomains)
    Catch ex As System.Exception
-
+    Me.m_ErrorState = ErrorState.WriteError
+    Me.m_CurrentErrorCode = ErrorCodes.ErrorCreatingDomainFile
+    Me.m_CurrentErrorMsg = ex.Message
+    Me.IsLocked = False
+    Return False
    Finally
     If Not appStream Is Nothing Then
      appStream.Close()
@@ -266,7 +280,7 @@ Namespace CRAdmin
    End If
   End Sub
   ''' <summary>
-  ''' Replaces the cached list. There is no Try here, so read and deserialize errors reach the
+  ''' Replaces the cached list. There is no Catch here, so read and deserialize errors reach the
   ''' caller, and the success flags are set only after a full read.
   ''' </summary>
   Public Sub ReadAppDomainFile()
@@ -274,9 +288,12 @@ Namespace CRAdmin
    Dim appXmlSerializer As New System.Xml.Serialization.XmlSerializer(GetType(CRApplicationDomain()))
 
    appFileStream = New FileStream(Me.m_ServerAppDomainFile, FileMode.Open)
-   Me.m_CurrentAppDomains = Nothing
-   Me.m_CurrentAppDomains = DirectCast(appXmlSerializer.Deserialize(appFileStream), CRApplicationDomain())
-   appFileStream.Close()
+   Try
+    Me.m_CurrentAppDomains = Nothing
+    Me.m_CurrentAppDomains = DirectCast(appXmlSerializer.Deserialize(appFileStream), CRApplicationDomain())
+   Finally
+    appFileStream.Close()
+   End Try
    Me.m_ReadSuccessful = True
    Me.m_ErrorState = ErrorState.NoError
   End Sub
@@ -293,8 +310,11 @@ Namespace CRAdmin
 
    appFileStream = New FileStream(Me.m_ServerAppDomainFile, FileMode.Open)
    newCRAppDomain = Nothing
-   appDomains = DirectCast(appXmlSerializer.Deserialize(appFileStream), CRApplicationDomain())
-   appFileStream.Close()
+   Try
+    appDomains = DirectCast(appXmlSerializer.Deserialize(appFileStream), CRApplicationDomain())
+   Finally
+    appFileStream.Close()
+   End Try
 
    For Each newAppDomain In appDomains
     If newAppDomain.m_ApplicationDomainName = AppDomain Then
@@ -379,10 +399,21 @@ Namespace CRAdmin
     End Try
 
     Dim appXmlSerializer As New System.Xml.Serialization.XmlSerializer(GetType(CRApplicationDomain()))
-    Dim appStream As FileStream = New FileStream(Me.m_ServerAppDomainFile, FileMode.Create)
-    appXmlSerializer.Serialize(appStream, newDoms)
-    appStream.Close()
-    Me.IsLocked = False
+    Dim appStream As FileStream = Nothing
+    Try
+     appStream = New FileStream(Me.m_ServerAppDomainFile, FileMode.Create)
+     appXmlSerializer.Serialize(appStream, newDoms)
+    Catch ex As System.Exception
+     Me.m_ErrorState = ErrorState.SystemException
+     Me.m_CurrentErrorCode = ErrorCodes.ErrorCreatingDomainFile
+     Me.m_CurrentErrorMsg = ex.Message
+     Return False
+    Finally
+     If Not appStream Is Nothing Then
+      appStream.Close()
+     End If
+     Me.IsLocked = False
+    End Try
     Return True
    End If
   End Function
