@@ -171,10 +171,9 @@ Public Class CRParameterFunctions
         Try
             result = True
             If System.IO.File.Exists(m_Filename) Then
-                ' If an existing file cannot be loaded, a fresh empty list is used, and the write
-                ' below replaces the file's contents with this parameter alone.
-                If Not LoadParameterList() Then
-                    m_Parameter = New CRParametersCollection
+                ' If an existing file cannot be loaded, nothing is written and False is returned.
+                If Not LoadParameterListForUpdate() Then
+                    result = False
                 End If
             Else
                 m_Parameter = New CRParametersCollection
@@ -307,14 +306,39 @@ Public Class CRParameterFunctions
         Return result
     End Function
 
+    Private Function LoadParameterListForUpdate() As Boolean
+        m_Parameter = Nothing
+        Cleanup()
+        Try
+            ' The stream stays open, keeping the exclusive lock, until WriteParameterFile has
+            ' rewritten the file.
+            If GetLockedFileHandle(System.IO.FileMode.Open, System.IO.FileAccess.ReadWrite) Then
+                Dim xs As New XmlSerializer(GetType(CRParametersCollection))
+                m_Parameter = CType(xs.Deserialize(infile_stream), CRParametersCollection)
+            End If
+        Catch e As Exception
+            ProcessException(e, "In LoadParameterList")
+            m_Parameter = Nothing
+        End Try
+        If m_Parameter Is Nothing Then
+            Cleanup()
+            Return False
+        End If
+        Return True
+    End Function
+
     Private Function WriteParameterFile() As Boolean
         Dim result As Boolean = False
 
         Try
-            Cleanup()
-            ' FileMode.Create truncates an existing file, so the whole collection is rewritten on
-            ' each save.
-            If GetLockedFileHandle(System.IO.FileMode.Create, System.IO.FileAccess.Write) Then
+            If Not infile_stream Is Nothing AndAlso infile_stream.CanWrite Then
+                infile_stream.SetLength(0)
+            Else
+                Cleanup()
+            End If
+            ' FileMode.Create truncates an existing file, and a writable stream kept open from
+            ' loading is truncated, so the whole collection is rewritten on each save.
+            If Not infile_stream Is Nothing OrElse GetLockedFileHandle(System.IO.FileMode.Create, System.IO.FileAccess.Write) Then
                 Dim sx As New System.Xml.Serialization.XmlSerializer(GetType(CRParametersCollection))
                 sx.Serialize(infile_stream, m_Parameter)
                 result = True
@@ -795,7 +819,7 @@ Public Class CRProcess
     End Function
 
     Public Function RunAndWait() As String
-        Dim p As Process
+        Dim p As Process = Nothing
         ' Starting from StreamReader.Null lets the Finally close succeed even when Start throws
         ' before a stream exists.
         Dim result As String = "", srOut As StreamReader = StreamReader.Null
@@ -812,17 +836,23 @@ Public Class CRProcess
             m_ProcessId = p.Id
 
             ' With no timeout, all output is read to the end before waiting for exit. With a
-            ' timeout, output is read only after the process has exited within the limit.
+            ' timeout, output is read while waiting and kept only if the process exits within
+            ' the limit; otherwise the process is stopped.
             If 0 = m_Timeout Then
                 srOut = p.StandardOutput
                 result = srOut.ReadToEnd()
                 p.WaitForExit()
             Else
+                srOut = p.StandardOutput
+                Dim readTask As System.Threading.Tasks.Task(Of String) = srOut.ReadToEndAsync()
                 gotoutput = p.WaitForExit(m_Timeout * 1000)
                 If gotoutput Then
-                    srOut = p.StandardOutput
-                    result = srOut.ReadToEnd()
+                    result = readTask.Result
                 Else
+                    Try
+                        p.Kill()
+                    Catch
+                    End Try
                     ' On timeout this message takes the place of the job output and is also stored
                     ' in Output.
                     result = "Timed out at " & m_Timeout & " seconds waiting for " & m_Command & " " & m_CommandLineArgs & " to exit."
@@ -832,6 +862,9 @@ Public Class CRProcess
             Throw New Exception("An error occurred running " + m_Command + " " + m_CommandLineArgs, e)
         Finally
             srOut.Close()
+            If Not p Is Nothing Then
+                p.Dispose()
+            End If
         End Try
 
         If m_Tail > 0 Then
@@ -927,10 +960,12 @@ Public Class CRUniqueId
         If LoadFile() Then
             ' The file is seeded with 1 and incremented before it is returned, so the first value
             ' handed out is 2. If the file cannot be read or locked, result stays 0 and nothing is
-            ' written.
+            ' written. If the new value cannot be written, 0 is returned.
             result = m_Object.CurVal + 1
             m_Object.CurVal = result
-            WriteFile()
+            If Not WriteFile() Then
+                result = 0
+            End If
             Cleanup()
         End If
 
@@ -950,9 +985,9 @@ Public Class CRUniqueId
         m_Object = Nothing
         Cleanup()
         Try
-            ' On success the read stream stays open, keeping the exclusive lock, until WriteFile
-            ' calls Cleanup.
-            If GetLockedFileHandle(System.IO.FileMode.Open, System.IO.FileAccess.Read) Then
+            ' On success the stream stays open, keeping the exclusive lock, until WriteFile has
+            ' rewritten the file and calls Cleanup.
+            If GetLockedFileHandle(System.IO.FileMode.Open, System.IO.FileAccess.ReadWrite) Then
                 If Not infile_stream Is Nothing Then
                     Dim xs As New XmlSerializer(GetType(UniqueIdObject))
                     m_Object = CType(xs.Deserialize(infile_stream), UniqueIdObject)
@@ -967,6 +1002,7 @@ Public Class CRUniqueId
         Finally
             If m_Object Is Nothing Then
                 result = False
+                Cleanup()
             Else
                 result = True
             End If
@@ -979,8 +1015,12 @@ Public Class CRUniqueId
         Dim result As Boolean = False
 
         Try
-            Cleanup()
-            If GetLockedFileHandle(System.IO.FileMode.Create, System.IO.FileAccess.Write) Then
+            If Not infile_stream Is Nothing AndAlso infile_stream.CanWrite Then
+                infile_stream.SetLength(0)
+            Else
+                Cleanup()
+            End If
+            If Not infile_stream Is Nothing OrElse GetLockedFileHandle(System.IO.FileMode.Create, System.IO.FileAccess.Write) Then
                 Dim sx As New System.Xml.Serialization.XmlSerializer(GetType(UniqueIdObject))
                 sx.Serialize(infile_stream, m_Object)
                 result = True
