@@ -84,14 +84,14 @@ Namespace CRAdmin
                 c = New CRAssembly("Microsoft.VisualBasic", "7.0.5000.0", "Microsoft.VisualBasic, Version=7.0.5000.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a", True)
                 m_Assemblies.Add(c)
 
-                ' Success is judged by the file existing afterwards, not by the return value of
-                ' WriteAssemblyFile.
-                WriteAssemblyFile()
+                ' Success needs both the return value of WriteAssemblyFile and the file existing
+                ' afterwards.
+                retbool = WriteAssemblyFile()
                 Cleanup()
 
-                If Not File.Exists(m_Filename) Then
+                If Not retbool OrElse Not File.Exists(m_Filename) Then
                     retbool = False
-                    m_LastError = "Error Creating file"
+                    If m_LastError = "" Then m_LastError = "Error Creating file"
                 End If
 
             Catch ex As Exception
@@ -217,9 +217,11 @@ Namespace CRAdmin
                     ' retried, whether it is a sharing conflict, a missing file or denied access.
                     infile_stream = New FileStream(Me.m_Filename, fm, fa, FileShare.None)
                     filelocked = True
+                    m_LastError = ""
                     cont = False
                 Catch ex As Exception
-                    ' no op
+                    ' keep the cause for LastError
+                    m_LastError = ex.Message
                     infile_stream = Nothing
                     cont = True
                 Finally
