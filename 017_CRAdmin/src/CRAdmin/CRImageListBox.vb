@@ -18,7 +18,7 @@ Namespace CRAdmin
             Set(ByVal Value As ImageList)
                 Me._imageList = Value
                 ' Rows take the image height so each icon fits its row.
-                Me.ItemHeight = Me._imageList.ImageSize.Height
+                If Not Me._imageList Is Nothing Then Me.ItemHeight = Me._imageList.ImageSize.Height
             End Set
         End Property
 
@@ -50,6 +50,7 @@ Namespace CRAdmin
             Dim imgSize As Size
             Dim itemText As String
             Dim ndx As Integer
+            Dim textBrush As New SolidBrush(ea.ForeColor)
 
             ' Background and focus frame are drawn first so the icon and text paint over them.
             ea.DrawBackground()
@@ -71,18 +72,19 @@ Namespace CRAdmin
                 ' Text starts after the icon, e.g. at Left + 16 for 16-pixel images.
                 If ndx <> -1 Then
                     Me.ImageList.Draw(ea.Graphics, rect.Left, rect.Top, ndx)
-                    ea.Graphics.DrawString(itemText, ea.Font, New SolidBrush(ea.ForeColor), rect.Left + imgSize.Width, rect.Top)
+                    ea.Graphics.DrawString(itemText, ea.Font, textBrush, rect.Left + imgSize.Width, rect.Top)
                 Else
-                    ea.Graphics.DrawString(itemText, ea.Font, New SolidBrush(ea.ForeColor), rect.Left, rect.Top)
+                    ea.Graphics.DrawString(itemText, ea.Font, textBrush, rect.Left, rect.Top)
                 End If
 
             Catch ex As Exception
                 If ea.Index <> -1 Then
-                    ea.Graphics.DrawString(DirectCast(Items(ea.Index), CRImageListItem).ToString(), ea.Font, New SolidBrush(ea.ForeColor), rect.Left, rect.Top)
+                    ea.Graphics.DrawString(Items(ea.Index).ToString(), ea.Font, textBrush, rect.Left, rect.Top)
                 Else
-                    ea.Graphics.DrawString(Text, ea.Font, New SolidBrush(ea.ForeColor), rect.Left, rect.Top)
+                    ea.Graphics.DrawString(Text, ea.Font, textBrush, rect.Left, rect.Top)
                 End If
             Finally
+                textBrush.Dispose()
                 MyBase.OnDrawItem(ea)
             End Try
 
@@ -116,7 +118,7 @@ Namespace CRAdmin
             Me.ForeColor = lbo.ForeColor
             Me.IntegralHeight = lbo.IntegralHeight
 
-            If lbo.Items.Count > 0 Then
+            If lbo.DataSource Is Nothing AndAlso lbo.Items.Count > 0 Then
                 values = New Object(lbo.Items.Count - 1) {}
                 lbo.Items.CopyTo(values, 0)
                 Me.Items.AddRange(values)
@@ -134,7 +136,7 @@ Namespace CRAdmin
             Me.TabIndex = lbo.TabIndex
 
             Me.DrawMode = DrawMode.OwnerDrawFixed
-            lbo.ItemHeight = Me.ImageList.ImageSize.Height
+            Me.ItemHeight = lbo.ItemHeight
 
             ' lbo must already sit in a container. This control takes its place there and lbo is
             ' removed.
