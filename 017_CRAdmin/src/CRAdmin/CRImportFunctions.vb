@@ -97,12 +97,16 @@ Namespace CRAdmin
             Try
                 m_Imports = New CRImports
 
-                WriteImportsFile()
+                If WriteImportsFile() = False Then
+                    retbool = False
+                    If m_LastError = "" Then
+                        m_LastError = "Error Creating file"
+                    End If
+                End If
                 Cleanup()
 
-                ' Success is judged by the file existing afterwards, not by the return value of
-                ' WriteImportsFile.
-                If Not File.Exists(m_Filename) Then
+                ' Success needs WriteImportsFile to succeed and the file to exist afterwards.
+                If retbool AndAlso Not File.Exists(m_Filename) Then
                     retbool = False
                     m_LastError = "Error Creating file"
                 End If
