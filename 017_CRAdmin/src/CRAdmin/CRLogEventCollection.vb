@@ -64,12 +64,10 @@ Public Class CRLogEventCollection : Inherits CollectionBase
     InnerList.Remove(le)
   End Sub
   Public Sub Remove(ByVal Index As Integer)
-    ' The entry is removed by reference, so if the same object was added twice its first
-    ' occurrence goes.
+    ' The entry at the given index is removed, even if the same object was added twice
+    ' or the entry is empty.
     Dim oCRLogEvent As CRLogEvent = CType(InnerList(Index), CRLogEvent)
-    If Not oCRLogEvent Is Nothing Then
-      InnerList.Remove(oCRLogEvent)
-    End If
+    InnerList.RemoveAt(Index)
   End Sub
 #End Region
 
