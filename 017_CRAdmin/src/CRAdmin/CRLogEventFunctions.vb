@@ -73,14 +73,13 @@ Public Class CRLogEventFunctions
             '   Initialize 
             '       AppendMode
             '   GetNext
-            InitTextClass(PelmeRix.CRTextFiles.CRTextClass.InitTypes.AppendMode)
-
             'Set FileTimeout 
             If (inFileTimeout < 30) Then
                 m_FileTimeout = 30
             Else
                 m_FileTimeout = inFileTimeout
             End If
+            InitTextClass(PelmeRix.CRTextFiles.CRTextClass.InitTypes.AppendMode)
             m_WriteCounter = 0
 
         Catch ex As Exception
@@ -147,6 +146,7 @@ Public Class CRLogEventFunctions
                 'Initialization
                 m_Filename = filename
                 m_LogEvent = Nothing
+                m_InstanceCounter = 1
 
                 'Initialize the text structure 
                 InitTextFileStructure()
@@ -367,7 +367,7 @@ Public Class CRLogEventFunctions
                     'Set row values
                     ltFunc.SetValue("LogEventPID", PID)
                     ltFunc.SetValue("LogEventID", InstCount)
-                    ltFunc.SetValue("LogEventJobName", JobName)
+                    ltFunc.SetValue("LogEventJobName", Replace(JobName, ",", "<CRCOMMA>"))
                     ltFunc.SetValue("LogEventType", LogEventType.ToString())
                     ' The date is written in the current culture's default format. Reading it back
                     ' assumes the same culture.
@@ -405,14 +405,14 @@ Public Class CRLogEventFunctions
     End Function
 
     Public Function AddLogEvent(ByVal JobName As String, ByVal LogEventType As CRLogEvent.LogEventTypes, ByVal Message As String) As Boolean
-        AddLogEvent(JobName, LogEventType, Now(), Message, System.Diagnostics.Process.GetCurrentProcess.Id, m_InstanceCounter)
+        AddLogEvent = AddLogEvent(JobName, LogEventType, Now(), Message, System.Diagnostics.Process.GetCurrentProcess.Id, m_InstanceCounter)
         ' The counter advances only in this overload, giving IDs 1, 2, 3 and so on per instance.
         ' ClearLogEvents resets it to 1.
         m_InstanceCounter = m_InstanceCounter + 1
     End Function
 
     Public Function AddLogEvent(ByVal JobName As String, ByVal LogEventType As CRLogEvent.LogEventTypes, ByVal Message As String, ByVal PID As Long, ByVal InstCount As Long) As Boolean
-        AddLogEvent(JobName, LogEventType, Now(), Message, PID, InstCount)
+        Return AddLogEvent(JobName, LogEventType, Now(), Message, PID, InstCount)
     End Function
 
     Public Function ClearLogEvents(ByVal JobName As String) As Boolean
@@ -421,12 +421,13 @@ Public Class CRLogEventFunctions
             ' The text object must release the file before it can be deleted.
             Cleanup()
 
-            DeletePossibleLockedFile()
+            If (Not DeletePossibleLockedFile()) Then Throw New IOException("Unable to delete log file " & m_Filename)
 
             m_InstanceCounter = 1
         Catch ex As Exception
             RaiseEvent LogErrorIssue(Me, "CRLogEventFunctions ClearLogEvents: " & ex.Message)
             m_LastError = ex.Message
+            Return False
         Finally
             ' The file is reopened in append mode even when the delete failed, so later
             ' AddLogEvent calls still have a writer.
@@ -471,7 +472,7 @@ Public Class CRLogEventFunctions
     End Function
 
     Public Function ClearLogEvents() As Boolean
-        Call ClearLogEvents("FULLLOG")
+        Return ClearLogEvents("FULLLOG")
     End Function
 
     Public Function ClearLogEventsOlderThanDays(ByVal lDays As Long) As Boolean
@@ -490,6 +491,7 @@ Public Class CRLogEventFunctions
             If System.IO.File.Exists(m_Filename) Then
                 If (Not LoadLogEventList()) Then
                     m_LogEvent = New CRLogEventCollection()
+                    Throw New IOException("Unable to load log file " & m_Filename)
                 End If
             Else
                 m_LogEvent = New CRLogEventCollection()
@@ -521,7 +523,7 @@ Public Class CRLogEventFunctions
                 Next
 
                 'Clear the log events - basically deleting the file
-                Call ClearLogEvents()
+                If (Not ClearLogEvents()) Then Throw New IOException("Unable to clear log file " & m_Filename)
 
                 For Each logEvt In logListClone
                     ' Messages were decoded on load and are escaped again by AddLogEvent, so the
@@ -564,7 +566,8 @@ Public Class CRLogEventFunctions
         Try
             ' The snapshot must be taken before ClearLogEvents deletes the file.
             dTable = GetDataTable(numLines)
-            ClearLogEvents()
+            If (dTable.Columns.Count = 0 AndAlso File.Exists(m_Filename)) Then Throw New IOException("Unable to load log file " & m_Filename)
+            If (Not ClearLogEvents()) Then Throw New IOException("Unable to clear log file " & m_Filename)
 
             If (Not dTable Is Nothing) Then
                 If (Not dTable.Rows Is Nothing) Then
@@ -638,6 +641,9 @@ Public Class CRLogEventFunctions
             If Not m_LogEvent Is Nothing Then
                 newclr = New CRLogEventCollection
                 lastDate = Nothing
+                For Each lt In m_LogEvent
+                    If (lt.LogEventPID = System.Diagnostics.Process.GetCurrentProcess.Id) Then lastDate = lt.LogEventDateTime
+                Next
 
                 For Each lt In m_LogEvent
                     ' Only events written by the current process are copied.
@@ -714,7 +720,7 @@ Public Class CRLogEventFunctions
                         lt = New CRLogEvent
                         lt.LogEventPID = ltFunc.Column("LogEventPID")
                         lt.LogEventID = ltFunc.Column("LogEventID")
-                        lt.LogEventJobName = ltFunc.Column("LogEventJobName")
+                        lt.LogEventJobName = Replace(CStr(ltFunc.Column("LogEventJobName")), "<CRCOMMA>", ",")
                         lt.LogEventDateTime = ltFunc.Column("LogEventDateTime")
                         If (Not ltFunc.Column("LogEventType") Is Nothing) Then
                             Select Case ltFunc.Column("LogEventType").ToString
