@@ -84,9 +84,9 @@ Public Class CRPagingMath
   ' Procedure to jump to the end of the list
   Public Sub PageEnd()
     pEnd = pTotal
-    ' Start is Increment below Total, so the last window holds Increment + 1 records. Example:
-    ' Total 100, Increment 10 gives 90 to 100.
-    pStart = pEnd - pIncrement
+    ' Start is Increment - 1 below Total, so the last window holds Increment records. Example:
+    ' Total 100, Increment 10 gives 91 to 100.
+    pStart = pEnd - pIncrement + 1
     Validate()
   End Sub
 
@@ -113,7 +113,7 @@ Public Class CRPagingMath
       ' validate end value - must be between 1 and total
       If pEnd > pTotal Then
         pEnd = pTotal
-        pStart = pEnd - Increment
+        pStart = pEnd - Increment + 1
         If pStart <= 0 Then pStart = 1
       End If
       If pEnd <= 0 Then
