@@ -162,8 +162,6 @@ Public Class Server_FileStructureMetaDataFunctions
             m_ErrorState = ErrorState.WriteError
             Return False
         Else
-            Me.IsLocked = True
-
             ' BuildFsArray runs before serializing. The load path calls BuildFsCollection after
             ' deserializing.
             FsMD.BuildFsArray()
@@ -175,6 +173,7 @@ Public Class Server_FileStructureMetaDataFunctions
             Dim sFullFileName As String = sSaveToPath & FsMD.Name & ".xml"
             Dim x As System.Xml.Serialization.XmlSerializer = Nothing
             myFileStream = Nothing
+            Me.IsLocked = True
             Try
 
                 x = New System.Xml.Serialization.XmlSerializer(GetType(CRFileStructureMetaData))
@@ -332,6 +331,7 @@ End Class
                     Dim myAss As Reflection.Assembly
                     ' An existing file path is loaded from disk. Otherwise the name is looked up
                     ' as a library name.
+                    Try
                     If System.IO.File.Exists(File) Then
                         myAss = Reflection.Assembly.LoadFrom(File)
                     Else
@@ -359,6 +359,10 @@ End Class
                                 myAss = Reflection.Assembly.LoadWithPartialName(File)
                         End Select
                     End If
+                    Catch Ex As Exception
+                        LastError = Ex.Message()
+                        myAss = Nothing
+                    End Try
                     If Not myAss Is Nothing Then
                         Try
                             Fullname = myAss.FullName()
@@ -446,6 +450,7 @@ End Class
 
         For Each CurrentNamespace As String In Me.NamespaceArray
             TestArray = New ArrayList
+            If CurrentNamespace Is Nothing Then Continue For
             TempNSArray = CurrentNamespace.Split(split)
             ' Blank or whitespace-only namespaces produce no triggers.
             If CurrentNamespace.Trim() <> "" Then
