@@ -245,7 +245,11 @@ Namespace CRAdmin
                         curNode.Nodes.Add(DirNode)
 
                         'Now add files from the subdirectories
-                        CurFiles = CurSubDirs(j).GetFiles()
+                        Try
+                            CurFiles = CurSubDirs(j).GetFiles()
+                        Catch exFiles As Exception
+                            CurFiles = Nothing
+                        End Try
                         If Not CurFiles Is Nothing Then
                             For k = 0 To CurFiles.Length - 1
                                 If CurFiles(k).Extension.ToUpper = ".XML" Then
