@@ -293,7 +293,7 @@ Public Class CRJobStatisticsFunctions
         ' returned. An absent file starts an empty list.
         If File.Exists(m_Filename) Then
             ' last try at loading the statistics file
-            If LoadJobStatisticsList() = False Then
+            If LoadJobStatisticsList(FileAccess.ReadWrite) = False Then
                 AddOrUpdateStatistics = False
                 Exit Function
             End If
@@ -303,6 +303,7 @@ Public Class CRJobStatisticsFunctions
         Dim SecDiff As Int64
         Dim Index As Int32
         Index = -1
+        AddOrUpdateStatistics = True
         If m_JobStatistics Is Nothing Then
         Else
             For Each tjs As CRJobStatistics In jc
@@ -354,20 +355,18 @@ Public Class CRJobStatisticsFunctions
                     m_JobStatistics.Add(tjs)
                 End If
             Next
-            ' The write result is not passed on; the True below only means the file was loaded or
-            ' absent. The list is dropped so the next call rereads the file.
-            WriteJobStatisticsFile()
+            ' The write result is passed on. The list is dropped so the next call rereads the file.
+            AddOrUpdateStatistics = WriteJobStatisticsFile()
             m_JobStatistics = Nothing
         End If
         Cleanup()
-        AddOrUpdateStatistics = True
     End Function
     Public Function AddOrUpdateStatistics(ByVal JobName As String, ByVal JobObj As String, ByVal JobObjType As String, ByVal JobObjStatus As CRJobStatistics.StatusTypes, ByVal JobObjRecordCount As Int64, ByVal JobObjCurTime As DateTime) As Boolean
         Dim tjs As CRJobStatistics = Nothing
         Dim Index As Int32
         If File.Exists(m_Filename) Then
             ' last try at loading the statistics file
-            If LoadJobStatisticsList() = False Then
+            If LoadJobStatisticsList(FileAccess.ReadWrite) = False Then
                 AddOrUpdateStatistics = False
                 Exit Function
             End If
@@ -378,6 +377,7 @@ Public Class CRJobStatisticsFunctions
         Index = -1
 
         Dim SecDiff As Int64
+        AddOrUpdateStatistics = True
         If Not m_JobStatistics Is Nothing Then
             Index = m_JobStatistics.IndexOf(JobName, JobObj)
             If Index >= 0 Then
@@ -408,6 +408,7 @@ Public Class CRJobStatisticsFunctions
                 tjs = New CRJobStatistics
                 tjs.JobName = JobName
                 tjs.JobObj = JobObj
+                tjs.JobObjType = JobObjType
                 ' Both times come from Now, taken moments apart, so a new entry gets SecDiff 0 and
                 ' a rate equal to its record count.
                 tjs.JobObjCurTime = Now
@@ -426,14 +427,17 @@ Public Class CRJobStatisticsFunctions
 
                 m_JobStatistics.Add(tjs)
             End If
-            WriteJobStatisticsFile()
+            AddOrUpdateStatistics = WriteJobStatisticsFile()
             m_JobStatistics = Nothing
         End If
         Cleanup()
-        AddOrUpdateStatistics = True
     End Function
 
     Public Function LoadJobStatisticsList() As Boolean
+        LoadJobStatisticsList = LoadJobStatisticsList(FileAccess.Read)
+    End Function
+
+    Private Function LoadJobStatisticsList(ByVal fa As System.IO.FileAccess) As Boolean
         LoadJobStatisticsList = True
         ' Cleared first so a failed load never leaves the previous list in place.
         m_JobStatistics = Nothing
@@ -444,7 +448,7 @@ Public Class CRJobStatisticsFunctions
             ' On success the stream stays open and the file stays exclusively locked until Cleanup
             ' or the next write. A lock timeout, missing file or unreadable XML all end as False
             ' with m_JobStatistics Nothing.
-            If Me.GetLockedFileHandle(FileMode.Open, FileAccess.Read) Then
+            If Me.GetLockedFileHandle(FileMode.Open, fa) Then
                 ' got open file handle 
                 If Not infile_stream Is Nothing Then
                     Dim som As New XmlSerializer(GetType(CRJobStatisticsCollection))
@@ -472,11 +476,18 @@ Public Class CRJobStatisticsFunctions
     Private Function WriteJobStatisticsFile() As Boolean
         WriteJobStatisticsFile = False
         Try
-            ' Cleanup first closes the read handle that a successful LoadJobStatisticsList leaves
-            ' open. With FileShare.None, that handle would make the Create open below fail on
-            ' every try until the timeout runs out.
-            Cleanup()
-            If Me.GetLockedFileHandle(FileMode.Create, FileAccess.Write) Then
+            ' A handle left open for writing by the update load is reused and truncated, so the
+            ' lock is held from the read to the rewrite. Any other handle is closed first; with
+            ' FileShare.None it would make the Create open below fail on every try until the
+            ' timeout runs out.
+            If Not infile_stream Is Nothing AndAlso infile_stream.CanWrite Then
+                infile_stream.SetLength(0)
+                infile_stream.Position = 0
+            Else
+                Cleanup()
+                Me.GetLockedFileHandle(FileMode.Create, FileAccess.Write)
+            End If
+            If Not infile_stream Is Nothing Then
                 ' got open file handle 
                 Dim som As New XmlSerializer(GetType(CRJobStatisticsCollection))
                 som.Serialize(infile_stream, m_JobStatistics)
@@ -568,6 +579,7 @@ Public Class CRJobStatisticsFunctions
                 mydatatable.Rows.Add(myDataRow)
             Next
         End If
+        Cleanup()
         GetDataTable = mydatatable
     End Function
 
