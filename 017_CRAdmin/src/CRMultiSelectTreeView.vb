@@ -87,10 +87,11 @@ Public Class CRMultiSelectTreeView : Inherits TreeView
     Dim loc As New Point(e.X, e.Y)
     nd = Me.GetNodeAt(loc)
     If Not (nd Is Nothing) AndAlso Not (ctrl) And Not (shft) Then
-      ' Only when exactly one node is listed does a plain click replace it here; with more listed,
-      ' the list is reset in OnAfterSelect.
-      If Not Me.m_coll Is Nothing AndAlso Me.m_coll.Count = 1 Then
+      ' Only when exactly one node is listed, or a left click lands on the node already selected,
+      ' does a plain click replace it here; otherwise the list is reset in OnAfterSelect.
+      If Not Me.m_coll Is Nothing AndAlso (Me.m_coll.Count = 1 OrElse (nd Is Me.SelectedNode AndAlso e.Button = MouseButtons.Left)) Then
         Me.SelectedNode = nd
+        Me.removePaintFromNodes()
         Me.m_coll.Clear()
         Me.m_coll.Add(nd)
         Me.RefreshSelectedNodes()
@@ -137,6 +138,7 @@ Public Class CRMultiSelectTreeView : Inherits TreeView
         ' Select this node too
         If Not Me.m_coll.Contains(e.Node) Then
           Me.m_coll.Add(e.Node)
+          paintSelectedNodes()
         ElseIf e.Node Is m_firstNode Then
           ' don't do anything here since the node we
           ' are trying to select is the one that will be used
@@ -154,7 +156,8 @@ Public Class CRMultiSelectTreeView : Inherits TreeView
         Dim toColl As New Queue()
         Dim fromNode As TreeNode = Me.m_firstNode
         Dim toNode As TreeNode = e.Node
-        Dim zentaVioParent As Boolean = isParent(Me.m_firstNode, e.Node)
+        If fromNode Is Nothing Then fromNode = toNode
+        Dim zentaVioParent As Boolean = isParent(fromNode, toNode)
         If Not zentaVioParent Then
           zentaVioParent = isParent(toNode, fromNode)
           If zentaVioParent Then
