@@ -174,12 +174,12 @@ Namespace QueueManagement
                         Dim TimeSpan As TimeSpan
 
                         ' Only hours, minutes and seconds are shown, unpadded, and whole days are
-                        ' dropped. For example, 1 day 1 h 1 min 1 s of ticks shows as "1:1:1", and
-                        ' 0 ticks shows as "0:0:0".
+                        ' counted into the hours. For example, 1 day 1 h 1 min 1 s of ticks shows
+                        ' as "25:1:1", and 0 ticks shows as "0:0:0".
                         TimeSpan = New System.TimeSpan(oQueueData.TimeOnQueueTicks)
                         ' TimeSpan is a structure, so this test always passes.
                         If Not IsNothing(TimeSpan) Then
-                            sHours = TimeSpan.Hours.ToString
+                            sHours = (TimeSpan.Days * 24 + TimeSpan.Hours).ToString
                             sMinutes = TimeSpan.Minutes.ToString
                             sSeconds = TimeSpan.Seconds.ToString
                             row("OnQueueTime") = sHours & ":" & sMinutes & ":" & sSeconds
@@ -188,7 +188,7 @@ Namespace QueueManagement
                         TimeSpan = New System.TimeSpan
                         TimeSpan = New System.TimeSpan(oQueueData.ExecutionTimeTicks)
                         If Not IsNothing(TimeSpan) Then
-                            sHours = TimeSpan.Hours.ToString
+                            sHours = (TimeSpan.Days * 24 + TimeSpan.Hours).ToString
                             sMinutes = TimeSpan.Minutes.ToString
                             sSeconds = TimeSpan.Seconds.ToString
                             row("ExecutionTime") = sHours & ":" & sMinutes & ":" & sSeconds
@@ -374,7 +374,7 @@ Namespace QueueManagement
 
         ''' <summary>
         ''' Prunes entries that are neither Running nor Queued and entered the queue more than Days
-        ''' calendar days ago. Ids are gathered first and removed afterwards, because removing
+        ''' calendar days ago. Entries are gathered first and removed afterwards, because removing
         ''' inside the For Each would break the enumerator. Errors are swallowed, so a failure can
         ''' leave only some of the entries removed.
         ''' </summary>
@@ -392,14 +392,14 @@ Namespace QueueManagement
                             ' entry from 23:00 yesterday is 1 day old at 01:00 today, so with Days
                             ' = 7 it goes once 8 midnights have passed.
                             If DateDiff(DateInterval.Day, oQueueData.EnteredQueueOn, Now) > Days Then
-                                alRemovals.Add(oQueueData.Id)
+                                alRemovals.Add(oQueueData)
                             End If
                         End If
                     Next
                 End If
 
-                For Each Id In alRemovals
-                    Remove(Id)
+                For Each oOld As QueueData In alRemovals
+                    Remove(oOld)
                 Next
             Catch RemoveEntriesOlderEx As Exception
             End Try
