@@ -199,9 +199,9 @@ Public Class QueueDataFunctions
         Try
             ' If StartQueueProcess was never called, m_Timer is Nothing, and the exception is only
             ' logged, so the queue is not written.
+            m_RunFlag = False
             m_Timer.Enabled = False
             m_Timer.Stop()
-            m_RunFlag = False
             WriteQueueData()
         Catch ex As Exception
             TraceLog("ERROR in StopQueueProcess: " & ex.Message)
@@ -224,7 +224,7 @@ Public Class QueueDataFunctions
             'type of overlapping/resentrance
             m_Timer.Enabled = False
             ' The timer stays off for the whole pass and the Finally below turns it back on
-            ' whatever happens. The next interval is counted only after the pass ends.
+            ' while m_RunFlag is set. The next interval is counted only after the pass ends.
             TraceLog("Informational: Entered ProcessTheQueue, Timer has been disabled")
 
             'Resync existing Queue data with current status (specifically, for direct execution and PID
@@ -243,7 +243,9 @@ Public Class QueueDataFunctions
                     ' written before LoadQueue replaces m_Queue, or the reload brings back the old
                     ' Running rows.
                     Try
-                        WriteQueueData()
+                        If WriteQueueData() = False Then
+                            bDBLocked = True
+                        End If
                     Catch ex As Exception
                         bDBLocked = True
                         TraceLog("ERROR: Resync existing Queue items (will continue on...)" & vbCrLf & ex.Message)
@@ -299,10 +301,13 @@ Public Class QueueDataFunctions
                             ' other 2 wait. A Queued duplicate is marked Errored only while a slot
                             ' is free.
                             If iRunning < m_NumConcurrentJobs Then
-                                ' oHT holds only the jobs that were Running before this pass. A
-                                ' job started in this loop is not added, so each Queued job is
-                                ' checked against those earlier Running paths only.
+                                ' oHT holds the jobs that were Running before this pass and each
+                                ' job started in this loop, so each Queued job is checked against
+                                ' all of those paths.
                                 If oHT.Item(currQD.OriginalPath.ToUpper) Is Nothing Then
+                                    ' Added before ExecuteJob, which may append a backslash to
+                                    ' OriginalPath.
+                                    oHT.Add(currQD.OriginalPath.ToUpper, currQD.JobName)
                                     TraceLog("Informational: Executing Job - " & currQD.JobName)
                                     currQD.ExecuteJob()
                                     iRunning += 1
@@ -318,7 +323,9 @@ Public Class QueueDataFunctions
 
                     'Write the updated data back to DB
                     Try
-                        WriteQueueData()
+                        If WriteQueueData() = False Then
+                            bDBLocked = True
+                        End If
                     Catch ex As Exception
                         TraceLog("ERROR: Writing Queue data back to the database (bottom of ProcessTheQueue)" & vbCrLf & ex.Message)
                         bDBLocked = True
@@ -329,12 +336,14 @@ Public Class QueueDataFunctions
         Catch ex As Exception
             TraceLog("ERROR: Main Error Hander in ProcessTheQueue: " & vbCrLf & ex.Message)
         Finally
-            ' This Finally starts the timer again after every pass, including the first direct
-            ' call from StartQueueProcess. The timer is therefore already running before
-            ' StartQueueProcess enables it.
-            m_Timer.Enabled = True
+            ' This Finally starts the timer again after a pass only while m_RunFlag is set. On
+            ' the first direct call from StartQueueProcess, StartQueueProcess enables it
+            ' afterwards.
+            If m_RunFlag Then
+                m_Timer.Enabled = True
+                TraceLog("Informational: Timer has been Enabled back to True")
+            End If
             oHT = Nothing
-            TraceLog("Informational: Timer has been Enabled back to True")
         End Try
     End Sub
 
@@ -673,6 +682,7 @@ Public Class QueueDataFunctions
         Dim sb As StringBuilder = New StringBuilder
         Dim aError As String = ""
         Dim rowsaff As Integer = -1
+        Dim bWritten As Boolean = False
         Dim bTryIt As Boolean = True
         Dim bOpen As Boolean = False
         Dim iRetry As Integer = 0
@@ -722,12 +732,14 @@ Public Class QueueDataFunctions
                     strResult = ""
                     strResult = sb.ToString
                     If strResult Is Nothing = True Then strResult = ""
+                    bWritten = (strResult.Trim = "")
                     If strResult.Trim <> "" Then
                         Try
                             ' Errors from the batch are caught inside RunNonQueryInTransaction and
                             ' come back through aError and a result of -1, not as an exception.
                             rowsaff = RunNonQueryInTransaction(cn, strResult, 30, aError)
                             TraceLog("Informational - Rows Affected: " & rowsaff.ToString)
+                            bWritten = (aError Is Nothing)
                         Catch ex As Exception
                             TraceLog("ERROR: WriteQueueData RunNonQueryInTransaction Ex: " & ex.Message)
                         End Try
@@ -751,6 +763,7 @@ Public Class QueueDataFunctions
                 End Try
             End If
         End Try
+        Return bWritten
     End Function
 
     Public Function CleanQueueData(ByVal KeepNumDays As Integer) As Boolean
