@@ -101,6 +101,18 @@ Public Class QueueUniqueId
             'Handle Error
             '**********************************************
             bReturn = False
+            UniqueId = 0
+            If sOriginal IsNot Nothing AndAlso Me.infile_stream IsNot Nothing Then
+                Try
+                    Me.sw = Nothing
+                    Me.infile_stream.SetLength(0)
+                    Dim restore_sw As New System.IO.StreamWriter(Me.infile_stream)
+                    restore_sw.WriteLine(sOriginal)
+                    restore_sw.Flush()
+                    Me.infile_stream.Flush()
+                Catch restoreEx As Exception
+                End Try
+            End If
         Finally
             ' Runs on success and on error, so the lock is always released.
             Cleanup()
@@ -113,12 +125,14 @@ Public Class QueueUniqueId
         Dim rc As Boolean = False
         Try
             Cleanup()
-            If GetLockedFileHandle(System.IO.FileMode.Create, System.IO.FileAccess.Write) Then
-                Me.infile_stream.SetLength(0)
-                Me.sw = New System.IO.StreamWriter(Me.infile_stream)
-                Me.sw.WriteLine(1)
-                Me.sw.Flush()
-                Me.infile_stream.Flush()
+            If GetLockedFileHandle(System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Write) Then
+                If Me.infile_stream.Length = 0 Then
+                    Me.infile_stream.SetLength(0)
+                    Me.sw = New System.IO.StreamWriter(Me.infile_stream)
+                    Me.sw.WriteLine(1)
+                    Me.sw.Flush()
+                    Me.infile_stream.Flush()
+                End If
                 rc = True
             Else
                 rc = False
