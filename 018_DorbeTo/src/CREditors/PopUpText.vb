@@ -94,7 +94,9 @@ Public Class PopUpText
         Dim fF As System.Drawing.FontFamily
         fF = FontFamily.GenericSansSerif
         Dim _font As New Font(fF, 8, FontStyle.Regular)
+        Dim oldFont As Font = _text.Font
         _text.Font = _font
+        If oldFont IsNot frm.Font Then oldFont.Dispose()
         _text.Text = BuildString()
         ' With no methods nothing is shown, and IsHidden keeps its previous value.
         If _text.Text = "" Then
@@ -166,6 +168,7 @@ Public Class PopUpText
         grfx = _text.CreateGraphics
         Dim tipsize As SizeF
         tipsize = grfx.MeasureString(_text.Text, _text.Font)
+        grfx.Dispose()
         Return tipsize
     End Function
     Private Function CalcStringSize(ByVal str As String) As SizeF
@@ -173,6 +176,7 @@ Public Class PopUpText
         grfx = _text.CreateGraphics
         Dim tipsize As SizeF
         tipsize = grfx.MeasureString(str, _text.Font)
+        grfx.Dispose()
         Return tipsize
     End Function
     Public Sub HideList()
@@ -284,6 +288,7 @@ Public Class PopUpText
         Dim rect As New Rectangle(0, 0, _text.Width, _text.Height)
         Dim b As New Drawing2D.LinearGradientBrush(rect, Color.LightGoldenrodYellow, Color.White, Drawing2D.LinearGradientMode.Vertical)
         canvas.FillRectangle(b, rect)
+        b.Dispose()
 
         Dim CR As String = vbCrLf
         Dim name As String
@@ -299,15 +304,15 @@ Public Class PopUpText
             startX = 0
             txt = (r + 1) & " of " & t + 1 & ": "
             Dim size As SizeF = CalcStringSize(txt)
-            e.Graphics.DrawString(txt, _text.Font, New SolidBrush(Color.Gray), startX, 0)
+            e.Graphics.DrawString(txt, _text.Font, Brushes.Gray, startX, 0)
             startX = startX + size.Width
             txt = name
             size = CalcStringSize(txt)
-            e.Graphics.DrawString(txt, _text.Font, New SolidBrush(Color.Blue), startX, 0)
+            e.Graphics.DrawString(txt, _text.Font, Brushes.Blue, startX, 0)
             startX = startX + size.Width
             txt = "("
             size = CalcStringSize(txt)
-            e.Graphics.DrawString(txt, _text.Font, New SolidBrush(Color.Black), startX, 0)
+            e.Graphics.DrawString(txt, _text.Font, Brushes.Black, startX, 0)
             startX = startX + size.Width
             Dim p As CRReflection.CRParameterInfo
             Dim anyParams As Boolean
@@ -324,23 +329,23 @@ Public Class PopUpText
             m_Text &= ")" & CR
             txt = m_Text
             size = CalcStringSize(txt)
-            e.Graphics.DrawString(txt, _text.Font, New SolidBrush(Color.Black), startX, 0)
+            e.Graphics.DrawString(txt, _text.Font, Brushes.Black, startX, 0)
             startX = startX + size.Width
             startX = 0
             txt = "Returns: "
             size = CalcStringSize(txt)
             ' The second line is drawn one measured text height down.
-            e.Graphics.DrawString(txt, _text.Font, New SolidBrush(Color.Blue), startX, size.Height)
+            e.Graphics.DrawString(txt, _text.Font, Brushes.Blue, startX, size.Height)
             startX = startX + size.Width
             If m.IsConstructor Then
                 txt = "Instance of " & m.asmClass & CR
                 size = CalcStringSize(txt)
-                e.Graphics.DrawString(txt, _text.Font, New SolidBrush(Color.Black), startX, size.Height)
+                e.Graphics.DrawString(txt, _text.Font, Brushes.Black, startX, size.Height)
                 startX = startX + size.Width
             Else
                 txt = m.ReturnType & CR
                 size = CalcStringSize(txt)
-                e.Graphics.DrawString(txt, _text.Font, New SolidBrush(Color.Black), startX, size.Height)
+                e.Graphics.DrawString(txt, _text.Font, Brushes.Black, startX, size.Height)
                 startX = startX + size.Width
             End If
         Catch ex As Exception
