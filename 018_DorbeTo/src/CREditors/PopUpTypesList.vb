@@ -174,6 +174,7 @@ Public Class PopUpTypesList
     Private _IncludeTrailingSpace As Boolean = False
     Private _AppendSelected As Boolean = False
     Private _BorderStyle As System.Windows.Forms.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+    Private _popupFont As Font
 
 #End Region
 
@@ -403,7 +404,8 @@ Public Class PopUpTypesList
         Dim ff As Font
         ' Font and background are reset on every show, so values set through the Font and
         ' BackColor properties last only until the next popup.
-        ff = New Font(ef, 8, FontStyle.Regular)
+        If _popupFont Is Nothing Then _popupFont = New Font(ef, 8, FontStyle.Regular)
+        ff = _popupFont
 
         _list.Font = ff
         _list.BackColor = System.Drawing.Color.White
@@ -442,6 +444,7 @@ Public Class PopUpTypesList
             End If
 
         Next
+        egc.Dispose()
 
         frm.MinimumSize = New System.Drawing.Size(1, 1)
         ' With images, each row is one image high and at most 11 rows are reserved: 25 items with
@@ -590,7 +593,7 @@ Public Class PopUpTypesList
                         ' A count of 2 skips the filtering below. A list holding only ".ctor" and
                         ' one blank entry has nothing to offer, so no popup opens; any other pair
                         ' is shown unfiltered.
-                        If tli.Display = ".ctor" And CType(words(1), TriggerListItem).Display.Trim = "" Then
+                        If tli.Display = ".ctor" AndAlso Trim(CType(words(1), TriggerListItem).Display) = "" Then
                             doShow = False
                         End If
                     Else
@@ -669,6 +672,10 @@ Public Class PopUpTypesList
             Dim tr As String
 
 
+            If _IncludeLeadingSpace Then
+                szWord = " " & szWord
+            End If
+
             For Each item In _triggers
                 tr = item.Keyword
 
@@ -680,11 +687,6 @@ Public Class PopUpTypesList
                 ' there is room for a space before the keyword.
                 If _IncludeLeadingSpace AndAlso CType(rtf.MotherTextEditorControl, TextEditorControlBase).Text.Length > tr.Length Then
                     tr = " " & tr
-                End If
-
-
-                If _IncludeLeadingSpace Then
-                    szWord = " " & szWord
                 End If
 
 
@@ -1257,7 +1259,7 @@ Public Class PopUpTypesList
     End Class
     Private Const WM_SETREDRAW As Integer = &HB
 
-    Private Declare Function SendMessageAPI Lib "user32" Alias "SendMessageA" (ByVal hWnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Long) As Long
+    Private Declare Function SendMessageAPI Lib "user32" Alias "SendMessageA" (ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
     Dim mPaintFrozenHT As New Hashtable
 
     ''' <summary>
@@ -1282,7 +1284,7 @@ Public Class PopUpTypesList
 
             'If True and control can be changed - disable redraw for the control
             If Value And vControl.IsHandleCreated And vControl.Visible Then
-                If vCount.Count = 0 Then SendMessageAPI(vControl.Handle.ToInt32, WM_SETREDRAW, 0, 0)
+                If vCount.Count = 0 Then SendMessageAPI(vControl.Handle, WM_SETREDRAW, IntPtr.Zero, IntPtr.Zero)
                 vCount.Count += 1
             End If
             If Not Value Then
@@ -1290,7 +1292,7 @@ Public Class PopUpTypesList
                 If vCount.Count = 0 Then Exit Property
                 vCount.Count -= 1
                 If vCount.Count = 0 Then
-                    SendMessageAPI(vControl.Handle.ToInt32, WM_SETREDRAW, 1, 0)
+                    SendMessageAPI(vControl.Handle, WM_SETREDRAW, New IntPtr(1), IntPtr.Zero)
                     vControl.Invalidate(True)
                     mPaintFrozenHT.Remove(vControl.GetHashCode)
                 End If
@@ -1366,6 +1368,7 @@ Public Class PopUpTypesList
 
             Dim pt As Rectangle
             pt = ea.Bounds
+            Dim br As New SolidBrush(ea.ForeColor)
 
 
             Try
@@ -1384,18 +1387,19 @@ Public Class PopUpTypesList
                 If Not i = -1 Then
                     ImageList.Draw(ea.Graphics, pt.Left, pt.Top, i)
 
-                    ea.Graphics.DrawString(ItemText, ea.Font, New SolidBrush(ea.ForeColor), pt.Left + sz.Width, pt.Top)
+                    ea.Graphics.DrawString(ItemText, ea.Font, br, pt.Left + sz.Width, pt.Top)
                 Else
-                    ea.Graphics.DrawString(ItemText, ea.Font, New SolidBrush(ea.ForeColor), pt.Left, pt.Top)
+                    ea.Graphics.DrawString(ItemText, ea.Font, br, pt.Left, pt.Top)
                 End If
 
             Catch her As Exception
                 If ea.Index <> -1 Then
-                    ea.Graphics.DrawString(Me.Items(ea.Index).ToString, ea.Font, New SolidBrush(ea.ForeColor), pt.Left, pt.Top)
+                    ea.Graphics.DrawString(Me.Items(ea.Index).ToString, ea.Font, br, pt.Left, pt.Top)
                 Else
-                    ea.Graphics.DrawString(Me.Text, ea.Font, New SolidBrush(ea.ForeColor), pt.Left, pt.Top)
+                    ea.Graphics.DrawString(Me.Text, ea.Font, br, pt.Left, pt.Top)
                 End If
             Finally
+                br.Dispose()
                 MyBase.OnDrawItem(ea)
             End Try
 
@@ -1433,7 +1437,7 @@ Public Class PopUpTypesList
             MyBase.IntegralHeight = lbo.IntegralHeight
 
             If lbo.Items.Count > 0 Then
-                ReDim os(lbo.Items.Count)
+                ReDim os(lbo.Items.Count - 1)
                 lbo.Items.CopyTo(os, 0)
                 MyBase.Items.AddRange(os)
             End If
@@ -1452,7 +1456,7 @@ Public Class PopUpTypesList
             MyBase.TabIndex = lbo.TabIndex
             Me.DrawMode = DrawMode.OwnerDrawFixed
 
-            lbo.ItemHeight = ImageList.ImageSize.Height
+            If ImageList IsNot Nothing Then lbo.ItemHeight = ImageList.ImageSize.Height
             parent = lbo.Parent
             parent.Controls.Remove(lbo)
             parent.Controls.Add(Me)
