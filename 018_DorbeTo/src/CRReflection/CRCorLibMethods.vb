@@ -165,7 +165,6 @@ Public Class CRCorLibMethods
             End If
 
         Finally
-            m_DoneLoading = True
             If m IsNot Nothing Then
                 m.Clear()
                 m = Nothing
@@ -715,7 +714,6 @@ Public Class CRCorLibMethods
             End If
         Catch ex As Exception
         End Try
-        m_DoneLoading = True
     End Sub
 
     ''' <summary>
@@ -739,7 +737,6 @@ Public Class CRCorLibMethods
             Else
                 SrcFileToRead = sAssemblyPath
             End If
-            SrcFileToRead = ExtractAssemblyName(sAssemblyPath)
 
             DestFileToCreate = MetaDataPath + SrcFileToRead.Trim + ".xml"
 
@@ -832,6 +829,7 @@ Public Class CRCorLibMethods
                 End If
             Next
             s = FullJobPathAndName
+            index2 = -1
             For c = s.Length - 1 To 0 Step -1
                 If s.Chars(c) = "\" Then
                     index2 = c
@@ -1102,11 +1100,9 @@ Public Class CRCorLibMethods
                     If Not parts Is Nothing Then
                         If Not parts.GetUpperBound(0) <= 0 Then
                             sClassMethod = parts(parts.GetUpperBound(0))
-                            ' InStr is 1-based and the prefix stops before the dot.
-                            ' "System.IO.File.Open" finds Open at 16 and keeps the first 14
-                            ' characters, "System.IO.File". The first occurrence of the last
-                            ' segment is the one used.
-                            sNamespace = UserCode.Substring(0, InStr(UserCode, sClassMethod) - 2)
+                            ' The prefix stops before the last dot. "System.IO.File.Open" keeps
+                            ' the first 14 characters, "System.IO.File".
+                            sNamespace = UserCode.Substring(0, UserCode.LastIndexOf("."c))
 
                             m = MethodList.ByClassMethod(sNamespace, sClassMethod)
                         End If
@@ -1220,7 +1216,7 @@ Public Class CRCorLibMethods
                     If Not parts Is Nothing Then
                         If Not parts.GetUpperBound(0) <= 0 Then
                             sMethod = parts(parts.GetUpperBound(0))
-                            sNamespace = UserCode.Substring(0, InStr(UserCode, sMethod) - 2)
+                            sNamespace = UserCode.Substring(0, UserCode.LastIndexOf("."c))
                             m = MethodList.ByNamespaceClassTriggerList(sNamespace, sMethod)
                         End If
                     End If
