@@ -63,9 +63,9 @@ Public Class Methods
                 h1 = New Hashtable()
 
                 For Each Meth As Method In InnerList
-                    ' A Method whose Namespace is Nothing makes the Hashtable throw; the catch
-                    ' then returns only the names gathered before it.
-                    If h1.Item(Meth.Namespace) Is Nothing Then
+                    ' A Method whose Namespace is Nothing is skipped, because the Hashtable
+                    ' does not accept a Nothing key.
+                    If Not Meth.Namespace Is Nothing AndAlso h1.Item(Meth.Namespace) Is Nothing Then
                         h1.Add(Meth.Namespace, 1)
                         Names.Add(Meth.Namespace)
                     End If
@@ -325,11 +325,10 @@ Public Class Methods
             Try
 
                 For Each m In InnerList
-                    If (m.CanonicalName.StartsWith(Code)) Then
+                    If (m.CanonicalName.StartsWith(Code)) AndAlso m.CanonicalName.Length > Code.Length Then
                         str = m.CanonicalName
                         ' The + 1 skips the separator after the prefix. A CanonicalName exactly
-                        ' equal to Code makes Substring throw, and the catch returns an empty
-                        ' list.
+                        ' equal to Code is skipped, as it has no next segment.
                         s = str.Substring(Code.Length + 1)
                         sx = s.Split("."c)
                         If sx.Length > 0 Then
