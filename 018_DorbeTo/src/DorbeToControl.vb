@@ -265,15 +265,14 @@ Public Class DorbeToControl
     End Sub
 
     Private Sub tacKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tac.KeyDown
-        ' This check runs before the Editable check, so with popup lists off, keys are not
-        ' suppressed here even when Editable is False.
-        If Not m_PopupListEnabled Then Exit Sub
+        ' The Editable check runs first, so keys are suppressed even when popup lists are off.
         If Not m_Editable Then
             ' SuppressKeyPress also stops the KeyPress, so no character reaches the text.
             e.SuppressKeyPress = True
             e.Handled = True
             Exit Sub
         End If
+        If Not m_PopupListEnabled Then Exit Sub
 
         If e.Control Then
             ' Ctrl shortcuts such as paste can change a lot of text, so a full reparse waits for
@@ -317,7 +316,7 @@ Public Class DorbeToControl
             ' ChrW(40) is "(" and ChrW(32) is a space, so Escape closes signature mode. Keys that
             ' type no character leave LastChar as it is, so after "(" the list shows again on each
             ' such key until another character or Escape.
-            If e.KeyCode = Keys.OemOpenBrackets Then LastChar = ChrW(40)
+            If e.KeyCode = Keys.OemOpenBrackets Then LastChar = ChrW(91)
             If e.KeyCode = Keys.Escape Then LastChar = ChrW(32)
             If LastChar = ChrW(40) Then
 
@@ -416,8 +415,11 @@ Public Class DorbeToControl
         Try
 
             strToParse = testString.Split(".")
-            ' The search starts at the second-to-last part. With a single part neither loop runs,
-            ' and the function returns Nothing.
+            ' A single part is looked up directly. Otherwise the search starts at the
+            ' second-to-last part.
+            If strToParse.GetUpperBound(0) = 0 Then
+                Return corlib.TheMethods.GetReturnTypeByClass(strToParse(0))
+            End If
             For i = strToParse.GetUpperBound(0) - 1 To 0 Step -1
                 retMethod = corlib.TheMethods.GetReturnTypeByClass(strToParse(i))
                 If retMethod.Trim.Length > 0 Then
