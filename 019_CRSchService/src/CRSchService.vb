@@ -377,10 +377,19 @@ Public Class CRSchService
                         End If
                     End If
 
-                    ' Delete stops and removes the scheduler for every domain read from the file
-                    ' that has a running scheduler.
-                    If SyncType = SyncTypes.Delete Then
-                        If SchFound = True Then
+                Next
+
+                ' Delete stops and removes every running scheduler whose domain is no longer
+                ' read from the file.
+                If SyncType = SyncTypes.Delete Then
+                    For Each SchMatch In CType(m_Schedulers.ToArray(GetType(SchedulerProcess)), SchedulerProcess())
+                        SchFound = False
+                        For Each AppDomain In m_AppDomains
+                            If SchMatch.AppDomain.m_ApplicationDomainName.ToUpper = AppDomain.m_ApplicationDomainName.ToUpper Then
+                                SchFound = True
+                            End If
+                        Next
+                        If SchFound = False Then
                             SchMatch.Scheduler.StopTimer = True
 
                             sMsg = "Removed ZENTAVIOEnterpriseScheduler for: " & SchMatch.AppDomain.m_ApplicationDomainName & vbCRLF
@@ -388,10 +397,10 @@ Public Class CRSchService
                             Call TraceLog(sMsg)
 
                             m_Schedulers.Remove(SchMatch)
-                            SchMatch = Nothing
                         End If
-                    End If
-                Next
+                    Next
+                    SchMatch = Nothing
+                End If
             End If
         Catch ex As Exception
             sMsg = ProcessException(ex, "ZENTAVIOEnterpriseScheduler In OnStart")
