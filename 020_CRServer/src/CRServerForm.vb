@@ -101,7 +101,9 @@ Public Class CRServerForm
                     ' it is activated.
                     ShowWindow(prevProc.MainWindowHandle, 1)
                     AppActivate(prevProc.Id)
+                    ExitApp = True
                     Application.Exit()
+                    Exit Sub
                 End If
             Catch ex As Exception
             End Try
@@ -221,11 +223,14 @@ Public Class CRServerForm
     ''' allow the close instead of hiding the form to the tray.
     ''' </summary>
     Private Shared WM_QUERYENDSESSION As Integer = &H11
+    Private Shared WM_ENDSESSION As Integer = &H16
     Private Shared systemShutdown As Boolean = False
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         If m.Msg = WM_QUERYENDSESSION Then
             systemShutdown = True
+        ElseIf m.Msg = WM_ENDSESSION AndAlso m.WParam = IntPtr.Zero Then
+            systemShutdown = False
         End If
 
         MyBase.WndProc(m)
@@ -299,10 +304,11 @@ Exit_PrevInstance:
             ' The listener is built only once. Calling this while a listener exists does nothing.
             If MyListener Is Nothing Then
                 MyCRServer = New CRKernel.CRServerObjects.CRServer
-                MyListener = New SmartListener(MyCRServer, "PERSONAL")
+                Dim listener As New SmartListener(MyCRServer, "PERSONAL")
 
                 port = txtPort.Text
-                MyListener.ListenOn(port)
+                listener.ListenOn(port)
+                MyListener = listener
 
             End If
 
@@ -406,6 +412,10 @@ Error_Handler:
             Exit Sub
         End If
         StartService()
+        If MyListener Is Nothing Then
+            lblRun.ImageIndex = STARTUP
+            Exit Sub
+        End If
         lblRun.ImageIndex = RUNNING
         lblStop.ImageIndex = STOPUP
         mnuStartStop.Text = "Stop Personal Server"
@@ -552,7 +562,7 @@ Error_Handler:
     Private Sub mnuStartStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuStartStop.Click
         If mnuStartStop.Text = "Start Personal Server" Then
             StartServer()
-            mnuStartStop.Text = "Stop Personal Server"
+            If Not MyListener Is Nothing Then mnuStartStop.Text = "Stop Personal Server"
             Exit Sub
         End If
         StopServer()
