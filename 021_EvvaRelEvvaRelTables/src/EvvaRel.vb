@@ -142,6 +142,7 @@ Imports System.Runtime.Serialization
 
     Public Sub Initialize(ByVal HashType As EvvaRelTable.HashTypes)
 
+        htType = HashType
         If htType = EvvaRelTable.HashTypes.CaseInSensitive Then
             ht = System.Collections.Specialized.CollectionsUtil.CreateCaseInsensitiveHashtable
         Else
@@ -244,7 +245,7 @@ Imports System.Runtime.Serialization
                 Try
                     ht.Add(key, hr)
                 Catch e As System.ArgumentException
-                    b = True
+                    b = False
                 End Try
             End SyncLock
         Else
@@ -265,7 +266,7 @@ Imports System.Runtime.Serialization
                     Try
                         ht.Add(Key, Value)
                     Catch e As System.ArgumentException
-                        b = True
+                        b = False
                     End Try
                 End SyncLock
             Catch e As Exception
@@ -492,7 +493,7 @@ Public NotInheritable Class EvvaRelTableBinder
         Dim sLike As String = ""
 
         Dim assmname As String = System.AppDomain.CurrentDomain.FriendlyName
-        an = assmname.Substring(0, InStr(assmname, ".") - 1)
+        If InStr(assmname, ".") > 0 Then an = assmname.Substring(0, InStr(assmname, ".") - 1) Else an = assmname
 
         If typeName = "System.Collections.Hashtable" Then
             Return System.Type.GetType("System.Collections.Hashtable")
