@@ -118,8 +118,8 @@ Public Class EvvaRelColumn
     ''' <remarks></remarks>
     Private Function GetDefault() As Object
 
-        ' A Number column yields Double 0.0 when empty but Decimal when filled, so the result
-        ' type depends on whether a value is set.
+        ' A Number column yields Decimal 0 when empty and Decimal when filled, so the result
+        ' type does not depend on whether a value is set.
         Select Case m_Definition.Datatype
             Case "BigInt" 'System.Int64
                 Return CLng(0)
@@ -138,7 +138,7 @@ Public Class EvvaRelColumn
             Case "Integer"
                 Return CInt(0)
             Case "Number" 'Used for MS SQL Server
-                Return 0.0
+                Return CDec(0)
             Case "SmallInt" 'System.Int16
                 Return CShort(0)
             Case "Varchar"
