@@ -87,7 +87,7 @@ Public Class EvvaRelRow
     Public Function Item(ByVal Index As String) As EvvaRelColumn
         ' The loop does not stop at the first hit, so when two columns share an alias the last
         ' one is returned.
-        Dim i As Integer
+        Dim i As Integer = -1
         Dim str As EvvaRelColumn
 
         For Each str In MyBase.InnerList
@@ -97,6 +97,7 @@ Public Class EvvaRelRow
         Next
 
         Dim col As EvvaRelColumn
+        If i < 0 Then Return Nothing
         col = DirectCast(MyBase.InnerList.Item(i), EvvaRelColumn)
 
         If Not col Is Nothing Then
