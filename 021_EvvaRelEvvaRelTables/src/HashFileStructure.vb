@@ -195,13 +195,16 @@ Public Class EvvaRelFileStructure
     Public Function ItemData(ByVal Index As String) As HashFileStructure
 
         ' With duplicate aliases the last match is returned, as in the row lookups.
-        Dim i As Integer
+        Dim i As Integer = -1
         Dim str As HashFileStructure = Nothing
         For Each str In MyBase.InnerList
             If str.AliasColumnName = Index Then
                 i = MyBase.InnerList.IndexOf(str)
             End If
         Next
+        If i < 0 Then
+            Return Nothing
+        End If
         str = DirectCast(MyBase.InnerList.Item(i), HashFileStructure)
         Return str
 
