@@ -83,18 +83,18 @@ Public Class JobStatisticsCollection
 
         If Not (Me.InnerList Is Nothing) Then
             Dim jsDr As DataRow
-            Dim jsStats As CRAdmin.CRAdmin.CRJobStatistics
+            Dim jsStats As JobStatistics
             For Each jsStats In Me.InnerList
                 jsDr = jsDt.NewRow
                 jsDr("JobName") = jsStats.JobName
-                jsDr("JobObj") = jsStats.JobObj
-                jsDr("JobObjType") = jsStats.JobObjType.ToString
-                jsDr("JobObjStatus") = jsStats.JobObjStatus
-                jsDr("JobObjRecordCount") = jsStats.JobObjRecordCount
-                jsDr("JobObjStartTime") = jsStats.JobObjStartTime.ToString
-                jsDr("JobObjCurTime") = jsStats.JobObjCurTime.ToString
-                jsDr("JobObjSecondsDiff") = jsStats.JobObjSecondsDiff
-                jsDr("JobObjRecsPerSecond") = jsStats.JobObjRecsPerSecond
+                jsDr("JobObj") = jsStats.ObjectName
+                jsDr("JobObjType") = jsStats.ObjectType
+                jsDr("JobObjStatus") = jsStats.ObjectStatus
+                jsDr("JobObjRecordCount") = jsStats.RecordCount
+                jsDr("JobObjStartTime") = jsStats.StartTime.ToString
+                jsDr("JobObjCurTime") = jsStats.StartTime.AddSeconds(jsStats.SecondsDiff).ToString
+                jsDr("JobObjSecondsDiff") = jsStats.SecondsDiff
+                jsDr("JobObjRecsPerSecond") = jsStats.RecordsPerSecond
 
                 jsDt.Rows.Add(jsDr)
             Next
