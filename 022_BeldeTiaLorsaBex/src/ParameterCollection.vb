@@ -86,7 +86,7 @@ Public Class ParameterCollection
                 paramDt.Columns.Add(New DataColumn("Name"))
                 paramDt.Columns.Add(New DataColumn("Value"))
                 Dim paramDr As DataRow
-                For Each param As CRAdmin.CRAdmin.CRParameter In Me.InnerList
+                For Each param As Parameter In Me.InnerList
                     paramDr = paramDt.NewRow
                     paramDr("Name") = param.pName
                     paramDr("Value") = param.pValue
