@@ -34,7 +34,7 @@ Public Class VISServerInterface
         m_Timer.Interval = 500
         m_Conn = Nothing
         ' This value counts 500 ms timer ticks, not seconds. The timer has no Elapsed handler
-        ' until Reset runs.
+        ' until Reset or Connect runs.
         m_Timeout = 600
         ClientInfoSent = False
         m_ConnObject = Nothing
@@ -233,6 +233,8 @@ Public Class VISServerInterface
             ' reaches this instance.
             AddHandler m_Conn.DataReceived, AddressOf Me.CRSendAndWait_DataReceived
             AddHandler m_Conn.ConnectionClosed, AddressOf Me.ServerConnectionClosed
+            RemoveHandler m_Timer.Elapsed, AddressOf CRSendAndWait_TimerTick
+            AddHandler m_Timer.Elapsed, AddressOf CRSendAndWait_TimerTick
             m_Conn.Synchronize(Nothing)
             m_Conn.ConnectTo(m_Server, m_Port)
 
@@ -280,6 +282,7 @@ Public Class VISServerInterface
 
     Public Sub ServerConnectionClosed()
         m_Timer.Enabled = False
+        m_completed = True
     End Sub
 
     'Call this function if you need to manually send the client info to the server
@@ -400,6 +403,8 @@ Public Class VISServerInterface
 
         If cr.ValidateConnection(m_Conn, True) Then
             m_completed = False
+            m_RecFlag = False
+            m_TimedOutFlag = False
             m_Conn.Send(obj)
             m_Timer.Enabled = True
             _WaitForProcessingToComplete()
@@ -415,6 +420,8 @@ Public Class VISServerInterface
 
         If cr.ValidateConnection(m_Conn, True) Then
             m_completed = False
+            m_RecFlag = False
+            m_TimedOutFlag = False
             m_Conn.Send(obj)
             m_Timer.Enabled = True
 
@@ -431,6 +438,8 @@ Public Class VISServerInterface
         ' Without a SendObject nothing is sent.
         If cr.ValidateConnection(m_Conn, True) AndAlso m_SendObject Is Nothing = False Then
             m_completed = False
+            m_RecFlag = False
+            m_TimedOutFlag = False
             m_Conn.Send(m_SendObject)
             m_Timer.Enabled = True
 
@@ -447,6 +456,8 @@ Public Class VISServerInterface
 
         If cr.ValidateConnection(m_Conn, True) AndAlso m_SendObject Is Nothing = False Then
             m_completed = False
+            m_RecFlag = False
+            m_TimedOutFlag = False
             m_Conn.Send(m_SendObject)
             m_Timer.Enabled = True
             _WaitForProcessingToComplete()
