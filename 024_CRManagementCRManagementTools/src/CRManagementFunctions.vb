@@ -144,7 +144,7 @@ Public Class CRManagementFunctions
                                 ' Several processes can share a name. Adding a second column with
                                 ' an existing name throws, and the empty Catch drops it, so each
                                 ' name gets one column.
-                                colNew = New DataColumn(dmlProcess.processName, GetType(System.Int64))
+                                colNew = New DataColumn(dmlProcess.processName, GetType(System.Double))
                                 tblNew.Columns.Add(colNew)
                             Catch
                             End Try
@@ -183,10 +183,13 @@ Public Class CRManagementFunctions
                     If dmlProcess.processCPUPercent > 0 Then
                         'See if this is the Sustem Idle Process and if it is then skip
                         If dmlProcess.processID <> "0" Then
-                            ' For duplicate names, the last process seen overwrites earlier ones
-                            ' in the same cell. The Double share is stored in an Int64 column, so
-                            ' it is rounded to a whole number.
-                            rowNew(dmlProcess.processName) = dmlProcess.processCPUPercent
+                            ' For duplicate names, the shares of all processes with that name are
+                            ' added together in the same cell.
+                            If rowNew.IsNull(dmlProcess.processName) Then
+                                rowNew(dmlProcess.processName) = dmlProcess.processCPUPercent
+                            Else
+                                rowNew(dmlProcess.processName) = CDbl(rowNew(dmlProcess.processName)) + dmlProcess.processCPUPercent
+                            End If
                         End If
                     End If
                     Exit Select
@@ -317,6 +320,12 @@ Public Class CRManagementFunctions
 
         Dim objWMI_Collection As ManagementObjectCollection = Nothing
 
+        'release the previous collection before it is replaced...
+        If m_queryCollection IsNot Nothing Then
+            m_queryCollection.Dispose()
+            m_queryCollection = Nothing
+        End If
+
         'create all the necessary objects to get access to the WMI layer...
         Dim strWMIScope As String = "\\localhost\root\cimv2"
         Dim cxOptions As New Management.ConnectionOptions()
@@ -326,11 +335,12 @@ Public Class CRManagementFunctions
 
         'run the query...
         Try
-            ' When the query fails, a message box is shown and Nothing is returned. Callers that
-            ' loop over the result then throw.
+            ' When the query fails, a message box is shown and the error is passed on to the
+            ' caller.
             objWMI_Collection = msWMISearcher.Get()
         Catch e As Exception
             MsgBox(e.Message)
+            Throw
         End Try
 
         'and then return the collection as a whole...
@@ -395,6 +405,7 @@ Public Class CRManagementFunctions
         Next
 
         'get and format the memory configuration...
+        Try
         m_queryCollection = getWMICollection("SELECT * FROM Win32_LogicalMemoryConfiguration")
         For Each objWMI_Instance In m_queryCollection
             Try
@@ -421,6 +432,8 @@ Public Class CRManagementFunctions
             End Try
             strOutput.Append(strNewline)
         Next
+        Catch
+        End Try
 
         'get and format the bios info...
         m_queryCollection = getWMICollection("SELECT * FROM Win32_bios")
