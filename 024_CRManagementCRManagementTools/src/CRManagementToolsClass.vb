@@ -137,13 +137,16 @@ End Class
     ''' order is returned.
     ''' </summary>
     Public Function ItemData(ByVal Index As String) As CRProcessInfo
-        Dim x As Integer
+        Dim x As Integer = -1
         Dim y As CRProcessInfo
         For Each y In InnerList
             If y.processID = Index Then
                 x = InnerList.IndexOf(y)
             End If
         Next
+        If x < 0 Then
+            Return Nothing
+        End If
         y = DirectCast(InnerList(x), CRProcessInfo)
         Return y
     End Function
@@ -231,7 +234,7 @@ End Class
             InnerList.Remove(y)
         End If
 
-        Return Nothing
+        Return y
     End Function
 
     ''' <summary>
