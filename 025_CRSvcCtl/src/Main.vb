@@ -80,6 +80,7 @@ Partial Public Class Main
                 ShowWindow(oPrevInstance.MainWindowHandle, 1) 'SW_SHOWNORMAL taken from winuser.h'
                 AppActivate(oPrevInstance.Id)
                 Application.Exit()
+                Exit Sub
             End If
         Catch ex As Exception
             'keep going
