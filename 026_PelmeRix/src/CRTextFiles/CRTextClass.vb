@@ -108,7 +108,7 @@ Namespace CRTextFiles
             If InitType = CRTextClass.InitTypes.InitForFileRead Then
                 ' A missing file fails at once, with no retry wait.
                 If IO.File.Exists(m_FilePath) Then
-                    If GetLockedFileHandle(FileMode.Open, FileAccess.ReadWrite) Then
+                    If GetLockedFileHandle(FileMode.Open, FileAccess.Read) Then
                         Try
                             If m_encoding Is Nothing Then
                                 m_encoding = System.Text.Encoding.GetEncoding(1252)
@@ -165,6 +165,7 @@ Namespace CRTextFiles
                         End If
                     Catch Ex As Exception
                     End Try
+                    file_stream.Seek(0, SeekOrigin.End)
                     stream_writer = New StreamWriter(file_stream, m_encoding)
                     ' Appending starts at the current end, and an existing file keeps its content.
                     stream_writer.BaseStream.Seek(0, SeekOrigin.End)
@@ -468,6 +469,8 @@ Namespace CRTextFiles
                             m_FirstRowFlag = False
                             If stream_reader.Peek > -1 Then  ' SKIPS THE FIRST RECORD IN THE FILE
                                 recBuffer = stream_reader.ReadLine
+                            Else
+                                Return Tr
                             End If
                         End If
                         'TO HERE ----------------------------------------------------------------
@@ -565,6 +568,8 @@ Namespace CRTextFiles
                 If Not tmp = "" Then
 
                     If stream_writer Is Nothing Then
+                        result = False
+                        m_LastError = "No file is open for writing"
                         GoTo Exit_Label
                     End If
 
@@ -775,6 +780,9 @@ Exit_Label:
                             m_FlushCounter = 0
                         End If
                         m_FlushCounter += 1
+                    Else
+                        result = False
+                        m_LastError = "No file is open for writing"
                     End If
 
                 Else
