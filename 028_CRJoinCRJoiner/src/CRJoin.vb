@@ -480,7 +480,7 @@ Public Class CRJoin
     ''' </summary>
     Private Sub ug_ClickCellButton(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.CellEventArgs) Handles ug.ClickCellButton
         Dim entry As FileStructure
-        Dim strType As String = Nothing
+        Dim strType As String = ""
         Dim strColumnAlias As String
         Dim strCode As String
         Dim arr() As String
@@ -633,7 +633,7 @@ Public Class CRJoin
                 'So, we want to change the alias to only be the column name
                 strColumn = fs.AliasColumnName
                 If Not IsNothing(m_AliasText) AndAlso m_AliasText.Trim <> "" Then
-                    strColumn = m_AliasText.Trim & "." & fs.AliasColumnName
+                    strColumn = m_AliasText.Trim & "." & fs.AliasColumnName.Trim
                 End If
                 If strColumn = strColumnAlias Then
                     blnKeyField = fs.IsKey
@@ -663,6 +663,9 @@ Public Class CRJoin
         ControlPaint.DrawBorder3D(g, rectTitleBar, Border3DStyle.Raised)
 
         g.DrawString(lblHeader.Text, fBold, br, 5.0F, 5.0F)
+        fBold.Dispose()
+        br.Dispose()
+        brGrad.Dispose()
     End Sub
 
     ''' <summary>
@@ -1000,6 +1003,9 @@ Public Class CRJoin
         ControlPaint.DrawBorder3D(g, rectTitleBar, Border3DStyle.Raised)
 
         g.DrawString(lblFooter.Text, fBold, br, 5.0F, 5.0F)
+        fBold.Dispose()
+        br.Dispose()
+        brGrad.Dispose()
     End Sub
 
     Private Sub btnJoin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnJoin.Click
