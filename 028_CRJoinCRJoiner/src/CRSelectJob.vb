@@ -24,6 +24,7 @@ Public Class CRSelectJob
     Dim m_Status As Boolean
     Dim m_ServerWaitTime As Integer
     Dim m_WaitType As WaitTypes
+    Dim m_DirRequestPending As Boolean
 
     Public Sub New(ByVal conn As SmartConnection, ByVal WaitTime As Integer)
         MyBase.New()
@@ -152,11 +153,13 @@ Public Class CRSelectJob
 
     Private Sub ServerFileDialog_TimedOut()
         MsgBox("Timed out waiting for Server")
+        m_DirRequestPending = False
         m_SendAndWait.Reset(ptrConn, m_ServerWaitTime)
     End Sub
 
     Public Sub ServerConnectionClosed()
         Me.Cursor = Cursors.Default
+        m_DirRequestPending = False
         MsgBox("Server Connection Closed!")
     End Sub
 
@@ -178,6 +181,7 @@ Public Class CRSelectJob
                 ProcessDirectoryCreation(CmdObject.ObjectToProcess)
             ElseIf Command = "PROCESSSERVERERROR" Then
                 Me.Cursor = Cursors.Default
+                m_DirRequestPending = False
                 BuildServerErrorMessage(CmdObject.ObjectToProcess)
             End If
         End If
@@ -263,8 +267,9 @@ Public Class CRSelectJob
             End If
 
 
-            ' The tree built by the SelectedIndexChanged handler is cleared and rebuilt here,
-            ' with ADPath taken from the first entry of AppDomains.
+            ' When the SelectedIndexChanged handler has not built the tree, it is built here,
+            ' with ADPath taken from the selected entry of AppDomains.
+            If TreeView1.Nodes.Count = 0 Then
             TreeView1.Nodes.Clear()
 
             Dim n As New TreeNode
@@ -272,7 +277,7 @@ Public Class CRSelectJob
             Try
                 n.ImageIndex = 0
                 n.SelectedImageIndex = 0
-                ADPath = AppDomains(0).m_FilePath
+                ADPath = AppDomains(initialAppDomainIndex).m_FilePath
                 If Not (ADPath.Chars(ADPath.Length - 1) = "\") Then
                     ADPath = ADPath + "\"
                 End If
@@ -286,6 +291,7 @@ Public Class CRSelectJob
             Catch e As Exception
                 MsgBox("Cannot create initial node:" + e.ToString)
             End Try
+            End If
 
         End If
     End Sub
@@ -307,6 +313,7 @@ Public Class CRSelectJob
         End If
 
         DirInfo = Nothing
+        m_DirRequestPending = False
         m_SendAndWait.Reset(ptrConn, m_ServerWaitTime)
         Me.Cursor = Cursors.Default
     End Sub
@@ -444,10 +451,16 @@ Public Class CRSelectJob
             ' has not been listed yet. Removing it first means a later expand finds real
             ' children, or none, and does not ask the server again for the same node.
             If (e.Node.GetNodeCount(False) = 1) And (e.Node.Nodes(0).Text = sTempDir) Then
+                If m_DirRequestPending Then
+                    e.Cancel = True
+                    Exit Sub
+                End If
                 e.Node.Nodes(0).Remove()
                 ' Replies carry no node reference, so each reply is applied to whichever node
-                ' is stored here. A second expand before the reply arrives replaces it.
+                ' is stored here. A second expand that needs a listing is cancelled until the
+                ' reply arrives.
                 LastFullPathRequestNode = e.Node
+                m_DirRequestPending = True
                 Me.Cursor = Cursors.WaitCursor
                 DirInfo = Nothing
                 sRequest = ADPath & cboAppDomain.Text
@@ -462,6 +475,7 @@ Public Class CRSelectJob
                 Call RequestDirectoryInfo(sRequest & e.Node.FullPath)
             End If
         Catch ex As Exception
+            m_DirRequestPending = False
             MsgBox("Unable to expand node for " & e.Node.FullPath & ":" & ex.ToString)
         End Try
 
