@@ -44,6 +44,7 @@ Public Class GetParametersForm
         If m_Conn Is Nothing Then
             MsgBox("Not connected to server, local or remote", MsgBoxStyle.Information, "Error")
             Me.Close()
+            Exit Sub
         End If
 
         ' The request runs from the timer, so it starts only after Load has returned and the form
@@ -96,7 +97,8 @@ Public Class GetParametersForm
 
         Val = ""
         ' The collection is rebuilt from the grid, so rows deleted in the grid drop out.
-        ' m_Parameters must already be set.
+        ' Nothing is synced when m_Parameters or the table is not set.
+        If m_Parameters Is Nothing OrElse dtParams Is Nothing Then Exit Sub
         m_Parameters.Clear()
 
         ' if the last row in the grid is empty, remove it before syncing
@@ -331,15 +333,15 @@ Public Class GetParametersForm
             Case Keys.Home
                 ' Home, End, Left and Right move between cells only when the whole cell text is
                 ' selected, or the cell is empty. Otherwise the key stays in the editor.
-                ' ActiveCell must not be Nothing here.
-                If ug.ActiveCell.SelLength = ug.ActiveCell.Text.Length Then
+                ' Nothing happens when there is no active cell.
+                If ug.ActiveCell IsNot Nothing AndAlso ug.ActiveCell.SelLength = ug.ActiveCell.Text.Length Then
                     ug.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode, False, False)
                     ug.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.FirstCellInRow, False, False)
                     e.Handled = True
                     ug.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
                 End If
             Case Keys.End
-                If ug.ActiveCell.SelLength = ug.ActiveCell.Text.Length Then
+                If ug.ActiveCell IsNot Nothing AndAlso ug.ActiveCell.SelLength = ug.ActiveCell.Text.Length Then
                     ug.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode, False, False)
                     ug.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.LastCellInRow, False, False)
                     e.Handled = True
@@ -358,14 +360,14 @@ Public Class GetParametersForm
                 e.Handled = True
                 ug.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
             Case Keys.Right
-                If ug.ActiveCell.SelLength = ug.ActiveCell.Text.Length Then
+                If ug.ActiveCell IsNot Nothing AndAlso ug.ActiveCell.SelLength = ug.ActiveCell.Text.Length Then
                     ug.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode, False, False)
                     ug.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.NextCellByTab, False, False)
                     e.Handled = True
                     ug.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.EnterEditMode, False, False)
                 End If
             Case Keys.Left
-                If ug.ActiveCell.SelLength = ug.ActiveCell.Text.Length Then
+                If ug.ActiveCell IsNot Nothing AndAlso ug.ActiveCell.SelLength = ug.ActiveCell.Text.Length Then
                     ug.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.ExitEditMode, False, False)
                     ug.PerformAction(Infragistics.Win.UltraWinGrid.UltraGridAction.PrevCellByTab, False, False)
                     e.Handled = True
