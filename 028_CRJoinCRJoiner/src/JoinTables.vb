@@ -13,6 +13,7 @@ Public Class JoinTables
     Private m_Conn As SmartConnection
     Private m_ServerWaitTime As Integer
     Private HelpPath As String
+    Private HelpOwner As Form
 
     Public Sub New(ByVal j As CRJoin, ByVal jArray As Collection, ByVal Conn As SmartConnection, ByVal WaitTime As Integer)
         MyBase.New()
@@ -102,12 +103,13 @@ Public Class JoinTables
         For Each jItem In JoinArray
             If jItem.Type = JoinItem.JoinTypes.Input Then
                 ' The join being edited is identified by header text and left out of the tree.
-                If jItem.Join.HeaderText <> NewJoin.HeaderText Then
+                If NewJoin Is Nothing OrElse jItem.Join.HeaderText <> NewJoin.HeaderText Then
                     If Not NewJoin Is Nothing Then
                         NewJoin.CodeWindow.GlobalVariables = jItem.Join.CodeWindow.GlobalVariables
                         NewJoin.CodeWindow.InitializeIntellisenseForVB()
                         NewJoin.AddTrigger(jItem.Join.HeaderText, jItem.Join.AliasText, jItem.IntellisenseList)
 
+                        FileStructureArray = New ArrayList
                         For Each fsItem In jItem.Join.FileStructure
                             FileStructureArray.Add(fsItem)
                         Next
@@ -210,7 +212,12 @@ Public Class JoinTables
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
         ' Any failure to open help is swallowed, so the dialog stays open.
         Try
+            If Not HelpOwner Is Nothing Then
+                HelpOwner.Dispose()
+                HelpOwner = Nothing
+            End If
             Dim frmNew As Form = New Form()
+            HelpOwner = frmNew
             frmNew.CreateControl()
             frmNew.FormBorderStyle = Windows.Forms.FormBorderStyle.Sizable
 
@@ -218,6 +225,13 @@ Public Class JoinTables
         Catch ex As Exception
 
         End Try
+    End Sub
+
+    Private Sub JoinTables_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
+        If Not HelpOwner Is Nothing Then
+            HelpOwner.Dispose()
+            HelpOwner = Nothing
+        End If
     End Sub
 
 End Class
