@@ -378,11 +378,18 @@ Public Class CRSendAndWaitForm
         ' KeyPreview is True, so Escape reaches the form even when a child control has focus.
         If e.KeyChar = ChrW(System.Windows.Forms.Keys.Escape) Then
             Me.Cursor = System.Windows.Forms.Cursors.Default
+            Dim wasWaiting As Boolean = m_Timer.Enabled
             If MsgBox("Waiting for server response. " & _
                                 "Timeout is set for " & _
                                 m_TimeoutInSeconds & _
                                 " seconds. Are you sure you want to cancel?", _
                                 MsgBoxStyle.YesNo, "Server Agent") = MsgBoxResult.Yes Then
+
+                If wasWaiting AndAlso (m_RecFlag OrElse Not m_Timer.Enabled) Then
+                    ' A reply or the timeout came in while the question was open, so the
+                    ' timer tick has already closed the form or is about to.
+                    Return
+                End If
 
                 ' reinitialize form
                 Reset(m_Conn, m_TimeoutInSeconds)
