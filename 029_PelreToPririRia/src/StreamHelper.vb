@@ -18,14 +18,20 @@ Public Module StreamHelper
 
     Public Sub SaveToFile(ByVal source As Stream, ByVal fileName As String)
         Dim fs As FileStream = File.Create(fileName)
-        Copy(source, fs)
-        fs.Close()
+        Try
+            Copy(source, fs)
+        Finally
+            fs.Close()
+        End Try
     End Sub
 
     Public Sub AppendToFile(ByVal source As Stream, ByVal fileName As String)
         Dim fs As FileStream = File.Open(fileName, FileMode.Append)
-        Copy(source, fs)
-        fs.Close()
+        Try
+            Copy(source, fs)
+        Finally
+            fs.Close()
+        End Try
     End Sub
 
     Public Function ConvertToString(ByVal source As Stream) As String
@@ -40,8 +46,8 @@ Public Module StreamHelper
         Copy(source, target)
 
         target.Position = 0
+        ' The image reads from target for its lifetime, so target stays open.
         Dim img As Image = Image.FromStream(target)
-        target.Close()
 
         Return img
     End Function
@@ -55,7 +61,7 @@ Public Module StreamHelper
         data8(4) = CByte((data And &HFF00000000) / &H100000000)
         data8(5) = CByte((data And &HFF0000000000) / &H10000000000)
         data8(6) = CByte((data And &HFF000000000000) / &H1000000000000)
-        data8(7) = CByte((data And &HFF00000000000000) / &H100000000000000)
+        data8(7) = CByte((data >> 56) And &HFF)
 
         target.Write(data8, 0, 8)
     End Sub
