@@ -68,13 +68,16 @@ Public Class UploadCompiledJobs
     End Property
 
     Public Function ItemData(ByVal JobName As String) As UploadCompiledJob
-        Dim iIndex As Int32
+        Dim iIndex As Int32 = -1
 
         For Each job As UploadCompiledJob In InnerList
             If job.JobName = JobName Then
                 iIndex = InnerList.IndexOf(job)
             End If
         Next
+        If iIndex < 0 Then
+            Return Nothing
+        End If
         Return CType(InnerList(iIndex), UploadCompiledJob)
 
     End Function
@@ -116,7 +119,7 @@ Public Class UploadCompiledJobs
             InnerList.Remove(job1)
         End If
 
-        Return Nothing
+        Return job1
     End Function
 
 
