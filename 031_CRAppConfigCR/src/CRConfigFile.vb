@@ -110,7 +110,7 @@ Public Class CRConfigFile
                End If
            Catch  ex As Exception
                bok = False
-               m_ConfigSettings = New crconfig()
+               m_ConfigSettings = Nothing
                Cleanup()
            Finally
                If (m_ConfigSettings Is Nothing) Then
@@ -149,6 +149,7 @@ Public Class CRConfigFile
 
                    Dim xmlfile_serializer = New System.Xml.Serialization.XmlSerializer(GetType(crconfig))
                    xmlfile_serializer.Serialize(infile_stream, m_ConfigSettings)
+                   infile_stream.Close()
                    bok = True
                Else
                    bok = False
