@@ -41,6 +41,7 @@ Module Module1
     Dim TraceFlag As Boolean            'Dynamically populated from the invoking process (the scheduler)
     Dim m_TracePath As String = ""      'Dynamically populated from the ScheduledOlapDirectoryConfigEntry
     Dim m_TempVar As String = ""
+    Dim m_FallbackLogCleared As Boolean = False
     Const GeneralError As String = "You must send command line arguments to this program.  <exepath> <ReportId> [RunToRunFor] [TRACE]"
 
     Sub Main()
@@ -683,7 +684,7 @@ Module Module1
                                                                     'If zentavio running not true, then run the EXE the old way...
                                                                     TraceLog(TRACE & "SecId[" & NextParameterToRunFor & "]: Attempting to run: " & reportProgId)
                                                                     TraceLog(TRACE & "SecId[" & NextParameterToRunFor & "]: Running the Workbook manually: " & reportProgId)
-                                                                    If System.IO.File.Exists(reportProgId) = True Then
+                                                                    If System.IO.File.Exists(SharedScheduledDataSet & ReportName & ".exe") = True Then
                                                                         NextParameterToRunFor = "27"
                                                                         TraceLog(TRACE & "SecId[" & NextParameterToRunFor & "]: EXE Exists = True, starting program....  " & Now.ToShortDateString & " " & Now.ToLongTimeString)
                                                                         ' When the exe does run, it is the copy in the
@@ -1021,10 +1022,11 @@ Module Module1
 
             If fs Is Nothing Then
                 Try
-                    If System.IO.File.Exists(tmpFile) Then System.IO.File.Delete(tmpFile)
+                    If Not m_FallbackLogCleared AndAlso System.IO.File.Exists(tmpFile) Then System.IO.File.Delete(tmpFile)
                 Catch eex As Exception
 
                 End Try
+                m_FallbackLogCleared = True
 
                 If Not System.IO.File.Exists(tmpFile) Then
                     Try
