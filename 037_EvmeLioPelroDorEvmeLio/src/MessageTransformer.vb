@@ -421,6 +421,7 @@ Public Class MessageTransformer
     ''' </summary>
     Private Function BasicValidation() As Boolean
 
+        m_ErrorFlag = False
         m_LastError = ""
 
         If Not System.IO.File.Exists(m_SchemaFile) Then
@@ -577,11 +578,20 @@ Public Class MessageTransformer
 
             End Try
 
-            'Initialize Parent Segments so that we have some relationship between Child Segments - Elements - Parents
-            InitializeParentSegments()
+            Try
 
-            'OK, we should be ready to go at this point
-            _RunConversion()
+                'Initialize Parent Segments so that we have some relationship between Child Segments - Elements - Parents
+                InitializeParentSegments()
+
+                'OK, we should be ready to go at this point
+                _RunConversion()
+
+            Catch Ex As System.Exception
+
+                CleanUpAll(True, ParseException(Ex, "RunConversion->_RunConversion"))
+                Return False
+
+            End Try
 
 
             ' Releases the parser and the writer once every record has been processed. If
@@ -781,7 +791,17 @@ Public Class MessageTransformer
 
 
             'Get the datatable from the TextFile
-            Dim dt As DataTable = m_TextReader.GetDataTable()
+            Dim dt As DataTable
+            Try
+
+                dt = m_TextReader.GetDataTable()
+
+            Catch Ex As System.Exception
+
+                CleanUpAll(True, ParseException(Ex, "GetOutputDataTable->GetDataTable"))
+                Return Nothing
+
+            End Try
 
             ' Releases the reader and the other objects. The returned DataTable is kept by the
             ' caller.
@@ -833,6 +853,8 @@ Public Class MessageTransformer
 
         If m_ClearFieldsArray Is Nothing Then
             m_ClearFieldsArray = New ArrayList()
+        Else
+            m_ClearFieldsArray.Clear()
         End If
 
         For Each curSegment As Segment In m_message.Segments
@@ -1179,9 +1201,15 @@ Public Class MessageTransformer
             Dim byPos As New SortedList
 
             For Each curElement As Element In ElementsCollection
-                ' SortedList keys must be unique. Two elements with the same position make Add
-                ' throw an ArgumentException.
-                byPos.Add(curElement.position, curElement)
+                ' Elements that share a position are kept together in the order they appear.
+                If Not byPos.ContainsKey(curElement.position) Then byPos.Add(curElement.position, New ArrayList())
+                CType(byPos(curElement.position), ArrayList).Add(curElement)
+            Next
+
+            Dim byPosOrdered As New ArrayList()
+
+            For Each samePos As ArrayList In byPos.Values
+                byPosOrdered.AddRange(samePos)
             Next
 
             'Now that we have a list of Elements with their
@@ -1190,7 +1218,7 @@ Public Class MessageTransformer
             'so lets find out the total number of lines
             Dim totalLines As Integer = 0
 
-            For Each curElement As Element In byPos.Values
+            For Each curElement As Element In byPosOrdered
                 If curElement.lineNumber > totalLines Then totalLines = curElement.lineNumber
             Next
 
@@ -1199,7 +1227,7 @@ Public Class MessageTransformer
             ' Only line numbers from 0 to the highest one are visited.
             For curLine = 0 To totalLines
 
-                For Each curElement As Element In byPos.Values
+                For Each curElement As Element In byPosOrdered
                     If curElement.lineNumber = curLine Then
                         Ecollection.Add(curElement)
                     End If
