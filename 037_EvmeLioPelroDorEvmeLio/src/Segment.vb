@@ -185,7 +185,7 @@ Public Class Segments
         Dim ssd As Segment = le
         Dim ind As Integer = Me.IndexOf(le)
         ' The last item gives False, since it has no following item to swap with.
-        If ind < MyBase.InnerList.Count - 1 Then
+        If ind >= 0 AndAlso ind < MyBase.InnerList.Count - 1 Then
             Dim ssu As Segment = Me(ind + 1)
             If ssu IsNot Nothing Then
                 Me.Remove(ssd)
