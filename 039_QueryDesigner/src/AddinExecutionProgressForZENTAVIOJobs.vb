@@ -42,4 +42,11 @@ Public Class AddinExecutionProgressForZENTAVIOJobs
         m_ZENTAVIOJobCompletedFlag = True
         Me.Close()
     End Sub
+
+    Private Sub AddinExecutionProgressForZENTAVIOJobs_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If ReportDoc IsNot Nothing Then
+            RemoveHandler ReportDoc.DatasetResultsCompletedEvent, AddressOf ZENTAVIOJobHasCompleted
+            RemoveHandler ReportDoc.UpdateStatusEventWithDoEvents, AddressOf UpdateStatus
+        End If
+    End Sub
 End Class
