@@ -197,10 +197,10 @@ Public Class AlertEmailBuilder
                 If Not IsDBNull(Dr.Item("USER_NAME")) Then
                     'find unique user names
                     Thisuser = CStr(Dr.Item("USER_NAME"))
-                    ' Keys are case sensitive. Hashtable gives its values in no set order, so
+                    ' Keys ignore case and surrounding spaces. Hashtable gives its values in no set order, so
                     ' users are mailed in an arbitrary order.
-                    If Users(Thisuser) Is Nothing Then
-                        Users.Add(Thisuser, Thisuser)
+                    If Users(Thisuser.ToUpper.Trim) Is Nothing Then
+                        Users.Add(Thisuser.ToUpper.Trim, Thisuser)
                     End If
                 End If
             Next
@@ -288,9 +288,8 @@ Public Class AlertEmailBuilder
                     ReportUser = ""
                 End If
                 If ReportUser Is Nothing Then ReportUser = ""
-                ' Matching ignores case and surrounding spaces. GetUniqueListOfUsers keys are case
-                ' sensitive, though, so "Bob" and "BOB" count as two users, and each gets every
-                ' row of both.
+                ' Matching ignores case and surrounding spaces, as do the GetUniqueListOfUsers
+                ' keys, so "Bob" and "BOB" count as one user.
                 If ReportUser.ToUpper.Trim = UserName.ToUpper.Trim Then
                     'user matched, this alert is for them
                     'prep data
@@ -455,16 +454,15 @@ Public Class AlertEmailBuilder
                         ' Only blank when all three templates are blank.
                         If Not ReportHTML.Trim = "" Then
                             If m_SMTPSubject Is Nothing Then m_SMTPSubject = ""
-                            ' This writes back into the field. Once the token is replaced it is
-                            ' gone, so every later user and call reuses the first replaced
-                            ' subject.
-                            m_SMTPSubject = m_SMTPSubject.Replace("<CRP>SYSTEMDATE</CRP>", Now.ToShortDateString)
+                            ' The field keeps the token, so every later user and call gets the
+                            ' current date in the subject.
+                            Dim Subject As String = m_SMTPSubject.Replace("<CRP>SYSTEMDATE</CRP>", Now.ToShortDateString)
 
                             'send email for current user
                             If EmailAddress Is Nothing Then EmailAddress = ""
                             If Not EmailAddress.Trim = "" Then
                                 'call send
-                                EmailsSent.Append(SendAlertEmail(EmailAddress, m_SMTPSubject, ReportHTML) & NewLine)
+                                EmailsSent.Append(SendAlertEmail(EmailAddress, Subject, ReportHTML) & NewLine)
                             Else
                                 'log empty email address for Currentuser
                                 EmailsSent.Append("Error: Unable to send email to user [" & Currentuser & "] because the email address is empty" & NewLine)
@@ -545,7 +543,7 @@ Public Class AlertEmailBuilder
                 SmtpResult.Append(" >>" & ex.Message & NewLine)
                 ' The inner message is added only when it is non-blank and does not contain the
                 ' given phrase.
-                If Not ex.InnerException Is Nothing AndAlso Not ex.InnerException.Message Is Nothing AndAlso Not ex.InnerException.Message.Trim = "" AndAlso InStr(ex.InnerException.Message.ToUpper, "OBJECT REFERERNCE NOT SET") = 0 Then
+                If Not ex.InnerException Is Nothing AndAlso Not ex.InnerException.Message Is Nothing AndAlso Not ex.InnerException.Message.Trim = "" AndAlso InStr(ex.InnerException.Message.ToUpper, "OBJECT REFERENCE NOT SET") = 0 Then
                     SmtpResult.Append(" >>" & ex.InnerException.Message & NewLine)
                 End If
             End Try
