@@ -126,7 +126,10 @@ Public Class AlertEmailConfigurationFiles
                     readerSettings.XmlResolver = Nothing
                     ' Deserialize returns Object; the implicit cast to AlertEmailConfiguration
                     ' compiles only because Option Strict is Off.
-                    m_ConfigSettings = X.Deserialize(XmlReader.Create(infile_stream, readerSettings))
+                    Using cfgReader As XmlReader = XmlReader.Create(infile_stream, readerSettings)
+                        m_ConfigSettings = X.Deserialize(cfgReader)
+                    End Using
+                    Cleanup()
                     bSuccess = True
                 Else
                     bSuccess = False
@@ -146,8 +149,7 @@ Public Class AlertEmailConfigurationFiles
                 'We don't have access, or something else wrong, so get rid of an handles we have open
                 Cleanup()
             Else
-                bSuccess = True
-                'Everything looks good.  If we have a password, let's try to decode it.
+                'If we have a password, let's try to decode it.
                 If Not m_ConfigSettings.Password Is Nothing AndAlso InStr(m_ConfigSettings.Password, "==") > 0 Then
                     ' Encryption here and in WriteConfigFile must use the same Crypto key string,
                     ' or saved passwords can no longer be read back.
