@@ -99,9 +99,10 @@ Public Class AlertWizard
             If ping.ReturnType = NorteVo.Parsers.ReturnTypes.Errors Then
                 NorteVo.Globals.bsMessageBox("Server is currently not available", NorteVo.bsMsgBox.Buttons.OK, _
                         NorteVo.bsMsgBox.MsgBoxStyle.Exclamation, "Ping")
-                ' Close does not leave this method. The following web service calls still run,
-                ' with m_AppSeparator taken from the failed ping.
+                ' Close does not leave this method by itself, so it is left here before any
+                ' further web service calls run.
                 Me.Close()
+                Exit Sub
             End If
 
             'get the AppSeparator value from the ping web service
@@ -181,7 +182,7 @@ Public Class AlertWizard
                                     'add the role to the array list
                                     m_Roles.Add(RoleName)
                                     'add the role name as the key and role id as the value to the hash table
-                                    m_UserRoleHT.Add(RoleName, RoleID)
+                                    If Not m_UserRoleHT.ContainsKey(RoleName) Then m_UserRoleHT.Add(RoleName, RoleID)
                                 End If
                             End If
                         Next
@@ -639,9 +640,8 @@ Public Class AlertWizard
                     , NorteVo.Globals.GenCert("SetAlertSharesForUsers"))
             If Ret Is Nothing Then Ret = "[OK]"
             ' A reply of Nothing counts as success. An "[ERROR]" reply is split on the separator
-            ' from Ping. The message is shown only when exactly two non-empty parts remain, the
-            ' marker and the text. Any other "[ERROR]" shape falls through and is treated as
-            ' success.
+            ' from Ping. The text alone is shown when exactly two non-empty parts remain, the
+            ' marker and the text. Any other "[ERROR]" shape shows the whole reply.
             If Ret.StartsWith("[ERROR]") Then
                 ReturnParams = Ret.Split(New String() {m_AppSeparator}, StringSplitOptions.RemoveEmptyEntries)
                 If Not ReturnParams Is Nothing Then
@@ -653,6 +653,9 @@ Public Class AlertWizard
                         Exit Sub
                     End If
                 End If
+                NorteVo.Globals.bsMessageBox(Ret, NorteVo.bsMsgBox.Buttons.OK, _
+                        NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
+                Exit Sub
             End If
 
         Catch ex As Exception
