@@ -19,14 +19,14 @@ Public Class ForecastAllocationsHelper
     ''' </summary>
     Public Sub AllocateToNewTotalColumnar(ByVal col As DevExpress.XtraGrid.Columns.GridColumn, ByVal CurrentTotal As Decimal, ByVal NewTotal As Decimal)
         Dim av As New AllocationValue
-        Try
-            For i As Integer = 0 To col.View.RowCount - 1
+        For i As Integer = 0 To col.View.RowCount - 1
+            Try
                 av.Calculate(CDec(col.View.GetRowCellValue(i, col)), CurrentTotal, NewTotal)
                 col.View.SetRowCellValue(i, col, av.NewValue)
-            Next
-        Catch ex As Exception
+            Catch ex As Exception
 
-        End Try
+            End Try
+        Next
 
 
     End Sub
