@@ -75,7 +75,7 @@ Public Class ForecastAppConfig
             End If
         Catch ex As Exception
             rv = False
-            m_ConfigSettings = New AppConfig
+            m_ConfigSettings = Nothing
             Cleanup()
         Finally
             ' Settings are never left Nothing; defaults stand in when the file couldn't be opened
