@@ -336,7 +336,9 @@ Public Class BSCreateParameterWizard
                 ' Add existing parameters to listbox
                 If Not m_DatasetDocument Is Nothing AndAlso Not m_DatasetDocument.Parameters Is Nothing Then
                     For Each tmpParameter In m_DatasetDocument.Parameters
-                        lstExistingParameters.Items.Add(tmpParameter.pName)
+                        If Not tmpParameter.pName = "BSAUSER" Then
+                            lstExistingParameters.Items.Add(tmpParameter.pName)
+                        End If
                     Next
                 End If
 
@@ -459,13 +461,14 @@ Public Class BSCreateParameterWizard
                 End If
 
                 ' Saving is the last step, so an error before it leaves LOVQueries unchanged.
-                ' Errors in this method show no message.
+                ' Errors in this method are shown in a message.
                 m_DatasetDocument.LOVQueries.UpdateQueryByName(ParameterName, dsWiz.QueryDocument)
 
             End If
 
         Catch ex As Exception
 
+            NorteVo.Globals.bsMessageBox(ex.Message(), NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
             If Not dsWiz Is Nothing Then dsWiz = Nothing
         End Try
 
@@ -476,7 +479,7 @@ Public Class BSCreateParameterWizard
         Dim DBObject As BrasaZa.DatabaseClasses.LocalDataSourceObject = Nothing
         Dim tmpDatasetQuery As QueryDesigner.QueryDesignObjects.DatasetQuery = Nothing
         Dim exist As Boolean = False
-        Dim gdsWizard As BrasaZa.GenericDataSourceWizard
+        Dim gdsWizard As BrasaZa.GenericDataSourceWizard = Nothing
         Dim isNew As Boolean = False
 
 
@@ -575,6 +578,9 @@ Public Class BSCreateParameterWizard
 
         Catch ex As Exception
 
+            NorteVo.Globals.bsMessageBox(ex.Message(), NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
+        Finally
+            If gdsWizard IsNot Nothing Then gdsWizard.Dispose()
         End Try
 
 
@@ -845,7 +851,7 @@ Public Class BSCreateParameterWizard
     ''' Otherwise, including on error, it returns Nothing.
     ''' </summary>
     Private Function GetLOVSelection(ByVal dt As DataTable, ByVal FormatMask As String, LOVSelectionType As QueryDesigner.Documents.QueryDocument.LOVSelectionTypes) As String
-        Dim LOVForm As LOVSelectionForm
+        Dim LOVForm As LOVSelectionForm = Nothing
         Dim sLine As String = Nothing
         Dim returnValue As String = Nothing
 
@@ -864,6 +870,7 @@ Public Class BSCreateParameterWizard
         Catch ex As Exception
             NorteVo.Globals.bsMessageBox(ex.Message(), NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
+            If LOVForm IsNot Nothing Then LOVForm.Dispose()
             LOVForm = Nothing
             Application.DoEvents()
         End Try
