@@ -76,6 +76,7 @@ Public Class BSParametersCollection
     ''' returned is a reference to the original. </remarks>
     Public Function ItemData(ByVal p As BSParameter) As BSParameter
         Dim Found As Integer = Me.InnerList.IndexOf(p)
+        If Found < 0 Then Return Nothing
         Return CType(Me.InnerList(Found), BSParameter)
     End Function
     ''' <summary>
@@ -233,7 +234,7 @@ Public Class BSParametersCollection
             End If
 
         Catch ex As Exception
-            Return New DataTable("Parameter")
+            Throw
         Finally
         End Try
     End Function
@@ -290,7 +291,7 @@ Public Class BSParametersCollection
                     End If
                     param = x(ctr)
                     param = param.Trim
-                    If param(0) = "'" And param(param.Length - 1) = "'" Then
+                    If param.Length > 0 AndAlso param(0) = "'" AndAlso param(param.Length - 1) = "'" Then
                         param = RefactorSingleQuotes(param, True)
                     Else
                         param = RefactorSingleQuotes(param, False)
@@ -302,7 +303,7 @@ Public Class BSParametersCollection
                 Next
             Else
                 param = value
-                If param(0) = "'" And param(param.Length - 1) = "'" Then
+                If param.Length > 0 AndAlso param(0) = "'" AndAlso param(param.Length - 1) = "'" Then
                     param = RefactorSingleQuotes(param, True)
                 Else
                     param = RefactorSingleQuotes(param, False)
@@ -443,6 +444,7 @@ Public Class BSParametersCollection
 
         Try
 
+            If IsWrapped And value.Length < 2 Then IsWrapped = False
             If IsWrapped Then
                 tmp = value.Substring(1, value.Length - 2)
             Else
