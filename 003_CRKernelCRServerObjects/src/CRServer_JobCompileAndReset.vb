@@ -335,7 +335,7 @@ Partial Public Class CRServer
 
             theCompile = New XDoc.CRDocument.CRCodeDom(thejob.FilePath, thejob.CompiledFilePath, thejob.CompileAsEXE)
 
-            If myCRAssembly IsNot Nothing Then
+            If AppDomainFuncs.AssemblyCollection IsNot Nothing Then
                 theCompile.AdditionalAssemblies = AppDomainFuncs.AssemblyCollection
             End If
 
