@@ -766,9 +766,11 @@ Partial Public Class CRServer
             ' ''''''''''''''''''''''''''''''
             'Simply add it to the collection
             ' ''''''''''''''''''''''''''''''
-            AssemblyObj = CurrentAssemblies.AssemblyCollection.ItemData("System.Data.SQLite")
-            If AssemblyObj Is Nothing Then
-                CurrentAssemblies.AssemblyCollection.Add(DatasetAssembly)
+            If Not CurrentAssemblies.AssemblyCollection Is Nothing Then
+                AssemblyObj = CurrentAssemblies.AssemblyCollection.ItemData("System.Data.SQLite")
+                If AssemblyObj Is Nothing Then
+                    CurrentAssemblies.AssemblyCollection.Add(DatasetAssembly)
+                End If
             End If
 
             CompilerResult = New CRCodeDom(CRJob.FilePath, CRJob.CompiledFilePath, CRJob.CompileAsEXE)
