@@ -87,7 +87,7 @@ Partial Public Class CRServer
 
             ResultsTable = Nothing
 
-            DBI.Close()
+            If Not DBI Is Nothing Then DBI.Close()
             DBI = Nothing
 
         End Try
@@ -131,7 +131,7 @@ Partial Public Class CRServer
 
             ResultsTable = Nothing
 
-            DBI.Close()
+            If Not DBI Is Nothing Then DBI.Close()
             DBI = Nothing
 
         End Try
@@ -179,7 +179,7 @@ Partial Public Class CRServer
 
             ResultsTable = Nothing
 
-            DBI.Close()
+            If Not DBI Is Nothing Then DBI.Close()
             DBI = Nothing
 
         End Try
@@ -227,7 +227,7 @@ Partial Public Class CRServer
 
             ResultsTable = Nothing
 
-            DBI.Close()
+            If Not DBI Is Nothing Then DBI.Close()
             DBI = Nothing
 
         End Try
