@@ -219,7 +219,7 @@ Partial Public Class CRServer
 
         Finally
             ds = Nothing
-            ThisDB.Close()
+            If Not ThisDB Is Nothing Then ThisDB.Close()
             ThisDB = Nothing
         End Try
 
@@ -264,7 +264,7 @@ Partial Public Class CRServer
 
         Finally
             ds = Nothing
-            ThisDB.Close()
+            If Not ThisDB Is Nothing Then ThisDB.Close()
             ThisDB = Nothing
         End Try
     End Sub
@@ -305,7 +305,7 @@ Partial Public Class CRServer
 
         Finally
             ds = Nothing
-            ThisDB.Close()
+            If Not ThisDB Is Nothing Then ThisDB.Close()
             ThisDB = Nothing
         End Try
     End Sub
@@ -346,7 +346,7 @@ Partial Public Class CRServer
 
         Finally
             ds = Nothing
-            ThisDB.Close()
+            If Not ThisDB Is Nothing Then ThisDB.Close()
             ThisDB = Nothing
         End Try
     End Sub
@@ -387,7 +387,7 @@ Partial Public Class CRServer
 
         Finally
             ds = Nothing
-            ThisDB.Close()
+            If Not ThisDB Is Nothing Then ThisDB.Close()
             ThisDB = Nothing
         End Try
     End Sub
@@ -428,7 +428,7 @@ Partial Public Class CRServer
 
         Finally
             ds = Nothing
-            ThisDB.Close()
+            If Not ThisDB Is Nothing Then ThisDB.Close()
             ThisDB = Nothing
         End Try
     End Sub
@@ -474,7 +474,7 @@ Partial Public Class CRServer
 
         Finally
             ds = Nothing
-            ThisDB.Close()
+            If Not ThisDB Is Nothing Then ThisDB.Close()
             ThisDB = Nothing
         End Try
 
@@ -522,7 +522,7 @@ Partial Public Class CRServer
 
         Finally
             ds = Nothing
-            ThisDB.Close()
+            If Not ThisDB Is Nothing Then ThisDB.Close()
             ThisDB = Nothing
         End Try
 
@@ -580,7 +580,7 @@ Partial Public Class CRServer
 
         Finally
             ds = Nothing
-            ThisDB.Close()
+            If Not ThisDB Is Nothing Then ThisDB.Close()
             ThisDB = Nothing
         End Try
     End Sub
@@ -640,7 +640,7 @@ Partial Public Class CRServer
 
         Finally
             ds = Nothing
-            ThisDB.Close()
+            If Not ThisDB Is Nothing Then ThisDB.Close()
             ThisDB = Nothing
         End Try
 
@@ -698,7 +698,7 @@ Partial Public Class CRServer
 
         Finally
             ds = Nothing
-            ThisDB.Close()
+            If Not ThisDB Is Nothing Then ThisDB.Close()
             ThisDB = Nothing
         End Try
 
@@ -749,7 +749,7 @@ Partial Public Class CRServer
 
         Finally
             ds = Nothing
-            ThisDB.Close()
+            If Not ThisDB Is Nothing Then ThisDB.Close()
             ThisDB = Nothing
         End Try
 
@@ -806,7 +806,7 @@ Partial Public Class CRServer
 
         Finally
             ds = Nothing
-            ThisDB.Close()
+            If Not ThisDB Is Nothing Then ThisDB.Close()
             ThisDB = Nothing
         End Try
 
@@ -868,7 +868,7 @@ Partial Public Class CRServer
 
         Finally
             ds = Nothing
-            ThisDB.Close()
+            If Not ThisDB Is Nothing Then ThisDB.Close()
             ThisDB = Nothing
         End Try
     End Sub
@@ -925,7 +925,7 @@ Partial Public Class CRServer
 
         Finally
             ds = Nothing
-            ThisDB.Close()
+            If Not ThisDB Is Nothing Then ThisDB.Close()
             ThisDB = Nothing
         End Try
 
