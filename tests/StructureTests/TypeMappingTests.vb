@@ -41,6 +41,19 @@ Public Class TypeMappingTests
     End Sub
 
     <Fact>
+    Public Sub InsertUpdateDBType_LeavesAMappingFileItCannotReadAsItIs()
+        Dim map As New DBTypeMappingFunctions()
+        Dim text As String = File.ReadAllText(map.Filename)
+        File.WriteAllText(map.Filename, text.Substring(0, text.Length \ 2))
+        Try
+            Assert.False(map.InsertUpdateDBType("MySQL", "String", "TEXT", False))
+            Assert.Equal(text.Substring(0, text.Length \ 2), File.ReadAllText(map.Filename))
+        Finally
+            File.Delete(map.Filename)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CreateTableDefinition_SizesOnlyWhereTheMappingSaysAndDropsDecimalsNotBelowTheSize()
         Dim map As New DBTypeMappingFunctions()
         Dim oracle As DBTypeMappingCollection = map.DBTypes.GetTypes("Oracle")
