@@ -188,6 +188,26 @@ Public Class JobControlTests
         Assert.Equal("Last compiled on: Not Compiled", CType(S.Ask("FILEIO_GETJOBDATESTAMPS", New CRSimpleMessage(design.Replace(job & ".xml", "NeverCompiled.xml")) With {.UDF1 = "SharedDomain"}, "PROCESSGETJOBDATESTAMPS"), CRSimpleMessage).UDF1)
     End Sub
 
+    ''' <summary>A design whose step is named with accented letters opens from the server with the bytes it was saved with.</summary>
+    <Fact>
+    Public Sub DesignWithAccentedNamesOpensAsItWasSaved()
+        Dim c As VISServer = S.Connect()
+        Dim jobs As String = c.GetJobsPath("SharedDomain") & "\"
+        c.Close()
+        Dim d As New XDocument With {.DesignName = "Accents", .AppDomain = "SharedDomain", .JobType = XDocument.JobTypes.SequenceJob}
+        CType(d.AddCRObjectIcon(Nothing, Nothing, False, "RUNSQL", 40, 20), RunSQLCRObjectIcon).Name = "Prüfung der Aufträge"
+        Dim local As String = Path.GetTempFileName()
+        Call New xDocumentIO().SerializeDocToFile(d, local)
+        Dim saved As Byte() = File.ReadAllBytes(local)
+        File.Delete(local)
+        Dim design As New RemoteDesignObject With {.FilePath = jobs & d.DesignName & ".xml", .AppDomainName = "SharedDomain",
+            .JobName = d.DesignName, .JobType = "Job", .MemStream = New MemoryStream(saved)}
+        Assert.Equal("OK", CType(S.Ask("FILEIO_PROCESSSAVEDESIGN", design, "PROCESSSAVEDESIGN"), CRSimpleMessage).Message)
+        Dim opened = CType(S.Ask("FILEIO_PROCESSOPENDESIGN", New RemoteDesignObject With {.FilePath = design.FilePath, .AppDomainName = "SharedDomain", .JobName = d.DesignName},
+                                 "PROCESSOPENDESIGN"), RemoteDesignObject)
+        Assert.Equal(saved, opened.MemStream.ToArray)
+    End Sub
+
     ''' <summary>A job left marked Running with no program behind it stays so on a reset; a forced reset marks it aborted, and it runs again.</summary>
     <Fact>
     Public Sub StuckJobRunsAgainOnlyAfterAForcedReset()
