@@ -144,7 +144,9 @@ Public Class CRUserRoleFunctions
             oUser = New CRUser(Username, Pwd, eValidateMe, Company, Email, Dept)
             oUser.IsAdmin = False
             bRtn = oUsers.Add(oUser)
-            WriteUserFile(oUsers)
+            If (WriteUserFile(oUsers) = False) Then
+                bRtn = False
+            End If
         End If
         Return bRtn
     End Function
@@ -203,7 +205,9 @@ Public Class CRUserRoleFunctions
         oUsers = ReadUserFile()
         If (IsNothing(oUsers) = False) Then
             bRtn = oUsers.Remove(Username)
-            WriteUserFile(oUsers)
+            If (WriteUserFile(oUsers) = False) Then
+                bRtn = False
+            End If
         End If
         Return bRtn
     End Function
@@ -230,7 +234,9 @@ Public Class CRUserRoleFunctions
                 Pwd = oUser.GetDecryptedPassword(eValidateMe)
             End If
             bRtn = oUsers.UpdateUser(Username, Pwd, eValidateMe, Company, Email, Dept)
-            WriteUserFile(oUsers)
+            If (WriteUserFile(oUsers) = False) Then
+                bRtn = False
+            End If
         End If
         Return bRtn
     End Function
@@ -243,7 +249,9 @@ Public Class CRUserRoleFunctions
         oUsers = ReadUserFile()
         If (IsNothing(oUsers) = False) Then
             bRtn = oUsers.ChangeUserPassword(Username, Pwd, eValidateMe)
-            WriteUserFile(oUsers)
+            If (WriteUserFile(oUsers) = False) Then
+                bRtn = False
+            End If
         End If
         Return bRtn
     End Function
@@ -255,7 +263,9 @@ Public Class CRUserRoleFunctions
         oUsers = ReadUserFile()
         If (IsNothing(oUsers) = False) Then
             bRtn = oUsers.SetAdminBit(Username, IsAdmin)
-            WriteUserFile(oUsers)
+            If (WriteUserFile(oUsers) = False) Then
+                bRtn = False
+            End If
         End If
         Return bRtn
     End Function
