@@ -1725,9 +1725,6 @@ Can:
 
         Try
 
-            ' RunNonQuery and RunNonQueryInTransaction also replace m_Factory with the
-            ' factory of their ConnectionObject. This command therefore comes from whichever
-            ' factory was set last, while m_Connection is still the one opened by Connect.
             DbCommand = m_Factory.CreateCommand
             DbCommand.Connection = m_Connection
             DbCommand.CommandText = ProcCode
@@ -2512,8 +2509,7 @@ Can:
 
             End Select
 
-            m_Factory = DbProviderFactories.GetFactory(FactoryIdentifier)
-            MyConn = m_Factory.CreateConnection
+            MyConn = DbProviderFactories.GetFactory(FactoryIdentifier).CreateConnection
             MyConn.ConnectionString = ConnObjNew.BuildConnectString
             MyConn.Open()
 
@@ -2681,8 +2677,7 @@ Can:
 
             End Select
 
-            m_Factory = DbProviderFactories.GetFactory(FactoryIdentifier)
-            MyConn = m_Factory.CreateConnection
+            MyConn = DbProviderFactories.GetFactory(FactoryIdentifier).CreateConnection
             MyConn.ConnectionString = ConnObjNew.BuildConnectString
             MyConn.Open()
 
