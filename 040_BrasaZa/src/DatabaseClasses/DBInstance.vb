@@ -924,8 +924,8 @@ Public Class DBInstance
                             fs.ColumnSize = 50
                         End If
 
-                        ' Precision and Scale are zeroed only once before the loop, so a DBNull
-                        ' value leaves the previous column's number in place.
+                        Precision = 0
+                        Scale = 0
                         If (Not (IsDBNull(dr.Item("NumericPrecision")))) Then
                             Precision = CInt(dr.Item("NumericPrecision"))
                         End If
@@ -2292,6 +2292,7 @@ Public Class DBInstance
                     s = s & sDelim & "'" & CanonicalTableName.ToUpper.Trim.Replace("'", "''") & "'"
                 Next
             End If
+            If (s = "") Then s = "NULL"
 
             If (Not (m_Connection Is Nothing)) Then
                 cmd = m_Connection.CreateCommand
