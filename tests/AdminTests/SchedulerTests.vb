@@ -104,7 +104,8 @@ Public Class SchedulerTests
             Assert.True(Now.Subtract(saved.LastRan).TotalSeconds < 20)
             Assert.Equal(New DateTime(saved.LastRan.Year, saved.LastRan.Month, saved.LastRan.Day, saved.LastRan.Hour, saved.LastRan.Minute, 0).AddMinutes(5), saved.NextRun)
 
-            ' 201 adds a scheduler for a domain created since the start; 202 restarts it; 203 removes them.
+            ' 201 adds a scheduler for a domain created since the start; 202 restarts it; 203 removes it
+            ' once its domain is deleted, and the others keep running.
             Dim domain2 As String = domain & "b"
             Assert.True(ad.CreateNew(domain2, "administrator", root))
             Assert.Null(Find(Schedulers(svc), domain2))
@@ -114,10 +115,10 @@ Public Class SchedulerTests
             Invoke(svc, "OnCustomCommand", 202)
             Assert.NotSame(added.Scheduler, Find(Schedulers(svc), domain2).Scheduler)
             Assert.True(added.Scheduler.StopTimer)
+            ad.DeleteApplicationDomain(domain2)
             Invoke(svc, "OnCustomCommand", 203)
             Assert.Null(Find(Schedulers(svc), domain2))
-            Assert.Null(Find(Schedulers(svc), domain))
-            ad.DeleteApplicationDomain(domain2)
+            Assert.NotNull(Find(Schedulers(svc), domain))
         Finally
             Invoke(svc, "OnStop")
             ad.DeleteApplicationDomain(domain)
