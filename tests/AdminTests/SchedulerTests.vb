@@ -50,6 +50,17 @@ Public Class SchedulerTests
         Assert.Equal(Nothing, s.CalculateNextRun(wed))
     End Sub
 
+    <Fact>
+    Public Sub CalculateNextRun_MonthlyDayThatAMonthLacksWaitsForAMonthThatHasIt()
+        Dim s As New CRScheduler.CRServerObjects.CRScheduler
+        s.txtRunAt = New DateTime(2000, 1, 1, 9, 0, 0)
+        s.rdoEvery = True
+        s.lstDays = "{5},{31}"
+        Assert.Equal(New DateTime(2026, 12, 5, 9, 0, 0), s.CalculateNextRun(New DateTime(2026, 11, 20, 10, 0, 0)))
+        s.lstDays = "{31}"
+        Assert.Equal(New DateTime(2027, 3, 31, 9, 0, 0), s.CalculateNextRun(New DateTime(2027, 1, 31, 10, 0, 0)))
+    End Sub
+
     Private Shared Function Schedulers(ByVal svc As CRSchService.CRSchService) As ArrayList
         Return CType(GetType(CRSchService.CRSchService).GetField("m_Schedulers", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(svc), ArrayList)
     End Function
