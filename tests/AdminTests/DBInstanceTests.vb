@@ -60,4 +60,32 @@ Public Class DBInstanceTests
         RunJobs(db, conn, "Orders")
     End Sub
 
+    Private Shared Function MariaDB() As ConnectionObject
+        Return New ConnectionObject With {.ConnectionType = ConnectionTypes.MySQL, .Server = "127.0.0.1", .UserName = "crtest", .Password = "crtest", .Catalog = "crtest"}
+    End Function
+
+    <Fact>
+    Public Sub MariaDB_ProcedureIsCreatedAfterAQueryOnSQLite()
+        Dim lite As New ConnectionObject With {.ConnectionType = ConnectionTypes.SqlLite, .Server = Path.Combine(Path.GetTempPath(), "dbinst_" & Guid.NewGuid().ToString("N") & ".db")}
+        Dim db As New DBInstance.DatabaseClasses.DBInstance(MariaDB().BuildConnectString, ConnectionTypes.MySQL)
+        Dim errs As String = Nothing
+        db.Connect()
+        db.RunNonQuery(MariaDB(), "DROP PROCEDURE IF EXISTS DbInstProc", 30, errs)
+        Assert.NotNull(db.RunQuery(lite, "SELECT 1", 30, errs))
+        Assert.True(db.CreateProcedure("CREATE PROCEDURE DbInstProc() SELECT 1"))
+        db.Close()
+    End Sub
+
+    <Fact>
+    Public Sub MariaDB_FailedStatementInATransactionLeavesTheConnectionFree()
+        Dim db As New DBInstance.DatabaseClasses.DBInstance(MariaDB().BuildConnectString, ConnectionTypes.MySQL)
+        Dim conn As System.Data.Common.DbConnection = db.Connect()
+        Dim errs As String = Nothing
+        Assert.Equal(-1, db.RunNonQueryInTransaction(conn, "INSERT INTO NoSuchTable_x VALUES (1)", 30, errs))
+        Assert.False(String.IsNullOrEmpty(errs))
+        Assert.Equal(0, db.RunNonQueryInTransaction(conn, "DROP TABLE IF EXISTS NoSuchTable_x", 30, errs))
+        Assert.Null(errs)
+        db.Close()
+    End Sub
+
 End Class
