@@ -80,6 +80,31 @@ Public Class HostTests
         Assert.True(Answers())
     End Sub
 
+    <Fact>
+    Public Sub AStartOnABusyPortLeavesTheServerStoppedAndALaterStartListens()
+        Dim tray As MenuItem = S.Field(Of MenuItem)("mnuStartStop")
+        Dim port As TextBox = S.Field(Of TextBox)("txtPort")
+        Dim busy As New TcpListener(IPAddress.Any, ServerFixture.FreePort())
+        busy.Start()
+        m_Closer.Start()
+        Try
+            S.Click("lblStop")
+            port.Text = CType(busy.LocalEndpoint, IPEndPoint).Port.ToString
+            tray.PerformClick()
+            Assert.Equal(1, m_Messages.Count)
+            Assert.Equal("Start Personal Server", tray.Text)
+            port.Text = S.Port.ToString
+            S.Click("lblRun")
+            Assert.Equal("Stop Personal Server", tray.Text)
+            Assert.True(Answers())
+        Finally
+            m_Closer.Stop()
+            busy.Stop()
+            port.Text = S.Port.ToString
+            S.Click("lblRun")
+        End Try
+    End Sub
+
     ''' <summary>The cache path is picked with btnDir ("..." beside it); a port or timeout out of range is refused.</summary>
     <Fact>
     Public Sub SettingsAreSavedAndAPortOrTimeoutOutOfRangeIsRefused()
