@@ -155,7 +155,7 @@ Public Class CRManagementFunctions
                     'See if this is the Sustem Idle Process and if it is then skip
                     If dmlProcess.processID <> "0" Then
                         Try
-                            colNew = New DataColumn(dmlProcess.processName, GetType(System.Int64))
+                            colNew = New DataColumn(dmlProcess.processName, GetType(System.Double))
                             tblNew.Columns.Add(colNew)
                         Catch
                         End Try
@@ -196,7 +196,11 @@ Public Class CRManagementFunctions
                 Case Else           'return all processes...
                     'See if this is the Sustem Idle Process and if it is then skip
                     If dmlProcess.processID <> "0" Then
-                        rowNew(dmlProcess.processName) = dmlProcess.processCPUPercent
+                        If rowNew.IsNull(dmlProcess.processName) Then
+                            rowNew(dmlProcess.processName) = dmlProcess.processCPUPercent
+                        Else
+                            rowNew(dmlProcess.processName) = CDbl(rowNew(dmlProcess.processName)) + dmlProcess.processCPUPercent
+                        End If
                     End If
                     Exit Select
             End Select
