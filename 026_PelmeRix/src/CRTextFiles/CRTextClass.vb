@@ -736,6 +736,9 @@ Exit_Label:
                         m_FlushCounter = 0
                     End If
                     m_FlushCounter += 1
+                Else
+                    result = False
+                    m_LastError = "No file is open for writing"
                 End If
 
             Catch Ex As Exception
