@@ -90,6 +90,27 @@ Public Class LibraryJobTests
     End Sub
 
     <Fact>
+    Public Sub KeyedTable_InitializeTakesItsKindAndARepeatedKeyIsRefused()
+        Dim fs As New EvvaRelFileStructure()
+        fs.Add("CODE", "CODE", True, "Varchar", 10, 0)
+        fs.Add("NAME", "NAME", False, "Varchar", 20, 0)
+        Dim t As New EvvaRelTable() With {.FileStructure = fs}
+        t.Initialize(EvvaRelTable.HashTypes.CaseInSensitive)
+        Dim r As EvvaRelRow = t.GetNewRow()
+        r.SetValue("CODE", "abc")
+        r.SetValue("NAME", "first")
+        Assert.True(t.Add(r))
+        Assert.True(t.DoesKeyExist("ABC"))
+
+        Dim again As EvvaRelRow = t.GetNewRow()
+        again.SetValue("CODE", "abc")
+        again.SetValue("NAME", "second")
+        Assert.False(t.Add(again))
+        Assert.False(t.Add("abc", again))
+        Assert.Equal("first", CStr(t.KeyRow("abc").Column("NAME")))
+    End Sub
+
+    <Fact>
     Public Sub KeyedTable_ReadOfMissingFileReportsIt()
         Dim t As New EvvaRelTable()
         Assert.Null(t.Read(TempPath(".ht")))
