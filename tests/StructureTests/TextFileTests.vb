@@ -93,6 +93,35 @@ Public Class TextFileTests
     End Sub
 
     <Fact>
+    Public Sub AFileOfHeadingsOnly_ReadsBackAsNoRows()
+        Dim file As String = TempFile()
+        Dim w As CRTextClass = Open(file, CRTextClass.LayoutTypes.Delimited, CRTextClass.InitTypes.InitForFileWrite)
+        Assert.True(w.WriteColumnHeaders())
+        w.Cleanup()
+
+        Dim r As CRTextClass = Open(file, CRTextClass.LayoutTypes.Delimited, CRTextClass.InitTypes.ReadOnly)
+        r.FirstRecordIsHeadings = True
+        Dim dt As DataTable = r.GetDataTable()
+        r.Cleanup()
+        Assert.NotNull(dt)
+        Assert.Equal(0, dt.Rows.Count)
+        System.IO.File.Delete(file)
+    End Sub
+
+    <Fact>
+    Public Sub AppendMode_InUtf8_PutsNoByteOrderMarkBeforeTheAddedRow()
+        Dim file As String = TempFile()
+        For Each mode As CRTextClass.InitTypes In {CRTextClass.InitTypes.InitForFileWrite, CRTextClass.InitTypes.AppendMode}
+            Dim w As New CRTextClass(file, Layout()) With {.TextEncoding = System.Text.Encoding.UTF8, .TextDelimiter = CRTextClass.DelimiterTypes.Comma}
+            Assert.True(w.Initialize(mode), w.LastError)
+            WriteRow(w, If(mode = CRTextClass.InitTypes.AppendMode, 2, 1), "Zoe", 1D)
+            w.Cleanup()
+        Next
+        Assert.Equal(New String() {"1,Zoe,1", "2,Zoe,1"}, System.IO.File.ReadAllLines(file))
+        System.IO.File.Delete(file)
+    End Sub
+
+    <Fact>
     Public Sub Reading_AMissingFile_FailsWithItsReason()
         Dim txt As New CRTextClass(TempFile(), Layout())
         Assert.False(txt.Initialize(CRTextClass.InitTypes.ReadOnly))
