@@ -102,6 +102,17 @@ Public Class DorbeToControlTests
     End Sub
 
     <Fact>
+    Public Sub AReadOnlyEditorWithoutPopupListsTakesNoTyping()
+        Using host As New EditorHost("ANSISQL", Nothing)
+            host.Editor.Text = "SELECT 1"
+            host.Editor.PopupListsEnabled = False
+            host.Editor.Editable = False
+            EditorHost.Type("x")
+            Assert.Equal("SELECT 1", host.Editor.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SelectCopyCutPasteAndSelectAll()
         Using host As New EditorHost("ANSISQL", Nothing)
             Dim ed As DorbeToControl = host.Editor
