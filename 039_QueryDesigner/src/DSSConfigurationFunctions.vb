@@ -52,7 +52,7 @@ Public Class DSSConfigurationFunctions
             End If
         Catch ex As Exception
             Results = False
-            m_ConfigSettings = New DSSConfiguration()
+            m_ConfigSettings = Nothing
             Cleanup()
         Finally
             If m_ConfigSettings Is Nothing Then
