@@ -85,7 +85,7 @@ Public Class ReportPrintSettingsFile
             End If
         Catch ex As Exception
             ret = False
-            m_ConfigSettings = New ReportPrintSettings
+            m_ConfigSettings = Nothing
             Cleanup()
         Finally
             ' This block decides the result. It returns True only when deserialization produced
