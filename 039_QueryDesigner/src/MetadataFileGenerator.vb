@@ -362,7 +362,7 @@ Public Class ForecastServerConfigFile
 
         Catch e As Exception
             ReadConfigfile = False
-            m_ConfigSettings = New ForecastServerConfig
+            m_ConfigSettings = Nothing
             Cleanup()
         Finally
             If m_ConfigSettings Is Nothing Then
