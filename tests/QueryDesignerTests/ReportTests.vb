@@ -327,6 +327,29 @@ Public Class ReportTests
         End Using
     End Sub
 
+    ''' <summary>The alert summary's mailing (AlertEmailBuilder, as 001 runs it): rows of one user whose name is written
+    ''' in two cases make one mail to that user, with both rows.</summary>
+    <Fact>
+    Public Sub AlertEmail_AUserNameInTwoCasesGetsOneMail()
+        Dim alerts As New DataTable("ALERTUSERDETAILFOREMAILSUMMARY")
+        For Each c As String In {"USER_NAME", "EMAIL", "FULLURL", "CATEGORY_NAME", "ALERT_TEXT"}
+            alerts.Columns.Add(c)
+        Next
+        For Each c As String In {"RECORD_COUNT", "LAST_RAN_ON", "SUPPRESS_UNTIL", "CATEGORY"}
+            alerts.Columns.Add(c, GetType(Integer))
+        Next
+        alerts.Rows.Add("Bob", "bob@example.com", "", "Stock", "Nuts below minimum", 5, 20261215, 0, 1)
+        alerts.Rows.Add("BOB", "bob@example.com", "", "Stock", "Bolts below minimum", 2, 20261215, 0, 1)
+        Using smtp As New SmtpSink()
+            Dim b As New QueryDesigner.AlertEmailBuilder(alerts) With {.SMTPServer = "127.0.0.1", .SMTPPort = CStr(smtp.Port), .SMTPSendFrom = "alerts@example.com",
+                .SMTPSubject = "Alerts", .HeaderHTML = "<html>", .BodyHTML = "<p><CRP>ALERTDESCRIPTION</CRP></p>", .FooterHTML = "</html>"}
+            b.SendAlertEmails()
+            Dim mail As String = smtp.MailTo("bob@example.com")
+            Assert.Contains("Nuts below minimum", mail)
+            Assert.Contains("Bolts below minimum", mail)
+        End Using
+    End Sub
+
     ''' <summary>A saved workbook scheduled from its Alerts window (once, this day, at the next minute) is compiled to the
     ''' server's scheduled workbooks and its schedule stored by the CR server, where the window looks it up; at that minute
     ''' 019's scheduler starts 033's rebuild of the workbook, which runs it for its owner (its trace counts the rows).</summary>
