@@ -350,6 +350,23 @@ Public Class ReportTests
         End Using
     End Sub
 
+    ''' <summary>A workbook's Alerts window, where a role has the name of a user, loads the alert stored for it.</summary>
+    <Fact>
+    Public Sub AlertWizard_ARoleNamedAsAUserLoadsTheStoredAlert()
+        Dim name As String = "sales" & Guid.NewGuid.ToString("N").Substring(0, 6)
+        S.Exec("INSERT INTO USERS (USER_NAME) VALUES (@p0)", name)
+        S.Exec("INSERT INTO ROLES (ROLE_NAME) VALUES (@p0)", name)
+        Dim id As Integer = S.AddDocument("OLAPREPORT", "/BlueSkyReports/Olap/admin/" & name & ".XML", name, S.AdminId)
+        S.Proxy().SaveAlert(id, "Low stock", "Nuts below minimum", "N", "Y", "Y", 2, "Stock", "c")
+        Dim boxes = AnswerMessageBoxes()
+        Using w As New QueryDesigner.AlertWizard(S.Url, id, "admin", S.AdminId, 0, name, "", "admin", Nothing)
+            w.Show()
+            Application.DoEvents()
+            Assert.Empty(boxes)
+            Assert.Equal("Low stock", Field(Of Control)(w, "txtAlertName").Text)
+        End Using
+    End Sub
+
     ''' <summary>A saved workbook scheduled from its Alerts window (once, this day, at the next minute) is compiled to the
     ''' server's scheduled workbooks and its schedule stored by the CR server, where the window looks it up; at that minute
     ''' 019's scheduler starts 033's rebuild of the workbook, which runs it for its owner (its trace counts the rows).</summary>
