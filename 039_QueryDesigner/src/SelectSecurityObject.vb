@@ -101,6 +101,7 @@ Public Class SelectSecurityObject
     If objWebSvc.ReturnType = NorteVo.Parsers.ReturnTypes.Failure Then
       NorteVo.Globals.bsMessageBox("Server is currently not available", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Exclamation, "Ping")
       Me.Close()
+      Exit Sub
     End If
     m_AppSeparator = objWebSvc.AppSeparator
     p = Nothing
