@@ -60,6 +60,7 @@ Public Class OpenSharedWorkbooks
         If ping.ReturnType = NorteVo.Parsers.ReturnTypes.Err Then
             bsMessageBox("Server is currently not available", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Ping")
             Me.Close()
+            Exit Sub
         End If
         m_AppSeparator = ping.AppSeparator
 
