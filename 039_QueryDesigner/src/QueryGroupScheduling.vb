@@ -62,6 +62,7 @@ Public Class QueryGroupScheduling
             If bsPing.ReturnType = Parsers.ReturnTypes.WS_ERROR Then
                 NorteVo.Globals.bsMessageBox("Server is currently not available", , bsMsgBox.MsgBoxStyle.Information, "Ping")
                 Me.Close()
+                Exit Sub
             End If
             ' Every later parser call uses this separator to split the server's responses.
             m_AppSeparator = bsPing.AppSeparator
