@@ -58,6 +58,7 @@ Public Class OpenSharedObject
         If ping.ReturnType = NorteVo.Parsers.ReturnTypes.Failure Then
             NorteVo.Globals.bsMessageBox("Server is currently not available", bsMsgBox.Buttons.bsmbOK, bsMsgBox.MsgBoxStyle.OkOnly, "Ping")
             Me.Close()
+            Exit Sub
         End If
         m_AppSeparator = ping.AppSeparator
 #End Region
