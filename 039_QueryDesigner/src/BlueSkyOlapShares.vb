@@ -63,6 +63,7 @@ Public Class BlueSkyOlapShares
             If pingRet.ReturnType = NorteVo.Parsers.ReturnTypes.bsException Then
                 Call NorteVo.Globals.bsMessageBox("Server is currently not available", NorteVo.bsMsgBox.Buttons.OK_Only, NorteVo.bsMsgBox.MsgBoxStyle.Exclamation, "Ping")
                 Me.Close()
+                Exit Sub
             End If
             m_AppSeparator = pingRet.AppSeparator
             ds = bsWS.GetUsers(NorteVo.Globals.GenCert("GetUsers"))
@@ -138,9 +139,9 @@ Public Class BlueSkyOlapShares
                             End If
                             If roleName IsNot Nothing AndAlso roleName.Trim <> "" Then
                                 m_Roles.Add(roleName)
-                                ' Same shared table as for users, so a role name must not repeat
-                                ' any user or role name already added.
-                                m_UserRoleHT.Add(roleName, r)
+                                ' Same shared table as for users, so a role named like a user
+                                ' keeps the user's id there.
+                                If Not m_UserRoleHT.ContainsKey(roleName) Then m_UserRoleHT.Add(roleName, r)
 
                             End If
 
