@@ -477,11 +477,22 @@ Namespace CRAdmin
     End Try
 
     Dim appXmlSerializer As New System.Xml.Serialization.XmlSerializer(GetType(CRApplicationDomain()))
-    Dim appStream As FileStream = New FileStream(Me.m_ServerAppDomainFile, FileMode.Create)
-    ' Writes the cached list that was changed in place above.
-    appXmlSerializer.Serialize(appStream, Me.m_CurrentAppDomains)
-    appStream.Close()
-    Me.IsLocked = False
+    Dim appStream As FileStream = Nothing
+    Try
+     appStream = New FileStream(Me.m_ServerAppDomainFile, FileMode.Create)
+     ' Writes the cached list that was changed in place above.
+     appXmlSerializer.Serialize(appStream, Me.m_CurrentAppDomains)
+    Catch ex As System.Exception
+     Me.m_ErrorState = ErrorState.SystemException
+     Me.m_CurrentErrorCode = ErrorCodes.ErrorCreatingDomainFile
+     Me.m_CurrentErrorMsg = ex.Message
+     Return False
+    Finally
+     If Not appStream Is Nothing Then
+      appStream.Close()
+     End If
+     Me.IsLocked = False
+    End Try
     Return True
    End If
   End Function
