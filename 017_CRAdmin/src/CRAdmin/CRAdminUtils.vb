@@ -945,11 +945,14 @@ Public Class CRUniqueId
         m_Filename = Filename
         m_FileTimeout = timeout
 
-        ' Only a missing file is seeded, so an existing counter is never reset.
+        ' Only a missing file is seeded, and only while it is still empty under the lock, so a
+        ' counter that another process has just seeded is never reset.
         If Not System.IO.File.Exists(Filename) Then
-            m_Object = New UniqueIdObject()
-            m_Object.CurVal = 1
-            WriteFile()
+            If GetLockedFileHandle(System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.ReadWrite) AndAlso infile_stream.Length = 0 Then
+                m_Object = New UniqueIdObject()
+                m_Object.CurVal = 1
+                WriteFile()
+            End If
             Cleanup()
         End If
     End Sub
