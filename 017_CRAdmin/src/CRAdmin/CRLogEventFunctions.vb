@@ -137,10 +137,9 @@ Public Class CRLogEventFunctions
                 '   Initialize 
                 '       AppendMode
                 '   GetNext
-                InitTextClass(PelmeRix.CRTextFiles.CRTextClass.InitTypes.ReadOnly)
-
                 'Set FileTimeout 
                 m_FileTimeout = 30
+                InitTextClass(PelmeRix.CRTextFiles.CRTextClass.InitTypes.ReadOnly)
                 m_WriteCounter = 0
             Else
                 'Initialization
@@ -155,14 +154,13 @@ Public Class CRLogEventFunctions
                 '   Initialize 
                 '       AppendMode
                 '   GetNext
-                InitTextClass(PelmeRix.CRTextFiles.CRTextClass.InitTypes.AppendMode)
-
                 'Set FileTimeout 
                 If (FileTimeout < 30) Then
                     m_FileTimeout = 30
                 Else
                     m_FileTimeout = FileTimeout
                 End If
+                InitTextClass(PelmeRix.CRTextFiles.CRTextClass.InitTypes.AppendMode)
                 m_WriteCounter = 0
             End If
         Catch ex As Exception
