@@ -93,4 +93,25 @@ Public Class QueueTests
         Assert.Empty(Directory.GetDirectories(root & "L1/Cache/"))
     End Sub
 
+    <Fact>
+    Public Sub QueueHost_StartsOnlyOneOfTwoQueuedJobsWithTheSamePath()
+        Dim root As String = NewQueue(3, "L1")
+        Dim adder As New QueueDataFunctions
+        AddJob(adder, "Job", root & "job/", "sleep 20")
+        AddJob(adder, "Job", root & "job/", "sleep 20")
+
+        Dim svc As New CRQueueService.CRQueueService
+        Service(svc, "OnStart", New Object() {New String() {}})
+        Try
+            Dim states As New List(Of String)
+            For Each r As DataRow In New QueueDataFunctions().GetQueueDataTable("*", "*").Rows
+                states.Add(CStr(r("Status")))
+            Next
+            states.Sort()
+            Assert.Equal(New String() {"Errored", "Running"}, states.ToArray)
+        Finally
+            Service(svc, "OnStop", Nothing)
+        End Try
+    End Sub
+
 End Class
