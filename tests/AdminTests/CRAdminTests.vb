@@ -40,6 +40,18 @@ Public Class CRAdminTests
     End Sub
 
     <Fact>
+    Public Sub ApplicationDomains_PathWithoutTrailingSeparatorIsStoredWithOne()
+        Dim root As String = TempDir().TrimEnd("/"c)
+        Dim name As String = "Dom" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Assert.True(New Server_ApplicationDomainFunctions().CreateNew(name, "administrator", root))
+        ' Readers join the stored path and the name without a separator.
+        Dim stored As String = New Server_ApplicationDomainFunctions().GetAppDomain(name).m_FilePath
+        Assert.True(Directory.Exists(stored & name & "\Jobs"))
+        Assert.True(File.Exists(stored & name & "\CRJobStatus.xml"))
+        Assert.True(New Server_ApplicationDomainFunctions().DeleteApplicationDomain(name))
+    End Sub
+
+    <Fact>
     Public Sub JobStatus_AddUpdateReadAndDelete()
         Dim file As String = TempDir() & "CRJobStatus.xml"
         Dim js As New CRJobStatusFunctions(file, 30)
