@@ -90,6 +90,16 @@ Public Class CRAdminTests
     End Sub
 
     <Fact>
+    Public Sub LogEvents_JobNameWithACommaReadsBackAndTheShortAddReportsSuccess()
+        Dim file As String = TempDir() & "Sales.log"
+        Dim log As New CRLogEventFunctions(file, 30)
+        Assert.True(log.AddLogEvent("Sales, EU", CRLogEvent.LogEventTypes.Informational, "loaded"))
+        log.Cleanup()
+        Dim dt As DataTable = New CRLogEventFunctions(file, 30).GetDataTable(0)
+        Assert.Equal({"Sales, EU", "Informational", "loaded"}, {CStr(dt.Rows(0)("LogEventJobName")), CStr(dt.Rows(0)("LogEventType")), CStr(dt.Rows(0)("LogEventMessage"))})
+    End Sub
+
+    <Fact>
     Public Sub Parameters_AreStoredReplacedInTextAndCleared()
         Dim file As String = TempDir() & "Nightly.par"
         Dim p As New CRParameterFunctions(file, 30)
