@@ -134,4 +134,13 @@ Public Class CRAdminTests
         Assert.Throws(Of Exception)(Function() New CRProcess("/no/such/program", "").RunAndWait())
     End Sub
 
+    <Fact>
+    Public Sub CRProcess_OutputLargerThanThePipeComesBackWithinTheTimeout()
+        Dim p As New CRProcess("/usr/bin/seq", "1 100000")
+        p.Timeout = 10
+        Dim output As String = p.RunAndWait()
+        Assert.StartsWith("1" & vbLf & "2" & vbLf, output)
+        Assert.EndsWith(vbLf & "100000" & vbLf, output)
+    End Sub
+
 End Class
