@@ -411,11 +411,14 @@ Public Class CRSendAndWaitForm
     ''' </summary>
     Private Sub PictureBox1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox1.DoubleClick
         Me.Cursor = System.Windows.Forms.Cursors.Default
+        Dim wasWaiting As Boolean = m_Timer.Enabled
         If MsgBox("Waiting for server response. " & _
                                 "Timeout is set for " & _
                                 m_TimeoutInSeconds & _
                                 " seconds. Are you sure you want to cancel?", _
                                 MsgBoxStyle.YesNo, "Server Agent") = MsgBoxResult.Yes Then
+
+            If wasWaiting AndAlso (m_RecFlag OrElse Not m_Timer.Enabled) Then Return
 
             ' reinitialize form
             Reset(m_Conn, m_TimeoutInSeconds)
@@ -435,11 +438,14 @@ Public Class CRSendAndWaitForm
     ''' </summary>
     Private Sub lblMessage_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblMessage.DoubleClick
         Me.Cursor = System.Windows.Forms.Cursors.Default
+        Dim wasWaiting As Boolean = m_Timer.Enabled
         If MsgBox("Waiting for server response. " & _
                                 "Timeout is set for " & _
                                 m_TimeoutInSeconds & _
                                 " seconds. Are you sure you want to cancel?", _
                                 MsgBoxStyle.YesNo, "Server Agent") = MsgBoxResult.Yes Then
+
+            If wasWaiting AndAlso (m_RecFlag OrElse Not m_Timer.Enabled) Then Return
 
             ' reinitialize form
             Reset(m_Conn, m_TimeoutInSeconds)
