@@ -584,6 +584,7 @@ Public Class CRSelectJob
         RemoveHandler m_SendAndWait.ServerResponse, AddressOf Me.ServerFileDialog_DataReceived
         RemoveHandler m_SendAndWait.ServerTimeout, AddressOf Me.ServerFileDialog_TimedOut
         m_SendAndWait = Nothing
+        If Not HelpOwner Is Nothing Then HelpOwner.Dispose()
     End Sub
 
     Private Sub cboAppDomain_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboAppDomain.SelectedIndexChanged
@@ -673,12 +674,15 @@ Public Class CRSelectJob
 
     End Sub
     Dim HelpPath As String
+    Dim HelpOwner As Form
 
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
         Try
-            ' Help.ShowHelp needs a parent control, so a throwaway form serves as one. Errors
-            ' opening the help file are ignored.
+            ' Help.ShowHelp needs a parent control, so a form kept until the next click or the
+            ' dialog's close serves as one. Errors opening the help file are ignored.
+            If Not HelpOwner Is Nothing Then HelpOwner.Dispose()
             Dim temp As New Form
+            HelpOwner = temp
             temp.CreateControl()
             temp.FormBorderStyle = FormBorderStyle.Sizable
             Help.ShowHelp(temp, HelpPath + "VISHelp.chm", HelpNavigator.Topic, "Creating_a_batch_job.htm")
