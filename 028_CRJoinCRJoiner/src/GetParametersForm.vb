@@ -9,6 +9,7 @@ Public Class GetParametersForm
     Private m_Parameters As CRAdmin.CRAdmin.CRParametersCollection
     Private m_Status As Boolean
     Private HelpPath As String
+    Private HelpOwner As Form
 
     ''' <summary>
     ''' WaitTime is handed to the send dialog as its server wait. Editing starts enabled until
@@ -445,13 +446,20 @@ Public Class GetParametersForm
     '  Added help button event
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
         Try
-            ' The throwaway form serves as the help owner. Errors opening help are ignored.
+            ' The form serves as the help owner until the next click or the form's close. Errors
+            ' opening help are ignored.
+            If Not HelpOwner Is Nothing Then HelpOwner.Dispose()
             Dim frm As New Form
+            HelpOwner = frm
             frm.CreateControl()
             frm.FormBorderStyle = FormBorderStyle.Sizable
             Help.ShowHelp(frm, HelpPath & "VISHelp.chm", HelpNavigator.Topic, "Parameters.htm")
         Catch exc As Exception
         End Try
+    End Sub
+
+    Private Sub GetParametersForm_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
+        If Not HelpOwner Is Nothing Then HelpOwner.Dispose()
     End Sub
 
 End Class
