@@ -87,6 +87,16 @@ Public Class EdiTests
     End Sub
 
     <Fact>
+    Public Sub NameMappedByItsQualifierToTwoColumns_OfOnePositionWithLineNumbers_IsConverted()
+        File.WriteAllText(Path.Combine(m_Folder, "po.xml"), Schema.Replace("clearonsegment=""BEG"" />", _
+            "clearonsegment=""BEG"" lineNumber=""1"" /><Element name=""Bill to"" position=""2"" size=""20"" dataType=""String"" " & _
+            "mappedColumnName=""BILLTO"" OutputIfFlag=""true"" IfPosition=""1"" IfEquals=""BT"" lineNumber=""2"" />"))
+        Dim mt As MessageTransformer = Transformer("BEG*00*SA*PO1~N1*ST*ACME~N1*BT*BILLING~PO1*1*1*EA*1~PID*F****A~")
+        Assert.True(mt.RunConversion(), mt.LastError)
+        Assert.Equal(New String() {"PO1,ACME,BILLING,1,1,1,A"}, File.ReadAllLines(Path.Combine(m_Folder, "po.txt")))
+    End Sub
+
+    <Fact>
     Public Sub Conversion_OfAMissingEdiFile_FailsWithItsReason()
         Dim mt As New MessageTransformer(Path.Combine(m_Folder, "po.xml"), Path.Combine(m_Folder, "none.edi"), Path.Combine(m_Folder, "po.txt"))
         Assert.False(mt.RunConversion())
