@@ -99,6 +99,28 @@ Public Class DesignTests
     End Sub
 
     <Fact>
+    Public Sub ServerFileDialog_ListsEachFolderOnce()
+        Dim folder As String = "Folder" & Now.ToString("HHmmssfff")
+        Directory.CreateDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SharedDomain", "Jobs", folder))
+        Dim listed As New List(Of String)
+        Dim p As New Program
+        Try
+            p.NewDesign(S.Port, folder & "Job")
+            p.Answer("CRSelectJob", Sub(f)
+                                        Dim tree As TreeView = Program.Ctl(Of TreeView)(f, "TreeView1")
+                                        Program.PumpUntil(Function() tree.Nodes.Count > 0 AndAlso tree.Nodes(0).Nodes.Cast(Of TreeNode).Any(Function(n) n.Text = folder), 30)
+                                        Program.PumpUntil(Function() False, 2)     ' any further listing of the root comes in meanwhile
+                                        listed.AddRange(tree.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+                                        Program.SaveAs(f, folder & "Job")
+                                    End Sub)
+            p.Click("FILE_SAVE")
+            Assert.Single(listed.Where(Function(t) t = folder))
+        Finally
+            p.Stop()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ArgumentsTypedInThePropertiesPane_AreBuilt_AndClosingAsksToSave()
         Dim marker As String = Path.Combine(Path.GetTempPath(), "pane_" & Guid.NewGuid.ToString("N"))
         Dim name As String = "Pane" & Now.ToString("HHmmssfff")
