@@ -64,12 +64,11 @@ Public Class MyCustomPanel
 
             Case WM_VSCROLL
                 RaiseEvent OnVScroll()
+                If (m.WParam.ToInt64() And &HFFFF) = SB_ENDSCROLL Then RaiseEvent EndScroll()
 
             Case WM_HSCROLL
                 RaiseEvent OnHScroll()
-
-            Case SB_ENDSCROLL
-                RaiseEvent EndScroll()
+                If (m.WParam.ToInt64() And &HFFFF) = SB_ENDSCROLL Then RaiseEvent EndScroll()
 
         End Select
 
