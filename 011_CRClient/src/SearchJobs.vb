@@ -181,11 +181,15 @@ Public Class SearchJobs
         Dim AppDomainName As String
 
         Try
-            ' The combo box lists only domains the user may design in, but it is indexed here
-            ' against the full AppDomains array. With nothing selected, SelectedIndex is -1 and
-            ' the lookup throws; the Catch below reports that in a message box.
-            AppDomainPath = AppDomains(cboAppDomains.SelectedIndex).m_FilePath
-            AppDomainName = AppDomains(cboAppDomains.SelectedIndex).m_ApplicationDomainName
+            ' The combo box lists only domains the user may design in, so the selected name is
+            ' looked up in the full AppDomains array. With nothing selected, the lookup runs off
+            ' the end and throws; the Catch below reports that in a message box.
+            Dim iDomain As Integer = 0
+            While AppDomains(iDomain).m_ApplicationDomainName <> CStr(cboAppDomains.SelectedItem)
+                iDomain += 1
+            End While
+            AppDomainPath = AppDomains(iDomain).m_FilePath
+            AppDomainName = AppDomains(iDomain).m_ApplicationDomainName
             ' This makes sure the path ends in a backslash before the domain name is added. For
             ' example, "C:\Jobs" and "Sales" become "C:\Jobs\Sales\". An empty path throws here
             ' because Chars(-1) is out of range.
