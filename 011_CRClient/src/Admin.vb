@@ -230,6 +230,7 @@ Partial Public Class Admin
                                                     secondsWait, _
                                                     Globals.MyCurrentRoles)
                 .ShowDialog()
+                .Dispose()
             End With
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Code Store")
