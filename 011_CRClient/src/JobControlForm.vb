@@ -30,6 +30,7 @@ Public Class JobControlForm
     Private CRServerConnection As SmartConnection
     Private m_ClientInfoSent As Boolean
     Private m_NumTicks As Integer
+    Private m_HelpForm As Form
     Private m_NoServerResponse As Boolean
     Private m_SendAndWait As CRSendAndWait
     ''' <summary>
@@ -2097,10 +2098,12 @@ Public Class JobControlForm
 #Region " Help "
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
         Try
-            Dim frm As New Form
-            frm.CreateControl()
-            frm.FormBorderStyle = FormBorderStyle.Sizable
-            Help.ShowHelp(frm, ThePath & "VISHelp.chm", HelpNavigator.Topic, "Job_Control.htm")
+            If m_HelpForm Is Nothing Then
+                m_HelpForm = New Form
+                m_HelpForm.CreateControl()
+                m_HelpForm.FormBorderStyle = FormBorderStyle.Sizable
+            End If
+            Help.ShowHelp(m_HelpForm, ThePath & "VISHelp.chm", HelpNavigator.Topic, "Job_Control.htm")
         Catch ex As Exception
 
         End Try
@@ -2527,7 +2530,7 @@ Public Class JobControlForm
                     Dim iCount As Integer = 0
                     For Each myOutput In outputs
                         y = y + 1
-                        If Not (myOutput Is Nothing) Then
+                        If Not (myOutput Is Nothing) AndAlso myOutput.CompileErrors IsNot Nothing Then
                             If (myOutput.CompileErrors.HasErrors) Or (myOutput.CompileErrors.HasWarnings) Then
                                 iCount = iCount + 1
                             End If
@@ -2622,10 +2625,12 @@ Public Class JobControlForm
 
     Private Sub lblHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblHelp.Click
         Try
-            Dim frm As New Form
-            frm.CreateControl()
-            frm.FormBorderStyle = FormBorderStyle.Sizable
-            Help.ShowHelp(frm, ThePath & "VISHelp.chm", HelpNavigator.Topic, "Job_Control.htm")
+            If m_HelpForm Is Nothing Then
+                m_HelpForm = New Form
+                m_HelpForm.CreateControl()
+                m_HelpForm.FormBorderStyle = FormBorderStyle.Sizable
+            End If
+            Help.ShowHelp(m_HelpForm, ThePath & "VISHelp.chm", HelpNavigator.Topic, "Job_Control.htm")
         Catch ex As Exception
 
         End Try
