@@ -11,6 +11,7 @@ Public Class JobMonitorForm
 
     Private m_ClientInfoSent As Boolean
     Private m_NumTicks As Integer
+    Private m_HelpForm As Form
     Private m_NoServerResponse As Boolean
     Private m_SendAndWait As CRSendAndWait
     Private m_ValidConnection As Boolean
@@ -345,10 +346,10 @@ Public Class JobMonitorForm
                         ' 125 seconds as 02:05, with the hour part left out when Hours is 0.
                         TimeSpanVariable = New TimeSpan(0, 0, CInt(CRJobStatistics.JobObjSecondsDiff))
                         ' want to show hours minutes seconds
-                        HourStr = Format(TimeSpanVariable.Hours, "#00")
+                        HourStr = Format(Fix(TimeSpanVariable.TotalHours), "#00")
                         MinStr = Format(TimeSpanVariable.Minutes, "#00")
                         SecStr = Format(TimeSpanVariable.Seconds, "00")
-                        If TimeSpanVariable.Hours = 0 Then
+                        If TimeSpanVariable.TotalHours < 1 Then
                             TimeStr = MinStr & ":" & SecStr
                             ColItem2.SubItems(4).Text = TimeStr
                         Else
@@ -425,10 +426,10 @@ Public Class JobMonitorForm
 
                     TimeSpanVariable = New TimeSpan(0, 0, CInt(CRJobStatistics.JobObjSecondsDiff))
                     ' want to show hours minutes seconds
-                    HourStr = Format(TimeSpanVariable.Hours, "#00")
+                    HourStr = Format(Fix(TimeSpanVariable.TotalHours), "#00")
                     MinStr = Format(TimeSpanVariable.Minutes, "##00")
                     SecStr = Format(TimeSpanVariable.Seconds, "00")
-                    If TimeSpanVariable.Hours = 0 Then
+                    If TimeSpanVariable.TotalHours < 1 Then
                         TimeStr = MinStr & ":" & SecStr
                         ColItem.SubItems.Add(TimeStr)
                     Else
@@ -782,10 +783,12 @@ Public Class JobMonitorForm
 
             ' ShowHelp needs a parent control, so a separate form is created with its handle made
             ' and passed in.
-            Dim DummyForm As New Form
-            DummyForm.CreateControl()
-            DummyForm.FormBorderStyle = FormBorderStyle.Sizable
-            Help.ShowHelp(DummyForm, ThePath & "VISHelp.chm", HelpNavigator.Topic, "Job_Control.htm")
+            If m_HelpForm Is Nothing Then
+                m_HelpForm = New Form
+                m_HelpForm.CreateControl()
+                m_HelpForm.FormBorderStyle = FormBorderStyle.Sizable
+            End If
+            Help.ShowHelp(m_HelpForm, ThePath & "VISHelp.chm", HelpNavigator.Topic, "Job_Control.htm")
 
 
         Catch ex As Exception
