@@ -23,6 +23,7 @@ Public Class CreateAppDom
     Private m_SendAndWait As CRSendAndWait
     Private m_Modes As Modes
     Private HelpPath As String
+    Private m_HelpForm As Form
 #End Region
 #Region "  Form Load & Context  "
     Private Sub CreateAppDom_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -342,12 +343,14 @@ Public Class CreateAppDom
 
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
         Try
-            ' Help is shown against a throwaway form. Any failure is caught, so the dialog keeps
+            ' Help is shown against a hidden form, made once. Any failure is caught, so the dialog keeps
             ' running.
-            Dim frmDummy As New Form
-            frmDummy.CreateControl()
-            frmDummy.FormBorderStyle = FormBorderStyle.Sizable
-            Help.ShowHelp(frmDummy, HelpPath & "VISHelp.chm", HelpNavigator.Topic, "Application_Domains.htm")
+            If m_HelpForm Is Nothing Then
+                m_HelpForm = New Form
+                m_HelpForm.CreateControl()
+                m_HelpForm.FormBorderStyle = FormBorderStyle.Sizable
+            End If
+            Help.ShowHelp(m_HelpForm, HelpPath & "VISHelp.chm", HelpNavigator.Topic, "Application_Domains.htm")
         Catch ex As Exception
         End Try
 
