@@ -23,6 +23,7 @@ Public Class GroupedLogViewer
     Private m_conn As SmartConnection
     Private m_WaitTime As Integer
     Private m_JobName As String
+    Private m_HelpForm As Form
     Private m_JobLogPath As String
     Private ThePath As String
 
@@ -402,10 +403,12 @@ Public Class GroupedLogViewer
 
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
         Try
-            Dim frmDummy As New Form
-            frmDummy.CreateControl()
-            frmDummy.FormBorderStyle = FormBorderStyle.Sizable
-            System.Windows.Forms.Help.ShowHelp(frmDummy, ThePath & "VISHelp.chm", HelpNavigator.Topic, "Job_Control.htm")
+            If m_HelpForm Is Nothing Then
+                m_HelpForm = New Form
+                m_HelpForm.CreateControl()
+                m_HelpForm.FormBorderStyle = FormBorderStyle.Sizable
+            End If
+            System.Windows.Forms.Help.ShowHelp(m_HelpForm, ThePath & "VISHelp.chm", HelpNavigator.Topic, "Job_Control.htm")
         Catch ex As Exception
 
         End Try
