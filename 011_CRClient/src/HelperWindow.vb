@@ -166,14 +166,14 @@ Public Class HelperWindow
     End Sub
 
     Private Sub llHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim NewForm As Form
-
         Try
 
-            NewForm = New Form
-            NewForm.CreateControl()
-            NewForm.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
-            System.Windows.Forms.Help.ShowHelp(NewForm, ThePath & "VISHelp.chm", Windows.Forms.HelpNavigator.TableOfContents)
+            If m_HelpForm Is Nothing Then
+                m_HelpForm = New Form
+                m_HelpForm.CreateControl()
+                m_HelpForm.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
+            End If
+            System.Windows.Forms.Help.ShowHelp(m_HelpForm, ThePath & "VISHelp.chm", Windows.Forms.HelpNavigator.TableOfContents)
         Catch ex As Exception
         End Try
 
