@@ -17,6 +17,7 @@ Public Class UserRoles
     Private LastDroppedUser As String
     Private LastDroppedRole As String
     Private HelpPath As String
+    Private m_HelpForm As System.Windows.Forms.Form
 
     Public Sub New()
         MyBase.New()
@@ -821,15 +822,17 @@ Public Class UserRoles
     End Sub
 
     ''' <summary>
-    ''' Help.ShowHelp is given a temporary form as its parent, and any failure opening the help file
+    ''' Help.ShowHelp is given a hidden form, made once, as its parent, and any failure opening the help file
     ''' is swallowed.
     ''' </summary>
     Private Sub btnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHelp.Click
         Try
-            Dim tmpForm As New System.Windows.Forms.Form
-            tmpForm.CreateControl()
-            tmpForm.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
-            Help.ShowHelp(tmpForm, HelpPath & "VISHelp.chm", HelpNavigator.Topic, "User_Administration.htm")
+            If m_HelpForm Is Nothing Then
+                m_HelpForm = New System.Windows.Forms.Form
+                m_HelpForm.CreateControl()
+                m_HelpForm.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
+            End If
+            Help.ShowHelp(m_HelpForm, HelpPath & "VISHelp.chm", HelpNavigator.Topic, "User_Administration.htm")
         Catch ex As Exception
         End Try
     End Sub
