@@ -161,4 +161,24 @@ Public Class DesignTests
             p.Stop()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub ClosingAChangedDesign_WithYesToSave_ClosesItOnlyOnceSaved()
+        Dim name As String = "Keep" & Now.ToString("HHmmssfff")
+        Dim p As New Program With {.Confirm = True}     ' "Save Changes?" answered Yes
+        Try
+            Dim doc As CRClient.XFormDoc = p.NewDesign(S.Port, name)
+            Drop(doc, "EXEC", 60, 60)
+            p.Answer("CRSelectJob", Sub(f) f.Close())     ' the save's file dialog cancelled
+            doc.Close()
+            Assert.Contains(p.Messages, Function(m) m.Contains("Save Changes to "))
+            Assert.False(doc.IsDisposed)
+            Assert.Contains(doc, p.Main.MdiChildren)
+            p.Answer("CRSelectJob", Sub(f) Program.SaveAs(f, name))
+            doc.Close()
+            Assert.True(Program.PumpUntil(Function() doc.IsDisposed, 30))
+        Finally
+            p.Stop()
+        End Try
+    End Sub
 End Class
