@@ -51,6 +51,28 @@ Public Class AdminTests
     End Sub
 
     <Fact>
+    Public Sub AppDomain_WithItsNameCleared_IsNotAdded()
+        Dim p As New Program
+        p.Answer("CreateAppDom", Function(f) Program.Ctl(Of ListBox)(f, "lstAppDomains").Items.Count > 0,
+                 Sub(f)
+                     Program.Ctl(Of Button)(f, "cmdAdd").PerformClick()
+                     Program.Ctl(Of TextBox)(f, "txtApplicationDomainName").Text = ""
+                     Program.Ctl(Of Button)(f, "cmdApply").PerformClick()
+                     Program.PumpUntil(Function() False, 3)     ' a list reload would come right behind
+                     f.Close()
+                 End Sub)
+        Try
+            Dim admin As CRClient.Admin = OpenAdmin(p)
+            Dim count As Integer = Program.[Global](Of CRAdmin.CRAdmin.CRApplicationDomain())("AppDomains").Length
+            Program.Raise(Program.Ctl(Of Label)(admin, "lblAppDomains"), "OnClick", EventArgs.Empty)
+            Assert.Contains(p.Messages, Function(m) m.Contains("Application Domain Name must consist of only letters and numbers"))
+            Assert.Equal(count, Program.[Global](Of CRAdmin.CRAdmin.CRApplicationDomain())("AppDomains").Length)
+        Finally
+            p.Stop()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AppDomain_IsAddedMovedAndDeleted_WithNoErrorBox()
         Dim name As String = "Dom" & Now.ToString("HHmmssfff")
         Dim folder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name)
