@@ -572,34 +572,27 @@ Partial Public Class CRServer
             End If
 
 
-            If crDom.CompileVB() = True Then
-                ''Initializing 2nd text (message2) for summary tab of designer; 1/17/2018
-                sb = New StringBuilder
-                For Each Message2 In crDom.Output
-                    sb.Append(Message2 & vbCrLf)
-                Next
-                rspo.Output = sb.ToString
-                errorCol.BuildCollection(crDom.Errors)
-                rspo.CompileErrors = errorCol
+            Dim bCompiled As Boolean = crDom.CompileVB()
+            ''Initializing 2nd text (message2) for summary tab of designer; 1/17/2018
+            sb = New StringBuilder
+            For Each Message2 In crDom.Output
+                sb.Append(Message2 & vbCrLf)
+            Next
+            rspo.Output = sb.ToString
+            errorCol.BuildCollection(crDom.Errors)
+            rspo.CompileErrors = errorCol
 
-                If InStr(rspo.Output, "Error") Then
-                    rspo.CompileErrors.HasErrors = True
-                End If
-
-                If InStr(rspo.Output, "Fatal") Then
-                    rspo.CompileErrors.HasErrors = True
-                End If
-
-            Else
-                sb = New StringBuilder
-                For Each Message2 In crDom.Output
-                    sb.Append(Message2 & vbCrLf)
-                Next
-                rspo.Output = sb.ToString
-                errorCol.BuildCollection(crDom.Errors)
-                rspo.CompileErrors = errorCol
+            If bCompiled = False Then
                 rspo.CompileErrors.HasErrors = True
                 rspo.Status = "ERROR"
+            End If
+
+            If InStr(rspo.Output, "Error") Then
+                rspo.CompileErrors.HasErrors = True
+            End If
+
+            If InStr(rspo.Output, "Fatal") Then
+                rspo.CompileErrors.HasErrors = True
             End If
 
             'OK 3.2.0 - Making a parent call to update the job status files.
