@@ -248,7 +248,7 @@ keep_loopin:
         End If
 
 
-        If Not m_DatasetDocument Is Nothing Then
+        If Bad AndAlso Not m_DatasetDocument Is Nothing Then
             m_DatasetDocument.Parameters = m_Parameters
         End If
         Return Bad
@@ -433,6 +433,7 @@ keep_loopin:
                                 End If
                         End Select
                     End If
+                    lovop.Dispose()
 
                 End If
 
@@ -454,7 +455,7 @@ keep_loopin:
                                 End If
                             Case LOVOperation.Selections.Clear
                                 Try
-                                    m_DatasetDocument.LOVQueries.RemoveByQueryName(ParameterName)
+                                    m_DatasetDocument.LocalLOVQueries.Remove(ParameterName)
                                     bsMessageBox("List Of Values query has been cleared", , bsMsgBox.MsgBoxStyle.Information, "Information")
                                 Catch ex As Exception
 
@@ -462,6 +463,7 @@ keep_loopin:
                                 End Try
                         End Select
                     End If
+                    lovop.Dispose()
 
                     Return
 
@@ -556,6 +558,7 @@ keep_loopin:
             End If
 
         Catch ex As Exception
+            bsMessageBox(ex.Message, , , "Error")
             If Not qd Is Nothing Then
                 qd = Nothing
             End If
@@ -670,7 +673,7 @@ keep_loopin:
 
 
         Catch ex As Exception
-
+            bsMessageBox(ex.Message, , , "Error")
         End Try
     End Sub
 
@@ -742,7 +745,7 @@ keep_loopin:
                 Dim p As New Ping(PingResponse)
                 If p.ReturnType = ReturnTypes.Errors Then
                     bsMessageBox("Server is currently not available", , bsMsgBox.MsgBoxStyle.Exclamation, "Ping")
-                    Me.Close()
+                    Return rtnval
                 End If
                 language = p.AppSeparator
 
@@ -893,6 +896,9 @@ keep_loopin:
                 ' run query
                 '----------------------------------------------------------------------------------------
                 dt = newdb.RunQuery(sql, 30, msg)
+                If Not String.IsNullOrEmpty(msg) Then
+                    bsMessageBox(msg, , , "Error")
+                End If
 
                 '----------------------------------------------------------
                 ' proccess the recordset 
@@ -958,6 +964,9 @@ keep_loopin:
 
             bsMessageBox(ex.Message, , , "Error")
         Finally
+            If Not lovf Is Nothing Then
+                lovf.Dispose()
+            End If
             lovf = Nothing
             Application.DoEvents()
         End Try

@@ -567,6 +567,24 @@ Public Class WorldsQueriesDatasetsTests
         End Try
     End Sub
 
+    ''' <summary>A dataset's parameters window: a parameter's name cleared, OK refused for it, then Cancel; the dataset
+    ''' keeps both its parameters.</summary>
+    <Fact>
+    Public Sub ParametersWindow_CancelledAfterARefusedOKLeavesTheDatasetsParameters()
+        Dim doc As New DatasetDocument
+        doc.Parameters.Add(New QueryDesigner.BSParameter("Region", "North", "Region?"))
+        doc.Parameters.Add(New QueryDesigner.BSParameter("Year", "2024", "Year?"))
+        Dim messages = AnswerMessageBoxes()
+        Using p As New QueryDesigner.BSParametersMgmtForm(doc.Parameters, QueryDesigner.BSParametersMgmtForm.Modes.ParameterMaintenance, doc, S.Url, New Hashtable, S.AdminId, "admin")
+            p.Show()
+            Field(Of DataTable)(p, "m_Data").Rows(0)("NAME") = ""
+            ClickOn(p, "btnOK_Click")
+            ClickOn(p, "btnCancel_Click")
+        End Using
+        Assert.Equal({"Both Prompt and Name must have a value. Line: 1"}, messages)
+        Assert.Equal({"Region", "Year"}, From x As QueryDesigner.BSParameter In doc.Parameters Select x.pName)
+    End Sub
+
     ''' <summary>A scheduled dataset: a workbook run and saved from the main window, its dataset compiled to the job
     ''' server's scheduled workbooks and its schedule stored there as the workbook's schedule stores them, the scheduled job
     ''' run after a customer was added; the workbook opened again from the server reads the scheduled job's cache.</summary>
