@@ -383,22 +383,33 @@ Imports System.Runtime.Serialization
                     sGroupValue.GroupId = CType(dr.Item("GROUP_ID"), Integer)
                 End If
                 If Not IsDBNull(dr.Item("KEY_VALUE")) Then
-                    sGroupValue.KeyValue = CType(dr.Item("KEY_VALUE"), String)
+                    sGroupValue.KeyValue = ValueToStoredString(dr.Item("KEY_VALUE"))
                 End If
                 If Not IsDBNull(dr.Item("GROUP1_VALUE")) Then
-                    sGroupValue.Group1Value = CType(dr.Item("GROUP1_VALUE"), String)
+                    sGroupValue.Group1Value = ValueToStoredString(dr.Item("GROUP1_VALUE"))
                 End If
                 If Not IsDBNull(dr.Item("GROUP2_VALUE")) Then
-                    sGroupValue.Group2Value = CType(dr.Item("GROUP2_VALUE"), String)
+                    sGroupValue.Group2Value = ValueToStoredString(dr.Item("GROUP2_VALUE"))
                 End If
                 If Not IsDBNull(dr.Item("GROUP3_VALUE")) Then
-                    sGroupValue.Group3Value = CType(dr.Item("GROUP3_VALUE"), String)
+                    sGroupValue.Group3Value = ValueToStoredString(dr.Item("GROUP3_VALUE"))
                 End If
                 m_Values.Add(sGroupValue)
             Next
         End If
 
     End Sub
+
+    ''' <summary>
+    ''' Dates are written in the same pattern that SetValueByType parses; other values convert
+    ''' as before.
+    ''' </summary>
+    Private Function ValueToStoredString(ByVal value As Object) As String
+        If TypeOf value Is Date Then
+            Return CType(value, Date).ToString("yyyyMMddhhmmsstt", New System.Globalization.DateTimeFormatInfo)
+        End If
+        Return CType(value, String)
+    End Function
 
     ''' <summary>
     ''' Produces the two tables that BuildFromDataSet reads back. Flags are written as "Y"/"N" and
