@@ -4,6 +4,7 @@ Imports System.Runtime.Serialization
 ''' Holds one row of a group: the key value and up to three sub-group values, tied to its group by
 ''' GroupId.
 ''' </summary>
+<Serializable()> _
 Public Class BlueSkyGroupValue
     Implements ISerializable
 
