@@ -42,7 +42,9 @@ Public Class CalculatedColumnEditor
         SQLEditor.ShowLineNumbers = True
         SQLEditor.ShowMatchingBracket = True
 
-        Me.SetWorldNodes(Me.WorldObject)
+        If Not Me.WorldObject Is Nothing Then
+            Me.SetWorldNodes(Me.WorldObject)
+        End If
 
         ' Do we Load the SQL Tree Views
         LoadKeywordTrees()
@@ -253,14 +255,14 @@ Public Class CalculatedColumnEditor
                     sTableName = sTagArray2(0)
                     sFieldName = sTagArray(1)
                     If sl Is Nothing Then
-                        sl = New SortedList
+                        sl = New SortedList(StringComparer.Ordinal)
                     End If
                     ' The counter makes each key unique, since one table has many fields. For
-                    ' example, "Orders1" and "Orders2" both map to Orders fields.
+                    ' example, "Orders" & Chr(0) & "1" and "Orders" & Chr(0) & "2" both map to Orders fields.
                     m_Counter = m_Counter + 1
                     ' The value is "table.field<delimiter>imageIndex", which SetWorldNodes splits
                     ' back apart.
-                    sl.Add(sTableName & CStr(m_Counter), sFieldName & MyTagDelimiter(0) & WorldNode.NodeImageIndex)
+                    sl.Add(sTableName & Chr(0) & CStr(m_Counter), sFieldName & MyTagDelimiter(0) & WorldNode.NodeImageIndex)
                 End If
             End If
         End If
@@ -484,8 +486,8 @@ Public Class CalculatedColumnEditor
             Loop
 
             ' Add the Tree Nodes to the Respective Level
-            Me.TreeA.Nodes.Add(tnA)
-            Me.TreeB.Nodes.Add(tnB)
+            If Not tnA Is Nothing Then Me.TreeA.Nodes.Add(tnA)
+            If Not tnB Is Nothing Then Me.TreeB.Nodes.Add(tnB)
 
         Catch ex As Exception
             bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
