@@ -164,7 +164,7 @@ Public Class CalculatedColumnsMain
                 BuildFn.ShowDialog()
                 If BuildFn.Status Then
                     ' The list item uses the builder's FunctionName, which may differ from the
-                    ' name typed. The column keeps the field name built from the typed name.
+                    ' name typed. The column's field name is rebuilt from that FunctionName.
                     NewFunction = New PivotGridFunction(BuildFn.FunctionName, BuildFn.OriginalCode, BuildFn.CleanCode, BuildFn.SummaryType, BuildFn.ReturnType)
                     NewFunction.FormatString = BuildFn.FormatString
                     NewFunction.FunctionType = BuildFn.FunctionType
@@ -173,6 +173,7 @@ Public Class CalculatedColumnsMain
                     m_Report.Functions.Add(NewFunction)
                     ' Columns added to a grid view start hidden, so Visible is set on the index
                     ' that Add returned.
+                    pField.FieldName = "bsFnX" & BuildFn.FunctionName
                     iColIndex = m_Grid.Columns.Add(pField)
                     m_Grid.Columns(iColIndex).Visible = True
                     lstCalcs.Items.Add(BuildFn.FunctionName, CheckState.Checked)
@@ -234,6 +235,8 @@ Public Class CalculatedColumnsMain
                     NewFunction.LastRunTimeError = ""
                     m_PivotReportForm.LoadFunctionClass(NewFunction)
                     m_Report.Functions.Add(NewFunction)
+                    pField.FieldName = "bsFnX" & BuildFn.FunctionName
+                    pField.UnboundFieldName = "bsFnX" & BuildFn.FunctionName
                     m_PivotGrid.Fields.Add(pField)
                     lstCalcs.Items.Add(BuildFn.FunctionName, CheckState.Checked)
                 End If
@@ -308,6 +311,7 @@ Public Class CalculatedColumnsMain
                 cFunction = m_Report.Functions.ItemData("bsFnX" & FunctionName)
             End If
             If cFunction IsNot Nothing Then
+                If Not bFound Then pField = Nothing
                 Dim BuildFn As PivotGridFunctionBuilder = New PivotGridFunctionBuilder(ValidExpressions, m_GridReportForm, pField)
                 BuildFn.FunctionName = FunctionName
                 BuildFn.OriginalCode = cFunction.OriginalCode
@@ -386,6 +390,7 @@ Public Class CalculatedColumnsMain
                 cFunction = m_Report.Functions.ItemData("bsFnX" & FunctionName)
             End If
             If cFunction IsNot Nothing Then
+                If Not bFound Then pField = Nothing
                 Dim BuildFn As PivotGridFunctionBuilder = New PivotGridFunctionBuilder(ValidExpressions, m_PivotReportForm, pField)
                 BuildFn.FunctionName = FunctionName
                 BuildFn.OriginalCode = cFunction.OriginalCode

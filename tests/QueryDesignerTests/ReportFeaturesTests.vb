@@ -112,6 +112,36 @@ Partial Public Class ReportTests
         End Try
     End Sub
 
+    ''' <summary>A calculated column whose name is changed in the function builder shows its value under that name.</summary>
+    <Fact>
+    Public Sub GridReport_ACalculatedColumnRenamedInTheBuilderShowsItsValue()
+        StartJobServer()
+        Dim main As MainForm = SignOn()
+        Try
+            Dim r As GridReportForm = DirectCast(RunNewReport(main, "mnuNewGridReport"), GridReportForm)
+            Dim boxes = AnswerMessageBoxes()
+            AnswerNext(Of QueryDesigner.CalculatedColumnsMain)(Sub(c)
+                                                                    AnswerNext(Of NorteVo.GetNameForm)(Sub(n)
+                                                                                                                 AnswerNext(Of QueryDesigner.PivotGridFunctionBuilder)(Sub(b)
+                                                                                                                                                                          Field(Of TextEdit)(b, "txtFunctionName").Text = "Twice"
+                                                                                                                                                                          Field(Of MemoEdit)(b, "txtCode").Text = "<q1_QTY> * 2"
+                                                                                                                                                                          Field(Of SimpleButton)(b, "btnOK").PerformClick()
+                                                                                                                                                                      End Sub)
+                                                                                                                 Field(Of TextBox)(n, "txtName").Text = "Double"
+                                                                                                                 Field(Of Button)(n, "btnOK").PerformClick()
+                                                                                                             End Sub)
+                                                                    Field(Of SimpleButton)(c, "btnNew").PerformClick()
+                                                                    Field(Of SimpleButton)(c, "btnClose").PerformClick()
+                                                                End Sub)
+            Button(r, "btnFunctions").PerformClick()
+            Assert.Empty(boxes)
+            Dim v = r.GridView
+            Assert.Equal(20D, CDec(v.GetRowCellValue(0, v.Columns("bsFnXTwice"))))
+        Finally
+            main.Dispose()
+        End Try
+    End Sub
+
     ''' <summary>Report, Print Preview shows the grid's pages on the installed printer; landscape picked in the preview's
     ''' Page Setup is kept for the view with its title as the page header, saved with the workbook and back when it opens.</summary>
     <Fact>
