@@ -306,8 +306,8 @@ Public Class CellAttributes
 
     ''' <summary>
     ''' Upgrades a notes table that has the older COMMENT column but no MCOMMENT. A table with
-    ''' neither column is left untouched. Statement errors are not checked and exceptions are caught
-    ''' here, so a failed upgrade does not stop construction.
+    ''' neither column is left untouched. If adding the column reports an error it is shown and the
+    ''' copy is skipped. Exceptions are caught here, so a failed upgrade does not stop construction.
     ''' </summary>
     Public Sub ValidateCommentsColumns()
         Dim CommentExists As Boolean = False
@@ -348,6 +348,12 @@ Public Class CellAttributes
                         SQL = "ALTER TABLE " & m_CommentsTableName & " ADD MCOMMENT VARCHAR(2000)"
                     End If
                     DBI.RunNonQuery(DB, SQL, 30, Errs)
+                    If Errs Is Nothing Then Errs = ""
+                    If Not Errs.Trim = "" Then
+                        Log &= NL & "[ValidateCommentsColumns]: " & Errs
+                        bsMessageBox(Errs, , , "Errors")
+                        Exit Sub
+                    End If
 
                     'Populate it with existing comment for all the comments made so far
                     SQL = "UPDATE " & m_CommentsTableName & " SET MCOMMENT = COMMENT"
