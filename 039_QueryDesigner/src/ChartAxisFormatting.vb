@@ -10,6 +10,7 @@ Imports System.Runtime.Serialization.Formatters.Binary
 ' of a chart object axis item
 '*******************************************************************
 '*******************************************************************
+<Serializable()> _
 Public Class ChartAxisFormatting
   Implements ISerializable
 
