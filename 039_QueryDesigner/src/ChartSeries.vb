@@ -6,6 +6,7 @@ Imports System.Runtime.Serialization
 ''' One chart series. GetObjectData saves it and the SerializationInfo constructor restores it, both
 ''' using the same four key names.
 ''' </summary>
+<Serializable()> _
 Public Class ChartSeries
     Implements ISerializable
 
