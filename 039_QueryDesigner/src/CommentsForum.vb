@@ -104,7 +104,7 @@ Public Class CommentsForum
         Finally
             grd.RefreshDataSource()
             grd.EndUpdate()
-            GridView1.FocusedRowHandle = nRow
+            If nRow > 0 Then GridView1.FocusedRowHandle = nRow - 1
         End Try
 
     End Sub
@@ -139,11 +139,11 @@ Public Class CommentsForum
                 If Not IsDBNull(dr("DATESTAMP")) Then DateStamp = CDate(dr("DATESTAMP"))
 
                 Row = m_DataTable.NewRow
-                Row.Item("KEYID") = KeyId
-                Row.Item("ORDINAL") = Ordinal
-                Row.Item("USERNAME") = UserName
-                Row.Item("MCOMMENT") = MComment
-                Row.Item("DATESTAMP") = DateStamp
+                Row.Item("KEYID") = If(IsDBNull(dr("KEYID")), DBNull.Value, CObj(KeyId))
+                Row.Item("ORDINAL") = If(IsDBNull(dr("ORDINAL")), DBNull.Value, CObj(Ordinal))
+                Row.Item("USERNAME") = If(IsDBNull(dr("USERNAME")), DBNull.Value, CObj(UserName))
+                Row.Item("MCOMMENT") = If(IsDBNull(dr("MCOMMENT")), DBNull.Value, CObj(MComment))
+                Row.Item("DATESTAMP") = If(IsDBNull(dr("DATESTAMP")), DBNull.Value, CObj(DateStamp))
 
                 m_DataTable.Rows.Add(Row)
 
