@@ -617,8 +617,8 @@ Partial Public Class ConditionBuilder
     Private Sub SQLEditorValue2_KeyPress(ByVal character As Char)
     End Sub
     ''' <summary>
-    ''' F4 does the same as the OK button. Escape closes the popup without the direct write to cell
-    ''' 2 that F4 does.
+    ''' F4 does the same as the OK button. Escape closes the popup and discards the edit, as its
+    ''' hint says.
     ''' </summary>
     Private Sub SQLEditorValue1_DialogKeyPress(ByVal character As System.Windows.Forms.Keys)
         If character = Windows.Forms.Keys.F4 Then ' This Veto Key was pressed
@@ -635,7 +635,9 @@ Partial Public Class ConditionBuilder
             End If
         End If
         If character = Windows.Forms.Keys.Escape Then
-            CType(m_PopupControlValue1.OwnerEdit, DevExpress.XtraEditors.PopupBaseEdit).ClosePopup()
+            If Not m_PopupControlValue1.OwnerEdit Is Nothing Then
+                CType(m_PopupControlValue1.OwnerEdit, DevExpress.XtraEditors.PopupBaseEdit).CancelPopup()
+            End If
             BuildSQL()
         End If
 
@@ -659,7 +661,9 @@ Partial Public Class ConditionBuilder
             End If
         End If
         If character = Windows.Forms.Keys.Escape Then
-            CType(m_PopupControlValue2.OwnerEdit, DevExpress.XtraEditors.PopupBaseEdit).ClosePopup()
+            If Not m_PopupControlValue2.OwnerEdit Is Nothing Then
+                CType(m_PopupControlValue2.OwnerEdit, DevExpress.XtraEditors.PopupBaseEdit).CancelPopup()
+            End If
         End If
 
     End Sub

@@ -83,10 +83,13 @@ Namespace DevExpress.XtraEditors
         Public ReadOnly Property OwnerEdit As PopupBaseEdit
     End Class
 
-    ''' <summary>A text editor with a popup; the base holds no popup of its own, so ClosePopup has nothing to close.</summary>
+    ''' <summary>A text editor with a popup; the base holds no popup of its own, so ClosePopup and CancelPopup have nothing to close.</summary>
     Public Class PopupBaseEdit
         Inherits TextEdit
         Public Overridable Sub ClosePopup()
+        End Sub
+
+        Public Overridable Sub CancelPopup()
         End Sub
     End Class
 
