@@ -158,7 +158,7 @@ Partial Public Class ConditionBuilder
                     Exit Select
                 End If
                 If ConditionType.Length > 0 Then
-                    If CStr(ConditionType.Chars(0)) = "(" Then
+                    If ConditionType.TrimStart().StartsWith("(") Then
                         SQLString += ConditionType
                     Else
                         SQLString += "(" + ConditionType + ")"
