@@ -155,11 +155,14 @@ Partial Public Class ConditionBuilder
                     If strErrorMessage.Trim = "" Then
                         strErrorMessage = Nothing
                     End If
+                    If Not strErrorMessage Is Nothing Then
+                        NorteVo.Globals.bsMessageBox(strErrorMessage, , NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
+                    End If
                 End If
 
-                ' With a non-blank error message, or no DataSet or no tables at all, the
-                ' routine ends without any message. The "no results" box only appears when a
-                ' table came back with zero rows.
+                ' A non-blank error message is shown above. With no DataSet or no tables at
+                ' all, the routine ends without any message. The "no results" box only appears
+                ' when a table came back with zero rows.
                 If Not dtResults Is Nothing And strErrorMessage Is Nothing Then
                     If dtResults.Rows.Count > 0 Then
 
