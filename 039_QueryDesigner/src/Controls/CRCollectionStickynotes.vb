@@ -142,6 +142,8 @@ Namespace Controls
 
             If idx >= 0 Then
                 StickyNote = CType(Me.InnerList(idx), StickyNote)
+            Else
+                StickyNote = Nothing
             End If
             Return StickyNote
         End Function
@@ -254,7 +256,7 @@ Namespace Controls
         End Property
 
         Public Function ItemData(ByVal Index As String) As xmlStickyNoteObject
-            Dim idx As Integer
+            Dim idx As Integer = -1
             Dim StickyNote As xmlStickyNoteObject
             For Each StickyNote In Me.InnerList
                 ' When several definitions share an alias, the last one found is used.
@@ -262,6 +264,10 @@ Namespace Controls
                     idx = Me.InnerList.IndexOf(StickyNote)
                 End If
             Next StickyNote
+
+            If idx < 0 Then
+                Return Nothing
+            End If
 
             'Get the item from the collection
             StickyNote = CType(Me.InnerList(idx), xmlStickyNoteObject)
