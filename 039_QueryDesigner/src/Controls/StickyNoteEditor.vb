@@ -172,6 +172,9 @@ Public Class StickyNoteEditor
         cphBrush = New System.Drawing.Drawing2D.LinearGradientBrush(rect, Color.White, Color.FromArgb(165, 163, 189), System.Drawing.Drawing2D.LinearGradientMode.Vertical)
         g.FillRectangle(cphBrush, rect)
         ControlPaint.DrawBorder3D(g, rect, Border3DStyle.RaisedOuter)
+        cphBrush.Dispose()
+        brush.Dispose()
+        font.Dispose()
     End Sub
 
     Private Sub btnApply_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnApply.Click
