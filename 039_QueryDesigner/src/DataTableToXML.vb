@@ -91,7 +91,7 @@ Public Class DataTableToXML
             ' The names are collected in column order, so FieldNames(i) and dr(i) refer to the
             ' same column.
             For Each dc In dTable.Columns
-                FieldNames.Add(dc.ColumnName)
+                FieldNames.Add(XmlConvert.EncodeLocalName(dc.ColumnName))
             Next dc
 
             'build the xml
@@ -132,13 +132,13 @@ Public Class DataTableToXML
                         sValue = sValue.Replace(Chr(34).ToString, "&quot;")
 
                         'replace < and >
-                        sValue = sValue.Replace("<=", "&lte;")
-                        sValue = sValue.Replace(">=", "&gte;")
+                        sValue = sValue.Replace("<=", "&lt;=")
+                        sValue = sValue.Replace(">=", "&gt;=")
                         sValue = sValue.Replace(">", "&gt;")
                         sValue = sValue.Replace("<", "&lt;")
 
-                        sValue = sValue.Replace("!=", "&ne;")
-                        sValue = sValue.Replace("=", "&eq;")
+                        sValue = sValue.Replace("!=", "!&#61;")
+                        sValue = sValue.Replace("=", "&#61;")
 
                         xml.Append(tab2 + "<" + FieldNames(i) + ">" + sValue + "</" + FieldNames(i) + ">" + cr)
                     Else
@@ -224,9 +224,8 @@ Public Class DataTableToXML
             'get the node name space out of the document
             nsmgr = New XmlNamespaceManager(xDoc.NameTable)
 
-            ' Value is wrapped in single quotes. A Value containing an apostrophe makes the
-            ' expression invalid, and the input comes back unchanged.
-            nodeList = xDoc.SelectNodes("/dataset/record[" + Field + sOperator + "'" + Value + "']", nsmgr)
+            ' Value is written as an XPath string literal, quoted to suit the characters it holds.
+            nodeList = xDoc.SelectNodes("/dataset/record[" + Field + sOperator + XPathLiteral(Value) + "]", nsmgr)
 
             cr = vbCrLf
             sb.Append("<?xml version=""1.0"" encoding=""ISO-8859-1""?>" & cr)
@@ -374,7 +373,7 @@ Public Class DataTableToXML
     End Function
 
     ''' <summary>
-    ''' Strips at most one leading and one trailing apostrophe, then wraps the value in apostrophes.
+    ''' Strips at most one leading and one trailing apostrophe, then writes the value as an XPath literal.
     ''' Both 'abc' and abc become 'abc'. A null or blank value becomes ''. Apostrophes inside the
     ''' value are kept.
     ''' </summary>
@@ -392,11 +391,18 @@ Public Class DataTableToXML
             If Value Is Nothing Then Value = ""
             If Value.EndsWith("'") Then Value = Value.Substring(0, Value.Length - 1)
             If Value Is Nothing Then Value = ""
-            Value = "'" + Value + "'"
+            Value = XPathLiteral(Value)
         Catch ex As Exception
             Value = OrigValue
         End Try
 
         Return Value
+    End Function
+
+    Private Function XPathLiteral(ByVal Value As String) As String
+        If Value Is Nothing Then Value = ""
+        If Not Value.Contains("'") Then Return "'" + Value + "'"
+        If Not Value.Contains("""") Then Return """" + Value + """"
+        Return "concat('" + Value.Replace("'", "',""'"",'") + "')"
     End Function
 End Class
