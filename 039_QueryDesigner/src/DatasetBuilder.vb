@@ -241,6 +241,7 @@ Public Class DataSetBuilder
                         "Ping")
 
             Me.Close()
+            Exit Sub
         End If
 
         m_AppSeparator = Ping.AppSeparator
@@ -599,6 +600,7 @@ Public Class DataSetBuilder
                         bRoutine.JoinType = frm.DatasetQueryJoinObj.JoinType
                         bRoutine.DatasetQueryJoinObject = frm.DatasetQueryJoinObj
                     End If
+                    frm.Dispose()
                 End If
             Next
         Catch ex As Exception
@@ -825,7 +827,7 @@ Public Class DataSetBuilder
     ''' swallowed, so a paint event never raises out of here.
     ''' </summary>
     Public Sub RepaintObjects()
-        Dim b As System.Drawing.Brush, f As System.Drawing.Font, g As System.Drawing.Graphics
+        Dim b As System.Drawing.Brush = Nothing, f As System.Drawing.Font, g As System.Drawing.Graphics = Nothing
         Dim xFont As System.Drawing.Font = Nothing
         Dim titleFont As System.Drawing.Font = Nothing
         Dim titleBrush As System.Drawing.Brush = Nothing
@@ -848,6 +850,8 @@ Public Class DataSetBuilder
             If (Not (offScreenBmp.Width = DesignerPanel.Width)) Or (Not (offScreenBmp.Height = DesignerPanel.Height)) Then
                 ' A resized panel gets a new bitmap and a new Graphics; drawing into the old size
                 ' would clip the connectors.
+                If offScreenDC IsNot Nothing Then offScreenDC.Dispose()
+                offScreenBmp.Dispose()
                 offScreenBmp = New Bitmap(DesignerPanel.Width, DesignerPanel.Height)
                 offScreenDC = Graphics.FromImage(offScreenBmp)
             End If
@@ -897,6 +901,9 @@ Public Class DataSetBuilder
                 titleBrush.Dispose()
             End If
             titleBrush = Nothing
+
+            If b IsNot Nothing Then b.Dispose()
+            If g IsNot Nothing Then g.Dispose()
         End Try
     End Sub
 
@@ -1092,8 +1099,9 @@ Public Class DataSetBuilder
     Private Sub btnConnector_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnConnector.ItemClick
         'Want to mimic a toggle button
         If xDoc.LineButtonStatus Then
-            ' Join mode is switched on here. ConnectorAttached switches LineButtonStatus back off
-            ' once a join has been drawn.
+            ' A second click leaves join mode. ConnectorAttached also switches LineButtonStatus
+            ' back off once a join has been drawn.
+            xDoc.LineButtonStatus = False
             btnConnector.Down = False
         Else
             xDoc.LineButtonStatus = True
@@ -1211,6 +1219,9 @@ Public Class DataSetBuilder
             If wizb Is Nothing = False Then
                 wizb = Nothing
             End If
+        Finally
+            If wizb IsNot Nothing Then wizb.Dispose()
+            If dbisw IsNot Nothing Then dbisw.Dispose()
         End Try
     End Sub
 
@@ -1693,6 +1704,7 @@ Public Class DataSetBuilder
                                         bsMsgBox.MsgBoxStyle.Exclamation, _
                                         "Error")
                         Finally
+                            If bpM IsNot Nothing Then bpM.Dispose()
                             bpM = Nothing
                         End Try
                     End If
@@ -1755,12 +1767,16 @@ Public Class DataSetBuilder
 
         End If
 
-        ' Starts a blank document with a fresh manager. Unlike InitDatasetDocument and
-        ' btnOpen_ItemClick, no RepaintObjects handler is added here.
+        ' Starts a blank document with a fresh manager. As in InitDatasetDocument and
+        ' btnOpen_ItemClick, a RepaintObjects handler is added here.
         DesignerPanel.Controls.Clear()
+        ClearTabs()
+        m_LastResultsDt = Nothing
 
         xDoc = New DatasetDocument
+        AddHandler xDoc.RepaintObjects, AddressOf RepaintObjects
         InitDatasetDocumentManager()
+        dsDocMgr.Document.SetExternalMembers(DesignerPanel, tbLargeIcons, tbSmallIcons)
         RepaintObjects()
         Application.DoEvents()
 
@@ -1837,6 +1853,7 @@ Public Class DataSetBuilder
                          bsMsgBox.MsgBoxStyle.Exclamation, _
                          "Error")
         Finally
+            If bpM IsNot Nothing Then bpM.Dispose()
             bpM = Nothing
         End Try
 

@@ -297,6 +297,18 @@ Public Class WorldsQueriesDatasetsTests
         End Try
     End Sub
 
+    ''' <summary>A new dataset started from the toolbar takes the query then added on the designer.</summary>
+    <Fact>
+    Public Sub DatasetBuilder_ANewDatasetTakesAQueryOnItsDesigner()
+        Using b As New QueryDesigner.DataSetBuilder(S.Url, S.AdminId, "admin")
+            b.Show()
+            ClickOn(b, "btnNewDataset_ItemClick")
+            ClickOn(b, "btnNewQuery_ItemClick")
+            Assert.Equal(1, b.DatasetDoc.DatasetArray.Count)
+            Assert.Same(Field(Of Control)(b, "DesignerPanel"), b.DatasetDoc.DatasetArray(0).a.Parent)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ErrorPaths_AnEmptyWorldHasNoConnectionToChangeAndAQueryWithNoFieldsTellsTheDatabasesError()
         Dim messages = AnswerMessageBoxes()
