@@ -348,9 +348,9 @@ Public Class DatasetJoinsDesigner : Inherits DevExpress.XtraEditors.XtraForm
         fromlist = Nothing
 
         If m_FromQuery.DatasetQueryType = QueryDesigner.QueryDesignObjects.DatasetQuery.DatasetQueryTypes.World Then
-            fromlist = m_FromQuery.QueryDoc.AliasFieldsList
+            If Not m_FromQuery.QueryDoc Is Nothing Then fromlist = m_FromQuery.QueryDoc.AliasFieldsList
         Else
-            fromlist = m_FromQuery.LocalDataObject.SelectedFields
+            If Not m_FromQuery.LocalDataObject Is Nothing Then fromlist = m_FromQuery.LocalDataObject.SelectedFields
         End If
         If Not fromlist Is Nothing Then
 
@@ -371,9 +371,9 @@ Public Class DatasetJoinsDesigner : Inherits DevExpress.XtraEditors.XtraForm
         fromlist = Nothing
 
         If m_ToQuery.DatasetQueryType = QueryDesigner.QueryDesignObjects.DatasetQuery.DatasetQueryTypes.World Then
-            fromlist = m_ToQuery.QueryDoc.AliasFieldsList
+            If Not m_ToQuery.QueryDoc Is Nothing Then fromlist = m_ToQuery.QueryDoc.AliasFieldsList
         Else
-            fromlist = m_ToQuery.LocalDataObject.SelectedFields
+            If Not m_ToQuery.LocalDataObject Is Nothing Then fromlist = m_ToQuery.LocalDataObject.SelectedFields
         End If
 
         If Not fromlist Is Nothing Then
