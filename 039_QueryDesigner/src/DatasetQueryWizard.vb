@@ -34,17 +34,17 @@ Public Class DatasetQueryWizard
             m_CurrentWorld = Nothing
             m_RuntimeParameters = New BSParametersCollection()
             m_ShowLOVSelectionType = False
+            m_QueryParent = QueryParent
 
             InitServices()
-
-            m_QueryParent = QueryParent
         Catch ex As Exception
+            bsMessageBox(ex.Message, , bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             m_IsLoading = False
         End Try
     End Sub
     Private Sub DatasetQueryWizard_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-
+        If m_PingFailed Then Me.Close()
     End Sub
     ''' <summary>
     ''' All later responses are parsed with the separator returned by this ping. A failed ping shows
@@ -60,7 +60,9 @@ Public Class DatasetQueryWizard
         Dim parser As New Parsers.Ping(retstr)
         If parser.ReturnType = Parsers.ReturnTypes.Failed Then
             bsMessageBox("Server is currently not available", , bsMsgBox.MsgBoxStyle.Exclamation, "Ping")
-            Me.Close()
+            m_PingFailed = True
+            If Not m_IsLoading Then Me.Close()
+            Exit Sub
         End If
         m_AppSeparator = parser.AppSeparator
         m_UseCompression = parser.UseCompression
@@ -74,6 +76,7 @@ Public Class DatasetQueryWizard
     Private m_WebServiceURL As String
     Private m_AppSeparator As String
     Private m_UseCompression As Boolean
+    Private m_PingFailed As Boolean
 
     Private m_CurrentWorldPath As String
     Private m_CurrentWorldId As Integer
@@ -244,11 +247,13 @@ Public Class DatasetQueryWizard
                     End If
                 End If
             Catch ex As Exception
+                m_CurrentWorldPath = prevworldpath
                 bsMessageBox(ex.Message, , bsMsgBox.MsgBoxStyle.Critical, "Error")
             Finally
 
             End Try
         End If
+        bsform.Dispose()
     End Sub 'btnSelectWorld_Click
 
     ''' <summary>
@@ -464,6 +469,7 @@ Public Class DatasetQueryWizard
                 qb.AppSeparator = m_AppSeparator
                 qb.UseCompression = m_UseCompression
                 qb.Dock = DockStyle.Fill
+                qb.ShowLOVSelectionType = m_ShowLOVSelectionType
                 qb.LoadDocument(querystr)
                 wpBuildQuery.Controls.Add(qb)
                 qb.BringToFront()
@@ -538,7 +544,8 @@ Public Class DatasetQueryWizard
             End If
 
         Catch ex As Exception
-
+            bsMessageBox(ex.Message, , bsMsgBox.MsgBoxStyle.Critical, "Error")
+            e.Page = wpBuildQuery
         End Try
     End Sub
 
@@ -564,6 +571,7 @@ Public Class DatasetQueryWizard
         Catch ex As Exception
             bsMessageBox(ex.Message, , bsMsgBox.MsgBoxStyle.Critical, "Error")
             e.Cancel = True
+            Exit Sub
         Finally
 
         End Try
