@@ -250,16 +250,20 @@ Namespace Documents
         m_GlobalFiltersEnabled = False
 
         If m_Connectivity = ConnectivityTypes.Online Then
-            bses = New LanreVex.LanreVexWebServices
-            bses.Url = WebServiceURL
-            bses.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
-            cs = bses.Ping(NorteVo.Globals.GenCert("Ping"))
-            pr = New NorteVo.Parsers.Ping(cs)
-            If pr.ReturnType = NorteVo.Parsers.ReturnTypes.OK Then
-                m_AppSeparator = pr.AppSeparator
-            Else
-                NorteVo.Globals.bsMessageBox(pr.ErrorMessage, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
-            End If
+            Try
+                bses = New LanreVex.LanreVexWebServices
+                bses.Url = WebServiceURL
+                bses.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
+                cs = bses.Ping(NorteVo.Globals.GenCert("Ping"))
+                pr = New NorteVo.Parsers.Ping(cs)
+                If pr.ReturnType = NorteVo.Parsers.ReturnTypes.OK Then
+                    m_AppSeparator = pr.AppSeparator
+                Else
+                    NorteVo.Globals.bsMessageBox(pr.ErrorMessage, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
+                End If
+            Catch ex As Exception
+                NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
+            End Try
         End If
 
     End Sub
@@ -869,7 +873,10 @@ Namespace Documents
     Public Sub ExecuteLocalDataSet(ByVal ExecutionType As QueryExecutionTypes, ByVal CacheFilePathFullName As String)
         Dim msg As String = ""
 
-        If m_Dataset Is Nothing Then NorteVo.Globals.bsMessageBox("Nothing to execute...", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Validation")
+        If m_Dataset Is Nothing Then
+            NorteVo.Globals.bsMessageBox("Nothing to execute...", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Validation")
+            Exit Sub
+        End If
         If m_DatasetMgr Is Nothing Then InitDatasetDocumentManager()
         RaiseEvent UpdateStatusEvent("Executing Query...", True)
         Select Case ExecutionType
@@ -916,7 +923,10 @@ Namespace Documents
             ' The cache path is built first, so the user's cache folders exist even when
             ' validation stops the run.
             cachepath = BuildCurrentCacheDatabasePath(CurrentUserName)
-            If m_Dataset Is Nothing Then NorteVo.Globals.bsMessageBox("Nothing to execute...", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Validation")
+            If m_Dataset Is Nothing Then
+                NorteVo.Globals.bsMessageBox("Nothing to execute...", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Validation")
+                Exit Sub
+            End If
             If m_DatasetMgr Is Nothing Then InitDatasetDocumentManager()
             RaiseEvent UpdateStatusEvent("Validating...", False)
             validationerrors = m_DatasetMgr.ValidateForRuntime()
@@ -993,7 +1003,10 @@ Namespace Documents
 
         Try
             cachepath = BuildCurrentCacheDatabasePath(CurrentUserName)
-            If m_Dataset Is Nothing Then NorteVo.Globals.bsMessageBox("Nothing to execute...", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Validation")
+            If m_Dataset Is Nothing Then
+                NorteVo.Globals.bsMessageBox("Nothing to execute...", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Validation")
+                Exit Sub
+            End If
             If m_DatasetMgr Is Nothing Then InitDatasetDocumentManager()
             RaiseEvent UpdateStatusEvent("Validating...", False)
             validationerrors = m_DatasetMgr.ValidateForRuntime()
@@ -1144,7 +1157,7 @@ Namespace Documents
                         ds = bses.GetWorldRecord(worldid, NorteVo.Globals.GenCert("GetWorldRecord"))
                         ' Only a first table named "WORLD" with a non-null LOCATION in its first
                         ' row yields a location. Blank locations are skipped.
-                        If Not ds Is Nothing AndAlso Not ds.Tables Is Nothing AndAlso ds.Tables.Count > 0 AndAlso ds.Tables(0).TableName = "WORLD" AndAlso Not IsDBNull(ds.Tables(0).Rows(0)("LOCATION")) Then
+                        If Not ds Is Nothing AndAlso Not ds.Tables Is Nothing AndAlso ds.Tables.Count > 0 AndAlso ds.Tables(0).TableName = "WORLD" AndAlso ds.Tables(0).Rows.Count > 0 AndAlso Not IsDBNull(ds.Tables(0).Rows(0)("LOCATION")) Then
                             location = CStr(ds.Tables(0).Rows(0)("LOCATION"))
                             If location Is Nothing Then location = ""
                             If location.Trim <> "" Then worlds.Add(location.ToUpper)
