@@ -974,8 +974,8 @@ Namespace Documents
         ' Function to copy all settings except query settings to target view (ByRef v as BlueSkyReportView).
         If v Is Nothing = True Then Exit Sub
         Try
-            v.PrinterSettings = m_PrinterSettings.Clone
-            v.Options = m_Options.Clone
+            If m_PrinterSettings IsNot Nothing Then v.PrinterSettings = m_PrinterSettings.Clone
+            If m_Options IsNot Nothing Then v.Options = m_Options.Clone
             v.LastChartType = m_LastChartType
             v.LastChartTransparency = m_LastChartTransparency
             v.LastSortField = m_LastSortField
@@ -1004,7 +1004,7 @@ Namespace Documents
             ' The target gets its own array, so later edits to one view's array do not show in the
             ' other.
             If cachedSelectedCells Is Nothing = False Then
-                Dim tmpval As System.Drawing.Point() = New System.Drawing.Point(cachedSelectedCells.Length) {}
+                Dim tmpval As System.Drawing.Point() = New System.Drawing.Point(cachedSelectedCells.Length - 1) {}
                 v.cachedSelectedCells = tmpval
                 cachedSelectedCells.CopyTo(v.cachedSelectedCells, 0)
             End If
