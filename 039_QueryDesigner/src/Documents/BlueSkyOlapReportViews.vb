@@ -15,7 +15,7 @@ Namespace Documents
     End Sub
     'Creates a procedure Add
     Public Sub Add(ByVal Value As Object)
-        InnerList.Add(CType(Value, JoinObject))
+        InnerList.Add(CType(Value, BlueSkyOlapReportView))
     End Sub
     ''' <summary>
     ''' Returns the same instance it was given, so callers can add and keep a reference in one step.
