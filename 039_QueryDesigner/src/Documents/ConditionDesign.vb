@@ -65,7 +65,7 @@ Namespace Documents
                 m_Nodes = New ConditionNodes
                 m_Nodes = DirectCast(info.GetValue("m_Nodes", GetType(ConditionNodes)), ConditionNodes)
             Catch ex As Exception
-                m_Nodes = Nothing
+                m_Nodes = New ConditionNodes
             End Try
 
             Try
@@ -124,12 +124,12 @@ Namespace Documents
             End Try
 
             Try
-                m_ConditionType = CType(info.GetValue("m_ConditionType", GetType(ConditionTypes)), ConditionTypes)
+                m_ConditionType = CType(CInt(info.GetValue("m_ConditionType", GetType(Integer))), ConditionTypes)
             Catch ex As Exception
                 m_ConditionType = ConditionTypes.UserCondition
             End Try
             Try
-                m_ConditionSQLType = CType(info.GetValue("m_ConditionSQLType", GetType(ConditionSQLTypes)), ConditionSQLTypes)
+                m_ConditionSQLType = CType(CInt(info.GetValue("m_ConditionSQLType", GetType(Integer))), ConditionSQLTypes)
             Catch ex As Exception
                 m_ConditionSQLType = ConditionSQLTypes.WHERE
             End Try
@@ -849,12 +849,14 @@ Namespace Documents
         Public Function ItemData(ByVal Index As String) As ConditionNode
             Dim retVal As ConditionNode = Nothing
             Dim dnNode As ConditionNode
-            Dim colIndex As Integer
+            Dim colIndex As Integer = -1
             For Each dnNode In Me.InnerList
                 If dnNode.NodeTag = Index Then
                     colIndex = Me.InnerList.IndexOf(dnNode)
                 End If
             Next
+
+            If colIndex < 0 Then Return retVal
 
             retVal = DirectCast(Me.InnerList.Item(colIndex), ConditionNode)
 
