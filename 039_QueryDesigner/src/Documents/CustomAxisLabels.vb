@@ -174,6 +174,8 @@ Namespace Documents
         ' Expects the "Value" and "DisplayText" columns built by GetDataTable. Deleted rows that
         ' are not yet accepted throw when read.
         For Each dr In dt.Rows
+          aValue = 0
+          DisplayText = ""
           If Not (dr Is Nothing) Then
             If Not (IsDBNull(dr("Value"))) Then
               aValue = CType(dr("Value"), Decimal)
