@@ -127,15 +127,11 @@ Namespace Documents
         End Sub
 
         ''' <summary>
-        ''' Removal is by value, not position. If the same instance is stored twice, the first
-        ''' occurrence goes, and a Nothing entry at Index is left in place.
+        ''' Removal is by position: the entry at Index goes, even if it is Nothing or the same
+        ''' instance is also stored earlier in the list.
         ''' </summary>
         Public Sub Remove(ByVal Index As Integer)
-            Dim jn As DataSetQueryJoin
-            jn = CType(Me.InnerList(Index), DataSetQueryJoin)
-            If jn IsNot Nothing Then
-                Me.InnerList.Remove(jn)
-            End If
+            Me.InnerList.RemoveAt(Index)
         End Sub
 
     End Class
