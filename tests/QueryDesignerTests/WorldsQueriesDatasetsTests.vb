@@ -693,6 +693,33 @@ Public Class WorldsQueriesDatasetsTests
         End Try
     End Sub
 
+    ''' <summary>A dataset's local MySQL query with a count, which comes back as a 64-bit integer, loaded into the cache
+    ''' as numbers.</summary>
+    <Fact>
+    Public Sub LocalDataSource_AQueryWithACountIsLoadedIntoTheCache()
+        Dim name As String = Unique()
+        OnMariaDB(String.Format(Tables & "; " & Rows, name))
+        Try
+            Dim co As New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.MySQL,
+                .Server = "127.0.0.1", .Catalog = "crtest", .UserName = "crtest", .Password = "crtest"}
+            Dim query As New DatasetQuery With {.DatasetQueryType = DatasetQuery.DatasetQueryTypes.MYSQL, .Alias = "q1", .Name = "Orders"}
+            query.LocalDataObject = New BrasaZa.DatabaseClasses.LocalDataSourceObject With {.Name = "Orders", .ConnObject = co, .ConnectionString = co.BuildConnectString(False),
+                .SQLStatement = "SELECT CUSTOMER_ID, COUNT(*) AS N FROM " & name & "O GROUP BY CUSTOMER_ID"}
+            Dim dataset As New DatasetDocument
+            dataset.DatasetArray.Add(query)
+            Dim cache As String = Path.Combine(S.Folder, "count" & name & ".db")
+            Dim errors As String = ""
+            Assert.True(New DatasetDocumentManager With {.Document = dataset}.ExecuteLocalDataSources(cache, errors))
+            Assert.Equal("", errors)
+            Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & cache), cmd As New Mono.Data.Sqlite.SqliteCommand("SELECT group_concat(CUSTOMER_ID || ':' || N || ':' || typeof(N)) FROM (SELECT * FROM q1 ORDER BY CUSTOMER_ID)", cn)
+                cn.Open()
+                Assert.Equal("1:2:integer,2:1:integer,3:1:integer", cmd.ExecuteScalar())
+            End Using
+        Finally
+            OnMariaDB("DROP TABLE " & name & "O; DROP TABLE " & name & "C")
+        End Try
+    End Sub
+
     ''' <summary>The server's open/save dialog answered as a user does once its folders are listed (Mono shows it
     ''' while its Load still runs): the area's root folder, a file name, OK.</summary>
     Friend Shared Sub AnswerServerDialog(ByVal fileName As String, Optional ByVal listed As List(Of String) = Nothing)

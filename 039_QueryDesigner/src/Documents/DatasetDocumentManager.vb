@@ -448,7 +448,7 @@ Public Class DatasetDocumentManager
                         If Not dsq Is Nothing Then
                             If Not dsq.QueryDoc Is Nothing Then
                                 If dsq.QueryDoc.SourceBindingLocale = QueryDocument.SourceLocale.WebService Then
-                                    If IsFirstTime = True Then
+                                    If RetVal = "" Then
                                         TempVal = ""
                                         IsFirstTime = False
                                     Else
@@ -1926,7 +1926,7 @@ Public Class DatasetDocumentManager
                 If m_Document.GetNumberOfServerDataSources = 0 Then
                     Try
 
-                        If Not IO.File.Exists(m_LocalCacheFilePath & "CACHE.DB") Then IO.File.Delete(m_LocalCacheFilePath & "CACHE.DB")
+                        If IO.File.Exists(m_LocalCacheFilePath & "CACHE.DB") Then IO.File.Delete(m_LocalCacheFilePath & "CACHE.DB")
 
                     Catch ex As Exception
                         'eat it
@@ -2706,7 +2706,7 @@ Public Class DatasetDocumentManager
                 Select Case SrcType
                     Case "System.String"
                         ClnType = "VARCHAR(" & ClnWidth.ToString & ")"
-                    Case "System.Int32"
+                    Case "System.Int32", "System.Int64"
                         ' The larger of ColumnSize and NumericPrecision is used. Example: size 4
                         ' and precision 10 give NUMBER(10).
                         If ClnWidth >= ClnPrecision Then
@@ -2729,7 +2729,7 @@ Public Class DatasetDocumentManager
                     Case "System.Double"
                         ClnType = "NUMBER(" & ClnPrecision.ToString & "," & ClnScale.ToString & ")"
                     Case Else
-
+                        ClnType = "VARCHAR(" & ClnWidth.ToString & ")"
                 End Select
 
                 If colName Is Nothing Then colName = ""
@@ -2792,7 +2792,7 @@ Public Class DatasetDocumentManager
                                 ValueConcatEach.Append(sToken)
                                 ValueConcatEach.Append("NULL")
                             End If
-                        Case "System.Int32"
+                        Case "System.Int32", "System.Int64"
                             If Not IsDBNull(m_dataRead.Item(colName)) Then
                                 ValueConcatEach.Append(sToken)
                                 ValueConcatEach.Append(m_dataRead.Item(colName).ToString)
@@ -2840,6 +2840,16 @@ Public Class DatasetDocumentManager
                                 ' keeps such values as text even in a numeric-affinity column, and
                                 ' this layout sorts and compares correctly as text.
                                 ValueConcatEach.Append(Format(m_dataRead.Item(colName), "yyyy-MM-dd HH:mm:ss"))
+                                ValueConcatEach.Append("'")
+                            Else
+                                ValueConcatEach.Append(sToken)
+                                ValueConcatEach.Append("NULL")
+                            End If
+                        Case Else
+                            If Not IsDBNull(m_dataRead.Item(colName)) Then
+                                ValueConcatEach.Append(sToken)
+                                ValueConcatEach.Append("'")
+                                ValueConcatEach.Append(m_dataRead.Item(colName).ToString.Replace("'", "''"))
                                 ValueConcatEach.Append("'")
                             Else
                                 ValueConcatEach.Append(sToken)
@@ -2987,6 +2997,14 @@ Public Class DatasetDocumentManager
             If Not sqlCom Is Nothing Then sqlCom.Dispose()
             sqlCom = Nothing
             Errors = ex.Message
+            If Not TransactObj Is Nothing Then
+                Try
+                    TransactObj.Rollback()
+                Catch
+                End Try
+                TransactObj.Dispose()
+                TransactObj = Nothing
+            End If
         Finally
             If Not sqlCom Is Nothing Then
                 sqlCom.Dispose()
