@@ -121,6 +121,7 @@ Public Class ERDocument
         Catch ex As Exception
             m_Tables = New TableDesignObjects
         End Try
+        TablesXML = New xmlTableDesignObjects
         Try
             m_Joins = CType(info.GetValue("m_Joins", GetType(JoinObjects)), JoinObjects)
         Catch ex As Exception
@@ -416,7 +417,7 @@ Public Class ERDocument
                     End If
                 End If
             Catch ex As Exception
-                an = False
+                an = ""
             Finally
                 fs = Nothing
                 table = Nothing
@@ -825,7 +826,8 @@ Public Class ERDocument
 
                             'PULL IN THE TABLE PROPERTIES BACK FROM THE DATABASE INSTEAD OF ASSUMING
                             'THE CATALOG CHANGE
-                            tbl2 = tblc.GetTableBySimpleTableName(t.Table.SimpleTableName)
+                            tbl2 = Nothing
+                            If tblc_lookup_ok Then tbl2 = tblc.GetTableBySimpleTableName(t.Table.SimpleTableName)
                             If Not tbl2 Is Nothing Then
                                 If Not tbl2.Schema Is Nothing Then
                                     t.Table.Schema = tbl2.Schema
@@ -1591,20 +1593,20 @@ Public Class ERDocument
                     Case cLine.JoinTypes.InnerJoin
                         ConnectJunction += LastAnd + NewLineVariable + "(" + CJoins.FromTableAlias + "." + CJoins.FromField + " = " + CJoins.ToTableAlias + "." + CJoins.ToField + ")"
                     Case cLine.JoinTypes.LeftOuterJoin
-                        ' "(+)" goes on the From column for LeftOuterJoin and on the To column for
+                        ' "(+)" goes on the To column for LeftOuterJoin and on the From column for
                         ' RightOuterJoin. Cross joins add no condition.
-                        ConnectJunction += LastAnd + NewLineVariable + "(" + CJoins.FromTableAlias + "." + CJoins.FromField.Trim + "(+) = " + CJoins.ToTableAlias + "." + CJoins.ToField + ")"
-                    Case cLine.JoinTypes.RightOuterJoin
                         ConnectJunction += LastAnd + NewLineVariable + "(" + CJoins.FromTableAlias + "." + CJoins.FromField + " = " + CJoins.ToTableAlias + "." + CJoins.ToField.Trim + "(+))"
+                    Case cLine.JoinTypes.RightOuterJoin
+                        ConnectJunction += LastAnd + NewLineVariable + "(" + CJoins.FromTableAlias + "." + CJoins.FromField.Trim + "(+) = " + CJoins.ToTableAlias + "." + CJoins.ToField + ")"
                     Case cLine.JoinTypes.CrossJoin
 
                 End Select
                 ' The newline is set after the first condition, so line breaks only come before
                 ' the second and later conditions.
-                If InclNewLines Then
+                If InclNewLines AndAlso ConnectJunction <> "" Then
                     NewLineVariable = vbCrLf
                 End If
-                LastAnd = " AND "
+                If ConnectJunction <> "" Then LastAnd = " AND "
             End If
         Next
 
@@ -1675,10 +1677,10 @@ Public Class ERDocument
                     Case cLine.JoinTypes.CrossJoin
 
                 End Select
-                If InclNewLines Then
+                If InclNewLines AndAlso ConnectJunction <> "" Then
                     NewLineVariable = vbCrLf
                 End If
-                LastAnd = " AND "
+                If ConnectJunction <> "" Then LastAnd = " AND "
             End If
         Next
 
