@@ -143,6 +143,7 @@ Public Class WorldsQueriesDatasetsTests
                 f.SyncronizeObjects()
                 doc.Id = New Parsers.GetUniqueId(S.Proxy().GetUniqueId("c"), S.Sep).UID
                 doc.WorldName = name
+                doc.Description = "Kunden und Auftr" & ChrW(228) & "ge"
                 Assert.Equal("[OK]", S.Proxy().SaveWorld(doc.Id, S.Home & "\World\" & name & ".XML", doc.SerializeToXMLText, False, name, "", S.AdminId, "", "c"))
             End Using
             xml = New Parsers.GetWorld(S.Proxy().GetWorld(S.Home & "\World\" & name & ".XML", False, "c"), S.Sep).WorldXML
@@ -150,6 +151,7 @@ Public Class WorldsQueriesDatasetsTests
                 g.Show()
                 g.LoadDocument(xml)
                 Dim doc As ERDocument = g.Document
+                Assert.Equal("Kunden und Auftr" & ChrW(228) & "ge", doc.Description)
                 Assert.Equal({name & "C", name & "O"}, From t As TableDesignObject In doc.Tables Order By t.Table.SimpleTableName Select t.Table.SimpleTableName)
                 Dim c = doc.Tables.GetTableBySimpleTableName(name & "C"), o = doc.Tables.GetTableBySimpleTableName(name & "O")
                 Assert.Equal(1, doc.Joins.Count)

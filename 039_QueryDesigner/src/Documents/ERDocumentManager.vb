@@ -92,10 +92,9 @@ Public Class ERDocumentManager
                 Enc = System.Text.Encoding.GetEncoding(m_Encoding)
             End If
 
-            ' The text is turned back into bytes with m_Encoding, not UTF-8.
-            ms = New MemoryStream(Enc.GetBytes(XMLText))
+            ' The text is read as characters, so it is not turned back into bytes first.
             ser = New Xml.Serialization.XmlSerializer(GetType(ERDocument))
-            m_Document = CType(ser.Deserialize(ms), ERDocument)
+            m_Document = CType(ser.Deserialize(New StringReader(XMLText)), ERDocument)
         Catch e As Exception
             m_Document = Nothing
             Throw e
@@ -187,6 +186,7 @@ Public Class ERDocumentManager
                 Dim tw As New StreamWriter(infile_stream, Enc)
                 Dim x As New Xml.Serialization.XmlSerializer(GetType(ERDocument))
                 x.Serialize(tw, m_Document)
+                tw.Flush()
                 ReturnValue = True
             Else
                 ReturnValue = False
@@ -205,8 +205,8 @@ Public Class ERDocumentManager
     'may have a lock for a few seconds.  If we get a sharing violation that is recoverable, 
     'and we should wait a few seconds and re-try.
     Private Function GetLockedFileHandle(ByVal fm As FileMode, ByVal fa As FileAccess) As Boolean
-        ' Any exception from opening the file starts a retry, not only a sharing violation, so a
-        ' missing path or denied access also waits out the full timeout. Each failed attempt
+        ' A missing file or folder, or denied access, is thrown at once. Any other exception from
+        ' opening the file starts a retry, not only a sharing violation. Each failed attempt
         ' sleeps 1 second, and the loop stops once counter exceeds m_FileTimeout. With the default
         ' of 30 that is up to 31 attempts and about 31 seconds. Running out of time returns False
         ' instead of throwing.
@@ -220,11 +220,15 @@ Public Class ERDocumentManager
                 infile_stream = New FileStream(m_FileName, fm, fa, FileShare.ReadWrite)
                 success = True
                 TryAgain = False
+            Catch e As Exception When TypeOf e Is FileNotFoundException OrElse TypeOf e Is DirectoryNotFoundException OrElse TypeOf e Is UnauthorizedAccessException
+                infile_stream = Nothing
+                TryAgain = False
+                Throw
             Catch e As Exception
                 infile_stream = Nothing
                 TryAgain = True
             Finally
-                If Not success Then
+                If Not success AndAlso TryAgain Then
                     counter += 1
                     System.Threading.Thread.Sleep(1000)
                     If counter > m_FileTimeout Then
@@ -261,9 +265,9 @@ Public Class ERDocumentManager
             ReadERDocumentFile()
 
         Catch ex As Exception
-            ' Errors are passed to ProcessException and not rethrown. A False result from
-            ' ReadERDocumentFile passes silently.
-            BrasaZa.Globals.ProcessException(ex, "FileImport")
+            ' Errors are shown, not rethrown. A False result from ReadERDocumentFile passes
+            ' silently.
+            NorteVo.Globals.bsMessageBox(BrasaZa.Globals.ProcessException(ex, "FileImport"), NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
         End Try
     End Sub
     Public Sub FileExport()
@@ -277,8 +281,11 @@ Public Class ERDocumentManager
             ' Cancelling the dialog leaves m_FileName unchanged and writes nothing.
             If dlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 m_FileName = dlg.FileName
-                WriteERDocumentFile()
-                NorteVo.Globals.bsMessageBox("Export World completed", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Information")
+                If WriteERDocumentFile() Then
+                    NorteVo.Globals.bsMessageBox("Export World completed", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Information")
+                Else
+                    NorteVo.Globals.bsMessageBox("Export World failed: the file could not be opened", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
+                End If
             End If
         Catch ex As Exception
             msg = BrasaZa.Globals.ProcessException(ex, "FileExport")
