@@ -301,8 +301,6 @@ Public Class ExceptionHighlightObjects
                         sfc.Appearance.BackColor = obj.BackColor
                         sfc.Appearance.BackColor2 = obj.BackColor2
                     End If
-                    sfc.Appearance.BackColor = obj.BackColor
-                    sfc.Appearance.BackColor2 = obj.BackColor2
                     sfc.Appearance.BorderColor = obj.BorderColor
                     sfc.Appearance.ForeColor = obj.ForeColor
                     ' Any other value, "None" included, ends up as Vertical.
@@ -379,8 +377,6 @@ Public Class ExceptionHighlightObjects
                         sfc.Appearance.BackColor = obj.BackColor
                         sfc.Appearance.BackColor2 = obj.BackColor2
                     End If
-                    sfc.Appearance.BackColor = obj.BackColor
-                    sfc.Appearance.BackColor2 = obj.BackColor2
                     sfc.Appearance.BorderColor = obj.BorderColor
                     sfc.Appearance.ForeColor = obj.ForeColor
                     Select Case obj.GradientMode
