@@ -120,7 +120,7 @@ Public Class JoinObjects
     ''' </summary>
     Public Function ItemData(ByVal Index As String) As JoinObject
         Dim PO As JoinObject = Nothing
-        Dim IDX As Int32
+        Dim IDX As Int32 = -1
 
         ' When several joins share the key, the last one wins because the loop does not stop at a
         ' match.
@@ -130,6 +130,7 @@ Public Class JoinObjects
             End If
         Next
 
+        If IDX < 0 Then Return Nothing
         PO = CType(Me.InnerList.Item(IDX), JoinObject)
         Return PO
     End Function
@@ -219,11 +220,11 @@ Public Class JoinObjects
         ' Get the Joins.
         For Each strAlias In SearchAliasList
             For Each strAlias2 In SearchAliasList2
-                ' Each pair is visited in both orders. Because matching is direction-specific, a
-                ' join stored as A to B satisfies only the (A, B) pass, and the (B, A) pass still
-                ' searches.
+                ' Each pair is visited in both orders, and a join stored in either direction
+                ' satisfies both passes.
                 If strAlias <> strAlias2 Then
                     JoinList = Me.GetJoinsForTheseAliases(strAlias, strAlias2)
+                    If JoinList.Count = 0 Then JoinList = Me.GetJoinsForTheseAliases(strAlias2, strAlias)
                     'No Join Exists between these two tables.
                     If JoinList.Count = 0 Then
                         ' Example: chosen A, C; all A, B, C; joins A-B and B-C. The candidates are
@@ -280,6 +281,7 @@ Public Class JoinObjects
                 ElseIf (Search1.Count > 0) Or (Search2.Count > 0) Then
 
                     'Add strsearchItem in the list of sequenced aliases.
+                    Dim SequencedCount As Int32 = SequencedAliases.Count
                     SequencedAliases.Add(strSearchItem)
 
                     'Since we found a join between alias1 and strSearchItem,
@@ -315,6 +317,7 @@ Public Class JoinObjects
                             Exit For
                         End If
                     End If
+                    SequencedAliases.RemoveRange(SequencedCount, SequencedAliases.Count - SequencedCount)
 
                 End If
             End If
