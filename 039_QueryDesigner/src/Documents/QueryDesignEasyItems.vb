@@ -55,12 +55,12 @@ Namespace Documents
                 Me.m_FieldTag = ""
             End Try
             Try
-                Me.m_FieldType = CType(info.GetValue("m_FieldType", GetType(ConditionsEasyObject.SimpleTypes)), ConditionsEasyObject.SimpleTypes)
+                Me.m_FieldType = CType(info.GetInt32("m_FieldType"), ConditionsEasyObject.SimpleTypes)
             Catch ex As Exception
                 Me.m_FieldType = ConditionsEasyObject.SimpleTypes.StringValue
             End Try
             Try
-                Me.m_ConditionType = CType(info.GetValue("m_ConditionType", GetType(ConditionsEasyObject.EasyConditionTypes)), ConditionsEasyObject.EasyConditionTypes)
+                Me.m_ConditionType = CType(info.GetInt32("m_ConditionType"), ConditionsEasyObject.EasyConditionTypes)
             Catch ex As Exception
                 Me.m_ConditionType = ConditionsEasyObject.EasyConditionTypes.INLIST
             End Try
