@@ -198,6 +198,9 @@ Public Class WorldsQueriesDatasetsTests
                                        " WHERE ({0}.region = 'North') GROUP BY {0}.name,{1}.qty", c, o, name), sql)
             Dim rows As DataTable = S.Proxy().RunQueryViaWorld(world.Id, sql, 60, "c").Tables(0)
             Assert.Equal({"Acme:2", "Acme:5", "Cog:1"}, From r As DataRow In rows.Rows Select v = r(0) & ":" & r(1) Order By v)
+            ' The query builder's Oracle join syntax keeps the profile's condition too.
+            rows = S.Proxy().RunQueryViaWorld(world.Id, mgr.Document.BuildSQL(mgr.WorldDocument, True, False, "Oracle"), 60, "c").Tables(0)
+            Assert.Equal({"Acme:2", "Acme:5", "Cog:1"}, From r As DataRow In rows.Rows Select v = r(0) & ":" & r(1) Order By v)
         Finally
             OnPostgreSQL(String.Format("DROP TABLE {0}O; DROP TABLE {0}C", name))
         End Try

@@ -160,6 +160,12 @@ Public Class QueryDocument
             m_LastKnownSourceName = "Unknown"
         End Try
 
+        Try
+            m_SourceType = info.GetValue("m_SourceType", GetType(SourceTypes))
+        Catch ex As Exception
+            m_SourceType = SourceTypes.WORLD
+        End Try
+
 
         Try
             m_AliasFieldsList = info.GetValue("m_AliasFieldsList", GetType(ArrayList))
@@ -260,6 +266,7 @@ Public Class QueryDocument
         info.AddValue("m_SourceId", m_SourceId)
         info.AddValue("m_SourcePath", m_SourcePath)
         info.AddValue("m_LastKnownSourceName", m_LastKnownSourceName)
+        info.AddValue("m_SourceType", m_SourceType)
         info.AddValue("m_AliasFieldsList", m_AliasFieldsList)
         info.AddValue("m_RuntimeConnectionObj", m_RuntimeConnectionObj)
         info.AddValue("m_RuntimeSQL", m_RuntimeSQL)
@@ -728,7 +735,6 @@ Public Class QueryDocument
                                             bufSec = bufSec & buf & tblName.Trim & "." & Globals.FormatField(colName) & " " & [Operator] & " " & Value1 & " AND " & Value2
 
                                     End Select
-                                End If
                                 'Create a related condition node for the security "condition" that needs to be created below
                                 aConditionNode = New ConditionNode
                                 aConditionNode.FieldName = tblName & "." & colName
@@ -737,6 +743,7 @@ Public Class QueryDocument
                                 aConditionNode.Value2 = Value2
                                 aConditionNode.NodeTag = "0" & BrasaZa.Globals.MyTagDelimiter(0) & m_Id.ToString & BrasaZa.Globals.MyTagDelimiter(0) & tblName
                                 securityConditionNodes.Add(aConditionNode)
+                                End If
                             Next
                             If bufSec Is Nothing Then bufSec = ""
                             If bufSec.Trim <> "" Then
@@ -1229,7 +1236,7 @@ Public Class QueryDocument
             selectSQL = selectSQL & curCriteria & " " & JoinString
             selectSQL = selectSQL & "FROM " & JoinString & fromSQL & " " & JoinString
             'Now add in the join conditions
-            If whereSQL.Trim <> "" Or uConditionSQL.Trim <> "" Or criteria.Trim <> "" Or conditionSQL.Trim <> "" Then
+            If whereSQL.Trim <> "" Or uConditionSQL.Trim <> "" Or criteria.Trim <> "" Or conditionSQL.Trim <> "" Or Profilecriteria.Trim <> "" Then
                 selectSQL = selectSQL & "WHERE " & JoinString
             End If
             If whereSQL Is Nothing Then whereSQL = ""
@@ -1254,6 +1261,13 @@ Public Class QueryDocument
                 End If
                 selectSQL = selectSQL & conditionSQL
             End If
+            If Profilecriteria Is Nothing Then Profilecriteria = ""
+            If Profilecriteria.Trim <> "" Then
+                If whereSQL.Trim <> "" Or uConditionSQL.Trim <> "" Or criteria.Trim <> "" Or conditionSQL.Trim <> "" Then
+                    selectSQL = selectSQL & JoinString & " AND " & JoinString
+                End If
+                selectSQL = selectSQL & Profilecriteria
+            End If
 
             If groupbystr Is Nothing Then groupbystr = ""
             If groupbystr.Trim <> "" Then
@@ -1264,6 +1278,24 @@ Public Class QueryDocument
                     selectSQL = selectSQL & " GROUP BY "
                 End If
                 selectSQL = selectSQL & groupbystr
+            End If
+
+            'Now add the having statement
+            If sConditionSQL.Trim <> "" Or sHConditionSQL.Trim <> "" Or hConditionSQL.Trim <> "" Or hProfileConditionSQL <> "" Then
+                selectSQL = selectSQL & JoinString & " HAVING " & JoinString
+            End If
+            If sConditionSQL.Trim <> "" Then selectSQL = selectSQL & sConditionSQL
+            If sHConditionSQL.Trim <> "" Then
+                If sConditionSQL.Trim <> "" Then selectSQL = selectSQL & JoinString & " AND " & JoinString
+                selectSQL = selectSQL & sHConditionSQL
+            End If
+            If hConditionSQL.Trim <> "" Then
+                If sConditionSQL.Trim <> "" Or sHConditionSQL.Trim <> "" Then selectSQL = selectSQL & JoinString & " AND " & JoinString
+                selectSQL = selectSQL & hConditionSQL
+            End If
+            If hProfileConditionSQL.Trim <> "" Then
+                If sConditionSQL.Trim <> "" Or sHConditionSQL.Trim <> "" Or hConditionSQL <> "" Then selectSQL = selectSQL & JoinString & " AND " & JoinString
+                selectSQL = selectSQL & hProfileConditionSQL
             End If
 
             If sortSQL Is Nothing Then sortSQL = ""
