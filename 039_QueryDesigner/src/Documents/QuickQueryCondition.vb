@@ -256,6 +256,8 @@ Public Class QuickQueryConditions
         Next
         If i <> -1 Then
             o = CType(InnerList(i), QuickQueryCondition)
+        Else
+            o = Nothing
         End If
         Return o
     End Function
