@@ -174,7 +174,7 @@ Namespace Documents
         Function ItemData(ByVal FieldName As String) As SortCondition
             ' The loop does not stop at the first match, so when field names repeat the last match
             ' is returned. VB String = treats Nothing and an empty string as equal.
-            Dim tIdx As Integer
+            Dim tIdx As Integer = -1
             Dim obj As SortCondition = Nothing
             For Each obj In Me.InnerList
                 Dim ltGrid As SortCondition = CType(obj, SortCondition)
@@ -182,6 +182,7 @@ Namespace Documents
                     tIdx = InnerList.IndexOf(obj)
                 End If
             Next
+            If tIdx = -1 Then Return Nothing
             obj = CType(Me.InnerList(tIdx), SortCondition)
             Return obj
         End Function
@@ -226,13 +227,14 @@ Namespace Documents
         ''' removed, and only that one even when several match.
         ''' </summary>
         Sub Remove(ByVal FieldName As String)
-            Dim tIdx As Integer
+            Dim tIdx As Integer = -1
             Dim ltGrid As SortCondition
             For Each ltGrid In Me.InnerList
                 If ltGrid.FieldName = FieldName Then
                     tIdx = InnerList.IndexOf(ltGrid)
                 End If
             Next
+            If tIdx = -1 Then Exit Sub
             Dim obj As SortCondition
             obj = CType(Me.InnerList(tIdx), SortCondition)
             If Not obj Is Nothing Then
@@ -453,7 +455,7 @@ Namespace Documents
         ''' <returns>A sortObject object</returns>
         ''' <remarks></remarks>
         Function ItemData(ByVal NodeTag As String) As SortObject
-            Dim tIdx As Integer
+            Dim tIdx As Integer = -1
             Dim obj As SortObject = Nothing
             For Each obj In Me.InnerList
                 Dim ltGrid As SortObject = CType(obj, SortObject)
@@ -464,6 +466,7 @@ Namespace Documents
                     tIdx = InnerList.IndexOf(obj)
                 End If
             Next
+            If tIdx = -1 Then Return Nothing
             obj = CType(Me.InnerList(tIdx), SortObject)
             Return obj
         End Function
@@ -500,7 +503,7 @@ Namespace Documents
             Me.InnerList.Remove(so)
         End Sub
         Sub Remove(ByVal NodeTag As String)
-            Dim tIdx As Integer
+            Dim tIdx As Integer = -1
             Dim ltGrid As SortObject
             For Each ltGrid In Me.InnerList
                 ' The match works as in ItemData(NodeTag): a late-bound comparison, and the last
@@ -509,6 +512,7 @@ Namespace Documents
                     tIdx = InnerList.IndexOf(ltGrid)
                 End If
             Next
+            If tIdx = -1 Then Exit Sub
             Dim obj As SortObject
             obj = CType(Me.InnerList(tIdx), SortObject)
             If Not obj Is Nothing Then
