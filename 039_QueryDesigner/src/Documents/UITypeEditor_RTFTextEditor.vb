@@ -16,7 +16,7 @@ Public Class UITypeEditor_RTFTextEditor
         temp = ""
         temp = CType(value, String)
         ' A value containing "{" is loaded as RTF. Anything else is loaded as plain text.
-        If temp.Contains("{") Then
+        If temp IsNot Nothing AndAlso temp.Contains("{") Then
             ted.RTFValue = CType(value, String)
 
         Else
@@ -28,6 +28,7 @@ Public Class UITypeEditor_RTFTextEditor
         If ted.Status = True Then
             s = ted.RTFValue
         End If
+        ted.Dispose()
 
         Return s
     End Function
