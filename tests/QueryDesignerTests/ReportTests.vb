@@ -164,6 +164,14 @@ Public Class ReportTests
         End Try
     End Sub
 
+    ''' <summary>A workbook whose name has an accented letter opens again from the text it is saved as.</summary>
+    <Fact>
+    Public Sub Workbook_WithAnAccentedNameOpensAgain()
+        Dim name As String = "Caf" & ChrW(233)
+        Dim xml As String = New ValtaTecOlapReportManager With {.ReportDocument = New BlueSkyOlapReport With {.ReportName = name}}.SerializeToText()
+        Assert.Equal(name, New ValtaTecOlapReportManager().DeserializeFromText(xml).ReportName)
+    End Sub
+
     ''' <summary>A workbook package needs a run's cache ("No cached data found" before the first run); made after the
     ''' run with a password and without file export, it opens again only with that password, shows the run's rows and
     ''' offers no export.</summary>

@@ -127,13 +127,13 @@ Namespace Documents
                     myEncoding = System.Text.Encoding.GetEncoding(m_Encoding)
                 End If
 
-                ' The string is turned into bytes with the resolved encoding before the serializer
-                ' reads them.
                 myMemoryStream = New MemoryStream(myEncoding.GetBytes(XMLText))
 
 
                 mySerializer = New XmlSerializer(GetType(ValtaTecOlapReport))
-                m_Document = mySerializer.Deserialize(myMemoryStream)
+                ' The serializer reads the string directly as characters, so the text is not
+                ' decoded a second time.
+                m_Document = mySerializer.Deserialize(New StringReader(XMLText))
                 If Not m_Document Is Nothing Then
                     ' Counterpart of SyncronizeSerializedMembers in SerializeToText.
                     ' ReadReportDocumentFile does not make this call, so FileImport makes it
@@ -376,7 +376,7 @@ Namespace Documents
                     ' If no document is loaded this line raises, and the function returns False
                     ' after showing the error.
                     m_Document.DatasetObject.SyncronizeSerializedMembers()
-                    WriteReportDocumentFile()
+                    If WriteReportDocumentFile() = False Then bReturn = False
                 End If
             Catch f As Exception
                 bReturn = False
@@ -460,10 +460,10 @@ Namespace Documents
                     fd.CheckFileExists = False
                     fd.OverwritePrompt = True
                     'Show the file dialog
-                    If fd.ShowDialog() <> DialogResult.OK Then Exit Try
+                    If fd.ShowDialog() <> DialogResult.OK Then Return False
 
-                    ' Reached only when the save dialog returned OK. On cancel, the Exit Try above
-                    ' leaves the function with bRetVal still True.
+                    ' Reached only when the save dialog returned OK. On cancel, the line above
+                    ' leaves the function returning False.
                     sDSSFileName = fd.FileName
                     If sDSSFileName Is Nothing Then sDSSFileName = ""
                     If sDSSFileName.Trim = "" Then
