@@ -200,7 +200,7 @@ Partial Class WorldDesigner
         Me.WorldTree.AppendNode(New Object() {"Folders"}, -1, 0, 0, 0)
         Me.WorldTree.AppendNode(New Object() {"Common Conditions"}, -1, 0, 0, 7)
         Me.WorldTree.AppendNode(New Object() {"Hierarchies"}, -1, 0, 0, 3)
-        Me.WorldTree.AppendNode(New Object() {"Roles"}, -1, 0, 0, 6)
+        Me.WorldTree.AppendNode(New Object() {"Roles"}, -1, 0, 0, 5)
         Me.WorldTree.EndUnboundLoad()
         Me.WorldTree.OptionsBehavior.DragNodes = True
         Me.WorldTree.OptionsBehavior.Editable = False
