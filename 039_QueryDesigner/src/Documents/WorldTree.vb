@@ -290,11 +290,12 @@ Namespace Documents
         ''' As in ItemData(String), the last node with a matching tag is the one removed.
         ''' </summary>
         Public Sub Remove(ByVal Index As String)
-            Dim i As Integer
+            Dim i As Integer = -1
             Dim node As WorldTreeNode
             For Each node In InnerList
                 If node.NodeTag = Index Then i = InnerList.IndexOf(node)
             Next
+            If i < 0 Then Exit Sub
             node = DirectCast(InnerList.Item(i), WorldTreeNode)
             If Not node Is Nothing Then
                 InnerList.Remove(node)
