@@ -392,6 +392,7 @@ Namespace Documents
                 If Label2RightSpot < Label1LeftSpot Then Quadrant = 2
                 If Label2RightSpot >= Label1LeftSpot Then Quadrant = 4
             End If
+            GPath.Dispose()
 
         Else
 
@@ -499,8 +500,8 @@ Namespace Documents
     ''' <summary>
     ''' Draws the shaded line, the join icon at its midpoint, the one/many end markers and the grab
     ''' handles, then rebuilds HotSpot. x1 to y2 are copies, so the quadrant-1 shift of y2 never
-    ''' reaches m_Y2. DrawArrow always passes m_Pen, so colour changes made to pPen here stay on the
-    ''' line after the call.
+    ''' reaches m_Y2. DrawArrow always passes m_Pen, whose colour is put back before the call
+    ''' returns.
     ''' </summary>
     Private Sub DrawArrow45(ByVal pic As Graphics, ByVal pPen As Pen, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer, ByVal length As Integer, ByVal DrawArrow As Boolean, ByVal DrawGrabHandles As Boolean, ByVal Quadrant As Integer, ByVal Strategy As Strategies)
         Dim RowPadding As Integer = 10
@@ -512,6 +513,7 @@ Namespace Documents
         Dim Points(4) As Point
         Dim ArrowPoints(2) As Point
         Dim SaveGrabHandleColor As Color
+        Dim SaveLineColor As Color
         Dim JoinColor As Color
         Dim JoinColors() As Color
         Dim JoinTextFont As Font
@@ -536,9 +538,9 @@ Namespace Documents
 
         pic.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
 
-        ' The pen turns black before the grab-handle colour is saved. The restore at the end
-        ' therefore also leaves black, and SyncronizeSerializedMembers then saves black for a
-        ' union line.
+        ' The pen turns black before the grab-handle colour is saved. The colour held before
+        ' this point is put back at the end of the draw.
+        SaveLineColor = pPen.Color
         If m_JoinType = cLine.JoinTypes.Union Then
             pPen.Color = Color.Black
         End If
@@ -837,6 +839,8 @@ Namespace Documents
 
             End If
 
+            If JoinGrHrSrcBrush IsNot Nothing Then JoinGrHrSrcBrush.Dispose()
+            JoinGrHrSrcBrush = Nothing
 
             If m_JoinToTableLevel.ToUpper = "MANY" Then
                 If Quadrant = 3 Then
@@ -999,8 +1003,18 @@ Namespace Documents
                     pic.DrawRectangle(GrabHandle, x2 - 2, y2 - 4, 8, 8) 'draw rectangle of points to join icon and join to.
                     pic.FillRectangle(Brushes.White, x2 - 1, y2 - 3, 7, 7) 'fill rectangles with white paint brush.
             End Select
+            GrabHandle.Dispose()
 
         End If
+        pPen.Color = SaveLineColor
+
+        If JoinGrHrSrcBrush IsNot Nothing Then JoinGrHrSrcBrush.Dispose()
+        NormLineColor.Dispose()
+        TopLineColor.Dispose()
+        UnderLineColor.Dispose()
+        FillBrush.Dispose()
+        JoinTextFont.Dispose()
+        JoinTextFontFamily.Dispose()
 
     End Sub
     ''' <summary>
@@ -1098,9 +1112,10 @@ Namespace Documents
 
             SrcBrush = New Drawing2D.LinearGradientBrush(rectJ, FillColor, Color.White, Drawing2D.LinearGradientMode.Vertical)
             'Draw the frame of the left half.
-            pic.DrawPolygon(New Pen(Color.DarkGray), ArrowPoints)
+            pic.DrawPolygon(Pens.DarkGray, ArrowPoints)
             'Fill the left half with the red fill.
             pic.FillPolygon(SrcBrush, ArrowPoints)
+            SrcBrush.Dispose()
         End If
         If LeftRightNoneArticle = "RIGHT" Or JoinType = JoinTypes.CrossJoin Then
             'Draw the right half of the join icon.
@@ -1117,9 +1132,10 @@ Namespace Documents
 
             SrcBrush = New Drawing2D.LinearGradientBrush(rectJ, FillColor, Color.White, Drawing2D.LinearGradientMode.Vertical)
             'Draw the frame of the right half.
-            pic.DrawPolygon(New Pen(Color.DarkGray), ArrowPoints)
+            pic.DrawPolygon(Pens.DarkGray, ArrowPoints)
             'Fill the right half with the red fill.
             pic.FillPolygon(SrcBrush, ArrowPoints)
+            SrcBrush.Dispose()
         End If
 
         'Draw the center join shape.
@@ -1139,6 +1155,7 @@ Namespace Documents
         pic.DrawPolygon(linePen, ArrowPoints)
         'Fill the join frame with the red fill.
         pic.FillPolygon(SrcBrush, ArrowPoints)
+        SrcBrush.Dispose()
         ' The white stroke along the upper-left edge gives the diamond a highlight.
         pic.DrawLine(Pens.White, x1t, y1t, x3t, y3t)
 
@@ -1165,6 +1182,10 @@ Namespace Documents
                     pic.DrawString("U", JoinTextFont, SolidWhiteBrush, x3t + 6, y3t - 5)
             End Select
         End If
+        linePen.Dispose()
+        SolidWhiteBrush.Dispose()
+        JoinTextFont.Dispose()
+        JoinTextFontFamily.Dispose()
     End Sub
 
     Public Function InHotSpot(ByVal x As Integer, ByVal y As Integer) As Boolean
