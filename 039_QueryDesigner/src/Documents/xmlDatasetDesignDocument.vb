@@ -53,29 +53,31 @@ Public Class DatasetQueryCollection
     End Property
 
     Public Function ItemData(ByVal Index As String) As DatasetQuery
-        Dim index1 As Integer
+        Dim index1 As Integer = -1
         Dim st As DatasetQuery
-        ' The loop does not stop at a match, so the last query with this tag wins. With no match
-        ' index1 stays 0 and the first query comes back; on an empty list the lookup throws.
+        ' The loop does not stop at a match, so the last query with this tag wins. With no match,
+        ' including an empty list, Nothing comes back.
         For Each st In InnerList
             If st.Tag = Index Then
                 index1 = InnerList.IndexOf(st)
             End If
         Next
+        If index1 < 0 Then Return Nothing
         st = CType(InnerList(index1), DatasetQuery)
         Return st
     End Function
 
     Public Function ItemByAlias(ByVal AliasName As String) As DatasetQuery
-        Dim index1 As Integer
+        Dim index1 As Integer = -1
         Dim st As DatasetQuery
-        ' Same rule as ItemData: the last alias match wins, no match gives the first query, and an
-        ' empty list throws.
+        ' Same rule as ItemData: the last alias match wins, and no match or an empty list gives
+        ' Nothing.
         For Each st In InnerList
             If st.Alias = AliasName Then
                 index1 = InnerList.IndexOf(st)
             End If
         Next
+        If index1 < 0 Then Return Nothing
         st = CType(InnerList(index1), DatasetQuery)
         Return st
     End Function
@@ -222,7 +224,7 @@ End Class
         End Try
 
         Try
-            m_SmallLargeIconFlag = CType(info.GetValue("m_SmallLargeIconFlag", GetType(DatasetDocument.IconSize)), DatasetDocument.IconSize)
+            m_SmallLargeIconFlag = CType(CType(info.GetValue("m_SmallLargeIconFlag", GetType(Integer)), Integer), DatasetDocument.IconSize)
         Catch ex As Exception
             m_SmallLargeIconFlag = DatasetDocument.IconSize.LargeIcons
         End Try
@@ -246,7 +248,7 @@ End Class
         End Try
 
         Try
-            m_ValtaTecOfficeQueryType = CType(info.GetValue("m_ValtaTecOfficeQueryType", GetType(DatasetDocument.ValtaTecOfficeQueryTypes)), DatasetDocument.ValtaTecOfficeQueryTypes)
+            m_ValtaTecOfficeQueryType = CType(CType(info.GetValue("m_ValtaTecOfficeQueryType", GetType(Integer)), Integer), DatasetDocument.ValtaTecOfficeQueryTypes)
         Catch ex As Exception
             m_ValtaTecOfficeQueryType = DatasetDocument.ValtaTecOfficeQueryTypes.NotApplicable
         End Try
