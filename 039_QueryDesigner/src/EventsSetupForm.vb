@@ -81,6 +81,7 @@ Public Class EventsSetupForm
         Catch ex As Exception
             HideMessagePanel()
             NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+            bReturn = False
         Finally
             ' Runs on every path, including Exit Try and exceptions, so the panel is hidden and
             ' the generator is always cleaned up.
