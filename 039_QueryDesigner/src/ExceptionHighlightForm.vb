@@ -199,13 +199,14 @@ Public Class ExceptionHighlightForm
 		Else
 			GradBrush = New LinearGradientBrush(SampleRect, BackgroundColor1.Color, BackgroundColor2.Color, Gmode)
 		End If
-		GradBrush = New LinearGradientBrush(SampleRect, BackgroundColor1.Color, BackgroundColor2.Color, Gmode)
 		g.FillRectangle(GradBrush, SampleRect)
+		GradBrush.Dispose()
 		' The border editor is hidden but still loaded from the rule, so the preview shows the
 		' stored border colour.
 		ControlPaint.DrawBorder(g, SampleRect, BorderColor.Color, 1, ButtonBorderStyle.Solid, BorderColor.Color, 1, ButtonBorderStyle.Solid, BorderColor.Color, 1, ButtonBorderStyle.Solid, BorderColor.Color, 1, ButtonBorderStyle.Solid)
 		ForeBrush = New SolidBrush(ForegroundColor.Color)
 		g.DrawString("7570.38", lblAnd.Font, ForeBrush, 3, 3)
+		ForeBrush.Dispose()
 
 	End Sub
 
