@@ -184,8 +184,8 @@ Public Class ExportGridDataWizard
                     Case Else
                         newExtension = ""
                 End Select
-                If newExtension <> "" Then
-                    txtFilename.Text = txtFilename.Text.Replace(UnWantedExtension, newExtension)
+                If newExtension <> "" AndAlso UnWantedExtension <> "" Then
+                    txtFilename.Text = Path.ChangeExtension(txtFilename.Text, newExtension)
                 End If
             End If
         End If
@@ -208,17 +208,17 @@ Public Class ExportGridDataWizard
             lblOther.Visible = False
             txtOther.Visible = False
 
-            extPos = InStr(txtFilename.Text, ".")
+            extPos = txtFilename.Text.IndexOf(".", txtFilename.Text.LastIndexOfAny(New Char() {Path.DirectorySeparatorChar, Path.AltDirectorySeparatorChar}) + 1) + 1
             If extPos > 0 Then
-                ' InStr is 1-based, so extPos - 1 is the 0-based index of the first dot, and
-                ' everything after that dot counts as the extension. For example, "report.v2.txt"
+                ' extPos is 1-based, so extPos - 1 is the 0-based index of the first dot in the file
+                ' name, and everything after that dot counts as the extension. For example, "report.v2.txt"
                 ' gives ".v2.txt" and becomes "report.csv" when Comma (CSV) is chosen.
                 UnWantedExtension = txtFilename.Text.Substring(extPos - 1, txtFilename.Text.Length - (extPos - 1))
                 newExtension = ".txt"
                 If cboDelimiters.Text = "Comma (CSV)" Then newExtension = ".csv"
 
                 If newExtension <> "" Then
-                    txtFilename.Text = txtFilename.Text.Replace(UnWantedExtension, newExtension)
+                    txtFilename.Text = txtFilename.Text.Substring(0, extPos - 1) & newExtension
                 End If
             End If
         End If
@@ -288,6 +288,7 @@ Public Class ExportGridDataWizard
                                     ' to the whole name, so "Sales.csv" is written as
                                     ' "Sales.csv.XLSX" and the box shows that name afterwards.
                                     txtFilename.Text &= ".XLSX"
+                                    If Not ConfirmOverwrite(txtFilename.Text) Then Exit Sub
                                     If (chkUseNativeFormat.Checked) Then
                                         xlsxExportOptions = New XlsxExportOptions(TextExportMode.Value, True)
                                     Else
@@ -317,8 +318,6 @@ Public Class ExportGridDataWizard
                                 End If
                             End If
 
-                            OpenExportedFile(txtFilename.Text)
-
                         Case 2  'PDF
                             If Not (txtFilename.Text.ToUpper.EndsWith(".PDF")) Then
                                 ' The name is non-empty after the check at the start of the
@@ -328,6 +327,7 @@ Public Class ExportGridDataWizard
                                     txtFilename.Text = txtFilename.Text.Substring(0, txtFilename.Text.Length - 1)
                                 End If
                                 txtFilename.Text &= ".pdf"
+                                If Not ConfirmOverwrite(txtFilename.Text) Then Exit Sub
                             End If
 
                             gCtl.ExportToPdf(txtFilename.Text)
@@ -346,6 +346,7 @@ Public Class ExportGridDataWizard
                                     txtFilename.Text = txtFilename.Text.Substring(0, txtFilename.Text.Length - 1)
                                 End If
                                 txtFilename.Text &= ".xml"
+                                If Not ConfirmOverwrite(txtFilename.Text) Then Exit Sub
                             End If
 
                             ' The data source must be a DataTable; any other type makes CType
@@ -412,6 +413,7 @@ Public Class ExportGridDataWizard
 
                                 Case Else
                                     txtFilename.Text &= ".XLSX"
+                                    If Not ConfirmOverwrite(txtFilename.Text) Then Exit Sub
                                     If (chkUseNativeFormat.Checked) Then
                                         xlsxExportOptions = New XlsxExportOptions(TextExportMode.Value, True)
                                     Else
@@ -450,6 +452,7 @@ Public Class ExportGridDataWizard
                                     txtFilename.Text = txtFilename.Text.Substring(0, txtFilename.Text.Length - 1)
                                 End If
                                 txtFilename.Text &= ".pdf"
+                                If Not ConfirmOverwrite(txtFilename.Text) Then Exit Sub
                             End If
                             pCtl.ExportToPdf(txtFilename.Text)
                             OpenExportedFile(txtFilename.Text)
@@ -464,6 +467,7 @@ Public Class ExportGridDataWizard
                                     txtFilename.Text = txtFilename.Text.Substring(0, txtFilename.Text.Length - 1)
                                 End If
                                 txtFilename.Text &= ".xml"
+                                If Not ConfirmOverwrite(txtFilename.Text) Then Exit Sub
                             End If
 
                             tmpTbl = CType(pCtl.DataSource, DataTable)
@@ -493,8 +497,8 @@ Public Class ExportGridDataWizard
     ''' <summary>
     ''' Writes a header line of column names joined by sepChar, then one line per row. DBNull writes
     ''' an empty field, so every line keeps the same column count. Strings are wrapped in double
-    ''' quotes, dates use the date format box and other values use ToString. Errors are shown here
-    ''' and not rethrown, so the caller carries on.
+    ''' quotes, dates use the date format box and other values use ToString. Errors are rethrown
+    ''' to the caller, which shows them.
     ''' </summary>
     Private Sub DataTable2Text(ByVal table As DataTable, ByVal filename As String, ByVal sepChar As String)
         Dim fs As FileStream = Nothing
@@ -555,7 +559,7 @@ Public Class ExportGridDataWizard
                         ' The type is compared by its full name, so only System.String and
                         ' System.DateTime values take the quoting and date branches.
                         If (row(col.ColumnName).GetType.ToString.ToUpper = "SYSTEM.STRING") Then
-                            sb.Append(sLine).Append((Chr(34) & row(col.ColumnName).ToString & Chr(34)))
+                            sb.Append(sLine).Append((Chr(34) & row(col.ColumnName).ToString.Replace(Chr(34), Chr(34) & Chr(34)) & Chr(34)))
                         ElseIf (row(col.ColumnName).GetType.ToString.ToUpper = "SYSTEM.DATETIME") Then
                             ' An empty format falls back to MM/dd/yyyy and is written back into
                             ' the box, so the remaining rows and the user see the same format.
@@ -574,7 +578,7 @@ Public Class ExportGridDataWizard
 
 
         Catch exSwf As Exception
-            NorteVo.Globals.bsMessageBox(exSwf.Message, NorteVo.bsMsgBox.Buttons.bsOKOnly, NorteVo.bsMsgBox.MsgBoxStyle.bsNone, "Error")
+            Throw
         Finally
             ' Each close step has its own Try so a failure in one does not stop the other or
             ' replace an earlier error.
@@ -656,6 +660,11 @@ Public Class ExportGridDataWizard
                 End If
         End Select
         Return crt
+    End Function
+
+    Private Function ConfirmOverwrite(ByVal name As String) As Boolean
+        If Not System.IO.File.Exists(name) Then Return True
+        Return NorteVo.Globals.bsMessageBox("The specified file already exists.  Overwrite?", NorteVo.bsMsgBox.Buttons.bsYesNo, NorteVo.bsMsgBox.MsgBoxStyle.bsExclamation, "Overwrite?") <> NorteVo.bsMsgBox.ReturnValues.bsNo
     End Function
 #End Region
 

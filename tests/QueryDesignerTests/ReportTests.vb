@@ -172,6 +172,41 @@ Public Class ReportTests
         Assert.Equal(name, New ValtaTecOlapReportManager().DeserializeFromText(xml).ReportName)
     End Sub
 
+    ''' <summary>The export wizard as a report opens it (Text first), on a grid of one value, the file name typed.</summary>
+    Private Shared Function ExportWizard(ByVal value As String, ByVal file As String) As QueryDesigner.ExportGridDataWizard
+        Dim dt As New DataTable
+        dt.Columns.Add("ITEM", GetType(String))
+        dt.Rows.Add(value)
+        Dim w As New QueryDesigner.ExportGridDataWizard With {.Grid = New DevExpress.XtraGrid.GridControl With {.DataSource = dt}, .StartingTypeIndex = 1, .AskToOpenExportedFile = False}
+        w.Show()
+        Field(Of TextBox)(w, "txtFilename").Text = file
+        Return w
+    End Function
+
+    ''' <summary>A text export writes a quote inside a value doubled, so the quoted field reads back whole.</summary>
+    <Fact>
+    Public Sub ExportToText_DoublesAQuoteInsideAValue()
+        Dim txt As String = Path.Combine(S.Folder, "items" & Guid.NewGuid.ToString("N") & ".txt")
+        Using w = ExportWizard("5"" pipe", txt)
+            Field(Of DevExpress.XtraEditors.SimpleButton)(w, "btnOK").PerformClick()
+        End Using
+        Assert.Equal({"ITEM", """5"""" pipe"""}, File.ReadAllLines(txt))
+    End Sub
+
+    ''' <summary>In a folder whose name has a dot, another type leaves a name without extension as it is, and a
+    ''' delimiter changes only the file's own extension.</summary>
+    <Fact>
+    Public Sub ExportWizard_KeepsAFolderWithADot()
+        Dim folder As String = Path.Combine(S.Folder, "john.doe")
+        Using w = ExportWizard("x", Path.Combine(folder, "items"))
+            Field(Of DevExpress.XtraEditors.ImageListBoxControl)(w, "ExportTypeList").SelectedIndex = 2
+            Assert.Equal(Path.Combine(folder, "items"), w.FileName)
+            Field(Of TextBox)(w, "txtFilename").Text = Path.Combine(folder, "items.txt")
+            Field(Of DevExpress.XtraEditors.ComboBoxEdit)(w, "cboDelimiters").Text = "Comma (CSV)"
+            Assert.Equal(Path.Combine(folder, "items.csv"), w.FileName)
+        End Using
+    End Sub
+
     ''' <summary>A workbook package needs a run's cache ("No cached data found" before the first run); made after the
     ''' run with a password and without file export, it opens again only with that password, shows the run's rows and
     ''' offers no export.</summary>
