@@ -146,7 +146,7 @@ Public Class FlashReport
                 End If
             Next
 
-            If Tabs.TabPages.Count >= PreviousTabIndex Then Tabs.SelectedTabPageIndex = PreviousTabIndex
+            If Tabs.TabPages.Count > PreviousTabIndex Then Tabs.SelectedTabPageIndex = PreviousTabIndex
 
             ' Changing the selection also raises SelectedPageChanged, which loads the grid on its
             ' own.
@@ -269,7 +269,7 @@ Public Class FlashReport
             View.Columns("FROM_VALUE_LABEL").OptionsColumn.AllowEdit = False
             View.Columns("FROM_VALUE_LABEL").Caption = "."
             View.Columns("FROM_VALUE_LABEL").Width = 100
-            View.Columns("FROM_VALUE_LABEL").AppearanceCell.Font = New Font(View.Columns("FROM_VALUE_LABEL").AppearanceCell.Font, FontStyle.Bold)
+            If Not View.Columns("FROM_VALUE_LABEL").AppearanceCell.Font.Bold Then View.Columns("FROM_VALUE_LABEL").AppearanceCell.Font = New Font(View.Columns("FROM_VALUE_LABEL").AppearanceCell.Font, FontStyle.Bold)
 
             View.Columns("FROM_VALUE").OptionsColumn.AllowEdit = False
             View.Columns("FROM_VALUE").Caption = "."
@@ -278,7 +278,7 @@ Public Class FlashReport
             View.Columns("TO_VALUE_LABEL").OptionsColumn.AllowEdit = False
             View.Columns("TO_VALUE_LABEL").Caption = "."
             View.Columns("TO_VALUE_LABEL").Width = 100
-            View.Columns("TO_VALUE_LABEL").AppearanceCell.Font = New Font(View.Columns("TO_VALUE_LABEL").AppearanceCell.Font, FontStyle.Bold)
+            If Not View.Columns("TO_VALUE_LABEL").AppearanceCell.Font.Bold Then View.Columns("TO_VALUE_LABEL").AppearanceCell.Font = New Font(View.Columns("TO_VALUE_LABEL").AppearanceCell.Font, FontStyle.Bold)
 
             View.Columns("TO_VALUE").OptionsColumn.AllowEdit = False
             View.Columns("TO_VALUE").Caption = "."
