@@ -435,7 +435,13 @@ Public Class ForecastAddItems
                         Next
 
                         'now execute the table
+                        errString = ""
                         execDt = Me.ForecastDBI.RunQuery(ss, 30, errString)
+                        If errString Is Nothing Then errString = ""
+                        If errString.Trim <> "" Then
+                            errorcnt += 1
+                            drw.Item("STATUS") = errString
+                        End If
 
                         UniqueRowCount = 0
                         ' The count is read from the first cell of the first row. A missing table,
@@ -466,6 +472,7 @@ Public Class ForecastAddItems
         Catch ex As Exception
             showerror = False
             bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.OKDefault, "Error")
+            Return errorcnt + 1
         End Try
     End Function
 
