@@ -20,6 +20,7 @@ Public Class ForecastBuilderUI
     Private m_Definition As ForecastDefinition
     Private m_ForecastDbConnectionObject As DBInstance.DatabaseClasses.ConnectionObject
     Private m_Log As String
+    Private m_LogLock As New Object
     Private nl As String = ControlChars.NewLine
 
     Private m_CancelFlag As Boolean
@@ -352,7 +353,7 @@ Public Class ForecastBuilderUI
             ' Log shows the generator's log after a run. If the constructor failed, the status
             ' lines remain.
             If Generator Is Nothing = False Then
-                SyncLock m_Log
+                SyncLock m_LogLock
                     m_Log = Generator.Log
                 End SyncLock
                 Generator.CleanUp()
@@ -441,6 +442,7 @@ Public Class ForecastBuilderUI
                                 Dim dg As New GenericTableDataEditor(m_ForecastDbConnectionObject, m_ForecastDbConnectionObject.DefaultDateFormat, GenericTableDataEditor.SourceTypes.DataTable, m_PricingErrors, "", "", True, "Pricing Errors", "Pricing errors detected in the matching algorithm", arrColumnNames, Nothing, Nothing, arrFormats, DisplayFormatsHash, "", "", False, False, False, True, "")
                                 dg.Text = "Pricing Errors"
                                 dg.ShowDialog()
+                                dg.Dispose()
 
                             End If
 
@@ -460,6 +462,7 @@ Public Class ForecastBuilderUI
                 pgCurrent.EditValue = 0
                 pgTotal.EditValue = 0
                 btnClose.Text = "Close"
+                btnClose.Visible = True
                 Me.UpdateStatus("ERROR: " & e.Error.Message)
 
             End If
@@ -544,7 +547,9 @@ Public Class ForecastBuilderUI
         ' submitted". The title shows the overall percent, e.g. "[60%] - Forecast Generation ".
         If m_CancelFlag = False Then
             lblStatus.Text = msg
-            m_Log = m_Log & msg & nl
+            SyncLock m_LogLock
+                m_Log = m_Log & msg & nl
+            End SyncLock
             Me.Text = "[" & pgTotal.EditValue.ToString & "%] - " & WindowTitle
             Windows.Forms.Application.DoEvents()
         End If
@@ -574,7 +579,7 @@ Public Class ForecastBuilderUI
     End Sub
 
     Private Sub llShowLastLog_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles llShowLastLog.LinkClicked
-        Dim t As TextViewer
+        Dim t As TextViewer = Nothing
 
         Try
 
@@ -588,6 +593,7 @@ Public Class ForecastBuilderUI
         Catch ex As Exception
 
         Finally
+            If t IsNot Nothing Then t.Dispose()
             t = Nothing
 
         End Try
