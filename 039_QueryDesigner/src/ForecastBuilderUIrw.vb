@@ -19,6 +19,7 @@ Public Class ForecastBuilderUIrw
     Private m_RuntimeParameters As BSParametersCollection
     Private m_StartOnLoad As Boolean
     Private m_ReGenerateWHEREClause As String
+    Private ReadOnly m_LogLock As New Object
 
     Event RefreshInterfaceEvent(ByVal Def As ForecastDefinition, ByVal FromForm As Object)
     '-------------------------------------------------------------------------------------------------------
@@ -223,7 +224,7 @@ Public Class ForecastBuilderUIrw
             ' Runs on success, failure and cancel, so the run log always gets an end stamp and is
             ' copied for the log viewer.
             If FoGe Is Nothing = False Then
-                SyncLock m_Log
+                SyncLock m_LogLock
                     FoGe.Log = FoGe.Log & eol & eol & "Ended: " & Now.ToShortDateString & " " & Now.ToShortTimeString & eol
                     m_Log = FoGe.Log
                 End SyncLock
@@ -348,7 +349,9 @@ Public Class ForecastBuilderUIrw
         ' Status is not shown while a cancel is pending, so "Cancel submitted" stays visible.
         If m_CancelFlag Then Return
         lblStatus.Text = msg
-        m_Log = m_Log & msg & nl
+        SyncLock m_LogLock
+            m_Log = m_Log & msg & nl
+        End SyncLock
         ' The title carries the overall percent, e.g. "[40%] - Forecast Generation ".
         Me.Text = "[" & Me.pgTotal.EditValue.ToString & "%] - Forecast Generation "
         Application.DoEvents()
@@ -394,6 +397,7 @@ Public Class ForecastBuilderUIrw
         Catch ex As Exception
 
         Finally
+            If tv IsNot Nothing Then tv.Dispose()
             tv = Nothing
         End Try
     End Sub
