@@ -3,6 +3,7 @@
 ''' FID. A user's full selection for a field is made up of several instances that share FID, USER_ID
 ''' and GROUP_FIELD.
 ''' </summary>
+<Serializable()> _
 Public Class ForecastDataSlices
     Implements System.Runtime.Serialization.ISerializable
 
