@@ -373,6 +373,7 @@ Public Class ForecastDataSlicesCollection
 
         End While
 
+        Return tmp.Count > 0
     End Function
 
     ''' <summary>
@@ -400,6 +401,7 @@ Public Class ForecastDataSlicesCollection
 
         End While
 
+        Return tmp.Count > 0
     End Function
 
 #End Region
