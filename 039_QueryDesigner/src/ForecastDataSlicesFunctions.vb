@@ -647,7 +647,7 @@ Public Class ForecastDataSlicesFunctions
   ''' <summary>
   ''' Replaces the user's slices for FID by deleting the stored rows first and then inserting the
   ''' current ones. UserId is a String here and is converted to Integer where it is passed on.
-  ''' Exceptions are caught and not reported.
+  ''' Exceptions are caught and shown in a message box.
   ''' </summary>
   Public Sub SaveData(ByVal FID As String, ByVal UserId As String)
 
@@ -691,7 +691,7 @@ Public Class ForecastDataSlicesFunctions
       End If
 
     Catch ex As System.Exception
-
+      Call bsMessageBox(ex.Message, , , "Error")
     Finally
       If GTEF IsNot Nothing Then
         GTEF.Cleanup()
@@ -898,6 +898,7 @@ Public Class ForecastDataSlicesFunctions
       appId = ForecastId
 
       m_WS.SetApplicationDocShare(appId, UserId, IsShared, GenCert("SetApplicationDocShare"))
+      Ret = True
 
     Catch ex As Exception
       Call bsMessageBox(ex.Message, , , "Error")
