@@ -961,13 +961,26 @@ Public Class ForecastDefinition
         End Set
     End Property
 
+    <Xml.Serialization.XmlIgnore()> _
     Public Property StickyNoteCounter() As Integer
         Get
             ' Every read advances the counter and returns the new value, so read this once per new
             ' sticky note; a second read, even just to inspect it, skips an id. After Init the
-            ' first read returns 1. GetObjectData saves the field directly, so saving does not
-            ' advance it.
+            ' first read returns 1. GetObjectData and the XML save both store the field directly,
+            ' so saving does not advance it.
             m_StickyNoteCounter += 1
+            Return m_StickyNoteCounter
+        End Get
+        Set(ByVal Value As Integer)
+            m_StickyNoteCounter = Value
+        End Set
+    End Property
+
+    ' Carries the counter in XML under the same element name without advancing it.
+    <Xml.Serialization.XmlElement("StickyNoteCounter"), _
+     System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)> _
+    Public Property StickyNoteCounterValue() As Integer
+        Get
             Return m_StickyNoteCounter
         End Get
         Set(ByVal Value As Integer)
