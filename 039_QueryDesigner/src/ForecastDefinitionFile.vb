@@ -71,7 +71,6 @@ Public Class ForecastDefinitionFile
 
     End Function
     Public Function DeserializeFromText(ByVal XMLText As String) As ForecastDefinition
-        Dim ms As MemoryStream
         Dim xser As XmlSerializer
 
         Try
@@ -86,11 +85,10 @@ Public Class ForecastDefinitionFile
             Else
                 enc = System.Text.Encoding.GetEncoding(m_Encoding)
             End If
-            ms = New MemoryStream(enc.GetBytes(XMLText))
             'Create an XmlSerializer for the ForecastDefinition type.
             xser = New XmlSerializer(GetType(ForecastDefinition))
             'Deserialize the ForecastDefinition from the text.
-            m_Document = CType(xser.Deserialize(ms), ForecastDefinition)
+            m_Document = CType(xser.Deserialize(New StringReader(XMLText)), ForecastDefinition)
             ' A loaded document starts as not dirty.
             If Not (m_Document Is Nothing) Then
                 m_Document.InitializeSerializedMembers()

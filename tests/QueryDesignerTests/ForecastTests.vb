@@ -390,6 +390,14 @@ Public Class ForecastTests
         Assert.Empty(m_Shown)
     End Sub
 
+    ''' <summary>A saved forecast whose last customer has an accented name opens again with that name.</summary>
+    <Fact>
+    Public Sub AnAccentedCustomerNameIsKeptWhenTheForecastIsOpenedAgain()
+        Dim def As New ForecastDefinition With {.LastCustomerSelected = "Caf" & ChrW(233) & " Rouge"}
+        Dim saved As ForecastDefinition = New ForecastDefinitionFile().DeserializeFromText(New ForecastDefinitionFile(def).SerializeToText())
+        Assert.Equal("Caf" & ChrW(233) & " Rouge", saved.LastCustomerSelected)
+    End Sub
+
     ''' <summary>Add Items: an item entered in ForecastAddItems goes into the forecast with a row for each of its date
     ''' buckets; an item the forecast already holds is refused, and nothing is added until it is taken out.</summary>
     <Fact>
