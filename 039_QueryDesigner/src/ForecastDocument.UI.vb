@@ -75,6 +75,8 @@ Partial Public Class ForecastDocumentUI
                         ChartHier = ""
                         tDate = Nothing
                         dec1 = Nothing
+                        dec2 = Nothing
+                        dec3 = Nothing
                         If Not IsDBNull(row("DATEBUCKET")) Then tDate = CDate(row("DATEBUCKET"))
                         If Not IsDBNull(row("DATATYPE")) Then ChartHier = CStr(row("DATATYPE"))
                         ' Any measure text other than these four leaves the value at zero.
@@ -139,12 +141,6 @@ Partial Public Class ForecastDocumentUI
                 IsFirst = True
                 For Each dE As TrendedChartDataElement In TrendDataElements.Values
                     DoAdd = False
-                    If IsFirst Then
-                        IsFirst = False
-                        ' Seeding gValue with the first date means the first forecast element
-                        ' starts a group instead of closing an empty one.
-                        gValue = dE.DateBucket
-                    End If
                     ' History, optimistic and pessimistic elements pass through as they are. Every
                     ' other type is treated as part of the forecast and folded into one
                     ' ForecastTotal per date.
@@ -152,6 +148,12 @@ Partial Public Class ForecastDocumentUI
                         TrendDataList.Add(dE)
                     Else
                         'GROUP BY THE MONTH, NSI, ONSI, WNSI
+                        If IsFirst Then
+                            IsFirst = False
+                            ' Seeding gValue with the first forecast date means the first forecast
+                            ' element starts a group instead of closing an empty one.
+                            gValue = dE.DateBucket
+                        End If
                         If gValue <> dE.DateBucket Then
                             'THIS RECORD BELONGS IN THE NEXT GROUP - ADD THE PREVIOUS TO THE LIST
                             'AND INSERT A TOTAL RECORD
@@ -172,14 +174,14 @@ Partial Public Class ForecastDocumentUI
                             dec5 += dE.Dollars
                             dec6 += dE.Cost
                         End If
+                        ' gValue takes only forecast elements' dates, so the check above compares
+                        ' against the last forecast element.
+                        gValue = dE.DateBucket
                     End If
-                    ' gValue takes every element's date, including history and goal elements, so
-                    ' the check above compares against the element just before of any type.
-                    gValue = dE.DateBucket
                 Next
-                ' DoAdd is reset for each element, so this checks only whether the last element
-                ' opened a new group.
-                If Not DoAdd Then 'ADD TOTAL FOR LAST GROUP
+                ' The last group is still open after the loop, so its total is added here once any
+                ' forecast element was seen.
+                If Not IsFirst Then 'ADD TOTAL FOR LAST GROUP
                     tDataElement = New TrendedChartDataElement
                     tDataElement.DateBucket = gValue
                     tDataElement.DataType = "ForecastTotal"
