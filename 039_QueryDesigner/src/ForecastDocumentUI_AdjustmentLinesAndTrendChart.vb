@@ -217,8 +217,8 @@ Partial Public Class ForecastDocumentUI
         Dim lourowkeysolo As String = ""
         Dim lourowkeybydate As String = ""
 
-        ' The Catch below is empty, so any error stops the loop quietly and leaves the dates
-        ' after it without rows.
+        ' Any error stops the loop and leaves the dates after it without rows. The Catch
+        ' below reports it through ShowMessages.
         Try
 
             ' This is the group key without a date. The date suffix is added per bucket below.
@@ -245,7 +245,10 @@ Partial Public Class ForecastDocumentUI
             Next
 
         Catch ex As Exception
-
+            If ShowMessages Then
+                bsMessageBox(ex.Message, , bsMsgBox.MsgBoxStyle.OkOnly, "Error")
+                ShowMessages = False
+            End If
         End Try
 
 
@@ -416,7 +419,9 @@ Partial Public Class ForecastDocumentUI
             ' Set the legend visibility
             Me.Chart.Legend.Visible = view.cChartShowLegend
 
-            Me.Chart.Legend.Font = New System.Drawing.Font("Arial", 8, System.Drawing.FontStyle.Regular)
+            If Me.Chart.Legend.Font Is Nothing OrElse Me.Chart.Legend.Font.Name <> "Arial" OrElse Me.Chart.Legend.Font.Size <> 8 OrElse Me.Chart.Legend.Font.Style <> System.Drawing.FontStyle.Regular Then
+                Me.Chart.Legend.Font = New System.Drawing.Font("Arial", 8, System.Drawing.FontStyle.Regular)
+            End If
 
 
             ' Clear the current series!
@@ -465,6 +470,7 @@ Partial Public Class ForecastDocumentUI
                         End If
 
 
+                        DirectCast(Chart.Diagram, XYDiagram).AxisX.GridSpacingAuto = True
                         ' The axis unit follows the forecast grouping. Daily and weekly labels
                         ' show the full date, and monthly, quarterly and yearly labels show
                         ' month and year.
@@ -497,7 +503,6 @@ Partial Public Class ForecastDocumentUI
                         End Select
 
                         DirectCast(Chart.Diagram, XYDiagram).AxisX.Label.Antialiasing = True
-                        DirectCast(Chart.Diagram, XYDiagram).AxisX.GridSpacingAuto = True
 
 
                     End If
