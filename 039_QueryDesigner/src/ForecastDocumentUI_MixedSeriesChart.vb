@@ -259,7 +259,7 @@ Partial Public Class ForecastDocumentUI
 
                         CType(Chart.Diagram, XYDiagram).AxisX.Label.Antialiasing = True
                         ' This runs after the Select Case, so it applies to every grouping type.
-                        CType(Chart.Diagram, XYDiagram).AxisX.GridSpacingAuto = True
+                        CType(Chart.Diagram, XYDiagram).AxisX.GridSpacingAuto = False
 
                     End If
                     If Not CType(Chart.Diagram, XYDiagram).AxisY Is Nothing Then
