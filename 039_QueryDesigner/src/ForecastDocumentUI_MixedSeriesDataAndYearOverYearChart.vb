@@ -149,6 +149,8 @@ Partial Public Class ForecastDocumentUI
                         ' grouped under that date.
                         dc_Epoch = Nothing
                         mValueTotal = 0
+                        mDollars = 0
+                        mCost = 0
 
                         If Not IsDBNull(dr("DATEBUCKET")) Then
                             dc_Epoch = dr("DATEBUCKET")
@@ -310,16 +312,6 @@ Partial Public Class ForecastDocumentUI
 
                     bForcedFieldTotal = False
 
-                    ' The first entry seeds the break date, so it is added to the running total
-                    ' instead of flushing an empty total.
-                    If bEpochBreakOk Then
-
-                        bEpochBreakOk = False 'First time through flag
-
-                        dc_Epoch_Leg_Break = TrendedTE.DateBucket
-
-                    End If
-
                     ' History, Optimistic and Pessimistic entries pass through unchanged, one per
                     ' date and type. This match ignores case.
                     If TrendedTE.DataType.ToUpper = fgen.HistoryName.ToUpper Or _
@@ -329,6 +321,16 @@ Partial Public Class ForecastDocumentUI
                         ArgumentFieldList.Add(TrendedTE)
 
                     Else
+
+                        ' The first forecast entry seeds the break date, so it is added to the
+                        ' running total instead of flushing an empty total.
+                        If bEpochBreakOk Then
+
+                            bEpochBreakOk = False 'First time through flag
+
+                            dc_Epoch_Leg_Break = TrendedTE.DateBucket
+
+                        End If
 
                         ' Forecast entries are summed per date into one ForecastTotal. A change of
                         ' date flushes the running total for the previous date and restarts it
@@ -358,17 +360,15 @@ Partial Public Class ForecastDocumentUI
 
                         End If
 
-                    End If
+                        ' The break date tracks the last forecast entry seen.
+                        dc_Epoch_Leg_Break = TrendedTE.DateBucket
 
-                    ' The break date tracks the last entry seen of any type, not only forecast
-                    ' entries.
-                    dc_Epoch_Leg_Break = TrendedTE.DateBucket
+                    End If
 
                 Next
 
-                ' Adds the total for the last date. bForcedFieldTotal is reset on every pass, so
-                ' it is only True when the final entry itself caused a flush.
-                If Not bForcedFieldTotal Then
+                ' Adds the total for the last date, once any forecast entry has been seen.
+                If Not bEpochBreakOk Then
                     fTotalTE = New TrendedChartDataElement
                     fTotalTE.DateBucket = dc_Epoch_Leg_Break
                     fTotalTE.DataType = "ForecastTotal"

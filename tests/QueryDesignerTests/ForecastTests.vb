@@ -300,6 +300,28 @@ Public Class ForecastTests
         Assert.Empty(m_Shown)
     End Sub
 
+    ''' <summary>The trend and mixed series charts of a forecast cell: the forecast line has a point for each forecast month
+    ''' of the item, the last one too, and none at a month of history.</summary>
+    <Fact>
+    Public Sub TheChartsShowEachForecastMonthOfTheItem()
+        Dim def As ForecastDefinition = Definition(24, "TREND")
+        NewGenerator(def).CleanUp()
+        OwnedByAdmin(def)
+        def.WebServiceURL = S.Url
+        def.UserId = S.AdminId
+        Using doc As New ForecastDocumentUI(def, def.ForecastConnectionObject, S.Sep)
+            doc.Show()
+            Assert.True(PumpUntil(Function() Field(Of CellAttributes)(doc, "m_CellAttr") IsNot Nothing, 30))
+            Dim months = Field(Of DataTable)(doc, "m_DataTable").Select("DATATYPE = 'Forecast'", "DATEBUCKET").Select(Function(r) Tuple.Create(CDate(r("DATEBUCKET")), CDec(r("UNITS")))).ToList
+            Field(Of DevExpress.XtraPivotGrid.PivotGridControl)(doc, "grd").Cells.FocusedCell = New Drawing.Point(0, 0)
+            For Each chart As String() In {({"tpTrend", "Forecast"}), ({"tpMixedSeries", "ForecastTotal"})}
+                Field(Of DevExpress.XtraTab.XtraTabControl)(doc, "ChartViewTabs").SelectedTabPage = Field(Of DevExpress.XtraTab.XtraTabPage)(doc, chart(0))
+                Assert.Equal(months, Field(Of DataTable)(doc, "dtForecast").Select("ValueType = '" & chart(1) & "'", "DateCode").Select(Function(r) Tuple.Create(CDate(r("DateCode")), CDec(r("Value")))))
+            Next
+        End Using
+        Assert.Empty(m_Shown)
+    End Sub
+
     ''' <summary>The comments forum of a forecast cell (the document's context menu, Comment): a comment posted there is
     ''' listed under its author, and listed again when the forum opens anew on that cell.</summary>
     <Fact>
