@@ -82,6 +82,8 @@ Partial Public Class ForecastDocumentUI
                         CurrentDataType = ""
                         CurrentDateBucket = Nothing
                         CurrentUnits = Nothing
+                        rDollars = 0
+                        rCost = 0
 
                         If Not IsDBNull(dr("DATEBUCKET")) Then CurrentDateBucket = CDate(dr("DATEBUCKET"))
                         If Not IsDBNull(dr("DATATYPE")) Then CurrentDataType = CStr(dr("DATATYPE"))
@@ -154,16 +156,16 @@ Partial Public Class ForecastDocumentUI
                 FirstRecord = True
                 For Each c As TrendedChartDataElement In ChartItemSortedList.Values
                     IsForecastAddRequied = False
-                    ' LastDateBucket starts as an empty Date. Seeding it from the first entry
-                    ' keeps the first forecast entry from storing an empty total.
-                    If FirstRecord Then
-                        FirstRecord = False
-                        LastDateBucket = c.DateBucket
-                    End If
 
                     If c.DataType.ToUpper = fgen.HistoryName.ToUpper Or c.DataType.ToUpper = fgen.OptimisticName.ToUpper Or c.DataType.ToUpper = fgen.PessimisticName.ToUpper Then
                         ForecastTotalList.Add(c)
                     Else
+                        ' LastDateBucket starts as an empty Date. Seeding it from the first forecast
+                        ' entry keeps that entry from storing an empty total.
+                        If FirstRecord Then
+                            FirstRecord = False
+                            LastDateBucket = c.DateBucket
+                        End If
                         If LastDateBucket <> c.DateBucket Then
                             Dim FCT As New TrendedChartDataElement
                             FCT.DateBucket = LastDateBucket
@@ -183,15 +185,15 @@ Partial Public Class ForecastDocumentUI
                             LastMarginDollars += c.Dollars
                             LastMarginCost += c.Cost
                         End If
+                        ' Set for forecast entries only, so the bucket comparison above always uses
+                        ' the forecast entry just before.
+                        LastDateBucket = c.DateBucket
                     End If
-                    ' Set for every entry, including history and optimistic/pessimistic ones, so
-                    ' the bucket comparison above always uses the entry just before.
-                    LastDateBucket = c.DateBucket
                 Next
 
-                ' Adds the running total still open after the loop. This is skipped only when the
-                ' final forecast entry was the one that started a new total.
-                If Not IsForecastAddRequied Then
+                ' Adds the running total still open after the loop. This is skipped only when no
+                ' forecast entry was seen.
+                If Not FirstRecord Then
                     Dim FCT As New TrendedChartDataElement
                     FCT.DateBucket = LastDateBucket
                     FCT.DataType = "ForecastTotal"
@@ -563,6 +565,7 @@ Partial Public Class ForecastDocumentUI
                 End If
             End If
         Catch ex As Exception
+            bsMessageBox(ex.Message)
         Finally
             m_IsLoadPriceList = False
         End Try
