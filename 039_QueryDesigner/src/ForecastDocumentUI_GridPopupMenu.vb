@@ -185,6 +185,7 @@ Partial Public Class ForecastDocumentUI
       End If
 
     Catch ex As Exception
+      bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
     End Try
   End Sub
 
@@ -321,7 +322,7 @@ Partial Public Class ForecastDocumentUI
 
   Private Sub CommentToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CommentToolStripMenuItem.Click
 
-    Dim CommentsForm As CommentsForum
+    Dim CommentsForm As CommentsForum = Nothing
     Dim m As DXMenuItem = Nothing
     Dim TmpStr As String = ""
     Dim strKey As String = ""
@@ -343,6 +344,7 @@ Partial Public Class ForecastDocumentUI
       ' EndUpdate and Refresh run after the dialog closes, so comment changes made in
       ' CommentsForum show on the grid.
       grd.EndUpdate()
+      If Not CommentsForm Is Nothing Then CommentsForm.Dispose()
       CommentsForm = Nothing
 
       grd.Refresh()
@@ -437,13 +439,16 @@ Partial Public Class ForecastDocumentUI
 
     Catch ex As Exception
     Finally
-
+      If Not rowDrillDownDataSource Is Nothing Then
+        rowDrillDownDataSource.Dispose()
+        rowDrillDownDataSource = Nothing
+      End If
     End Try
   End Sub
 
   Private Sub Comments_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 
-    Dim CommentsForm As CommentsForum
+    Dim CommentsForm As CommentsForum = Nothing
     Dim m As DXMenuItem = Nothing
     Dim TmpStr As String = ""
     Dim strKey As String = ""
@@ -471,6 +476,7 @@ Partial Public Class ForecastDocumentUI
       bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
     Finally
       grd.EndUpdate()
+      If Not CommentsForm Is Nothing Then CommentsForm.Dispose()
       CommentsForm = Nothing
 
       grd.Refresh()
@@ -639,7 +645,7 @@ Partial Public Class ForecastDocumentUI
     ' is an adjustment then, the RowDown has to be unspecified.
     Dim dt As PivotDrillDownDataSource = Nothing
     Dim vRowDown As String = ""
-    Dim Status As GetAdjustmentLineName
+    Dim Status As GetAdjustmentLineName = Nothing
     Dim idx As Integer
     Dim m As DXMenuItem = Nothing
     Dim blnGridRefreshNeeded As Boolean = False
@@ -717,6 +723,10 @@ Partial Public Class ForecastDocumentUI
       bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
     Finally
       UpdateStatus("", 0)
+      If Not Status Is Nothing Then
+        Status.Dispose()
+        Status = Nothing
+      End If
       If Not dt Is Nothing Then
         dt.Dispose()
         dt = Nothing
@@ -748,6 +758,7 @@ Partial Public Class ForecastDocumentUI
     Dim alGridGroups As New ArrayList
     Dim strGridGroup As String = ""
     Dim strAdjKey As String
+    Dim alAdjTypes As New ArrayList
 
     Try
 
@@ -783,6 +794,7 @@ Partial Public Class ForecastDocumentUI
               strGridGroup = BuildGridGroupKeyLowestLevelByDate(dt(i))
               ' add GridGroupKey to arraylist of items to remove from hashtable later
               alGridGroups.Add(strGridGroup)
+              alAdjTypes.Add(strBaseType)
 
             End If
           Next
@@ -814,11 +826,12 @@ Partial Public Class ForecastDocumentUI
 
             Next
 
-            For Each strGridGroup In alGridGroups
+            For i = 0 To alGridGroups.Count - 1
+              strGridGroup = CStr(alGridGroups(i))
               ' remove the Allocation Percentage line
               m_AllocLookup.Remove(strGridGroup)
               ' remove the Adjustment Amount Line
-              strAdjKey = strGridGroup & strBaseType
+              strAdjKey = strGridGroup & CStr(alAdjTypes(i))
               m_AdjustmentLookup.Remove(strAdjKey)
             Next
 
