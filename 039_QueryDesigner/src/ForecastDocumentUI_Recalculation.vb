@@ -177,7 +177,7 @@ Partial Public Class ForecastDocumentUI
         Dim nl As String = vbNewLine
         Dim sb As StringBuilder = New StringBuilder()
 
-        ' Any exception is swallowed. The caller gets only the messages gathered so far.
+        ' Any exception message is added to the messages gathered so far and returned to the caller.
         Try
             ' First check to see if the fields are visible
             If Not Me.grd.Fields("CUSTOMERID") Is Nothing Then
@@ -250,6 +250,8 @@ Partial Public Class ForecastDocumentUI
             End If
 
         Catch ex As Exception
+            sb.Append(ex.Message)
+            sb.Append(nl)
         End Try
 
         Return sb.ToString
@@ -270,7 +272,7 @@ Partial Public Class ForecastDocumentUI
         Dim HasProductColumn As Boolean = False
         Dim HasDollarsColumn As Boolean = False
 
-        ' Any exception is swallowed. The caller gets only the messages gathered so far, and the
+        ' Any exception message is added to the messages gathered so far, and the
         ' row may be partly updated.
         Try
 
@@ -359,6 +361,8 @@ Partial Public Class ForecastDocumentUI
             End If
 
         Catch ex As Exception
+            sb.Append(ex.Message)
+            sb.Append(nl)
         End Try
 
         Return sb.ToString
