@@ -25,7 +25,7 @@ Partial Public Class ForecastDocumentUI
         ' user confirms. Any exception ends the command silently, and values already written back
         ' stay in place.
         Dim ViewName As String = ""
-        Dim opt As WorkbookOptions
+        Dim opt As WorkbookOptions = Nothing
         Try
             ' The options are always read from and written to the default view, whichever view is
             ' on screen.
@@ -246,6 +246,8 @@ Partial Public Class ForecastDocumentUI
             End If
         Catch ex As Exception
 
+        Finally
+            If opt IsNot Nothing Then opt.Dispose()
         End Try
     End Sub
 
