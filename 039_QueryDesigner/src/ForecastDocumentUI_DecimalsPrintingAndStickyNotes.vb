@@ -206,8 +206,9 @@ Partial Public Class ForecastDocumentUI
         Dim mySettings As ReportPrintSettings
 
         Try
-            ' A new printing system and link are built on each call. PreviewFormEx_FormClosed
-            ' saves their settings and then releases them.
+            ' A new printing system and link are built on each call. After a preview,
+            ' PreviewFormEx_FormClosed saves their settings and then releases them; a direct print
+            ' releases them here.
             printSys = New DevExpress.XtraPrinting.PrintingSystem
             printComp = New DevExpress.XtraPrinting.PrintableComponentLink
 
@@ -245,7 +246,12 @@ Partial Public Class ForecastDocumentUI
         Catch ex As Exception
             NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         Finally
-
+            If Not Preview Then
+                If printComp IsNot Nothing Then printComp.Dispose()
+                If printSys IsNot Nothing Then printSys.Dispose()
+                printComp = Nothing
+                printSys = Nothing
+            End If
         End Try
 
     End Sub
@@ -269,6 +275,8 @@ Partial Public Class ForecastDocumentUI
 
         Catch ex As Exception
         Finally
+            If printComp IsNot Nothing Then printComp.Dispose()
+            If printSys IsNot Nothing Then printSys.Dispose()
             printSys = Nothing
             printComp = Nothing
         End Try
@@ -456,22 +464,23 @@ Partial Public Class ForecastDocumentUI
 
     End Sub
     Private Sub StickyNoteClosedEvent(ByVal sAlias As String)
-        Dim sView As String
         Dim cView As Documents.BlueSkyOlapReportView
         Dim sticky As QueryDesigner.Controls.StickyNote
 
-        sView = DefaultViewName
-        cView = Def.Views.ItemData(sView)
-        If cView IsNot Nothing Then
-            sticky = cView.StickyNoteArray.ItemData(sAlias)
-            If sticky IsNot Nothing Then
-                Controls.Remove(sticky)
-                ' The note is removed from the form and from the view's array, so the next
-                ' SyncronizeStickyNotes drops its definition.
-                sticky.HiddenFlag = True
-                cView.StickyNoteArray.Remove(sAlias)
+        If Def.Views Is Nothing Then Exit Sub
+        For Each cView In Def.Views
+            If cView IsNot Nothing AndAlso cView.StickyNoteArray IsNot Nothing Then
+                sticky = cView.StickyNoteArray.ItemData(sAlias)
+                If sticky IsNot Nothing Then
+                    Controls.Remove(sticky)
+                    ' The note is removed from the form and from the view's array, so the next
+                    ' SyncronizeStickyNotes drops its definition.
+                    sticky.HiddenFlag = True
+                    cView.StickyNoteArray.Remove(sAlias)
+                    Exit For
+                End If
             End If
-        End If
+        Next
 
     End Sub
     Private Sub ForecastDocumentUI_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
@@ -663,6 +672,7 @@ Partial Public Class ForecastDocumentUI
                 dlg.SetDataSource(ds, ds.RowCount)
                 dlg.SetTitle("Drill in...")
                 dlg.ShowDialog()
+                dlg.Dispose()
                 dlg = Nothing
             End If
 
