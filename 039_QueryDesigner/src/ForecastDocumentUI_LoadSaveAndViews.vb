@@ -158,8 +158,8 @@ Partial Public Class ForecastDocumentUI
     ''' <summary>
     ''' Makes a single pass over the rows, and the flags select the jobs: reprice non-history rows,
     ''' rebuild the date-bucket and adjustment lookups for open, and assign ids and modified dates
-    ''' for save. When ShowErrors is False, a failure silently stops the pass at that row. Both
-    ''' callers in this file pass False.
+    ''' for save. When ShowErrors is False, a failure stops the pass at that row, silently for open
+    ''' and by rethrowing for save. Both callers in this file pass False.
     ''' </summary>
     Public Sub ScanRowsLogic(ByVal CalcPriceList As Boolean, ByVal ConfigureForOpenFlag As Boolean, ByVal ConfigureForSaveFlag As Boolean, ByVal ShowErrors As Boolean)
         Dim FoundCostField As Boolean = False
@@ -205,6 +205,7 @@ Partial Public Class ForecastDocumentUI
             ProgressBarTitleMsg = "Preparing data for Open..."
         End If
 
+        Try
         ' Init Variable.
         If ConfigureForSaveFlag Then
             If Not sgdb Is Nothing Then
@@ -220,7 +221,6 @@ Partial Public Class ForecastDocumentUI
             ProgressBarTitleMsg = "Preparing data for Save..."
         End If
 
-        Try
             ' COST, DOLLARS, CUSTOMERID and PRODUCTID are optional. A missing customer or product
             ' column is looked up as "ALL" in the price list.
             If Not Me.m_DataTable.Columns("COST") Is Nothing Then FoundCostField = True
@@ -339,6 +339,10 @@ Partial Public Class ForecastDocumentUI
 
 
                     If ConfigureForOpenFlag Then
+                        DateBucket = Nothing
+                        If Not IsDBNull(r("DATEBUCKET")) Then
+                            DateBucket = CDate(r("DATEBUCKET"))
+                        End If
 
                         'Determine the high level of dates.
                         If Me.m_DateBucketList.Item(DateBucket) Is Nothing Then
@@ -416,6 +420,8 @@ Partial Public Class ForecastDocumentUI
         Catch ex As Exception
             If ShowErrors Then
                 bsMessageBox(ex.Message, , , "Error")
+            ElseIf ConfigureForSaveFlag Then
+                Throw
             End If
         Finally
             UpdateStatus("", 0)
@@ -436,8 +442,7 @@ Partial Public Class ForecastDocumentUI
     Public Function Save(ByVal IsSaveAs As Boolean) As Boolean
         'Save the view
         If IsSaveAs = False AndAlso Me.m_IsOwner = False Then
-            SaveData()
-            Me.Def.IsDirty = False
+            If SaveData() Then Me.Def.IsDirty = False
         Else
             ' The chart and price-list selections are copied into Def before SaveView stores the
             ' view.
@@ -450,7 +455,7 @@ Partial Public Class ForecastDocumentUI
             Me.SyncronizeStickyNotes()
 
             'then save the data to the db
-            SaveData()
+            If Not SaveData() Then Return False
 
             Me.Def.IsDirty = False
             Return True
@@ -459,7 +464,7 @@ Partial Public Class ForecastDocumentUI
     End Function
 
     ''' <summary>
-    ''' Always returns True. Errors are reported only through the message box.
+    ''' Returns False when the save fails. Errors are reported only through the message box.
     ''' </summary>
     Public Function SaveData() As Boolean
         Dim gtfe As GenericTableEditorFunctions = Nothing
@@ -533,10 +538,13 @@ Partial Public Class ForecastDocumentUI
             gtfe.IgnoreDatabaseFields = SkipColumnList
             gtfe.Connect()
             AddHandler gtfe.UpdateProgress, AddressOf Me.UpdateStatus
-            gtfe.Save(Me.m_DataTable, Me.m_ConnObject.DefaultDateFormat, Nothing)
+            ' A failed write throws nothing: its log starts with ERROR and nothing was written.
+            Dim SaveLog As String = gtfe.Save(Me.m_DataTable, Me.m_ConnObject.DefaultDateFormat, Nothing)
+            If SaveLog.StartsWith("ERROR") Then Throw New Exception(SaveLog)
 
         Catch ex As Exception
             bsMessageBox(ex.Message, , , "Error")
+            Return False
         Finally
             If Not (gtfe Is Nothing) Then
                 gtfe.Cleanup()

@@ -300,6 +300,29 @@ Public Class ForecastTests
         Assert.Empty(m_Shown)
     End Sub
 
+    ''' <summary>A save that cannot write the forecast's lines (their table is gone from the forecast database) is told and
+    ''' returns False, so the main window does not take the document for saved.</summary>
+    <Fact>
+    Public Sub ASaveThatCannotWriteTheLinesFails()
+        Dim def As ForecastDefinition = Definition(24, "TREND")
+        NewGenerator(def).CleanUp()
+        OwnedByAdmin(def)
+        def.WebServiceURL = S.Url
+        def.UserId = S.AdminId
+        Using doc As New ForecastDocumentUI(def, def.ForecastConnectionObject, S.Sep)
+            doc.Show()
+            Assert.True(PumpUntil(Function() Field(Of CellAttributes)(doc, "m_CellAttr") IsNot Nothing, 30))
+            Dim line As DataRow = Field(Of DataTable)(doc, "m_DataTable").Select("DATATYPE = 'Forecast'")(0)
+            line("UNITS") = CDec(line("UNITS")) + 10D
+            Using cn As New Data.SQLite.SQLiteConnection("Data Source=" & def.ForecastConnectionObject.Server), cmd As New Data.SQLite.SQLiteCommand("DROP TABLE " & def.Id & "_FORECAST", cn)
+                cn.Open()
+                cmd.ExecuteNonQuery()
+            End Using
+            Assert.False(doc.Save(False))
+        End Using
+        Assert.Single(m_Shown)
+    End Sub
+
     ''' <summary>The trend and mixed series charts of a forecast cell: the forecast line has a point for each forecast month
     ''' of the item, the last one too, and none at a month of history.</summary>
     <Fact>
