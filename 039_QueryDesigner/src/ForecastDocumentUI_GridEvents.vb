@@ -7,7 +7,7 @@ Partial Public Class ForecastDocumentUI
     Inherits DevExpress.XtraEditors.XtraForm
 
 #Region " class-level fields"
-
+    Private m_BoldHeaderFont As Font = Nothing
 #End Region
 
 #Region " constants for adjustment record total lines"
@@ -192,7 +192,11 @@ Partial Public Class ForecastDocumentUI
                             If e.Value = Me.fgen.ForecastName Then
                                 e.Appearance.BackColor = Color.White
                                 e.Appearance.ForeColor = System.Drawing.Color.Black
-                                e.Appearance.Font = New Font(e.Appearance.Font, FontStyle.Bold)
+                                If m_BoldHeaderFont Is Nothing OrElse m_BoldHeaderFont.Name <> e.Appearance.Font.Name OrElse m_BoldHeaderFont.Size <> e.Appearance.Font.Size Then
+                                    If m_BoldHeaderFont Is Nothing = False Then m_BoldHeaderFont.Dispose()
+                                    m_BoldHeaderFont = New Font(e.Appearance.Font, FontStyle.Bold)
+                                End If
+                                e.Appearance.Font = m_BoldHeaderFont
                             End If
                         End If
                     End If
