@@ -71,8 +71,8 @@ Partial Public Class ForecastDocumentUI
                 If dt.RowCount > 0 Then
                     ' Only a single-record cell has its owner and data type checked.
                     If dt.RowCount = 1 Then
-                        dtype = CStr(dt(0)("DATATYPE"))
-                        fnam = CStr(dt(0)("USERNAME"))
+                        dtype = Convert.ToString(dt(0)("DATATYPE"))
+                        fnam = Convert.ToString(dt(0)("USERNAME"))
                         If fnam Is Nothing Then fnam = ""
                         If fnam.Trim <> "" Then
                             ' The user name comparison is case-sensitive and trims only the
@@ -262,11 +262,14 @@ Partial Public Class ForecastDocumentUI
                         Case AllocationMethods.None
                             AllocationMethod = AllocationMethods.None
                     End Select
+                    GetAlloc.Dispose()
                     GetAlloc = Nothing
                 End If
 
                 ' Exit Sub from inside Try still runs the Finally block below.
                 If AllocationMethod = AllocationMethods.None Then
+                    dt.Dispose()
+                    dt = Nothing
                     Exit Sub
                 End If
 
@@ -559,6 +562,8 @@ Partial Public Class ForecastDocumentUI
                                 If NewTotal <> oldtot Then
                                     dt.Item(x).Item(Me.grd.Fields("UNITS")) = NewUnits
                                 End If
+                            Else
+                                NewUnits = CType(dt.Item(x).Item(Me.grd.Fields("UNITS")), Decimal)
                             End If
                             If Not Me.grd.Fields("COST") Is Nothing Then
                                 oldtot = Math.Round(CType(dt.Item(x).Item(Me.grd.Fields("COST")), Decimal), 2)
