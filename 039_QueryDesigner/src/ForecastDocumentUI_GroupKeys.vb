@@ -194,7 +194,9 @@ Partial Public Class ForecastDocumentUI
                         prevtype = CStr(dsr("DATATYPE"))
 
                         If ((prevtype <> fgen.HistoryName) And (prevtype <> fgen.OptimisticName) And (prevtype <> fgen.PessimisticName)) Then
-                            costtotal += Convert.ToDecimal(dsr("COST"))
+                            If Not IsDBNull(dsr.Item("COST")) Then
+                                costtotal += Convert.ToDecimal(dsr("COST"))
+                            End If
                         End If
                     Next
                     e.Value = costtotal
