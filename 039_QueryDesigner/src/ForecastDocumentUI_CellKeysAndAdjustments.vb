@@ -410,10 +410,14 @@ Partial Public Class ForecastDocumentUI
                             'allow adjustment of adjustment line
                             For i = 0 To ds.RowCount - 1
                                 If Not IsDBNull(ds.Item(i).Item("UNITS")) Then
-                                    ' NewValue is taken as a percentage, so 200 units at +10
-                                    ' becomes 220. Null units are set to 0, and every row is
-                                    ' recalculated from its units.
-                                    ds.Item(i).Item("UNITS") = CDec(ds.Item(i).Item("UNITS")) + (CDec(ds.Item(i).Item("UNITS")) * (GetPercentApply.NewValue / 100))
+                                    ' For Percent, NewValue is taken as a percentage, so 200 units
+                                    ' at +10 becomes 220; for Value it is added as units. Null
+                                    ' units are set to 0, and every row is recalculated from its units.
+                                    If AdjustByType = AdjustByTypes.Value Then
+                                        ds.Item(i).Item("UNITS") = CDec(ds.Item(i).Item("UNITS")) + CDec(GetPercentApply.NewValue)
+                                    Else
+                                        ds.Item(i).Item("UNITS") = CDec(ds.Item(i).Item("UNITS")) + (CDec(ds.Item(i).Item("UNITS")) * (GetPercentApply.NewValue / 100))
+                                    End If
                                 Else
                                     ds.Item(i).Item("UNITS") = 0D
                                 End If
