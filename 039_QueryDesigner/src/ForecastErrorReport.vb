@@ -112,6 +112,7 @@ Public Class ForecastErrorReport
                 Me.m_DataSliceWHERE = ""
             End If
         Catch ex As Exception
+            If Me.m_IsOwner = False Then Me.m_DataSliceWHERE = "1 = 0"
         Finally
             ' The slices object lives only for this call. Only the WHERE clause string is kept.
             If m_DataSlices IsNot Nothing Then
@@ -219,6 +220,7 @@ Public Class ForecastErrorReport
             If F.Status Then
                 Me.m_LastStartDate = F.FromDateAsDateTime
                 Me.m_LastEndDate = F.ToDateAsDateTime
+                F.Dispose()
 
                 Me.lblDateRange.Text = "Date Range: " & Format(Me.m_LastStartDate, Me.m_ConnObject.DefaultDateFormat) & " through " & Format(Me.m_LastEndDate, Me.m_ConnObject.DefaultDateFormat)
                 ' This repaints the new date range label before the query blocks the UI thread.
@@ -259,6 +261,7 @@ Public Class ForecastErrorReport
                 End If
             Else
                 ' A cancelled date dialog also clears the data, so the grid is rebuilt empty.
+                F.Dispose()
                 Me.m_DataTable = Nothing
             End If
 
@@ -914,6 +917,7 @@ Public Class ForecastErrorReport
             bsMessageBox(ex.Message, , , "Error")
         End Try
 
+        If F IsNot Nothing Then F.Dispose()
         F = Nothing
 
     End Sub
@@ -980,6 +984,10 @@ Public Class ForecastErrorReport
                 If Me.grd.IsPrintingAvailable Then
                     Me.printSys.Print()
                 End If
+                Me.printComp.Dispose()
+                Me.printSys.Dispose()
+                Me.printComp = Nothing
+                Me.printSys = Nothing
             End If
         Catch ex As Exception
             bsMessageBox(ex.Message, , , "Error")
@@ -1011,8 +1019,10 @@ Public Class ForecastErrorReport
             End Try
         Catch ex As Exception
         Finally
-            ' A new printing system and link are created on each Print call, so both references
-            ' are dropped here.
+            ' A new printing system and link are created on each Print call, so both are
+            ' disposed and dropped here.
+            If Me.printComp IsNot Nothing Then Me.printComp.Dispose()
+            If Me.printSys IsNot Nothing Then Me.printSys.Dispose()
             Me.printSys = Nothing
             Me.printComp = Nothing
         End Try
