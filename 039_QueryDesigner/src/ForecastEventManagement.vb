@@ -25,6 +25,7 @@ Public Class ForecastEventManagement
     Private m_UsageScope As Scope
     Private m_HistoryRecordId As Integer
     Private m_SkinColor As System.Drawing.Color
+    Private m_BoldFont As System.Drawing.Font
 
 #End Region
 
@@ -45,12 +46,22 @@ Public Class ForecastEventManagement
                         e.Appearance.BackColor2 = Color.Black
                         e.Appearance.GradientMode = Drawing2D.LinearGradientMode.Vertical
                         e.Appearance.ForeColor = Color.Yellow
-                        e.Appearance.Font = New System.Drawing.Font(e.Appearance.Font, Drawing.FontStyle.Bold)
+                        If m_BoldFont Is Nothing Then
+                            m_BoldFont = New System.Drawing.Font(e.Appearance.Font, Drawing.FontStyle.Bold)
+                        End If
+                        e.Appearance.Font = m_BoldFont
                     End If
                 End If
             End If
         End If
 
+    End Sub
+
+    Private Sub ForecastEventManagement_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        If m_BoldFont IsNot Nothing Then
+            m_BoldFont.Dispose()
+            m_BoldFont = Nothing
+        End If
     End Sub
 
 #End Region
@@ -245,9 +256,9 @@ Public Class ForecastEventManagement
             GridView1.BestFitColumns()
 
         Catch ex As Exception
-
+            bsMessageBox(ex.Message, Constants.vbOKOnly, vbOKOnly, "Error")
         Finally
-            ' Errors while formatting are swallowed. EndUpdate still runs, so the grid redraws,
+            ' Errors while formatting are reported to the user. EndUpdate still runs, so the grid redraws,
             ' possibly only partly formatted.
             GridView1.EndUpdate()
         End Try
