@@ -41,6 +41,8 @@ Public Class ForecastEventManagementPopup
             ' invisible.
             FadeTimer.Enabled = False
             Me.Opacity = 100
+            btnOK.Enabled = False
+            NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
         End Try
     End Sub
 
