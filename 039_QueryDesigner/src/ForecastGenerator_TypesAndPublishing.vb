@@ -210,7 +210,7 @@ Partial Public Class ForecastGenerator
                             If NorteVo.Globals.bsMessageBox(NoForecastName, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Forecast Exists") = bsMsgBox.ReturnValues.No Then      'If No then get New name from the user
                                 Proceed = False
                             Else
-                                ' An exception thrown inside this block is caught without setting
+                                ' An exception thrown inside this block is reported and sets
                                 ' Proceed to False.
                                 Try
                                     RaiseEvent ProgressEvent(30, "Removing existing forecast")
@@ -230,6 +230,9 @@ Partial Public Class ForecastGenerator
                                         Proceed = False
                                     End If
                                 Catch ex As Exception
+                                    RaiseEvent ShowCursor(Cursors.Default)
+                                    NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
+                                    Proceed = False
                                 Finally
                                     RaiseEvent ShowCursor(Cursors.Default)
                                     RaiseEvent ProgressEvent(0, "")
@@ -394,6 +397,12 @@ Partial Public Class ForecastGenerator
                 ' The forecast is read through ForecastDBI, the class-wide source, while all
                 ' inserts go through DBI on the output data source.
                 RawDataTable = ForecastDBI.RunQuery(SQLString, 600, ErrorMessage)
+                If ErrorMessage Is Nothing Then ErrorMessage = ""
+                If Not ErrorMessage.Trim = "" Then
+                    sError = ErrorMessage
+                    bError = True
+                    RawDataTable = Nothing
+                End If
 
                 If Not RawDataTable Is Nothing Then
 
@@ -536,6 +545,10 @@ Partial Public Class ForecastGenerator
                                 ' the size check after the row.
                                 sFullSql.Append(InsertSql)
                             Else
+                                If OutputDataSource.ConnObject.ConnectionType = ConnectionTypes.Oracle Then
+                                    'Need to wrap in Begin (statements) End; per IBM BPC tech
+                                    InsertSql = "BEGIN " & InsertSql & " END;"
+                                End If
                                 FcstAffectedRows = DBI.RunNonQuery(ConnDb, InsertSql, 600, ErrorMessage)
 
                                 If ErrorMessage Is Nothing Then ErrorMessage = ""
@@ -625,6 +638,9 @@ Partial Public Class ForecastGenerator
                         End If
                     End If
                 End If
+            Else
+                sError = "Could not open a connection to the output data source."
+                bError = True
             End If
 
             '*****************************************
