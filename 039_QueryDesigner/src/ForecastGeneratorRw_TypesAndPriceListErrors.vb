@@ -242,7 +242,7 @@ Partial Public Class ForecastGeneratorRw
                             If IsystemGeneratedCostMissing Then
                                 ' Only the first failing date bucket of a pair is reported, with
                                 ' that bucket's price values.
-                                sKey = CustomerId & ProductId
+                                sKey = CustomerId & ControlChars.NullChar & ProductId
                                 If PriceErrHash(sKey) Is Nothing Then
                                     drError = ErrorTable.NewRow
                                     drError("PRICELIST_ID") = PriceListId
@@ -259,7 +259,7 @@ Partial Public Class ForecastGeneratorRw
                             End If
                         Else
                             'Missing price record for the Customer and Product.
-                            sKey = CustomerId & ProductId
+                            sKey = CustomerId & ControlChars.NullChar & ProductId
                             ' PriceListHash keeps one placeholder row per pair, however many date
                             ' buckets lack a price.
                             If PriceListHash(sKey) Is Nothing Then
@@ -272,7 +272,7 @@ Partial Public Class ForecastGeneratorRw
                                 ' The placeholder range matches the error row below, so the report
                                 ' shows exactly what will be saved.
                                 drPriceList("EFFECTIVE_FROM_DATE") = New Date(2000, 1, 1)
-                                drPriceList("EFFECTIVE_TO_DATE") = New Date(2020, 1, 1)
+                                drPriceList("EFFECTIVE_TO_DATE") = Date.MaxValue.Date
                                 PriceTable.Rows.Add(drPriceList)
                                 PriceListHash.Add(sKey, "0")
                                 'Insert an error record into the report as well, so the user knows that we will be saving these price records
@@ -288,7 +288,7 @@ Partial Public Class ForecastGeneratorRw
                                 drError("SELLING_PRICE") = 0
                                 drError("STANDARD_COST") = 0
                                 drError("EFFECTIVE_FROM_DATE") = New Date(2000, 1, 1)
-                                drError("EFFECTIVE_TO_DATE") = New Date(2020, 1, 1)
+                                drError("EFFECTIVE_TO_DATE") = Date.MaxValue.Date
                                 drError("ERROR") = "Missing price record. Please fill in price and cost"
                                 ErrorTable.Rows.Add(drError)
                                 PriceErrHash.Add(sKey, "0")
