@@ -120,10 +120,11 @@ Partial Public Class ForecastGenerator
                     Try
                         ' Staging is emptied only after the source query has returned a reader, so
                         ' a source query that fails leaves the previous staging rows in place.
-                        ' Exceptions from the delete are ignored.
+                        ' A failed delete aborts the load.
                         ForecastDBI.RunNonQuery(ForecastDB, "DELETE FROM " & Def.Id & "_STAGING", 1800, ErrorString)
+                        If ErrorString IsNot Nothing AndAlso ErrorString.Trim <> "" Then Throw New Exception(ErrorString)
                     Catch ex As Exception
-
+                        Throw
 
                     End Try
 
@@ -480,8 +481,9 @@ far2:
 
                     Try
                         ForecastDBI.RunNonQuery(ForecastDB, "DELETE FROM " & Def.Id & "_STAGING", 1800, ErrorString)
+                        If ErrorString IsNot Nothing AndAlso ErrorString.Trim <> "" Then Throw New Exception(ErrorString)
                     Catch ex As Exception
-
+                        Throw
 
                     End Try
 
