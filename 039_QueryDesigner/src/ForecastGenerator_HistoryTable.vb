@@ -155,6 +155,8 @@ Partial Public Class ForecastGenerator
 
         Catch ex As Exception
 
+            Log &= vbCrLf & "Exception in GetHorizonDates()" & vbCrLf & "     " & ex.Message & mNL
+
         Finally
 
             If rdr IsNot Nothing Then
@@ -185,6 +187,11 @@ Partial Public Class ForecastGenerator
                 Case ForecastDefinition.GroupedIntoTypes.YearlyBuckets
                     sDepDateField = "JUL_FIRST_DAY_OF_YEAR"
             End Select
+
+            If MaxDate.Trim = "" Then
+                Log &= vbCrLf & "No maximum date group found in STAGING in GetHorizonDates()" & vbCrLf & "     " & sLog & mNL
+                Return arr
+            End If
 
             SQL = "select " & sDepDateField & " AS ""DATEGROUP"" from calendar where " & sDepDateField & " > " & MaxDate & " GROUP BY " & sDepDateField & " ORDER BY " & sDepDateField
 
@@ -288,7 +295,7 @@ Partial Public Class ForecastGenerator
                     ' in the same order with the same four measures.
                     sql &= Comma & "SUM(CASE WHEN BSDP_JUL_DATE_GROUPING = " & DateGroup & " THEN " & Def.SalesUnitsField & " ELSE 0 END) AS h" & BlockID.ToString & "_Units" & NL
                 Else
-                    sql &= Comma & "SUM(CASE WHEN BSDP_JUL_DATE_GROUPING = " & DateGroup & " THEN " & Def.SalesUnitsField & " ELSE 0 END) AS h" & BlockID.ToString & "_Units" & NL
+                    sql &= Comma & "SUM(CASE WHEN BSDP_JUL_DATE_GROUPING = " & DateGroup & " THEN 0 ELSE 0 END) AS h" & BlockID.ToString & "_Units" & NL
                 End If
 
                 ' Dollars
