@@ -254,6 +254,7 @@ Partial Public Class ForecastGenerator
         col = Nothing
         pricing = New PriceListFunctions(ForecastDbConnectionObject)
 
+        Try
         pricing.Connect()
         If pricing.IsConnected Then
             pricing.LoadLookupTable(Def.PriceList)
@@ -355,8 +356,10 @@ Partial Public Class ForecastGenerator
             End If
         End If
 
-        If Not pricing Is Nothing Then pricing.Cleanup()
-        pricing = Nothing
+        Finally
+            If Not pricing Is Nothing Then pricing.Cleanup()
+            pricing = Nothing
+        End Try
         If PricingErrors Is Nothing Then PricingErrors = New DataTable
         Return PricingErrors
     End Function
@@ -403,6 +406,7 @@ Partial Public Class ForecastGenerator
         If (Def.ProductIdField.Trim = "") Then Return
 
         pricing = New PriceListFunctions(ForecastDbConnectionObject)
+        Try
         pricing.Connect()
 
         If pricing.IsConnected Then
@@ -469,6 +473,10 @@ Partial Public Class ForecastGenerator
             RaiseEvent ProgressEvent(100, "")
 
         End If
+        Finally
+            If Not pricing Is Nothing Then pricing.Cleanup()
+            pricing = Nothing
+        End Try
 
     End Sub
 
@@ -671,7 +679,7 @@ Partial Public Class ForecastGenerator
             ssql = ssql & ForecastWHERE
             ' sErrorOut is reused for every statement, so the returned text is whatever the
             ' last statement run left in it. An exception caught by the outer Catch is shown
-            ' but not returned.
+            ' and its message is returned.
             Result = ForecastDBI.RunNonQuery(ForecastDbConnectionObject, ssql, 1800, sErrorOut)
             If sErrorOut Is Nothing Then sErrorOut = ""
             If sErrorOut.Trim <> "" Then
@@ -725,6 +733,7 @@ Partial Public Class ForecastGenerator
             End Try
 
         Catch ex As Exception
+            sErrorOut = ex.Message
             If ShowError Then bsMessageBox(ex.Message, bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Information, "Error")
         End Try
 
