@@ -143,9 +143,9 @@ Partial Public Class ForecastGenerator
 						sb.Append(s & CType(ModelType, Integer).ToString)
 						sb.Append(s & CType(ExsmType, Integer).ToString)
 						sb.Append(s & CType(VSMType, Integer).ToString)
-						sb.Append(s & VSMSALYP.ToString)
-						sb.Append(s & VSMSALYI.ToString)
-						sb.Append(s & VSMFIXED.ToString)
+						sb.Append(s & VSMSALYP.ToString(System.Globalization.CultureInfo.InvariantCulture))
+						sb.Append(s & VSMSALYI.ToString(System.Globalization.CultureInfo.InvariantCulture))
+						sb.Append(s & VSMFIXED.ToString(System.Globalization.CultureInfo.InvariantCulture))
 						sb.Append(s & CType(CFITType, Integer).ToString)
 						sb.Append(s & RecordNo.ToString)
 
@@ -183,6 +183,9 @@ Partial Public Class ForecastGenerator
 				sql = ""
 				sql = sbGroup.ToString
 				value = ForecastDBI.RunNonQuery(ForecastDbConnectionObject, sql, 1800, err)
+				If (err Is Nothing) Then err = ""
+				If (err.Trim <> "") And (sql.Trim <> "") Then ErrText = ErrText & err & _
+													vbNewLine & vbNewLine
 				RaiseEvent ProgressEvent(100, "Applying Model Changes")
 
 
@@ -807,6 +810,7 @@ Partial Public Class ForecastGenerator
 
 					retrievedRows = retrievedRows + 1
 
+					If (IsDBNull(gd("RECORD_ID"))) Then Continue For
 					hId = CType(gd("RECORD_ID"), Integer)
 
 					'Check the group field against all group field values of the history
@@ -837,7 +841,7 @@ Partial Public Class ForecastGenerator
 
 						WhereFilter = WhereFilter & _
 										 group & _
-										 "(" & fld & " = " & VariantFldVal & ")"
+										 "(" & fld & IIf(IsDBNull(gd.Item(fld)), " IS NULL", " = " & VariantFldVal) & ")"
 
 					Next
 
