@@ -333,8 +333,8 @@ Partial Public Class ForecastGenerator
                         DimFS.SimpleColumnName = "BSDP_JUL_DATE_GROUPING"
                         DimFS.ColumnSize = 16
                         DimFS.Datatype = "INTEGER"
-                        QSC.Add(DimFS)
                         If Not QSC Is Nothing Then
+                            QSC.Add(DimFS)
                             ' The CREATE statement uses the forecast database's connection type,
                             ' not the source's, because the staging table is created in the
                             ' forecast database.
@@ -396,9 +396,9 @@ Partial Public Class ForecastGenerator
                         DimFS.SimpleColumnName = "BSDP_JUL_DATE_GROUPING"
                         DimFS.ColumnSize = 16
                         DimFS.Datatype = "INTEGER"
-                        QSC.Add(DimFS)
 
                         If Not QSC Is Nothing Then
+                            QSC.Add(DimFS)
                             stagingSql = QSC.BuildCreateTableStatement(Def.Id & "_STAGING", ForecastDbConnectionObject.ConnectionType)
                         End If
                         Log += mNL & "Generated in BuildStagingTable: " & mNL & stagingSql & mNL
