@@ -95,7 +95,7 @@ Partial Public Class ForecastGeneratorRw
                     'Build the query to get the count
                     bw.ReportProgress(0, New GenerationState("Getting Record Counts and Date Ranges...", 30, -1))
                     cmd = DB.CreateCommand
-                    cmd.CommandText = "SELECT COUNT(*) as ROWCOUNTER, MIN(" & FS.WrapColumnNameForSQL(Def.DateField, m_ConnObject.ConnectionType) & ") As MINDATE, MAX(" & FS.WrapColumnNameForSQL(Def.DateField, m_ConnObject.ConnectionType) & ") AS MAXDATE FROM (" & SQL & ") a"
+                    cmd.CommandText = "SELECT COUNT(*) as ROWCOUNTER, MIN(" & FS.WrapColumnNameForSQL(Def.DateField, Def.LDS.ConnObject.ConnectionType) & ") As MINDATE, MAX(" & FS.WrapColumnNameForSQL(Def.DateField, Def.LDS.ConnObject.ConnectionType) & ") AS MAXDATE FROM (" & SQL & ") a"
                     cmd.CommandTimeout = 1800
                     RS = cmd.ExecuteReader
                     If RS.Read Then
@@ -152,8 +152,12 @@ Partial Public Class ForecastGeneratorRw
                                 SQL &= " AND " & WHEREClause
                             End If
                             ForecastDBI.RunNonQuery(ForecastDB, SQL, 1800, ErrorString)
+                            If ErrorString IsNot Nothing AndAlso ErrorString.Trim <> "" Then
+                                Throw New Exception(ErrorString)
+                            End If
                         Catch ex As Exception
-                            'ignore
+                            Log &= mNL & "!! EXCEPTION LoadHistoryFromLocal() clearing existing history: " & mNL & ex.Message & mNL & "SQL: " & SQL & mNL
+                            Throw
                         End Try
 
                         'Report that we are loading data
