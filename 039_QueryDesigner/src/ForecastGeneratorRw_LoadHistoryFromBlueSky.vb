@@ -34,10 +34,11 @@ Partial Public Class ForecastGeneratorRw
             GetConnection = New NorteVo.ValidateUserHelper
             If Not GetConnection.ValidateBlueSkyUser(Def.WebServiceURL, Def.UserName, Def.GetDecryptedPassword(), EscapeCharacter) Then
                 EscapeCharacter = "Error connecting to the BlueSky Enterprise System" & vbCrLf & vbCrLf & EscapeCharacter
-                Exit Sub
+                Throw New System.Exception(EscapeCharacter)
             End If
         Catch ex As Exception
-
+            Log = Log & vbCrLf & "Exception in LoadHistoryFromBlueSky(): " & vbCrLf & ex.Message & mNL
+            Throw
         End Try
 
         sql1 = BuildForecastInsertTemplate(fsc)
@@ -108,13 +109,16 @@ Partial Public Class ForecastGeneratorRw
 
                             'Delete the old records from the database
                             Me.ForecastDBI.RunNonQuery(Me.ForecastDB, DeleteSQL, 1800, msg2)
+                            If msg2 IsNot Nothing AndAlso msg2.Trim <> "" Then Throw New System.Exception(msg2)
                         Catch ex As Exception
-                            'Nothing at this level, but if there is old data in Forecast, it will be duplicated
+                            'Stop here so that old data in Forecast is not duplicated
+                            Throw
                         End Try
 
                         'Build a conversion table from incoming dates to forecast groups if any to support later validation
                         bw.ReportProgress(0, New GenerationState("Loading Data...", 0, -1))
                         dates = BuildDateLookup()
+                        If dates Is Nothing Then Throw New System.Exception("Unable to build the calendar date lookup")
 
                         '... iterate through the rows, inserting as neccesary
                         FirstRowPassed2 = True
