@@ -42,6 +42,7 @@ Partial Public Class ForecastGeneratorRw
 
 			Command = ForecastDB.CreateCommand
 			Reader = ForecastDBI.RunQuery(ForecastDB, Command, SQL, 1800, resp)
+			If resp IsNot Nothing AndAlso resp.Trim <> "" Then Throw New Exception(resp)
 			If Not Reader Is Nothing Then
 				Do While Reader.Read
 					If Not IsDBNull(Reader("BSDP_JUL_DATE_GROUPING")) Then
@@ -52,6 +53,7 @@ Partial Public Class ForecastGeneratorRw
 				Loop
 			End If
 		Catch ex As Exception
+			Throw
 		Finally
 			If Not Reader Is Nothing Then
 				Reader.Close()
@@ -126,6 +128,7 @@ Partial Public Class ForecastGeneratorRw
 				Results.Add(str)
 			Next
 		Catch ex As Exception
+			Throw
 		Finally
 			If Not Reader Is Nothing Then
 				Reader.Close()
@@ -202,6 +205,7 @@ Partial Public Class ForecastGeneratorRw
 				Loop
 			End If
 		Catch ex As Exception
+			Throw
 		Finally
 			If Not Reader Is Nothing Then
 				Reader.Close()
