@@ -42,7 +42,7 @@ Partial Public Class ForecastGeneratorRw
 
             End If
         Catch ex As Exception
-
+            Throw
         Finally
             If RecTable IsNot Nothing Then
                 RecTable.Dispose()
@@ -163,7 +163,7 @@ Partial Public Class ForecastGeneratorRw
             End If
 
             SQL &= LeadComma & "BSDP_DATE_GROUPING"
-            SQL &= LeadComma & "DATA_TYPE"
+            SQL &= "," & "DATA_TYPE"
 
             ReturnTable = ForecastDBI.RunQuery(SQL, 1800, TempVar)
 
@@ -278,6 +278,7 @@ Partial Public Class ForecastGeneratorRw
                 If ShowError Then bsMessageBox(TempVar, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
             End If
         Catch ex As Exception
+            TempVar = ex.Message
             If ShowError Then bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
         End Try
 
@@ -307,6 +308,7 @@ Partial Public Class ForecastGeneratorRw
                 If ShowError Then bsMessageBox(TempVar, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
             End If
         Catch ex As Exception
+            TempVar = ex.Message
             If ShowError Then bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
         End Try
 
@@ -505,6 +507,7 @@ Partial Public Class ForecastGeneratorRw
                                 If InsertSql(InsertSql.Length - 1) = "," Then InsertSql = InsertSql.Substring(0, InsertSql.Length - 1)
                                 If m_ConnObject.ConnectionType = ConnectionTypes.Oracle Then InsertSql = ForecastDBI.FormatBatchSQLForOracle(InsertSql)
                                 RowCnt = Me.ForecastDBI.RunNonQuery(ForecastDB, InsertSql, 240, MsgText)
+                                If MsgText IsNot Nothing AndAlso MsgText.Trim <> "" Then Throw New Exception(MsgText)
                             End If
 
                         End If
@@ -528,6 +531,7 @@ Partial Public Class ForecastGeneratorRw
             If InsertSql.Trim <> "" Then
                 If m_ConnObject.ConnectionType = ConnectionTypes.Oracle Then InsertSql = ForecastDBI.FormatBatchSQLForOracle(InsertSql)
                 RowCnt = Me.ForecastDBI.RunNonQuery(ForecastDB, InsertSql, 240, MsgText)
+                If MsgText IsNot Nothing AndAlso MsgText.Trim <> "" Then Throw New Exception(MsgText)
             End If
         Catch ex As Exception
             bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
