@@ -120,6 +120,11 @@ Partial Public Class ForecastGeneratorRw
                     Dim reGenPivotTableName As String = BuildReGenPivotTableName()
 
                     WriteHistoryPivotData(reGenPivotTableName, RegenWhereStr, MidDate, buildReGenRowsAffected, ErrMsg)
+                    If ErrMsg Is Nothing Then ErrMsg = ""
+                    If ErrMsg.Trim <> "" Then
+                        Log += vbNewLine & "ERROR: Writing regeneration pivot data in GenerateForecast()" & vbNewLine
+                        Throw New System.Exception(ErrMsg)
+                    End If
                     ListStr = BuildHistoryPivotQuery(reGenPivotTableName, WHEREClause, MidDate, buildReGenRowsAffected)
                     RunDates = GetUniqueDateGroupsFromHistory(MidDate)
                 Else
@@ -174,6 +179,8 @@ Partial Public Class ForecastGeneratorRw
                         End If
                     End If
                 Catch ex As System.Exception
+                    Log += vbNewLine & "ERROR: Getting record counts in GenerateForecast()" & vbNewLine
+                    Throw
                 Finally
                     If rs IsNot Nothing Then
                         rs.Close()
@@ -207,7 +214,7 @@ Partial Public Class ForecastGeneratorRw
                 Dim fcEndDate As String = ""
                 Dim ActualsDeleteQuery As String = ""
 
-                If HorizonDates IsNot Nothing AndAlso HorizonDates.Count > 2 Then
+                If HorizonDates IsNot Nothing AndAlso HorizonDates.Count > 0 Then
 
                     fcStartDate = Format(JulianToDateTime(CInt(HorizonDates.Item(0))), m_ConnObject.DefaultDateFormat)
                     fcEndDate = Format(JulianToDateTime(CInt(HorizonDates.Item(HorizonDates.Count - 1))), m_ConnObject.DefaultDateFormat)
@@ -567,8 +574,9 @@ Partial Public Class ForecastGeneratorRw
                             End If
                             ReturnId = ForecastDBI.RunNonQuery(ForecastDB, ForecastInsertBatchQuery, 1800, ErrMsg)
 
-                            If ErrMsg IsNot Nothing Then
+                            If ErrMsg IsNot Nothing AndAlso ErrMsg.Trim <> "" Then
                                 Log &= LineBreak & "ERROR: Writing Forecast Data:" & LineBreak & ErrMsg
+                                Throw New System.Exception(ErrMsg)
                             End If
 
                             If m_ConnObject.ConnectionType = DBInstance.DatabaseClasses.ConnectionTypes.Oracle Then
@@ -576,8 +584,9 @@ Partial Public Class ForecastGeneratorRw
                             End If
                             'Now Do the LogInsert
                             ReturnId = ForecastDBI.RunNonQuery(ForecastDB, LogInsertBatchQuery, 1800, ErrMsg)
-                            If ErrMsg IsNot Nothing Then
+                            If ErrMsg IsNot Nothing AndAlso ErrMsg.Trim <> "" Then
                                 Log &= LineBreak & "ERROR: Writing Model Log Data:" & LineBreak & ErrMsg
+                                Throw New System.Exception(ErrMsg)
                             End If
 
                         End If
@@ -641,8 +650,9 @@ Partial Public Class ForecastGeneratorRw
                             End If
                             ReturnId = ForecastDBI.RunNonQuery(ForecastDB, ForecastInsertBatchQuery, 1800, ErrMsg)
 
-                            If ErrMsg IsNot Nothing Then
+                            If ErrMsg IsNot Nothing AndAlso ErrMsg.Trim <> "" Then
                                 Log &= LineBreak & "ERROR: Writing Forecast Data (final):" & LineBreak & ErrMsg
+                                Throw New System.Exception(ErrMsg)
                             End If
                         End If
 
@@ -669,8 +679,9 @@ Partial Public Class ForecastGeneratorRw
                         End If
 
                         ReturnId = ForecastDBI.RunNonQuery(ForecastDB, LogInsertBatchQuery, 1800, ErrMsg)
-                        If ErrMsg IsNot Nothing Then
+                        If ErrMsg IsNot Nothing AndAlso ErrMsg.Trim <> "" Then
                             Log &= LineBreak & "ERROR: Writing Model Log Data (final):" & LineBreak & ErrMsg
+                            Throw New System.Exception(ErrMsg)
                         End If
                         LogInsertBatchQuery = ""
                         PctComplete = 98

@@ -180,6 +180,18 @@ Public Class ForecastTests
         Assert.True(f("SEASON").TrueForAll(Function(r) CDate(r("DATEBUCKET")).Year = 2025))
     End Sub
 
+    ''' <summary>A forecast of a two month horizon generated again replaces its months, as a longer one does.</summary>
+    <Fact>
+    Public Sub AShortHorizonGeneratedAgainReplacesItsMonths()
+        Dim def As ForecastDefinition = Definition(24, "TREND")
+        def.Horizon = 2
+        Dim gen As ForecastGeneratorRw = NewGenerator(def)
+        gen.GenerateForecast(Worker(), ForecastGlobals.RunTypes.Generate, "", Date.MinValue)
+        Dim f As Dictionary(Of String, List(Of DataRow)) = Rows(gen)
+        gen.CleanUp()
+        Assert.Equal(2, f("TREND").Count)
+    End Sub
+
     ''' <summary>Events: a promotion that lifted an item by 50 in the months marked with an event (managed as the
     ''' document's Manage Events saves them) lifts the forecast month marked with it, and only that item's.</summary>
     <Fact>
