@@ -108,6 +108,7 @@ Partial Public Class ForecastGeneratorRw
                SQL &= "GROUP BY " & GroupFields
 
                'Add on Date Field (Start/End Date) and have it be first in the sort order
+               commaStr = ", "
                InsertInto &= commaStr & Def.DateField
                'Add on SalesUnits Field
                InsertInto &= commaStr & Def.SalesUnitsField
@@ -228,6 +229,7 @@ Partial Public Class ForecastGeneratorRw
                                    Try
 
                                        AdjAndUserRS = ForecastDBI.RunQueryGetReader(SQL, TransTimeout, ErrDesc)
+                                       If Not String.IsNullOrEmpty(ErrDesc) Then Throw New Exception(ErrDesc)
                                        If AdjAndUserRS IsNot Nothing Then
                                            While AdjAndUserRS.Read()
                                                If Not IsDBNull(AdjAndUserRS("BSDP_DATE_GROUPING")) Then
@@ -239,6 +241,8 @@ Partial Public Class ForecastGeneratorRw
                                        End If
 
                                    Catch ex As Exception
+                                       Errors &= nl & "ERROR: Reading Adjustment Date Groups:" & nl & ex.Message
+                                       Continue For
 
                                    Finally
                                        If AdjAndUserRS IsNot Nothing Then
@@ -359,7 +363,7 @@ Partial Public Class ForecastGeneratorRw
                                        End If
 
                                        intAffectedRows = ForecastDBI.RunNonQuery(ForecastDB, InsertCommand, TransTimeout, ErrDesc)
-                                       If ErrDesc IsNot Nothing Then
+                                       If Not String.IsNullOrEmpty(ErrDesc) Then
                                            Errors &= nl & "ERROR: Writing Adjustment Records:" & nl & ErrDesc
                                        End If
                                        InsertCommand = ""
@@ -382,6 +386,7 @@ Partial Public Class ForecastGeneratorRw
                Errors &= "ERROR in SyncronizeAdjustementRecords: " & ex.Message
 
            End Try
+           If Errors <> "" Then Throw New Exception(Errors)
        End Sub
 
 #Region "Utilities"
