@@ -38,8 +38,14 @@ Partial Public Class ForecastGeneratorRw
             ' 100.
             RaiseEvent ProgressEvent("Locating existing model records...", 10)
             ' Old rows for these keys are deleted first so the inserts below leave one row per
-            ' key. It runs without message boxes, and its error text is not added to ErrBuf.
-            ClearModelData(Keys, False)
+            ' key. It runs without message boxes; its error text is added to ErrBuf and then no
+            ' rows are inserted.
+            Errs = ClearModelData(Keys, False)
+            If Errs Is Nothing Then Errs = ""
+            If Errs.Trim <> "" Then
+                ErrBuf = ErrBuf & Errs & mNL & mNL
+                Exit Try
+            End If
 
             'Now insert all the new data
             SqlBase = "INSERT " & _
@@ -59,11 +65,11 @@ Partial Public Class ForecastGeneratorRw
                 sb.Append(", ")
                 sb.Append(CType(VSMType, Integer).ToString)
                 sb.Append(", ")
-                sb.Append(VSMSALYP.ToString)
+                sb.Append(VSMSALYP.ToString(System.Globalization.CultureInfo.InvariantCulture))
                 sb.Append(", ")
-                sb.Append(VSMSALYI.ToString)
+                sb.Append(VSMSALYI.ToString(System.Globalization.CultureInfo.InvariantCulture))
                 sb.Append(", ")
-                sb.Append(VSMFIXED.ToString)
+                sb.Append(VSMFIXED.ToString(System.Globalization.CultureInfo.InvariantCulture))
                 sb.Append(", ")
                 sb.Append(CType(CFITType, Integer).ToString)
 
@@ -444,6 +450,10 @@ Partial Public Class ForecastGeneratorRw
         Try
             Sql = "SELECT " & Me.BuildModelFieldListForSQL & " FROM " & Me.Def.Id & "_MODELS "
             RVs = Me.ForecastDBI.RunQuery(Sql, 1800, Errs)
+            If Errs Is Nothing Then Errs = ""
+            If Errs.Trim <> "" Then
+                Throw New System.Exception(Errs)
+            End If
             If Not RVs Is Nothing Then
                 ' Callers find the result under the table name "MODELS".
                 RVs.TableName = "MODELS"

@@ -505,6 +505,23 @@ Public Class ForecastTests
         Assert.Empty(m_Shown)
     End Sub
 
+    ''' <summary>A model chosen for an item (the document's Model Selection) is saved with its percentage also where
+    ''' the decimal separator is a comma.</summary>
+    <Fact>
+    Public Sub AModelChosenForAnItemIsSavedUnderACommaDecimalCulture()
+        Dim gen As ForecastGeneratorRw = NewGenerator(Definition(12, "TREND"))
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Assert.Null(gen.SaveModelData(New ArrayList From {"C1TREND"}, ForecastLogic.ForecastModels.VerySimpleModel, 0, ForecastLogic.VerySimpleModelTypes.SameAsLastYearPlusPercent, 10.5D, 0D, 0D, ForecastLogic.CurveFitTypes.Automatic))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Dim saved As DataRow = gen.GetAllModelData().Select("KEYID = 'C1TREND'").Single()
+        gen.CleanUp()
+        Assert.Equal(10.5D, CDec(saved("VSM_SALYP_VALUE")))
+    End Sub
+
     Private Shared Function RunModel(ByVal model As ForecastLogic.ForecastModels, ByVal history() As Double, ByVal exsm As ForecastLogic.ExponentialSmoothingTypes, ByVal vsm As ForecastLogic.VerySimpleModelTypes, ByRef log As String) As Double()
         Dim fl As New ForecastLogic With {.SampleSize = history.Length, .Horizon = 12}
         fl.InitializeArrays()
