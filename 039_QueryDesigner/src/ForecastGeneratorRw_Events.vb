@@ -88,10 +88,9 @@ Partial Public Class ForecastGeneratorRw
 
             For Each SJDate In JulianDates
                 ' Pivots one row per period into one column per Julian date. A period without an
-                ' event row yields 0, otherwise its EVENT_ID. VarName is still ", " from the
-                ' group-field loop, which supplies the separator before each column, so at least
-                ' one group field is required.
-                SQL = SQL & VarName & "MAX(CASE WHEN BSDP_JUL_DATE_GROUPING = " & SJDate & " THEN EVENT_ID ELSE 0 END) AS " & _
+                ' event row yields 0, otherwise its EVENT_ID. A ", " separator goes before each
+                ' column, so at least one group field is required.
+                SQL = SQL & ", " & "MAX(CASE WHEN BSDP_JUL_DATE_GROUPING = " & SJDate & " THEN EVENT_ID ELSE 0 END) AS " & _
                         "evt_" & SJDate & NL
             Next
 
@@ -628,6 +627,12 @@ Partial Public Class ForecastGeneratorRw
                 "FROM FCST_EVENTS " & _
                 "WHERE EVENT_ID > 0"
         ret = Me.ForecastDBI.RunQuery(SQL, 240, Errors)
+        If Errors Is Nothing Then Errors = ""
+        If Errors.Trim <> "" Then
+            Log = Log & mNL & "Errors in GetEventTypesDataForEditor()" & mNL & _
+                        "     " & Errors
+            bsMessageBox(Errors, , , "Errors")
+        End If
 
         Return ret
 
@@ -665,9 +670,10 @@ Partial Public Class ForecastGeneratorRw
 
         For Each dr In dt.Rows
             If dr.RowState <> DataRowState.Deleted Then
+                If IsDBNull(dr("EVENT_ID")) Then dr("EVENT_ID") = 0
                 If IsDBNull(dr("EVENT_ID")) = False Then
                     ' Only rows with an ID of 0 or less are renumbered. A row whose EVENT_ID is
-                    ' DBNull is not renumbered and is inserted with ID 0.
+                    ' DBNull is set to 0 first, so it is renumbered as well.
                     If dr("EVENT_ID") <= 0 Then
                         NewEventID += 1
                         dr("EVENT_ID") = NewEventID
