@@ -117,11 +117,11 @@ Public Class ForecastInfoPopup
                     sHTML = sHTML & "            </td>" & CR
                     sHTML = sHTML & "        </tr>" & CR
                 ' Any line that is not a known header becomes one monospace row, with the text
-                ' placed into the markup as it is.
+                ' encoded so that it shows as plain text in the markup.
                 Case Else
                     sHTML = sHTML & "        <tr>" & CR
                     sHTML = sHTML & "            <td class=""style2"">" & CR
-                    sHTML = sHTML & "                " & LineOfText & CR
+                    sHTML = sHTML & "                " & System.Net.WebUtility.HtmlEncode(LineOfText) & CR
                     sHTML = sHTML & "            </td>" & CR
                     sHTML = sHTML & "        </tr>" & CR
             End Select
@@ -234,6 +234,7 @@ Public Class ForecastInfoPopup
             Dim Rect As New Rectangle(0, 0, .Width, .Height)
             br = New LinearGradientBrush(Rect, Color.White, m_SkinColor, LinearGradientMode.Vertical)
             Canvas.FillRectangle(br, Rect)
+            br.Dispose()
             'Draw a nice border around the form so it is noticeable
             ControlPaint.DrawBorder3D(Canvas, Rect, Border3DStyle.Sunken)
         End With
