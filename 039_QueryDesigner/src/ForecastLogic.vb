@@ -263,8 +263,8 @@ Public Class ForecastLogic
         Me.m_SafetyStockArray = CType(Array.CreateInstance(GetType(Double), Me.m_Horizon), Double())
         Me.m_EventsArray = Nothing
         Me.m_EventsArray = CType(Array.CreateInstance(GetType(Double), Me.m_SampleSize + Me.m_Horizon), Double())
-        ' The weights array is left as Nothing here, and the weight setters throw while it is
-        ' Nothing. Nothing is also what reaches m_Series.Initialize.
+        ' The weights array is left as Nothing here, and the weight setters allocate it on first
+        ' use. Until then, Nothing is what reaches m_Series.Initialize.
         Me.m_WeightsArray = Nothing
         Me.m_IndexArray = Nothing
         Me.m_IndexArray = CType(Array.CreateInstance(GetType(Double), Me.m_SampleSize + Me.m_Horizon), Double())
@@ -530,6 +530,9 @@ Public Class ForecastLogic
         Next
     End Sub
     Public Sub SetWeightArrayValuesHistoryOnly(ByVal Values() As Double)
+        If (Me.m_WeightsArray Is Nothing) AndAlso Not (Me.m_EventsArray Is Nothing) Then
+            Me.m_WeightsArray = CType(Array.CreateInstance(GetType(Double), Me.m_SampleSize + Me.m_Horizon), Double())
+        End If
         If (Me.m_WeightsArray Is Nothing) Then
             Throw New Exception("Weights Array has not been initialized")
         End If
@@ -544,6 +547,9 @@ Public Class ForecastLogic
         Next
     End Sub
     Public Sub SetWeightArrayValuesHistoryAndHorizon(ByVal Values() As Double)
+        If (Me.m_WeightsArray Is Nothing) AndAlso Not (Me.m_EventsArray Is Nothing) Then
+            Me.m_WeightsArray = CType(Array.CreateInstance(GetType(Double), Me.m_SampleSize + Me.m_Horizon), Double())
+        End If
         If (Me.m_WeightsArray Is Nothing) Then
             Throw New Exception("Weights Array has not been initialized")
         End If
@@ -699,11 +705,11 @@ Public Class ForecastLogic
             End If
             sbStringBuilder.Append(vbCrLf)
 
-            ' These percentiles and the Exsm letters come from m_Settings. SetTheModel changes
-            ' only m_SettingsEx's letters, so they may differ from what the run used.
+            ' These percentiles come from m_Settings. The Exsm letters come from m_SettingsEx,
+            ' which SetTheModel changes and the run uses.
             sbStringBuilder.Append("Optimistic %  = " + Me.m_Settings.dUpperPercentile.ToString + vbCrLf)
             sbStringBuilder.Append("Pessimistic % = " + Me.m_Settings.dLowerPercentile.ToString + vbCrLf)
-            sbStringBuilder.Append("Smoothing Parameters (Exsm) = " + Me.m_Settings.szExsm(0).ToString + Me.m_Settings.szExsm(1).ToString + vbCrLf)
+            sbStringBuilder.Append("Smoothing Parameters (Exsm) = " + Me.m_SettingsEx.szExsm(0).ToString + Me.m_SettingsEx.szExsm(1).ToString + vbCrLf)
             sbStringBuilder.Append(vbCrLf)
 
             sbStringBuilder.Append("Smoothing Results" + vbCrLf)
