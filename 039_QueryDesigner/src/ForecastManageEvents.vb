@@ -75,15 +75,17 @@ Public Class ForecastManageEvents
             Next
         End If
 
-        '-- set the primary key on the table
-        Dim pk(1) As DataColumn
-        ' RECORD_ID is the key that riic_EditValueChanged passes to Rows.Find. Without a primary
-        ' key, Find throws.
-        pk(0) = m_DataTable.Columns("RECORD_ID")
-        m_DataTable.PrimaryKey = pk
-        ' Marks the loaded rows unchanged, so GetChanges in btnOK_Click reports only edits made in
-        ' this dialog.
-        m_DataTable.AcceptChanges()
+        If Not m_DataTable Is Nothing Then
+            '-- set the primary key on the table
+            Dim pk(1) As DataColumn
+            ' RECORD_ID is the key that riic_EditValueChanged passes to Rows.Find. Without a primary
+            ' key, Find throws.
+            pk(0) = m_DataTable.Columns("RECORD_ID")
+            m_DataTable.PrimaryKey = pk
+            ' Marks the loaded rows unchanged, so GetChanges in btnOK_Click reports only edits made in
+            ' this dialog.
+            m_DataTable.AcceptChanges()
+        End If
 
 
         EventNames = New ArrayList
@@ -287,7 +289,7 @@ Public Class ForecastManageEvents
 
     ''' <summary>
     ''' The editor opens holding the cell's event id. This swaps it for the event name so the
-    ''' dropdown shows the current selection. Id 0, or an id not in EventIDLookup, shows blank.
+    ''' dropdown shows the current selection. Id 0 shows blank; an id not in EventIDLookup is left as is.
     ''' </summary>
     Private Sub riic_Enter(ByVal sender As Object, _
                            ByVal e As System.EventArgs)
@@ -305,7 +307,7 @@ Public Class ForecastManageEvents
             If Not retobj Is Nothing Then
                 sWindowCaption = retobj.ToString
             Else
-                sWindowCaption = ""
+                Exit Sub
             End If
         End If
         cbe.EditValue = sWindowCaption
@@ -340,6 +342,9 @@ Public Class ForecastManageEvents
 
         pce = grd.Cells.GetCellInfo(grd.Cells.FocusedCell.X, grd.Cells.FocusedCell.Y)
         ds = pce.CreateDrillDownDataSource
+        If ds.RowCount = 0 Then
+            Exit Sub
+        End If
         ' Only the first underlying record of the cell is updated, so each cell is expected to
         ' hold one record.
         lvRecordID = CInt(ds.Item(0).Item("RECORD_ID"))
