@@ -29,7 +29,7 @@ Imports System.Runtime.Serialization
   ''' </summary>
   Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
     Try
-      m_ModelType = CType(info.GetValue("m_ModelType", GetType(ModelTypes)), ModelTypes)
+      m_ModelType = CType(info.GetInt32("m_ModelType"), ModelTypes)
     Catch ex As Exception
       m_ModelType = ModelTypes.ExpertSelection
     End Try
