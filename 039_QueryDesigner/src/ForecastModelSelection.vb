@@ -73,6 +73,7 @@ Public Class ForecastModelSelection
         lblWHERE.Text = lblWHERE.Text.Replace("(", "")
         lblWHERE.Text = lblWHERE.Text.Replace(")", "")
 
+        Cleanup()
         fgen = New ForecastGenerator(m_Definition, m_ConnectionObject)
         ' Progress is reported only for group saves, which is also when btnOK shows the status
         ' label and progress bar.
@@ -85,12 +86,13 @@ Public Class ForecastModelSelection
     ''' <summary>
     ''' m_IsLoading stays True while SelectedIndex is set in BuildModelObjectFromSettings. That way
     ''' the change handler does not rebuild the panel, and LoadTheModelControl runs once here.
-    ''' Exceptions are swallowed, and the dialog opens with whatever the combo already shows.
+    ''' Exceptions are shown and OK is disabled, and the dialog opens with whatever the combo already shows.
     ''' </summary>
     Private Sub ForecastModelSelection_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Try
             m_IsLoading = True
+            btnOK.Enabled = True
 
             If m_UsageScope = Scope.SingleForecast Then
                 ' BuildModelObjectFromSettings reads these model fields next, so this call has to
@@ -107,7 +109,8 @@ Public Class ForecastModelSelection
             End If
 
         Catch ex As Exception
-
+            btnOK.Enabled = False
+            bsMessageBox(ex.Message, bsMsgBox.Buttons.OK_only, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
         Finally
             ' Cleared only after loading so later combo changes rebuild the settings panel.
             m_IsLoading = False
@@ -120,6 +123,7 @@ Public Class ForecastModelSelection
     ''' </summary>
     Public Sub Cleanup()
         If Not fgen Is Nothing Then
+            RemoveHandler fgen.ProgressEvent, AddressOf ProgressEvent
             fgen.CleanUp()
             fgen = Nothing
         End If
@@ -390,7 +394,9 @@ Public Class ForecastModelSelection
         'If the current ForecastModelSettings panel contains a control, unload it
         Try
             If pnlForecastModelSettings.Controls.Count > 0 Then
+                Dim oldCtl As Control = pnlForecastModelSettings.Controls(0)
                 pnlForecastModelSettings.Controls.RemoveAt(0)
+                oldCtl.Dispose()
             End If
         Catch ex As Exception
 
@@ -411,6 +417,8 @@ Public Class ForecastModelSelection
 
         Try
             If m_UsageScope = Scope.MultipleForecasts Then
+                btnOK.Enabled = False
+                btnCancel.Enabled = False
                 lblStatus.Visible = True
                 pg.Visible = True
                 System.Windows.Forms.Application.DoEvents()
@@ -452,6 +460,8 @@ Public Class ForecastModelSelection
             If m_UsageScope = Scope.MultipleForecasts Then
                 lblStatus.Visible = False
                 pg.Visible = False
+                btnOK.Enabled = True
+                btnCancel.Enabled = True
                 System.Windows.Forms.Application.DoEvents()
             End If
         End Try
