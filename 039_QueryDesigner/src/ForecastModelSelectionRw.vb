@@ -93,9 +93,10 @@ Public Class ForecastModelSelectionRw
             End If
 
         Catch ex As Exception
-
+            NorteVo.Globals.bsMessageBox(ex.Message, Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Error")
+            Me.btnOK.Enabled = False
         Finally
-            ' Any failure during loading is swallowed, but the flag is still cleared so later
+            ' After any failure during loading the flag is still cleared so later
             ' combo changes update the panel.
             m_IsLoading = False
         End Try
@@ -454,7 +455,9 @@ Public Class ForecastModelSelectionRw
     Private Sub ClearForecastModelPanel()
         Try
             If pnlForecastModelSettings.Controls.Count > 0 Then
+                Dim oldCtl As Control = pnlForecastModelSettings.Controls(0)
                 pnlForecastModelSettings.Controls.RemoveAt(0)
+                oldCtl.Dispose()
             End If
         Catch ex As Exception
 
