@@ -191,6 +191,7 @@ Public Class ForecastPriceListManagement
             End If
 
         Catch ex As Exception
+            bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Error")
         Finally
             'Return Back to original value
             m_LoadingLists = False
@@ -346,7 +347,7 @@ Public Class ForecastPriceListManagement
 
         Try
             ShowMessagePanel("Saving...")
-            Name = Me.cboPriceList.Text
+            Name = m_CurrentPriceList
             m_LastLog = ""
 
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
@@ -383,6 +384,7 @@ Public Class ForecastPriceListManagement
                 End If
             End If
         Catch ex As Exception
+            Retval = False
             HideMessagePanel()
             Me.Cursor = System.Windows.Forms.Cursors.Default
             bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Error")
@@ -581,6 +583,8 @@ Public Class ForecastPriceListManagement
                             Me.cboPriceList.Text = m_CurrentPriceList
                             Application.DoEvents()
                             m_LoadingLists = False
+                            GridView1.Focus()
+                            Exit Sub
 
                         End If
                     Else
@@ -592,8 +596,8 @@ Public Class ForecastPriceListManagement
 
                 End If
 
-                ' Reached on every path through the change check, so the grid is reloaded for
-                ' whatever name the combo shows at this point.
+                ' Reached on every path through the change check except a failed save, so the grid
+                ' is reloaded for whatever name the combo shows at this point.
                 LoadPriceList(Me.cboPriceList.Text)
 
                 GridView1.Focus()
@@ -601,7 +605,7 @@ Public Class ForecastPriceListManagement
             End If
 
         Catch ex As Exception
-
+            bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Error")
         End Try
     End Sub
 

@@ -558,6 +558,30 @@ Public Class ForecastTests
         Assert.Equal("History Array has not been initialized", ex.Message)
     End Sub
 
+    ''' <summary>Price lists: an item added to the list shown is saved into that list when the user picks another list
+    ''' and answers Yes to saving the changes.</summary>
+    <Fact>
+    Public Sub PriceListAnItemAddedIsSavedInItsOwnListWhenAnotherIsPicked()
+        Dim def As ForecastDefinition = Definition(12, "TREND")
+        Generate(def)
+        Dim pl As New PriceListFunctions(def.ForecastConnectionObject)
+        pl.Connect()
+        pl.GenerateFromHistory("LISTA", def)
+        pl.DuplicatePriceList("LISTA", "LISTB")
+        Using f As New ForecastPriceListManagement(def, def.ForecastConnectionObject)
+            f.Show()
+            Field(Of DataTable)(f, "m_DataTable").Rows.Add(Nothing, "C1", "NEWITEM")
+            Dim aside As Func(Of Boolean) = StandAside
+            StandAside = Function() True
+            AnswerNext(Of NorteVo.bsMsgBox)(Sub(mb) Field(Of DevExpress.XtraEditors.SimpleButton)(mb, "btnYes").PerformClick())
+            Field(Of DevExpress.XtraEditors.ComboBoxEdit)(f, "cboPriceList").SelectedIndex = 1
+            StandAside = aside
+        End Using
+        Assert.Equal({2, 1}, {pl.CountOf("LISTA"), pl.CountOf("LISTB")})
+        pl.Cleanup()
+        Assert.Empty(m_Shown)
+    End Sub
+
     ''' <summary>A price list made from the forecast's history prices each customer and item at its mean dollars per
     ''' unit over the range the code gives it (2000 to 2020); a date outside it has no price, and is a pricing error.</summary>
     <Fact>
