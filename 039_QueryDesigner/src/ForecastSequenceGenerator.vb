@@ -75,11 +75,9 @@ Public Class ForecastSequenceGenerator
                 ' Incrementing before reading makes the returned value the new one. With the seed
                 ' of 1000, the first call returns 1001. The UPDATE touches every row, which is why
                 ' the table is kept to one row.
-                ForecastDBI.RunNonQuery(ForecastDB, updSQL, 120, errMsg)
-
-                dt = ForecastDBI.RunQuery(SQL, 120, errMsg)
-                If Not dt Is Nothing AndAlso dt.Rows.Count > 0 AndAlso Not IsDBNull(dt.Rows(0)(0)) Then
-                    nextId = CInt(dt.Rows(0)(0))
+                Dim idObj As Object = RunInTransaction(120, updSQL, SQL)
+                If Not idObj Is Nothing AndAlso Not IsDBNull(idObj) Then
+                    nextId = CInt(idObj)
                 End If
 
 
@@ -245,9 +243,8 @@ Public Class ForecastSequenceGenerator
 
                     ' delete then insert a new one with the max
                     SQL = "DELETE FROM FCST_SEQUENCE"
-                    ForecastDBI.RunNonQuery(ForecastDB, SQL, 30, errMsg)
-                    SQL = "INSERT INTO FCST_SEQUENCE VALUES(" & maxId.ToString & ")"
-                    ForecastDBI.RunNonQuery(ForecastDB, SQL, 30, errMsg)
+                    Dim insSQL As String = "INSERT INTO FCST_SEQUENCE VALUES(" & maxId.ToString & ")"
+                    RunInTransaction(30, SQL, insSQL)
 
                 End If
 
@@ -261,6 +258,22 @@ Public Class ForecastSequenceGenerator
         End Try
 
     End Sub
+
+    Private Function RunInTransaction(ByVal timeout As Integer, ByVal ParamArray sqls() As String) As Object
+        Dim result As Object = Nothing
+        Using tx As Common.DbTransaction = ForecastDB.BeginTransaction()
+            Using cmd As Common.DbCommand = ForecastDB.CreateCommand()
+                cmd.Transaction = tx
+                cmd.CommandTimeout = timeout
+                For Each s As String In sqls
+                    cmd.CommandText = s
+                    result = cmd.ExecuteScalar()
+                Next
+            End Using
+            tx.Commit()
+        End Using
+        Return result
+    End Function
 
 
 End Class
