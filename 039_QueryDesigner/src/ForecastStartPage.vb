@@ -498,6 +498,7 @@ Public Class ForecastStartPage
                 Else
                     NorteVo.Globals.bsMessageBox(apDocRes.ErrorMessage, bsMsgBox.Buttons.okOnly, bsMsgBox.MsgBoxStyle.OKOnly, "Error")
                     ' After a failed fetch m_Definition keeps the previously loaded definition.
+                    m_IsAllowedToRun = False
                     Exit Sub
                 End If
 
@@ -574,6 +575,7 @@ Public Class ForecastStartPage
 
         Catch ex As Exception
 
+            m_IsAllowedToRun = False
             NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.okOnly, NorteVo.bsMsgBox.MsgBoxStyle.OKOnly, "Error")
 
         Finally
@@ -657,6 +659,8 @@ Public Class ForecastStartPage
             SelectedPath = form.FullPath
         End If
 
+        form.Dispose()
+
         Return ret
 
     End Function
@@ -681,6 +685,10 @@ Public Class ForecastStartPage
         ControlPaint.DrawBorder3D(g, r, Border3DStyle.RaisedOuter)
         g.DrawString("Summary", hdrFont, hdrBrush, 5, 5)
 
+        hdrFont.Dispose()
+        hdrBrush.Dispose()
+        gb.Dispose()
+
     End Sub
 
     Private Sub pnlHeaderRight_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles pnlHeaderRight.Paint
@@ -693,6 +701,10 @@ Public Class ForecastStartPage
 
         g.FillRectangle(gb, r)
         ControlPaint.DrawBorder3D(g, r, Border3DStyle.RaisedOuter)
+
+        hdrFont.Dispose()
+        hdrBrush.Dispose()
+        gb.Dispose()
 
     End Sub
 
@@ -947,14 +959,15 @@ Public Class ForecastStartPage
             End If
 
             'limit the query by a customer
-            If Me.cboCustomer.Text.Trim = "" Then Me.cboCustomer.Text = "All"
+            Dim customerText As String = Me.cboCustomer.Text
+            If customerText.Trim = "" Then customerText = "All"
 
-            If Me.cboCustomer.Text.ToUpper <> "ALL" Then
+            If customerText.ToUpper <> "ALL" Then
 
                 fs.SimpleColumnName = "Customer"
-                fs.Value = Me.cboCustomer.Text
+                fs.Value = customerText
                 fs.Datatype = "VARCHAR"
-                tempString = tempString & vbTab & "  AND (" & fs.WrapColumnNameForSQL(m_Definition.CustomerIdField, Me.m_ConnObject.ConnectionType) & " = " & fs.PrepForSQL(Me.cboCustomer.Text, Me.m_ConnObject.ConnectionType) & ") " & Me.nl
+                tempString = tempString & vbTab & "  AND (" & fs.WrapColumnNameForSQL(m_Definition.CustomerIdField, Me.m_ConnObject.ConnectionType) & " = " & fs.PrepForSQL(customerText, Me.m_ConnObject.ConnectionType) & ") " & Me.nl
 
             End If
 
@@ -1312,6 +1325,8 @@ Public Class ForecastStartPage
                     For Each row In dt.Rows
 
                         'dimension
+                        dimensionValue = ""
+                        fldValue = 0
                         If Not IsDBNull(row("DIMENSION")) Then
                             dimensionValue = CStr(row("DIMENSION"))
                         End If
