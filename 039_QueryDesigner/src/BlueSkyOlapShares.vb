@@ -90,8 +90,8 @@ Public Class BlueSkyOlapShares
                                 alAvailable.Items.Add(userName)
                                 m_Users.Add(userName)
                                 ' Users and roles share one Hashtable keyed by name. A duplicate
-                                ' name, such as a role named like a user, makes Add throw, and the
-                                ' outer Catch then skips the remaining loading steps.
+                                ' user name makes Add throw, and the outer Catch then skips the
+                                ' remaining loading steps.
                                 m_UserRoleHT.Add(userName, u)
                             End If
                         Next
@@ -114,6 +114,7 @@ Public Class BlueSkyOlapShares
                             Me.Cursor = Cursors.Default
                             Me.Close()
                         End Try
+                        Exit Sub
                     End If
                     If ds.Tables(0).TableName = "EMPTYDATASET" Then
                         'When connections come empty, stop connecting
@@ -384,15 +385,17 @@ Public Class BlueSkyOlapShares
                 Response = "[OK]"
             End If
             If Response.StartsWith("[ERROR]") Then
-                ResponseArray = Response.Split(delim, StringSplitOptions.RemoveEmptyEntries)
-                ' The message is shown only when the split gives exactly two parts. For example,
+                ResponseArray = Response.Split(delim, 2, StringSplitOptions.RemoveEmptyEntries)
+                ' The message part is shown when the split gives two parts. For example,
                 ' "[ERROR]" + separator + "Denied" gives {"[ERROR]", "Denied"}. Any other shape
-                ' falls through and is treated as success.
+                ' shows the whole response.
                 If ResponseArray IsNot Nothing AndAlso ResponseArray.GetUpperBound(0) = 1 Then
                     Call NorteVo.Globals.bsMessageBox(ResponseArray(1), NorteVo.bsMsgBox.Buttons.OK_Only, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
-                    ' The Finally block still runs. The dialog stays open with Status False.
-                    Exit Sub
+                Else
+                    Call NorteVo.Globals.bsMessageBox(Response, NorteVo.bsMsgBox.Buttons.OK_Only, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
                 End If
+                ' The Finally block still runs. The dialog stays open with Status False.
+                Exit Sub
             End If
 
         Catch ex As Exception
