@@ -60,7 +60,7 @@ Public Class DataTypesSelect
         lstDataTypes.Items.Add("BLOB")
         lstDataTypes.Items.Add("BOOL")
         lstDataTypes.Items.Add("BOOLEAN")
-        lstDataTypes.Items.Add("BTYE")
+        lstDataTypes.Items.Add("BYTE")
         lstDataTypes.Items.Add("CHAR")
         lstDataTypes.Items.Add("CLOB")
         lstDataTypes.Items.Add("CURRENCY")
