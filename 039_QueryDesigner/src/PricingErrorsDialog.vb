@@ -89,6 +89,7 @@ Public Class PricingErrorsDialog
             HideMessagePanel()
             SetCursor(Cursors.Default)
             bsMessageBox(ex.Message, bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.ExclamationIcon, "Error")
+            SaveOk = False
         Finally
             HideMessagePanel()
             SetCursor(Cursors.Default)
