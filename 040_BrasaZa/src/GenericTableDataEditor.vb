@@ -1549,6 +1549,7 @@ Public Class GenericTableDataEditor
             Call UpdateStatus("")
             Me.Cursor = Cursors.Default
             NorteVo.Globals.bsMessageBox(ex.Message, Nothing, Nothing, "Error")
+            blnResult = False
         Finally
             Call UpdateStatus("")
             Me.Cursor = Cursors.Default
