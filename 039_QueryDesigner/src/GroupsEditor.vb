@@ -130,10 +130,10 @@ Public Class GroupsEditor
                                 ' Int32 range. Any throw ends InitDialog through the Catch below,
                                 ' before the grid is bound.
                                 KeyDate = CDate(CurValue)
-                                ' hh is the 12-hour clock and tt the AM/PM designator of the
-                                ' current culture. A time of 14:05:09 ends in "020509PM", and the
-                                ' suffix changes with the culture.
-                                groupFieldValue.KeyValue = Format(KeyDate, "yyyyMMddhhmmsstt")
+                                ' hh is the 12-hour clock and tt the AM/PM designator, written
+                                ' culture-independent as SetValueByType parses it. A time of
+                                ' 14:05:09 ends in "020509PM".
+                                groupFieldValue.KeyValue = KeyDate.ToString("yyyyMMddhhmmsstt", New System.Globalization.DateTimeFormatInfo)
                             Case BlueSkyGroup.GroupFieldTypes.Decimal
                                 KeyDecimal = CDec(CurValue)
                                 groupFieldValue.KeyValue = KeyDecimal.ToString
