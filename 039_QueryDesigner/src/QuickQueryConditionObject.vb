@@ -232,7 +232,7 @@ Public Class QuickQueryConditionObject
                         End If
                     End If
                     If ErrMessage IsNot Nothing Then
-                        If ErrMessage.Trim <> "" Then ErrMessage = Nothing
+                        If ErrMessage.Trim <> "" Then NorteVo.Globals.bsMessageBox(ErrMessage, , NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
                     End If
 
                     If Not dtFieldValues Is Nothing And ErrMessage Is Nothing Then
