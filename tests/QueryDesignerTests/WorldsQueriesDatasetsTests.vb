@@ -184,7 +184,7 @@ Public Class WorldsQueriesDatasetsTests
                 .Server = "127.0.0.1", .Catalog = "crtest", .UserName = "crtest", .Password = "crtest"})
             Dim ivan As Integer = NewUserWithProfile(world, "region", "'North'")
             Dim query As New QueryDocument With {.Id = New Parsers.GetUniqueId(S.Proxy().GetUniqueId("c"), S.Sep).UID, .QueryName = name, .SourceId = world.Id,
-                .SourceType = QueryDocument.SourceTypes.WORLD, .SourceBindingLocale = QueryDocument.SourceLocale.WebService}
+                .SourceType = QueryDocument.SourceTypes.WORLD, .SourceBindingLocale = QueryDocument.SourceLocale.WebService, .Description = "Auftr" & ChrW(228) & "ge"}
             query.SelectedTree.Nodes.Add(QueryField(world, 0, "name", "GROUP"))
             query.SelectedTree.Nodes.Add(QueryField(world, 1, "qty", "GROUP"))
             Dim path As String = S.Home & "\Queries\" & name & ".XML"
@@ -192,6 +192,7 @@ Public Class WorldsQueriesDatasetsTests
 
             Dim mgr As New QueryDocumentManager
             mgr.LoadDocument(New Parsers.GetQuery(S.Proxy().GetQuery(path, False, "c"), S.Sep).QueryXML)
+            Assert.Equal("Auftr" & ChrW(228) & "ge", mgr.Document.Description)
             Dim sql As String = mgr.BuildSQL(mgr.Document, S.Url, ivan, "u" & name, Nothing, False)
             Dim c As String = world.Tables(0).Alias, o As String = world.Tables(1).Alias
             Assert.Equal(String.Format("SELECT {0}.name as ""name"",{1}.qty as ""qty"" FROM {2}O {1}  INNER JOIN {2}C {0} ON {1}.customer_id = {0}.id" &
@@ -775,6 +776,25 @@ Public Class WorldsQueriesDatasetsTests
                 Assert.True(PumpUntil(Function() messages.Count > 0, 60), "no message")
                 Assert.Equal("Query has completed!" & vbCrLf & "Rows Affected: 3" & vbCrLf, messages(0))
             End Using
+        Finally
+            OnMariaDB("DROP TABLE " & name & "O; DROP TABLE " & name & "C")
+        End Try
+    End Sub
+
+    ''' <summary>A query's rows exported to a books' data file, one name holding "&lt;=" and "=", read back as the books
+    ''' read it.</summary>
+    <Fact>
+    Public Sub PublishedQueries_AValueWithAnEqualsSignIsReadBackFromTheBooksDataFile()
+        Dim name As String = Unique()
+        OnMariaDB(String.Format(Tables & "; " & Rows, name) & "; UPDATE " & name & "C SET NAME = 'A<=B=C' WHERE ID = 1")
+        Try
+            Dim world As ERDocument = SaveWorld(name, New Global.DBInstance.DatabaseClasses.ConnectionObject With {.ConnectionType = Global.DBInstance.DatabaseClasses.ConnectionTypes.MySQL,
+                .Server = "127.0.0.1", .Catalog = "crtest", .UserName = "crtest", .Password = "crtest"})
+            Dim dataFile As String = Path.Combine(S.Folder, name & ".XML")
+            Assert.Equal(3, New QueryDocumentManager With {.Document = WorldQuery(world, 0, "NAME"), .WorldDocument = world}.ExportToXML("", 120, dataFile))
+            Dim latin1 As Text.Encoding = Text.Encoding.GetEncoding("ISO-8859-1")
+            Dim data As DataSet = New QueryDocumentManager().DataSetFromPerformanceBookDataFile(File.ReadAllText(dataFile, latin1), File.ReadAllText(Path.Combine(S.Folder, name & ".XSD"), latin1))
+            Assert.Equal({"A<=B=C", "Bolt", "Cog"}, From r As DataRow In data.Tables(0).Rows Select v = CStr(r("NAME")) Order By v)
         Finally
             OnMariaDB("DROP TABLE " & name & "O; DROP TABLE " & name & "C")
         End Try

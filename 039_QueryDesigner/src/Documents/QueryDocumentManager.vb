@@ -137,11 +137,10 @@ Namespace Documents
 				Else
 					EncodingClass = System.Text.Encoding.GetEncoding(m_Encoding)
 				End If
-				msstream = New MemoryStream(EncodingClass.GetBytes(XMLText))
 				XmlSerializer_QueryDocument = New XmlSerializer(GetType(QueryDocument))
 				' On failure the previous document is discarded, because `m_Document` is set to
 				' `Nothing` before rethrowing.
-				m_Document = CType(XmlSerializer_QueryDocument.Deserialize(msstream), QueryDocument)
+				m_Document = CType(XmlSerializer_QueryDocument.Deserialize(New StringReader(XMLText)), QueryDocument)
 			Catch ex As Exception
 				m_Document = Nothing
 				Throw ex
@@ -310,10 +309,11 @@ Namespace Documents
 		End Function
 
 		''' <summary>
-		''' Retries once per second until the file opens. It gives up after `m_FileTimeout` + 1
-		''' failed attempts, so the default 30 allows about 31 seconds, including a final sleep
-		''' after the last failure. On success the open stream is left in `infile_stream` for the
-		''' caller, who must call `Cleanup`.
+		''' A missing file or folder, or denied access, is thrown at once. Otherwise it retries once
+		''' per second until the file opens. It gives up after `m_FileTimeout` + 1 failed attempts,
+		''' so the default 30 allows about 31 seconds, including a final sleep after the last failure.
+		''' On success the open stream is left in `infile_stream` for the caller, who must call
+		''' `Cleanup`.
 		''' </summary>
 		Private Function GetLockedFileHandle(ByVal fm As FileMode, ByVal fa As FileAccess) As Boolean
 			Dim ret As Boolean = True
@@ -328,12 +328,16 @@ Namespace Documents
 					QryLock = True
 					ret = True
 					canretry = False
+				Catch ex As Exception When TypeOf ex Is FileNotFoundException OrElse TypeOf ex Is DirectoryNotFoundException OrElse TypeOf ex Is UnauthorizedAccessException
+					infile_stream = Nothing
+					canretry = False
+					Throw
 				Catch ex As Exception
 					infile_stream = Nothing
 					ret = False
 					canretry = True
 				Finally
-					If QryLock = False Then
+					If QryLock = False AndAlso canretry Then
 						attempt_counter = attempt_counter + 1
 
 						'' Wait 1 Second and try again
@@ -370,15 +374,14 @@ Namespace Documents
 		End Sub
 
 		''' <summary>
-		''' Errors go to `ProcessException` and are not rethrown. A lock timeout returns quietly
-		''' with no document.
+		''' Errors are shown, not rethrown. A lock timeout returns quietly with no document.
 		''' </summary>
 		Public Sub FileImport(ByVal XMLFileName As String)
 			Try
 				m_FileName = XMLFileName
 				ReadQueryDocumentFile()
 			Catch ex As Exception
-				BrasaZa.Globals.ProcessException(ex, "Query Document File Import")
+				bsMessageBox(BrasaZa.Globals.ProcessException(ex, "Query Document File Import"), , , "Error")
 			End Try
 		End Sub
 
@@ -400,8 +403,11 @@ Namespace Documents
 				dlgFileOpen.RestoreDirectory = True
 				If dlgFileOpen.ShowDialog() = Windows.Forms.DialogResult.OK Then
 					m_FileName = dlgFileOpen.FileName()
-					Me.WriteQueryDocumentFile()
-					bsMessageBox("Export Query completed", , MsgBoxStyle.Information, "Information")
+					If Me.WriteQueryDocumentFile() Then
+						bsMessageBox("Export Query completed", , MsgBoxStyle.Information, "Information")
+					Else
+						bsMessageBox("Export Query failed: the file could not be opened", , , "Error")
+					End If
 				End If
 			Catch ex As Exception
 				DlgMsg = BrasaZa.Globals.ProcessException(ex, "Query Document File Export")
@@ -789,7 +795,7 @@ Namespace Documents
 					perfds.WriteXmlSchema(lSchemaName)
 				End If
 				For Each col In dTable.Columns
-					ColList.Add(col.ColumnName)
+					ColList.Add(XmlConvert.EncodeLocalName(col.ColumnName))
 				Next
 				QueryText.Append("<?xml version=""1.0"" encoding=""ISO-8859-1""?>" & crlf)
 				QueryText.Append("<dataset>" & crlf)
@@ -818,20 +824,17 @@ Namespace Documents
 							celltext = celltext.Replace("&", "&amp;")
 							celltext = celltext.Replace("'", "&apos;")
 							celltext = celltext.Replace(Chr(Asc("""")), "&quot;")
-							' `<=` must be replaced before `<`, `>=` before `>`, and `!=` before
-							' `=`. Otherwise `a<=b` would become `a&lt;&eq;b` instead of
-							' `a&lte;b`. `&` goes first so the ampersands of the entities added
-							' here are not escaped again. `&lte;`, `&gte;`, `&ne;` and `&eq;` are
-							' not among the predefined XML entities.
-							celltext = celltext.Replace("<=", "&lte;")
-							celltext = celltext.Replace(">=", "&gte;")
+							' `&` goes first so the ampersands of the entities added here are not
+							' escaped again.
+							celltext = celltext.Replace("<=", "&lt;=")
+							celltext = celltext.Replace(">=", "&gt;=")
 							celltext = celltext.Replace(">", "&gt;")
 							celltext = celltext.Replace("<", "&lt;")
-							celltext = celltext.Replace("!=", "&ne;")
-							celltext = celltext.Replace("=", "&eq;")
+							celltext = celltext.Replace("!=", "!&#61;")
+							celltext = celltext.Replace("=", "&#61;")
 
-							' Column names become element names unchanged. `ColList` and the row
-							' are indexed by the same position `i`.
+							' Column names become element names encoded as the schema writes them.
+							' `ColList` and the row are indexed by the same position `i`.
 							QueryText.Append(tab2 + "<" + ColList(i) + ">" + celltext + "</" + ColList(i) + ">" + crlf)
 						Else
 							QueryText.Append(tab2 + "<" + ColList(i) + ">" + "</" + ColList(i) + ">" + crlf)
@@ -923,10 +926,10 @@ Namespace Documents
 
 				ipdoc.Load(msstream)
 				xmlnsManager = New XmlNamespaceManager(ipdoc.NameTable)
-				' The value is placed between apostrophes as given. A value that breaks the
-				' expression ends in the Catch, which returns the unchanged input because `ret`
-				' already holds `OrigXML`.
-				xnList = ipdoc.SelectNodes("/dataset/record[" & Field & sOperator & "'" & Value & "']", xmlnsManager)
+				' The value is written as an XPath string literal, quoted to suit the characters it
+				' holds. A value that breaks the expression ends in the Catch, which returns the
+				' unchanged input because `ret` already holds `OrigXML`.
+				xnList = ipdoc.SelectNodes("/dataset/record[" & Field & sOperator & XPathLiteral(Value) & "]", xmlnsManager)
 				builder.Append("<?xml version=""1.0"" encoding=""ISO-8859-1""?>" & crlf)
 				builder.Append("<dataset>" & crlf)
 				For Each parentNode In xnList
@@ -1055,9 +1058,9 @@ Namespace Documents
 		End Function
 
 		''' <summary>
-		''' Strips one leading and one trailing apostrophe, then wraps the value in apostrophes.
+		''' Strips one leading and one trailing apostrophe, then writes the value as an XPath literal.
 		''' Both `abc` and `'abc'` become `'abc'`, and blank or `Nothing` becomes `''`. Apostrophes
-		''' inside the value are left as they are.
+		''' inside the value are kept.
 		''' </summary>
 		Private Function prep(ByVal Value As String) As String
 			Dim ret As String = Value
@@ -1069,11 +1072,18 @@ Namespace Documents
 				If Value Is Nothing Then Value = ""
 				If Value.EndsWith("'") Then Value = Value.Substring(0, Value.Length - 1)
 				If Value Is Nothing Then Value = ""
-				Value = "'" & Value & "'"
+				Value = XPathLiteral(Value)
 			Catch ex As Exception
 				Value = ret
 			End Try
 			Return Value
+		End Function
+
+		Private Function XPathLiteral(ByVal Value As String) As String
+			If Value Is Nothing Then Value = ""
+			If Not Value.Contains("'") Then Return "'" & Value & "'"
+			If Not Value.Contains("""") Then Return """" & Value & """"
+			Return "concat('" & Value.Replace("'", "',""'"",'") & "')"
 		End Function
 #End Region
 
