@@ -423,7 +423,7 @@ Public Module Globals
 		Try
 			' Obtenemos los encabezados.
 			For Each c In dTable.Columns
-				myColumns.Add(c.ColumnName)
+				myColumns.Add(System.Xml.XmlConvert.EncodeLocalName(c.ColumnName))
 			Next c
 
 			' The declaration is fixed to ISO-8859-1 while the bytes follow MyEncoding, so the
@@ -434,9 +434,8 @@ Public Module Globals
 				sb.Append(Tab1 & "<record>" & EndLine)
 				For i = 0 To myColumns.Count - 1
 					If Not IsDBNull(dr(i)) Then
-						' Values are escaped, but column names are used as element names
-						' without escaping, so they must already be valid XML names. DBNull is
-						' written as an empty element.
+						' Values are escaped, and column names are encoded into valid element
+						' names. DBNull is written as an empty element.
 						sb.Append(Tab2 & "<" + myColumns(i) + ">" + System.Security.SecurityElement.Escape(dr(i).ToString()) + "</" + myColumns(i) + ">" + EndLine)
 					Else
 						sb.Append(Tab2 & "<" + myColumns(i) + ">" + "</" + myColumns(i) + ">" + EndLine)
