@@ -256,10 +256,11 @@ Namespace Documents
         ''' </summary>
         Public Function ItemData(ByVal Index As String) As QueryDesigner.Documents.WorldTreeNode
             Dim Node As WorldTreeNode = Nothing
-            Dim j As Integer
+            Dim j As Integer = -1
             For Each Node In InnerList
                 If Node.NodeTag = Index Then j = InnerList.IndexOf(Node)
             Next
+            If j < 0 Then Return Nothing
             Node = (DirectCast(InnerList.Item(j), WorldTreeNode))
             Return Node
         End Function
