@@ -93,10 +93,9 @@ Public Class GenericTableEditorConfigFunctions
                 enc = Text.Encoding.GetEncoding(m_Encoding)
             End If
 
-            ms = New MemoryStream(enc.GetBytes(XMLText))
             ser = New XmlSerializer(GetType(GenericTableEditorConfig))
 
-            m_Document = CType(ser.Deserialize(ms), GenericTableEditorConfig)
+            m_Document = CType(ser.Deserialize(New StringReader(XMLText)), GenericTableEditorConfig)
 
         Catch ex As Exception
             ' On any failure the held document is dropped before the exception is rethrown, so
