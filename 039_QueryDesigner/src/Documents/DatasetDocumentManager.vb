@@ -802,9 +802,10 @@ Public Class DatasetDocumentManager
     End Function
 
     ''' <summary>
-    ''' Opens FileName into infile_stream, retrying once a second. With Timeout 30 it gives up after
-    ''' 31 failed attempts and about 31 seconds, and with Timeout 0 after one attempt. Returns True
-    ''' only when infile_stream is open, and the caller must release it through Cleanup.
+    ''' Opens FileName into infile_stream, retrying once a second; a missing file or folder, or
+    ''' denied access, is thrown at once. With Timeout 30 it gives up after 31 failed attempts and
+    ''' about 31 seconds, and with Timeout 0 after one attempt. Returns True only when infile_stream
+    ''' is open, and the caller must release it through Cleanup.
     ''' </summary>
     Private Function GetLockedFileHandle(ByVal fm As FileMode, ByVal fa As FileAccess) As Boolean
 
@@ -822,11 +823,15 @@ Public Class DatasetDocumentManager
 
                 IsGoodToGo = True
                 IsLoop = False
+            Catch ex As Exception When TypeOf ex Is FileNotFoundException OrElse TypeOf ex Is DirectoryNotFoundException OrElse TypeOf ex Is UnauthorizedAccessException
+                infile_stream = Nothing
+                IsLoop = False
+                Throw
             Catch ex As Exception
                 infile_stream = Nothing
                 IsLoop = True
             Finally
-                If IsGoodToGo = False Then
+                If IsGoodToGo = False AndAlso IsLoop Then
                     i = i + 1
                     Threading.Thread.Sleep(1000) 'sleep a second
                     If i > m_FileTimeout Then
@@ -846,8 +851,8 @@ Public Class DatasetDocumentManager
     End Function
 
     ''' <summary>
-    ''' Loads the given file into Document. Errors go to ProcessException and are not thrown, so on
-    ''' failure Document is Nothing.
+    ''' Loads the given file into Document. Errors are shown and not thrown, so on failure Document
+    ''' is Nothing.
     ''' </summary>
     Public Sub FileImport(ByVal XMLFileName As String)
         Try
@@ -856,7 +861,7 @@ Public Class DatasetDocumentManager
 
         Catch ex As Exception
 
-            BrasaZa.Globals.ProcessException(ex, "FileImport")
+            NorteVo.Globals.bsMessageBox(BrasaZa.Globals.ProcessException(ex, "FileImport"), Buttons.OK, MsgBoxStyle.Critical, "Error")
         End Try
     End Sub
 
