@@ -45,7 +45,7 @@ Public Class UITypeEditor_RTFTextEditor
         test_value = CStr(value)
         ' Any "{" is treated as RTF. If the RTF is not valid, TextEditorPopup falls back to plain
         ' text.
-        If test_value.Contains("{") = True Then
+        If test_value IsNot Nothing AndAlso test_value.Contains("{") = True Then
             _Editor.RTFValue = CStr(value)
         Else
             _Editor.TextValue = CStr(value)
@@ -56,6 +56,7 @@ Public Class UITypeEditor_RTFTextEditor
         If _Editor.Status Then
             _RetVal = _Editor.RTFValue
         End If
+        _Editor.Dispose()
         Return _RetVal
     End Function
 
