@@ -83,11 +83,11 @@ Public Class ExportGridDataWizard
         End If
 
         If (txtFilename.Text.Trim <> "") Then
-            nFound = InStr(Me.txtFilename.Text, ".")
+            nFound = Me.txtFilename.Text.IndexOf(".", Me.txtFilename.Text.LastIndexOfAny(New Char() {Path.DirectorySeparatorChar, Path.AltDirectorySeparatorChar}) + 1) + 1
             If (nFound > 0) Then
-                ' Takes everything from the first dot to the end as the old extension (InStr is
-                ' 1-based, hence nFound - 1). For "out.xls", nFound = 4 and sType = ".xls".
-                ' Replace then swaps every occurrence of that text in the name.
+                ' Takes everything from the file name's first dot to the end as the old extension
+                ' (nFound is 1-based, hence nFound - 1). For "out.xls", nFound = 4 and sType = ".xls".
+                ' That part is then swapped for the new extension.
                 sType = Me.txtFilename.Text.Substring(nFound - 1, Me.txtFilename.Text.Length - (nFound - 1))
                 Select Case ExportTypeList.SelectedIndex
                     Case 0 'XLS
@@ -111,7 +111,7 @@ Public Class ExportGridDataWizard
                 End Select
 
                 If (sdotType <> "") Then
-                    Me.txtFilename.Text = Me.txtFilename.Text.Replace(sType, sdotType)
+                    Me.txtFilename.Text = Me.txtFilename.Text.Substring(0, nFound - 1) & sdotType
                 End If
             End If
         End If
@@ -133,7 +133,7 @@ Public Class ExportGridDataWizard
 
             ' Only the fixed delimiters rename the file to ".txt" or ".csv". Choosing "Other"
             ' leaves the name as typed.
-            nFound = InStr(Me.txtFilename.Text, ".")
+            nFound = Me.txtFilename.Text.IndexOf(".", Me.txtFilename.Text.LastIndexOfAny(New Char() {Path.DirectorySeparatorChar, Path.AltDirectorySeparatorChar}) + 1) + 1
             If (nFound > 0) Then
                 sType = Me.txtFilename.Text.Substring(nFound - 1, Me.txtFilename.Text.Length - (nFound - 1))
                 sdotType = ".txt"
@@ -141,7 +141,7 @@ Public Class ExportGridDataWizard
                     sdotType = ".csv"
                 End If
                 If (sdotType <> "") Then
-                    Me.txtFilename.Text = Me.txtFilename.Text.Replace(sType, sdotType)
+                    Me.txtFilename.Text = Me.txtFilename.Text.Substring(0, nFound - 1) & sdotType
                 End If
             End If
 
@@ -185,12 +185,14 @@ Public Class ExportGridDataWizard
                             'set default to xlsx.
                             sTitle = ".XLSX"
                             Me.txtFilename.Text = Me.txtFilename.Text & ".XLSX"
+                            If File.Exists(Me.txtFilename.Text) AndAlso NorteVo.Globals.bsMessageBox("The specified file already exists.  Overwrite?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Overwrite?") = bsMsgBox.ReturnValues.No Then Exit Sub
                         Else
                             sTitle = sTitle.ToUpper
                             If ((sTitle <> ".XLS") And (sTitle <> ".XLSX")) Then
                                 'if the user tried anything else...still default to XLSX
                                 sTitle = ".XLSX"
                                 Me.txtFilename.Text = Me.txtFilename.Text & ".XLSX"
+                                If File.Exists(Me.txtFilename.Text) AndAlso NorteVo.Globals.bsMessageBox("The specified file already exists.  Overwrite?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Overwrite?") = bsMsgBox.ReturnValues.No Then Exit Sub
                             End If
                         End If
                     End If
