@@ -217,7 +217,7 @@ Partial Public Class GridReportForm
                     End Select
 
                     CType(Chart.Diagram, DevExpress.XtraCharts.XYDiagram).AxisX.Label.Antialiasing = True
-                    CType(Chart.Diagram, DevExpress.XtraCharts.XYDiagram).AxisX.GridSpacingAuto = True
+                    CType(Chart.Diagram, DevExpress.XtraCharts.XYDiagram).AxisX.GridSpacingAuto = False
                 End If
                 If Not CType(Chart.Diagram, DevExpress.XtraCharts.XYDiagram).AxisY Is Nothing Then
                     ' The Y axis format changes only in demand planning mode with a measure
