@@ -1141,7 +1141,7 @@ Public Class ForecastStartPage
                         End Select
 
                         CType(Me.Chart.Diagram, DevExpress.XtraCharts.XYDiagram).AxisX.Label.Antialiasing = True
-                        CType(Me.Chart.Diagram, DevExpress.XtraCharts.XYDiagram).AxisX.GridSpacingAuto = True
+                        CType(Me.Chart.Diagram, DevExpress.XtraCharts.XYDiagram).AxisX.GridSpacingAuto = False
 
 
                     End If
