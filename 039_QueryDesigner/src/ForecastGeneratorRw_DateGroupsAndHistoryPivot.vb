@@ -584,7 +584,7 @@ Partial Public Class ForecastGeneratorRw
 						"ELSE 0 END) AS h" & ctr.ToString & "_Units" & NL
 				Else
 					str &= CommaChar & "SUM(CASE WHEN BSDP_JUL_DATE_GROUPING = " & DateGroupField & " " & _
-						"THEN " & Fields.WrapColumnNameForSQL(Def.SalesUnitsField, m_ConnObject.ConnectionType) & " " & _
+						"THEN 0 " & _
 						"ELSE 0 END) AS h" & ctr.ToString & "_Units" & NL
 				End If
 			Next
