@@ -190,9 +190,9 @@ Public Class PriceListFunctions
                         sqlSB.Append(",")
                         sqlSB.Append(prep(PriceRecord.ProductId.ToUpper))
                         sqlSB.Append(",")
-                        sqlSB.Append(PriceRecord.SellingPrice.ToString)
+                        sqlSB.Append(PriceRecord.SellingPrice.ToString(System.Globalization.CultureInfo.InvariantCulture))
                         sqlSB.Append(",")
-                        sqlSB.Append(PriceRecord.Cost.ToString)
+                        sqlSB.Append(PriceRecord.Cost.ToString(System.Globalization.CultureInfo.InvariantCulture))
                         sqlSB.Append(",")
                         ' The yyyy-MM-dd text format is what GetPrice compares against. Changing
                         ' it here without changing GetPrice breaks every date lookup.
@@ -537,7 +537,7 @@ Public Class PriceListFunctions
                 ' formatted in DbDateFormat like the stored values.
                 Dim inFrom As Date = CDate("01/01/1990")
                 effFromDate = Format(inFrom, DbDateFormat)
-                Dim inTo As Date = CDate("01/01/2020")
+                Dim inTo As Date = Date.MaxValue.Date
                 effToDate = Format(inTo, DbDateFormat)
                 ' Only Added, Modified and Deleted rows are written. iCounter counts only these,
                 ' so a batch holds up to m_RowsPerTransaction changed rows.
@@ -567,8 +567,8 @@ Public Class PriceListFunctions
                         sSql += prep(priceListId) + ","
                         sSql += prep(customerId) + ","
                         sSql += prep(productId) + ","
-                        sSql += custPriceList.ToString + ","
-                        sSql += standardCost.ToString + ","
+                        sSql += custPriceList.ToString(System.Globalization.CultureInfo.InvariantCulture) + ","
+                        sSql += standardCost.ToString(System.Globalization.CultureInfo.InvariantCulture) + ","
                         sSql += prep(FormatDate(effFromDate, DbDateFormat)) + ","
                         sSql += prep(FormatDate(effToDate, DbDateFormat))
                         sSql += "); "
@@ -581,8 +581,8 @@ Public Class PriceListFunctions
                         sSql += "PRICELIST_ID = " + prep(priceListId) + ","
                         sSql += "CUSTOMER_ID = " + prep(customerId) + ","
                         sSql += "PRODUCT_ID = " + prep(productId) + ","
-                        sSql += "SELLING_PRICE = " + custPriceList.ToString + ","
-                        sSql += "STANDARD_COST = " + standardCost.ToString + ","
+                        sSql += "SELLING_PRICE = " + custPriceList.ToString(System.Globalization.CultureInfo.InvariantCulture) + ","
+                        sSql += "STANDARD_COST = " + standardCost.ToString(System.Globalization.CultureInfo.InvariantCulture) + ","
                         sSql += "EFFECTIVE_FROM_DATE = " + prep(FormatDate(effFromDate, DbDateFormat)) + ","
                         sSql += "EFFECTIVE_TO_DATE = " + prep(FormatDate(effToDate, DbDateFormat))
                         sSql += " WHERE "
@@ -761,7 +761,7 @@ Public Class PriceListFunctions
         ' The range dates are formatted with the connection's default date format and quoted
         ' directly, not passed through prep.
         sql += "'" + FieldValue + "' As EFFECTIVE_FROM_DATE, " + CHR_13_10
-        inDate = New Date(2020, 1, 1)
+        inDate = Date.MaxValue.Date
         FieldValue = Microsoft.VisualBasic.Format(inDate, DateFieldFormatStr)
         sql += "'" + FieldValue + "' As EFFECTIVE_TO_DATE " + CHR_13_10
         ' Field and table names from Def are placed into the SQL as they are, so Def must not be

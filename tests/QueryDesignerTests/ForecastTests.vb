@@ -583,7 +583,7 @@ Public Class ForecastTests
     End Sub
 
     ''' <summary>A price list made from the forecast's history prices each customer and item at its mean dollars per
-    ''' unit over the range the code gives it (2000 to 2020); a date outside it has no price, and is a pricing error.</summary>
+    ''' unit from 2000 on, with no end; a date before it has no price, and is a pricing error.</summary>
     <Fact>
     Public Sub PriceListFromHistoryPricesEachItem()
         Dim def As ForecastDefinition = Definition(12, "TREND", "SEASON", "INTERM")
@@ -596,7 +596,7 @@ Public Class ForecastTests
         pl.LoadLookupTable("FROMHISTORY")
         Dim p As PriceClass = pl.GetPrice("c1", "trend", New Date(2015, 6, 1))
         Assert.Equal(2.5D, p.SellingPrice)
-        Assert.Null(pl.GetPrice("c1", "trend", New Date(2023, 6, 1)))
+        Assert.Equal(2.5D, pl.GetPrice("c1", "trend", New Date(2023, 6, 1)).SellingPrice)
 
         ' Save As copies a list under a new name; Delete removes only that one.
         Assert.Equal(3, pl.DuplicatePriceList("FROMHISTORY", "PROMO"))
@@ -612,13 +612,13 @@ Public Class ForecastTests
         dt.Columns.Add("CUSTOMER")
         dt.Columns.Add("PRODUCT")
         dt.Columns.Add("20150101", GetType(Decimal))
-        dt.Columns.Add("20230101", GetType(Decimal))
+        dt.Columns.Add("19990101", GetType(Decimal))
         dt.Rows.Add("C1", "TREND", 10D, 10D)
         Dim gen As New ForecastGenerator(def, def.ForecastConnectionObject)
-        Dim errors As DataTable = gen.ApplyMeasureConversion(dt, New ArrayList From {"20150101", "20230101"}, Worker(), True)
+        Dim errors As DataTable = gen.ApplyMeasureConversion(dt, New ArrayList From {"20150101", "19990101"}, Worker(), True)
         gen.CleanUp()
         Assert.Equal(New Object() {"C1", "TREND", 25D, 0D}, dt.Rows(0).ItemArray)
-        Assert.Equal(New Object() {"C1", "TREND", New Date(2023, 1, 1), "No Price record found, unable to calculate dollars"}, errors.Rows.Cast(Of DataRow).Single().ItemArray)
+        Assert.Equal(New Object() {"C1", "TREND", New Date(1999, 1, 1), "No Price record found, unable to calculate dollars"}, errors.Rows.Cast(Of DataRow).Single().ItemArray)
     End Sub
 
 End Class
