@@ -465,9 +465,9 @@ Partial Public Class ForecastGeneratorRw
                             PessimisticValues.Append(MajorStr & prep(PeriodStr))
                         End If
 
-                        ForecastValues.Append(MajorStr & ForecastData(Idx).ToString)
-                        OptimisticValues.Append(MajorStr & UpperForecastData(Idx).ToString)
-                        PessimisticValues.Append(MajorStr & LowerForecastData(Idx).ToString)
+                        ForecastValues.Append(MajorStr & ForecastData(Idx).ToString(System.Globalization.CultureInfo.InvariantCulture))
+                        OptimisticValues.Append(MajorStr & UpperForecastData(Idx).ToString(System.Globalization.CultureInfo.InvariantCulture))
+                        PessimisticValues.Append(MajorStr & LowerForecastData(Idx).ToString(System.Globalization.CultureInfo.InvariantCulture))
 
                         ForecastValues.Append(MajorStr & prep(FORECAST_NAME))
                         OptimisticValues.Append(MajorStr & prep(OPTIMISTIC_NAME))
