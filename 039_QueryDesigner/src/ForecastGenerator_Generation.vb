@@ -436,7 +436,7 @@ Partial Public Class ForecastGenerator
                     'Append the ACTUAL FORECASTED DATA into the forecast insert statement extension
                     If ForecastData Is Nothing = False Then
                         For i = 0 To FLogic.Horizon - 1
-                            FORECASTInseertStatementExtension.Append(FORECASTWhseFieldsSeparator & ForecastData(i).ToString)
+                            FORECASTInseertStatementExtension.Append(FORECASTWhseFieldsSeparator & ForecastData(i).ToString(System.Globalization.CultureInfo.InvariantCulture))
                         Next
                     Else
                         For i = 0 To FLogic.Horizon - 1
@@ -467,7 +467,7 @@ Partial Public Class ForecastGenerator
                     'Append the UPPER ACTUAL FORECASTED DATA into the upper insert statement
                     If UpperForecastData Is Nothing = False Then
                         For i = 0 To FLogic.Horizon - 1
-                            FORECASTWhseUpLowFieldsData.Append(FORECASTWhseUpLowFieldsSeparator & UpperForecastData(i).ToString)
+                            FORECASTWhseUpLowFieldsData.Append(FORECASTWhseUpLowFieldsSeparator & UpperForecastData(i).ToString(System.Globalization.CultureInfo.InvariantCulture))
                         Next
                     Else
                         For i = 0 To FLogic.Horizon - 1
@@ -485,7 +485,7 @@ Partial Public Class ForecastGenerator
                     'Append the LOWER ACTUAL FORECASTED DATA into the lower insert statement
                     If LowerForecastData Is Nothing = False Then
                         For i = 0 To FLogic.Horizon - 1
-                            FORECASTWhseFieldsData.Append(FORECASTWhseUpLowFieldsSeparator & LowerForecastData(i).ToString)
+                            FORECASTWhseFieldsData.Append(FORECASTWhseUpLowFieldsSeparator & LowerForecastData(i).ToString(System.Globalization.CultureInfo.InvariantCulture))
                         Next
                     Else
                         For i = 0 To FLogic.Horizon - 1
