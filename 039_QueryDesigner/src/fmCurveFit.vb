@@ -35,12 +35,12 @@ Imports System.Runtime.Serialization
     ''' </summary>
     Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
       Try
-        m_CurveFittingType = CType(info.GetValue("m_CurveFittingType", GetType(CurveFittingTypes)), CurveFittingTypes)
+        m_CurveFittingType = CType(info.GetInt32("m_CurveFittingType"), CurveFittingTypes)
       Catch ex As Exception
         m_CurveFittingType = CurveFittingTypes.Automatic
       End Try
       Try
-        m_CurveFittingCustomType = CType(info.GetValue("m_CurveFittingCustomType", GetType(CurveFittingCustomTypes)), CurveFittingCustomTypes)
+        m_CurveFittingCustomType = CType(info.GetInt32("m_CurveFittingCustomType"), CurveFittingCustomTypes)
       Catch ex As Exception
         m_CurveFittingCustomType = CurveFittingCustomTypes.Exponential
       End Try
