@@ -24,7 +24,7 @@ Imports System.Runtime.Serialization
 
     Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
       Try
-        m_SmoothingType = CType(info.GetValue("m_SmoothingType", GetType(SmoothingTypes)), SmoothingTypes)
+        m_SmoothingType = CType(info.GetInt32("m_SmoothingType"), SmoothingTypes)
       Catch ex As Exception
         ' A missing or unreadable value falls back to Automatic.
         m_SmoothingType = SmoothingTypes.Automatic
