@@ -21,7 +21,7 @@ Imports System.Runtime.Serialization
   ''' </summary>
   Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
     Try
-      m_SimpleMovingAverageType = CType(info.GetValue("m_SimpleMovingAverageType", GetType(SimpleMovingAverageTypes)), SimpleMovingAverageTypes)
+      m_SimpleMovingAverageType = CType(info.GetInt32("m_SimpleMovingAverageType"), SimpleMovingAverageTypes)
     Catch ex As Exception
       ' Nothing for an enum is 0, which is Automatic.
       m_SimpleMovingAverageType = Nothing
