@@ -27,7 +27,7 @@ Imports System.Runtime.Serialization
   ''' </summary>
   Public Sub New(ByVal info As SerializationInfo, ByVal context As StreamingContext)
     Try
-      m_VerySimpleModelType = CType(info.GetValue("m_VerySimpleModelType", GetType(VerySimpleModelTypes)), VerySimpleModelTypes)
+      m_VerySimpleModelType = CType(info.GetInt32("m_VerySimpleModelType"), VerySimpleModelTypes)
     Catch ex As Exception
       m_VerySimpleModelType = VerySimpleModelTypes.SameAsLastYear
     End Try
