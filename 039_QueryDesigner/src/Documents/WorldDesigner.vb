@@ -377,6 +377,7 @@ Public Class WorldDesigner
             If ping.ReturnType = Parsers.ReturnTypes.NoGood Then
                 NorteVo.Globals.bsMessageBox("Server is currently not available", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Ping")
                 Me.Close()
+                Exit Sub
             End If
             sSeparator = ping.AppSeparator
 
@@ -491,6 +492,7 @@ Public Class WorldDesigner
             If pingParser.ReturnType = Parsers.ReturnTypes.NoGood Then
                 NorteVo.Globals.bsMessageBox("Server is currently not available", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Ping")
                 Me.Close()
+                Exit Sub
             End If
             sSeparator = pingParser.AppSeparator
 
@@ -1462,6 +1464,7 @@ Public Class WorldDesigner
                             If ping.ReturnType = Parsers.ReturnTypes.NoGood Then
                                 NorteVo.Globals.bsMessageBox("Server is currently not available", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Ping")
                                 Me.Close()
+                                Exit Sub
                             End If
                             sSeparator = ping.AppSeparator
 
@@ -2572,6 +2575,7 @@ SkipRest:
                     If pingParser.ReturnType = Parsers.ReturnTypes.NoGood Then
                         NorteVo.Globals.bsMessageBox("Server is currently not available", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Ping")
                         Me.Close()
+                        Exit Sub
                     End If
                     sSeperator = pingParser.AppSeparator
 
