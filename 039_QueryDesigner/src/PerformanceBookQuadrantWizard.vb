@@ -147,6 +147,7 @@ Public Class PerformanceBookQuadrantWizard
         If PingParser.ReturnType = NorteVo.Parsers.ReturnTypes.Failure Then
             NorteVo.Globals.bsMessageBox("Server is currently not available", NorteVo.bsMsgBox.Buttons.OKOnly, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Ping")
             Me.Close()
+            Exit Sub
         End If
 
         'Update the app separator 
