@@ -120,6 +120,7 @@ Public Class QuickQueryWizardForm
         If ping.ReturnType = Parsers.ReturnTypes.Failure Then
             NorteVo.Globals.bsMessageBox("Server is currently not available", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Exclamation, "Ping")
             Me.Close()
+            Exit Sub
         End If
 
         m_AppSeparator = ping.AppSeparator
