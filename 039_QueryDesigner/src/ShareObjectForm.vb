@@ -148,6 +148,7 @@ Public Class ShareObjectForm
             If oPing.ReturnType = NorteVo.Parsers.ReturnTypes.Errors Then
                 NorteVo.Globals.bsMessageBox("Server is currently not available", , bsMsgBox.MsgBoxStyle.Critical, "Ping")
                 Me.Close()
+                Exit Sub
             End If
 
             m_AppSeparator = oPing.AppSeparator
