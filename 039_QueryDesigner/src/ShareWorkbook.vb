@@ -47,6 +47,7 @@ Public Class ShareWorkbook
             If prsPing.ReturnType = Parsers.ReturnTypes.ERRORS Then
                 NorteVo.Globals.bsMessageBox("Server is currently not available", Nothing, bsMsgBox.MsgBoxStyle.Exclamation, "Ping")
                 Call Me.Close()
+                Exit Sub
             End If
             m_AppSeparator = prsPing.AppSeparator
 
