@@ -339,6 +339,7 @@ Partial Public Class BlueSkyOpenSaveForm
       If parserPingResults.ReturnType = Parsers.ReturnTypes.ERROR Then
         Globals.bsMessageBox("Server is currently not available", bsMsgBox.Buttons.OkOnly, bsMsgBox.MsgBoxStyle.Information, "Ping")
         Me.Close()
+        Exit Sub
       End If
 
       ' The separator from the ping is needed to parse every later reply, so the ping must stay
