@@ -436,7 +436,6 @@ Public Class DatasetDocumentManager
     ''' </summary>
     Public Function GetListOfWorldsAsCSV() As String
         Dim dsq As QueryDesignObjects.DatasetQuery
-        Dim IsFirstTime As Boolean = True
         Dim RetVal As String = ""
         Dim TempVal As String = ""
         Dim SourceId As String = ""
@@ -450,7 +449,6 @@ Public Class DatasetDocumentManager
                                 If dsq.QueryDoc.SourceBindingLocale = QueryDocument.SourceLocale.WebService Then
                                     If RetVal = "" Then
                                         TempVal = ""
-                                        IsFirstTime = False
                                     Else
                                         TempVal = ","
                                     End If
