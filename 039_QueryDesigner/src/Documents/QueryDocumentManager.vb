@@ -122,7 +122,6 @@ Namespace Documents
 		End Function
 
 		Public Function DeserializeFromText(ByVal XMLText As String) As QueryDocument
-			Dim msstream As MemoryStream
 			Dim XmlSerializer_QueryDocument As XmlSerializer
 			Dim EncodingClass As System.Text.Encoding
 			Try
