@@ -79,7 +79,6 @@ Public Class ERDocumentManager
 
     Public Function DeserializeFromText(ByVal XMLText As String) As ERDocument
         Dim Enc As System.Text.Encoding
-        Dim ms As MemoryStream
         Dim ser As Xml.Serialization.XmlSerializer
         Try
 
