@@ -106,7 +106,6 @@ Namespace Documents
         '-------------------------------------------------------------------------------
         Public Function DeserializeFromText(ByVal XMLText As String) As ValtaTecOlapReport
             Dim myEncoding As System.Text.Encoding
-            Dim myMemoryStream As MemoryStream
             Dim mySerializer As XmlSerializer
 
             Try
@@ -126,9 +125,6 @@ Namespace Documents
                 Else
                     myEncoding = System.Text.Encoding.GetEncoding(m_Encoding)
                 End If
-
-                myMemoryStream = New MemoryStream(myEncoding.GetBytes(XMLText))
-
 
                 mySerializer = New XmlSerializer(GetType(ValtaTecOlapReport))
                 ' The serializer reads the string directly as characters, so the text is not
