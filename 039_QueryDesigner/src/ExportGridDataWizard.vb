@@ -240,11 +240,7 @@ Public Class ExportGridDataWizard
             Exit Sub
         End If
 
-        If System.IO.File.Exists(txtFilename.Text) Then
-            If NorteVo.Globals.bsMessageBox("The specified file already exists.  Overwrite?", NorteVo.bsMsgBox.Buttons.bsYesNo, NorteVo.bsMsgBox.MsgBoxStyle.bsExclamation, "Overwrite?") = NorteVo.bsMsgBox.ReturnValues.bsNo Then
-                Exit Sub
-            End If
-        End If
+        If Not ConfirmOverwrite(txtFilename.Text) Then Exit Sub
 
         Try
             Me.Cursor = Cursors.WaitCursor
