@@ -435,7 +435,6 @@ Public Class ForecastAddItems
                         Next
 
                         'now execute the table
-                        errString = ""
                         execDt = Me.ForecastDBI.RunQuery(ss, 30, errString)
                         If errString Is Nothing Then errString = ""
                         If errString.Trim <> "" Then
