@@ -43,7 +43,6 @@ Partial Public Class ForecastDocumentUI
         Dim gValue As Date = Nothing
         Dim tDate As Date = Nothing
         Dim KeyValue As String = ""
-        Dim DoAdd As Boolean = False
         Dim gKey As String = ""
         Dim ChartHier As String = ""
         Dim TrendDataElements As New SortedList
@@ -140,7 +139,6 @@ Partial Public Class ForecastDocumentUI
             If TrendDataElements.Count > 1 Then
                 IsFirst = True
                 For Each dE As TrendedChartDataElement In TrendDataElements.Values
-                    DoAdd = False
                     ' History, optimistic and pessimistic elements pass through as they are. Every
                     ' other type is treated as part of the forecast and folded into one
                     ' ForecastTotal per date.
@@ -168,7 +166,6 @@ Partial Public Class ForecastDocumentUI
                             dec4 = dE.GenericValue
                             dec5 = dE.Dollars
                             dec6 = dE.Cost
-                            DoAdd = True
                         Else
                             dec4 += dE.GenericValue
                             dec5 += dE.Dollars
