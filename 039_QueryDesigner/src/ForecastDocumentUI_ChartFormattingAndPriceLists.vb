@@ -46,7 +46,6 @@ Partial Public Class ForecastDocumentUI
         Dim ChartItemSortedList As New SortedList
         Dim ForecastTotalList As New ArrayList
 
-        Dim IsForecastAddRequied As Boolean = False
         Dim LastDateBucket As Date = Nothing
         Dim LastForecast As Decimal = Nothing
         Dim LastMarginDollars As Decimal = Nothing
@@ -155,8 +154,6 @@ Partial Public Class ForecastDocumentUI
             If ChartItemSortedList.Count > 1 Then
                 FirstRecord = True
                 For Each c As TrendedChartDataElement In ChartItemSortedList.Values
-                    IsForecastAddRequied = False
-
                     If c.DataType.ToUpper = fgen.HistoryName.ToUpper Or c.DataType.ToUpper = fgen.OptimisticName.ToUpper Or c.DataType.ToUpper = fgen.PessimisticName.ToUpper Then
                         ForecastTotalList.Add(c)
                     Else
@@ -179,7 +176,6 @@ Partial Public Class ForecastDocumentUI
                             LastForecast = c.GenericValue
                             LastMarginDollars = c.Dollars
                             LastMarginCost = c.Cost
-                            IsForecastAddRequied = True
                         Else
                             LastForecast += c.GenericValue
                             LastMarginDollars += c.Dollars
