@@ -52,7 +52,6 @@ Partial Public Class ForecastDocumentUI
         Dim TrendedTE As TrendedChartDataElement
         Dim fTotalTE As TrendedChartDataElement
         Dim bEpochBreakOk As Boolean = True
-        Dim bForcedFieldTotal As Boolean = False
         Dim dc_Epoch_Leg_Break As Date
         Dim mValueTotal_Leg_Break As Decimal = 0
         Dim mDollars_Leg_Break As Decimal = 0
@@ -310,8 +309,6 @@ Partial Public Class ForecastDocumentUI
                 ''Populate the forecast total table
                 For Each TrendedTE In SL.Values
 
-                    bForcedFieldTotal = False
-
                     ' History, Optimistic and Pessimistic entries pass through unchanged, one per
                     ' date and type. This match ignores case.
                     If TrendedTE.DataType.ToUpper = fgen.HistoryName.ToUpper Or _
@@ -349,8 +346,6 @@ Partial Public Class ForecastDocumentUI
                             mValueTotal_Leg_Break = TrendedTE.GenericValue
                             mDollars_Leg_Break = TrendedTE.Dollars
                             mCost_Leg_Break = TrendedTE.Cost
-
-                            bForcedFieldTotal = True
 
                         Else
 
