@@ -90,7 +90,7 @@ Partial Public Class ForecastGeneratorRw
                 ' Pivots one row per period into one column per Julian date. A period without an
                 ' event row yields 0, otherwise its EVENT_ID. A ", " separator goes before each
                 ' column, so at least one group field is required.
-                SQL = SQL & ", " & "MAX(CASE WHEN BSDP_JUL_DATE_GROUPING = " & SJDate & " THEN EVENT_ID ELSE 0 END) AS " & _
+                SQL = SQL & ", MAX(CASE WHEN BSDP_JUL_DATE_GROUPING = " & SJDate & " THEN EVENT_ID ELSE 0 END) AS " & _
                         "evt_" & SJDate & NL
             Next
 
