@@ -163,7 +163,7 @@ Partial Public Class ForecastGeneratorRw
             End If
 
             SQL &= LeadComma & "BSDP_DATE_GROUPING"
-            SQL &= "," & "DATA_TYPE"
+            SQL &= ",DATA_TYPE"
 
             ReturnTable = ForecastDBI.RunQuery(SQL, 1800, TempVar)
 
