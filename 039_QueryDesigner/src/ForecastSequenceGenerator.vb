@@ -59,8 +59,6 @@ Public Class ForecastSequenceGenerator
         Dim nextId As Integer = -1
         Dim SQL As String = ""
         Dim updSQL As String = ""
-        Dim dt As DataTable
-        Dim errMsg As String = ""
 
         Try
             If Not ForecastDbConnectionObject Is Nothing Then
