@@ -398,23 +398,7 @@ Namespace CRAdmin
      Return False
     End Try
 
-    Dim appXmlSerializer As New System.Xml.Serialization.XmlSerializer(GetType(CRApplicationDomain()))
-    Dim appStream As FileStream = Nothing
-    Try
-     appStream = New FileStream(Me.m_ServerAppDomainFile, FileMode.Create)
-     appXmlSerializer.Serialize(appStream, newDoms)
-    Catch ex As System.Exception
-     Me.m_ErrorState = ErrorState.SystemException
-     Me.m_CurrentErrorCode = ErrorCodes.ErrorCreatingDomainFile
-     Me.m_CurrentErrorMsg = ex.Message
-     Return False
-    Finally
-     If Not appStream Is Nothing Then
-      appStream.Close()
-     End If
-     Me.IsLocked = False
-    End Try
-    Return True
+    Return Me.WriteAppDomainFile(newDoms)
    End If
   End Function
   ''' <summary>
@@ -476,25 +460,32 @@ Namespace CRAdmin
      Return False
     End Try
 
-    Dim appXmlSerializer As New System.Xml.Serialization.XmlSerializer(GetType(CRApplicationDomain()))
-    Dim appStream As FileStream = Nothing
-    Try
-     appStream = New FileStream(Me.m_ServerAppDomainFile, FileMode.Create)
-     ' Writes the cached list that was changed in place above.
-     appXmlSerializer.Serialize(appStream, Me.m_CurrentAppDomains)
-    Catch ex As System.Exception
-     Me.m_ErrorState = ErrorState.SystemException
-     Me.m_CurrentErrorCode = ErrorCodes.ErrorCreatingDomainFile
-     Me.m_CurrentErrorMsg = ex.Message
-     Return False
-    Finally
-     If Not appStream Is Nothing Then
-      appStream.Close()
-     End If
-     Me.IsLocked = False
-    End Try
-    Return True
+    ' Writes the cached list that was changed in place above.
+    Return Me.WriteAppDomainFile(Me.m_CurrentAppDomains)
    End If
+  End Function
+  ''' <summary>
+  ''' Rewrites the domain file with the given list and releases the lock whether or not the write
+  ''' succeeds.
+  ''' </summary>
+  Private Function WriteAppDomainFile(ByVal doms As CRApplicationDomain()) As Boolean
+   Dim appXmlSerializer As New System.Xml.Serialization.XmlSerializer(GetType(CRApplicationDomain()))
+   Dim appStream As FileStream = Nothing
+   Try
+    appStream = New FileStream(Me.m_ServerAppDomainFile, FileMode.Create)
+    appXmlSerializer.Serialize(appStream, doms)
+   Catch ex As System.Exception
+    Me.m_ErrorState = ErrorState.SystemException
+    Me.m_CurrentErrorCode = ErrorCodes.ErrorCreatingDomainFile
+    Me.m_CurrentErrorMsg = ex.Message
+    Return False
+   Finally
+    If Not appStream Is Nothing Then
+     appStream.Close()
+    End If
+    Me.IsLocked = False
+   End Try
+   Return True
   End Function
   ''' <summary>
   ''' The assembly version is used as the stamp for new domains and the shared domain.
