@@ -104,8 +104,6 @@ Namespace CRAdmin
     ' constructor.
     appStream = New FileStream(Me.m_ServerAppDomainFile, FileMode.CreateNew)
     appXmlSerializer.Serialize(appStream, newDom)
-   Catch ex As System.Exception
-    Throw
    Finally
     If Not appStream Is Nothing Then
      appStream.Close()
