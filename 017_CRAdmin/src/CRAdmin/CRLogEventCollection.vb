@@ -66,7 +66,6 @@ Public Class CRLogEventCollection : Inherits CollectionBase
   Public Sub Remove(ByVal Index As Integer)
     ' The entry at the given index is removed, even if the same object was added twice
     ' or the entry is empty.
-    Dim oCRLogEvent As CRLogEvent = CType(InnerList(Index), CRLogEvent)
     InnerList.RemoveAt(Index)
   End Sub
 #End Region
