@@ -127,7 +127,6 @@ Public Class QueueUniqueId
             Cleanup()
             If GetLockedFileHandle(System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.Write) Then
                 If Me.infile_stream.Length = 0 Then
-                    Me.infile_stream.SetLength(0)
                     Me.sw = New System.IO.StreamWriter(Me.infile_stream)
                     Me.sw.WriteLine(1)
                     Me.sw.Flush()
