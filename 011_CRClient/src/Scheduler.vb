@@ -859,8 +859,7 @@ Public Class Scheduler
                 m_HelpForm.CreateControl()
                 m_HelpForm.FormBorderStyle = FormBorderStyle.Sizable
             End If
-            Dim HelpForm As System.Windows.Forms.Form = m_HelpForm
-            System.Windows.Forms.Help.ShowHelp(HelpForm, HelpPath & "VISHelp.chm", HelpNavigator.Topic, "Scheduling_Jobs.htm")
+            System.Windows.Forms.Help.ShowHelp(m_HelpForm, HelpPath & "VISHelp.chm", HelpNavigator.Topic, "Scheduling_Jobs.htm")
         Catch ex As Exception
         End Try
     End Sub
