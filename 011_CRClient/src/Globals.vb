@@ -2373,9 +2373,6 @@ Module Globals
             Return ""
         End If
         Try
-            ' num is declared String but holds InStr's 1-based position of the first dot. The
-            ' arithmetic below converts it back to a number at run time.
-            Dim num As String = InStr(FullPathAndName, ".")
             Dim strText As String = FullPathAndName
             'Removed negative sign from search to eliminate use
             'of periods in folder names
@@ -2389,7 +2386,9 @@ Module Globals
             ' backslash. With "C:\Jobs\Load.job", pos = 7 and InStr gives 13, so this is Substring(8,
             ' 13 - 1 - 8) = "Load". "Load.tar.gz" gives "Load". A name with no dot makes num 0,
             ' the length goes negative, and the Catch returns "".
-            num = InStr(pos + 2, FullPathAndName, ".")
+            ' num is declared String but holds InStr's 1-based position of that dot. The
+            ' arithmetic below converts it back to a number at run time.
+            Dim num As String = InStr(pos + 2, FullPathAndName, ".")
             strText = FullPathAndName.Substring(pos + 1, num - 1 - (pos + 1))
             strRetVal = strText
             Return strRetVal
