@@ -100,16 +100,14 @@ Public Class VISMRUList
         Catch ex As Exception
             ReadConfigfile = False
             m_MRUObject = New VISMRU
-            Me.Cleanup()
         Finally
             If m_MRUObject Is Nothing Then
                 m_MRUObject = New VISMRU
                 ReadConfigfile = False
-                Me.Cleanup()
             Else
                 ReadConfigfile = True
-                Me.Cleanup()
             End If
+            Me.Cleanup()
         End Try
 
 
