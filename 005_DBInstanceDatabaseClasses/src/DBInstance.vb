@@ -2330,7 +2330,6 @@ Can:
         Dim Temp As String = ""
         Dim RtrnDataTable As DataTable = Nothing
         Dim FactoryIdentifier As String = ""
-        Dim QueryFactory As DbProviderFactory = Nothing
 
         Errors = Nothing
 
@@ -2374,8 +2373,7 @@ Can:
 
             ' GetFactory finds only providers registered in the machine or application
             ' configuration, so a provider that is not installed fails here.
-            QueryFactory = DbProviderFactories.GetFactory(FactoryIdentifier)
-            MyConn = QueryFactory.CreateConnection
+            MyConn = DbProviderFactories.GetFactory(FactoryIdentifier).CreateConnection
             MyConn.ConnectionString = ConnObjNew.BuildConnectString
             MyConn.Open()
 
