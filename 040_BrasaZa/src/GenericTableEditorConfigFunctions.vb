@@ -71,7 +71,6 @@ Public Class GenericTableEditorConfigFunctions
     End Function
 
     Public Function DeserializeFromText(ByVal XMLText As String) As GenericTableEditorConfig
-        Dim ms As MemoryStream
         Dim ser As XmlSerializer
         Dim enc As Text.Encoding
 
