@@ -88,13 +88,7 @@ Partial Public Class CRServer
                     i = 8
 
                     If mycRApplicationDomain Is Nothing Then
-                        ThisObject = New PelreTo.PririRia.CompilationReturnObject
-                        ThisObject.JobName = mycrDocument.DesignName
-                        ThisObject.Status = "ERROR"
-                        ThisObject.CompileErrors = New PelreTo.PririRia.CRCompilerErrorCollection
-                        ThisObject.CompileErrors.HasErrors = True
-                        ThisObject.AdditionalMessages = "Application domain not found: " & THEAPPDOMAIN
-                        CompilationResultObjects.Add(ThisObject)
+                        CompilationResultObjects.Add(CompileErrorObject(mycrDocument.DesignName, "Application domain not found: " & THEAPPDOMAIN))
                         Continue For
                     End If
 
@@ -111,13 +105,7 @@ Partial Public Class CRServer
                         mycrDocument.ImportsUsingCode = JobValidationInfo.VBImports
                     End If
                     If JobValidationInfo Is Nothing Then
-                        ThisObject = New PelreTo.PririRia.CompilationReturnObject
-                        ThisObject.JobName = vWorld.JobName
-                        ThisObject.Status = "ERROR"
-                        ThisObject.CompileErrors = New PelreTo.PririRia.CRCompilerErrorCollection
-                        ThisObject.CompileErrors.HasErrors = True
-                        ThisObject.AdditionalMessages = "Unable to retrieve job validation information for job: " & vWorld.JobName
-                        CompilationResultObjects.Add(ThisObject)
+                        CompilationResultObjects.Add(CompileErrorObject(vWorld.JobName, "Unable to retrieve job validation information for job: " & vWorld.JobName))
                         Continue For
                     End If
 
@@ -202,6 +190,16 @@ Partial Public Class CRServer
 
 
     End Sub
+
+    'The result for a job that could not be compiled
+    Private Function CompileErrorObject(ByVal JobName As String, ByVal Message As String) As PelreTo.PririRia.CompilationReturnObject
+        CompileErrorObject = New PelreTo.PririRia.CompilationReturnObject
+        CompileErrorObject.JobName = JobName
+        CompileErrorObject.Status = "ERROR"
+        CompileErrorObject.CompileErrors = New PelreTo.PririRia.CRCompilerErrorCollection
+        CompileErrorObject.CompileErrors.HasErrors = True
+        CompileErrorObject.AdditionalMessages = Message
+    End Function
 
     Private Sub ProcessUploadCompiledCacheJob(ByVal obj As Object)
         Dim outstr As System.IO.FileStream = Nothing
