@@ -194,15 +194,12 @@ Partial Public Class CRServer
                             Dim zipEntry As New ICSharpCode.SharpZipLib.Zip.ZipEntry(sFilePath)
                             zipEntry.DateTime = Date.Now
                             zipEntry.Size = stream1.Length
-                            stream1.Close()
                             zip.PutNextEntry(zipEntry)
                             zip.Write(buffer, 0, buffer.Length)
                             Finally
                                 stream1.Close()
                             End Try
                         Next
-                    Catch ex As Exception
-                        Throw
                     Finally
                         If Not (zip Is Nothing) Then
                             zip.Finish()
