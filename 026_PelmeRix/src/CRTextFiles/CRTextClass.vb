@@ -165,10 +165,9 @@ Namespace CRTextFiles
                         End If
                     Catch Ex As Exception
                     End Try
+                    ' Appending starts at the current end, and an existing file keeps its content.
                     file_stream.Seek(0, SeekOrigin.End)
                     stream_writer = New StreamWriter(file_stream, m_encoding)
-                    ' Appending starts at the current end, and an existing file keeps its content.
-                    stream_writer.BaseStream.Seek(0, SeekOrigin.End)
                 Else
                     CleanupFileStream(file_stream)
                     m_LastError = "Unable to get write access to file, is it locked?"
