@@ -296,16 +296,12 @@ Public Class DBTypeMappingFunctions
                 infile_stream = New FileStream(m_Filename, fm, fa, FileShare.None)
                 bGotHandle = True
                 gettingHandle = False
-            Catch ex As UnauthorizedAccessException
-                ProcessException(ex, "In DBTypeMappingFunctions->GetLockedFileHandle")
-                infile_stream = Nothing
-                gettingHandle = False
             Catch ex As Exception
                 ' LastError keeps the message of the most recent failed attempt, even when a later
                 ' attempt succeeds.
                 ProcessException(ex, "In DBTypeMappingFunctions->GetLockedFileHandle")
                 infile_stream = Nothing
-                gettingHandle = True
+                gettingHandle = Not TypeOf ex Is UnauthorizedAccessException
             Finally
                 If Not bGotHandle AndAlso gettingHandle Then
                     'file locked
