@@ -399,7 +399,6 @@ Public Class CRSchService
                             m_Schedulers.Remove(SchMatch)
                         End If
                     Next
-                    SchMatch = Nothing
                 End If
             End If
         Catch ex As Exception
