@@ -113,11 +113,10 @@ Public Class CRServerInitFile
             If m_ConfigSettings Is Nothing Then
                 m_ConfigSettings = New CRInit
                 ReadConfigfile = False
-                Cleanup()
             Else
                 ReadConfigfile = True
-                Cleanup()
             End If
+            Cleanup()
         End Try
 
     End Function
