@@ -87,11 +87,10 @@ Namespace DBFavoritesObjects
                 If m_Favorites Is Nothing Then
                     m_Favorites = New ConnectionObjectCollection
                     RetVal = False
-                    Cleanup()
                 Else
                     RetVal = True
-                    Cleanup()
                 End If
+                Cleanup()
             End Try
             Return RetVal
         End Function
