@@ -124,9 +124,7 @@ Public Class CRUserRoleFunctions
             oUser = New CRUser(Username, Pwd, eValidateMe)
             oUser.IsAdmin = IsAdmin
             bRtn = oUsers.Add(oUser)
-            If (WriteUserFile(oUsers) = False) Then
-                bRtn = False
-            End If
+            bRtn = WriteUserFile(oUsers) AndAlso bRtn
         End If
         Return bRtn
     End Function
@@ -144,9 +142,7 @@ Public Class CRUserRoleFunctions
             oUser = New CRUser(Username, Pwd, eValidateMe, Company, Email, Dept)
             oUser.IsAdmin = False
             bRtn = oUsers.Add(oUser)
-            If (WriteUserFile(oUsers) = False) Then
-                bRtn = False
-            End If
+            bRtn = WriteUserFile(oUsers) AndAlso bRtn
         End If
         Return bRtn
     End Function
@@ -205,9 +201,7 @@ Public Class CRUserRoleFunctions
         oUsers = ReadUserFile()
         If (IsNothing(oUsers) = False) Then
             bRtn = oUsers.Remove(Username)
-            If (WriteUserFile(oUsers) = False) Then
-                bRtn = False
-            End If
+            bRtn = WriteUserFile(oUsers) AndAlso bRtn
         End If
         Return bRtn
     End Function
@@ -234,9 +228,7 @@ Public Class CRUserRoleFunctions
                 Pwd = oUser.GetDecryptedPassword(eValidateMe)
             End If
             bRtn = oUsers.UpdateUser(Username, Pwd, eValidateMe, Company, Email, Dept)
-            If (WriteUserFile(oUsers) = False) Then
-                bRtn = False
-            End If
+            bRtn = WriteUserFile(oUsers) AndAlso bRtn
         End If
         Return bRtn
     End Function
@@ -249,9 +241,7 @@ Public Class CRUserRoleFunctions
         oUsers = ReadUserFile()
         If (IsNothing(oUsers) = False) Then
             bRtn = oUsers.ChangeUserPassword(Username, Pwd, eValidateMe)
-            If (WriteUserFile(oUsers) = False) Then
-                bRtn = False
-            End If
+            bRtn = WriteUserFile(oUsers) AndAlso bRtn
         End If
         Return bRtn
     End Function
@@ -263,9 +253,7 @@ Public Class CRUserRoleFunctions
         oUsers = ReadUserFile()
         If (IsNothing(oUsers) = False) Then
             bRtn = oUsers.SetAdminBit(Username, IsAdmin)
-            If (WriteUserFile(oUsers) = False) Then
-                bRtn = False
-            End If
+            bRtn = WriteUserFile(oUsers) AndAlso bRtn
         End If
         Return bRtn
     End Function
