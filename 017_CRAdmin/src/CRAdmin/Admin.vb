@@ -337,7 +337,12 @@ Namespace CRAdmin
 
    Me.IsLocked = True         ' lock the file
    Me.m_CurrentAppDomains = Nothing
-   Me.ReadAppDomainFile()
+   Try
+    Me.ReadAppDomainFile()
+   Catch
+    Me.IsLocked = False
+    Throw
+   End Try
    For Each domain In Me.m_CurrentAppDomains
     If domain.m_ApplicationDomainName = AppDomain Then
      domFound = True
@@ -414,7 +419,12 @@ Namespace CRAdmin
 
    Me.IsLocked = True         ' lock the file
    Me.m_CurrentAppDomains = Nothing
-   Me.ReadAppDomainFile()
+   Try
+    Me.ReadAppDomainFile()
+   Catch
+    Me.IsLocked = False
+    Throw
+   End Try
    For Each domain In Me.m_CurrentAppDomains
     If domain.m_ApplicationDomainName = AppDomain Then
      ' CRApplicationDomain is a class, so changing the loop variable updates the array element.
