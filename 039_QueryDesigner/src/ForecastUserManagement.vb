@@ -27,6 +27,7 @@ Public Class ForecastUserManagement
     Dim m_ForecastOwner As String
     Dim m_SkinDarkColor As System.Drawing.Color
     Dim m_SharedUserHT As Hashtable
+    Dim m_BoldFont As Font
     Public Sub New(ByVal ForecastDef As ForecastDefinition, ByVal WebServiceURL As String, ByVal AppSeparator As String, _
                                            ByVal ConnObject As ConnectionObject, ByVal UserName As String, ByVal UserId As Integer)
 
@@ -61,8 +62,13 @@ Public Class ForecastUserManagement
         ' Setting the field to Nothing stops Cleanup from running twice if FormClosing is raised
         ' again.
         If Not m_DataSlices Is Nothing Then
+            SaveOnDirty()
             m_DataSlices.Cleanup()
             m_DataSlices = Nothing
+        End If
+        If Not m_BoldFont Is Nothing Then
+            m_BoldFont.Dispose()
+            m_BoldFont = Nothing
         End If
     End Sub
     Private Sub UpdateStatus(ByVal msg As String, ByVal perc As Integer)
@@ -236,7 +242,8 @@ Public Class ForecastUserManagement
         UserName = e.Item
         If IsUserSharedViaHT(UserName) Then
             e.Appearance.ForeColor = Color.DarkBlue
-            e.Appearance.Font = New Font(e.Appearance.Font, FontStyle.Bold)
+            If m_BoldFont Is Nothing Then m_BoldFont = New Font(e.Appearance.Font, FontStyle.Bold)
+            e.Appearance.Font = m_BoldFont
         End If
 
     End Sub
@@ -370,7 +377,7 @@ Public Class ForecastUserManagement
 
             Next
 
-            Dim frm As New SelectFieldValuesCheckbox(m_ConnObject.ConnectionType)
+            Using frm As New SelectFieldValuesCheckbox(m_ConnObject.ConnectionType)
             frm.InitSelectedValues = SelectedValues
             frm.DataArray = Values
             frm.ShowDialog()
@@ -385,6 +392,7 @@ Public Class ForecastUserManagement
                 ' Marks the edit so SaveOnDirty stores it on the next user switch or on Close.
                 m_DataSlices.Dirty = True
             End If
+            End Using
 
 
         Catch ex As Exception
@@ -396,6 +404,7 @@ Public Class ForecastUserManagement
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         SaveOnDirty()
+        m_DataSlices.Dirty = False
         Me.Close()
     End Sub
 
