@@ -80,8 +80,8 @@ Public Class FormatData
 
         tmpDate = Now
 
-        ' Any exception in this block is swallowed and skips every later step, including the
-        ' starting tab and the highlight list. For example, a "Numeric" type with a blank format
+        ' Any exception in this block is reported and skips the later format steps, but the
+        ' starting tab and the highlight list are still set up. For example, a "Numeric" type with a blank format
         ' fails at the Contains call on m_CurrentNumberFormat.
         Try
 
@@ -245,6 +245,14 @@ Public Class FormatData
             RefreshExceptionHighlightList()
 
         Catch ex As Exception
+            NorteVo.Globals.bsMessageBox _
+            (ex.Message, _
+             bsMsgBox.Buttons.VBOKOnly, _
+             bsMsgBox.MsgBoxStyle.VBInformation, "Error")
+
+            XtraTabControl1.SelectedTabPageIndex = m_StartingTab
+
+            RefreshExceptionHighlightList()
 
         Finally
 
@@ -459,6 +467,10 @@ Public Class FormatData
 
         lstHighlights.Items.Clear()
 
+        If m_HighlightObjects Is Nothing Then
+            Exit Sub
+        End If
+
         For Each ex In m_HighlightObjects
             If ex.FieldName = m_FieldName Then
                 If ex.ViewName = m_CurrentViewName Then
@@ -477,7 +489,7 @@ Public Class FormatData
 
         Dim ItemName As String
 
-        ItemName = lstHighlights.SelectedItem.Value
+        ItemName = lstHighlights.Items(e.Index).Value
 
         ' e.State is the new check state. Active changes in the collection at once, not on OK.
         If e.State = CheckState.Checked Then
@@ -524,7 +536,7 @@ Public Class FormatData
 
     ''' <summary>
     ''' Counts the characters after the last "." in the first section of the format. For example,
-    ''' "###,##0.00;(###,##0.00)" gives 2. Trailing literals count too, so "#0.00%" gives 3. No "."
+    ''' "###,##0.00;(###,##0.00)" gives 2. A trailing "%" is not counted, so "#0.00%" gives 2. No "."
     ''' or a Nothing string gives 0.
     ''' </summary>
     Private Function GuessDecimals _
@@ -544,7 +556,7 @@ Public Class FormatData
                     temp = sFormatString
                 End If
                 parts = temp.Split(".")
-                temp = parts(parts.GetUpperBound(0))
+                temp = parts(parts.GetUpperBound(0)).TrimEnd("%"c)
                 Return temp.Length
             End If
         Catch ex As Exception
@@ -664,6 +676,7 @@ Public Class FormatData
                             ' The second section applies to negative values, and .NET drops the
                             ' minus sign when that section exists. For example, "0.00" becomes
                             ' "0.00;(0.00)" and -5 shows as "(5.00)".
+                            m_FinalFormat = Split(m_FinalFormat, ";")(0)
                             m_FinalFormat = m_FinalFormat & ";(" & m_FinalFormat & ")"
                         End If
 
@@ -675,6 +688,7 @@ Public Class FormatData
 
                         'Do they want to put the negative numbers in ( ) ?
                         If lstNegativeNumbers.SelectedIndex = 1 Then
+                            m_FinalFormat = Split(m_FinalFormat, ";")(0)
                             m_FinalFormat = m_FinalFormat & ";(" & m_FinalFormat & ")"
                         End If
 
@@ -688,6 +702,7 @@ Public Class FormatData
 
                         'Do they want to put the negative numbers in ( ) ?
                         If lstNegativeNumbers.SelectedIndex = 1 Then
+                            m_FinalFormat = Split(m_FinalFormat, ";")(0)
                             m_FinalFormat = m_FinalFormat & ";(" & m_FinalFormat & ")"
                         End If
 
@@ -864,7 +879,7 @@ Public Class FormatData
         m_TypesHash.Add(dft.SampleString, dft)
         al.Add(dft)
 
-        dft = New dotNetFormatType("$123,456.44", "###,##0.00", "Currency", "12345.44")
+        dft = New dotNetFormatType("$123,456.44", "$###,##0.00", "Currency", "12345.44")
         m_TypesHash.Add(dft.SampleString, dft)
         al.Add(dft)
 
@@ -1053,7 +1068,7 @@ Public Class FormatData
                     'The negative list members have to be dynamically updated
                     lstNegativeNumbers.Items.Clear()
                     lstNegativeNumbers.Items.Add(SampleNum.ToString(m_CurrentNumberFormat))
-                    lstNegativeNumbers.Items.Add(SampleNum.ToString("(" & m_CurrentNumberFormat & ")"))
+                    lstNegativeNumbers.Items.Add(SampleNum.ToString(m_CurrentNumberFormat & ";(" & m_CurrentNumberFormat & ")"))
 
                     lstNegativeNumbers.SelectedIndex = ItemInx
 
@@ -1079,7 +1094,7 @@ Public Class FormatData
                     'The negative list members have to be dynamically updated
                     lstNegativeNumbers.Items.Clear()
                     lstNegativeNumbers.Items.Add(SampleNum.ToString(m_CurrentNumberFormat))
-                    lstNegativeNumbers.Items.Add(SampleNum.ToString("(" & m_CurrentNumberFormat & ")"))
+                    lstNegativeNumbers.Items.Add(SampleNum.ToString(m_CurrentNumberFormat & ";(" & m_CurrentNumberFormat & ")"))
 
                     lstNegativeNumbers.SelectedIndex = ItemInx
 
@@ -1102,7 +1117,7 @@ Public Class FormatData
                     'The negative list members have to be dynamically updated
                     lstNegativeNumbers.Items.Clear()
                     lstNegativeNumbers.Items.Add(SampleNum.ToString(m_CurrentNumberFormat))
-                    lstNegativeNumbers.Items.Add(SampleNum.ToString("(" & m_CurrentNumberFormat & ")"))
+                    lstNegativeNumbers.Items.Add(SampleNum.ToString(m_CurrentNumberFormat & ";(" & m_CurrentNumberFormat & ")"))
 
                     lstNegativeNumbers.SelectedIndex = ItemInx
 
