@@ -95,6 +95,15 @@ Public Class GenericEditorConfiguration
         ' using m_WebServiceURL and m_Timeout. It returns Nothing when the check fails or the
         ' server reports an error.
         m_EditorConfig = OpenEditorFromServer(EditorConfigPath)
+        If m_EditorConfig Is Nothing Then
+            m_EditorConfig = New BrasaZa.GenericTableEditorConfig
+            m_CurrentConnection = New DBInstance.DatabaseClasses.ConnectionObject
+            m_CurrentConnection.DefaultDateFormat = "MM/dd/yyyy"
+            Me.lblDateFormat.Text = ""
+            m_CurrentID = -1
+            Me.lblID.Text = "-1"
+            Exit Sub
+        End If
         m_CurrentConnection = m_EditorConfig.Connection.Clone
         If m_CurrentConnection.DefaultDateFormat Is Nothing Then
             m_CurrentConnection.DefaultDateFormat = ""
@@ -315,7 +324,7 @@ Public Class GenericEditorConfiguration
             If m_FieldsDT.Rows.Count = 0 Then newTable = True
         End If
 
-        Dim dbw As New DatabaseWizard
+        Using dbw As New DatabaseWizard
         dbw.LoadFromConnectionObject(m_CurrentConnection)
         dbw.ShowDialog()
 
@@ -347,6 +356,7 @@ Public Class GenericEditorConfiguration
                 End If
             End If
         End If
+        End Using
     End Sub
 
     ''' <summary>
@@ -486,8 +496,9 @@ Public Class GenericEditorConfiguration
         ' creates the columns in the same order.
         For Each fs In fsc
             For Each newRow In rowsToAdd
-                If fs.SimpleColumnName = newRow.Item("FIELDNAME") Then
+                If fs.SimpleColumnName.ToUpper = newRow.Item("FIELDNAME").ToString.ToUpper Then
                     m_FieldsDT.Rows.Add(newRow.ItemArray)
+                    rowsToAdd.Remove(newRow)
                     Exit For
                 End If
             Next
@@ -784,7 +795,9 @@ Public Class GenericEditorConfiguration
         ' in "Stock_42.xml". Rights for the current user are granted only after the save has
         ' succeeded.
         If ValidateWebServices() Then
-            m_EditorConfig = SaveEditor()
+            Dim builtConfig As GenericTableEditorConfig = SaveEditor()
+            If builtConfig Is Nothing Then Return False
+            m_EditorConfig = builtConfig
 
             ' The id is requested only once. After it is stored in m_EditorConfig and m_CurrentID,
             ' later saves reuse it.
@@ -826,7 +839,7 @@ Public Class GenericEditorConfiguration
 
     ''' <summary>
     ''' Builds a fresh config from the form instead of editing m_EditorConfig. If a step throws, the
-    ''' message is shown and the partly filled config is still returned.
+    ''' message is shown and Nothing is returned.
     ''' </summary>
     Private Function SaveEditor() As GenericTableEditorConfig
         Dim gtec As GenericTableEditorConfig = Nothing
@@ -862,6 +875,7 @@ Public Class GenericEditorConfiguration
             SaveFieldsDataTable(gtec)
 
         Catch ex
+            gtec = Nothing
             NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
         End Try
         Return gtec
@@ -970,7 +984,7 @@ Public Class GenericEditorConfiguration
                     f.ForeColor = System.Drawing.Color.Black.ToArgb
                 End If
 
-                f.GradientType = CStr(r.Item("GRADIENTTYPE"))
+                If Not IsDBNull(r.Item("GRADIENTTYPE")) Then f.GradientType = CStr(r.Item("GRADIENTTYPE"))
 
                 If Not IsDBNull(r.Item("ISCOMBOLIST")) Then
                     f.IsComboList = CBool(r.Item("ISCOMBOLIST"))
@@ -1059,6 +1073,7 @@ Public Class GenericEditorConfiguration
         Dim editingForm As GenericEditorRuntime = Nothing
         Try
             previewConfig = SaveEditor()
+            If previewConfig Is Nothing Then Exit Sub
             editingForm = New GenericEditorRuntime(previewConfig, m_WebServiceURL)
             editingForm.UserId = m_CurrentUserId
             editingForm.UserName = m_CurrentUserName
