@@ -96,9 +96,9 @@ Public Class GenericEditorManagement
                             ' the editor id removed; "C:\Editors\Customers_12.xml" with id 12
                             ' gives "Customers".
                             strLocation = IO.Path.GetFileNameWithoutExtension(strLocation)
-                            ' If EDITOR_ID is null, strEditorId is empty and every underscore in
-                            ' the name is removed.
-                            strLocation = strLocation.Replace("_" & strEditorId, "")
+                            ' If EDITOR_ID is null, strEditorId is empty and only a trailing
+                            ' underscore in the name is removed.
+                            If strLocation.EndsWith("_" & strEditorId) Then strLocation = strLocation.Substring(0, strLocation.Length - strEditorId.Length - 1)
                             oNDT.Item("EDITOR_NAME") = strLocation
                         End If
                         If Not IsDBNull(oEditorShareJoinRows("LOCATION")) Then
@@ -196,8 +196,8 @@ Public Class GenericEditorManagement
     ''' printing is not available nothing happens and no message is shown.
     ''' </summary>
     Public Sub Print(ByVal Preview As Boolean)
-        Dim compLink As PrintableComponentLink
-        Dim ps As PrintingSystem
+        Dim compLink As PrintableComponentLink = Nothing
+        Dim ps As PrintingSystem = Nothing
         Try
             ps = New PrintingSystem
             compLink = New PrintableComponentLink
@@ -206,7 +206,7 @@ Public Class GenericEditorManagement
             compLink.CreateDocument()
             If Preview Then
                 If grd.IsPrintingAvailable Then
-                    compLink.ShowPreview()
+                    compLink.ShowPreviewDialog()
                 End If
             Else
                 If grd.IsPrintingAvailable Then
@@ -216,6 +216,8 @@ Public Class GenericEditorManagement
         Catch ex As Exception
             NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         Finally
+            If compLink IsNot Nothing Then compLink.Dispose()
+            If ps IsNot Nothing Then ps.Dispose()
 
         End Try
     End Sub
@@ -232,13 +234,14 @@ Public Class GenericEditorManagement
         Catch ex As Exception
             NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         Finally
+            If frm IsNot Nothing Then frm.Dispose()
             LoadGrid()
         End Try
     End Sub
 
     Private Sub nbEdit_LinkClicked(ByVal sender As System.Object, ByVal e As DevExpress.XtraNavBar.NavBarLinkEventArgs) Handles nbEdit.LinkClicked
         Dim strLocation As String
-        Dim frm As GenericEditorConfiguration
+        Dim frm As GenericEditorConfiguration = Nothing
 
         Try
             strLocation = GridView1.GetRowCellValue(GridView1.FocusedRowHandle, "LOCATION")
@@ -249,6 +252,7 @@ Public Class GenericEditorManagement
         Catch ex As Exception
             NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         Finally
+            If frm IsNot Nothing Then frm.Dispose()
             ' Reloads even when no row was selected and no dialog was shown.
             LoadGrid()
         End Try
@@ -273,7 +277,7 @@ Public Class GenericEditorManagement
             If strLocation IsNot Nothing Then
                 strEditorName = IO.Path.GetFileNameWithoutExtension(strLocation)
                 ' Uses the same name rule as LoadGrid, but only for the confirmation text.
-                strEditorName = strEditorName.Replace("_" & intEditorId.ToString, "")
+                If strEditorName.EndsWith("_" & intEditorId.ToString) Then strEditorName = strEditorName.Substring(0, strEditorName.Length - intEditorId.ToString.Length - 1)
 
                 If NorteVo.Globals.bsMessageBox("Are you sure you want to completely delete " & strEditorName & "?", NorteVo.bsMsgBox.Buttons.YesNo, NorteVo.bsMsgBox.MsgBoxStyle.Exclamation, "Are you sure?") = NorteVo.bsMsgBox.ReturnValues.Yes Then
                     ' The editor is deleted before its share records; if this call throws, the

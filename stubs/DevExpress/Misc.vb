@@ -329,5 +329,10 @@ Namespace DevExpress.XtraPrinting
                                         End Sub
             dlg.ShowDialog()
         End Sub
+
+        ''' <summary>The preview as a modal window: ShowPreview here is modal already.</summary>
+        Public Sub ShowPreviewDialog()
+            ShowPreview()
+        End Sub
     End Class
 End Namespace
