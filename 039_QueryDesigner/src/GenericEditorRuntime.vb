@@ -277,6 +277,7 @@ Public Class GenericEditorRuntime
     ''' </summary>
     Public Sub RunEditor()
         InitializeEditor()
+        If genTableEditor Is Nothing Then Exit Sub
         ShowEditor()
     End Sub
 
@@ -411,6 +412,8 @@ Public Class GenericEditorRuntime
                     gType = System.Drawing.Drawing2D.LinearGradientMode.ForwardDiagonal
                 Case "BACKWARDDIAGONAL"
                     gType = System.Drawing.Drawing2D.LinearGradientMode.BackwardDiagonal
+                Case Else
+                    gType = Nothing
             End Select
 
             Select Case pub_defField.FormatType
@@ -515,8 +518,7 @@ Public Class GenericEditorRuntime
     Public Sub ShowEditor()
         If genTableEditor Is Nothing Then
             InitializeEditor()
-            ' If initialization stopped on the identity check, ShowEditor runs it again, so from
-            ' RunEditor the validation message appears a second time before this silent exit.
+            ' If initialization stopped on the identity check, ShowEditor exits here silently.
             If genTableEditor Is Nothing Then Exit Sub
         End If
 
