@@ -112,8 +112,8 @@ Public Class GetDateRange
         m_FromDate = Format(FromDateControl.DateTime, strFormat)
         m_ToDate = Format(ToDateControl.DateTime, strFormat)
 
-        If m_FromDate Is Nothing Then m_FromDate = ""
-        If m_ToDate Is Nothing Then m_ToDate = ""
+        If m_FromDate Is Nothing OrElse FromDateControl.DateTime = Date.MinValue Then m_FromDate = ""
+        If m_ToDate Is Nothing OrElse ToDateControl.DateTime = Date.MinValue Then m_ToDate = ""
 
         ' Returning here leaves the dialog open, since btnOK sets no DialogResult, and Status
         ' stays false.
