@@ -82,8 +82,14 @@ Public Class GetForecastValueForm
 
 #Region "OK and Cancel Click"
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        ' Text that does not convert throws here, before Status is set.
-        m_NewValue = CType(txtValue.Text, Decimal)
+        ' Text that does not convert is rejected here, before Status is set, and the dialog stays open.
+        Try
+            m_NewValue = CType(txtValue.Text, Decimal)
+        Catch ex As InvalidCastException
+            txtValue.Focus()
+            txtValue.SelectAll()
+            Return
+        End Try
         m_Status = True
         Me.Close()
     End Sub
