@@ -100,7 +100,6 @@ Public Module Globals
             End If
         Finally
             If ws Is Nothing Then
-                ws.Dispose()
                 ws = New LanreVexWebServices
                 ws.Url = WebServiceURL
                 ws.Timeout = TimeoutInSeconds * 1000
@@ -285,9 +284,9 @@ Public Module Globals
 
         Try
             While True
-                ' The search resumes one character after the start of the previous match.
+                ' The search resumes at the end of the previous match.
                 ' Replacing "ab" in "xabyab" with "Z" finds matches at 1 and 4 and gives "xZyZ".
-                idxPattern = original.IndexOf(pattern, idxPattern + 1, comparisonType)
+                idxPattern = original.IndexOf(pattern, idxLast, comparisonType)
 
                 If idxPattern < 0 Then
                     result.Append(original, idxLast, original.Length - idxLast)
@@ -449,14 +448,9 @@ Public Module Globals
 
             'Replace single quotes with two single quotes.
             value = value.Replace("'", "''")
-            ' Quotes are doubled before wrapping, so "it's" becomes "'it''s'". A value that
-            ' already starts or ends with a quote after doubling is not wrapped again at that end.
-            If value.TrimStart.StartsWith("'") = False Then
-                value = "'" & value
-            End If
-            If value.TrimEnd.EndsWith("'") = False Then
-                value = value & "'"
-            End If
+            ' Quotes are doubled before wrapping, so "it's" becomes "'it''s'". The doubled
+            ' value is always wrapped in a pair of quotes.
+            value = "'" & value & "'"
         Catch ex As Exception
             ' If anything fails, the unmodified input is returned.
             value = test
