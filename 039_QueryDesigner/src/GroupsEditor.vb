@@ -455,7 +455,7 @@ Public Class GroupsEditor
 
 
             'call add columns dialog
-            Dim dlg As New GroupsAddColumnDialog
+            Using dlg As New GroupsAddColumnDialog
             dlg.ExistingColumns = columnNames
             dlg.ShowDialog()
 
@@ -565,6 +565,7 @@ Public Class GroupsEditor
                 End If
 
             End If
+            End Using
 
         Catch exp As System.Exception
             NorteVo.Globals.bsMessageBox(exp.Message, NorteVo.bsMsgBox.Buttons.[OK], _
