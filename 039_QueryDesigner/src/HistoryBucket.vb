@@ -51,7 +51,7 @@ Public Class HistoryBuckets
         For I = Me.InnerList.Count - 1 To 0 Step -1
             HB = CType(Me.InnerList(I), HistoryBucket)
             ' Year 1 is what an unset DateTime holds.
-            If HB.DateCode.Year = 1 Then
+            If HB.DateCode.Year = 1 AndAlso HistoryDate.Year <> 1 Then
                 Select Case GroupType
                     Case ForecastDefinition.GroupedIntoTypes.DailyBuckets
                         HB.DateCode = HistoryDate.AddDays(-1)
@@ -94,13 +94,14 @@ Public Class HistoryBuckets
     ''' </summary>
     Public Function ItemData(ByVal Year As String, ByVal ColumnOrdinal As Integer) As HistoryBucket
         Dim HB As HistoryBucket = Nothing
-        Dim I As Integer
+        Dim I As Integer = -1
 
         For Each HB In InnerList
             If HB.Year = Year And HB.ColumnOrdinal = ColumnOrdinal Then
                 I = InnerList.IndexOf(HB)
             End If
         Next
+        If I < 0 Then Return Nothing
         HB = CType(InnerList(I), HistoryBucket)
         Return HB
     End Function
@@ -129,6 +130,6 @@ Public Class HistoryBuckets
     Public Overloads Sub Remove(ByVal Index As Integer)
         Dim HB As HistoryBucket = Nothing
         HB = CType(InnerList(Index), HistoryBucket)
-        If Not HB Is Nothing Then InnerList.Remove(HB)
+        If Not HB Is Nothing Then InnerList.RemoveAt(Index)
     End Sub
 End Class
