@@ -107,7 +107,7 @@ Public Class LOVSelectionForm
             End If
 
         Catch ex As Exception
-
+            bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Error")
         End Try
 
         ' This runs outside the Try, so the colours apply even if column setup failed part way.
@@ -167,8 +167,10 @@ Public Class LOVSelectionForm
             End If
         End If
 
-        iRowCount = gView.SelectedRowsCount
-        iRows = gView.GetSelectedRows()
+        If Not gView Is Nothing Then
+            iRowCount = gView.SelectedRowsCount
+            iRows = gView.GetSelectedRows()
+        End If
 
         ' With no selected rows the loop runs zero times, so Selection is the empty string rather
         ' than Nothing, and Status still becomes True.
@@ -249,6 +251,10 @@ Public Class LOVSelectionForm
 
         If txtSearchString.Text.Trim = "" Then
             bsMessageBox("Please enter a search string", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Validation")
+            Exit Sub
+        End If
+
+        If gView Is Nothing Then
             Exit Sub
         End If
 
