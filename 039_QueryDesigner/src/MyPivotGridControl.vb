@@ -22,7 +22,7 @@ Public Class MyPivotGridControl
                     ' Posting before closing commits the typed value before the editor goes away.
                     PostEditor()
                     CloseEditor()
-                    ProcessTheTabKey(False)
+                    ProcessTheTabKey((keyData And Keys.Shift) = Keys.Shift)
                 End If
                 ' Returning False leaves Tab to the regular key handling.
                 Return False
