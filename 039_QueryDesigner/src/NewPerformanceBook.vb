@@ -73,13 +73,19 @@ Public Class NewPerformanceBook
         pbDataRow = Nothing
         strPBName = ""
         blnBookAlreadyExists = False
-        Dim iWebServices As New LanreVex.LanreVexWebServices
-        iWebServices.Url = m_WebServiceURL
-        iWebServices.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
-        pbDataset = iWebServices.GetPerformanceBooks(NorteVo.Globals.GenCert("GetPerformanceBooks"))
+        Using iWebServices As New LanreVex.LanreVexWebServices
+            Try
+                iWebServices.Url = m_WebServiceURL
+                iWebServices.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
+                pbDataset = iWebServices.GetPerformanceBooks(NorteVo.Globals.GenCert("GetPerformanceBooks"))
+            Catch ex As Exception
+                NorteVo.Globals.bsMessageBox("Unable to check existing Performance Book names:" & strCr & ex.Message, NorteVo.bsMsgBox.Buttons.bsOK, NorteVo.bsMsgBox.MsgBoxStyle.bsCritical, "Validation")
+                Return
+            End Try
+        End Using
         ' The duplicate check runs only when the reply holds exactly one table named
-        ' PERFORMANCEBOOKS. Any other shape accepts the name unchecked. A failing call is not
-        ' caught here.
+        ' PERFORMANCEBOOKS. Any other shape accepts the name unchecked. A failing call shows a
+        ' message and leaves the dialog open.
         If pbDataset.Tables.Count = 1 Then
             If pbDataset.Tables(0).TableName = "PERFORMANCEBOOKS" Then
                 For Each pbDataRow In pbDataset.Tables(0).Rows
