@@ -109,7 +109,7 @@ Partial Class NoteAndAskMaxTimeout
         '
         'NoteAndAskMaxTimeout
         '
-        Me.AcceptButton = Me.btnCancelButton
+        Me.AcceptButton = Me.btnOkButton
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(323, 140)
