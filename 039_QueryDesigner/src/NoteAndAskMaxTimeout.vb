@@ -1,15 +1,14 @@
 Public Class NoteAndAskMaxTimeout
-    Dim m_WaitTime As Integer
+    Dim m_WaitTime As Integer = 120
     Dim m_Status As Boolean
 
     ''' <summary>
-    ''' Status starts True, so closing by the window's close box reports acceptance with 120
-    ''' seconds.
+    ''' Status starts True, so closing by the window's close box reports acceptance with the
+    ''' current timeout, 120 seconds unless the caller set another.
     ''' </summary>
     Private Sub NoteAndAskMaxTimeout_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.m_Status = True
-        Me.m_WaitTime = 120
-        Me.WaitTime.Value = 120
+        Me.WaitTime.Value = Me.m_WaitTime
     End Sub
 
     ''' <summary>
