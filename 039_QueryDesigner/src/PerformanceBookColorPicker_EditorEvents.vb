@@ -185,8 +185,8 @@ Partial Public Class PerformanceBookColorPicker
     Private Sub txtLineColor1_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtLineColor1.KeyUp
         ' ColorTranslator.FromHtml accepts "#RRGGBB", the short "#RGB" form (each digit is
         ' doubled, so "#f00" becomes 255, 0, 0) and colour names. Text it cannot parse makes
-        ' it throw, and this handler does not catch the exception.
-        If e.KeyCode = Keys.Enter Then lineColor1.Color = ColorTranslator.FromHtml(txtLineColor1.Text)
+        ' it throw, and ParseLineColorText then keeps the picker's current colour.
+        If e.KeyCode = Keys.Enter Then lineColor1.Color = ParseLineColorText(txtLineColor1.Text, lineColor1.Color)
     End Sub
     ''' <summary>
     ''' Runs on every loss of focus, whether or not the text was edited. Tabbing through the box
@@ -196,90 +196,98 @@ Partial Public Class PerformanceBookColorPicker
     Private Sub txtLineColor1_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtLineColor1.LostFocus
         ' Same parsing rule as the Enter path. After Enter, leaving the box applies the same
         ' text a second time.
-        lineColor1.Color = ColorTranslator.FromHtml(txtLineColor1.Text)
+        lineColor1.Color = ParseLineColorText(txtLineColor1.Text, lineColor1.Color)
     End Sub
+
+    Private Function ParseLineColorText(ByVal text As String, ByVal current As Color) As Color
+        Try
+            Return ColorTranslator.FromHtml(text)
+        Catch ex As Exception
+            Return current
+        End Try
+    End Function
 
     ''' <summary>
     ''' Same Enter-and-focus pair as line colour 1, bound to lineColor2.
     ''' </summary>
     Private Sub txtLineColor2_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtLineColor2.KeyUp
-        If e.KeyCode = Keys.Enter Then lineColor2.Color = ColorTranslator.FromHtml(txtLineColor2.Text)
+        If e.KeyCode = Keys.Enter Then lineColor2.Color = ParseLineColorText(txtLineColor2.Text, lineColor2.Color)
     End Sub
     Private Sub txtLineColor2_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtLineColor2.LostFocus
         ' Assigning Color changes the picker's edit value, which runs
         ' lineColor2_EditValueChanged. That handler writes the normalised text back into this
         ' box, so typed "#f00" is shown as "#FF0000" and typed "red" is shown as "Red".
-        lineColor2.Color = ColorTranslator.FromHtml(txtLineColor2.Text)
+        lineColor2.Color = ParseLineColorText(txtLineColor2.Text, lineColor2.Color)
     End Sub
 
     Private Sub txtLineColor3_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtLineColor3.KeyUp
-        If e.KeyCode = Keys.Enter Then lineColor3.Color = ColorTranslator.FromHtml(txtLineColor3.Text)
+        If e.KeyCode = Keys.Enter Then lineColor3.Color = ParseLineColorText(txtLineColor3.Text, lineColor3.Color)
     End Sub
     Private Sub txtLineColor3_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtLineColor3.LostFocus
-        lineColor3.Color = ColorTranslator.FromHtml(txtLineColor3.Text)
+        lineColor3.Color = ParseLineColorText(txtLineColor3.Text, lineColor3.Color)
     End Sub
 
     Private Sub txtLineColor4_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtLineColor4.KeyUp
-        If e.KeyCode = Keys.Enter Then lineColor4.Color = ColorTranslator.FromHtml(txtLineColor4.Text)
+        If e.KeyCode = Keys.Enter Then lineColor4.Color = ParseLineColorText(txtLineColor4.Text, lineColor4.Color)
     End Sub
     Private Sub txtLineColor4_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtLineColor4.LostFocus
-        lineColor4.Color = ColorTranslator.FromHtml(txtLineColor4.Text)
+        lineColor4.Color = ParseLineColorText(txtLineColor4.Text, lineColor4.Color)
     End Sub
 
     Private Sub txtLineColor5_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtLineColor5.KeyUp
-        If e.KeyCode = Keys.Enter Then lineColor5.Color = ColorTranslator.FromHtml(txtLineColor5.Text)
+        If e.KeyCode = Keys.Enter Then lineColor5.Color = ParseLineColorText(txtLineColor5.Text, lineColor5.Color)
     End Sub
     Private Sub txtLineColor5_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtLineColor5.LostFocus
-        lineColor5.Color = ColorTranslator.FromHtml(txtLineColor5.Text)
+        lineColor5.Color = ParseLineColorText(txtLineColor5.Text, lineColor5.Color)
     End Sub
 
     Private Sub txtLineColor6_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtLineColor6.KeyUp
-        If e.KeyCode = Keys.Enter Then lineColor6.Color = ColorTranslator.FromHtml(txtLineColor6.Text)
+        If e.KeyCode = Keys.Enter Then lineColor6.Color = ParseLineColorText(txtLineColor6.Text, lineColor6.Color)
     End Sub
     Private Sub txtLineColor6_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtLineColor6.LostFocus
-        lineColor6.Color = ColorTranslator.FromHtml(txtLineColor6.Text)
+        lineColor6.Color = ParseLineColorText(txtLineColor6.Text, lineColor6.Color)
     End Sub
 
     Private Sub txtLineColor7_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtLineColor7.KeyUp
-        If e.KeyCode = Keys.Enter Then lineColor7.Color = ColorTranslator.FromHtml(txtLineColor7.Text)
+        If e.KeyCode = Keys.Enter Then lineColor7.Color = ParseLineColorText(txtLineColor7.Text, lineColor7.Color)
     End Sub
     Private Sub txtLineColor7_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtLineColor7.LostFocus
-        lineColor7.Color = ColorTranslator.FromHtml(txtLineColor7.Text)
+        lineColor7.Color = ParseLineColorText(txtLineColor7.Text, lineColor7.Color)
     End Sub
 
     Private Sub txtLineColor8_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtLineColor8.KeyUp
-        If e.KeyCode = Keys.Enter Then lineColor8.Color = ColorTranslator.FromHtml(txtLineColor8.Text)
+        If e.KeyCode = Keys.Enter Then lineColor8.Color = ParseLineColorText(txtLineColor8.Text, lineColor8.Color)
     End Sub
     Private Sub txtLineColor8_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtLineColor8.LostFocus
-        lineColor8.Color = ColorTranslator.FromHtml(txtLineColor8.Text)
+        lineColor8.Color = ParseLineColorText(txtLineColor8.Text, lineColor8.Color)
     End Sub
 
     Private Sub txtLineColor9_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtLineColor9.KeyUp
-        If e.KeyCode = Keys.Enter Then lineColor9.Color = ColorTranslator.FromHtml(txtLineColor9.Text)
+        If e.KeyCode = Keys.Enter Then lineColor9.Color = ParseLineColorText(txtLineColor9.Text, lineColor9.Color)
     End Sub
     Private Sub txtLineColor9_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtLineColor9.LostFocus
-        lineColor9.Color = ColorTranslator.FromHtml(txtLineColor9.Text)
+        lineColor9.Color = ParseLineColorText(txtLineColor9.Text, lineColor9.Color)
     End Sub
 
     Private Sub txtLineColor10_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtLineColor10.KeyUp
-        If e.KeyCode = Keys.Enter Then lineColor10.Color = ColorTranslator.FromHtml(txtLineColor10.Text)
+        If e.KeyCode = Keys.Enter Then lineColor10.Color = ParseLineColorText(txtLineColor10.Text, lineColor10.Color)
     End Sub
     Private Sub txtLineColor10_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtLineColor10.LostFocus
-        lineColor10.Color = ColorTranslator.FromHtml(txtLineColor10.Text)
+        lineColor10.Color = ParseLineColorText(txtLineColor10.Text, lineColor10.Color)
     End Sub
 
     Private Sub txtLineColor11_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtLineColor11.KeyUp
-        If e.KeyCode = Keys.Enter Then lineColor11.Color = ColorTranslator.FromHtml(txtLineColor11.Text)
+        If e.KeyCode = Keys.Enter Then lineColor11.Color = ParseLineColorText(txtLineColor11.Text, lineColor11.Color)
     End Sub
     Private Sub txtLineColor11_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtLineColor11.LostFocus
-        lineColor11.Color = ColorTranslator.FromHtml(txtLineColor11.Text)
+        lineColor11.Color = ParseLineColorText(txtLineColor11.Text, lineColor11.Color)
     End Sub
 
     Private Sub txtLineColor12_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtLineColor12.KeyUp
-        If e.KeyCode = Keys.Enter Then lineColor12.Color = ColorTranslator.FromHtml(txtLineColor12.Text)
+        If e.KeyCode = Keys.Enter Then lineColor12.Color = ParseLineColorText(txtLineColor12.Text, lineColor12.Color)
     End Sub
     Private Sub txtLineColor12_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtLineColor12.LostFocus
-        lineColor12.Color = ColorTranslator.FromHtml(txtLineColor12.Text)
+        lineColor12.Color = ParseLineColorText(txtLineColor12.Text, lineColor12.Color)
     End Sub
 
 
