@@ -46,17 +46,18 @@ Partial Public Class PerformanceBookDesigner
         m_CurReport = m_Reports.Document
         m_CurReportId = m_Reports.Document.id
 
+        m_CurTabReportIndex = -1
         For Each tabObj In m_Tabs.Document.tabCollection
-            ' Exit For leaves only this inner loop, so the scan goes on through every tab. The
-            ' index is recomputed for each tab and ends as the position in the last tab's list, or
-            ' -1 when that list lacks the report.
+            ' The scan stops at the first tab that holds the report. The index is its position in
+            ' that tab's list, or -1 when no tab holds it.
             For Each tabReport In tabObj.reports
                 If tabReport.id = m_CurReportId Then
                     m_CurTabReport = tabReport
+                    m_CurTabReportIndex = tabObj.reports.IndexOf(tabReport)
                     Exit For
                 End If
             Next
-            m_CurTabReportIndex = tabObj.reports.IndexOf(m_CurTabReport)
+            If m_CurTabReportIndex >= 0 Then Exit For
         Next
         ' Blank strings replace missing title parts so the Trim and Replace calls below cannot hit
         ' Nothing.
@@ -247,9 +248,9 @@ Partial Public Class PerformanceBookDesigner
             End If
             If Not objQuadrant.DropDownListFieldName Is Nothing AndAlso objQuadrant.DropDownListFieldName.Trim <> "" Then
                 If objQuadrant.DropDownListDefaultValue Is Nothing Then objQuadrant.DropDownListDefaultValue = ""
-                If objQuadrant.DropDownListDefaultValue.Trim = "" Then
-                    ' Needs chart, events and consumers to be present whenever a field name is
-                    ' set. The loop does not exit, so the last matching column wins.
+                If objQuadrant.DropDownListDefaultValue.Trim = "" AndAlso Not objQuadrant.Quadrant.chart Is Nothing Then
+                    ' Needs events and consumers to be present whenever a chart is set. The loop
+                    ' does not exit, so the last matching column wins.
                     For Each objColumn In objQuadrant.Quadrant.chart.events.consumers.columnCollection
                         If Not objColumn Is Nothing Then
                             If objColumn.name = objQuadrant.DropDownListFieldName Then
@@ -306,17 +307,26 @@ Partial Public Class PerformanceBookDesigner
             m_DropDownListDataXSD = ""
             m_DropDownObjectData = Nothing
             ' Each panel holds a single quadrant, so removing the first control empties it.
+            Dim ctlRemoved As Control
             If pTopLeft.Controls.Count > 0 Then
+                ctlRemoved = pTopLeft.Controls(0)
                 pTopLeft.Controls.RemoveAt(0)
+                ctlRemoved.Dispose()
             End If
             If pBottomLeft.Controls.Count > 0 Then
+                ctlRemoved = pBottomLeft.Controls(0)
                 pBottomLeft.Controls.RemoveAt(0)
+                ctlRemoved.Dispose()
             End If
             If pTopRight.Controls.Count > 0 Then
+                ctlRemoved = pTopRight.Controls(0)
                 pTopRight.Controls.RemoveAt(0)
+                ctlRemoved.Dispose()
             End If
             If pBottomRight.Controls.Count > 0 Then
+                ctlRemoved = pBottomRight.Controls(0)
                 pBottomRight.Controls.RemoveAt(0)
+                ctlRemoved.Dispose()
             End If
             m_CurReport = Nothing
             ' Assigning Nothing to an Integer sets it to 0, so the cleared id and index are both
@@ -389,7 +399,9 @@ Partial Public Class PerformanceBookDesigner
         vFrm.ShowDialog()
         If vFrm.Status = True Then
             ' Names are compared case-insensitively, so "Sales" and "SALES" clash.
-            If DoesTabNameExist(vFrm.NewName) = False Then
+            If DoesTabNameExist(vFrm.NewName) = False AndAlso tabsRight.TabPages.Count >= 4 AndAlso tabsLeft.TabPages.Count >= 4 Then
+                NorteVo.Globals.bsMessageBox("No more tabs can be added", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Validation")
+            ElseIf DoesTabNameExist(vFrm.NewName) = False Then
                 vTab = New PerformanceBooks.TabNavigation.tab
                 vTab.name = vFrm.NewName
                 m_Tabs.Document.tabCollection.Add(vTab)
@@ -405,8 +417,7 @@ Partial Public Class PerformanceBookDesigner
     Private Sub AddTabToUI(ByVal name As String)
         Dim NewTab As DevExpress.XtraTab.XtraTabPage
         ' Each strip holds at most four pages, right first, then left. The left strip is shown
-        ' only once it gets a page. With eight pages, a new tab is kept in the document but gets
-        ' no page.
+        ' only once it gets a page. With eight pages, a new tab gets no page.
         If tabsRight.TabPages.Count < 4 Then
             NewTab = tabsRight.TabPages.Add(name)
             ' A quarter of the strip width, rounded on conversion to Integer. For example, 410 / 4
@@ -539,6 +550,7 @@ Partial Public Class PerformanceBookDesigner
                 xTabWidth += SizeControls.Width + 4
             Next
         End If
+        g.Dispose()
 
         If Not tabsRight.SelectedTabPage Is Nothing Then
             ' The page origin goes to screen coordinates, then to designer panel coordinates, so
@@ -578,6 +590,7 @@ Partial Public Class PerformanceBookDesigner
                 xTabWidth += SizeControls.Width + 4
             Next
         End If
+        g.Dispose()
 
 
         If Not tabsLeft.SelectedTabPage Is Nothing Then
