@@ -136,7 +136,9 @@ Partial Public Class PerformanceBookDesigner
                     NorteVo.Globals.bsMessageBox(xCreateReport.ErrorMessage, , , "Error")
                 End If
             End If
+            AddNewReport.Dispose()
         End If
+        dlg.Dispose()
 
     End Sub
     ''' <summary>
@@ -206,6 +208,7 @@ Partial Public Class PerformanceBookDesigner
                 lstReports.Visible = False
             End If
         End If
+        dlg.Dispose()
     End Sub
     ''' <summary>
     ''' Opens the report chosen in the report list. Items must be listReportItem.
