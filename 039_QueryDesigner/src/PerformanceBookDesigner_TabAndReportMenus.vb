@@ -177,7 +177,11 @@ Partial Public Class PerformanceBookDesigner
         pic2Graphics = Graphics.FromImage(pic2)
         pic2Graphics.DrawImage(pic, 0, 0, pic.Width, pic.Height)
         pic2Graphics.Dispose()
-        Return New Cursor(pic2.GetHicon)
+        pic1Graphics.Dispose()
+        pic1.Dispose()
+        Dim objCursor As Cursor = New Cursor(pic2.GetHicon)
+        pic2.Dispose()
+        Return objCursor
     End Function
     ''' <summary>
     ''' Returns Nothing when the panel is empty or its first control is not a quadrant. The returned
@@ -358,12 +362,11 @@ Partial Public Class PerformanceBookDesigner
                             Me.lstReports.Visible = False
 
                             ' Tab positions 0 to 3 are selected in tabsRight and later positions
-                            ' in tabsLeft, using the same index counted over the whole tab
-                            ' collection.
+                            ' in tabsLeft, counted from the first page of tabsLeft.
                             If intReportIndex <= 3 Then
                                 Me.tabsRight.SelectedTabPageIndex = intReportIndex
                             ElseIf intReportIndex >= 4 Then
-                                Me.tabsLeft.SelectedTabPageIndex = intReportIndex
+                                Me.tabsLeft.SelectedTabPageIndex = intReportIndex - 4
                             End If
                             ' Lets the tab switch be processed before the report is loaded into
                             ' the panels.
