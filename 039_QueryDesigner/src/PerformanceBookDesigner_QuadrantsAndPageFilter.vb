@@ -62,6 +62,7 @@ Partial Public Class PerformanceBookDesigner
         If ScreenPath(ScreenPath.Length - 1) <> "\" Then ScreenPath += "\"
 
         Dim iWidth As Integer
+        Dim OldImage As System.Drawing.Image = Me.PbDesignerPanel.BackgroundImage
 
         ' At load the layout follows the primary screen width. On resize it follows the form's own
         ' width.
@@ -129,6 +130,7 @@ Partial Public Class PerformanceBookDesigner
             P.X = 360 : P.Y = 5 : Me.btnConfigDropDown.Location = P
             P.X = 384 : P.Y = 5 : Me.btnClearPageFilterList.Location = P
         End If
+        If Not OldImage Is Nothing Then OldImage.Dispose()
     End Sub
 
     Private Sub PerformanceBookDesigner_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
@@ -227,6 +229,9 @@ Partial Public Class PerformanceBookDesigner
             End If
         Catch ex As Exception
             bsMessageBox(ex.Message + " [Page-ConfigureDropDown]", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Error")
+        Finally
+            DDWizard.Dispose()
+            quadObject.Dispose()
         End Try
     End Sub
 
@@ -356,14 +361,15 @@ Partial Public Class PerformanceBookDesigner
                     bFound = False
                     repConsumersColumn = Nothing
                     ' Only the first consumers column named after the page filter field is removed
-                    ' from each quadrant. If a quadrant's consumers list is Nothing, this loop
-                    ' throws, the remaining quadrants are skipped, and the error message is shown.
-                    For Each repConsumersColumn In quadObject.Quadrant.chart.events.consumers
-                        If repConsumersColumn.name = m_DropDownListFieldName Then
-                            bFound = True
-                            Exit For
-                        End If
-                    Next
+                    ' from each quadrant. A quadrant with no consumers list is skipped.
+                    If Not quadObject.Quadrant.chart.events.consumers Is Nothing Then
+                        For Each repConsumersColumn In quadObject.Quadrant.chart.events.consumers
+                            If repConsumersColumn.name = m_DropDownListFieldName Then
+                                bFound = True
+                                Exit For
+                            End If
+                        Next
+                    End If
 
                     ' bFound is required because a For Each variable keeps the last element when
                     ' no match is found. Without it, an unrelated consumers column would be
@@ -491,6 +497,8 @@ Partial Public Class PerformanceBookDesigner
 
         Catch ex As Exception
             bsMessageBox(ex.Message + vbCrLf + "Quad Dbl-click", bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Error")
+        Finally
+            If Not quadWizard Is Nothing Then quadWizard.Dispose()
         End Try
 
     End Sub
