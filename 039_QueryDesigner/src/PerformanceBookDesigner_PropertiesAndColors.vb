@@ -50,6 +50,7 @@ Partial Public Class PerformanceBookDesigner
                 ' nothing is changed.
                 If quadrantPanel IsNot Nothing Then
                     quadrantPanel.Controls.Remove(qObj)
+                    If qObj IsNot Nothing Then qObj.Dispose()
                     ' Lets pending window messages run before the replacement is built.
                     System.Windows.Forms.Application.DoEvents()
                     qObj = Nothing
@@ -190,6 +191,7 @@ Partial Public Class PerformanceBookDesigner
                 ' oqObj is fetched for every panel but only used in the branch that matches
                 ' PageQuadrant. So only the chosen quadrant's own filter list is offered, and in
                 ' that branch oqObj and qObj come from the same panel.
+                zentaVioDropDownInSelection = False
                 oqObj = GetQuadrantObject(pTopLeft)
                 If PageQuadrant = QuadrantObject.PageQuadrants.TopLeft Then
                     'Current Quadrant - add its own DropDown box as consumer - if it is not the same as the Page FilterList
@@ -358,6 +360,8 @@ Partial Public Class PerformanceBookDesigner
 
         Catch ex As Exception
             NorteVo.Globals.bsMessageBox(ex.Message & vbCrLf & "Configure Events", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.OK, "Error")
+        Finally
+            If sEventProducers IsNot Nothing Then sEventProducers.Dispose()
         End Try
     End Sub
 
@@ -376,6 +380,7 @@ Partial Public Class PerformanceBookDesigner
         Dim sProperties As New PerformanceBookProperties(m_PerfBookId, m_WebServiceURL, m_AppSeparator)
         sProperties.ShowDialog()
         m_PerfBookName = sProperties.PerformanceBookName
+        sProperties.Dispose()
         UpdateFormName()
     End Sub
 
@@ -504,6 +509,7 @@ Partial Public Class PerformanceBookDesigner
             ' Redraws the charts with the edited palette.
             SetChartColors()
         End If
+        sPickColors.Dispose()
 
 
     End Sub
@@ -588,6 +594,7 @@ Partial Public Class PerformanceBookDesigner
         ' Lets pending window messages run before the default filter value is applied again.
         System.Windows.Forms.Application.DoEvents()
         SetDefaultDropDownListValue()
+        sProperties.Dispose()
 
     End Sub
 
