@@ -138,6 +138,7 @@ Partial Public Class PerformanceBookDesigner
             ' Fields shown in no grid are ignored.
             UpdateColumnHeaders(colHeaders)
         End If
+        frm.Dispose()
 
 
     End Sub
@@ -281,6 +282,7 @@ Partial Public Class PerformanceBookDesigner
         frm.ShowDialog()
         ' Cancelling leaves the dropdown and the current profile unchanged.
         If Not frm.Status Then
+            frm.Dispose()
             Exit Sub
         End If
 
@@ -340,6 +342,7 @@ Partial Public Class PerformanceBookDesigner
                 RefreshQuadrants()
             End If
         End If
+        frm.Dispose()
 
 
     End Sub
