@@ -109,6 +109,10 @@ Public Class PerformanceBookFilters
                 End If
             End If
 
+            If dsInfo Is Nothing OrElse dsInfo.Tables("PROFILES") Is Nothing Then
+                btnOK.Enabled = False
+            End If
+
             dsInfo = Nothing
 
             ' This runs even if the first call reported errors. Names here that have no ID in
@@ -142,6 +146,7 @@ Public Class PerformanceBookFilters
             End If
 
         Catch ex As Exception
+            btnOK.Enabled = False
             NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Error")
         End Try
     End Sub
@@ -206,6 +211,7 @@ Public Class PerformanceBookFilters
             End If
 
         Catch ex As Exception
+            noError = True
             NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Error")
         End Try
         If Not (wsQueryDesigner Is Nothing) Then
