@@ -135,9 +135,9 @@ Public Class PerformanceBooksFieldFormats
       If df.fieldName = cField Then
         df.dataType = DataType.Text
         df.columnHeader = ColumnHeader.Text
-        ' Precision and separator are kept only for numeric fields; otherwise 0 and True are
-        ' stored.
-        If df.dataType = "numeric" Then
+        ' Precision and separator are kept only for numeric and currency fields; otherwise 0 and
+        ' True are stored.
+        If df.dataType = "numeric" OrElse df.dataType = "currency" Then
           df.precision = CInt(Precision.Value)
           df.useThousandSeparator = UseThousandsSeparator.Checked
         Else
@@ -176,7 +176,7 @@ Public Class PerformanceBooksFieldFormats
             DataType.SelectedIndex = 0
         End Select
         ColumnHeader.Text = df.columnHeader
-        If DataType.Text = "numeric" Then
+        If DataType.Text = "numeric" OrElse DataType.Text = "currency" Then
           Precision.Value = CDec(df.precision)
           UseThousandsSeparator.Checked = df.useThousandSeparator
         Else
