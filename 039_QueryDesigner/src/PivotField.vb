@@ -7,6 +7,7 @@ Imports System.Runtime.Serialization
 ''' Records the role of one field in a pivot: key, variable or measure. It is serialised by hand
 ''' through ISerializable.
 ''' </summary>
+<Serializable()> _
 Public Class PivotField
     Implements ISerializable
     Public Sub New()
