@@ -72,8 +72,7 @@ Public Class PivotFieldCollection
                 End If
             Next
             ' Remove and re-add moves the chosen field to the end of the list.
-            Me.Remove(strKF)
-            Me.Add(strKF, PivotField.PivotTypes.Variable)
+            If strKF <> "" AndAlso Me.Remove(strKF) Then Me.Add(strKF, PivotField.PivotTypes.Variable)
         Catch ex As Exception
 
         End Try
