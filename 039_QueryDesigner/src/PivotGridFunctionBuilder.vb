@@ -1136,6 +1136,7 @@ Public Class PivotGridFunctionBuilder
                     Me.cboSummaryType.SelectedIndex = 0
             End Select
         End If
+        Dlg.Dispose()
     End Sub
 
     Private Sub btnShowLastRuntimeError_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnShowLastRuntimeError.Click
