@@ -254,8 +254,8 @@ Public Class PivotTable
                     'based on the variable value and the measure variable.
                     NewColumnName = MeasureColVal.Trim + m_ColumnNameSeparator + MeasureCol.Trim
                     ' With one measure the column is named by the variable value alone, e.g.
-                    ' "Jan" instead of "Jan Sales".
-                    If Me.m_MeasureColumns.Count = 1 Then
+                    ' "Jan" instead of "Jan Sales", unless that value is empty.
+                    If Me.m_MeasureColumns.Count = 1 AndAlso MeasureColVal <> "" Then
                         NewColumnName = MeasureColVal
                     End If
 
@@ -319,7 +319,7 @@ Public Class PivotTable
                     'Build the column name that the measure value will be placed in
                     'based on the variable value and the measure variable.
                     NewColumnName = MeasureColVal.Trim + m_ColumnNameSeparator + MeasureCol.Trim
-                    If Me.m_MeasureColumns.Count = 1 Then
+                    If Me.m_MeasureColumns.Count = 1 AndAlso MeasureColVal <> "" Then
                         NewColumnName = MeasureColVal
                     End If
 
@@ -407,8 +407,8 @@ Public Class PivotTable
     End Function
 
     ''' <summary>
-    ''' Concatenates key column values with no separator, and DBNull adds "NULL". Example:
-    ''' "North" and 2020 give "North2020". An exception while reading a column ends the loop,
+    ''' Concatenates key column values, each prefixed by its length and a colon, and DBNull adds
+    ''' "NULL". Example: "North" and 2020 give "5:North4:2020". An exception while reading a column ends the loop,
     ''' and the key built so far is returned.
     ''' </summary>
     Private Function BuildKey(ByVal dr As DataRow) As String
@@ -419,7 +419,7 @@ Public Class PivotTable
         Try
             For Each col In m_KeyColumns
                 If IsDBNull(dr(col)) = False Then
-                    key += dr(col).ToString
+                    key += dr(col).ToString.Length & ":" & dr(col).ToString
                 Else
                     key += "NULL"
                 End If
@@ -457,7 +457,7 @@ Public Class PivotTable
     End Sub
 
     ''' <summary>
-    ''' Example: keys "Region" and "Year" with variable "Month" give "Month,  Region, Year". The
+    ''' Example: keys "Region" and "Year" with variable "Month" give "[Month],  [Region], [Year]". The
     ''' variable column always sorts first.
     ''' </summary>
     Private Function GetSortFields() As String
@@ -474,14 +474,14 @@ Public Class PivotTable
                 Else
                     sep = ", "
                 End If
-                KeyFields += sep + col
+                KeyFields += sep + "[" + col + "]"
             Next
         End If
 
         If KeyFields.Trim <> "" Then
-            KeyFields = m_VariableColumn + ", " + KeyFields
+            KeyFields = "[" + m_VariableColumn + "], " + KeyFields
         Else
-            KeyFields = m_VariableColumn
+            KeyFields = "[" + m_VariableColumn + "]"
         End If
 
         GetSortFields = KeyFields
