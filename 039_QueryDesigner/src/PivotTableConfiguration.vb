@@ -208,7 +208,7 @@ Public Class PivotTableConfiguration
             ' "Region" is removed from both lists. The old pivot always returns as a key, even if
             ' it started as a measure.
             If cboPivotField.Text <> m_CurrentPivotField Then
-                lstKeys.Items.Add(m_CurrentPivotField)
+                If m_CurrentPivotField <> "" Then lstKeys.Items.Add(m_CurrentPivotField)
                 m_CurrentPivotField = cboPivotField.Text
                 lstKeys.Items.Remove(cboPivotField.Text)
                 lstMeasures.Items.Remove(cboPivotField.Text)
