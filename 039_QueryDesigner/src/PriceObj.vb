@@ -13,15 +13,15 @@ Public Class PriceClass
 End Class
 
 ''' <summary>
-''' Keyed by customer id followed by product id, so prices for one pair sit next to each other,
-''' which GetPrice relies on.
+''' Keyed by customer id (after its length) followed by product id and the dates, so prices for
+''' one pair sit next to each other, which GetPrice relies on.
 ''' </summary>
 Public Class PriceList
     Inherits SortedList
 
     Public Overloads Function Add(ByVal Value As PriceClass) As PriceClass
-        ' Dates are not part of the key, so a second price for the same customer and product
-        ' repeats a key and SortedList.Add throws.
+        ' Dates are part of the key, so only a second price for the same customer, product and
+        ' dates repeats a key and SortedList.Add throws.
         Add(BuildKey(Value), Value)
         Return Value
     End Function
@@ -35,7 +35,9 @@ Public Class PriceList
         If (value.ProductId Is Nothing) Then
             value.ProductId = ""
         End If
-        Return (value.CustomerId & value.ProductId)
+        Return (value.CustomerId.Length & ":" & value.CustomerId & value.ProductId & ":" & _
+            value.EffFromDate.ToString("yyyyMMddHHmmss", System.Globalization.CultureInfo.InvariantCulture) & _
+            value.EffToDate.ToString("yyyyMMddHHmmss", System.Globalization.CultureInfo.InvariantCulture))
     End Function
 
     Public Function CountOf() As Integer
