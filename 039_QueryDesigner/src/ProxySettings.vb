@@ -136,12 +136,14 @@ Public Class ProxySettings
                 Dim client As System.Net.Configuration.DefaultProxySection = cfg.GetSection("system.net/defaultProxy")
 
                 If configSect IsNot Nothing Then
-                    ' This removes the whole system.net group from the file, not just
-                    ' defaultProxy. It returns before RefreshSection runs.
+                    ' This clears only the defaultProxy section from the file, so it inherits the
+                    ' framework defaults, and refreshes the cached section before returning.
                     If chkUseDefaultSettings.Checked Then
-                        cfg.SectionGroups.Remove("system.net")
+                        cfg.SectionGroups("system.net").Sections.Remove("defaultProxy")
                         curconfig.SectionGroups.Remove("system.net")
                         cfg.Save()
+                        ConfigurationManager.RefreshSection("system.net/defaultProxy")
+                        My.Settings.Reload()
                         Exit Function
                     End If
 
