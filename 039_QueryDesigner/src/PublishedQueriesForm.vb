@@ -124,12 +124,10 @@ Public Class PublishedQueriesForm
                                     pq.QueryName = sQueryName
                                     pq.QueryDesc = sQueryDesc
 
-                                    ' The lookup is keyed by the exact, case-sensitive name. If a
-                                    ' second row has the same name, Add throws and the first row's
-                                    ' entry is kept. The name is still listed twice, and both
-                                    ' entries show the first row's details.
+                                    ' The lookup is keyed by the entry's position in the list, so
+                                    ' rows that share a name keep their own details.
                                     Try
-                                        Me.m_Hash.Add(sQueryName, pq)
+                                        Me.m_Hash.Add(Me.lstQueries.Items.Count, pq)
                                     Catch ex
                                     End Try
 
@@ -164,6 +162,11 @@ Public Class PublishedQueriesForm
 
         Catch ex
             NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
+        Finally
+            If bsess Is Nothing = False Then
+                bsess.Dispose()
+                bsess = Nothing
+            End If
         End Try
 
     End Sub
@@ -183,7 +186,7 @@ Public Class PublishedQueriesForm
 
                     ' The Hashtable indexer returns Nothing for an unknown key, so the description
                     ' simply stays blank.
-                    pq = CType(Me.m_Hash(sSelected), PublishedQuery)
+                    pq = CType(Me.m_Hash(Me.lstQueries.SelectedIndex), PublishedQuery)
 
                     If pq Is Nothing = False Then
                         If pq.QueryDesc Is Nothing = False Then
@@ -251,6 +254,10 @@ Public Class PublishedQueriesForm
                     Next
                 End If
             Catch ex
+                NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
+            Finally
+                bsess.Dispose()
+                bsess = Nothing
             End Try
 
             wiz = New DatasetQueryWizard(Me.m_WebServiceURL, Nothing, Me.m_CurrentUserId, Me.m_CurrentUserName)
@@ -315,7 +322,7 @@ Public Class PublishedQueriesForm
 
                         sSelected = CType(Me.lstQueries.Items(Me.lstQueries.SelectedIndex), String)
 
-                        pq = CType(Me.m_Hash(sSelected), PublishedQuery)
+                        pq = CType(Me.m_Hash(Me.lstQueries.SelectedIndex), PublishedQuery)
 
                         If pq Is Nothing = False Then
                             Me.Cursor = Cursors.WaitCursor
@@ -503,7 +510,7 @@ Public Class PublishedQueriesForm
 
                         sSelected = CType(Me.lstQueries.Items(Me.lstQueries.SelectedIndex), String)
 
-                        pq = CType(Me.m_Hash(sSelected), PublishedQuery)
+                        pq = CType(Me.m_Hash(Me.lstQueries.SelectedIndex), PublishedQuery)
 
                         If pq Is Nothing = False Then
                             Me.Cursor = Cursors.WaitCursor
@@ -651,7 +658,7 @@ Public Class PublishedQueriesForm
                         dm = Nothing
 
                     Else
-                        Me.Cursor = Cursors.WaitCursor
+                        Me.Cursor = Cursors.Default
                         NorteVo.Globals.bsMessageBox(oParser.ErrorMessage, , , "Error")
                     End If
 
@@ -970,7 +977,7 @@ Public Class PublishedQueriesForm
 
                         sSelected = CType(Me.lstQueries.Items(Me.lstQueries.SelectedIndex), String)
 
-                        pq = CType(Me.m_Hash(sSelected), PublishedQuery)
+                        pq = CType(Me.m_Hash(Me.lstQueries.SelectedIndex), PublishedQuery)
 
                         If pq Is Nothing = False Then
 
