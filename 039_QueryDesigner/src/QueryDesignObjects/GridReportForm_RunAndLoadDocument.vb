@@ -161,6 +161,9 @@ Partial Public Class GridReportForm
                                 NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Error")
 
                             Finally
+                                If oRenderParamManagerFormEnt IsNot Nothing Then
+                                    oRenderParamManagerFormEnt.Dispose()
+                                End If
                                 oRenderParamManagerFormEnt = Nothing
                                 ' This lets pending window messages, such as repaints after the
                                 ' dialog closes, be handled before the query ties up the UI
@@ -259,6 +262,7 @@ Partial Public Class GridReportForm
 
                                     'remember to grab the time out from the dialog
                                     theTimeOut = MaxTimeOutDialog.Timeout
+                                    MaxTimeOutDialog.Dispose()
                                     MaxTimeOutDialog = Nothing
                                 End If
 
@@ -303,6 +307,10 @@ Partial Public Class GridReportForm
                                 Exit Try
 
                             Finally
+                                If MaxTimeOutDialog IsNot Nothing Then
+                                    MaxTimeOutDialog.Dispose()
+                                    MaxTimeOutDialog = Nothing
+                                End If
                                 HideLoadingPanel()
                                 Me.Grid.Cursor = Cursors.Default
                                 Me.Cursor = Cursors.Default
@@ -434,10 +442,13 @@ Partial Public Class GridReportForm
 
             oMgr.ReportDocument = m_Report
             oMgr.FileExport()
-            oMgr.Cleanup()
 
         Catch ex As Exception
             NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Error")
+        Finally
+            If oMgr IsNot Nothing Then
+                oMgr.Cleanup()
+            End If
         End Try
     End Sub
 
@@ -456,6 +467,7 @@ Partial Public Class GridReportForm
 
             InitCreateViewTabs()
             oMgr.Cleanup()
+            oMgr = Nothing
 
             ReadFromLastKnownCache()
 
@@ -464,6 +476,10 @@ Partial Public Class GridReportForm
 
         Catch ex As Exception
             NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Error")
+        Finally
+            If oMgr IsNot Nothing Then
+                oMgr.Cleanup()
+            End If
         End Try
     End Sub
 #End Region
@@ -762,7 +778,9 @@ Partial Public Class GridReportForm
             If mFieldLayout = True Then
 
                 LoadWatch.Start()
-                SetChartTransparency(ViewTabs.SelectedTabPage.Text)
+                If ViewTabs.SelectedTabPage IsNot Nothing Then
+                    SetChartTransparency(ViewTabs.SelectedTabPage.Text)
+                End If
                 LoadWatch.Stop()
                 overview += "Set Chart Transparency: " & LoadWatch.ElapsedMilliseconds.ToString & "ms (" & (LoadWatch.ElapsedMilliseconds / 1000).ToString & " sec)" & crlf
 
