@@ -671,6 +671,7 @@ Namespace QueryDesignObjects
                     'Sync the tab text back into the listview beside it
                     RaiseEvent SyncReportInfo(Me, BuildCurrentReportsArray(), ViewTabs.SelectedTabPageIndex)
                 End If
+                nvf.Dispose()
             End If
             nvf = Nothing
         End Sub
