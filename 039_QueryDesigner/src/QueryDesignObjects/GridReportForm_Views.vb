@@ -57,9 +57,11 @@ Partial Public Class GridReportForm
                 End If
                 BSreportViewMasterDefault = New QueryDesigner.Documents.BlueSkyOlapReportView(getname.NewName)
 
-                bsrview.CopyViewSettings(BSreportViewMasterDefault)
+                If Not bsrview Is Nothing Then
+                    bsrview.CopyViewSettings(BSreportViewMasterDefault)
 
-                BSreportViewMasterDefault.FieldOptions = bsrview.FieldOptions.Clone()
+                    BSreportViewMasterDefault.FieldOptions = bsrview.FieldOptions.Clone()
+                End If
 
                 If Not copyStickyNoteDefs Is Nothing Then
                     ' A new array is created only when none exists, so existing entries are kept.
