@@ -259,6 +259,10 @@ Partial Public Class GridReportForm
                     d.Dispose()
                 End If
                 d = Nothing
+                If Not bmp Is Nothing Then
+                    bmp.Dispose()
+                End If
+                bmp = Nothing
             End Try
         Else
             PictureSelector = New ImageSnapshotQuestion
@@ -327,6 +331,10 @@ Partial Public Class GridReportForm
                                 d.Dispose()
                             End If
                             d = Nothing
+                            If Not bmp Is Nothing Then
+                                bmp.Dispose()
+                            End If
+                            bmp = Nothing
                         End Try
                     Case ImageSnapshotQuestion.Selections.Both
                         Try
@@ -345,6 +353,8 @@ Partial Public Class GridReportForm
                             bmp.Save(Stream, Imaging.ImageFormat.Jpeg)
                             Stream.Seek(0, SeekOrigin.Begin)
                             g = Image.FromStream(Stream)
+                            bmp.Dispose()
+                            bmp = Nothing
 
                             Stream = Nothing
                             ' g also depends on its own stream, so the merged bitmap is saved into
@@ -392,6 +402,10 @@ Partial Public Class GridReportForm
                             If Not h Is Nothing Then
                                 h.Dispose()
                             End If
+                            If Not bmp Is Nothing Then
+                                bmp.Dispose()
+                            End If
+                            bmp = Nothing
                             d = Nothing
                         End Try
                 End Select
@@ -409,7 +423,7 @@ Partial Public Class GridReportForm
     ''' </summary>
     Private Sub btnConfigureChart_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnConfigureChart.ItemClick
 
-        Dim ChartOptions As WorkbookOptions
+        Dim ChartOptions As WorkbookOptions = Nothing
         Dim ReadOnlyFlag As Boolean
         Dim CurrentViewName As String = ""
         Dim CurrentViewObject As BlueSkyOlapReportView
@@ -417,7 +431,7 @@ Partial Public Class GridReportForm
         Try
             CurrentViewName = GetCurrentViewName()
             ' If no view matches the current view name, the dialog is not shown at all. Any
-            ' exception in this method is swallowed.
+            ' exception in this method is reported in a message.
             CurrentViewObject = m_Report.Views.ItemData(CurrentViewName)
             If Not CurrentViewObject Is Nothing Then
                 ' The last argument is True only when the report's owner is the current user.
@@ -606,7 +620,11 @@ Partial Public Class GridReportForm
                 End If
             End If
         Catch ex As Exception
-
+            NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
+        Finally
+            If Not ChartOptions Is Nothing Then
+                ChartOptions.Dispose()
+            End If
         End Try
 
     End Sub
