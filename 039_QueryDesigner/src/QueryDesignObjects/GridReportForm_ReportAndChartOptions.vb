@@ -227,7 +227,7 @@ Partial Public Class GridReportForm
                         DirectCast(Chart.Diagram, XYDiagram).AxisX.DateTimeOptions.Format = DateTimeFormat.General
                         DirectCast(Chart.Diagram, XYDiagram).AxisX.DateTimeOptions.FormatString = ""
                     Else
-                        DirectCast(Chart.Diagram, XYDiagram).AxisX.DateTimeOptions.Format = DateTimeFormat.General
+                        DirectCast(Chart.Diagram, XYDiagram).AxisX.DateTimeOptions.Format = DateTimeFormat.Custom
                         DirectCast(Chart.Diagram, XYDiagram).AxisX.DateTimeOptions.FormatString = NewView.cChartXAxisDateFormat
                     End If
 
