@@ -596,6 +596,7 @@ Partial Public Class GridReportForm
             sc.Window = TheGrid.Handle
             b = sc.Capture
             b.Save(CurrentGridMemoryImageJPG, System.Drawing.Imaging.ImageFormat.Jpeg)
+            b.Dispose()
 
 
             If Not CurrentGridMemoryImageJPG Is Nothing Then
