@@ -59,12 +59,13 @@ Namespace QueryDesignObjects
                 ' Results is never assigned on this path, so the method has to return here.
                 Return ex.Message
             End Try
-            ' CompilerResults.Errors also holds warnings (CompilerError.IsWarning). With
-            ' WarningLevel 4, a formula that only raises warnings still produces a non-empty list,
-            ' and its assembly is not stored.
+            ' CompilerResults.Errors also holds warnings (CompilerError.IsWarning). Warnings are
+            ' skipped, so a formula that only raises warnings still has its assembly stored.
             For Each err In Results.Errors
-                ErrorList &= String.Format("Line {0}, Col {1}: Error {2} - {3}", _
-                    err.Line, err.Column, err.ErrorNumber, err.ErrorText) & vbCrLf & vbCrLf
+                If Not err.IsWarning Then
+                    ErrorList &= String.Format("Line {0}, Col {1}: Error {2} - {3}", _
+                        err.Line, err.Column, err.ErrorNumber, err.ErrorText) & vbCrLf & vbCrLf
+                End If
             Next
 
             'Set object's compiled code
@@ -159,8 +160,11 @@ Namespace QueryDesignObjects
                                         ' missing or unrecognised type is read as Decimal.
                                         ' Convert.ToString turns DBNull into an empty string, but
                                         ' the numeric, date, char and boolean conversions throw on
-                                        ' DBNull. One null cell in a parameter column therefore
-                                        ' ends in the Catch below.
+                                        ' DBNull. A null cell of any other type is therefore passed as
+                                        ' Nothing, which becomes the parameter type's default.
+                                        If ModelType <> "System.String" AndAlso ModelType <> "System.Object" AndAlso Convert.IsDBNull(dv(e.ListSourceRowIndex)(p.FieldName)) Then
+                                            objArgs(i) = Nothing
+                                        Else
                                         Select Case ModelType
                                             Case "System.String"
                                                 objArgs(i) = Convert.ToString(dv(e.ListSourceRowIndex)(p.FieldName))
@@ -201,6 +205,7 @@ Namespace QueryDesignObjects
                                             Case Else
                                                 objArgs(i) = Convert.ToDecimal(dv(e.ListSourceRowIndex)(p.FieldName))
                                         End Select
+                                        End If
 
                                         i = i + 1
                                         objParams.Add(p.FieldName, p.FieldName)
@@ -251,7 +256,7 @@ Namespace QueryDesignObjects
             Dim dbyte As Byte = Nothing
             Dim dsbyte As SByte = Nothing
 
-            If e.Column Is Nothing Then Return
+            If e.Column Is Nothing OrElse e.ListSourceRowIndex < 0 Then Return
 
             Try
                 If e.Column.FieldName.StartsWith("bsFnX") Then
@@ -306,6 +311,8 @@ Namespace QueryDesignObjects
                                                 ' value: 0, Nothing for strings, DateTime.MinValue,
                                                 ' Chr(0) or False.
                                                 col = GridView1.Columns(p.FieldName)
+                                                ' A null cell is passed as that default too, except to text.
+                                                If Not col Is Nothing AndAlso ModelType <> "System.String" AndAlso ModelType <> "System.Object" AndAlso Convert.IsDBNull(dv(e.ListSourceRowIndex)(p.FieldName)) Then col = Nothing
 
                                                 Select Case ModelType
                                                     Case "System.String", "System.Object"
