@@ -191,7 +191,7 @@ Partial Public Class GridReportForm
 
 
         sRet += "    Public Shared Function IsDate(ByVal dt As String) As Boolean" & RT
-        sRet += "        Return IsDate(dt)" & RT
+        sRet += "        Return Microsoft.VisualBasic.IsDate(dt)" & RT
         sRet += "    End Function" & RT
         sRet += "" & RT
 
@@ -390,11 +390,12 @@ Partial Public Class GridReportForm
             If (Not m_Report Is Nothing) AndAlso (Not m_Report.DatasetManager Is Nothing) AndAlso (Not m_Report.DatasetManager.LastRunZENTAVIOLogEvents Is Nothing) Then
                 bFound = True
                 ' bFound is set before the viewer is built. A failure while building or showing it
-                ' is swallowed, and the "no log" message is not shown either.
+                ' is reported as an error, and the "no log" message is not shown either.
                 blf = New ZENTAVIOLogViewer(m_Report.DatasetManager.LastRunZENTAVIOLogEvents.GetDataTable(9999999))
                 blf.ShowDialog()
             End If
         Catch ex As Exception
+            bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
         Finally
             blf = Nothing
         End Try
@@ -438,10 +439,12 @@ Partial Public Class GridReportForm
                 ' package along with the report document.
                 If Not ViewTabs.SelectedTabPage Is Nothing Then SaveViewLayout(ViewTabs.SelectedTabPage)
                 bopm.ReportDocument = m_Report
-                bopm.CreateWorkbookPackage(CurrentUserName)
-                ' Cleanup is skipped when package creation throws, because it is not in a Finally
-                ' block.
-                bopm.Cleanup()
+                Try
+                    bopm.CreateWorkbookPackage(CurrentUserName)
+                Finally
+                    ' Cleanup is in a Finally block, so it also runs when package creation throws.
+                    bopm.Cleanup()
+                End Try
             Catch ex As Exception
                 bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
             End Try
@@ -575,6 +578,7 @@ Partial Public Class GridReportForm
         Dim TabName As String = ""
         Dim xoo As XlsExportOptions
         Dim xloo As XlsxExportOptions
+        Dim usedNames As New Hashtable
 
         Try
             ShowLoadingPanel("Building Excel Worksheets")
@@ -619,9 +623,15 @@ Partial Public Class GridReportForm
                 xloo.SheetName = TabName
 
                 ' The name is the stripped tab caption, "_", the stripped report name and the
-                ' extension. Tab "Sales" on report "Q1" gives TempPackages\Sales_Q1.XLSX. Two tabs
-                ' whose stripped names match get the same path.
+                ' extension. Tab "Sales" on report "Q1" gives TempPackages\Sales_Q1.XLSX. When two
+                ' tabs' stripped names match, a number is added before the extension.
                 fi = ff & StripSpecialChars(vtp.Text) & "_" & StripSpecialChars(m_Report.ReportName) & FileExt
+                Dim n As Integer = 1
+                While usedNames.ContainsKey(fi.ToUpper)
+                    n += 1
+                    fi = ff & StripSpecialChars(vtp.Text) & "_" & StripSpecialChars(m_Report.ReportName) & "_" & n & FileExt
+                End While
+                usedNames.Add(fi.ToUpper, fi)
 
                 Select Case FileExt
                     Case ".XLS"
