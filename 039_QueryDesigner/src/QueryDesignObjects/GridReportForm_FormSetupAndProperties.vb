@@ -124,10 +124,10 @@ Partial Public Class GridReportForm
 
         m_OverrideLocalConnection = Nothing
 
-        ' The form is always LocalOnly here, the report is set Offline, and the user is -1. As a
-        ' result, FormClosing skips the save prompt unless Connectivity is later set Online, and
-        ' InitForm hides the LocalOnly buttons.
-        m_Scope = ScopeTypes.LocalOnly
+        ' The form takes the given scope. When it is LocalOnly, the report is set Offline and the
+        ' user is -1. As a result, FormClosing skips the save prompt unless Connectivity is later
+        ' set Online, and InitForm hides the LocalOnly buttons.
+        m_Scope = Scope
         If m_Scope = ScopeTypes.LocalOnly AndAlso Not m_Report Is Nothing Then
             m_Report.Connectivity = BlueSkyOlapReport.ConnectivityTypes.Offline
             m_Report.CurrentUserId = -1
