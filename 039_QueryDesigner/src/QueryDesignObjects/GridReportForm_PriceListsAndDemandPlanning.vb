@@ -75,7 +75,7 @@ Partial Public Class GridReportForm
          End If
 
       Catch ex As Exception
-
+         NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Error")
       Finally
          ' Re-enable the repPriceLists_SelectedIndexChanged() events.
          m_IsLoadPriceList = False
@@ -396,7 +396,7 @@ Partial Public Class GridReportForm
       Dim NewRowValue As Decimal
       Dim savedValue As Decimal
       Dim currentRowValue As Decimal
-      Dim Form As GetForecastValueForm
+      Dim Form As GetForecastValueForm = Nothing
       Dim calculation As AllocationValue
       Dim sqlStr As String
       Dim col As DevExpress.XtraGrid.Columns.GridColumn
@@ -515,6 +515,7 @@ Partial Public Class GridReportForm
                            ' Save off the forecast detail record id so that
                            ' the value that is no longer valid can be updated
                            ' in the database.
+                           If IsDBNull(col.View.GetRowCellValue(row, "RECORD_ID")) Then Continue For
                            forecastDetailRecordId = CInt(col.View.GetRowCellValue(row, "RECORD_ID"))
 
                            ' Get the value in the cell before the edit was made
@@ -558,6 +559,7 @@ Partial Public Class GridReportForm
                            ' Save off the forecast detail record id so that
                            ' the value that is no longer valid can be updated
                            ' in the database.
+                           If IsDBNull(col.View.GetRowCellValue(row, "RECORD_ID")) Then Continue For
                            forecastDetailRecordId = CInt(col.View.GetRowCellValue(row, "RECORD_ID"))
 
                            ' Get the value in the cell before the edit was made
@@ -600,6 +602,7 @@ Partial Public Class GridReportForm
                            ' Save off the forecast detail record id so that
                            ' the value that is no longer valid can be updated
                            ' in the database.
+                           If IsDBNull(col.View.GetRowCellValue(row, "RECORD_ID")) Then Continue For
                            forecastDetailRecordId = CInt(col.View.GetRowCellValue(row, "RECORD_ID"))
 
                            ' Get the value in the cell before the edit was made
@@ -639,6 +642,7 @@ Partial Public Class GridReportForm
                            ' Save off the forecast detail record id so that
                            ' the value that is no longer valid can be updated
                            ' in the database.
+                           If IsDBNull(col.View.GetRowCellValue(row, "RECORD_ID")) Then Continue For
                            forecastDetailRecordId = CInt(col.View.GetRowCellValue(row, "RECORD_ID"))
 
                            ' Get the value in the cell before the edit was made
@@ -669,6 +673,8 @@ Partial Public Class GridReportForm
 
       Catch ex As Exception
          NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Error")
+      Finally
+         If Not (Form Is Nothing) Then Form.Dispose()
       End Try
 
    End Sub
