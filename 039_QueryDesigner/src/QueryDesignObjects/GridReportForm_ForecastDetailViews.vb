@@ -159,6 +159,9 @@ Partial Public Class GridReportForm
                 fcstGen.CleanUp()
                 fcstGen = Nothing
             End If
+            If forecastInfoPopup IsNot Nothing Then
+                forecastInfoPopup.Dispose()
+            End If
             forecastInfoPopup = Nothing
         End Try
     End Sub
@@ -516,7 +519,7 @@ Partial Public Class GridReportForm
                 End If
             End If
 
-            If e.Column.VisibleIndex = 0 Then pxAdjust = -20
+            If e.Column.VisibleIndex = 0 Then pxAdjust = 0
 
             If Not (m_ufDetailView Is Nothing) Then
                 If e.Column.VisibleIndex < m_ufDetailView.VisibleColumns.Count Then
@@ -524,7 +527,7 @@ Partial Public Class GridReportForm
                 End If
             End If
 
-            If e.Column.VisibleIndex = 0 Then pxAdjust = -20
+            If e.Column.VisibleIndex = 0 Then pxAdjust = 0
 
             If Not (m_lfDetailView Is Nothing) Then
                 If e.Column.VisibleIndex < m_lfDetailView.VisibleColumns.Count Then
@@ -562,7 +565,7 @@ Partial Public Class GridReportForm
                 End If
             End If
 
-            If e.Column.VisibleIndex = 0 Then pxAdjust = -20
+            If e.Column.VisibleIndex = 0 Then pxAdjust = 0
 
             If Not (m_HistoryDetailView Is Nothing) Then
                 If e.Column.VisibleIndex < m_HistoryDetailView.VisibleColumns.Count Then
@@ -570,7 +573,7 @@ Partial Public Class GridReportForm
                 End If
             End If
 
-            If e.Column.VisibleIndex = 0 Then pxAdjust = -20
+            If e.Column.VisibleIndex = 0 Then pxAdjust = 0
 
             If Not (m_lfDetailView Is Nothing) Then
                 If e.Column.VisibleIndex < m_lfDetailView.VisibleColumns.Count Then
@@ -610,7 +613,7 @@ Partial Public Class GridReportForm
             End If
 
             If e.Column.VisibleIndex = 0 Then
-                pxAdjust = -20
+                pxAdjust = 0
             End If
 
             If Not (m_ufDetailView Is Nothing) Then
@@ -620,7 +623,7 @@ Partial Public Class GridReportForm
             End If
 
             If e.Column.VisibleIndex = 0 Then
-                pxAdjust = -20
+                pxAdjust = 0
             End If
 
             If Not (m_HistoryDetailView Is Nothing) Then
