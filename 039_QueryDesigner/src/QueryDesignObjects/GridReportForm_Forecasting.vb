@@ -169,8 +169,6 @@ Partial Public Class GridReportForm
             Chart.SeriesTemplate.ArgumentDataMember = "DateCode"
             Chart.SeriesTemplate.ArgumentScaleType = DevExpress.XtraCharts.ScaleType.DateTime
             Chart.SeriesTemplate.ValueDataMembers.AddRange(valueFields)
-            Chart.SeriesTemplate.Label.Visible = view.cChartShowLabels
-            Chart.SeriesTemplate.Label.Border.Visible = view.cChartShowLabelBorders
             If Not Chart.Diagram Is Nothing AndAlso TypeOf Chart.Diagram Is DevExpress.XtraCharts.XYDiagram Then
                 If Not CType(Chart.Diagram, DevExpress.XtraCharts.XYDiagram).AxisX Is Nothing Then
                     CType(Chart.Diagram, DevExpress.XtraCharts.XYDiagram).AxisX.Label.Staggered = view.cChartXAxisStaggered
@@ -246,6 +244,8 @@ Partial Public Class GridReportForm
             ' A new view is created on each call so marker visibility starts from defaults for
             ' this chart.
             Chart.SeriesTemplate.View = New DevExpress.XtraCharts.LineSeriesView
+            Chart.SeriesTemplate.Label.Visible = view.cChartShowLabels
+            Chart.SeriesTemplate.Label.Border.Visible = view.cChartShowLabelBorders
 
             ' Any setting other than NONE, in any letter case, shows line markers.
             If view.cChartLineMarker.ToUpper() <> "NONE" Then
@@ -347,7 +347,7 @@ Partial Public Class GridReportForm
                                     bFirst = False
                                     ' FirstDate comes from the first dated column of each history
                                     ' row. It decides which months are moved into the prior year.
-                                    FirstDate = New DateTime(YearCount, htbldate.Month, htbldate.Day)
+                                    FirstDate = SafeDate(YearCount, htbldate.Month, htbldate.Day)
                                 End If
                                 ccdr = dtChart.NewRow
                                 If ChartDate.Year <> 1 Then
@@ -358,18 +358,18 @@ Partial Public Class GridReportForm
                                     ' day are placed in the history year or the year before it.
                                     ' With HistoryYear 2009 and columns starting at 0701, July to
                                     ' December land in 2008 and January to June in 2009.
-                                    ChartDate = New DateTime(YearCount, htbldate.Month, htbldate.Day)
+                                    ChartDate = SafeDate(YearCount, htbldate.Month, htbldate.Day)
                                     ' When the first column and this one are both January, the
                                     ' date stays in the history year instead of moving back a
                                     ' year.
                                     If ChartDate.Month = FirstDate.Month And ChartDate.Month = 1 Then
-                                        htbldate = New DateTime(YearCount, htbldate.Month, htbldate.Day)
+                                        htbldate = SafeDate(YearCount, htbldate.Month, htbldate.Day)
                                         ccdr("DateCode") = htbldate
                                     ElseIf ChartDate.Month >= FirstDate.Month Then
-                                        htbldate = New DateTime(YearCount - 1, htbldate.Month, htbldate.Day)
+                                        htbldate = SafeDate(YearCount - 1, htbldate.Month, htbldate.Day)
                                         ccdr("DateCode") = htbldate
                                     Else
-                                        htbldate = New DateTime(YearCount, htbldate.Month, htbldate.Day)
+                                        htbldate = SafeDate(YearCount, htbldate.Month, htbldate.Day)
                                         ccdr("DateCode") = htbldate
                                     End If
                                 End If
@@ -522,6 +522,10 @@ Partial Public Class GridReportForm
             h = Nothing
         End Try
         Return dtChart
+    End Function
+
+    Private Function SafeDate(ByVal year As Integer, ByVal month As Integer, ByVal day As Integer) As DateTime
+        Return New DateTime(year, month, Math.Min(day, DateTime.DaysInMonth(year, month)))
     End Function
 #Region "toolbar"
     ''' <summary>
