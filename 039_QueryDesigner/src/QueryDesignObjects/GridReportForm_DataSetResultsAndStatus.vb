@@ -255,7 +255,11 @@ Partial Public Class GridReportForm
             Me.Cursor = System.Windows.Forms.Cursors.Default
             Me.TheGrid.Cursor = System.Windows.Forms.Cursors.Default
 
-            RecordCnt = m_Report.DatasetResults.Rows.Count
+            If Not m_Report.DatasetResults Is Nothing Then
+                RecordCnt = m_Report.DatasetResults.Rows.Count
+            ElseIf Not m_Report.DatasetResultsDS Is Nothing AndAlso m_Report.DatasetResultsDS.Tables.Count > 0 Then
+                RecordCnt = m_Report.DatasetResultsDS.Tables(0).Rows.Count
+            End If
             ' The record text is kept so the filter handler can rebuild the status with a fresh
             ' grid count, for example "(1200 records) (Grid Rows: 350)".
             m_LastLoadStatusMsg = "(" & RecordCnt.ToString & " records)"
@@ -524,13 +528,9 @@ Partial Public Class GridReportForm
 
                         Next
 
-                        For Each MissingField In MissingFieldsCol
-                            Me.GridView1.Columns.Remove(MissingField)
-                        Next
-
                         If MissingFieldsCol.Count > 0 Then
                             MessageForUser = MessageForUser & "The following fields are no longer being selected" & BoxChar
-                            MessageForUser = MessageForUser & "in the Dataset and have been removed from this report " & BoxChar & BoxChar
+                            MessageForUser = MessageForUser & "in the Dataset but are still on this report " & BoxChar & BoxChar
                             MessageForUser = MessageForUser & MissingFieldsList & BoxChar
                         End If
                     End If

@@ -201,6 +201,7 @@ Partial Public Class GridReportForm
                             GridView1.RestoreLayoutFromStream(x)
 
                             SyncReportFieldsToDataSource(oFieldArray)
+                            RemoveMissingFields(oFieldArray)
 
                         Catch ex As Exception
                             Me.Cursor = Cursors.Default
@@ -288,6 +289,7 @@ Partial Public Class GridReportForm
                                 x.Position = 0
                                 GridView1.RestoreLayoutFromStream(x)
                                 SyncReportFieldsToDataSource(oFieldArray)
+                                RemoveMissingFields(oFieldArray)
 
                                 If Not m_StopWatch Is Nothing Then
                                     m_StopWatch.Stop()
