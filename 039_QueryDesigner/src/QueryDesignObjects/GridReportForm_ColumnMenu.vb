@@ -494,7 +494,7 @@ Namespace QueryDesignObjects
         Private Sub FormatColumn(ByRef p As DevExpress.XtraGrid.Columns.GridColumn, ByVal StartingTab As Integer, ByVal FormatOnly As Boolean)
             ' The current highlights of the report and the selected tab's caption are handed to
             ' the dialog, so it edits the set for that tab.
-            Dim fd As FormatData = New FormatData(p.FieldName, p.DisplayFormat.FormatString, p.DisplayFormat.FormatType.ToString, m_Report.ExceptionHighlights, ViewTabs.SelectedTabPage.Text, StartingTab)
+            Using fd As FormatData = New FormatData(p.FieldName, p.DisplayFormat.FormatString, p.DisplayFormat.FormatType.ToString, m_Report.ExceptionHighlights, ViewTabs.SelectedTabPage.Text, StartingTab)
 
             fd.SummaryAggregationType = DevExpress.Data.PivotGrid.PivotSummaryType.Custom
             fd.ShowDialog()
@@ -537,6 +537,7 @@ Namespace QueryDesignObjects
                 ' The selected tab's caption is read again here, after the dialog has closed.
                 m_Report.ExceptionHighlights.LoadHighlights(GridView1, Me.ViewTabs.SelectedTabPage.Text)
             End If
+            End Using
         End Sub
 
         Public Sub ShowDatasetBuilder(ByVal WorldsUserCanAccess As Hashtable)
