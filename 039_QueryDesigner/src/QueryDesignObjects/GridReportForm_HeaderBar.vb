@@ -260,6 +260,7 @@ Partial Public Class GridReportForm
             NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Information, "Error")
         End Try
 
+        If frm IsNot Nothing Then frm.Dispose()
         frm = Nothing
 
     End Sub
