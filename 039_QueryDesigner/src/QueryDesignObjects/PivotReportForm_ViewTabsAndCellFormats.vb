@@ -206,6 +206,7 @@ Partial Public Class PivotReportForm
         dlg.SetDataSource(ds, ds.RowCount)
         dlg.SetTitle("Drill in...")
         dlg.ShowDialog()
+        dlg.Dispose()
         dlg = Nothing
 
     End Sub
