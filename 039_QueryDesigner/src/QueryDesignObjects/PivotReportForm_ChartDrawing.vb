@@ -274,6 +274,7 @@ Partial Public Class PivotReportForm
                         NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Error")
                     Finally
                         oMS = Nothing
+                        If oBitmap IsNot Nothing Then oBitmap.Dispose()
                         If oImage1 IsNot Nothing Then oImage1.Dispose()
                         oImage1 = Nothing
                     End Try
@@ -320,6 +321,7 @@ Partial Public Class PivotReportForm
                         Else
                             iWidth = oImage2.Width
                         End If
+                        oBitmap.Dispose()
                         oBitmap = New Bitmap(iWidth, iHeight)
                         oGraphics = Graphics.FromImage(oBitmap)
                         If oImage2 IsNot Nothing Then
@@ -351,6 +353,7 @@ Partial Public Class PivotReportForm
                             oGraphics = Nothing
                         End If
                         If oImage3 IsNot Nothing Then oImage3.Dispose()
+                        If oBitmap IsNot Nothing Then oBitmap.Dispose()
                         oImage1 = Nothing
                     End Try
 
