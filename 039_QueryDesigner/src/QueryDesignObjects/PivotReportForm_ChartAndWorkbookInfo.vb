@@ -388,9 +388,9 @@ Namespace QueryDesignObjects
                         If st Is Nothing Then st = "###,##0.00%"
                         If st.Trim = "" Then st = "###,##0.00%"
                     End If
-                    ' The dialog starts from the source field's caption. Its HeaderCaption becomes
+                    ' The dialog starts from the default caption built above. Its HeaderCaption becomes
                     ' both the new field's Caption and its Name.
-                    t.HeaderCaption = f.Caption
+                    t.HeaderCaption = caption
                     t.ShowDialog()
                     If t.Status Then
                         ' The new field reuses the source FieldName, so it sums the same data and
