@@ -68,6 +68,8 @@ Partial Public Class PivotReportForm
 
         Catch ex As Exception
             bsMessageBox(ex.Message, , , "Error")
+        Finally
+            If bmp IsNot Nothing Then bmp.Dispose()
         End Try
     End Sub
     Private Sub Chart_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Chart.MouseMove
@@ -224,7 +226,7 @@ Partial Public Class PivotReportForm
         'add up all the errors into a string
         Dim e As System.CodeDom.Compiler.CompilerError
         For Each e In results.Errors
-            strErrors &= String.Format("Line {0}, Col {1}: Error {2} - {3}", New Object() {e.Line, e.Column, e.ErrorNumber, e.ErrorText}) & ControlChars.CrLf & ControlChars.CrLf
+            If Not e.IsWarning Then strErrors &= String.Format("Line {0}, Col {1}: Error {2} - {3}", New Object() {e.Line, e.Column, e.ErrorNumber, e.ErrorText}) & ControlChars.CrLf & ControlChars.CrLf
         Next
 
         'if no errors, place the compiled dll into the object reference
@@ -377,7 +379,7 @@ Partial Public Class PivotReportForm
                             sComma = ", "
                         End If
                         oSB.Append(sComma)
-                        oSB.Append(oFilterValues(i).ToString)
+                        oSB.Append(Convert.ToString(oFilterValues(i)))
                     Next i
                     sOutputString = oSB.ToString
                     arReturn.Add(sOutputString)
