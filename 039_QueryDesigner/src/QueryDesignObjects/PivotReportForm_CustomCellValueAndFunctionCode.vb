@@ -76,13 +76,12 @@ Namespace QueryDesignObjects
 
 
                         ' With no view object, a fixed band of plus or minus 0.1 (10%) is used. A
-                        ' value of exactly -0.1 matches none of the three checks and keeps its
-                        ' original value.
+                        ' value of exactly -0.1 falls in the middle band and maps to 0.
                         If Convert.ToDouble(_cellValue) < -(0.1) Then
                             e.Value = -1
                         End If
 
-                        If Convert.ToDouble(_cellValue) > -(0.1) And Convert.ToDouble(_cellValue) <= (0.1) Then
+                        If Convert.ToDouble(_cellValue) >= -(0.1) And Convert.ToDouble(_cellValue) <= (0.1) Then
                             e.Value = 0
                         End If
 
