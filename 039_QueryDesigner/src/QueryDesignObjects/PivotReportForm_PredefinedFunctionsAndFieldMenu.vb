@@ -154,7 +154,7 @@ Partial Public Class PivotReportForm
 
         sb &= "" & lnbrk
         sb &= "    Public Shared Function IsDate(ByVal dt As String) As Boolean" & lnbrk
-        sb &= "        Return IsDate(dt)" & lnbrk
+        sb &= "        Return Microsoft.VisualBasic.IsDate(dt)" & lnbrk
         sb &= "    End Function" & lnbrk
 
         sb &= "" & lnbrk
@@ -385,7 +385,8 @@ Partial Public Class PivotReportForm
 
                 End If
 
-                If e.Field.DataType Is GetType(DateTime) Then
+                ' A date field grouped by a part of its dates holds that part's type, so it keeps the menu.
+                If e.Field.DataType Is GetType(DateTime) OrElse e.Field.GroupInterval <> PivotGroupInterval.Default Then
 
                     showDateMenu = True
                 End If
@@ -505,6 +506,7 @@ Partial Public Class PivotReportForm
             item.Tag = e.Field
             popupMenu.Items.Add(item)
 
+            If showDateMenu Then
             ' create a new sub menu item
             SubMenuItem = New DXSubMenuItem("Date Interval")
             SubMenuItem.BeginGroup = True
@@ -570,6 +572,7 @@ Partial Public Class PivotReportForm
             item = New DXMenuItem("Year Age", AddressOf SetDateInterval)
             item.Tag = e.Field
             SubMenuItem.Items.Add(item)
+            End If
 
 
             item = New DXMenuItem("Top N", AddressOf TopN_Click)
