@@ -31,6 +31,8 @@ Partial Public Class PivotReportForm
                 If e.Result <> 0 Then
                     Dim s1 As Object = e.GetListSourceColumnValue(e.ListSourceRowIndex1, CurrentCustomSortField.FieldName)
                     Dim s2 As Object = e.GetListSourceColumnValue(e.ListSourceRowIndex2, CurrentCustomSortField.FieldName)
+                    If TypeOf s1 Is DBNull Then s1 = Nothing
+                    If TypeOf s2 Is DBNull Then s2 = Nothing
                     ' Comparer.Default places Nothing before any non-null value, so rows with an
                     ' empty sort value come first.
                     e.Result = Comparer.Default.Compare(s1, s2)
@@ -262,6 +264,7 @@ Partial Public Class PivotReportForm
                         xfield = DuplicatePivotGridField(Nodefield, frm.NewName)
                         grd.Fields.Add(xfield)
                     End If
+                    frm.Dispose()
                 End If
             End If
         End If
