@@ -529,6 +529,7 @@ Get_Out:
         ' Moving the border up one pixel makes it overlap the cell above instead of drawing a
         ' second line.
         e.Graphics.DrawRectangle(Pen, New System.Drawing.Rectangle(e.Bounds.Left, e.Bounds.Top - 1, e.Bounds.Width, e.Bounds.Height))
+        Pen.Dispose()
 
         e.Painter.DrawCaption(e.Info, e.DisplayText, e.Appearance.Font, System.Drawing.Brushes.Black, e.Info.CaptionRect, e.Info.Appearance.GetStringFormat)
 
