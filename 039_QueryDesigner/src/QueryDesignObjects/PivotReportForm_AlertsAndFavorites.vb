@@ -77,6 +77,9 @@ Partial Public Class PivotReportForm
                         objBlueSkyWebServiceInt = New LanreVex.LanreVexWebServices
                         objBlueSkyWebServiceInt.Url = Me.m_Report.WebServiceURL
                         objBlueSkyWebServiceInt.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds()
+                    Else
+                        bWebServiceError = True
+                        NorteVo.Globals.bsMessageBox("The web service URL is not set", , , "Error")
                     End If
                 Catch ex As Exception
                     bWebServiceError = True
@@ -135,6 +138,8 @@ Partial Public Class PivotReportForm
                             zentaVioScheduled = BSSchedulerObj.SchedulerObj.IsAlert
                         End If
                     Catch ex As Exception
+                        Call NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.Ok, , "Error")
+                        Exit Sub
                     End Try
                     alertForm = New AlertWizard(Me.m_Report.WebServiceURL, Me.m_Report.ReportId, Me.m_Report.Owner, Me.m_Report.OwnerId, rowscount, Me.m_Report.ReportName, "", Me.m_CurUserName, BSSchedulerObj)
                     alertForm.ShowDialog()
@@ -162,11 +167,8 @@ Partial Public Class PivotReportForm
                             zentaVioScheduled = False ' was true
                         End If
                         If zentaVioScheduled = True Then
-                            ' The icon and m_IsScheduled are reset before zentavioClearSchedule is
-                            ' called. They show "cleared" even when the service returns an error
-                            ' text.
-                            RaiseEvent UpdateScheduledIcon(False)
-                            Me.m_IsScheduled = False
+                            ' The icon and m_IsScheduled are reset only after zentavioClearSchedule
+                            ' returns "OK".
                             sTemp = ""
                             sTemp = objBlueSkyWebServiceInt.zentavioClearSchedule(Me.m_Report.ReportName, "DATASET", Me.m_Report.Owner, WorkingPath, NorteVo.Globals.GenCert("zentavioClearSchedule"))
                             ' As with saving, only an exact "OK" counts as success, and any other
@@ -174,6 +176,8 @@ Partial Public Class PivotReportForm
                             If sTemp <> "OK" Then
                                 Call NorteVo.Globals.bsMessageBox(sTemp, bsMsgBox.Buttons.Ok, , "Error")
                             Else
+                                RaiseEvent UpdateScheduledIcon(False)
+                                Me.m_IsScheduled = False
                                 Call NorteVo.Globals.bsMessageBox("The Workbook has been removed from the scheduler", bsMsgBox.Buttons.Ok, bsMsgBox.MsgBoxStyle.Exclamation, "Information")
                             End If
                         Else
@@ -255,12 +259,6 @@ Partial Public Class PivotReportForm
                                     If errormsg.Trim <> "" Then Call NorteVo.Globals.bsMessageBox(errormsg, bsMsgBox.Buttons.Ok, , "Errors")
                                 End If
 
-                                ' Because of this, a later failed compile still leaves the icon
-                                ' showing scheduled. Only the save below depends on OlapOK.
-                                Me.m_IsScheduled = True 'Regardless of whether it did actually compile to schedule
-
-                                RaiseEvent UpdateScheduledIcon(True)
-
                             Catch ex As Exception
                             Finally
                                 ' The panel is hidden in Finally so it never stays up after a
@@ -282,6 +280,8 @@ Partial Public Class PivotReportForm
                                         OlapServerPath += "\"
 
                                 Catch ex As Exception
+                                    Call NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.Ok, , "Error")
+                                    Exit Sub
                                 End Try
 
                                 SchedulerInt = Nothing
@@ -324,6 +324,8 @@ Partial Public Class PivotReportForm
                                 ' The service signals success with exactly "OK". Any other string
                                 ' is its error message and is shown as is.
                                 If ReportZipStr = "OK" Then
+                                    Me.m_IsScheduled = True
+                                    RaiseEvent UpdateScheduledIcon(True)
                                     Call NorteVo.Globals.bsMessageBox("Schedule saved successfully", bsMsgBox.Buttons.Ok, bsMsgBox.MsgBoxStyle.Exclamation, "Information")
                                 Else
                                     Call NorteVo.Globals.bsMessageBox(ReportZipStr, bsMsgBox.Buttons.Ok, , "Error")
