@@ -52,7 +52,7 @@ Partial Public Class PivotReportForm
                     conv.Caption = pvt.Caption
                     conv.FormatString = pvt.CellFormat.FormatString
                     conv.FormatType = pvt.CellFormat.FormatType
-                    conv.IsVisible = True
+                    conv.IsVisible = pvt.Visible
 
                     If pvt.Visible Then
                         list.Add(pvt.AreaIndex, conv)
@@ -85,7 +85,7 @@ Partial Public Class PivotReportForm
                     conv.Caption = pvt.Caption
                     conv.FormatString = pvt.CellFormat.FormatString
                     conv.FormatType = pvt.CellFormat.FormatType
-                    conv.IsVisible = True
+                    conv.IsVisible = pvt.Visible
 
                     If pvt.Visible Then
                         list.Add(pvt.AreaIndex, conv)
@@ -114,7 +114,7 @@ Partial Public Class PivotReportForm
                     conv.Caption = pvt.Caption
                     conv.FormatString = pvt.CellFormat.FormatString
                     conv.FormatType = pvt.CellFormat.FormatType
-                    conv.IsVisible = True
+                    conv.IsVisible = pvt.Visible
 
                     If pvt.Visible Then
                         list.Add(pvt.AreaIndex, conv)
