@@ -108,6 +108,9 @@ Partial Public Class PivotReportForm
                         m_EditorRuntime.InitializeEditor()
                         'Finally, show the form
                         m_EditorRuntime.ShowEditor()
+                    Else
+                        HideLoadingPanel()
+                        Application.DoEvents()
                     End If
                 Else
                     'First, show the Loading panel...
@@ -166,9 +169,9 @@ Partial Public Class PivotReportForm
             For Each fld As FieldFilters In m_CurrentFilters
                 For Each rptFld As PivotGridField In Me.grd.Fields
                     If rptFld.FieldName = fld.FieldName Then
-                        ' A stored entry with no excluded values leaves the field cleared, and its
-                        ' ShowBlanks setting is not applied.
-                        If fld.FilterValues.Count > 0 Then
+                        ' A stored entry with no excluded values that shows blanks leaves the field
+                        ' cleared.
+                        If fld.FilterValues.Count > 0 OrElse Not fld.ShowBlanks Then
                             rptFld.FilterValues.SetValues(fld.FilterValues.ToArray, PivotFilterType.Excluded, fld.ShowBlanks)
                         End If
                         ' Only the first field with a matching name is set. Stored entries whose
