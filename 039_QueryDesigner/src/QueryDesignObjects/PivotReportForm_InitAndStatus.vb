@@ -316,6 +316,7 @@ Partial Public Class PivotReportForm
 
                             ' Any failure while logging is dropped without a message. The Finally
                             ' block still disposes the service proxy.
+                            LogTotalRowCount = m_Report.DatasetResults.Rows.Count
                             wsES.UpdateOlapWorkbookStatsPostRun(m_Report.ReportId, m_Report.ReportName, m_Report.CurrentUserId, _
                                                                    m_CurUserName, LogTotalRowCount, LogRunTime, _
                                                                    LogCacheFileSize, LogCacheDBSize, NorteVo.Globals.GenCert("UpdateOlapWorkbookStatsPostRun"))
