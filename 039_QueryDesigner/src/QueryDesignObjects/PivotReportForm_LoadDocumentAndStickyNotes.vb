@@ -404,6 +404,8 @@ Namespace QueryDesignObjects
                 ' are captured and the loading panel is hidden.
                 m_IsLoading = False
 
+                Me.Cursor = Cursors.Default
+
                 Call CaptureCurrentFilters("LoadDocument")
 
                 HideLoadingPanel()
