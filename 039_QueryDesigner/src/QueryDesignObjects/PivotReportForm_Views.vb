@@ -78,7 +78,11 @@ Partial Public Class PivotReportForm
             nameform.Value = page.Text
             nameform.ShowDialog()
 
-            If nameform.Status Then
+            Dim existingView As BlueSkyOlapReportView = Nothing
+            If nameform.Status Then existingView = m_Report.Views.ItemData(nameform.Value)
+            If existingView IsNot Nothing AndAlso existingView IsNot m_Report.Views.ItemData(sOldName) Then
+                NorteVo.Globals.bsMessageBox("There is already a view with this name, please enter a name that is unique to this report", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Validation")
+            ElseIf nameform.Status Then
                 page.Text = nameform.Value
                 m_Report.Views.Rename(sOldName, nameform.Value)
                 m_Report.ExceptionHighlights.UpdateViewName(sOldName, nameform.Value)
@@ -87,6 +91,7 @@ Partial Public Class PivotReportForm
                 SaveViewLayout(page)
                 RaiseEvent SyncReportInfo(Me, BuildCurrentReportsArray(), ViewTabs.SelectedTabPageIndex)
             End If
+            nameform.Dispose()
         End If
 
         nameform = Nothing
@@ -126,12 +131,14 @@ Partial Public Class PivotReportForm
             nameform.Setup("Report name:", "Name")
             nameform.Value = "Untitled"
             nameform.ShowDialog()
+            If Not nameform.Status Then nameform.Dispose()
 
             If nameform.Status Then
                 'make sure a view with this name doesn't already exist
                 If m_Report.Views.ItemData(nameform.NewName) IsNot Nothing Then
                     msg = "There is already a report (tab) with this name, please enter a name that is unique to this report"
                     NorteVo.Globals.bsMessageBox(msg, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Validation")
+                    nameform.Dispose()
                     Return
                 End If
 
@@ -144,8 +151,10 @@ Partial Public Class PivotReportForm
                     aStickyNoteDefs = viewOriginal.StickyNoteDefs.Clone
                 End If
                 newView = New BlueSkyOlapReportView(nameform.NewName)
-                viewOriginal.CopyViewSettings(newView)
-                newView.FieldOptions = viewOriginal.FieldOptions.Clone
+                If viewOriginal IsNot Nothing Then
+                    viewOriginal.CopyViewSettings(newView)
+                    newView.FieldOptions = viewOriginal.FieldOptions.Clone
+                End If
                 If aStickyNoteDefs IsNot Nothing Then
                     If IsNothing(newView.StickyNoteArray) Then
                         newView.StickyNoteArray = New CRCollectionStickyNotes
@@ -168,7 +177,9 @@ Partial Public Class PivotReportForm
                     Next
                 End If
                 m_Report.Views.Add(newView)
-                m_Report.ExceptionHighlights.CopyExceptionHighlightObjects(viewOriginal.ViewName, newView.ViewName)
+                If viewOriginal IsNot Nothing Then
+                    m_Report.ExceptionHighlights.CopyExceptionHighlightObjects(viewOriginal.ViewName, newView.ViewName)
+                End If
                 'create new tabpage and add to control
                 tpPage = New XtraTabPage()
                 tpPage.Name = "tp" & nameform.NewName
@@ -189,6 +200,7 @@ Partial Public Class PivotReportForm
                 UnlockChart()
                 Application.DoEvents()
 
+                nameform.Dispose()
                 nameform = Nothing
             End If
         Catch exc As Exception
@@ -210,6 +222,7 @@ Partial Public Class PivotReportForm
             If m_Report.Views.ItemData(nameform.NewName) IsNot Nothing Then
                 msg = "There is already a view with this name, please enter a name that is unique to this report"
                 NorteVo.Globals.bsMessageBox(msg, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Validation")
+                nameform.Dispose()
                 Return
             End If
 
@@ -232,6 +245,7 @@ Partial Public Class PivotReportForm
             RaiseEvent SyncReportInfo(Me, BuildCurrentReportsArray, ViewTabs.SelectedTabPageIndex)
         End If
 
+        nameform.Dispose()
         nameform = Nothing
     End Sub
 
