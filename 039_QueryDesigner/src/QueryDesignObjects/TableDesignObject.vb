@@ -144,6 +144,8 @@ Namespace QueryDesignObjects
 
         ' Pressing the empty canvas deselects this table, and releasing on it ends any resize in
         ' progress.
+        RemoveHandler m_DesignerPanel.MouseUp, AddressOf BottomRightResizer_MouseUp
+        RemoveHandler m_DesignerPanel.MouseDown, AddressOf Container_MouseDown
         AddHandler m_DesignerPanel.MouseUp, AddressOf BottomRightResizer_MouseUp
         AddHandler m_DesignerPanel.MouseDown, AddressOf Container_MouseDown
 
@@ -172,7 +174,7 @@ Namespace QueryDesignObjects
         End If
     End Sub
     Private Sub TableDesignObject_KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyUp
-        If e.Control Then
+        If Not e.Control Then
             m_ControlKeyDown = False
         End If
     End Sub
@@ -197,6 +199,8 @@ Namespace QueryDesignObjects
     ''' </summary>
     Public Sub New(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
         MyBase.New()
+
+        InitializeComponent()
 
         Try
             SerializedTableDesignObject = New xmlTableDesignObject
@@ -645,6 +649,7 @@ Namespace QueryDesignObjects
         ControlPaint.DrawBorder3D(g, R, Border3DStyle.RaisedOuter)
 
         R = New Rectangle(0, 0, Header.Width - 1, CInt(Header.Height / 2))
+        hdrBrush.Dispose()
         hdrBrush = New System.Drawing.Drawing2D.LinearGradientBrush(R, Color.FromArgb(255, Color.White), Color.FromArgb(150, Color.White), Drawing2D.LinearGradientMode.Vertical)
         Call g.FillRectangle(hdrBrush, R)
 
@@ -661,6 +666,11 @@ Namespace QueryDesignObjects
         ' The name starts at the measured alias width plus 5, so the two never overlap. An alias
         ' measuring 40 px puts the name at x = 45.
         g.DrawString(Header.Text, fnt, brush, SF.Width + 5, 7)
+
+        brush.Dispose()
+        hdrBrush.Dispose()
+        bk.Dispose()
+        fnt.Dispose()
     End Sub
 
     ''' <summary>
@@ -971,7 +981,7 @@ Namespace QueryDesignObjects
                 lbFields.SetSelected(lastMouseDownItemIndex, True)
             End If
 
-            If LastValue > 0 Then
+            If LastValue >= 0 Then
 
                 ' The previously pressed row is added to the drag text only once per Ctrl
                 ' sequence. A plain left mouse-up sets the flag back to True, and a Shift mouse-up
@@ -1111,7 +1121,9 @@ Namespace QueryDesignObjects
             ' move is cleared by the repaint. Lines drawn through CreateGraphics last only until
             ' the panel next paints.
             RaiseEvent RepaintObjects()
-            m_DesignerPanel.CreateGraphics.DrawLine(Pens.Gray, m_X1, m_Y1, m_X2, m_Y2)
+            Using lineGraphics As Graphics = m_DesignerPanel.CreateGraphics()
+                lineGraphics.DrawLine(Pens.Gray, m_X1, m_Y1, m_X2, m_Y2)
+            End Using
 
             If Not m_Document Is Nothing Then
                 ' lastMouseDownItemIndex was set from the row hit by the right press and must
@@ -1308,20 +1320,21 @@ Namespace QueryDesignObjects
                 If Not fs Is Nothing Then
                     If fs.IsKey Then
                         e.Graphics.DrawString(Value, e.Font, _
-                                              New SolidBrush(Color.DarkBlue), rect.Left + SpaceOffset, rect.Top)
+                                              Brushes.DarkBlue, rect.Left + SpaceOffset, rect.Top)
                     ElseIf fs.IsForeignKey Then
                         e.Graphics.DrawString(Value, e.Font, _
-                                              New SolidBrush(Color.DarkGreen), rect.Left + SpaceOffset, rect.Top)
+                                              Brushes.DarkGreen, rect.Left + SpaceOffset, rect.Top)
                     Else
                         e.Graphics.DrawString(Value, e.Font, _
-                                              New SolidBrush(Color.Black), rect.Left + SpaceOffset, rect.Top)
+                                              Brushes.Black, rect.Left + SpaceOffset, rect.Top)
                     End If
                 Else
                     e.Graphics.DrawString(Value, e.Font, _
-                                                  New SolidBrush(Color.Black), rect.Left + SpaceOffset, rect.Top)
+                                                  Brushes.Black, rect.Left + SpaceOffset, rect.Top)
                 End If
 
             End If
+            brush.Dispose()
         End If
     End Sub
 
@@ -1468,6 +1481,10 @@ Namespace QueryDesignObjects
         gr.FillPolygon(linGrBrush, pts)
 
         gr.DrawLine(Pens.White, x2, y2, x4, y4)
+
+        linGrBrush.Dispose()
+        myPen.Dispose()
+        gr.Dispose()
     End Sub
 
 
