@@ -193,7 +193,7 @@ End Class
         Return Value
     End Function
 
-    Public Sub AppendCollection(ByVal Tables As TableDesignObject)
+    Public Sub AppendCollection(ByVal Tables As TableDesignObjects)
         InnerList.AddRange(CType(Tables, ICollection))
     End Sub
 
