@@ -55,7 +55,13 @@ Public Class ReportProperties
         vWebService.Url = m_WebServiceURL
         vWebService.Timeout = NorteVo.Globals.GetWebServiceTimeoutMilliSeconds
 
-        xmlReturnString = vWebService.Ping(NorteVo.Globals.GenCert("Ping"))
+        Try
+            xmlReturnString = vWebService.Ping(NorteVo.Globals.GenCert("Ping"))
+        Catch ex As System.Net.WebException
+            NorteVo.Globals.bsMessageBox("Server is currently not available", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Exclamation, "Ping")
+            Me.Close()
+            Exit Sub
+        End Try
         PingParser = New NorteVo.Parsers.Ping(xmlReturnString)
         If PingParser.ReturnType = NorteVo.Parsers.ReturnTypes.Failure Then
             NorteVo.Globals.bsMessageBox("Server is currently not available", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Exclamation, "Ping")
