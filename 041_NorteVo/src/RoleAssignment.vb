@@ -53,9 +53,10 @@ Public Class RoleAssignment
             Dim p As New NorteVo.Parsers.Ping(ret)
             If p.ReturnType = NorteVo.Parsers.ReturnTypes.AppServerIsNotAvailable Then
                 NorteVo.Globals.bsMessageBox("Server is currently not available", NorteVo.bsMsgBox.Buttons.MB_OK, NorteVo.bsMsgBox.MsgBoxStyle.INFORMATION, "Ping")
-                ' Close does not leave this handler, so the steps below still run after the
+                ' Close does not leave this handler, so it is left explicitly after the
                 ' message.
                 Me.Close()
+                Exit Sub
             End If
             m_AppSeparator = p.AppSeparator
 
@@ -264,6 +265,8 @@ Public Class RoleAssignment
             ' With an empty selected list this gives a zero-length array.
             ReDim arr(Me.slRoles.Items.Count - 1)
             nCounts = 0
+            m_SelectedRoleIds = New ArrayList()
+            m_SelectedRoleNames = New ArrayList()
             For Each RoleName In Me.slRoles.Items
                 ' Only names found in m_AvailRolesHT are sent. A name with no id leaves its slot
                 ' in arr as Nothing, and those slots sit after the last filled one.
@@ -271,6 +274,8 @@ Public Class RoleAssignment
                     RoleId = CType(m_AvailRolesHT(RoleName), Integer)
                     arr(nCounts) = RoleId
                     nCounts = nCounts + 1
+                    m_SelectedRoleIds.Add(RoleId)
+                    m_SelectedRoleNames.Add(RoleName)
                 End If
             Next
 
@@ -285,7 +290,7 @@ Public Class RoleAssignment
                     ds = dws.SetPerformanceBookRoles(m_ObjectID, arr, NorteVo.Globals.GenCert("SetPerformanceBookRoles"))
                     Exit Select
             End Select
-            ' Any exception from here on is caught below with no message. The dialog then stays
+            ' Any exception from here on is caught below and shown as a message. The dialog then stays
             ' open and Status stays False.
             If ds.Tables(0).TableName = "ERRORS" Then
                 Try
@@ -320,6 +325,8 @@ Public Class RoleAssignment
             Me.Close()
 
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.MB_OK, NorteVo.bsMsgBox.MsgBoxStyle.CRITICAL, "Error")
         End Try
     End Sub
 
