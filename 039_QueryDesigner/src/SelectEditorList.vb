@@ -216,8 +216,10 @@ Public Class SelectEditorList
                             Location = Path.GetFileNameWithoutExtension(Location)
                             ' The name is the file name without its extension and without "_" plus
                             ' the id, so "Sales_42.edt" with id 42 gives "Sales". With an empty id
-                            ' every underscore is removed.
-                            Location = Location.Replace("_" & EditorId, "")
+                            ' the name is kept whole.
+                            If EditorId <> "" AndAlso Location.EndsWith("_" & EditorId) Then
+                                Location = Location.Substring(0, Location.Length - ("_" & EditorId).Length)
+                            End If
                             newrw.Item("EDITOR_NAME") = Location
                         End If
 
@@ -296,9 +298,9 @@ Public Class SelectEditorList
         Try
             ' Selection succeeds only when LOCATION from the focused row is not Nothing; otherwise
             ' a warning is shown and the dialog stays open.
-            m_SelectedEditorPath = GridView1.GetRowCellValue(GridView1.FocusedRowHandle, "LOCATION")
-            m_SelectedEditorId = GridView1.GetRowCellValue(GridView1.FocusedRowHandle, "EDITOR_ID")
-            m_SelectedEditorName = GridView1.GetRowCellValue(GridView1.FocusedRowHandle, "EDITOR_NAME")
+            m_SelectedEditorPath = CellText("LOCATION")
+            m_SelectedEditorId = CellText("EDITOR_ID")
+            m_SelectedEditorName = CellText("EDITOR_NAME")
             If m_SelectedEditorPath IsNot Nothing Then
                 bSuccess = True
             Else
@@ -371,6 +373,12 @@ Public Class SelectEditorList
         m_EditorsDT.Columns.Add(col)
 
     End Sub
+
+    Private Function CellText(ByVal FieldName As String) As String
+        Dim v As Object = GridView1.GetRowCellValue(GridView1.FocusedRowHandle, FieldName)
+        If v Is Nothing OrElse IsDBNull(v) Then Return Nothing
+        Return v.ToString
+    End Function
 
     Private Function ValidateWebServices() As Boolean
         Return Globals.ValidateWebServiceConnection(ws, m_WebServiceURL, m_Timeout, True)
