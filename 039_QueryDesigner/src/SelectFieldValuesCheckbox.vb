@@ -41,13 +41,14 @@ Public Class SelectFieldValuesCheckbox
         m_ReturnValues = New ArrayList
 
         Try
-            ' Setting the default format below must not trigger the combo handlers, which would
-            ' refill the list during load.
+            ' Setting the default format below must not trigger the combo handlers; the list is
+            ' refilled once after the format is set.
             m_InLoadEvent = True
             If m_ShowDateFormats = True Then
                 Me.lblDateFormat.Visible = True
                 Me.cboDateFormat.Visible = True
                 Me.cboDateFormat.Text = "MM/dd/yyyy"
+                Call FillList()
             Else
                 Me.lblDateFormat.Visible = False
                 Me.cboDateFormat.Visible = False
