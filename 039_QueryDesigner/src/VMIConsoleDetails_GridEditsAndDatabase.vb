@@ -45,6 +45,7 @@ Partial Public Class VMIConsoleDetails
                 End If
             End If
         Catch ex As Exception
+            Result = False
             UpdateStatus("", 0)
             Me.Cursor = Cursors.Default
             bsMessageBox(ex.Message, , , "Error")
@@ -279,7 +280,7 @@ Partial Public Class VMIConsoleDetails
         If (value Is Nothing) Then
             Return "IS NULL"
         End If
-        Return " = '" + value + "'"
+        Return " = '" + CStr(value).Replace("'", "''") + "'"
     End Function
 
     ''' <summary>
@@ -429,7 +430,7 @@ Partial Public Class VMIConsoleDetails
                     gvDetail.SetRowCellValue(rh, "PROCESS_ACTION", "Override")
                 End If
 
-                rh = gvDetail.GetNextVisibleRow(rh)
+                rh = gvDetail.GetVisibleRowHandle(gvDetail.GetNextVisibleRow(gvDetail.GetVisibleIndex(rh)))
 
             End While
 
@@ -439,8 +440,8 @@ Partial Public Class VMIConsoleDetails
 
             ' An empty PROCESS_ACTION counts as New. This check must run before the
             ' ITEM_NUMBER/VMI_LOCATION check so that Override, set last, wins over Reprocess.
-            ProcessAction = gvHeader.GetRowCellValue(gvHeader.FocusedRowHandle, "PROCESS_ACTION")
-            If (ProcessAction Is Nothing) Then ProcessAction = "New"
+            ProcessAction = Convert.ToString(gvHeader.GetRowCellValue(gvHeader.FocusedRowHandle, "PROCESS_ACTION"))
+            If (String.IsNullOrEmpty(ProcessAction)) Then ProcessAction = "New"
             If (ProcessAction = "New") Then
                 gvHeader.SetFocusedRowCellValue("PROCESS_ACTION", "Reprocess")
             End If
