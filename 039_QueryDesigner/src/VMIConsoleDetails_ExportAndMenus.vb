@@ -374,17 +374,18 @@ Partial Public Class VMIConsoleDetails
                 w = Windows.Forms.Screen.PrimaryScreen.Bounds.Width
                 h = Windows.Forms.Screen.PrimaryScreen.Bounds.Height
                 ' The viewer is sized to 70% of the primary screen, for example 1920 x 1080 gives
-                ' 1344 x 756. Left and Top are computed from this form's size. With w = 1920 and a
-                ' form 1000 wide, Left = 460.
+                ' 1344 x 756. Left and Top are computed from the viewer's size. With w = 1920 and a
+                ' viewer 1344 wide, Left = 288.
                 tvr.Width = w * 0.7
                 tvr.Height = h * 0.7
-                tvr.Left = (w - Me.Width) / 2
-                tvr.Top = (h - Me.Height) / 4
+                tvr.Left = (w - tvr.Width) / 2
+                tvr.Top = (h - tvr.Height) / 4
                 tvr.ShowDialog()
             End If
         Catch ex As Exception
             bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
+            If tvr IsNot Nothing Then tvr.Dispose()
             tvr = Nothing
         End Try
     End Sub
@@ -492,6 +493,7 @@ Partial Public Class VMIConsoleDetails
         Catch ex As Exception
             bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
+            If m IsNot Nothing Then m.Dispose()
             m = Nothing
         End Try
     End Sub
