@@ -573,7 +573,7 @@ Partial Class VMIConsoleMain
         StyleFormatCondition2.ApplyToRow = True
         StyleFormatCondition2.Column = Me.gcpSTATUS
         StyleFormatCondition2.Condition = DevExpress.XtraGrid.FormatConditionEnum.Expression
-        StyleFormatCondition2.Expression = "Upper([STATUS])  == 'Completed'"
+        StyleFormatCondition2.Expression = "Upper([STATUS])  == 'COMPLETED'"
         Me.gvProcess.FormatConditions.AddRange(New DevExpress.XtraGrid.StyleFormatCondition() {StyleFormatCondition2})
         Me.gvProcess.GridControl = Me.grdProcesses
         Me.gvProcess.Name = "gvProcess"
