@@ -143,12 +143,15 @@ Public Class VMIRemoveLoads
 
                         ' The header is deleted only if the detail delete reported no error. Its
                         ' filter has no FILENAME, so it removes the header for the whole load and
-                        ' customer.
+                        ' customer, and only once no detail rows remain for them.
                         If bAbortDelete = False Then
                             sSQL = ""
                             sSQL &= "DELETE FROM VMI_HOLD_HEADER WHERE "
                             sSQL &= "LOAD_ID = " & iid.ToString & " AND "
-                            sSQL &= "CUSTOMER_ID = '" & sCustomer.Replace("'", "''") & "'"
+                            sSQL &= "CUSTOMER_ID = '" & sCustomer.Replace("'", "''") & "' AND "
+                            sSQL &= "NOT EXISTS (SELECT 1 FROM VMI_HOLD_DETAIL WHERE "
+                            sSQL &= "VMI_HOLD_DETAIL.LOAD_ID = VMI_HOLD_HEADER.LOAD_ID AND "
+                            sSQL &= "VMI_HOLD_DETAIL.CUSTOMER_ID = VMI_HOLD_HEADER.CUSTOMER_ID)"
                             iRowsAffected = dbi.RunNonQuery(dbi.DBConnectionObject, sSQL, 180, sErr)
                             sMessage &= "Load Id:  " & iid.ToString & sCRLF
                             sMessage &= "Customer: " & sCustomer & sCRLF
