@@ -90,6 +90,9 @@ Partial Public Class WorldQueryBuilder
 
             'Go thru all of the conditions and check them
             lstConditions.Items.Clear()
+            For i As Integer = cScroller.Controls.Count - 1 To 0 Step -1
+                cScroller.Controls(i).Dispose()
+            Next
             cScroller.Controls.Clear()
 
             If Not xQuery Is Nothing Then
@@ -306,7 +309,7 @@ Partial Public Class WorldQueryBuilder
             End If
 
         Catch ex As Exception
-
+            NorteVo.Globals.bsMessageBox(ex.Message & vbCrLf & "[InitializePivotTab]", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             ' Reset in Finally so an error during initialization doesn't leave the checkbox
             ' handler permanently disabled.
@@ -400,7 +403,7 @@ Partial Public Class WorldQueryBuilder
     End Sub
 
     Private Sub lblPivotConfiguration_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblPivotConfiguration.Click
-        Dim objPT As PivotTableConfiguration
+        Dim objPT As PivotTableConfiguration = Nothing
         Try
             If Not chkDoPostPivoting.Checked Then
                 'Set the DoPostPivoting = True
@@ -419,6 +422,9 @@ Partial Public Class WorldQueryBuilder
                 InitializePivotTab()
             End If
         Catch ex As Exception
+            NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Critical, "Error")
+        Finally
+            If Not objPT Is Nothing Then objPT.Dispose()
             objPT = Nothing
         End Try
     End Sub
@@ -426,7 +432,7 @@ Partial Public Class WorldQueryBuilder
 
     Private Sub mnuExportPivotData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExportPivotData.Click
         Dim VExportFrm As ExportGridDataWizard
-        If ViewGrid.DefaultView.RowCount = 0 Then
+        If PivotPreviewGrid.DefaultView.RowCount = 0 Then
             NorteVo.Globals.bsMessageBox("Nothing to export...", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Warning")
             Exit Sub
         End If
