@@ -74,6 +74,7 @@ Partial Public Class WorldQueryBuilder
                 ' Remove all fields not selected by the user
                 For Each ctl In arrRemove
                     cScroller.Controls.Remove(ctl)
+                    ctl.Dispose()
                 Next
 
                 ' Empty the arraylist
@@ -146,11 +147,23 @@ Partial Public Class WorldQueryBuilder
                 Next
             Else
                 ' No easy conditions selected
+                For Each ctl In cScroller.Controls
+                    arrRemove.Add(ctl)
+                Next
                 cScroller.Controls.Clear()
+                For Each ctl In arrRemove
+                    ctl.Dispose()
+                Next
             End If
         Else
             ' No easy conditions selected
+            For Each ctl In cScroller.Controls
+                arrRemove.Add(ctl)
+            Next
             cScroller.Controls.Clear()
+            For Each ctl In arrRemove
+                ctl.Dispose()
+            Next
         End If
 
         ' The report is rebuilt from whatever editors remain, including the case where all were
@@ -538,7 +551,7 @@ Partial Public Class WorldQueryBuilder
 
         If Not xQuery Is Nothing Then
             If Not xQuery.SelectedTree Is Nothing Then
-                If Not xQuery.SelectedTree.Nodes Is Nothing Then
+                If xQuery.SelectedTree.Nodes Is Nothing Then
                     xQuery.SelectedTree.Nodes = New QueryDesigner.Documents.WorldTreeNodes
                 End If
                 If Not SelectedTree Is Nothing Then
