@@ -243,7 +243,7 @@ Partial Public Class WorldQueryBuilder
          If frm.Status = True Then
             xCalcField.Calculation = frm.CalculatedColumnSQL
             xCalcField.ActualColumnName = frm.GetName()
-            xCalcField.AliasColumnName = frm.GetAliasName()
+            xCalcField.AliasColumnName = StripSpecialChars(frm.GetAliasName())
             xCalcField.DescriptiveColumnName = frm.GetName()
             If (frm.GroupByFlag = True) Then
                xCalcfield.DefaultAggregation = FileStructure.DefaultAggrFunctions.GROUP
@@ -430,7 +430,7 @@ Partial Public Class WorldQueryBuilder
 
    Private Sub lstConditions_ItemCheck(ByVal sender As Object, ByVal e As DevExpress.XtraEditors.Controls.ItemCheckEventArgs) Handles lstConditions.ItemCheck
       Dim xOrigConditions As Documents.Conditions = Nothing
-      xOrigConditions = xQuery.Conditions.ItemData(CStr(lstConditions.SelectedItem.Value))
+      xOrigConditions = xQuery.Conditions.ItemData(CStr(lstConditions.Items(e.Index).Value))
       If e.State = CheckState.Checked Then
          xOrigConditions.Enabled = True
       Else
