@@ -86,12 +86,14 @@ Partial Public Class WorldQueryBuilder
             End If
 
             ' The old file is removed first so that CREATE TABLE OUTTABLE starts on an empty
-            ' database. A failed delete is ignored.
+            ' database. If the delete fails, the export stops.
             If File.Exists("C:\TEST.DB") Then
                 Try
                     File.Delete("C:\TEST.DB")
                     Application.DoEvents()
                 Catch ex As Exception
+                    MsgBox(ex.Message)
+                    Exit Sub
                 End Try
             End If
 
@@ -126,13 +128,19 @@ Partial Public Class WorldQueryBuilder
                         ColType = "NUMBER(16,4)"
                     Case "Double"
                         ColType = "NUMBER(16,4)"
+                    Case Else
+                        ColType = ""
                 End Select
-                SQL = SQL & Comma & col.ColumnName & " " & ColType
+                SQL = SQL & Comma & """" & col.ColumnName.Replace("""", """""") & """" & " " & ColType
             Next
             SQL &= ")"
             db.RunNonQuery(conn, SQL, 30, ErrMsg)
+            If ErrMsg IsNot Nothing AndAlso ErrMsg.Trim() <> "" Then
+                MsgBox(ErrMsg)
+                Exit Sub
+            End If
 
-            StartTime = New TimeSpan(Now.Hour, Now.Minute, Now.Second)
+            StartTime = New TimeSpan(Now.Ticks)
             First = True
             Comma = ""
             Dim Elapsed As TimeSpan
@@ -169,7 +177,7 @@ Partial Public Class WorldQueryBuilder
                         Case "System.Int32", "System.Int16", "System.Decimal", "System.Double"
                             If Not IsDBNull(row(col.ColumnName)) Then
                                 sbValue.Append(Comma)
-                                sbValue.Append(row(col.ColumnName).ToString())
+                                sbValue.Append(Convert.ToString(row(col.ColumnName), System.Globalization.CultureInfo.InvariantCulture))
                             Else
                                 sbValue.Append(Comma)
                                 sbValue.Append("NULL")
@@ -186,6 +194,16 @@ Partial Public Class WorldQueryBuilder
                                 sbValue.Append(Comma)
                                 sbValue.Append("NULL")
                             End If
+                        Case Else
+                            If Not IsDBNull(row(col.ColumnName)) Then
+                                sbValue.Append(Comma)
+                                sbValue.Append("'")
+                                sbValue.Append(Convert.ToString(row(col.ColumnName), System.Globalization.CultureInfo.InvariantCulture).Replace("'", "''"))
+                                sbValue.Append("'")
+                            Else
+                                sbValue.Append(Comma)
+                                sbValue.Append("NULL")
+                            End If
                     End Select
                     sbInsert.Append(sbValue.ToString())
                 Next
@@ -193,8 +211,8 @@ Partial Public Class WorldQueryBuilder
                 sbBatch.Append(sbInsert.ToString())
                 RecCount += 1
 
-                ' Each full batch of 100 INSERTs runs as one transaction. A thrown error ends
-                ' the loop, while text returned in ErrMsg is only shown and the loop
+                ' Each full batch of 100 INSERTs runs as one transaction. A thrown error stops
+                ' the export, while text returned in ErrMsg is only shown and the loop
                 ' continues.
                 If RecCount >= BatchSize Then
                     Try
@@ -210,7 +228,7 @@ Partial Public Class WorldQueryBuilder
                         sbBatch.Length = 0
                     Catch ex As Exception
                         MsgBox(ex.Message)
-                        Exit For
+                        Exit Sub
                     End Try
                 End If
             Next
@@ -228,10 +246,10 @@ Partial Public Class WorldQueryBuilder
                 TotalRows += RowsAffected
             End If
 
-            ' Elapsed time is measured from wall-clock hours, minutes and seconds, and clamped
+            ' Elapsed time is measured from the wall-clock date and time, and clamped
             ' to at least 1 second to avoid dividing by zero. For example, 1000 rows in 4 s
             ' gives 250, and 250 rows in under a second also gives 250.
-            EndTime = New TimeSpan(Now.Hour, Now.Minute, Now.Second)
+            EndTime = New TimeSpan(Now.Ticks)
             Elapsed = EndTime.Subtract(StartTime)
             Seconds = CInt(Elapsed.TotalSeconds)
             If Seconds < 1 Then
