@@ -38,7 +38,7 @@
             m_FilePath = ""
         End Try
         Try
-            m_Type = CType(info.GetValue("m_Type", GetType(UpdateSpreadsheet.SpreadsheetTypes)), UpdateSpreadsheet.SpreadsheetTypes)
+            m_Type = CType(info.GetInt32("m_Type"), UpdateSpreadsheet.SpreadsheetTypes)
         Catch ex As Exception
             m_Type = SpreadsheetTypes.Update
         End Try
