@@ -70,6 +70,7 @@
             ' dependents apart from the others. The set is closed and disposed at the end of
             ' the iteration.
             Dim SheetSet As SpreadsheetGear.IWorkbookSet = SpreadsheetGear.Factory.GetWorkbookSet
+            Try
             ' Automatic recalculation is off so the before-refresh writes below do not
             ' recalculate one by one. The only recalculation is the single Calculate call,
             ' made after the main workbook and its dependents are loaded.
@@ -120,7 +121,6 @@
                 Next
                 RaiseEvent ProgressChanged(Perc, "Refreshing: " & FN)
                 Application.DoEvents()
-                MsgBox("About to Recalc")
                 SheetSet.Calculate()
                 ' These writes come after Calculate, and NeverRecalc is set, so they are saved
                 ' as written and not recalculated.
@@ -146,11 +146,11 @@
                             End If
                         Next
                         Try
-                            ' A failing dependent save is swallowed, while a failing main save
-                            ' throws out of RunNow.
+                            ' A failing dependent save throws out of RunNow, as a failing main
+                            ' save does.
                             DSheet.Save()
                         Catch ex As Exception
-
+                            Throw
                         End Try
 
                     End If
@@ -169,6 +169,12 @@
 
                 End Try
             End If
+            Finally
+                If SheetSet IsNot Nothing Then
+                    SheetSet.Workbooks.Close()
+                    DirectCast(SheetSet, IDisposable).Dispose()
+                End If
+            End Try
         Next
         RaiseEvent ProgressChanged(100, "Complete... Spreadsheets have been updated")
         Application.DoEvents()

@@ -67,7 +67,7 @@ Namespace SpreadsheetGear
     End Interface
 
     Friend Class WorkbookSet
-        Implements IWorkbookSet, IWorkbooks
+        Implements IWorkbookSet, IWorkbooks, IDisposable
         Private ReadOnly m_Books As New List(Of Workbook)
 
         Public ReadOnly Property Workbooks As IWorkbooks Implements IWorkbookSet.Workbooks
@@ -113,6 +113,10 @@ Namespace SpreadsheetGear
                 wb.Book.Close()
             Next
             m_Books.Clear()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Close()
         End Sub
     End Class
 
