@@ -279,9 +279,11 @@ Public Class CellUpdatesGrid
                 existingDate = ""
             End If
             calendar = New CalendarViewer
-            ' An existing value seeds the calendar only if IsDate can parse it under the current
-            ' culture.
-            If IsDate(existingDate) = True Then
+            ' An existing value seeds the calendar if it is in the stored MM/dd/yyyy form, or else
+            ' if IsDate can parse it under the current culture.
+            If Date.TryParseExact(existingDate, "MM/dd/yyyy", System.Globalization.CultureInfo.CurrentCulture, System.Globalization.DateTimeStyles.None, dateValue) Then
+                calendar.SetDate(dateValue)
+            ElseIf IsDate(existingDate) = True Then
                 dateValue = CDate(existingDate)
                 calendar.SetDate(dateValue)
             End If
