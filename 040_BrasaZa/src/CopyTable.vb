@@ -255,8 +255,14 @@ Public Class CopyTable
                 m_Status = StatusTypes.UserStop
                 Exit Try
             End If
-            If Connect() = False Then Exit Try
-            If ValidateConnections() = False Then Exit Try
+            If Connect() = False Then
+                m_Status = StatusTypes.ErrorStop
+                Exit Try
+            End If
+            If ValidateConnections() = False Then
+                m_Status = StatusTypes.ErrorStop
+                Exit Try
+            End If
 
             IsOracleVar = False
             ' Oracle is detected directly, or through an OLE DB or ODBC driver name containing
@@ -399,8 +405,9 @@ Public Class CopyTable
                 Else
                     m_ParentWorker.ReportProgress(0, New CopyTableProgress(m_ProcessId, "CREATE TABLE Error - see log"))
                 End If
-                ' Leaves the method at once. The Finally below still closes the reader, but index
-                ' creation and the final status block are not reached.
+                ' Leaves the method at once after closing both connections. The Finally below still
+                ' closes the reader, but index creation and the final status block are not reached.
+                Cleanup()
                 Exit Sub
             End If
 
@@ -451,6 +458,7 @@ Public Class CopyTable
                 End If
                 ' Same early return as after a failed create. dr may still have been returned
                 ' together with an error message, so it is closed first.
+                Cleanup()
                 Exit Sub
             End If
             AddLog("SQL SELECT has returned")
@@ -637,7 +645,7 @@ Public Class CopyTable
 
 
         ' If Options Selected to create indexes, then get index list and run index statements
-        If m_Options.CreateIndexes Then
+        If m_Options.CreateIndexes AndAlso Not m_SourceDBI Is Nothing AndAlso Not m_SourceDB Is Nothing Then
             IndexCreateStmts = m_SourceDBI.GetCreateIndexStatements(m_TableName)
             If Not IndexCreateStmts Is Nothing Then
                 If m_ParentWorker Is Nothing Then
