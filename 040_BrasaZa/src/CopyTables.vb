@@ -211,7 +211,9 @@ Public Class CopyTables
             End If
 
         Catch ex As Exception
+            m_LastRunLog = m_LastRunLog + nl + nl + "Error: " + ex.Message
         End Try
+        If e.Error Is Nothing = False Then m_LastRunLog = m_LastRunLog + nl + nl + "Error: " + e.Error.Message
         RaiseEvent CompletedEvent(Me)
     End Sub
     Public Sub CoreRunWorkerProgressChanged(ByVal sender As Object, ByVal e As ProgressChangedEventArgs)
