@@ -35,7 +35,7 @@ Public Class CopyTablesMappings
         ' ConfigureGrid reads m_Matrix.MatrixTable, so the matrix must be read before the grid is
         ' configured.
         ReadDataTypeMatrix()
-        ConfigureGrid()
+        If m_Matrix IsNot Nothing Then ConfigureGrid()
 
         UpdateStatus("")
     End Sub
@@ -455,6 +455,8 @@ Public Class CopyTablesMappings
                         ' The copied factory file is read back into the existing matrix before the
                         ' grid is rebuilt from it.
                         m_Matrix.ReadFile()
+                        m_Matrix.CreateMatrixTablePrimaryKey()
+                        m_Matrix.MatrixTable.AcceptChanges()
 
                         'Reconfigure the grid and display the data
                         ConfigureGrid()
@@ -552,9 +554,9 @@ Public Class CopyTablesMappings
                         'Add a new column if necessary
                         'Check to see if the DB name column already exists
                         For Each col In m_Matrix.MatrixTable.Columns
-                            ' Option Compare Binary makes this check case-sensitive. A column only
-                            ' counts as existing when its name is already in upper case.
-                            If col.ColumnName = toDB.ToUpper Then bDbColExists = True
+                            ' Both names are upper-cased, so a column counts as existing whatever
+                            ' case it was added with.
+                            If col.ColumnName.ToUpper = toDB.ToUpper Then bDbColExists = True
                         Next
                         If bDbColExists = False Then
                             ' The new database column is always named in upper case. Add New
@@ -579,7 +581,7 @@ Public Class CopyTablesMappings
                                     ' INCLSIZING. For example, source row DBNAME=ORACLE,
                                     ' DBTYPE=VARCHAR2, SQLSERVER=VARCHAR becomes DBNAME=NEWDB,
                                     ' DBTYPE=VARCHAR2, SQLSERVER=VARCHAR.
-                                    If col.ColumnName <> "DBNAME" And col.ColumnName <> toDB.ToUpper Then
+                                    If col.ColumnName <> "DBNAME" And col.ColumnName.ToUpper <> toDB.ToUpper Then
                                         dataType = ""
                                         If Not IsDBNull(row.Item(col.ColumnName)) Then dataType = CType(row.Item(col.ColumnName), String)
                                         newrow(col.ColumnName) = dataType
@@ -588,10 +590,10 @@ Public Class CopyTablesMappings
                                     ' The target database's own column is filled with the source
                                     ' row's DBTYPE, so each copied type maps to itself. In the
                                     ' example above, NEWDB=VARCHAR2.
-                                    If col.ColumnName = toDB.ToUpper Then
+                                    If col.ColumnName.ToUpper = toDB.ToUpper Then
                                         dataType = ""
                                         If Not IsDBNull(row.Item("DBTYPE")) Then dataType = CType(row.Item("DBTYPE"), String)
-                                        newrow(toDB.ToUpper) = dataType
+                                        newrow(col.ColumnName) = dataType
                                     End If
                                 Next
                                 newrows.Add(newrow)
