@@ -75,7 +75,7 @@ Public Class Crypto
                 PS.Write(EncryptedBytes, 0, iBytes)
                 Return PS
             Catch ex As Exception
-                Return New System.IO.MemoryStream()
+                Throw
             End Try
         Else
             Throw New Exception(mksKeyNotSetException)
@@ -178,22 +178,25 @@ Public Class Crypto
             Dim SOF As FileStream = File.OpenRead(EncryptedFile)
             Dim SIF As FileStream
             Dim Count As Int32 = 0
-            Dim RM As New System.Security.Cryptography.RijndaelManaged()
-            RM.Key = mbytKey
-            RM.IV = mbytIV
-            ICT = RM.CreateDecryptor
-            CStream = New CryptoStream(SOF, ICT, CryptoStreamMode.Read)
-            ReDim aBytes(CInt(SOF.Length - 1))
-            Count = CStream.Read(aBytes, 0, CInt(SOF.Length))
-            CStream.Close()
-            SOF.Close()
+            Try
+                Dim RM As New System.Security.Cryptography.RijndaelManaged()
+                RM.Key = mbytKey
+                RM.IV = mbytIV
+                ICT = RM.CreateDecryptor
+                CStream = New CryptoStream(SOF, ICT, CryptoStreamMode.Read)
+                ReDim aBytes(CInt(SOF.Length - 1))
+                Count = CStream.Read(aBytes, 0, CInt(SOF.Length))
+                CStream.Close()
+            Finally
+                SOF.Close()
+            End Try
             Dim OutFile As String
             If bInPlace Then
                 OutFile = System.IO.Path.GetTempFileName()
             Else
                 OutFile = PlainFile
             End If
-            SIF = File.OpenWrite(OutFile)
+            SIF = File.Create(OutFile)
             SIF.Write(aBytes, 0, Count)
             SIF.Close()
             If bInPlace Then
@@ -221,7 +224,7 @@ Public Class Crypto
             ' get decrypted string from stream buffer
             sTemp = BytesToString(PlainStream.GetBuffer())
             ' cleanup trailing characters
-            sTemp = sTemp.Trim(ControlChars.NullChar, " ")
+            sTemp = sTemp.TrimEnd(ControlChars.NullChar)
             Return sTemp
         Catch ex As Exception
             Return String.Empty
@@ -235,26 +238,29 @@ Public Class Crypto
             Dim CStream As CryptoStream
             Dim ICT As ICryptoTransform
             Dim SIF As FileStream = File.OpenRead(PlainFile)
-            Dim SOF As FileStream
+            Dim SOF As FileStream = Nothing
             Dim OutFile As String
-            If bInPlace Then
-                OutFile = System.IO.Path.GetTempFileName()
-            Else
-                OutFile = EncryptedFile
-            End If
-            SOF = File.OpenWrite(OutFile)
-            Dim RM As New System.Security.Cryptography.RijndaelManaged()
-            RM.Key = mbytKey
-            RM.IV = mbytIV
-            ICT = RM.CreateEncryptor
-            CStream = New CryptoStream(SOF, ICT, CryptoStreamMode.Write)
-            ReDim aBytes(CInt(SIF.Length - 1))
-            SIF.Read(aBytes, 0, CInt(SIF.Length))
-            CStream.Write(aBytes, 0, CInt(SIF.Length))
-            CStream.FlushFinalBlock()
-            CStream.Close()
-            SIF.Close()
-            SOF.Close()
+            Try
+                If bInPlace Then
+                    OutFile = System.IO.Path.GetTempFileName()
+                Else
+                    OutFile = EncryptedFile
+                End If
+                SOF = File.Create(OutFile)
+                Dim RM As New System.Security.Cryptography.RijndaelManaged()
+                RM.Key = mbytKey
+                RM.IV = mbytIV
+                ICT = RM.CreateEncryptor
+                CStream = New CryptoStream(SOF, ICT, CryptoStreamMode.Write)
+                ReDim aBytes(CInt(SIF.Length - 1))
+                SIF.Read(aBytes, 0, CInt(SIF.Length))
+                CStream.Write(aBytes, 0, CInt(SIF.Length))
+                CStream.FlushFinalBlock()
+                CStream.Close()
+            Finally
+                SIF.Close()
+                If SOF IsNot Nothing Then SOF.Close()
+            End Try
             If bInPlace Then
                 Return ReplaceFile(OutFile, PlainFile)
             End If
