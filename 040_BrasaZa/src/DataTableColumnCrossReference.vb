@@ -4,6 +4,7 @@ Imports System.Runtime.Serialization
 ''' Maps one in-memory table column name to one database column name. Both names start as empty
 ''' strings, so they are Nothing only if a caller sets them so.
 ''' </summary>
+<Serializable()> _
 Public Class DataTableColumnCrossReference
     Implements ISerializable
 
