@@ -99,6 +99,7 @@ Namespace DatabaseClasses
                         UnProtectInfo()
 
                         bReturn = True
+                        Cleanup()
 
                     Else
                         bReturn = False
@@ -108,7 +109,7 @@ Namespace DatabaseClasses
 
             Catch ex As Exception
                 bReturn = False
-                m_Favorites = New ConnectionObjectCollection
+                m_Favorites = Nothing
                 Cleanup()
 
             Finally
