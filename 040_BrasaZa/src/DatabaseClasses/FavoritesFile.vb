@@ -73,6 +73,7 @@ Public Class FavoritesFile
                     ser = New XmlSerializer(GetType(NodeInfoCollection))
                     m_Favorites = CType(ser.Deserialize(infile_stream), NodeInfoCollection)
                     UnProtectInfo()
+                    Cleanup()
                     retVal = True
                 Else
                     retVal = False
@@ -81,7 +82,7 @@ Public Class FavoritesFile
             End If
         Catch ex As Exception
             retVal = False
-            m_Favorites = New NodeInfoCollection
+            m_Favorites = Nothing
             Cleanup()
         Finally
             If m_Favorites Is Nothing Then
