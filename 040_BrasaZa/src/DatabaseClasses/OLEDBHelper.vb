@@ -81,7 +81,7 @@ Public Class OLEDBHelper
         Dim i As Integer
         Dim SubKeys() As String
 
-        Dim sqlpConnGuid As Microsoft.Win32.RegistryKey
+        Dim sqlpConnGuid As Microsoft.Win32.RegistryKey = Nothing
         Dim nIndex As Short
         Dim retVal As Boolean
 
@@ -97,6 +97,7 @@ Public Class OLEDBHelper
                 ' SearchKeys resets ErrorCode for every key, so a failure on one key is lost once
                 ' a later key succeeds. A subkey that cannot be opened yields no row.
                 tempDataRow = SearchKeys(RegKey)
+                If RegKey IsNot Nothing Then CType(RegKey, Microsoft.Win32.RegistryKey).Close()
                 If tempDataRow IsNot Nothing Then
                     nIndex = nIndex + 1
                     m_ProvidersDataTable.Rows.Add(tempDataRow)
@@ -106,6 +107,8 @@ Public Class OLEDBHelper
             m_ErrorMessage = ex.Message
             m_NativeError = -1
             retVal = False
+        Finally
+            If sqlpConnGuid IsNot Nothing Then sqlpConnGuid.Close()
         End Try
         Return retVal
     End Function
@@ -115,7 +118,7 @@ Public Class OLEDBHelper
         Dim RetProgID As String = ""
         Dim RetVersionIndependetProgID As String = ""
         Dim RetOLEDBSource As String = ""
-        Dim TestKey As Microsoft.Win32.RegistryKey
+        Dim TestKey As Microsoft.Win32.RegistryKey = Nothing
         Dim keys() As String
 
         tempDataRow = Nothing
@@ -130,15 +133,21 @@ Public Class OLEDBHelper
                 ' field, including when the subkey has no values.
                 keys = TestKey.GetValueNames
                 Try
-                    RetProgID = CType(key.OpenSubKey("ProgID", False).GetValue(keys(0)), String)
+                    Using progKey As Microsoft.Win32.RegistryKey = key.OpenSubKey("ProgID", False)
+                        RetProgID = CType(progKey.GetValue(keys(0)), String)
+                    End Using
                 Catch ex As Exception
                 End Try
                 Try
-                    RetVersionIndependetProgID = CType(key.OpenSubKey("VersionIndependentProgID", False).GetValue(keys(0)), String)
+                    Using verKey As Microsoft.Win32.RegistryKey = key.OpenSubKey("VersionIndependentProgID", False)
+                        RetVersionIndependetProgID = CType(verKey.GetValue(keys(0)), String)
+                    End Using
                 Catch ex As Exception
                 End Try
                 Try
-                    RetOLEDBSource = CType(key.OpenSubKey("OLE DB Provider", False).GetValue(keys(0)), String)
+                    Using provKey As Microsoft.Win32.RegistryKey = key.OpenSubKey("OLE DB Provider", False)
+                        RetOLEDBSource = CType(provKey.GetValue(keys(0)), String)
+                    End Using
                 Catch ex As Exception
                 End Try
 
@@ -150,6 +159,8 @@ Public Class OLEDBHelper
             m_ErrorMessage = ex.Message
             m_NativeError = -1
             tempDataRow = Nothing
+        Finally
+            If TestKey IsNot Nothing Then TestKey.Close()
         End Try
         Return tempDataRow
     End Function
