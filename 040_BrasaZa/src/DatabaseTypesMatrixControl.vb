@@ -73,12 +73,12 @@ Public Class DatabaseTypesMatrix
                             col = New DataColumn(InputRowArray(x).ToString.Trim.ToUpper, GetType(String))
                             ' Every index gets a name even when its column is a duplicate, so
                             ' the data loop can still address each field by position.
-                            HtColIDToColName.Add(x, InputRowArray(x).ToString.Trim.ToUpper)
                             Try
                                 m_Table.Columns.Add(col)
                             Catch ex As Exception
                                 'Do Nothing In Case Field Name is a dupe
                             End Try
+                            HtColIDToColName.Add(x, col.ColumnName)
                         Next
                     End If
 
