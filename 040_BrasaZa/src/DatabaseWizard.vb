@@ -700,6 +700,9 @@ Public Class DatabaseWizard
                     End If
 
                     'Connect to the database
+                    If Not dbi Is Nothing Then
+                        dbi.Close()
+                    End If
                     dbi = New DatabaseClasses.DBInstance(ConnectString, m_ConnectionType)
                     dbi.Connect()
                     CreateConnectionObject(dbi)
@@ -1034,6 +1037,8 @@ Public Class DatabaseWizard
             End If
 
         Catch ex As Exception
+            lblTableCount.Text = "Count: " + CStr(lstTables.Items.Count)
+            bsMessageBox(ex.Message, bsMsgBox.Buttons.bsOK, bsMsgBox.MsgBoxStyle.bsError, "Error")
 
         Finally
             Me.Cursor = System.Windows.Forms.Cursors.Default
