@@ -102,7 +102,7 @@ Public Class DuplicateTable
         Dim ErrMessage As String = ""
         Dim FieldList As String = ""
         Dim CurCommaSeperator As String = ""
-        Dim DataReader As DbDataReader
+        Dim DataReader As DbDataReader = Nothing
         Dim sqlBuilder As StringBuilder = Nothing
         Dim DestDbi As DatabaseClasses.DBInstance
         Dim DestDb As DbConnection
@@ -330,6 +330,10 @@ Public Class DuplicateTable
             If Not sqlBuilder Is Nothing Then
                 sqlBuilder.Length = 0
                 sqlBuilder = Nothing
+            End If
+            If Not DataReader Is Nothing Then
+                DataReader.Close()
+                DataReader = Nothing
             End If
             If Not Cmd Is Nothing Then
                 Cmd.Dispose()
