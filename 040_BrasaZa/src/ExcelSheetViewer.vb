@@ -72,6 +72,7 @@ Public Class ExcelSheetViewer
             If m_Workbook Is Nothing Then
                 If System.IO.File.Exists(m_WorkbookPath) Then
                     m_Workbook = SpreadsheetGear.Factory.GetWorkbook(m_WorkbookPath)
+                    Wb.ActiveWorkbook = m_Workbook
                 End If
             End If
 

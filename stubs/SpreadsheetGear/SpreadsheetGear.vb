@@ -367,10 +367,13 @@ Namespace SpreadsheetGear.Windows.Forms
             If workbook.Worksheets.Count > 0 Then ActiveWorksheet = workbook.Worksheets(0)
         End Sub
 
-        Public ReadOnly Property ActiveWorkbook As IWorkbook
+        Public Property ActiveWorkbook As IWorkbook
             Get
                 Return m_Workbook
             End Get
+            Set(value As IWorkbook)
+                m_Workbook = value
+            End Set
         End Property
 
         ''' <summary>The designer's saved state of the workbook set; the stand-in keeps it only.</summary>
