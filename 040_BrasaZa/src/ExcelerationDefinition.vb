@@ -74,7 +74,7 @@ Public Class ExcelerationDefinitionFile
             End If
         Catch ex As Exception
             status = False
-            m_Definition = New ExcelerationDefinition
+            m_Definition = Nothing
             Cleanup()
         Finally
             ' The Finally decides the result. When nothing was deserialized, defaults are
