@@ -163,8 +163,8 @@ Public Class ExcelerationTables : Inherits CollectionBase
 		' The loop does not stop at a hit, so the last matching entry is returned.
 		For Each eTableO In InnerList
 			' Case is ignored by uppercasing both sides. An entry whose TableName is Nothing
-			' makes ToUpper throw, and that can happen after deserialization.
-			If eTableO.TableName.ToUpper = TableName.ToUpper Then
+			' is skipped, and that can happen after deserialization.
+			If eTableO.TableName IsNot Nothing AndAlso eTableO.TableName.ToUpper = TableName.ToUpper Then
 				idx = InnerList.IndexOf(eTableO)
 			End If
 		Next eTableO
@@ -194,9 +194,9 @@ Public Class ExcelerationTables : Inherits CollectionBase
 	' ItemData(ExcelerationTable TableObj) 
 	Public Function ItemData(ByVal TableObj As ExcelerationTable) As ExcelerationTable
 		Dim eTableO As ExcelerationTable
-		' If TableObj is not in the list, IndexOf gives -1 and the next line throws instead of
-		' returning Nothing.
+		' If TableObj is not in the list, IndexOf gives -1 and Nothing is returned.
 		Dim idx As Integer = InnerList.IndexOf(TableObj)
+		If idx = -1 Then Return Nothing
 		eTableO = CType(InnerList(idx), ExcelerationTable)
 		Return eTableO
 	End Function
