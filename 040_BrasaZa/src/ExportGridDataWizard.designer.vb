@@ -165,7 +165,7 @@ Partial Class ExportGridDataWizard
         Me.cboDelimiters.EditValue = "Tab"
         Me.cboDelimiters.Location = New System.Drawing.Point(11, 43)
         Me.cboDelimiters.Name = "cboDelimiters"
-        Me.cboDelimiters.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Delete)})
+        Me.cboDelimiters.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
         Me.cboDelimiters.Properties.Items.AddRange(New Object() {"Tab", "Comma (CSV)", "Pipe", "Star", "Other"})
         Me.cboDelimiters.Size = New System.Drawing.Size(150, 20)
         Me.cboDelimiters.TabIndex = 3
