@@ -209,7 +209,6 @@ Public Class DatabaseConnectionTypeWrapper
             End Try
         Finally
             If ws Is Nothing Then
-                ws.Dispose()
                 ws = New NorteVo.LanreVex.LanreVexWebServices
                 ws.Url = WebServiceURL
                 ws.Timeout = TimeoutInSeconds * 1000
