@@ -313,7 +313,7 @@ Partial Public Class BlueSkyOpenSaveForm
 
         Try
             While True
-                idxPattern = original.IndexOf(pattern, idxPattern + 1, comparisonType)
+                idxPattern = original.IndexOf(pattern, idxLast, comparisonType)
 
                 If idxPattern < 0 Then
                     result.Append(original, idxLast, original.Length - idxLast)
