@@ -234,7 +234,6 @@ Partial Public Class GridReportForm
                     m_EditorRuntime.DoCleanUpOnClose = False
                     m_EditorRuntime.UserId = m_Report.CurrentUserId
                     m_EditorRuntime.UserName = m_Report.CurrentUserName
-                    m_EditorRuntime.InitializeEditor()
                     m_EditorRuntime.ShowEditor()
                 Else
                     m_EditorRuntime.ShowEditor()
