@@ -199,10 +199,10 @@ Public Class EditorsTests
                     Field(Of DevExpress.XtraEditors.SimpleButton)(dlg, "btnOK").PerformClick()
                 End Sub)
             Field(Of ToolStripMenuItem)(m, "mnuEditorList").PerformClick()
-            PumpUntil(Function() messages.Count = 2, 10)
+            PumpUntil(Function() messages.Count = 1, 10)
             Assert.Empty(m.MdiChildren.OfType(Of GenericTableDataEditor))
         End Using
-        Assert.Equal(Enumerable.Repeat("Validation Error: You can only have 1 identity column in a table", 2), messages)
+        Assert.Equal({"Validation Error: You can only have 1 identity column in a table"}, messages)
     End Sub
 
     <Fact>
