@@ -70,6 +70,18 @@ Partial Public Class ReportTests
         End Try
     End Sub
 
+    ''' <summary>A number format with its negatives in parentheses, reopened in Format Data and confirmed, comes back
+    ''' as it was.</summary>
+    <Fact>
+    Public Sub FormatData_KeepsANegativesInParenthesesFormatOnOK()
+        Using fd As New QueryDesigner.FormatData("q1_QTY", "###,##0.00;(###,##0.00)", "Numeric", New QueryDesigner.Documents.ExceptionHighlightObjects, "View 1", 0)
+            fd.Show()
+            Field(Of SimpleButton)(fd, "btnOK").PerformClick()
+            Assert.True(fd.Status)
+            Assert.Equal("###,##0.00;(###,##0.00)", fd.FormatString)
+        End Using
+    End Sub
+
     ''' <summary>A calculated column made in the functions dialog shows its value on each row; the workbook's
     ''' description given in Workbook Properties is saved with it.</summary>
     <Fact>
