@@ -117,6 +117,7 @@ Public Class OpenSharedObject
     End Function
     Private Sub FilesTree_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles FilesTree.DoubleClick
         Dim Node As DevExpress.XtraTreeList.Nodes.TreeListNode = GetSelectedDirectoryNode()
+        If Node Is Nothing Then Exit Sub
         ' The root node has no Tag, so dr is Nothing for it and a double-click there does nothing.
         Dim dr As BlueSkyDirectoryNode = CType(Node.Tag, BlueSkyDirectoryNode)
         If Not dr Is Nothing Then
@@ -147,7 +148,7 @@ Public Class OpenSharedObject
         Dim FolderSplitObject() As String = {"\"}
         Dim strShareLines As String = ""
         Dim dt As DataTable = Nothing
-        Dim SortList As SortedList = Nothing
+        Dim SortList As SortedList = New SortedList
 
 #Region " Load type from DB "
         If m_ObjectType = SharedObjectTypes.Workbook Then
@@ -190,8 +191,7 @@ Public Class OpenSharedObject
         FirstNode.StateImageIndex = 0
         FirstNode.Expanded = True
 
-        ' SortList is only set when the server returned the expected table, and this loop needs it
-        ' set.
+        ' SortList stays empty unless the server returned the expected table.
         For Each strLocation In SortList.Values
             PreviousNode = FirstNode
             KeybaseValue = ""
@@ -268,7 +268,8 @@ Public Class OpenSharedObject
     Private Sub btnOpen_Click(ByVal sender As System.Object, _
                               ByVal e As System.EventArgs) Handles btnOpen.Click
         Dim Node As DevExpress.XtraTreeList.Nodes.TreeListNode = GetSelectedDirectoryNode()
-        Dim dr As BlueSkyDirectoryNode = CType(Node.Tag, BlueSkyDirectoryNode)
+        Dim dr As BlueSkyDirectoryNode = Nothing
+        If Not Node Is Nothing Then dr = CType(Node.Tag, BlueSkyDirectoryNode)
         ' Folder and root nodes show the message and leave the dialog open.
         If Not dr Is Nothing AndAlso dr.Type = BlueSkyDirectoryNode.NodeTypes.File Then
             m_SelectedValue = dr.FullPath
