@@ -163,9 +163,8 @@ Public Class OpenSharedWorkbooks
                 If IsDBNull(dr("LOCATION")) = False Then
                     dFullPath = dr("LOCATION")
                     If dFullPath.Trim <> "" Then
-                        ' Each LOCATION must be distinct; SortedList.Add throws on a duplicate
-                        ' key.
-                        folders.Add(dFullPath, dFullPath)
+                        ' A LOCATION that appears in several rows is kept only once.
+                        folders(dFullPath) = dFullPath
                     End If
                 End If
             Next
