@@ -162,8 +162,8 @@ Public Class OpenSharedObject
                         strLocation = CType(row.Item("LOCATION"), String)
                         If strLocation.Trim <> "" Then
                             ' Keys are full locations, so the tree is built in sorted order. The
-                            ' same location listed twice makes Add throw ArgumentException.
-                            SortList.Add(strLocation, strLocation)
+                            ' same location listed twice is kept once.
+                            SortList(strLocation) = strLocation
                         End If
                     End If
                 Next
@@ -179,7 +179,7 @@ Public Class OpenSharedObject
                     If Not IsDBNull(row.Item("LOCATION")) Then
                         strLocation = CType(row.Item("LOCATION"), String)
                         If strLocation.Trim <> "" Then
-                            SortList.Add(strLocation, strLocation)
+                            SortList(strLocation) = strLocation
                         End If
                     End If
                 Next
