@@ -118,16 +118,15 @@ Partial Public Class BlueSkyOpenSaveForm
                         srcTable = dsShares.Tables(0)
                         sharedCollection = New SortedList
 
-                        ' SortedList.Add throws on a duplicate key, so each LOCATION must appear
-                        ' once in the result. Rows also come out sorted by path, which fixes
-                        ' sibling order in the tree.
+                        ' A LOCATION listed twice is kept once. Rows come out sorted by path,
+                        ' which fixes sibling order in the tree.
                         For Each CurDataRow In srcTable.Rows
                             If Not IsDBNull(CurDataRow("LOCATION")) Then
                                 ' Option Strict Off lets the cell value convert implicitly to
                                 ' String.
                                 CurRowValue = CurDataRow("LOCATION")
                                 If CurRowValue.Trim <> "" Then
-                                    sharedCollection.Add(CurRowValue, CurRowValue)
+                                    sharedCollection(CurRowValue) = CurRowValue
                                 End If
 
                             End If
@@ -149,7 +148,7 @@ Partial Public Class BlueSkyOpenSaveForm
                             If Not IsDBNull(CurDataRow("LOCATION")) Then
                                 CurRowValue = CurDataRow("LOCATION")
                                 If CurRowValue.Trim <> "" Then
-                                    sharedCollection.Add(CurRowValue, CurRowValue)
+                                    sharedCollection(CurRowValue) = CurRowValue
                                 End If
 
                             End If
@@ -170,7 +169,7 @@ Partial Public Class BlueSkyOpenSaveForm
                             If Not IsDBNull(CurDataRow("LOCATION")) Then
                                 CurRowValue = CurDataRow("LOCATION")
                                 If CurRowValue.Trim <> "" Then
-                                    sharedCollection.Add(CurRowValue, CurRowValue)
+                                    sharedCollection(CurRowValue) = CurRowValue
                                 End If
 
                             End If
