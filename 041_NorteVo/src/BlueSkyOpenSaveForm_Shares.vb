@@ -81,7 +81,7 @@ Partial Public Class BlueSkyOpenSaveForm
         CurDataRow = Nothing
         topNode = Nothing
         dirDescriptor = Nothing
-        sharedCollection = Nothing
+        sharedCollection = New SortedList
         CurRelativePath = ""
         CurFullPath = ""
         CurFile = Nothing
