@@ -766,6 +766,7 @@ Public Class PerformanceBookQuadrantWizard
             Dim Parser As New NorteVo.Parsers.SaveQuery(RetXMLString, m_AppSeparator)
             If Parser.ReturnType = NorteVo.Parsers.ReturnTypes.Failure Then
                 NorteVo.Globals.bsMessageBox(Parser.ErrorMessage, NorteVo.bsMsgBox.Buttons.OKOnly, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
+                Return 0
             End If
 
             'Now export the object to a the performance books directory
@@ -878,15 +879,14 @@ Public Class PerformanceBookQuadrantWizard
                 If WorldParser.ReturnType = NorteVo.Parsers.ReturnTypes.Success Then
                     RetString = WorldParser.WorldPath
                 Else
-                    NorteVo.Globals.bsMessageBox(WorldParser.ErrorMessage, NorteVo.bsMsgBox.Buttons.OKOnly, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
-                    Exit Sub
+                    Throw New Exception(WorldParser.ErrorMessage)
                 End If
 
                 RetDocActions = Nothing
                 m_CurrentWorldPath = RetString
                 ' The query's world must load first because the builder is created from
                 ' m_CurrentWorldPath. InitCurrentWorld throws on failure, which skips creating the
-                ' builder and shows the error below.
+                ' builder and passes the error on to the caller.
                 Call InitCurrentWorld(RetString)
 
                 ' qb is replaced on each pass through the first page, and each new builder is
@@ -910,10 +910,10 @@ Public Class PerformanceBookQuadrantWizard
             End If
             'Else
             Me.Cursor = Cursors.WaitCursor
-            NorteVo.Globals.bsMessageBox(DOParser.ErrorMessage, NorteVo.bsMsgBox.Buttons.OKOnly, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
+            Throw New Exception(DOParser.ErrorMessage)
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OKOnly, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
+            Throw
         Finally
             Me.Cursor = Cursors.Default
         End Try
@@ -1297,6 +1297,7 @@ Public Class PerformanceBookQuadrantWizard
             Catch ex As Exception
                 NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OKOnly, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
                 e.Cancel = True
+                Exit Sub
             End Try
 
         End If  'Complete all of the building for the drop down list
@@ -1671,6 +1672,11 @@ Public Class PerformanceBookQuadrantWizard
         'Draw the string
         BoldBrush = New SolidBrush(Color.Black)
         gr.DrawString(text, nFont, BoldBrush, 3, 2)
+        nFont.Dispose()
+        Brush1.Dispose()
+        Brush2.Dispose()
+        Brush3.Dispose()
+        BoldBrush.Dispose()
     End Sub
     ''' <summary>
     ''' Pressing Enter and leaving the box both rebuild the title label and refresh the preview's
