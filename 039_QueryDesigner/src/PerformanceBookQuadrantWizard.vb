@@ -115,12 +115,17 @@ Public Class PerformanceBookQuadrantWizard
             InitServices()
 
         Catch ex As Exception
-
+            NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OKOnly, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
         Finally
             m_IsLoading = False
         End Try
     End Sub
     Private Sub PerformanceBookQuadrantWizard_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' Without the server's homes the wizard cannot work, so it closes unshown.
+        If m_BlueSkyHome Is Nothing Then
+            Me.Close()
+            Exit Sub
+        End If
         ' Runs after the constructor has reset m_IsLoading, so the chart-type selection made here
         ' is handled by lstChartTypes_SelectedIndexChanged.
         FormatChartPage()
@@ -146,7 +151,6 @@ Public Class PerformanceBookQuadrantWizard
         PingParser = New NorteVo.Parsers.Ping(Response)
         If PingParser.ReturnType = NorteVo.Parsers.ReturnTypes.Failure Then
             NorteVo.Globals.bsMessageBox("Server is currently not available", NorteVo.bsMsgBox.Buttons.OKOnly, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Ping")
-            Me.Close()
             Exit Sub
         End If
 
