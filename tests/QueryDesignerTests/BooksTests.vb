@@ -466,6 +466,17 @@ Public Class BooksTests
     End Sub
 
     <Fact>
+    Public Sub ColorPicker_ALineColourTypedThatIsNoColourKeepsThePickedOne()
+        Using f As New PerformanceBookColorPicker
+            Dim picked As Integer = Field(Of DevExpress.XtraEditors.ColorEdit)(f, "lineColor1").Color.ToArgb
+            Dim box = Field(Of TextBox)(f, "txtLineColor1")
+            box.Text = "blue-ish"
+            Raise(box, "OnLostFocus")
+            Assert.Equal(picked, Field(Of DevExpress.XtraEditors.ColorEdit)(f, "lineColor1").Color.ToArgb)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Designer_PropertiesRenameTheBookAndPickedProfilesAreItsFilters()
         Dim profile As String = "East" & Guid.NewGuid.ToString("N").Substring(0, 6)
         S.Exec("INSERT INTO PROFILES (PROFILE_NAME, WORLD_ID, COLUMN_NAME, OPERATOR, VALUE1) VALUES (@p0, 1, 'REGION', '=', 'EAST')", profile)
