@@ -211,6 +211,8 @@ Public Class PriceListFunctions
                         sql = sqlSB.ToString
                         sqlSB.Length = 0
                         rowsAffected = MemDBI.RunNonQueryInTransaction(MemDB, sql, 240, strError)
+                        If strError Is Nothing Then strError = ""
+                        If sql.Trim <> "" AndAlso strError.Trim <> "" Then Throw New Exception(strError)
                     End If
                     counter = counter + 1
                     ' This is the share of source rows processed, for example 250 of 1000 rows
@@ -221,12 +223,16 @@ Public Class PriceListFunctions
 
                 sql = sqlSB.ToString
                 rowsAffected = MemDBI.RunNonQueryInTransaction(MemDB, sql, 240, strError)
+                If strError Is Nothing Then strError = ""
+                If sql.Trim <> "" AndAlso strError.Trim <> "" Then Throw New Exception(strError)
                 'set the indexes
                 sSQL = ""
                 ' The index is built after the bulk insert, so it is not kept up to date on each
                 ' of the inserted rows. It covers the columns GetPrice filters on.
                 sSQL = "CREATE INDEX PriceListIdx ON FCST_PRICELIST(CUSTOMER_ID, PRODUCT_ID, EFFECTIVE_FROM_DATE, EFFECTIVE_TO_DATE)"
                 rowsAffected = MemDBI.RunNonQuery(MemDB, sSQL, 240, strError)
+                If strError Is Nothing Then strError = ""
+                If strError.Trim <> "" Then Throw New Exception(strError)
             End If
 
         Catch ex As Exception
