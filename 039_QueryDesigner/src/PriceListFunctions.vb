@@ -582,6 +582,12 @@ Public Class PriceListFunctions
                     End If
 
                     If dRow.RowState = DataRowState.Modified Then
+                        Dim origPriceListId As String = ""
+                        Dim origCustomerId As String = ""
+                        Dim origProductId As String = ""
+                        If Not IsDBNull(dRow("PRICELIST_ID", DataRowVersion.Original)) Then origPriceListId = CType(dRow("PRICELIST_ID", DataRowVersion.Original), String)
+                        If Not IsDBNull(dRow("CUSTOMER_ID", DataRowVersion.Original)) Then origCustomerId = CType(dRow("CUSTOMER_ID", DataRowVersion.Original), String)
+                        If Not IsDBNull(dRow("PRODUCT_ID", DataRowVersion.Original)) Then origProductId = CType(dRow("PRODUCT_ID", DataRowVersion.Original), String)
                         sSql = ""
                         sSql += "UPDATE FCST_PRICELIST SET "
                         sSql += "PRICELIST_ID = " + prep(priceListId) + ","
@@ -592,9 +598,9 @@ Public Class PriceListFunctions
                         sSql += "EFFECTIVE_FROM_DATE = " + prep(FormatDate(effFromDate, DbDateFormat)) + ","
                         sSql += "EFFECTIVE_TO_DATE = " + prep(FormatDate(effToDate, DbDateFormat))
                         sSql += " WHERE "
-                        sSql += "PRICELIST_ID = " + prep(priceListId) + " AND "
-                        sSql += "CUSTOMER_ID = " + prep(customerId) + " AND "
-                        sSql += "PRODUCT_ID = " + prep(productId)
+                        sSql += "PRICELIST_ID = " + prep(origPriceListId) + " AND "
+                        sSql += "CUSTOMER_ID = " + prep(origCustomerId) + " AND "
+                        sSql += "PRODUCT_ID = " + prep(origProductId)
                         sSql += "; "
                         UpdateAll.Append(sSql + CHR_13_10)
                     End If
