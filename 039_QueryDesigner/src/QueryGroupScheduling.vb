@@ -306,6 +306,17 @@ Public Class QueryGroupScheduling
 
             If Not m_QueryGroupLogInfo Is Nothing Then
                 For Each Row In m_QueryGroupLogInfo.Rows
+                    RunOrdinal = 0
+                    QueryId = 0
+                    QueryName = ""
+                    Location = ""
+                    RunDate = ""
+                    EndTime = ""
+                    NumRows = 0
+                    PID = ""
+                    LogEntry = ""
+                    Status = ""
+                    StartTime = ""
                     'Run Order
                     If Not IsDBNull(Row("RUN_ORDINAL")) Then RunOrdinal = CType(Row("RUN_ORDINAL"), Integer)
                     If Not IsDBNull(Row("QUERY_ID")) Then QueryId = CType(Row("QUERY_ID"), Integer)
