@@ -128,6 +128,8 @@ Public Class QuickQueryConditionObject
         br = New SolidBrush(Color.Black)
         lgBrush = New Drawing2D.LinearGradientBrush(rect1, Color.FromArgb(240, 240, 240), Color.White, Drawing2D.LinearGradientMode.ForwardDiagonal)
         g.FillRectangle(lgBrush, rect1)
+        lgBrush.Dispose()
+        br.Dispose()
 
 
         ControlPaint.DrawBorder3D(g, rect1, Windows.Forms.Border3DStyle.Sunken)
@@ -262,6 +264,7 @@ Public Class QuickQueryConditionObject
                                     End If
                                 End If
                                 lblNumValues.Text = CType(Me.m_SelectedValues.Count, String)
+                                gdr.Dispose()
                                 gdr = Nothing
                                 RaiseEvent ConditionUpdated(Me)
                             Else
@@ -333,6 +336,7 @@ Public Class QuickQueryConditionObject
                                     End Select
                                     RaiseEvent ConditionUpdated(Me)
                                 End If
+                                SelectedValues.Dispose()
                             End If
                         Else
                             NorteVo.Globals.bsMessageBox("No results were returned, or the query timed out", , NorteVo.bsMsgBox.MsgBoxStyle.Information, "Information")
