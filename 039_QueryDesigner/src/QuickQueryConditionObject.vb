@@ -250,6 +250,8 @@ Public Class QuickQueryConditionObject
                                 If gdr.Status = True Then
                                     SetFavoriteDateFormat(gdr.DateFormatSelected)
                                     m_SelectedValues.Clear()
+                                    m_Where1 = Nothing
+                                    m_Where2 = Nothing
                                     If gdr.FromDate Is Nothing Then gdr.FromDate = ""
                                     If gdr.ToDate Is Nothing Then gdr.ToDate = ""
                                     If gdr.FromDate = "''" Then gdr.FromDate = ""
