@@ -420,7 +420,7 @@ Public Class QuickQueryConditionObject
             CondNode.ImageIndex = 0
             CondNode.NodeTag = m_FieldTag
             Condition.ActualSQL = "(" & parsedFieldName & " " & CondNode.Operator & " " & Me.m_Where1 & " AND " & Me.Where2 & ")"
-            Condition.MetadataSQL = m_FieldName & " " & CondNode.Operator & " " & Me.m_Where1
+            Condition.MetadataSQL = m_FieldName & " " & CondNode.Operator & " " & Me.m_Where1 & " AND " & Me.m_Where2
         End If
         Condition.Nodes.Add(CondNode)
 
