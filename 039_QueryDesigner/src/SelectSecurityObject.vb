@@ -501,6 +501,12 @@ Public Class SelectSecurityObject
         t = ds.Tables(0)
         If t IsNot Nothing Then
           For Each r In t.Rows
+            id = -1
+            n = ""
+            fn = ""
+            ln = ""
+            e = ""
+            des = ""
             If Not IsDBNull(r("USER_ID")) Then
               id = r("USER_ID")
             End If
@@ -624,6 +630,13 @@ Public Class SelectSecurityObject
         t = ds.Tables(0)
         If t IsNot Nothing Then
           For Each r In t.Rows
+            id = -1
+            Admin = ""
+            SysAdmin = "No"
+            ObjAdmin = "No"
+            ObjDesigner = "No"
+            ObjUser = "No"
+            des = "No"
             If Not IsDBNull(r("ROLE_ID")) Then
               id = r("ROLE_ID")
             End If
@@ -758,6 +771,15 @@ Public Class SelectSecurityObject
         t = ds.Tables(0)
         If t IsNot Nothing Then
           For Each r In t.Rows
+            id = -1
+            Profile = ""
+            World = ""
+            Table = ""
+            Column = ""
+            [Operator] = ""
+            Value1 = ""
+            Value2 = ""
+            Description = ""
             If Not IsDBNull(r("PROFILE_ID")) Then
               id = r("PROFILE_ID")
             End If
