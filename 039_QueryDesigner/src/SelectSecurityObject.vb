@@ -847,11 +847,11 @@ Public Class SelectSecurityObject
     Dim pt As Point = New Point()
     LoadingCircle.Visible = False
     LoadingCircle.Active = False
-    ' Centres the circle roughly over the list. For example, with the list at X 196, width 418,
-    ' and a circle 75 wide: (196+418)/2 - 75/4 = 288.25, which becomes 288 when stored in the
+    ' Centres the circle over the list. For example, with the list at X 196, width 418,
+    ' and a circle 75 wide: 196 + (418-75)/2 = 367.5, which becomes 368 when stored in the
     ' Integer X. The lines below clamp it so it is never left of or above the list.
-    pt.X = ((lvObjects.Location.X + lvObjects.Width) / 2) - (LoadingCircle.Width / 4)
-    pt.Y = ((lvObjects.Location.Y + lvObjects.Height) / 2) - (LoadingCircle.Height / 4)
+    pt.X = lvObjects.Location.X + ((lvObjects.Width - LoadingCircle.Width) / 2)
+    pt.Y = lvObjects.Location.Y + ((lvObjects.Height - LoadingCircle.Height) / 2)
     If pt.X < lvObjects.Location.X Then
       pt.X = lvObjects.Location.X
     End If
