@@ -915,15 +915,13 @@ Public Class SelectSecurityObject
   ''' <summary>
   ''' SelectedSecurityObject is a clone of the first selected item's tree object.
   ''' SelectedSecurityObjects gets clones of every selected item that maps to a tree node. The list
-  ''' is created on first use and not cleared here.
+  ''' is replaced with a new one on each press.
   ''' </summary>
   Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
     Dim lvi As ListViewItem = Nothing
     Dim ttn As TreeListNode = Nothing
     m_SelectedSecurityObject = Nothing
-    If m_SelectedSecurityObjects Is Nothing Then
-      m_SelectedSecurityObjects = New ArrayList
-    End If
+    m_SelectedSecurityObjects = New ArrayList
 
     If Me.lvObjects.Items.Count > 0 Then
       If Me.lvObjects.SelectedItems.Count > 0 Then
