@@ -888,4 +888,19 @@ Public Class WorldsQueriesDatasetsTests
         End Try
     End Sub
 
+    ''' <summary>A query's post-pivoting: rows whose key values join to the same text (1 and 12, 11 and 2) stay two rows, and key
+    ''' columns whose names hold a space sort.</summary>
+    <Fact>
+    Public Sub PostPivoting_KeysThatJoinAlikeStayApart()
+        Dim dt As New DataTable("Q")
+        dt.Columns.Add("Store Id", GetType(Integer))
+        dt.Columns.Add("Item", GetType(Integer))
+        dt.Columns.Add("Month", GetType(String))
+        dt.Columns.Add("Qty", GetType(Integer))
+        dt.Rows.Add(1, 12, "Jan", 5)
+        dt.Rows.Add(11, 2, "Jan", 7)
+        Dim pivoted As DataTable = New QueryDesigner.PivotTable(dt, New ArrayList From {"Store Id", "Item"}, "Month", New ArrayList From {"Qty"}).Pivot()
+        Assert.Equal({"1|12|5", "11|2|7"}, From r As DataRow In pivoted.Rows Select v = String.Join("|", r.ItemArray) Order By v)
+    End Sub
+
 End Class
