@@ -582,6 +582,22 @@ Public Class ForecastTests
         Assert.Empty(m_Shown)
     End Sub
 
+    ''' <summary>Price lists: a saved row whose item was changed keeps its price under the new item.</summary>
+    <Fact>
+    Public Sub PriceListARowWhoseItemIsChangedIsSavedUnderTheNewItem()
+        Dim def As ForecastDefinition = Definition(12, "TREND")
+        Generate(def)
+        Dim pl As New PriceListFunctions(def.ForecastConnectionObject)
+        pl.Connect()
+        pl.GenerateFromHistory("LISTA", def)
+        Dim dt As DataTable = pl.Load("LISTA")
+        dt.AcceptChanges()
+        dt.Rows(0)("PRODUCT_ID") = "RENAMED"
+        Assert.StartsWith("OK", pl.Save(dt, def.ForecastConnectionObject.DefaultDateFormat))
+        Assert.Equal({"RENAMED"}, From r As DataRow In pl.Load("LISTA").Rows Select CStr(r("PRODUCT_ID")))
+        pl.Cleanup()
+    End Sub
+
     ''' <summary>A price list made from the forecast's history prices each customer and item at its mean dollars per
     ''' unit from 2000 on, with no end; a date before it has no price, and is a pricing error.</summary>
     <Fact>
