@@ -287,6 +287,7 @@ Namespace QueryDesignObjects
                             Catch ex As Exception
                                 NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
                             Finally
+                                If sup IsNot Nothing Then sup.Dispose()
                                 sup = Nothing
                                 System.Windows.Forms.Application.DoEvents()
                             End Try
@@ -360,6 +361,7 @@ Namespace QueryDesignObjects
                                         Exit Function
                                     End If
                                     theTimeOut = MaxTimeOutDialog.Timeout
+                                    MaxTimeOutDialog.Dispose()
                                     MaxTimeOutDialog = Nothing
                                 End If
                                 Cursor = Cursors.WaitCursor
@@ -452,6 +454,7 @@ Namespace QueryDesignObjects
                                 Me.Cursor = Cursors.Default
                                 NorteVo.Globals.bsMessageBox(ex.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
                             Finally
+                                If MaxTimeOutDialog IsNot Nothing Then MaxTimeOutDialog.Dispose()
                                 HideLoadingPanel()
                                 ' Pairs with the earlier raise with True, on success and on error.
                                 RaiseEvent UpdateRunningIcons(Me, False, False)
