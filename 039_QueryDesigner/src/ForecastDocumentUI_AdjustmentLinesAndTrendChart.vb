@@ -442,11 +442,6 @@ Partial Public Class ForecastDocumentUI
             Me.Chart.SeriesTemplate.ValueDataMembers.AddRange(args)
 
 
-            ' IMPORTANT
-            '-------------------
-            Me.Chart.SeriesTemplate.Label.Visible = view.cChartShowLabels
-            Me.Chart.SeriesTemplate.Label.Border.Visible = view.cChartShowLabelBorders
-
             ' Set the X-Axis
             '------------------
             If Me.Chart.Diagram IsNot Nothing Then
@@ -536,6 +531,11 @@ Partial Public Class ForecastDocumentUI
             ' Set the type of chart
             '------------------------
             Chart.SeriesTemplate.View = New DevExpress.XtraCharts.LineSeriesView()
+
+            ' IMPORTANT
+            '-------------------
+            Me.Chart.SeriesTemplate.Label.Visible = view.cChartShowLabels
+            Me.Chart.SeriesTemplate.Label.Border.Visible = view.cChartShowLabelBorders
 
 
             ' Show the markers
