@@ -527,10 +527,6 @@ Partial Public Class ForecastDocumentUI
             Chart.SeriesTemplate.ArgumentScaleType = ScaleType.Qualitative
             Chart.SeriesTemplate.ValueDataMembers.AddRange(ChartValueMembers)
 
-            'General series properties
-            Chart.SeriesTemplate.Label.Visible = mView.cChartShowLabels
-            Chart.SeriesTemplate.Label.Border.Visible = mView.cChartShowLabelBorders
-
             ' Axis settings apply only when the chart currently has an XYDiagram. Otherwise they
             ' are skipped for this call.
             If Chart.Diagram IsNot Nothing Then
@@ -597,6 +593,10 @@ Partial Public Class ForecastDocumentUI
             End If
 
             Chart.SeriesTemplate.View = New LineSeriesView
+
+            'General series properties
+            Chart.SeriesTemplate.Label.Visible = mView.cChartShowLabels
+            Chart.SeriesTemplate.Label.Border.Visible = mView.cChartShowLabelBorders
 
             ' Any marker setting other than "None", in any case, shows markers.
             If mView.cChartLineMarker.ToUpper() <> "NONE" Then
