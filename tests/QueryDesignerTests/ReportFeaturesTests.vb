@@ -154,6 +154,35 @@ Partial Public Class ReportTests
         End Try
     End Sub
 
+    ''' <summary>A calculated column's formula may call the predefined IsDate on a text column: "North" is no date.</summary>
+    <Fact>
+    Public Sub GridReport_ACalculatedColumnCallsIsDate()
+        StartJobServer()
+        Dim main As MainForm = SignOn()
+        Try
+            Dim r As GridReportForm = DirectCast(RunNewReport(main, "mnuNewGridReport"), GridReportForm)
+            Dim boxes = AnswerMessageBoxes()
+            AnswerNext(Of QueryDesigner.CalculatedColumnsMain)(Sub(c)
+                                                                    AnswerNext(Of NorteVo.GetNameForm)(Sub(n)
+                                                                                                                 AnswerNext(Of QueryDesigner.PivotGridFunctionBuilder)(Sub(b)
+                                                                                                                                                                          Field(Of MemoEdit)(b, "txtCode").Text = "IIf(IsDate(<q1_REGION>), 1, 2)"
+                                                                                                                                                                          Field(Of SimpleButton)(b, "btnOK").PerformClick()
+                                                                                                                                                                      End Sub)
+                                                                                                                 Field(Of TextBox)(n, "txtName").Text = "Dated"
+                                                                                                                 Field(Of Button)(n, "btnOK").PerformClick()
+                                                                                                             End Sub)
+                                                                    Field(Of SimpleButton)(c, "btnNew").PerformClick()
+                                                                    Field(Of SimpleButton)(c, "btnClose").PerformClick()
+                                                                End Sub)
+            Button(r, "btnFunctions").PerformClick()
+            Assert.Empty(boxes)
+            Dim v = r.GridView
+            Assert.Equal(2D, CDec(v.GetRowCellValue(0, v.Columns("bsFnXDated"))))
+        Finally
+            main.Dispose()
+        End Try
+    End Sub
+
     ''' <summary>Report, Print Preview shows the grid's pages on the installed printer; landscape picked in the preview's
     ''' Page Setup is kept for the view with its title as the page header, saved with the workbook and back when it opens.</summary>
     <Fact>
