@@ -55,6 +55,22 @@ Partial Public Class ReportTests
         End Try
     End Sub
 
+    ''' <summary>A pivot report's function may call the helpers compiled with it: IsDate answers as the runtime's does.</summary>
+    <Fact>
+    Public Sub PivotFunction_CallsTheIsDateHelper()
+        StartJobServer()
+        Dim main As MainForm = SignOn()
+        Try
+            Dim r As PivotReportForm = RunSalesPivot(main)
+            Dim fn As New QueryDesigner.PivotGridFunction("Dated", "IsDate(""2020-01-31"")", "IsDate(""2020-01-31"")", "Sum", "String")
+            Assert.Equal("", r.LoadFunctionClass(fn))
+            Dim fx = fn.GetCompiledCode.GetType("Dated_Class").GetMethod("fxDated")
+            Assert.Equal("True", fx.Invoke(Nothing, Nothing))
+        Finally
+            main.Dispose()
+        End Try
+    End Sub
+
     ''' <summary>A sticky note added to a pivot report is saved with the workbook and shown again when it opens.</summary>
     <Fact>
     Public Sub StickyNote_IsSavedWithTheWorkbookAndShownWhenItOpens()
