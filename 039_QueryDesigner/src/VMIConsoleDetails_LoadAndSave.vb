@@ -457,6 +457,7 @@ Partial Public Class VMIConsoleDetails
             End If
 
         Catch ex As Exception
+            bSuccess = False
             UpdateStatus("", 0)
             Me.Cursor = Cursors.Default
             NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
