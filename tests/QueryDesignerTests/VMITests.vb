@@ -134,6 +134,32 @@ Public Class VMITests
     End Sub
 
     <Fact>
+    Public Sub RemoveLoads_OneFileOfALoadKeepsTheHeaderWhileAnotherFileOfItRemains()
+        Dim customer As String = NewTableName()
+        Exec("INSERT INTO VMI_HOLD_HEADER (LOAD_ID, CUSTOMER_ID) VALUES (6, '" & customer & "')")
+        Exec("INSERT INTO VMI_HOLD_DETAIL (LOAD_ID, REC_DATE, CUSTOMER_ID, FILENAME) VALUES (6, CURDATE(), '" & customer & "', 'a.csv'), (6, CURDATE(), '" & customer & "', 'b.csv')")
+        Dim messages = Answer(yes:=True)
+        Using m = SignOn(S)
+            Field(Of ToolStripMenuItem)(m, "mnuVMIConsole").PerformClick()
+            Dim f As VMIConsoleMain = m.MdiChildren.OfType(Of VMIConsoleMain).Single
+            AnswerNext(Of VMIRemoveLoads)(
+                Sub(dlg)
+                    Dim view = Field(Of DevExpress.XtraGrid.Views.Grid.GridView)(dlg, "GridView1")
+                    For i As Integer = 0 To view.RowCount - 1
+                        If CStr(view.GetRowCellValue(i, "CUSTOMER_ID")) = customer AndAlso CStr(view.GetRowCellValue(i, "FILENAME")) = "a.csv" Then view.FocusedRowHandle = i
+                    Next
+                    AnswerNext(Of ViewText)(Sub(log) log.Close())
+                    Field(Of DevExpress.XtraEditors.SimpleButton)(dlg, "btnRemoveLoads").PerformClick()
+                    dlg.Close()
+                End Sub)
+            Click(Field(Of DevExpress.XtraNavBar.NavBarItem)(f, "nbDeleteLoads"))
+        End Using
+        Assert.Equal("1 b.csv", Scalar("SELECT COUNT(*) FROM VMI_HOLD_HEADER WHERE CUSTOMER_ID = '" & customer & "'") & " " &
+                                Scalar("SELECT GROUP_CONCAT(FILENAME) FROM VMI_HOLD_DETAIL WHERE CUSTOMER_ID = '" & customer & "'"))
+        Assert.Single(messages)
+    End Sub
+
+    <Fact>
     Public Sub Console_AMissingParameterIsToldAndTheQueueShowsItsLast30Days()
         Dim customer As String = NewTableName()
         Exec("DELETE FROM VMI_PARAMETERS WHERE PARAMETER_NAME = 'VMI_QUEUE_SHOW_MAX_DAYS'")
