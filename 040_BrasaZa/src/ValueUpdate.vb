@@ -146,7 +146,9 @@
                     ws.Cells(m_CellAddress).Value = m_ValueAsString
                 End If
             Case CellDataTypes.DateValue
-                If IsDate(m_ValueAsString) Then
+                If Date.TryParseExact(m_ValueAsString, "MM/dd/yyyy", System.Globalization.CultureInfo.CurrentCulture, System.Globalization.DateTimeStyles.None, dt) Then
+                    ws.Cells(m_CellAddress).Value = dt
+                ElseIf IsDate(m_ValueAsString) Then
                     dt = CDate(m_ValueAsString)
                     ws.Cells(m_CellAddress).Value = dt
                 Else
