@@ -51,7 +51,7 @@ Public Class TableCopyTests
     End Sub
 
     ''' <summary>Runs the wizard: source file, the one table checked, the destination, Start; waits for the completion message.</summary>
-    Private Shared Sub RunWizard(ByVal src As String, ByVal table As String, ByVal pickDest As Action(Of Form))
+    Private Shared Sub RunWizard(ByVal src As String, ByVal table As String, ByVal pickDest As Action(Of Form), Optional ByVal status As String = "FINISHED")
         Dim messages = AnswerMessageBoxes()
         Using f As New TableCopy.MainForm
             f.Show()
@@ -73,7 +73,7 @@ Public Class TableCopyTests
             Assert.True(PumpUntil(Function() messages.Exists(Function(m) m.StartsWith("Process has completed"))), "the copy did not complete: " & String.Join("; ", messages) & " LOG " & CStr(Field(Of BrasaZa.CopyTables)(f, "m_CopyTables").LastRunLog))
             ' The status grid shows the finished table, drawn as the program styles it.
             Dim grd = Field(Of DevExpress.XtraGrid.GridControl)(f, "grd")
-            Assert.Contains(grd.Rows.Cast(Of DataGridViewRow), Function(r) r.Cells.Cast(Of DataGridViewCell).Any(Function(c) CStr(c.FormattedValue).ToUpper.Contains("FINISHED")))
+            Assert.Contains(grd.Rows.Cast(Of DataGridViewRow), Function(r) r.Cells.Cast(Of DataGridViewCell).Any(Function(c) CStr(c.FormattedValue).ToUpper.Contains(status)))
             Using bmp As New Drawing.Bitmap(grd.Width, grd.Height)
                 grd.DrawToBitmap(bmp, New Drawing.Rectangle(0, 0, grd.Width, grd.Height))
             End Using
@@ -132,6 +132,12 @@ Public Class TableCopyTests
                 End Using
             End Try
         End Using
+    End Sub
+
+    ''' <summary>A destination that does not connect ends the table with errors, not as finished.</summary>
+    <Fact>
+    Public Sub AWrongDestinationConnectionEndsTheTableWithErrors()
+        RunWizard(SourceFile("CUSTOMERS"), "CUSTOMERS", Sub(f) Pick(f, "Dest", "MySQL", "127.0.0.1", "nobody", "crtest"), "ERRORS OCCURRED")
     End Sub
 
     <Fact>
