@@ -20,6 +20,7 @@ Public Class UITypeEditor_GetDataType
         If _Selection.Status Then
             _RetVal = _Selection.SelectedItem
         End If
+        _Selection.Dispose()
         Return _RetVal
     End Function
 
