@@ -214,7 +214,7 @@ namespace CROLEDB.CROLEDB
 			// ProviderTable's Clear adds every provider again as duplicates.
 			DataRow providerRow;
 			int i;
-			RegistryKey hke;
+			RegistryKey hke = null;
 			string[] sSubKeyNames;
 			// Counts found providers starting from -1, so it ends at one less than the count. It
 			// is not returned or stored.
@@ -235,11 +235,14 @@ namespace CROLEDB.CROLEDB
 				for (i = 0; i < sSubKeyNames.Length; i++)
 				{
 					
-					// rk is not closed, so each CLSID subkey stays open until finalisation.
 					RegistryKey rk = hke.OpenSubKey(sSubKeyNames[i], false);
 					
 					// If a provider, add it to our ProvidersDatatable
 					providerRow = SearchKeys(rk);
+					if (rk != null)
+					{
+						rk.Close();
+					}
 					// A null row means either no provider key or a failure inside SearchKeys.
 					// SearchKeys' error then overwrites ErrorCode to -1 while the loop goes on.
 					if (providerRow != null)
@@ -259,6 +262,13 @@ namespace CROLEDB.CROLEDB
 				status = false;
 				ProjectData.ClearProjectError();
 			}
+			finally
+			{
+				if (hke != null)
+				{
+					hke.Close();
+				}
+			}
 			return status;
 		}
 		
@@ -270,7 +280,7 @@ namespace CROLEDB.CROLEDB
 			DataRow providerRow;
 			string provname;
 			// with a keyname like "OLE DB Provider".
-			RegistryKey providerKey;
+			RegistryKey providerKey = null;
 			string progid = "";
 			string versionIndependentProgid = "";
 			
@@ -294,7 +304,10 @@ namespace CROLEDB.CROLEDB
 						// The ProgID subkey is read with the value name taken from the provider
 						// key. A missing subkey throws NullReferenceException, which is swallowed
 						// and leaves the string empty.
-						progid = Conversions.ToString(key.OpenSubKey("ProgID", false).GetValue(valuenames[0]));
+						using (RegistryKey subKey = key.OpenSubKey("ProgID", false))
+						{
+							progid = Conversions.ToString(subKey.GetValue(valuenames[0]));
+						}
 					}
 					catch (System.Exception e) {
 						ProjectData.SetProjectError(e);
@@ -304,7 +317,10 @@ namespace CROLEDB.CROLEDB
 					{
 						// Same as above: when VersionIndependentProgID is missing, the column
 						// stays an empty string.
-						versionIndependentProgid = Conversions.ToString(key.OpenSubKey("VersionIndependentProgID", false).GetValue(valuenames[0]));
+						using (RegistryKey subKey = key.OpenSubKey("VersionIndependentProgID", false))
+						{
+							versionIndependentProgid = Conversions.ToString(subKey.GetValue(valuenames[0]));
+						}
 					}
 					catch (System.Exception e) {
 						ProjectData.SetProjectError(e);
@@ -312,7 +328,10 @@ namespace CROLEDB.CROLEDB
 					}
 					try
 					{
-						provname = Conversions.ToString(key.OpenSubKey("OLE DB Provider", false).GetValue(valuenames[0]));
+						using (RegistryKey subKey = key.OpenSubKey("OLE DB Provider", false))
+						{
+							provname = Conversions.ToString(subKey.GetValue(valuenames[0]));
+						}
 					}
 					catch (System.Exception e) {
 						ProjectData.SetProjectError(e);
@@ -330,6 +349,13 @@ namespace CROLEDB.CROLEDB
 				m_NativeError = -1;
 				providerRow = null;
 				ProjectData.ClearProjectError();
+			}
+			finally
+			{
+				if (providerKey != null)
+				{
+					providerKey.Close();
+				}
 			}
 			return providerRow;
 		}
