@@ -186,4 +186,15 @@ Public Class TableCopyTests
             Assert.Equal("SQLite", CStr(Find(Of ComboBoxEdit)(f, "cboSourceDatabaseType").EditValue))
         End Using
     End Sub
+    ''' <summary>The type mapping file with an empty last column: each line ends in a tab.</summary>
+    <Fact>
+    Public Sub ReadsTheTypeMappingsOfAFileWhoseLinesEndInATab()
+        Dim mapFile As String = NewDbFile("DatabaseTypeMapping.txt")
+        File.WriteAllText(mapFile, "DBNAME" & vbTab & "DBTYPE" & vbTab & "MYSQL" & vbTab & vbCrLf & "SQLITE" & vbTab & "INTEGER" & vbTab & "BIGINT" & vbTab & vbCrLf)
+        Dim messages = AnswerMessageBoxes()
+        Dim matrix As New BrasaZa.DatabaseTypesMatrix(mapFile)
+        matrix.ReadFile()
+        Assert.True(1 = matrix.MatrixTable.Rows.Count, String.Join("; ", messages))
+        Assert.Equal("BIGINT", matrix.MatrixTable.Rows(0)("MYSQL"))
+    End Sub
 End Class
