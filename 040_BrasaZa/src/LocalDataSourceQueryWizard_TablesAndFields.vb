@@ -947,6 +947,8 @@ Partial Public Class LocalDataSourceQueryWizard
             End If
 
         Catch ex As Exception
+            lblTableCount.Text = "Count: " & lstTables.Items.Count
+            bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Error, "Error")
 
         Finally
             Cursor = Cursors.Default
