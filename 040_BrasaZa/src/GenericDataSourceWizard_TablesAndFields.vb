@@ -320,6 +320,8 @@ Partial Public Class GenericDataSourceWizard
             End If
 
         Catch ex As Exception
+            lblTableCount.Text = "Count: " & lstTables.Items.Count
+            bsMessageBox(ex.Message, , , "Error")
 
         Finally
             Me.Cursor = Cursors.Default
