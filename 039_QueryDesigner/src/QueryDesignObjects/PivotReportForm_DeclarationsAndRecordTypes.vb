@@ -105,7 +105,6 @@ Partial Public Class PivotReportForm
                         'Now, we initialize the editor
                         m_EditorRuntime.UserId = m_Report.CurrentUserId
                         m_EditorRuntime.UserName = m_Report.CurrentUserName
-                        m_EditorRuntime.InitializeEditor()
                         'Finally, show the form
                         m_EditorRuntime.ShowEditor()
                     Else
