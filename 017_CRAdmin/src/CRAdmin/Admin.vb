@@ -181,12 +181,7 @@ Namespace CRAdmin
    Me.m_CurrentAppDomains = Nothing
    ' Re-reads the file so that the duplicate check runs against the list on disk, not the cached
    ' one.
-   Try
-    Me.ReadAppDomainFile()
-   Catch
-    Me.IsLocked = False
-    Throw
-   End Try
+   Me.ReadLockedAppDomainFile()
 
    ' check if the domain already exists
 
@@ -337,12 +332,7 @@ Namespace CRAdmin
 
    Me.IsLocked = True         ' lock the file
    Me.m_CurrentAppDomains = Nothing
-   Try
-    Me.ReadAppDomainFile()
-   Catch
-    Me.IsLocked = False
-    Throw
-   End Try
+   Me.ReadLockedAppDomainFile()
    For Each domain In Me.m_CurrentAppDomains
     If domain.m_ApplicationDomainName = AppDomain Then
      domFound = True
@@ -419,12 +409,7 @@ Namespace CRAdmin
 
    Me.IsLocked = True         ' lock the file
    Me.m_CurrentAppDomains = Nothing
-   Try
-    Me.ReadAppDomainFile()
-   Catch
-    Me.IsLocked = False
-    Throw
-   End Try
+   Me.ReadLockedAppDomainFile()
    For Each domain In Me.m_CurrentAppDomains
     If domain.m_ApplicationDomainName = AppDomain Then
      ' CRApplicationDomain is a class, so changing the loop variable updates the array element.
@@ -472,6 +457,18 @@ Namespace CRAdmin
     Return Me.WriteAppDomainFile(Me.m_CurrentAppDomains)
    End If
   End Function
+  ''' <summary>
+  ''' Re-reads the domain file while the lock is held; a read error releases the lock before it
+  ''' reaches the caller.
+  ''' </summary>
+  Private Sub ReadLockedAppDomainFile()
+   Try
+    Me.ReadAppDomainFile()
+   Catch
+    Me.IsLocked = False
+    Throw
+   End Try
+  End Sub
   ''' <summary>
   ''' Rewrites the domain file with the given list and releases the lock whether or not the write
   ''' succeeds.
