@@ -142,6 +142,16 @@ Public Class ForecastTests
         Assert.Equal("[OK]", S.Proxy().SaveApplicationDoc(CInt(def.Id.Substring(1)), "DEMANDPLANNING", def.CurrentFileName, New ForecastDefinitionFile(def).SerializeToText(), False, "Plan", "", S.AdminId, "", "c"))
     End Sub
 
+    ''' <summary>A generated forecast whose document is stored for admin, with the web service and admin as its user.</summary>
+    Private Function OpenableForecast(ByVal months As Integer, ByVal ParamArray products() As String) As ForecastDefinition
+        Dim def As ForecastDefinition = Definition(months, products)
+        NewGenerator(def).CleanUp()
+        OwnedByAdmin(def)
+        def.WebServiceURL = S.Url
+        def.UserId = S.AdminId
+        Return def
+    End Function
+
     ''' <summary>Generates the forecast; the forecast units by item.</summary>
     Private Function Generate(ByVal def As ForecastDefinition) As Dictionary(Of String, List(Of Double))
         Dim gen As ForecastGeneratorRw = NewGenerator(def)
@@ -219,11 +229,7 @@ Public Class ForecastTests
     ''' when the editor opens again, and an item's Manage Events marks a month with it.</summary>
     <Fact>
     Public Sub EventsSetup_ATypeAddedInItsNewRowIsListedAgainAndMarksAMonthOfAnItem()
-        Dim def As ForecastDefinition = Definition(24, "PLAIN", "PROMO")
-        NewGenerator(def).CleanUp()
-        OwnedByAdmin(def)
-        def.WebServiceURL = S.Url
-        def.UserId = S.AdminId
+        Dim def As ForecastDefinition = OpenableForecast(24, "PLAIN", "PROMO")
         UseForecastDatabase(def.ForecastConnectionObject)
         Try
             Using main As MainForm = SignOn(S)
@@ -281,11 +287,7 @@ Public Class ForecastTests
     ''' count it there.</summary>
     <Fact>
     Public Sub ASavedAdjustmentLineCountsInItsMonth()
-        Dim def As ForecastDefinition = Definition(24, "TREND")
-        NewGenerator(def).CleanUp()
-        OwnedByAdmin(def)
-        def.WebServiceURL = S.Url
-        def.UserId = S.AdminId
+        Dim def As ForecastDefinition = OpenableForecast(24, "TREND")
         Using doc As New ForecastDocumentUI(def, def.ForecastConnectionObject, S.Sep)
             doc.Show()
             Dim lines As DataTable = Nothing
@@ -316,11 +318,7 @@ Public Class ForecastTests
     ''' returns False, so the main window does not take the document for saved.</summary>
     <Fact>
     Public Sub ASaveThatCannotWriteTheLinesFails()
-        Dim def As ForecastDefinition = Definition(24, "TREND")
-        NewGenerator(def).CleanUp()
-        OwnedByAdmin(def)
-        def.WebServiceURL = S.Url
-        def.UserId = S.AdminId
+        Dim def As ForecastDefinition = OpenableForecast(24, "TREND")
         Using doc As New ForecastDocumentUI(def, def.ForecastConnectionObject, S.Sep)
             doc.Show()
             Assert.True(PumpUntil(Function() Field(Of CellAttributes)(doc, "m_CellAttr") IsNot Nothing, 30))
@@ -339,11 +337,7 @@ Public Class ForecastTests
     ''' of the item, the last one too, and none at a month of history.</summary>
     <Fact>
     Public Sub TheChartsShowEachForecastMonthOfTheItem()
-        Dim def As ForecastDefinition = Definition(24, "TREND")
-        NewGenerator(def).CleanUp()
-        OwnedByAdmin(def)
-        def.WebServiceURL = S.Url
-        def.UserId = S.AdminId
+        Dim def As ForecastDefinition = OpenableForecast(24, "TREND")
         Using doc As New ForecastDocumentUI(def, def.ForecastConnectionObject, S.Sep)
             doc.Show()
             Assert.True(PumpUntil(Function() Field(Of CellAttributes)(doc, "m_CellAttr") IsNot Nothing, 30))
@@ -361,11 +355,7 @@ Public Class ForecastTests
     ''' listed under its author, and listed again when the forum opens anew on that cell.</summary>
     <Fact>
     Public Sub ACommentPostedOnACellIsListedAgainInItsForum()
-        Dim def As ForecastDefinition = Definition(24, "TREND")
-        NewGenerator(def).CleanUp()
-        OwnedByAdmin(def)
-        def.WebServiceURL = S.Url
-        def.UserId = S.AdminId
+        Dim def As ForecastDefinition = OpenableForecast(24, "TREND")
         Using doc As New ForecastDocumentUI(def, def.ForecastConnectionObject, S.Sep)
             doc.Show()
             Assert.True(PumpUntil(Function() Field(Of CellAttributes)(doc, "m_CellAttr") IsNot Nothing, 30))
@@ -392,11 +382,7 @@ Public Class ForecastTests
     ''' server.</summary>
     <Fact>
     Public Sub ACommentIsListedOnItsOwnCellOnlyAlsoAfterTheDocumentIsReopened()
-        Dim def As ForecastDefinition = Definition(24, "TREND", "PLAIN")
-        NewGenerator(def).CleanUp()
-        OwnedByAdmin(def)
-        def.WebServiceURL = S.Url
-        def.UserId = S.AdminId
+        Dim def As ForecastDefinition = OpenableForecast(24, "TREND", "PLAIN")
         Dim forums = Function(doc As ForecastDocumentUI, post As String) As List(Of String)()
                          Assert.True(PumpUntil(Function() Field(Of CellAttributes)(doc, "m_CellAttr") IsNot Nothing, 30))
                          Dim grd = Field(Of DevExpress.XtraPivotGrid.PivotGridControl)(doc, "grd")
