@@ -14,6 +14,25 @@ Partial Public Class ReportTests
         Return Field(Of DevExpress.XtraBars.BarItem)(r, name)
     End Function
 
+    ''' <summary>Makes a calculated column in the report's functions dialog (New, its name, its code and, where given,
+    ''' the function name set in the builder).</summary>
+    Private Shared Sub AddCalculatedColumn(ByVal r As GridReportForm, ByVal name As String, ByVal code As String, Optional ByVal functionName As String = Nothing)
+        AnswerNext(Of QueryDesigner.CalculatedColumnsMain)(Sub(c)
+                                                                AnswerNext(Of NorteVo.GetNameForm)(Sub(n)
+                                                                                                       AnswerNext(Of QueryDesigner.PivotGridFunctionBuilder)(Sub(b)
+                                                                                                                                                                If functionName IsNot Nothing Then Field(Of TextEdit)(b, "txtFunctionName").Text = functionName
+                                                                                                                                                                Field(Of MemoEdit)(b, "txtCode").Text = code
+                                                                                                                                                                Field(Of SimpleButton)(b, "btnOK").PerformClick()
+                                                                                                                                                            End Sub)
+                                                                                                       Field(Of TextBox)(n, "txtName").Text = name
+                                                                                                       Field(Of Button)(n, "btnOK").PerformClick()
+                                                                                                   End Sub)
+                                                                Field(Of SimpleButton)(c, "btnNew").PerformClick()
+                                                                Field(Of SimpleButton)(c, "btnClose").PerformClick()
+                                                            End Sub)
+        Button(r, "btnFunctions").PerformClick()
+    End Sub
+
     Private Shared Function Status(ByVal r As Object) As String
         Return Field(Of DevExpress.XtraBars.BarItem)(r, "lblStatus").Caption
     End Function
@@ -91,19 +110,7 @@ Partial Public Class ReportTests
         Try
             Dim r As GridReportForm = DirectCast(RunNewReport(main, "mnuNewGridReport"), GridReportForm)
             Dim boxes = AnswerMessageBoxes()
-            AnswerNext(Of QueryDesigner.CalculatedColumnsMain)(Sub(c)
-                                                                    AnswerNext(Of NorteVo.GetNameForm)(Sub(n)
-                                                                                                                 AnswerNext(Of QueryDesigner.PivotGridFunctionBuilder)(Sub(b)
-                                                                                                                                                                          Field(Of MemoEdit)(b, "txtCode").Text = "<q1_QTY> * 2"
-                                                                                                                                                                          Field(Of SimpleButton)(b, "btnOK").PerformClick()
-                                                                                                                                                                      End Sub)
-                                                                                                                 Field(Of TextBox)(n, "txtName").Text = "Double"
-                                                                                                                 Field(Of Button)(n, "btnOK").PerformClick()
-                                                                                                             End Sub)
-                                                                    Field(Of SimpleButton)(c, "btnNew").PerformClick()
-                                                                    Field(Of SimpleButton)(c, "btnClose").PerformClick()
-                                                                End Sub)
-            Button(r, "btnFunctions").PerformClick()
+            AddCalculatedColumn(r, "Double", "<q1_QTY> * 2")
             Assert.Empty(boxes)
             Dim v = r.GridView
             Assert.Equal(20D, CDec(v.GetRowCellValue(0, v.Columns("bsFnXDouble"))))
@@ -132,20 +139,7 @@ Partial Public Class ReportTests
         Try
             Dim r As GridReportForm = DirectCast(RunNewReport(main, "mnuNewGridReport"), GridReportForm)
             Dim boxes = AnswerMessageBoxes()
-            AnswerNext(Of QueryDesigner.CalculatedColumnsMain)(Sub(c)
-                                                                    AnswerNext(Of NorteVo.GetNameForm)(Sub(n)
-                                                                                                                 AnswerNext(Of QueryDesigner.PivotGridFunctionBuilder)(Sub(b)
-                                                                                                                                                                          Field(Of TextEdit)(b, "txtFunctionName").Text = "Twice"
-                                                                                                                                                                          Field(Of MemoEdit)(b, "txtCode").Text = "<q1_QTY> * 2"
-                                                                                                                                                                          Field(Of SimpleButton)(b, "btnOK").PerformClick()
-                                                                                                                                                                      End Sub)
-                                                                                                                 Field(Of TextBox)(n, "txtName").Text = "Double"
-                                                                                                                 Field(Of Button)(n, "btnOK").PerformClick()
-                                                                                                             End Sub)
-                                                                    Field(Of SimpleButton)(c, "btnNew").PerformClick()
-                                                                    Field(Of SimpleButton)(c, "btnClose").PerformClick()
-                                                                End Sub)
-            Button(r, "btnFunctions").PerformClick()
+            AddCalculatedColumn(r, "Double", "<q1_QTY> * 2", "Twice")
             Assert.Empty(boxes)
             Dim v = r.GridView
             Assert.Equal(20D, CDec(v.GetRowCellValue(0, v.Columns("bsFnXTwice"))))
@@ -162,19 +156,7 @@ Partial Public Class ReportTests
         Try
             Dim r As GridReportForm = DirectCast(RunNewReport(main, "mnuNewGridReport"), GridReportForm)
             Dim boxes = AnswerMessageBoxes()
-            AnswerNext(Of QueryDesigner.CalculatedColumnsMain)(Sub(c)
-                                                                    AnswerNext(Of NorteVo.GetNameForm)(Sub(n)
-                                                                                                                 AnswerNext(Of QueryDesigner.PivotGridFunctionBuilder)(Sub(b)
-                                                                                                                                                                          Field(Of MemoEdit)(b, "txtCode").Text = "IIf(IsDate(<q1_REGION>), 1, 2)"
-                                                                                                                                                                          Field(Of SimpleButton)(b, "btnOK").PerformClick()
-                                                                                                                                                                      End Sub)
-                                                                                                                 Field(Of TextBox)(n, "txtName").Text = "Dated"
-                                                                                                                 Field(Of Button)(n, "btnOK").PerformClick()
-                                                                                                             End Sub)
-                                                                    Field(Of SimpleButton)(c, "btnNew").PerformClick()
-                                                                    Field(Of SimpleButton)(c, "btnClose").PerformClick()
-                                                                End Sub)
-            Button(r, "btnFunctions").PerformClick()
+            AddCalculatedColumn(r, "Dated", "IIf(IsDate(<q1_REGION>), 1, 2)")
             Assert.Empty(boxes)
             Dim v = r.GridView
             Assert.Equal(2D, CDec(v.GetRowCellValue(0, v.Columns("bsFnXDated"))))
