@@ -102,14 +102,9 @@ Public Class VMITests
         Assert.Equal({"Sheet1: Cannot find license 'Aspose.Cells.lic'."}, messages)
     End Sub
 
-    <Fact>
-    Public Sub RemoveLoads_DeletesTheChosenLoadsDetailAndHeader()
-        Dim gone As String = NewTableName(), kept As String = NewTableName()
-        For Each c As String In {gone, kept}
-            Exec("INSERT INTO VMI_HOLD_HEADER (LOAD_ID, CUSTOMER_ID) VALUES (5, '" & c & "')")
-            Exec("INSERT INTO VMI_HOLD_DETAIL (LOAD_ID, REC_DATE, CUSTOMER_ID, FILENAME) VALUES (5, CURDATE(), '" & c & "', 'in.csv'), (5, CURDATE(), '" & c & "', 'in.csv')")
-        Next
-        Dim messages = Answer(yes:=True)
+    ''' <summary>Remove Loads (the VMI console's navigation bar) on the row that choose picks; the customers of the rows
+    ''' chosen.</summary>
+    Private Function RemoveLoads(ByVal choose As Func(Of DevExpress.XtraGrid.Views.Grid.GridView, Integer, Boolean)) As String()
         Dim chosen() As String = Nothing
         Using m = SignOn(S)
             Field(Of ToolStripMenuItem)(m, "mnuVMIConsole").PerformClick()
@@ -118,7 +113,7 @@ Public Class VMITests
                 Sub(dlg)
                     Dim view = Field(Of DevExpress.XtraGrid.Views.Grid.GridView)(dlg, "GridView1")
                     For i As Integer = 0 To view.RowCount - 1
-                        If CStr(view.GetRowCellValue(i, "CUSTOMER_ID")) = gone Then view.FocusedRowHandle = i
+                        If choose(view, i) Then view.FocusedRowHandle = i
                     Next
                     chosen = (From i In view.GetSelectedRows Select CStr(view.GetRowCellValue(i, "CUSTOMER_ID"))).ToArray
                     AnswerNext(Of ViewText)(Sub(log) log.Close())
@@ -127,7 +122,18 @@ Public Class VMITests
                 End Sub)
             Click(Field(Of DevExpress.XtraNavBar.NavBarItem)(f, "nbDeleteLoads"))
         End Using
-        Assert.Equal({gone}, chosen)
+        Return chosen
+    End Function
+
+    <Fact>
+    Public Sub RemoveLoads_DeletesTheChosenLoadsDetailAndHeader()
+        Dim gone As String = NewTableName(), kept As String = NewTableName()
+        For Each c As String In {gone, kept}
+            Exec("INSERT INTO VMI_HOLD_HEADER (LOAD_ID, CUSTOMER_ID) VALUES (5, '" & c & "')")
+            Exec("INSERT INTO VMI_HOLD_DETAIL (LOAD_ID, REC_DATE, CUSTOMER_ID, FILENAME) VALUES (5, CURDATE(), '" & c & "', 'in.csv'), (5, CURDATE(), '" & c & "', 'in.csv')")
+        Next
+        Dim messages = Answer(yes:=True)
+        Assert.Equal({gone}, RemoveLoads(Function(view, i) CStr(view.GetRowCellValue(i, "CUSTOMER_ID")) = gone))
         Assert.Equal({"0 0", "1 2"}, From c In {gone, kept} Select Scalar("SELECT COUNT(*) FROM VMI_HOLD_HEADER WHERE CUSTOMER_ID = '" & c & "'") & " " &
                                                                    Scalar("SELECT COUNT(*) FROM VMI_HOLD_DETAIL WHERE CUSTOMER_ID = '" & c & "'"))
         Assert.Single(messages)
@@ -139,21 +145,7 @@ Public Class VMITests
         Exec("INSERT INTO VMI_HOLD_HEADER (LOAD_ID, CUSTOMER_ID) VALUES (6, '" & customer & "')")
         Exec("INSERT INTO VMI_HOLD_DETAIL (LOAD_ID, REC_DATE, CUSTOMER_ID, FILENAME) VALUES (6, CURDATE(), '" & customer & "', 'a.csv'), (6, CURDATE(), '" & customer & "', 'b.csv')")
         Dim messages = Answer(yes:=True)
-        Using m = SignOn(S)
-            Field(Of ToolStripMenuItem)(m, "mnuVMIConsole").PerformClick()
-            Dim f As VMIConsoleMain = m.MdiChildren.OfType(Of VMIConsoleMain).Single
-            AnswerNext(Of VMIRemoveLoads)(
-                Sub(dlg)
-                    Dim view = Field(Of DevExpress.XtraGrid.Views.Grid.GridView)(dlg, "GridView1")
-                    For i As Integer = 0 To view.RowCount - 1
-                        If CStr(view.GetRowCellValue(i, "CUSTOMER_ID")) = customer AndAlso CStr(view.GetRowCellValue(i, "FILENAME")) = "a.csv" Then view.FocusedRowHandle = i
-                    Next
-                    AnswerNext(Of ViewText)(Sub(log) log.Close())
-                    Field(Of DevExpress.XtraEditors.SimpleButton)(dlg, "btnRemoveLoads").PerformClick()
-                    dlg.Close()
-                End Sub)
-            Click(Field(Of DevExpress.XtraNavBar.NavBarItem)(f, "nbDeleteLoads"))
-        End Using
+        RemoveLoads(Function(view, i) CStr(view.GetRowCellValue(i, "CUSTOMER_ID")) = customer AndAlso CStr(view.GetRowCellValue(i, "FILENAME")) = "a.csv")
         Assert.Equal("1 b.csv", Scalar("SELECT COUNT(*) FROM VMI_HOLD_HEADER WHERE CUSTOMER_ID = '" & customer & "'") & " " &
                                 Scalar("SELECT GROUP_CONCAT(FILENAME) FROM VMI_HOLD_DETAIL WHERE CUSTOMER_ID = '" & customer & "'"))
         Assert.Single(messages)
