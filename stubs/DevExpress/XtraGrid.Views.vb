@@ -430,11 +430,11 @@ Namespace DevExpress.XtraGrid.Views.Base
         Public Function GetVisibleRowHandle(visibleIndex As Integer) As Integer
             Return GetRowHandle(visibleIndex)
         End Function
+
         ''' <summary>The visible index of a row (its handle here: rows are not grouped).</summary>
         Public Function GetVisibleIndex(rowHandle As Integer) As Integer
             Return rowHandle
         End Function
-
 
         ''' <summary>The row after the given one, or InvalidRowHandle after the last.</summary>
         Public Function GetNextVisibleRow(rowHandle As Integer) As Integer
