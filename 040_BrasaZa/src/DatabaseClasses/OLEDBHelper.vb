@@ -145,9 +145,7 @@ Public Class OLEDBHelper
                 Catch ex As Exception
                 End Try
                 Try
-                    Using provKey As Microsoft.Win32.RegistryKey = key.OpenSubKey("OLE DB Provider", False)
-                        RetOLEDBSource = CType(provKey.GetValue(keys(0)), String)
-                    End Using
+                    RetOLEDBSource = CType(TestKey.GetValue(keys(0)), String)
                 Catch ex As Exception
                 End Try
 
