@@ -116,7 +116,6 @@ Partial Public Class BlueSkyOpenSaveForm
                 If dsShares.Tables.Count > 0 Then
                     If dsShares.Tables(0).TableName = "OLAPREPORTSHARES" Then
                         srcTable = dsShares.Tables(0)
-                        sharedCollection = New SortedList
 
                         ' A LOCATION listed twice is kept once. Rows come out sorted by path,
                         ' which fixes sibling order in the tree.
@@ -143,7 +142,6 @@ Partial Public Class BlueSkyOpenSaveForm
                 If dsShares.Tables.Count > 0 Then
                     If dsShares.Tables(0).TableName = "DATASETSHARES" Then
                         srcTable = dsShares.Tables(0)
-                        sharedCollection = New SortedList
                         For Each CurDataRow In srcTable.Rows
                             If Not IsDBNull(CurDataRow("LOCATION")) Then
                                 CurRowValue = CurDataRow("LOCATION")
@@ -164,7 +162,6 @@ Partial Public Class BlueSkyOpenSaveForm
                 If dsShares.Tables.Count > 0 Then
                     If dsShares.Tables(0).TableName = "APPLICATIONDOCSHARES" Then
                         srcTable = dsShares.Tables(0)
-                        sharedCollection = New SortedList
                         For Each CurDataRow In srcTable.Rows
                             If Not IsDBNull(CurDataRow("LOCATION")) Then
                                 CurRowValue = CurDataRow("LOCATION")
