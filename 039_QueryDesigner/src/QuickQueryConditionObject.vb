@@ -118,18 +118,15 @@ Public Class QuickQueryConditionObject
      ByVal e As System.Windows.Forms.PaintEventArgs) _
      Handles MyBase.Paint
         Dim g As Graphics
-        Dim br As Brush
         Dim lgBrush As Drawing2D.LinearGradientBrush
 
         g = e.Graphics
         Dim rect1 As Rectangle
         rect1 = New Rectangle(0, 0, Me.Width, Me.Height)
 
-        br = New SolidBrush(Color.Black)
         lgBrush = New Drawing2D.LinearGradientBrush(rect1, Color.FromArgb(240, 240, 240), Color.White, Drawing2D.LinearGradientMode.ForwardDiagonal)
         g.FillRectangle(lgBrush, rect1)
         lgBrush.Dispose()
-        br.Dispose()
 
 
         ControlPaint.DrawBorder3D(g, rect1, Windows.Forms.Border3DStyle.Sunken)
