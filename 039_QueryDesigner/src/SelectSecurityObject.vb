@@ -457,11 +457,6 @@ Public Class SelectSecurityObject
     Dim k As String = Chr(13) & Chr(10)
 
     Dim lvia() As ListViewItem = Nothing
-    n = ""
-    fn = ""
-    ln = ""
-    e = ""
-    des = ""
 
     Try
       lvObjects.BeginUpdate()
@@ -582,8 +577,6 @@ Public Class SelectSecurityObject
     Dim ObjUser As String = "No"
 
     Dim lvia() As ListViewItem = Nothing
-    Admin = ""
-    des = "No"
 
     Try
       lvObjects.BeginUpdate()
@@ -705,14 +698,6 @@ Public Class SelectSecurityObject
     Dim k As String = Chr(13) & Chr(10)
 
     Dim lvia() As ListViewItem = Nothing
-    Profile = ""
-    World = ""
-    Table = ""
-    Column = ""
-    [Operator] = ""
-    Value1 = ""
-    Value2 = ""
-    Description = ""
 
     Try
       lvObjects.BeginUpdate()
