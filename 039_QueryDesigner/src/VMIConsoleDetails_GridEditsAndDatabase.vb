@@ -280,7 +280,7 @@ Partial Public Class VMIConsoleDetails
         If (value Is Nothing) Then
             Return "IS NULL"
         End If
-        Return " = '" + CStr(value).Replace("'", "''") + "'"
+        Return " = '" + SqlText(value) + "'"
     End Function
 
     ''' <summary>
