@@ -159,8 +159,8 @@ Partial Public Class WorldQueryBuilder
                         Comma = ","
                     End If
                     ' This Select matches on the full type name while the one above uses the
-                    ' short Name. Both must list the same types to keep columns and values
-                    ' aligned.
+                    ' short Name. A type not listed here is written by Case Else as quoted text,
+                    ' so every column still gets a value and columns and values stay aligned.
                     Select Case col.DataType.ToString()
                         Case "System.String"
                             If Not IsDBNull(row(col.ColumnName)) Then
