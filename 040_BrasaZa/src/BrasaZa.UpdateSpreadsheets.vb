@@ -145,13 +145,9 @@
                                 Update.UpdateValue(DSheet)
                             End If
                         Next
-                        Try
-                            ' A failing dependent save throws out of RunNow, as a failing main
-                            ' save does.
-                            DSheet.Save()
-                        Catch ex As Exception
-                            Throw
-                        End Try
+                        ' A failing dependent save throws out of RunNow, as a failing main
+                        ' save does.
+                        DSheet.Save()
 
                     End If
                 Next
