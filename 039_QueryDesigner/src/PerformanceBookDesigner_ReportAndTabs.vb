@@ -399,16 +399,16 @@ Partial Public Class PerformanceBookDesigner
         vFrm.ShowDialog()
         If vFrm.Status = True Then
             ' Names are compared case-insensitively, so "Sales" and "SALES" clash.
-            If DoesTabNameExist(vFrm.NewName) = False AndAlso tabsRight.TabPages.Count >= 4 AndAlso tabsLeft.TabPages.Count >= 4 Then
+            If DoesTabNameExist(vFrm.NewName) Then
+                NorteVo.Globals.bsMessageBox("Tab name already exists, please enter a different tab name", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Validation")
+            ElseIf tabsRight.TabPages.Count >= 4 AndAlso tabsLeft.TabPages.Count >= 4 Then
                 NorteVo.Globals.bsMessageBox("No more tabs can be added", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Validation")
-            ElseIf DoesTabNameExist(vFrm.NewName) = False Then
+            Else
                 vTab = New PerformanceBooks.TabNavigation.tab
                 vTab.name = vFrm.NewName
                 m_Tabs.Document.tabCollection.Add(vTab)
                 AddTabToUI(vFrm.NewName)
 
-            Else
-                NorteVo.Globals.bsMessageBox("Tab name already exists, please enter a different tab name", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Validation")
             End If
 
         End If
