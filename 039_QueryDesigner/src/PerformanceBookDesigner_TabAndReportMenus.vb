@@ -170,15 +170,11 @@ Partial Public Class PerformanceBookDesigner
     Public Function Cursor_FromImage(ByVal pic As System.Drawing.Image) As System.Windows.Forms.Cursor
         Dim pic2 As Bitmap
         Dim pic2Graphics As Graphics
-        Dim pic1 As Bitmap = New Bitmap(1, 1)
-        Dim pic1Graphics As Graphics = Graphics.FromImage(pic1)
 
         pic2 = New Bitmap(pic.Width, pic.Height)
         pic2Graphics = Graphics.FromImage(pic2)
         pic2Graphics.DrawImage(pic, 0, 0, pic.Width, pic.Height)
         pic2Graphics.Dispose()
-        pic1Graphics.Dispose()
-        pic1.Dispose()
         Dim objCursor As Cursor = New Cursor(pic2.GetHicon)
         pic2.Dispose()
         Return objCursor
