@@ -913,11 +913,7 @@ Public Class PerformanceBookQuadrantWizard
                 Exit Sub
             End If
             'Else
-            Me.Cursor = Cursors.WaitCursor
             Throw New Exception(DOParser.ErrorMessage)
-        Catch ex As Exception
-            Me.Cursor = Cursors.Default
-            Throw
         Finally
             Me.Cursor = Cursors.Default
         End Try
