@@ -1640,7 +1640,6 @@ Public Class PerformanceBookQuadrantWizard
         Dim gr As System.Drawing.Graphics
         Dim R2 As Rectangle
         Dim nFont As Font
-        Dim Brush1 As Brush
         Dim Brush2 As Brush
         Dim Brush3 As Brush
         Dim BoldBrush As Brush
@@ -1652,7 +1651,6 @@ Public Class PerformanceBookQuadrantWizard
         gr = e.Graphics
         R2 = New System.Drawing.Rectangle(0, 0, pnlDataRowsHeader.Width, pnlDataRowsHeader.Height)
         nFont = New Font(pnlDataRowsHeader.Font, FontStyle.Regular)
-        Brush1 = New SolidBrush(Color.LightGray)
         Brush3 = New Drawing2D.LinearGradientBrush(R2, Color.DarkBlue, Color.LightBlue, Drawing2D.LinearGradientMode.Vertical)
 
         'Darw the background
@@ -1673,7 +1671,6 @@ Public Class PerformanceBookQuadrantWizard
         BoldBrush = New SolidBrush(Color.Black)
         gr.DrawString(text, nFont, BoldBrush, 3, 2)
         nFont.Dispose()
-        Brush1.Dispose()
         Brush2.Dispose()
         Brush3.Dispose()
         BoldBrush.Dispose()
