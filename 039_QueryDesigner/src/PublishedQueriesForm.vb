@@ -126,10 +126,7 @@ Public Class PublishedQueriesForm
 
                                     ' The lookup is keyed by the entry's position in the list, so
                                     ' rows that share a name keep their own details.
-                                    Try
-                                        Me.m_Hash.Add(Me.lstQueries.Items.Count, pq)
-                                    Catch ex
-                                    End Try
+                                    Me.m_Hash.Add(Me.lstQueries.Items.Count, pq)
 
                                     Me.lstQueries.Items.Add(sQueryName)
 
