@@ -170,7 +170,6 @@ Public Class PublishedQueriesForm
 
     Private Sub lstQueries_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstQueries.SelectedIndexChanged
 
-        Dim sSelected As String
         Dim pq As PublishedQuery
 
         Me.lblDescription.Text = ""
@@ -178,8 +177,6 @@ Public Class PublishedQueriesForm
         If Me.m_Hash Is Nothing = False Then
             If Me.lstQueries.SelectedIndex >= 0 Then
                 If Me.lstQueries.Items.Count > 0 Then
-
-                    sSelected = CType(Me.lstQueries.Items(Me.lstQueries.SelectedIndex), String)
 
                     ' The Hashtable indexer returns Nothing for an unknown key, so the description
                     ' simply stays blank.
@@ -286,7 +283,6 @@ Public Class PublishedQueriesForm
 
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
 
-        Dim sSelected As String
         Dim pq As PublishedQuery
 
         Dim oParser As Parsers.GetQueryPath
@@ -316,8 +312,6 @@ Public Class PublishedQueriesForm
 
                 If Me.lstQueries.SelectedIndex >= 0 Then
                     If Me.lstQueries.Items.Count > 0 Then
-
-                        sSelected = CType(Me.lstQueries.Items(Me.lstQueries.SelectedIndex), String)
 
                         pq = CType(Me.m_Hash(Me.lstQueries.SelectedIndex), PublishedQuery)
 
@@ -490,7 +484,6 @@ Public Class PublishedQueriesForm
 
     Private Sub btnUnpublish_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUnpublish.Click
 
-        Dim sSelected As String
         Dim pq As PublishedQuery
 
         Dim ex As Exception
@@ -504,8 +497,6 @@ Public Class PublishedQueriesForm
 
                 If Me.lstQueries.SelectedIndex >= 0 Then
                     If Me.lstQueries.Items.Count > 0 Then
-
-                        sSelected = CType(Me.lstQueries.Items(Me.lstQueries.SelectedIndex), String)
 
                         pq = CType(Me.m_Hash(Me.lstQueries.SelectedIndex), PublishedQuery)
 
@@ -958,7 +949,6 @@ Public Class PublishedQueriesForm
         Dim ex2 As Exception
         Dim sNewLine As String = vbCrLf
 
-        Dim sSelected As String
         Dim pq As PublishedQuery
         Dim nTimeoutSeconds As Integer = 120
         Dim dlg As NoteAndAskMaxTimeout = Nothing
@@ -971,8 +961,6 @@ Public Class PublishedQueriesForm
 
                 If Me.lstQueries.SelectedIndex >= 0 Then
                     If Me.lstQueries.Items.Count > 0 Then
-
-                        sSelected = CType(Me.lstQueries.Items(Me.lstQueries.SelectedIndex), String)
 
                         pq = CType(Me.m_Hash(Me.lstQueries.SelectedIndex), PublishedQuery)
 
