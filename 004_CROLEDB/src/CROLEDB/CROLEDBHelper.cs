@@ -328,10 +328,7 @@ namespace CROLEDB.CROLEDB
 					}
 					try
 					{
-						using (RegistryKey subKey = key.OpenSubKey("OLE DB Provider", false))
-						{
-							provname = Conversions.ToString(subKey.GetValue(valuenames[0]));
-						}
+						provname = Conversions.ToString(providerKey.GetValue(valuenames[0]));
 					}
 					catch (System.Exception e) {
 						ProjectData.SetProjectError(e);
