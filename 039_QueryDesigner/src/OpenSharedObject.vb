@@ -156,7 +156,6 @@ Public Class OpenSharedObject
             ds1 = ws.GetOlapReportSharesBySharedWith(m_CurUserName, NorteVo.Globals.GenCert("GetOlapReportSharesBySharedWith"))
             If Not ds1 Is Nothing AndAlso ds1.Tables.Count > 0 AndAlso ds1.Tables(0).TableName = "OLAPREPORTSHARES" Then
                 dt = ds1.Tables(0)
-                SortList = New SortedList
                 For Each row In dt.Rows
                     If Not IsDBNull(row.Item("LOCATION")) Then
                         strLocation = CType(row.Item("LOCATION"), String)
@@ -174,7 +173,6 @@ Public Class OpenSharedObject
             ds1 = ws.GetDatasetSharesBySharedWith(m_CurUserName, NorteVo.Globals.GenCert("GetDatasetSharesBySharedWith"))
             If Not ds1 Is Nothing AndAlso ds1.Tables.Count > 0 AndAlso ds1.Tables(0).TableName = "DATASETSHARES" Then
                 dt = ds1.Tables(0)
-                SortList = New SortedList
                 For Each row In dt.Rows
                     If Not IsDBNull(row.Item("LOCATION")) Then
                         strLocation = CType(row.Item("LOCATION"), String)
