@@ -403,8 +403,6 @@ Public Class ForecastUserManagement
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
-        SaveOnDirty()
-        m_DataSlices.Dirty = False
         Me.Close()
     End Sub
 
