@@ -238,23 +238,18 @@ Public Class FormatData
                 lstNegativeNumbers.SelectedIndex = 0
             End If
 
-
-            ' m_StartingTab must be 0 or 1, the order of TabPages.AddRange in InitializeComponent.
-            XtraTabControl1.SelectedTabPageIndex = m_StartingTab
-
-            RefreshExceptionHighlightList()
-
         Catch ex As Exception
             NorteVo.Globals.bsMessageBox _
             (ex.Message, _
              bsMsgBox.Buttons.VBOKOnly, _
              bsMsgBox.MsgBoxStyle.VBInformation, "Error")
 
+        Finally
+
+            ' m_StartingTab must be 0 or 1, the order of TabPages.AddRange in InitializeComponent.
             XtraTabControl1.SelectedTabPageIndex = m_StartingTab
 
             RefreshExceptionHighlightList()
-
-        Finally
 
             m_IsLoading = False
 
