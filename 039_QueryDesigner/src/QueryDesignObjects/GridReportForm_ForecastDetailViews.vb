@@ -527,8 +527,6 @@ Partial Public Class GridReportForm
                 End If
             End If
 
-            If e.Column.VisibleIndex = 0 Then pxAdjust = 0
-
             If Not (m_lfDetailView Is Nothing) Then
                 If e.Column.VisibleIndex < m_lfDetailView.VisibleColumns.Count Then
                     m_lfDetailView.VisibleColumns.Item(e.Column.VisibleIndex).Width = e.Column.Width + pxAdjust
@@ -572,8 +570,6 @@ Partial Public Class GridReportForm
                     m_HistoryDetailView.VisibleColumns.Item(e.Column.VisibleIndex).Width = e.Column.Width + pxAdjust
                 End If
             End If
-
-            If e.Column.VisibleIndex = 0 Then pxAdjust = 0
 
             If Not (m_lfDetailView Is Nothing) Then
                 If e.Column.VisibleIndex < m_lfDetailView.VisibleColumns.Count Then
@@ -620,10 +616,6 @@ Partial Public Class GridReportForm
                 If e.Column.VisibleIndex < m_ufDetailView.VisibleColumns.Count Then
                     m_ufDetailView.VisibleColumns.Item(e.Column.VisibleIndex).Width = e.Column.Width + pxAdjust
                 End If
-            End If
-
-            If e.Column.VisibleIndex = 0 Then
-                pxAdjust = 0
             End If
 
             If Not (m_HistoryDetailView Is Nothing) Then
