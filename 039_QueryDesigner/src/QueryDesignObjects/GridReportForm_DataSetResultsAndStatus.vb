@@ -511,7 +511,7 @@ Partial Public Class GridReportForm
                                                         ' Only the first ten missing names are listed, and
                                                         ' the eleventh adds a single "More..." line. With 14
                                                         ' missing fields the message shows 10 names plus
-                                                        ' "More...", although all 14 are still removed.
+                                                        ' "More...", although all 14 are still returned.
                                                         If FieldCnt = 11 Then
                                                             MissingFieldsList = MissingFieldsList & "More..." & BoxChar
                                                         ElseIf FieldCnt < 11 Then
