@@ -131,7 +131,6 @@ Partial Public Class PivotReportForm
             nameform.Setup("Report name:", "Name")
             nameform.Value = "Untitled"
             nameform.ShowDialog()
-            If Not nameform.Status Then nameform.Dispose()
 
             If nameform.Status Then
                 'make sure a view with this name doesn't already exist
@@ -199,10 +198,10 @@ Partial Public Class PivotReportForm
                 newView.ViewCollapsedStateAtLockingBase64 = ""
                 UnlockChart()
                 Application.DoEvents()
-
-                nameform.Dispose()
-                nameform = Nothing
             End If
+
+            nameform.Dispose()
+            nameform = Nothing
         Catch exc As Exception
             NorteVo.Globals.bsMessageBox(exc.Message, NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Critical, "Error")
         End Try
