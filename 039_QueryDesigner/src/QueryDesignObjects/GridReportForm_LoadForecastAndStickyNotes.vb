@@ -660,7 +660,11 @@ Namespace QueryDesignObjects
                 nvf.Value = page.Text
                 nvf.ShowDialog()
                 ' On cancel, the tab, view key and highlights are all left unchanged.
-                If nvf.Status = True Then
+                Dim existingView As QueryDesigner.Documents.BlueSkyOlapReportView = Nothing
+                If nvf.Status = True Then existingView = m_Report.Views.ItemData(nvf.Value)
+                If existingView IsNot Nothing AndAlso existingView IsNot m_Report.Views.ItemData(strOldViewName) Then
+                    NorteVo.Globals.bsMessageBox("There is already a view with this name, please enter a name that is unique to this report", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Information, "Validation")
+                ElseIf nvf.Status = True Then
                     ' The tab text, the Views key and the highlight view names must agree, because
                     ' views are looked up by tab text. All three are renamed together.
                     page.Text = nvf.Value
