@@ -416,7 +416,9 @@ Namespace QueryDesignObjects
 
                     swTotal.Start()
                     ' Uses the selected tab's caption, as the sort step does.
-                    Me.SetChartTransparency(Me.ViewTabs.SelectedTabPage.Text)
+                    If Me.ViewTabs.SelectedTabPage IsNot Nothing Then
+                        Me.SetChartTransparency(Me.ViewTabs.SelectedTabPage.Text)
+                    End If
                     swTotal.Stop()
 
                     Message += "Set Chart Transparency: " + swTotal.ElapsedMilliseconds.ToString + "ms (" + (swTotal.ElapsedMilliseconds / 1000).ToString + " sec)" + vbNewLine
