@@ -187,8 +187,11 @@ Partial Public Class PivotReportForm
                     SaveViewLayout(ViewTabs.SelectedTabPage)
                 End If
                 Mgr.ReportDocument = m_Report
-                Mgr.CreateWorkbookPackage(CurrentUserName)
-                Mgr.Cleanup()
+                Try
+                    Mgr.CreateWorkbookPackage(CurrentUserName)
+                Finally
+                    Mgr.Cleanup()
+                End Try
             Catch ex As Exception
                 bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
             End Try
