@@ -81,8 +81,10 @@ Public Class FavoriteConnectionsDialog
         Catch ex As Exception
             bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.ErrorIcon, "Error")
         Finally
-            favs.Cleanup()
-            favs = Nothing
+            If favs IsNot Nothing Then
+                favs.Cleanup()
+                favs = Nothing
+            End If
         End Try
     End Sub
 
@@ -101,8 +103,10 @@ Public Class FavoriteConnectionsDialog
         Catch ex As Exception
             bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.ErrorIcon, "Error")
         Finally
-            favs.Cleanup()
-            favs = Nothing
+            If favs IsNot Nothing Then
+                favs.Cleanup()
+                favs = Nothing
+            End If
         End Try
         ' The dialog closes even when the lookup failed, and SelectedConnection then keeps its
         ' earlier value.
@@ -149,9 +153,11 @@ Public Class FavoriteConnectionsDialog
                         ' This is set only after the file write succeeds, so the list is reloaded
                         ' only when the save went through.
                         doList = True
+                        Me.m_AlreadyAdded = True
                     End If
                     Exit Do
                 Loop
+                dbName.Dispose()
             End If
         Catch ex As Exception
             bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.ErrorIcon, "Error")

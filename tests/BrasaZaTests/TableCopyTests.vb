@@ -186,6 +186,39 @@ Public Class TableCopyTests
             Assert.Equal("SQLite", CStr(Find(Of ComboBoxEdit)(f, "cboSourceDatabaseType").EditValue))
         End Using
     End Sub
+    ''' <summary>A second Add of the same connection, under another name, is refused.</summary>
+    <Fact>
+    Public Sub KeepsTheCurrentConnectionAsAFavouriteOnlyOnce()
+        Dim messages = AnswerMessageBoxes()
+        Dim asked As Integer = 0
+        Dim namer As New Timer With {.Interval = 100}
+        AddHandler namer.Tick, Sub()
+                                   For Each g In Application.OpenForms.OfType(Of BrasaZa.GetFavoriteDBName)().Where(Function(x) x.Visible)
+                                       asked += 1
+                                       Field(Of Control)(g, "txtName").Text = "fav " & Guid.NewGuid.ToString("N").Substring(0, 8)
+                                       Field(Of Button)(g, "btnOK").PerformClick()
+                                       Exit For
+                                   Next
+                               End Sub
+        namer.Start()
+        Try
+            Using f As New TableCopy.MainForm
+                f.Show()
+                Application.DoEvents()
+                Pick(f, "Source", "SQLite", SourceFile("CUSTOMERS"))
+                AnswerNext(Of BrasaZa.FavoriteConnectionsDialog)(Sub(d)
+                                                                     Field(Of Button)(d, "btnAdd").PerformClick()
+                                                                     Field(Of Button)(d, "btnAdd").PerformClick()
+                                                                     Field(Of Button)(d, "btnClose").PerformClick()
+                                                                 End Sub)
+                Field(Of Button)(f, "btnSourceFavorites").PerformClick()
+            End Using
+            Assert.Equal(1, asked)
+            Assert.Contains("You already added the current connection", messages)
+        Finally
+            namer.Stop()
+        End Try
+    End Sub
     ''' <summary>The type mapping file with an empty last column: each line ends in a tab.</summary>
     <Fact>
     Public Sub ReadsTheTypeMappingsOfAFileWhoseLinesEndInATab()
