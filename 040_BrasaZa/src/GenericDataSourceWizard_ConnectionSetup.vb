@@ -180,6 +180,7 @@ Partial Public Class GenericDataSourceWizard
         If rdoODBC.Checked = True Then strCS = BuildODBCConnectString()
         If rdoMSSQL.Checked = True Then strCS = BuildMSSQLConnectString()
         If rdoOracle.Checked = True Then strCS = BuildOracleConnectString()
+        If rdoMySQL.Checked = True Then strCS = BuildMySQLConnectString()
         If rdoExcel.Checked = True Then strCS = BuildExcelConnectString()
         If rdoAccess.Checked = True Then strCS = BuildAccessConnectString()
         ' If no type is checked, an empty string is shown rather than Nothing.
@@ -523,11 +524,11 @@ Partial Public Class GenericDataSourceWizard
                     lstCatalogs.Items.Add(s)
                 Next
             End If
-            ' With a single catalog, or for ODBC, Access or Oracle, the catalog page is skipped
-            ' and the blank entry at index 0 is selected.
+            ' With a single catalog, or for ODBC, Access or Oracle, the catalog page is skipped.
+            ' A single SQL Server or OLE DB catalog is selected; otherwise the blank entry at index 0 is.
             If lstCatalogs.ItemCount = 2 Or rdoODBC.Checked = True Or rdoAccess.Checked = True Or rdoOracle.Checked = True Then
                 'select the database and go to table selection
-                lstCatalogs.SelectedIndex = 0
+                lstCatalogs.SelectedIndex = If(lstCatalogs.ItemCount = 2 AndAlso (rdoMSSQL.Checked Or rdoOLEDB.Checked), 1, 0)
                 FillTablesList() 'if one catalog, no need to ask for it
                 e.Page = TableOrQuery
             Else

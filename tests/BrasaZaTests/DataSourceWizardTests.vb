@@ -126,6 +126,18 @@ Public Class DataSourceWizardTests
         End Try
     End Sub
     <Fact>
+    Public Sub ShowsTheMySQLConnectString()
+        Dim messages = AnswerMessageBoxes()
+        Using w As New GenericDataSourceWizard
+            ToConnectionPage(w, "crtest")
+            Dim link = Field(Of LinkLabel)(w, "btnViewConnectString")
+            link.GetType.GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))})
+            Assert.True(PumpUntil(Function() messages.Count > 0, 10), "no connect string was shown")
+            Assert.Equal("Data Source=127.0.0.1;User ID=crtest;Password=crtest;Initial Catalog=crtest", messages(0))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AWrongLoginKeepsTheConnectionPageAndCancelLeavesNoResult()
         Dim messages = AnswerMessageBoxes()
         Using w As New GenericDataSourceWizard
