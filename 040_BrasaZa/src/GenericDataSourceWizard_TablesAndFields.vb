@@ -572,6 +572,7 @@ Partial Public Class GenericDataSourceWizard
 
         Try
             Me.Cursor = Cursors.WaitCursor
+            lstTables.BeginUpdate()
 
             '**** Build the connect string
             If rdoOLEDB.Checked Then
@@ -681,12 +682,14 @@ Partial Public Class GenericDataSourceWizard
             pdf.SetDataSource(dt, dt.Rows.Count)
             pdf.SetTitle("Preview...")
             pdf.ShowDialog()
+            pdf.Dispose()
             pdf = Nothing
 
         Catch ex As Exception
             bsMessageBox(ex.Message, , , "Error")
 
         Finally
+            If Not pdf Is Nothing Then pdf.Dispose()
             pdf = Nothing
         End Try
 
