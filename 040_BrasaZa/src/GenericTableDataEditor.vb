@@ -1268,8 +1268,8 @@ Public Class GenericTableDataEditor
             ' The key is built the same way as in BuildKeysHash: values concatenated with no
             ' separator, with nulls skipped. It is recorded as soon as it is unseen.
             If Me.m_KeysHash(key) Is Nothing Then
-                Me.m_KeysHash.Add(key, "")
-            Else
+                Me.m_KeysHash.Add(key, CType(e.Row, DataRowView).Row)
+            ElseIf Not Me.m_KeysHash(key) Is CType(e.Row, DataRowView).Row Then
                 e.ErrorText = "Duplicate Primary Key value, this record already exists..."
                 e.Valid = False
 
@@ -1324,6 +1324,7 @@ Public Class GenericTableDataEditor
                         Me.cboGroupList.Text = m_CurrentGroup
                         Application.DoEvents()
                         m_LoadingLists = False
+                        Exit Sub
                     End If
                 Else
                     'accept changes on no, to get rid of the save flag
@@ -1332,8 +1333,8 @@ Public Class GenericTableDataEditor
                 End If
             End If
 
-            ' Runs after Yes, No or a failed save. After a failed save the text is m_CurrentGroup
-            ' again, so that group is reloaded.
+            ' Runs after Yes or No. After a failed save the handler has already returned, so the
+            ' unsaved rows stay.
             Me.LoadData(Me.cboGroupList.Text)
             Me.GridView1.Focus()
 
@@ -1395,8 +1396,8 @@ Public Class GenericTableDataEditor
     'it just calls METADATA out of the database to figure out the structure
     Private Sub LoadDataFromSQL(ByVal SQL As String, ByVal GroupName As String)
 
-        ' In group mode both placeholders are replaced; without groups the SQL runs exactly as
-        ' given.
+        ' In group mode both placeholders are replaced; without groups only the user placeholder
+        ' is.
         Dim col As DataColumn = Nothing
         Dim sql1 As String = ""
 
@@ -1427,7 +1428,7 @@ Public Class GenericTableDataEditor
             Me.grd.DataSource = m_DataTable
         Else
             m_CurrentGroup = GroupName
-            m_DataTable = tblFunctions.LoadSQLData(SQL)
+            m_DataTable = tblFunctions.LoadSQLData(SQL.Replace("<CRP>BSAUSER</CRP>", If(Me.m_CurrentUserName, "").Replace("'", "''")))
             If Not m_DataTable Is Nothing Then
                 'allow nulls in the datatable
                 For Each col In m_DataTable.Columns
@@ -1595,9 +1596,8 @@ Public Class GenericTableDataEditor
 
     Private Sub nbSave_LinkClicked(ByVal sender As Object, ByVal e As DevExpress.XtraNavBar.NavBarLinkEventArgs) Handles nbSave.LinkClicked
 
-        Me.Save()
         ' Reload so the saved rows replace the locally generated key values.
-        If Me.m_RefreshDataAfterSaveFlag Then
+        If Me.Save() AndAlso Me.m_RefreshDataAfterSaveFlag Then
             Me.RefreshData()
         End If
     End Sub
