@@ -109,14 +109,14 @@ Public Class GenericTableEditorField
         Try
             m_BackColor = info.GetValue("m_BackColor", GetType(Integer))
         Catch ex As Exception
-            ' A stream without a colour entry yields 0 here, not the White or Black ARGB values
-            ' that New() starts from, so the two ways of creating an object can differ in colour.
-            m_BackColor = 0
+            ' A stream without a colour entry yields the same White or Black ARGB values that
+            ' New() starts from, so the two ways of creating an object agree in colour.
+            m_BackColor = System.Drawing.Color.White.ToArgb
         End Try
         Try
             m_BackColor2 = info.GetValue("m_BackColor2", GetType(Integer))
         Catch ex As Exception
-            m_BackColor2 = 0
+            m_BackColor2 = System.Drawing.Color.White.ToArgb
         End Try
         Try
             m_GradientType = info.GetValue("m_GradientType", GetType(String))
@@ -126,7 +126,7 @@ Public Class GenericTableEditorField
         Try
             m_ForeColor = info.GetValue("m_ForeColor", GetType(Integer))
         Catch ex As Exception
-            m_ForeColor = 0
+            m_ForeColor = System.Drawing.Color.Black.ToArgb
         End Try
         Try
             m_IsComboList = info.GetValue("m_IsComboList", GetType(Boolean))
