@@ -42,7 +42,7 @@ Public Class GetSheetNames
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         m_SelectedSheet = CStr(lstWorksheets.SelectedItem)
-        m_Status = True
+        m_Status = (m_SelectedSheet IsNot Nothing)
         Me.Close()
     End Sub
 
