@@ -397,8 +397,12 @@ Public Module Globals
 		ControlPaint.DrawBorder3D(grb, r, Border3DStyle.RaisedOuter)
 		grb.DrawString(sText, f, sBrush, x, 0)
 		grb.Dispose()
+		lgBrush.Dispose()
+		sBrush.Dispose()
+		f.Dispose()
 
 		Cursor_FromText = New Cursor(imageb.GetHicon)
+		imageb.Dispose()
 	End Function
 
 	Public Sub ExportToPerfBooksXML(ByVal dTable As DataTable, ByVal filename As String)
