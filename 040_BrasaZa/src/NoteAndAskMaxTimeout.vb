@@ -1,12 +1,11 @@
 Public Class NoteAndAskMaxTimeout
-    Private m_WaitTime As Integer
+    Private m_WaitTime As Integer = 120
     Private m_Status As Boolean
 
     Private Sub NoteAndAskMaxTimeout_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' A Timeout set before the form is shown is replaced here by 120.
-        m_Status = True
-        m_WaitTime = 120
-        WaitTime.Value = 120
+        ' A Timeout set before the form is shown is kept; otherwise 120 is used.
+        m_Status = False
+        WaitTime.Value = m_WaitTime
     End Sub
 
     Public Property Timeout() As Integer

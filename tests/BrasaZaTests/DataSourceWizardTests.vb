@@ -125,6 +125,23 @@ Public Class DataSourceWizardTests
             Exec("DROP TABLE " & table)
         End Try
     End Sub
+    ''' <summary>The preview's timeout question shows a time set before it opens, and its close box cancels as Cancel does.</summary>
+    <Fact>
+    Public Sub TheTimeoutQuestionKeepsAPresetTimeAndItsCloseBoxCancels()
+        Using t As New NoteAndAskMaxTimeout
+            t.Timeout = 300
+            AnswerNext(Of NoteAndAskMaxTimeout)(Sub(d) Field(Of Button)(d, "btnOkButton").PerformClick())
+            t.ShowDialog()
+            Assert.True(t.Status)
+            Assert.Equal(300, t.Timeout)
+        End Using
+        Using t As New NoteAndAskMaxTimeout
+            AnswerNext(Of NoteAndAskMaxTimeout)(Sub(d) d.Close())
+            t.ShowDialog()
+            Assert.False(t.Status)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ShowsTheMySQLConnectString()
         Dim messages = AnswerMessageBoxes()
