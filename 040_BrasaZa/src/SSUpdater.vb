@@ -221,6 +221,7 @@ Public Class SSUpdater
                 Def.CellValueUpdates = dlg.CellUpdates.Clone
                 node.Tag = Def
             End If
+            dlg.Dispose()
         End If
     End Sub
 
