@@ -192,4 +192,22 @@ Public Class TableEditorTests
             f.CloseHard()
         End Using
     End Sub
+
+    ''' <summary>When the sequence table refuses the increment, NextVal gives -1 rather than the number already handed out.</summary>
+    <Fact>
+    Public Sub GivesNoSequenceNumberTwiceWhenTheIncrementFails()
+        Dim file As String = NewDb()
+        Dim seq As New SequenceGeneratorDB(Connection(file), "ITEM_SEQ")
+        Try
+            seq.Connect()
+            Assert.Equal(2, seq.NextVal(1))
+            Using c As New SQLiteConnection("Data Source=" & file), cmd As New SQLiteCommand("CREATE TRIGGER ITEM_SEQ_LOCK BEFORE UPDATE ON ITEM_SEQ BEGIN SELECT RAISE(ABORT, 'locked'); END", c)
+                c.Open()
+                cmd.ExecuteNonQuery()
+            End Using
+            Assert.Equal(-1, seq.NextVal(1))
+        Finally
+            seq.Cleanup()
+        End Try
+    End Sub
 End Class
