@@ -142,7 +142,7 @@ Public Class BlueSkyDirectoryNodes
     End Property
     Public Function ItemData(ByVal FullPath As String) As BlueSkyDirectoryNode
         Dim dn As BlueSkyDirectoryNode = Nothing
-        Dim idx As Integer
+        Dim idx As Integer = -1
         ' The loop does not stop at a match, so when several entries share a path the last one
         ' wins.
         For Each dn In Me.InnerList
@@ -150,6 +150,7 @@ Public Class BlueSkyDirectoryNodes
                 idx = Me.InnerList.IndexOf(dn)
             End If
         Next
+        If idx < 0 Then Return Nothing
         dn = Me.InnerList.Item(idx)
         Return dn
     End Function

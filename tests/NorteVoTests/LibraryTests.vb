@@ -101,4 +101,14 @@ Public Class LibraryTests
         Assert.Equal(60, New MyAppConfig(MyAppConfig.BlueSkyApplications.DefaultSettings).ConfigSettings.WSTimeoutSeconds)
     End Sub
 
+    <Fact>
+    Public Sub DirectoryNodes_ItemData_FindsTheEntryOfAPath_AndNothingForAnUnknownOne()
+        Dim nodes As New BlueSkyDirectoryNodes
+        Dim sales = nodes.Add(New BlueSkyDirectoryNode With {.Name = "Sales", .FullPath = "/h/World/Sales"})
+        Dim east = nodes.Add(New BlueSkyDirectoryNode With {.Name = "East", .FullPath = "/h/World/East"})
+        Assert.Same(east, nodes.ItemData("/h/World/East"))
+        Assert.Null(nodes.ItemData("/h/World/West"))
+        Assert.Null(New BlueSkyDirectoryNodes().ItemData("/h/World/West"))
+    End Sub
+
 End Class
