@@ -122,6 +122,10 @@ Partial Public Class BlueSkyOpenSaveForm
             ' message.
             Select Case m_CurrentArea
                 Case ServerAreas.World
+                    If FullPath.Trim = "" Then
+                        bsMessageBox("Please select a file first.", bsMsgBox.Buttons.OkOnly, bsMsgBox.MsgBoxStyle.Information, "Information")
+                        Exit Sub
+                    End If
                     Try
                         NumOfVersionsAllowedStr = ws.GetAppSettingsParameter("KeepXNumberOfVersions", GenCert("GetAppSettingsParameter"))
                         If NumOfVersionsAllowedStr Is Nothing Then NumOfVersionsAllowedStr = "10"
@@ -209,6 +213,7 @@ Partial Public Class BlueSkyOpenSaveForm
         Catch ex As Exception
             bsMessageBox(ex.Message, bsMsgBox.Buttons.OkOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
         Finally
+            If Not VersionMan Is Nothing Then VersionMan.Dispose()
             VersionMan = Nothing
         End Try
 
