@@ -161,6 +161,8 @@ Partial Public Class BlueSkyOpenSaveForm
             End If
         End If
 
+        form.Dispose()
+
     End Sub
     Private Sub lblDirectoryName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblDirectoryName.Click
 
@@ -313,12 +315,12 @@ Partial Public Class BlueSkyOpenSaveForm
                             Else
                                 ' If the parent cannot be found by path, the whole tree is rebuilt
                                 ' instead.
+                                LoadDirTree()
+
                                 NewTLN = FindTreeListNode(newPath)
                                 If NewTLN IsNot Nothing Then
                                     DirTree.FocusedNode = NewTLN
                                 End If
-
-                                LoadDirTree()
                             End If
 
                             ' Makes GridView1_KeyUp swallow the next Enter once.
