@@ -96,7 +96,7 @@ Partial Public Class BlueSkyOpenSaveForm
                             dirnode = FindTreeListNode(bsdir)
                             ' Level 0 is a root folder of the tree. Root folders are never deleted
                             ' and no service call is made for them.
-                            If dirnode.Level = 0 Then
+                            If dirnode IsNot Nothing AndAlso dirnode.Level = 0 Then
                                 m_IgnoreEnterKey = False
                                 Exit Sub
                             End If
@@ -117,6 +117,11 @@ Partial Public Class BlueSkyOpenSaveForm
                                     ws = New LanreVex.LanreVexWebServices
                                     ws.Url = m_WebServiceURL
                                     ws.Timeout = GetWebServiceTimeoutMilliSeconds()
+                                End If
+
+                                If Globals.bsMessageBox("Delete Folder: " & bsdir.Name & "?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Delete?") <> bsMsgBox.ReturnValues.Yes Then
+                                    m_IgnoreEnterKey = False
+                                    Exit Sub
                                 End If
 
                                 ShowLoadingCircle()
@@ -641,6 +646,7 @@ Partial Public Class BlueSkyOpenSaveForm
             Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OkOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
         Finally
             m_IgnoreEnterKey = False
+            HideLoadingCircle()
         End Try
     End Sub
 #End Region

@@ -296,6 +296,29 @@ Public Class FormsTests
     End Sub
 
     <Fact>
+    Public Sub Explorer_DeletingAFolder_AsksFirst_AndNoKeepsIt()
+        Dim folder As String = Path.Combine(S.Home.Replace("\", "/"), "World", "Spare")
+        Directory.CreateDirectory(folder)
+        Using f As New BlueSkyOpenSaveForm(BlueSkyOpenSaveForm.DialogTypes.Explorer, S.Url)
+            f.CurrentUserId = S.AdminId
+            f.Show()
+            Dim grid = Find(Of DevExpress.XtraGrid.GridControl)(f, "grd")
+            Dim view = DirectCast(grid.MainView, DevExpress.XtraGrid.Views.Grid.GridView)
+            Assert.True(PumpUntil(Function() grid.Rows.Count > 0), "the world folder was not listed")
+            view.FocusedRowHandle = (From i In Enumerable.Range(0, grid.Rows.Count) Where CType(view.GetDataRow(i)("BSDirNode"), BlueSkyDirectoryNode).Name = "Spare").Single
+            Dim asked = AnswerNextMessageBox("btnNo")
+            Find(Of Button)(f, "btnDelete").PerformClick()
+            Assert.Equal("Delete Folder: Spare?", asked())
+            Assert.True(Directory.Exists(folder))
+            asked = AnswerNextMessageBox("btnYes")
+            Find(Of Button)(f, "btnDelete").PerformClick()
+            Assert.Equal("Delete Folder: Spare?", asked())
+            f.Close()
+        End Using
+        Assert.False(Directory.Exists(folder))
+    End Sub
+
+    <Fact>
     Public Sub Explorer_AddToFavourites_SavesTheDocumentInTheUsersFavourites()
         S.AddDocument("WORLD", "/World/Fav/Liked.XML", "Liked", S.AdminId)
         Dim server As String = "fav" & Guid.NewGuid.ToString("N")
