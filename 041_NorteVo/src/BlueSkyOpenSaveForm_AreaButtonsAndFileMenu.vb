@@ -424,13 +424,15 @@ Partial Public Class BlueSkyOpenSaveForm
 
         ' Enable/Disable based on dataTable
         If Not m_DataTable Is Nothing Then
-            ' Open, Sep1 and Delete follow whether the current listing has any rows. When
-            ' m_DataTable is Nothing, these three items keep the visibility they had at the
-            ' previous opening.
+            ' Open, Sep1 and Delete follow whether the current listing has any rows; Delete stays
+            ' hidden for a folder in the performance book areas. When m_DataTable is Nothing,
+            ' these three items keep the visibility they had at the previous opening.
             If m_DataTable.Rows.Count > 0 Then
                 OpenToolStripMenuItem.Visible = True
                 Sep1ToolStripMenuItem.Visible = True
-                DeleteToolStripMenuItem.Visible = True
+                DeleteToolStripMenuItem.Visible = Not (DirNode IsNot Nothing AndAlso _
+                    DirNode.Type = BlueSkyDirectoryNode.NodeTypes.Directory AndAlso _
+                    (m_CurrentArea = ServerAreas.PerformanceBooks Or m_CurrentArea = ServerAreas.PerformanceBookReports))
             Else
                 OpenToolStripMenuItem.Visible = False
                 Sep1ToolStripMenuItem.Visible = False
