@@ -85,6 +85,37 @@ Public Class LibraryTests
     End Sub
 
     <Fact>
+    Public Sub Crypto_KeepsSpacesOfAString_AndOverwritesLongerTargetFiles()
+        Dim c As New Crypto("a passphrase")
+        Assert.Equal("  two spaces  ", c.DecryptString(c.EncryptString("  two spaces  ")))
+        Dim plain As String = Path.GetTempFileName(), cipher As String = Path.GetTempFileName(), back As String = Path.GetTempFileName()
+        Try
+            File.WriteAllText(plain, "short")
+            File.WriteAllText(cipher, New String("x"c, 500))
+            File.WriteAllText(back, New String("y"c, 500))
+            Assert.True(c.EncryptFile(plain, cipher))
+            Assert.True(c.DecryptFile(cipher, back))
+            Assert.Equal("short", File.ReadAllText(back))
+        Finally
+            File.Delete(plain) : File.Delete(cipher) : File.Delete(back)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Crypto_DecryptFileWithTheWrongPassphrase_FailsAndLeavesTheFileFree()
+        Dim f As String = Path.GetTempFileName()
+        Try
+            File.WriteAllText(f, "file body")
+            Assert.True(New Crypto("a passphrase").EncryptFile(f))
+            Assert.False(New Crypto("another one").DecryptFile(f, f & ".out"))
+            Using New FileStream(f, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+            End Using
+        Finally
+            File.Delete(f) : File.Delete(f & ".out")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub RSIProcess_RunAndWait_ReturnsTheProgramsOutput()
         Dim p As New RSIProcess("echo", "hello there")
         Assert.Equal("hello there", p.RunAndWait().Trim)

@@ -283,10 +283,12 @@ Public Class Crypto
 
             ReDim bytInputFile(CInt(fsInputFile.Length - 1))
 
-            intNumOfBytesRead = css.Read(bytInputFile, 0, CInt(fsInputFile.Length))
-
-            css.Close()
-            fsInputFile.Close()
+            Try
+                intNumOfBytesRead = css.Read(bytInputFile, 0, CInt(fsInputFile.Length))
+                css.Close()
+            Finally
+                fsInputFile.Close()
+            End Try
 
             If bReplacingInputFile Then
                 ' target and source file name are the same;
@@ -302,7 +304,7 @@ Public Class Crypto
             End If
 
             ' open the temp file for writing
-            fsTempFile = File.OpenWrite(sTempFile)
+            fsTempFile = File.Create(sTempFile)
             ' write to the temp file
             fsTempFile.Write(bytInputFile, 0, intNumOfBytesRead)
             ' close the temp file
@@ -338,7 +340,7 @@ Public Class Crypto
 
             Dim msUncrypted As MemoryStream = Me.DecryptStream(msDecrypted)
             sReturn = BytesToString(msUncrypted.GetBuffer)
-            sReturn = sReturn.Trim(vbNullChar, " ")
+            sReturn = sReturn.Trim(vbNullChar)
 
             Return sReturn
 
@@ -350,10 +352,10 @@ Public Class Crypto
 
     Private Function _EncryptFile(ByVal PlainFile As String, _
                           ByVal EncryptedFile As String) As Boolean
+        Dim fsInputFile As FileStream = Nothing
+        Dim fsOutputFile As FileStream = Nothing
         Try
             Dim bReplacingInputFile As Boolean = (EncryptedFile.ToLower.Trim = PlainFile.ToLower.Trim)
-            Dim fsInputFile As FileStream
-            Dim fsOutputFile As FileStream
             Dim sTempFile As String
             Dim bytInputFile() As Byte
             Dim ict As ICryptoTransform
@@ -378,7 +380,7 @@ Public Class Crypto
             End If
 
             ' create a new temporary file for our output file stream
-            fsOutputFile = File.OpenWrite(sTempFile)
+            fsOutputFile = File.Create(sTempFile)
 
             objAlg = New RijndaelManaged
 
@@ -413,6 +415,8 @@ Public Class Crypto
             End If
 
         Catch e As Exception
+            If fsInputFile IsNot Nothing Then fsInputFile.Close()
+            If fsOutputFile IsNot Nothing Then fsOutputFile.Close()
             Return False
         End Try
 
