@@ -99,6 +99,7 @@ Public Class ExcelHelper
                 p.RunNoWait()
                 p = Nothing
             Catch ex As Exception
+                bsMessageBox("The file could not be opened." + vbCrLf + vbCrLf + ex.Message, bsMsgBox.Buttons.OkOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Export")
             End Try
         End If
     End Sub
