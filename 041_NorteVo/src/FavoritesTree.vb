@@ -185,7 +185,7 @@ Public Class FavoritesTree
         Dim SelectedNode As DevExpress.XtraTreeList.Nodes.TreeListNode = Nothing
         Dim ParentFolder As String = ""
         Dim sel As FavoriteReportObject = Nothing
-        Dim frm As FavoriteReportsForm
+        Dim frm As FavoriteReportsForm = Nothing
 
         Try
             Dim expanded As Boolean = False
@@ -201,8 +201,8 @@ Public Class FavoritesTree
             End If
             If sel IsNot Nothing Then
                 ' Column 0 of the parent node is the folder name. A root-level report has no
-                ' parent, so the resulting error is shown in the message box.
-                frm = New FavoriteReportsForm(m_ServerName, m_UserName, sel.ReportName, sel.ReportPath, sel.OwnershipType, CStr(SelectedNode.ParentNode(0)), sel.Ordinal, sel.Comment)
+                ' parent, so it gets an empty folder name.
+                frm = New FavoriteReportsForm(m_ServerName, m_UserName, sel.ReportName, sel.ReportPath, sel.OwnershipType, If(SelectedNode.ParentNode Is Nothing, "", CStr(SelectedNode.ParentNode(0))), sel.Ordinal, sel.Comment)
                 frm.ShowDialog()
 
                 ' The tree is reloaded whatever the dialog returned. Focus is sought by the
@@ -213,6 +213,7 @@ Public Class FavoritesTree
         Catch ex As Exception
             Call bsMessageBox(ex.Message, bsMsgBox.Buttons.OkOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
         Finally
+            If frm IsNot Nothing Then frm.Dispose()
             frm = Nothing
         End Try
     End Sub
@@ -231,7 +232,7 @@ Public Class FavoritesTree
 
                     ' The parent folder's state is kept because focus goes back to that folder,
                     ' since the removed report no longer exists.
-                    expanded = SelectedNode.ParentNode.Expanded
+                    If SelectedNode.ParentNode IsNot Nothing Then expanded = SelectedNode.ParentNode.Expanded
 
                     sel = CType(SelectedNode.Tag, FavoriteReportObject)
                 End If
@@ -243,7 +244,7 @@ Public Class FavoritesTree
                 Rpt.Cleanup()
                 Rpt = Nothing
                 ' Any error is swallowed, so a failed removal leaves the tree as it was.
-                LoadTheTree(m_ServerName, m_UserName, CStr(SelectedNode.ParentNode(0)), expanded)
+                LoadTheTree(m_ServerName, m_UserName, If(SelectedNode.ParentNode Is Nothing, Nothing, CStr(SelectedNode.ParentNode(0))), expanded)
             End If
         Catch ex As Exception
             '  do nothing
@@ -306,7 +307,7 @@ Public Class FavoritesTree
     ''' </summary>
     Private Sub mnuRename_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRename.Click
         Dim SelectedNode As DevExpress.XtraTreeList.Nodes.TreeListNode = Nothing
-        Dim frm As GetNameForm
+        Dim frm As GetNameForm = Nothing
         Dim OldName As String = ""
         Dim NewName As String = ""
         Dim expanded As Boolean = False
@@ -330,6 +331,8 @@ Public Class FavoritesTree
             End If
         Catch ex As Exception
             Call bsMessageBox(ex.Message, bsMsgBox.Buttons.OkOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+        Finally
+            If frm IsNot Nothing Then frm.Dispose()
         End Try
     End Sub
 
@@ -396,7 +399,7 @@ Public Class FavoritesTree
 
                     ' Reordering within one folder changes only the tree; nothing is written to
                     ' the favorites file.
-                    If node.ParentNode.Id = targetNode.ParentNode.Id Then
+                    If node.ParentNode Is targetNode.ParentNode Then
                         ' move within the same folder
                         Call FavTree.SetNodeIndex(node, FavTree.GetNodeIndex(targetNode))
                         e.Effect = DragDropEffects.None
@@ -406,7 +409,7 @@ Public Class FavoritesTree
                         rpt = CType(node.Tag, FavoriteReportObject)
                         reportPath = rpt.ReportPath
                         ' same folder as target
-                        newFolder = CStr(targetNode.ParentNode(0))
+                        newFolder = If(targetNode.ParentNode Is Nothing, "", CStr(targetNode.ParentNode(0)))
                         Try
                             ' Sorting is suspended during the move and resumed in Finally, so it
                             ' resumes even if MoveNode throws.
@@ -505,7 +508,7 @@ Public Class FavoritesTree
     ''' LoadTheTree, so an empty folder vanishes on the next reload.
     ''' </summary>
     Private Sub mnuNewFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNewFolder.Click
-        Dim d As GetNameForm
+        Dim d As GetNameForm = Nothing
         Dim f As DevExpress.XtraTreeList.Nodes.TreeListNode = Nothing
         Dim selectedNode As DevExpress.XtraTreeList.Nodes.TreeListNode = Nothing
         Dim ListItems() As Object
@@ -525,6 +528,7 @@ Public Class FavoritesTree
         Catch ex As Exception
             Call bsMessageBox(ex.Message, bsMsgBox.Buttons.OkOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
         Finally
+            If d IsNot Nothing Then d.Dispose()
             d = Nothing
         End Try
     End Sub

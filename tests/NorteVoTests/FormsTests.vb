@@ -117,6 +117,31 @@ Public Class FormsTests
     End Sub
 
     <Fact>
+    Public Sub Favourites_AReportOutsideAnyFolder_IsRemovedFromTheTree()
+        Dim server As String = "srv" & Guid.NewGuid.ToString("N")
+        Dim f As New MyFavoriteReportsFile(server, "ann")
+        f.AddUpdateFavorite("Sales", "OWNER", "Loose", "/World/Loose.XML", "", 0)
+        f.AddUpdateFavorite("Sales", "OWNER", "Q1", "/World/Q1.XML", "", 0)
+        f.MoveReport("/World/Loose.XML", "")
+        f.Cleanup()
+        Try
+            Using tree As New FavoritesTree
+                tree.LoadTheTree(server, "ann", "", True)
+                Dim favTree = Find(Of DevExpress.XtraTreeList.TreeList)(tree, "FavTree")
+                favTree.FocusedNode = (From n As DevExpress.XtraTreeList.Nodes.TreeListNode In favTree.Nodes Where CStr(n(0)) = "Loose").Single
+                Dim remove = DirectCast(GetType(FavoritesTree).GetProperty("mnuRemove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(tree), ToolStripMenuItem)
+                remove.PerformClick()
+                Assert.Equal({"Sales"}, (From n As DevExpress.XtraTreeList.Nodes.TreeListNode In favTree.Nodes Select CStr(n(0))).ToArray)
+            End Using
+            Assert.Equal({"Q1"}, (From r As FavoriteReportObject In New MyFavoriteReportsFile(server, "ann").Favorites Select r.ReportName).ToArray)
+        Finally
+            For Each file As String In Directory.GetFiles(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "ELDENIA"), "Favorites_" & server & "_*")
+                IO.File.Delete(file)
+            Next
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LocalExplorer_ShowsTheWorkingFoldersAndTheirFiles()
         Dim root As String = Path.Combine(Path.GetTempPath(), "local" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(Path.Combine(root, "Plans"))
