@@ -32,6 +32,9 @@ Public Class IconExtraction
     <DllImport("Gdi32", CharSet:=CharSet.Auto)> _
     Private Shared Function DeleteDC(ByVal hDC As IntPtr) As Boolean
     End Function
+    <DllImport("Gdi32")> _
+    Private Shared Function DeleteObject(ByVal hObject As IntPtr) As Boolean
+    End Function
     <DllImport("user32", CharSet:=CharSet.Auto)> _
     Private Shared Function DestroyIcon(ByVal hIcon As IntPtr) As IntPtr
     End Function
@@ -42,11 +45,14 @@ Public Class IconExtraction
         Public hbmMask As IntPtr
         Public hbmColor As IntPtr
     End Structure
+    <StructLayout(LayoutKind.Sequential, CharSet:=CharSet.Auto)> _
     Private Structure SHFileInfo
         Public hIcon As IntPtr
         Public iIcon As Int32
         Public dwAttributes As Int32
+        <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=260)> _
         Public szDisplayName As String
+        <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=80)> _
         Public szTypeName As String
     End Structure
     Private Const SHGFI_ICON As Int32 = &H100
@@ -149,7 +155,8 @@ Public Class IconExtraction
                 B = Bitmap.FromHicon(hIcon)
             End If
         End With
-        DestroyIcon(H)
+        DeleteObject(H)
+        DeleteObject(II.hbmMask)
         DestroyIcon(hIcon)
         GC.Collect()
         H = Nothing
