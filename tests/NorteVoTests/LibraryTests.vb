@@ -122,6 +122,13 @@ Public Class LibraryTests
     End Sub
 
     <Fact>
+    Public Sub RSIProcess_RunAndWaitWithATimeout_ReturnsOutputLargerThanThePipe()
+        Dim p As New RSIProcess("seq", "1 50000")
+        p.Timeout = 10
+        Assert.EndsWith(vbLf & "50000", p.RunAndWait().TrimEnd())
+    End Sub
+
+    <Fact>
     Public Sub WebServiceTimeout_BelowTheMinimumIsRaisedAndWrittenBack()
         Dim cfg As New MyAppConfig(MyAppConfig.BlueSkyApplications.DefaultSettings)
         cfg.ConfigSettings.WSTimeoutSeconds = 10

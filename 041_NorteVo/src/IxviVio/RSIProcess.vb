@@ -1,5 +1,6 @@
 Imports System.Diagnostics
 Imports System.IO
+Imports System.Threading.Tasks
 
 Namespace IxviVio
 Public Class RSIProcess
@@ -78,7 +79,7 @@ Public Class RSIProcess
         Dim sOutput As String = ""
         Dim bRetVal As Boolean = False
         Try
-            Dim myProcess As New Process
+            Using myProcess As New Process
             ' ------------------------------------------------------------------------
             ' extract the command into the FileName property; a path built with backslashes takes the
             ' system's separator (Mono on Linux starts a program by no mapped path)
@@ -107,14 +108,20 @@ Public Class RSIProcess
                 ' ------------------------------------------------------------------------
                 ' exit the loop if we have a timer event
                 ' ------------------------------------------------------------------------
+                sr = myProcess.StandardOutput
+                Dim readTask As Task(Of String) = sr.ReadToEndAsync()
                 bRetVal = myProcess.WaitForExit(m_Timeout * 1000)
                 If bRetVal Then
-                    sr = myProcess.StandardOutput
-                    sOutput = sr.ReadToEnd
+                    sOutput = readTask.Result
                 Else
+                    Try
+                        myProcess.Kill()
+                    Catch ex As InvalidOperationException
+                    End Try
                     sOutput = "Timed out at " & m_Timeout & " seconds waiting for " & m_Command & " " & m_CommandLineArgs & " to exit."
                 End If
             End If
+            End Using
 
         Catch e As Exception
             Throw New Exception("An error occurred running " & m_Command & " " & m_CommandLineArgs, e)
@@ -153,6 +160,7 @@ Public Class RSIProcess
             bRetVal = False
             Throw New Exception("An error occurred running " & m_Command & " " & m_CommandLineArgs, e)
         Finally
+            If myProcess IsNot Nothing Then myProcess.Dispose()
             myProcess = Nothing
         End Try
         Return bRetVal
