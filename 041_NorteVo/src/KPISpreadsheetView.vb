@@ -43,6 +43,8 @@ Public Class KPISpreadsheetView
         Dim response As String = ""
         Dim appResponse As NorteVo.Parsers.Ping
 
+        If bw.IsBusy Then Exit Sub
+
         Try
             ProgressBar.Enabled = True
             ProgressBar.Visible = True
@@ -62,6 +64,8 @@ Public Class KPISpreadsheetView
                 ' m_AppSeparator to strip the error prefix. The ws created above is reused by the
                 ' worker.
                 bw.RunWorkerAsync()
+            Else
+                Throw New System.Exception("The service is not available at this time.")
             End If
 
         Catch ex As System.Exception
@@ -339,6 +343,9 @@ Public Class KPISpreadsheetView
 
                     End Try
 
+                    For i As Integer = xtp00.Controls.Count - 1 To 0 Step -1
+                        If TypeOf xtp00.Controls(i) Is WorkbookView Then xtp00.Controls(i).Dispose()
+                    Next
                     xtp00.Controls.Add(wsView1)
                     System.Windows.Forms.Application.DoEvents()
 

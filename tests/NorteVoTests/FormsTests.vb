@@ -236,6 +236,36 @@ Public Class FormsTests
     End Sub
 
     <Fact>
+    Public Sub KpiViewer_ASecondDownload_ShowsTheNewWorkbookInPlaceOfTheOld()
+        Dim folder As String = S.Home & "/KPISpreadsheets/admin"
+        Directory.CreateDirectory(folder)
+        Dim kpis As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "BlueSkyAnalytics", "KPIs")
+        Try
+            Using v As New KPISpreadsheetView(S.Url, S.AdminId, "admin")
+                v.Show()
+                For Each revenue As Integer In {42, 43}
+                    Dim book As New NPOI.HSSF.UserModel.HSSFWorkbook()
+                    book.CreateSheet("Summary").CreateRow(0).CreateCell(0).SetCellValue(revenue)
+                    Using fs As New FileStream(Path.Combine(folder, "Sales.xls"), FileMode.Create)
+                        book.Write(fs)
+                    End Using
+                    Find(Of DevExpress.XtraTab.XtraTabControl)(v, "tabs").SelectedTabPage = Find(Of DevExpress.XtraTab.XtraTabPage)(v, "tpPublic")
+                    Find(Of Button)(v, "btnDownload").PerformClick()
+                    Dim shown As String = CStr(revenue)
+                    Assert.True(PumpUntil(Function() v.Controls.Find("tpSales", True).Length > 0 AndAlso
+                                              v.Controls.Find("tpSales", True)(0).Controls.OfType(Of SpreadsheetGear.Windows.Forms.WorkbookView).Any(Function(w) CStr(w.Rows(0).Cells(0).Value) = shown)), "the workbook was not shown")
+                Next
+                Dim view = DirectCast(Assert.Single(v.Controls.Find("tpSales", True)(0).Controls), SpreadsheetGear.Windows.Forms.WorkbookView)
+                Assert.Equal("43", CStr(view.Rows(0).Cells(0).Value))
+                v.Close()
+            End Using
+        Finally
+            If Directory.Exists(kpis) Then Directory.Delete(kpis, True)
+            File.Delete(Path.Combine(folder, "Sales.xls"))
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub RecentlyShared_ListsTheWorkbooksSharedWithTheUser_AndOpensOne()
         Dim report As Integer = S.AddDocument("OLAPREPORT", "/OlapReports/admin/Margins.XML", "Margins", S.AdminId)
         Dim carl As Integer = CInt(S.Exec("INSERT INTO USERS (USER_NAME, PASSWORD) VALUES (@p0, @p1); SELECT last_insert_rowid()", "carl", "x"))
