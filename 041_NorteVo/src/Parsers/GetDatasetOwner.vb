@@ -21,6 +21,7 @@ Namespace Parsers
             Dim separator(1) As String
 
             ErrorMessage = ""
+            Owner = Nothing
             ReturnType = ReturnTypes.OK
 
             separator(0) = appSeparator
