@@ -53,7 +53,7 @@ Namespace Parsers
 
     ''' <summary>
     ''' Parses a reply of the form owner, separator, numeric ID. No status field is read, and
-    ''' ReturnType is never set to ERROR.
+    ''' ReturnType is set to ERROR when the second field is not numeric.
     ''' </summary>
     Public Class GetOwnerInfo
         Public ReturnType As ReturnTypes
@@ -95,10 +95,15 @@ Namespace Parsers
             ' first.
             RetValues = ReturnValue.Split(separator, System.StringSplitOptions.RemoveEmptyEntries)
             If RetValues.GetUpperBound(0) >= 1 Then
-                Owner = RetValues(0)
-                ' CInt throws InvalidCastException when the second field is not numeric, for
-                ' example when it holds an error message.
-                OwnerId = CInt(RetValues(1))
+                ' A second field that is not numeric, for example an error message, is
+                ' reported as ERROR.
+                If IsNumeric(RetValues(1)) Then
+                    Owner = RetValues(0)
+                    OwnerId = CInt(RetValues(1))
+                Else
+                    ReturnType = ReturnTypes.ERROR
+                    ErrorMessage = "Server Error: " & RetValues(1)
+                End If
             End If
         End Sub
 
