@@ -31,6 +31,17 @@ Public Class LibraryTests
     End Sub
 
     <Fact>
+    Public Sub SignOnReply_MissingOrWithoutTheSeparator_IsAnErrorThatSaysWhy()
+        Dim none As New Parsers.ValidateUserSignon(Nothing, "|~|")
+        Assert.Equal(Parsers.ReturnTypes.ERROR, none.ReturnType)
+        Assert.Contains("no response from the server", none.ErrorMessage)
+        Dim odd As New Parsers.UpdateUser("garbage", "|~|")
+        Assert.Equal(Parsers.ReturnTypes.ERROR, odd.ReturnType)
+        Assert.Contains("[garbage]", odd.ErrorMessage)
+        Assert.Contains("no response from the server", New Parsers.GetDatasetOwner("", "|~|").ErrorMessage)
+    End Sub
+
+    <Fact>
     Public Sub DirectoryTreeReply_CompressedWithSolreVio_DeserializesToTheTree()
         Dim root As New BlueSkyDirectoryNode With {.Name = "World", .FullPath = "/h/World", .Type = BlueSkyDirectoryNode.NodeTypes.Directory}
         root.Nodes.Add(New BlueSkyDirectoryNode With {.Name = "Sales", .FullPath = "/h/World/Sales", .Type = BlueSkyDirectoryNode.NodeTypes.Directory})

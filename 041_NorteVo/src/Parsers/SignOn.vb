@@ -87,11 +87,11 @@ Public Class UpdateUser
         Dim Parts() As String
         Dim Spacer(1) As String
         Spacer(0) = appSeparator
-        If ReturnValue Is Nothing Then ReturnValue = "[ERROR]-Server Error, no response from the server"
-        If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
-        ' The substituted text joins [ERROR] with "-". Unless appSeparator is "-", it stays a
-        ' single part, so ReturnType becomes ERROR but ErrorMessage stays empty.
-        If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+        If ReturnValue Is Nothing Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
+        If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
+        ' The substituted text joins [ERROR] with appSeparator, so it splits into the status
+        ' and its message.
+        If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         Parts = ReturnValue.Split(Spacer, StringSplitOptions.RemoveEmptyEntries)
         ' The status must match "[OK]" exactly, including case and spacing.
         If Parts(0) = "[OK]" Then
@@ -133,9 +133,9 @@ Public Class UpdateRole
         Dim Parts() As String
         Dim Spacer(1) As String
         Spacer(0) = appSeparator
-        If ReturnValue Is Nothing Then ReturnValue = "[ERROR]-Server Error, no response from the server"
-        If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
-        If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+        If ReturnValue Is Nothing Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
+        If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
+        If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         Parts = ReturnValue.Split(Spacer, StringSplitOptions.RemoveEmptyEntries)
         If Parts(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
@@ -174,9 +174,9 @@ Public Class UpdateProfile
         Dim Parts() As String
         Dim Spacer(1) As String
         Spacer(0) = appSeparator
-        If ReturnValue Is Nothing Then ReturnValue = "[ERROR]-Server Error, no response from the server"
-        If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
-        If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+        If ReturnValue Is Nothing Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
+        If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
+        If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         Parts = ReturnValue.Split(Spacer, StringSplitOptions.RemoveEmptyEntries)
         If Parts(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
@@ -216,9 +216,9 @@ Public Class MoveObject
         Dim Parts() As String
         Dim Spacer(1) As String
         Spacer(0) = appSeparator
-        If ReturnValue Is Nothing Then ReturnValue = "[ERROR]-Server Error, no response from the server"
-        If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
-        If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+        If ReturnValue Is Nothing Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
+        If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
+        If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         Parts = ReturnValue.Split(Spacer, StringSplitOptions.RemoveEmptyEntries)
         If Parts(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
@@ -263,9 +263,9 @@ Public Class ValidateUserSignon
         Dim Parts() As String
         Dim Spacer(1) As String
         Spacer(0) = appSeparator
-        If ReturnValue Is Nothing Then ReturnValue = "[ERROR]-Server Error, no response from the server"
-        If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
-        If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+        If ReturnValue Is Nothing Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
+        If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
+        If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         Parts = ReturnValue.Split(Spacer, StringSplitOptions.RemoveEmptyEntries)
         If Parts(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
@@ -317,9 +317,9 @@ Public Class UserCanSchedule
         Dim Parts() As String
         Dim Spacer(1) As String
         Spacer(0) = appSeparator
-        If ReturnValue Is Nothing Then ReturnValue = "[ERROR]-Server Error, no response from the server"
-        If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
-        If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+        If ReturnValue Is Nothing Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
+        If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
+        If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         Parts = ReturnValue.Split(Spacer, StringSplitOptions.RemoveEmptyEntries)
         If Parts(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
@@ -354,9 +354,9 @@ Public Class GetWorldPath
         Dim Parts() As String
         Dim Spacer(1) As String
         Spacer(0) = appSeparator
-        If ReturnValue Is Nothing Then ReturnValue = "[ERROR]-Server Error, no response from the server"
-        If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
-        If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+        If ReturnValue Is Nothing Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
+        If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
+        If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         Parts = ReturnValue.Split(Spacer, StringSplitOptions.RemoveEmptyEntries)
         If Parts(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
@@ -389,9 +389,9 @@ Public Class GetWorld
         Dim Parts() As String
         Dim Spacer(1) As String
         Spacer(0) = appSeparator
-        If ReturnValue Is Nothing Then ReturnValue = "[ERROR]-Server Error, no response from the server"
-        If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
-        If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+        If ReturnValue Is Nothing Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
+        If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
+        If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         Parts = ReturnValue.Split(Spacer, StringSplitOptions.RemoveEmptyEntries)
         If Parts(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
