@@ -302,6 +302,7 @@ Public Class RecentlySharedReports
         Try
             GetDataErrorFlag = False
             ErrorString = ""
+            ds = Nothing
 
             ws = New LanreVex.LanreVexWebServices
             ws.Url = m_WebServiceURL
@@ -358,6 +359,9 @@ Public Class RecentlySharedReports
         ' RunWorkerCompleted is raised on the thread that started the worker, so the controls are
         ' filled here rather than in DoWork, which only sets ds and the error fields.
         LoadData()
+        If GetDataErrorFlag Then
+            bsMessageBox(ErrorString, bsMsgBox.Buttons.OkOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+        End If
     End Sub
 
     Private Sub lvObjects_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvObjects.DoubleClick
@@ -417,7 +421,7 @@ Public Class RecentlySharedReports
         foundat = 0
 
         Try
-            sdate = DecDate.ToString
+            sdate = DecDate.ToString(System.Globalization.CultureInfo.InvariantCulture)
             foundat = InStr(sdate, ".")
             If foundat > 0 Then
                 sdate = sdate.Substring(0, foundat - 1)
@@ -441,8 +445,8 @@ Public Class RecentlySharedReports
         Me.LoadingCircle.Active = False
 
         '' set the location in the center of the list view
-        pt.X = (Me.lvObjects.Location.X + Me.lvObjects.Width) / 2 - Me.LoadingCircle.Width / 4
-        pt.Y = (Me.lvObjects.Location.Y + Me.lvObjects.Height) / 2 - Me.LoadingCircle.Height / 4
+        pt.X = Me.lvObjects.Location.X + Me.lvObjects.Width / 2 - Me.LoadingCircle.Width / 2
+        pt.Y = Me.lvObjects.Location.Y + Me.lvObjects.Height / 2 - Me.LoadingCircle.Height / 2
 
         ' Keeps the circle from being placed left of or above the list view.
         If pt.X < Me.lvObjects.Location.X Then pt.X = Me.lvObjects.Location.X
