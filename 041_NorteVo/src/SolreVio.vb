@@ -101,7 +101,9 @@ Public Class SolreVio
                 .Stop()
 
                 Dim dPercent As Decimal
-                dPercent = Math.Round((msCompressedData.Length / data.Length) * 100, 2)
+                If data.Length > 0 Then
+                    dPercent = Math.Round((msCompressedData.Length / data.Length) * 100, 2)
+                End If
                 m_OriginalSize = data.Length
                 m_CompressedSize = msCompressedData.Length
                 m_CompressionRatio = dPercent
@@ -128,13 +130,17 @@ Public Class SolreVio
 
                 .Start()
                 If algo = CompressionTypes.GZip Then
-                    csDecompress = New GZipStream(msCompressedData, CompressionMode.Decompress)
+                    csDecompress = New GZipStream(msCompressedData, CompressionMode.Decompress, True)
                 ElseIf algo = CompressionTypes.Deflate Then
                     csDecompress = New DeflateStream(msCompressedData, CompressionMode.Decompress, True)
                 End If
 
                 Dim byteReturn As Byte()
-                byteReturn = RetrieveBytesFromStream(csDecompress, data.Length)
+                Try
+                    byteReturn = RetrieveBytesFromStream(csDecompress, data.Length)
+                Finally
+                    csDecompress.Close()
+                End Try
                 .Stop()
 
                 Dim dPercent As Decimal
@@ -149,7 +155,7 @@ Public Class SolreVio
 
         Catch ex As Exception
             MsgBox(ex.ToString)
-            Return Nothing
+            Throw
         End Try
     End Function
 
@@ -167,8 +173,7 @@ Public Class SolreVio
             Return buffer
 
         Catch ex As Exception
-            MsgBox(ex.ToString)
-            Return Nothing
+            Throw
         End Try
     End Function
 
