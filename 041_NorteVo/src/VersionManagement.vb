@@ -52,6 +52,7 @@ Public Class VersionManagement
 
         Catch ex As Exception
             Cursor = Cursors.Default
+            bsMessageBox(ex.Message, bsMsgBox.Buttons.OkOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
         Finally
             Cursor = Cursors.Default
         End Try
@@ -106,10 +107,10 @@ Public Class VersionManagement
                 ' The version count is taken before and after creation, and success means only
                 ' that the list grew, e.g. 3 before and 4 after. GetUpperBound(0) + 1 is the array
                 ' length, and a Nothing result counts as 0.
-                vFiles = ws.VersioningGetVersionList(Me.m_ObjectPath, Me.m_CurrentUserName, "WORLD", errInfo, GenCert("VersioningGetVersionList"))
+                vFiles = ws.VersioningGetVersionList(Me.m_ObjectPath, Me.m_CurrentUserName, Me.m_ObjectType, errInfo, GenCert("VersioningGetVersionList"))
                 If vFiles IsNot Nothing Then iCount = vFiles.GetUpperBound(0) + 1
 
-                vFiles = ws.VersioningCreateNewVersion(Me.m_ObjectPath, Me.m_CurrentUserName, "WORLD", errInfo, GenCert("VersioningCreateNewVersion"))
+                vFiles = ws.VersioningCreateNewVersion(Me.m_ObjectPath, Me.m_CurrentUserName, Me.m_ObjectType, errInfo, GenCert("VersioningCreateNewVersion"))
                 If vFiles IsNot Nothing Then iCurrentCount = vFiles.GetUpperBound(0) + 1
 
                 If iCurrentCount > iCount Then
@@ -172,14 +173,16 @@ Public Class VersionManagement
         ' The selected display text is matched back to a VersionFile case-insensitively, and the
         ' first match wins. This relies on vFiles still being the array that filled lstVersions,
         ' so two versions with the same formatted stamp resolve to the earlier one.
-        For i = 0 To vFiles.GetUpperBound(0)
-            vFileItem = Nothing
-            vFileItem = vFiles(i)
-            If vFileItem.VersionedStampFormatted.ToUpper = selectedVersionToRollbackTo.ToUpper Then
-                vfileToRollbackTo = vFileItem
-                Exit For
-            End If
-        Next
+        If vFiles IsNot Nothing Then
+            For i = 0 To vFiles.GetUpperBound(0)
+                vFileItem = Nothing
+                vFileItem = vFiles(i)
+                If vFileItem.VersionedStampFormatted.ToUpper = selectedVersionToRollbackTo.ToUpper Then
+                    vfileToRollbackTo = vFileItem
+                    Exit For
+                End If
+            Next
+        End If
 
         If vfileToRollbackTo Is Nothing Then
             msg = "Unable to obtain version information for this job" & msgSpacer
