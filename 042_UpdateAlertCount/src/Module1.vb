@@ -429,6 +429,7 @@ Module Module1
         Dim m_Writer As StreamWriter = Nothing
         Dim FileName As String
         Dim LineFeed As String = vbCrLf
+        Static DayLogCleared As Boolean
 
         '---------------------------------------------------------------
         '|Exit if trace flag is of
@@ -462,11 +463,13 @@ Module Module1
             End If
 
             If m_Stream Is Nothing Then
-                'delete file if it exists
+                'delete file if it exists, once per run
                 Try
-                    If System.IO.File.Exists(FileName) Then
+                    If Not DayLogCleared AndAlso System.IO.File.Exists(FileName) Then
+                        DayLogCleared = True
                         System.IO.File.Delete(FileName)
                     End If
+                    DayLogCleared = True
                 Catch ex As Exception
                     'do nothing
                 End Try
