@@ -228,10 +228,10 @@ Partial Public Class LocalDataSourceQueryWizard
             End If
 
             ' The catalog page is skipped when there is only one database to choose, or for ODBC,
-            ' Access and Oracle. Index 0 (the blank entry) is selected so FillTablesList uses an
-            ' empty catalog.
+            ' Access and Oracle. A single SQL Server or OLE DB database is selected; otherwise
+            ' index 0 (the blank entry) is, so FillTablesList uses an empty catalog.
             If (m_WizardType = WizardTypes.LocalDataSourceQuery Or m_WizardType = WizardTypes.GetConnectionWithSelectTable) AndAlso (lstCatalogs.ItemCount = 2 Or rdoODBC.Checked Or rdoAccess.Checked Or rdoOracle.Checked) Then
-                lstCatalogs.SelectedIndex = 0
+                lstCatalogs.SelectedIndex = If(lstCatalogs.ItemCount = 2 AndAlso (rdoMSSQL.Checked Or rdoOLEDB.Checked), 1, 0)
                 FillTablesList()
                 e.Page = SelectTablesPage
             End If
