@@ -704,6 +704,7 @@ Partial Public Class LocalDataSourceQueryWizard
         Catch ex As Exception
             bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Error, "Error")
         Finally
+            If Not pdf Is Nothing Then pdf.Dispose()
             pdf = Nothing
         End Try
 
