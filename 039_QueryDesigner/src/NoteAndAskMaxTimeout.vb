@@ -3,11 +3,11 @@ Public Class NoteAndAskMaxTimeout
     Dim m_Status As Boolean
 
     ''' <summary>
-    ''' Status starts True, so closing by the window's close box reports acceptance with the
-    ''' current timeout, 120 seconds unless the caller set another.
+    ''' Status starts False, so closing by the window's close box cancels as Cancel does. The
+    ''' timeout shown is 120 seconds unless the caller set another.
     ''' </summary>
     Private Sub NoteAndAskMaxTimeout_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.m_Status = True
+        Me.m_Status = False
         Me.WaitTime.Value = Me.m_WaitTime
     End Sub
 

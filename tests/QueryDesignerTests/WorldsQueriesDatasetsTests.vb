@@ -903,4 +903,14 @@ Public Class WorldsQueriesDatasetsTests
         Assert.Equal({"1|12|5", "11|2|7"}, From r As DataRow In pivoted.Rows Select v = String.Join("|", r.ItemArray) Order By v)
     End Sub
 
+    ''' <summary>The timeout question asked before a query runs: its close box cancels as Cancel does.</summary>
+    <Fact>
+    Public Sub TheTimeoutQuestionsCloseBoxCancels()
+        Using t As New QueryDesigner.NoteAndAskMaxTimeout
+            AnswerNext(Of QueryDesigner.NoteAndAskMaxTimeout)(Sub(d) d.Close())
+            t.ShowDialog()
+            Assert.False(t.Status)
+        End Using
+    End Sub
+
 End Class
