@@ -303,8 +303,8 @@ Public Class GenericTableEditorConfigFunctions
     End Sub
 
     ''' <summary>
-    ''' Returns True when the user cancels and when the file could not be opened in time. Only
-    ''' an exception sets False, and the error is then shown in a message box.
+    ''' Returns True when the user cancels. False is returned when the file could not be opened
+    ''' in time, or on an exception, whose error is then shown in a message box.
     ''' </summary>
     Public Function FileExport() As Boolean
         Dim msg As String
@@ -321,7 +321,7 @@ Public Class GenericTableEditorConfigFunctions
 
             If (fileDialog.ShowDialog() = DialogResult.OK) Then
                 m_FileName = fileDialog.FileName
-                WriteEditorConfigFile()
+                Success = WriteEditorConfigFile()
             End If
 
         Catch ex As Exception
