@@ -865,8 +865,7 @@ Public Class DatasetDocumentManager
 
     ''' <summary>
     ''' Asks for a target file and saves Document there. Returns True also when the dialog is
-    ''' cancelled. The Boolean from the write is not passed on, so only an exception makes this
-    ''' return False.
+    ''' cancelled, and False when the file could not be opened in time or an exception is raised.
     ''' </summary>
     Public Function FileExport() As Boolean
         Dim sRet As String
@@ -881,7 +880,7 @@ Public Class DatasetDocumentManager
                 m_FileName = f.FileName
                 m_Document.SyncronizeSerializedMembers()
 
-                WriteDatasetDocumentFile()
+                retVal = WriteDatasetDocumentFile()
 
             End If
 
