@@ -367,7 +367,7 @@ Partial Public Class BlueSkyOpenSaveForm
         dt = ds.Tables(0)
         If dt.TableName = "USERS" AndAlso dt.Rows IsNot Nothing AndAlso dt.Rows.Count > 0 Then
           dr = dt.Rows(0)
-          uname = dr("USER_NAME")
+          If Not IsDBNull(dr("USER_NAME")) Then uname = dr("USER_NAME")
           If uname Is Nothing Then
             uname = ""
           End If
