@@ -543,8 +543,8 @@ Partial Public Class BlueSkyOpenSaveForm
 
       ' FileInfo only splits the path. Every occurrence of the home folder is removed: with home
       ' "D:\BlueSky", "D:\BlueSky\World\Q1.XML" gives RelativePath "\World" and
-      ' RelativePathWithFileName "\World\Q1.XML". Any exception is ignored, so these properties
-      ' then keep their previous values.
+      ' RelativePathWithFileName "\World\Q1.XML". Any exception is shown and the dialog stays
+      ' open with Status still False.
       Try
         fi = New FileInfo(m_FullPath)
         m_FileName = fi.Name
@@ -554,7 +554,8 @@ Partial Public Class BlueSkyOpenSaveForm
         m_FileNameNoExtension = Path.GetFileNameWithoutExtension(m_FileName)
 
       Catch ex As Exception
-
+        Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OkOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
+        Exit Sub
       End Try
 
     End If
