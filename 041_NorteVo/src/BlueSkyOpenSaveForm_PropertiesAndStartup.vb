@@ -622,9 +622,9 @@ Partial Public Class BlueSkyOpenSaveForm
     Dim filenameWithPath As String = txtFileName.Text
     If InStr(filenameWithPath, "\") Then
       Dim extractedPath As String
-      ' The folder part is split off only when the text contains ".xml". Otherwise the whole text
-      ' is treated as a folder path.
-      If InStr(filenameWithPath, ".xml") Then
+      ' The folder part is split off only when the text contains ".xml", in any case. Otherwise the
+      ' whole text is treated as a folder path.
+      If InStr(filenameWithPath.ToUpper, ".XML") Then
         extractedPath = bsd.ExtractPath(filenameWithPath)
       Else
         extractedPath = filenameWithPath
@@ -639,7 +639,7 @@ Partial Public Class BlueSkyOpenSaveForm
       Dim filename As String
       ' Without ".xml" the file name becomes empty, so the box is cleared once the folder is
       ' found.
-      If InStr(filenameWithPath, ".xml") Then
+      If InStr(filenameWithPath.ToUpper, ".XML") Then
         filename = bsd.ExtractFileName(filenameWithPath)
       Else
         filename = ""

@@ -374,6 +374,25 @@ Public Class FormsTests
     End Sub
 
     <Fact>
+    Public Sub SaveDialog_AFolderTypedBeforeTheName_IsTheFolderSavedIn_WhateverTheCaseOfXml()
+        S.AddDocument("WORLD", "/World/Depot/Stock.XML", "Stock", S.AdminId)
+        S.AddDocument("WORLD", "/World/Region/Map.XML", "Map", S.AdminId)
+        Using f As New BlueSkyOpenSaveForm(BlueSkyOpenSaveForm.DialogTypes.Save, S.Url)
+            f.CurrentUserId = S.AdminId
+            f.Show()
+            Dim tree = Find(Of DevExpress.XtraTreeList.TreeList)(f, "DirTree")
+            Assert.True(PumpUntil(Function() tree.Nodes.Count > 0), "the world tree did not load")
+            tree.FocusedNode = (From n As DevExpress.XtraTreeList.Nodes.TreeListNode In tree.Nodes(0).Nodes Where CStr(n(0)) = "Depot").Single
+            Application.DoEvents()
+            Find(Of TextBox)(f, "txtFileName").Text = "Region\Plan.XML"
+            Find(Of Button)(f, "btnOK").PerformClick()
+            Assert.True(f.Status)
+            Assert.Equal("Plan.XML", f.FileName)
+            Assert.EndsWith("World\Region\Plan.XML", f.FullPath.Replace("/", "\"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Explorer_AddToFavourites_SavesTheDocumentInTheUsersFavourites()
         S.AddDocument("WORLD", "/World/Fav/Liked.XML", "Liked", S.AdminId)
         Dim server As String = "fav" & Guid.NewGuid.ToString("N")
