@@ -222,9 +222,9 @@ Public Class LocalOpenSaveFormV2
         If InStr(fname, "\") <> 0 Then
             Dim Directory As String
             Dim fn As String
-            ' Text with a backslash but no ".xml" is taken as a folder only, and after a match the
-            ' file name box is cleared.
-            If InStr(fname, ".xml") <> 0 Then
+            ' Text with a backslash but no ".xml", in any case, is taken as a folder only, and after a
+            ' match the file name box is cleared.
+            If InStr(fname.ToUpper, ".XML") <> 0 Then
                 Directory = bsd.ExtractPath(fname)
             Else
                 Directory = fname
@@ -233,7 +233,7 @@ Public Class LocalOpenSaveFormV2
             ' "Plans\East\" becomes "\Plans\East".
             If Not Directory.StartsWith("\") Then Directory = "\" & Directory
             If Directory.EndsWith("\") Then Directory = Directory.Substring(0, Directory.Length - 1)
-            If InStr(fname, ".xml") <> 0 Then
+            If InStr(fname.ToUpper, ".XML") <> 0 Then
                 fn = bsd.ExtractFileName(fname)
             Else
                 fn = ""
