@@ -461,6 +461,7 @@ Public Class LocalOpenSaveForm
             End If
         End If
 
+        selectDirectory.Dispose()
 
     End Sub
     Private Sub lblDirectoryName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblDirectoryName.Click
