@@ -950,6 +950,7 @@ Public Class LocalOpenSaveFormV2
                 End If
             End If
         End If
+        frmGetFolder.Dispose()
     End Sub
 
     Private Sub lblDirectoryName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblDirectoryName.Click
