@@ -28,17 +28,16 @@ Public Class AddUserRoleToProfile
         ReturnType = ReturnTypes.OK
         Delimiters(0) = appSeparator
         If ReturnValue Is Nothing Then
-            ReturnValue = "[ERROR]-Server Error, no response from the server"
+            ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
         End If
         ' This test has to follow the Nothing check, since Trim on Nothing would throw.
         If ReturnValue.Trim = "" Then
-            ReturnValue = "[ERROR]-Server Error, no response from the server"
+            ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
         End If
-        ' A reply with no separator ends up as a single field. That includes the substituted error
-        ' texts above if they lack the separator. The result is ERROR with ErrorMessage left
-        ' empty.
+        ' A reply with no separator is wrapped as an error. The substituted texts join [ERROR]
+        ' with appSeparator, so they split into the status and its message.
         If InStr(ReturnValue, appSeparator) = 0 Then
-            ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+            ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         End If
         ' Empty fields are dropped, so with separator "|" the reply "[OK]||TRUE" still puts TRUE
         ' at index 1. A reply made only of separators leaves no entries, and ReturnData(0) then
@@ -81,13 +80,13 @@ Public Class AddUserToRole
         ReturnType = ReturnTypes.OK
         Delimiters(0) = appSeparator
         If ReturnValue Is Nothing Then
-            ReturnValue = "[ERROR]-Server Error, no response from the server"
+            ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
         End If
         If ReturnValue.Trim = "" Then
-            ReturnValue = "[ERROR]-Server Error, no response from the server"
+            ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
         End If
         If InStr(ReturnValue, appSeparator) = 0 Then
-            ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+            ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         End If
         ReturnData = ReturnValue.Split(Delimiters, StringSplitOptions.RemoveEmptyEntries)
         If ReturnData(0) = "[OK]" Then
@@ -123,13 +122,13 @@ Public Class AddWorldToRole
         ReturnType = ReturnTypes.OK
         Delimiters(0) = appSeparator
         If ReturnValue Is Nothing Then
-            ReturnValue = "[ERROR]-Server Error, no response from the server"
+            ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
         End If
         If ReturnValue.Trim = "" Then
-            ReturnValue = "[ERROR]-Server Error, no response from the server"
+            ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
         End If
         If InStr(ReturnValue, appSeparator) = 0 Then
-            ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+            ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         End If
         ReturnData = ReturnValue.Split(Delimiters, StringSplitOptions.RemoveEmptyEntries)
         If ReturnData(0) = "[OK]" Then
@@ -165,13 +164,13 @@ Public Class ChangeUserPassword
         ReturnType = ReturnTypes.OK
         Delimiters(0) = appSeparator
         If ReturnValue Is Nothing Then
-            ReturnValue = "[ERROR]-Server Error, no response from the server"
+            ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
         End If
         If ReturnValue.Trim = "" Then
-            ReturnValue = "[ERROR]-Server Error, no response from the server"
+            ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
         End If
         If InStr(ReturnValue, appSeparator) = 0 Then
-            ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+            ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         End If
         ReturnData = ReturnValue.Split(Delimiters, StringSplitOptions.RemoveEmptyEntries)
         If ReturnData(0) = "[OK]" Then
@@ -250,13 +249,13 @@ Public Class CreatePerformanceBook
         ReturnType = ReturnTypes.OK
         Delimiters(0) = appSeparator
         If ReturnValue Is Nothing Then
-            ReturnValue = "[ERROR]-Server Error, no response from the server"
+            ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
         End If
         If ReturnValue.Trim = "" Then
-            ReturnValue = "[ERROR]-Server Error, no response from the server"
+            ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
         End If
         If InStr(ReturnValue, appSeparator) = 0 Then
-            ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+            ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         End If
         ReturnData = ReturnValue.Split(Delimiters, StringSplitOptions.RemoveEmptyEntries)
         If ReturnData(0) = "[OK]" Then
@@ -292,13 +291,13 @@ Public Class CreatePerformanceBookReportRecord
         ReturnType = ReturnTypes.OK
         Delimiters(0) = appSeparator
         If ReturnValue Is Nothing Then
-            ReturnValue = "[ERROR]-Server Error, no response from the server"
+            ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
         End If
         If ReturnValue.Trim = "" Then
-            ReturnValue = "[ERROR]-Server Error, no response from the server"
+            ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
         End If
         If InStr(ReturnValue, appSeparator) = 0 Then
-            ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+            ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         End If
         ReturnData = ReturnValue.Split(Delimiters, StringSplitOptions.RemoveEmptyEntries)
         If ReturnData(0) = "[OK]" Then
@@ -330,13 +329,13 @@ Public Class CreateProfile
         ReturnType = ReturnTypes.OK
         Delimiters(0) = appSeparator
         If ReturnValue Is Nothing Then
-            ReturnValue = "[ERROR]-Server Error, no response from the server"
+            ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
         End If
         If ReturnValue.Trim = "" Then
-            ReturnValue = "[ERROR]-Server Error, no response from the server"
+            ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
         End If
         If InStr(ReturnValue, appSeparator) = 0 Then
-            ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+            ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         End If
         ReturnData = ReturnValue.Split(Delimiters, StringSplitOptions.RemoveEmptyEntries)
         If ReturnData(0) = "[OK]" Then
