@@ -44,21 +44,19 @@ Namespace Parsers
             ' This must run before the Trim test below, which throws NullReferenceException on
             ' Nothing.
             If ReturnValue Is Nothing Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
             End If
 
-            ' Whitespace-only replies count as no response. The fixed text is then checked for the
-            ' separator like any other reply. Unless it contains the separator, the next step
-            ' wraps it again as an invalid response.
-            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
+            ' Whitespace-only replies count as no response. The fixed text joins [ERROR] with the
+            ' separator, so it splits into the status and its message.
+            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
 
             ' check for the separator string
             If InStr(ReturnValue, appSeparator) = 0 Then
                 ' A reply without the separator is turned into an error, and that includes a bare
-                ' "[OK]". Unless the separator occurs in the added text, the split then yields a
-                ' single element, so the error branch leaves ErrorMessage empty and only
-                ' ReturnType reports the failure.
-                ReturnValue = "[ERROR]-Invalid response from the Server [" + ReturnValue + "]"
+                ' "[OK]". The added text joins [ERROR] with the separator, so the error branch
+                ' gets the message as its second field.
+                ReturnValue = "[ERROR]" + appSeparator + "Invalid response from the Server [" + ReturnValue + "]"
             End If
 
             ' Split the first element from the string, this is the return type
@@ -119,16 +117,16 @@ Namespace Parsers
             Dim SplitArray As String() = New String(1) {appSeparator, Nothing}
 
             If ReturnValue Is Nothing Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
             End If
 
-            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
+            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
 
             ' check for the separator string
             If InStr(ReturnValue, appSeparator) = 0 Then
-                ' As in CreateRole, a reply without the separator becomes an error whose
-                ' ErrorMessage usually stays empty.
-                ReturnValue = "[ERROR]-Invalid response from the Server [" + ReturnValue + "]"
+                ' As in CreateRole, a reply without the separator becomes an error with its
+                ' message.
+                ReturnValue = "[ERROR]" + appSeparator + "Invalid response from the Server [" + ReturnValue + "]"
             End If
 
             ' Split the first element from the string, this is the return type
@@ -238,14 +236,14 @@ Namespace Parsers
             Dim SplitArray As String() = New String(1) {appSeparator, Nothing}
 
             If ReturnValue Is Nothing Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
             End If
 
-            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
+            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
 
             ' check for the separator string
             If InStr(ReturnValue, appSeparator) = 0 Then
-                ReturnValue = "[ERROR]-Invalid response from the Server [" + ReturnValue + "]"
+                ReturnValue = "[ERROR]" + appSeparator + "Invalid response from the Server [" + ReturnValue + "]"
             End If
 
             ' Split the first element from the string, this is the return type
@@ -301,14 +299,14 @@ Namespace Parsers
             Dim SplitArray As String() = New String(1) {appSeparator, Nothing}
 
             If ReturnValue Is Nothing Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
             End If
 
-            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
+            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
 
             ' check for the separator string
             If InStr(ReturnValue, appSeparator) = 0 Then
-                ReturnValue = "[ERROR]-Invalid response from the Server [" + ReturnValue + "]"
+                ReturnValue = "[ERROR]" + appSeparator + "Invalid response from the Server [" + ReturnValue + "]"
             End If
 
             ' Split the first element from the string, this is the return type
@@ -367,14 +365,14 @@ Namespace Parsers
             Dim SplitArray As String() = New String(1) {appSeparator, Nothing}
 
             If ReturnValue Is Nothing Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
             End If
 
-            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
+            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
 
             ' check for the separator string
             If InStr(ReturnValue, appSeparator) = 0 Then
-                ReturnValue = "[ERROR]-Invalid response from the Server [" + ReturnValue + "]"
+                ReturnValue = "[ERROR]" + appSeparator + "Invalid response from the Server [" + ReturnValue + "]"
             End If
 
             ' Split the first element from the string, this is the return type
@@ -432,14 +430,14 @@ Namespace Parsers
             Dim SplitArray As String() = New String(1) {appSeparator, Nothing}
 
             If ReturnValue Is Nothing Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
             End If
 
-            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
+            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
 
             ' check for the separator string
             If InStr(ReturnValue, appSeparator) = 0 Then
-                ReturnValue = "[ERROR]-Invalid response from the Server [" + ReturnValue + "]"
+                ReturnValue = "[ERROR]" + appSeparator + "Invalid response from the Server [" + ReturnValue + "]"
             End If
 
             ' Split the first element from the string, this is the return type
@@ -497,14 +495,14 @@ Namespace Parsers
             Dim SplitArray As String() = New String(1) {appSeparator, Nothing}
 
             If ReturnValue Is Nothing Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
             End If
 
-            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
+            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
 
             ' check for the separator string
             If InStr(ReturnValue, appSeparator) = 0 Then
-                ReturnValue = "[ERROR]-Invalid response from the Server [" + ReturnValue + "]"
+                ReturnValue = "[ERROR]" + appSeparator + "Invalid response from the Server [" + ReturnValue + "]"
             End If
 
             ' Split the first element from the string, this is the return type
@@ -562,14 +560,14 @@ Namespace Parsers
             Dim SplitArray As String() = New String(1) {appSeparator, Nothing}
 
             If ReturnValue Is Nothing Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
             End If
 
-            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
+            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
 
             ' check for the separator string
             If InStr(ReturnValue, appSeparator) = 0 Then
-                ReturnValue = "[ERROR]-Invalid response from the Server [" + ReturnValue + "]"
+                ReturnValue = "[ERROR]" + appSeparator + "Invalid response from the Server [" + ReturnValue + "]"
             End If
 
             ' Split the first element from the string, this is the return type
@@ -627,14 +625,14 @@ Namespace Parsers
             Dim SplitArray As String() = New String(1) {appSeparator, Nothing}
 
             If ReturnValue Is Nothing Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
             End If
 
-            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
+            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
 
             ' check for the separator string
             If InStr(ReturnValue, appSeparator) = 0 Then
-                ReturnValue = "[ERROR]-Invalid response from the Server [" + ReturnValue + "]"
+                ReturnValue = "[ERROR]" + appSeparator + "Invalid response from the Server [" + ReturnValue + "]"
             End If
 
             ' Split the first element from the string, this is the return type
@@ -696,14 +694,14 @@ Namespace Parsers
             Dim SplitArray As String() = New String(1) {AppSeparator, Nothing}
 
             If ReturnValue Is Nothing Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" & AppSeparator & "Server Error, no response from the server"
             End If
 
-            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
+            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]" & AppSeparator & "Server Error, no response from the server"
 
             ' check for the separator string
             If InStr(ReturnValue, AppSeparator) = 0 Then
-                ReturnValue = "[ERROR]-Invalid response from the Server [" + ReturnValue + "]"
+                ReturnValue = "[ERROR]" & AppSeparator & "Invalid response from the Server [" + ReturnValue + "]"
             End If
 
             ' Split the first element from the string, this is the return type
@@ -765,14 +763,14 @@ Namespace Parsers
             Dim SplitArray As String() = New String(1) {appSeparator, Nothing}
 
             If ReturnValue Is Nothing Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
             End If
 
-            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
+            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
 
             ' check for the separator string
             If InStr(ReturnValue, appSeparator) = 0 Then
-                ReturnValue = "[ERROR]-Invalid response from the Server [" + ReturnValue + "]"
+                ReturnValue = "[ERROR]" + appSeparator + "Invalid response from the Server [" + ReturnValue + "]"
             End If
 
             ' Split the first element from the string, this is the return type
@@ -834,14 +832,14 @@ Namespace Parsers
             Dim SplitArray As String() = New String(1) {AppSeparator, Nothing}
 
             If ReturnValue Is Nothing Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" & AppSeparator & "Server Error, no response from the server"
             End If
 
-            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
+            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]" & AppSeparator & "Server Error, no response from the server"
 
             ' check for the separator string
             If InStr(ReturnValue, AppSeparator) = 0 Then
-                ReturnValue = "[ERROR]-Invalid response from the Server [" + ReturnValue + "]"
+                ReturnValue = "[ERROR]" & AppSeparator & "Invalid response from the Server [" + ReturnValue + "]"
             End If
 
             ' Split the first element from the string, this is the return type
@@ -908,14 +906,14 @@ Namespace Parsers
             Dim SplitArray As String() = New String(1) {AppSeparator, Nothing}
 
             If ReturnValue Is Nothing Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" & AppSeparator & "Server Error, no response from the server"
             End If
 
-            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
+            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]" & AppSeparator & "Server Error, no response from the server"
 
             ' check for the separator string
             If InStr(ReturnValue, AppSeparator) = 0 Then
-                ReturnValue = "[ERROR]-Invalid response from the Server [" + ReturnValue + "]"
+                ReturnValue = "[ERROR]" & AppSeparator & "Invalid response from the Server [" + ReturnValue + "]"
             End If
 
             ' Split the first element from the string, this is the return type
@@ -968,14 +966,14 @@ Namespace Parsers
             Dim SplitArray As String() = New String(1) {appSeparator, Nothing}
 
             If ReturnValue Is Nothing Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
             End If
 
-            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
+            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
 
             ' check for the separator string
             If InStr(ReturnValue, appSeparator) = 0 Then
-                ReturnValue = "[ERROR]-Invalid response from the Server [" + ReturnValue + "]"
+                ReturnValue = "[ERROR]" + appSeparator + "Invalid response from the Server [" + ReturnValue + "]"
             End If
 
             ' Split the first element from the string, this is the return type
@@ -1033,14 +1031,14 @@ Namespace Parsers
             Dim SplitArray As String() = New String(1) {appSeparator, Nothing}
 
             If ReturnValue Is Nothing Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
             End If
 
-            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
+            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
 
             ' check for the separator string
             If InStr(ReturnValue, appSeparator) = 0 Then
-                ReturnValue = "[ERROR]-Invalid response from the Server [" + ReturnValue + "]"
+                ReturnValue = "[ERROR]" + appSeparator + "Invalid response from the Server [" + ReturnValue + "]"
             End If
 
             ' Split the first element from the string, this is the return type
@@ -1092,14 +1090,14 @@ Namespace Parsers
             Dim SplitArray As String() = New String(1) {appSeparator, Nothing}
 
             If ReturnValue Is Nothing Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
             End If
 
-            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
+            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
 
             ' check for the separator string
             If InStr(ReturnValue, appSeparator) = 0 Then
-                ReturnValue = "[ERROR]-Invalid response from the Server [" + ReturnValue + "]"
+                ReturnValue = "[ERROR]" + appSeparator + "Invalid response from the Server [" + ReturnValue + "]"
             End If
 
             ' Split the first element from the string, this is the return type
@@ -1151,14 +1149,14 @@ Namespace Parsers
             Dim SplitArray As String() = New String(1) {appSeparator, Nothing}
 
             If ReturnValue Is Nothing Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
             End If
 
-            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
+            If ReturnValue.Trim() = "" Then ReturnValue = "[ERROR]" + appSeparator + "Server Error, no response from the server"
 
             ' check for the separator string
             If InStr(ReturnValue, appSeparator) = 0 Then
-                ReturnValue = "[ERROR]-Invalid response from the Server [" + ReturnValue + "]"
+                ReturnValue = "[ERROR]" + appSeparator + "Invalid response from the Server [" + ReturnValue + "]"
             End If
 
             ' Split the first element from the string, this is the return type
