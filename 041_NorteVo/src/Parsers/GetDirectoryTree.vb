@@ -27,14 +27,14 @@ Namespace Parsers
             separator(0) = appSeparator
 
             If ReturnValue Is Nothing Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
             End If
             ' Whitespace-only replies count as no response at all.
             If ReturnValue.Trim = "" Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
             End If
             If InStr(ReturnValue, appSeparator) = 0 Then
-                ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+                ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
             End If
 
             ' With separator "|", "[OK]|<tree/>" splits into two fields and XMLString becomes
