@@ -25,15 +25,15 @@ Namespace Parsers
 
             ' Nothing must be replaced before the Trim check below, which would throw on it.
             If ReturnValue Is Nothing Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
             End If
             If ReturnValue.Trim = "" Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
             End If
             If InStr(ReturnValue, appSeparator) = 0 Then
                 ' A reply without the separator is wrapped with its original text inside the
                 ' brackets, so the raw reply reaches ErrorMessage.
-                ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+                ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
             End If
 
             RetValues = ReturnValue.Split(separator, System.StringSplitOptions.RemoveEmptyEntries)
