@@ -24,13 +24,13 @@ Namespace Parsers
 
             ' Tested before Trim, since Trim on Nothing throws.
             If ReturnValue Is Nothing Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
             End If
             If ReturnValue.Trim = "" Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
             End If
             If InStr(ReturnValue, appSeparator) = 0 Then
-                ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+                ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
             End If
 
             ' With separator "|", the reply "[OK]|42" gives ID 42. Empty fields between separators
