@@ -24,14 +24,14 @@ Namespace Parsers
             separator(0) = appSeparator
 
             If ReturnValue Is Nothing Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
             End If
             ' Whitespace-only replies are treated the same as no reply.
             If ReturnValue.Trim = "" Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
             End If
             If InStr(ReturnValue, appSeparator) = 0 Then
-                ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+                ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
             End If
 
             ' Empty fields are removed, so "[OK]||p" with separator "|" still yields ReportPath p.
