@@ -26,13 +26,13 @@ Namespace Parsers
             separator(0) = AppSeparator
 
             If ReturnValue Is Nothing Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" & AppSeparator & "Server Error, no response from the server"
             End If
             If ReturnValue.Trim = "" Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" & AppSeparator & "Server Error, no response from the server"
             End If
             If InStr(ReturnValue, AppSeparator) = 0 Then
-                ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+                ReturnValue = "[ERROR]" & AppSeparator & "Invalid response from the Server [" & ReturnValue & "]"
             End If
 
             ' Empty fields are dropped before indexing, so consecutive separators do not create
