@@ -22,11 +22,11 @@ Public Class GetUserType
         Dim Parts() As String
         Dim Spacer(1) As String
         Spacer(0) = appSeparator
-        If ReturnValue Is Nothing Then ReturnValue = "[ERROR]-Server Error, no response from the server"
-        If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
-        ' A reply without the separator is wrapped as an error. Its single part leaves
-        ' ErrorMessage empty unless appSeparator is "-".
-        If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+        If ReturnValue Is Nothing Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
+        If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
+        ' A reply without the separator is wrapped as an error, joined with appSeparator so
+        ' that its message reaches ErrorMessage.
+        If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         Parts = ReturnValue.Split(Spacer, StringSplitOptions.RemoveEmptyEntries)
         If Parts(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
