@@ -31,9 +31,9 @@ Public Class UpdatePerformanceBookAttributes
         Dim Parts() As String
         Dim Spacer(1) As String
         Spacer(0) = appSeparator
-        If ReturnValue Is Nothing Then ReturnValue = "[ERROR]-Server Error, no response from the server"
-        If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
-        If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+        If ReturnValue Is Nothing Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
+        If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
+        If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         ' RemoveEmptyEntries drops blank fields. A reply made only of separators leaves Parts
         ' empty, and Parts(0) then throws.
         Parts = ReturnValue.Split(Spacer, StringSplitOptions.RemoveEmptyEntries)
