@@ -24,9 +24,9 @@ Public Class WritePerformanceBookFile
         Dim Parts() As String
         Dim Spacer(1) As String
         Spacer(0) = appSeparator
-        If ReturnValue Is Nothing Then ReturnValue = "[ERROR]-Server Error, no response from the server"
-        If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]-Server Error, no response from the server"
-        If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+        If ReturnValue Is Nothing Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
+        If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
+        If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         ' A reply made only of separators leaves Parts empty, so it is read as an invalid response.
         Parts = ReturnValue.Split(Spacer, StringSplitOptions.RemoveEmptyEntries)
         If Parts.Length = 0 Then Parts = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
