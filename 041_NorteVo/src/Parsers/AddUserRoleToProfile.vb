@@ -40,9 +40,10 @@ Public Class AddUserRoleToProfile
             ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         End If
         ' Empty fields are dropped, so with separator "|" the reply "[OK]||TRUE" still puts TRUE
-        ' at index 1. A reply made only of separators leaves no entries, and ReturnData(0) then
-        ' throws IndexOutOfRangeException.
+        ' at index 1. A reply made only of separators leaves no entries, so it is read as an
+        ' invalid response.
         ReturnData = ReturnValue.Split(Delimiters, StringSplitOptions.RemoveEmptyEntries)
+        If ReturnData.Length = 0 Then ReturnData = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
         ' The status must equal "[OK]" exactly, in case and with no surrounding spaces. Anything
         ' else is handled as an error.
         If ReturnData(0) = "[OK]" Then
@@ -89,6 +90,7 @@ Public Class AddUserToRole
             ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         End If
         ReturnData = ReturnValue.Split(Delimiters, StringSplitOptions.RemoveEmptyEntries)
+        If ReturnData.Length = 0 Then ReturnData = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
         If ReturnData(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
             If ReturnData.GetUpperBound(0) >= 1 Then
@@ -131,6 +133,7 @@ Public Class AddWorldToRole
             ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         End If
         ReturnData = ReturnValue.Split(Delimiters, StringSplitOptions.RemoveEmptyEntries)
+        If ReturnData.Length = 0 Then ReturnData = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
         If ReturnData(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
             If ReturnData.GetUpperBound(0) >= 1 Then
@@ -173,6 +176,7 @@ Public Class ChangeUserPassword
             ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         End If
         ReturnData = ReturnValue.Split(Delimiters, StringSplitOptions.RemoveEmptyEntries)
+        If ReturnData.Length = 0 Then ReturnData = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
         If ReturnData(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
             If ReturnData.GetUpperBound(0) >= 1 Then
@@ -258,6 +262,7 @@ Public Class CreatePerformanceBook
             ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         End If
         ReturnData = ReturnValue.Split(Delimiters, StringSplitOptions.RemoveEmptyEntries)
+        If ReturnData.Length = 0 Then ReturnData = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
         If ReturnData(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
             If ReturnData.GetUpperBound(0) >= 1 Then
@@ -300,6 +305,7 @@ Public Class CreatePerformanceBookReportRecord
             ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         End If
         ReturnData = ReturnValue.Split(Delimiters, StringSplitOptions.RemoveEmptyEntries)
+        If ReturnData.Length = 0 Then ReturnData = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
         If ReturnData(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
             If ReturnData.GetUpperBound(0) >= 1 Then
@@ -338,6 +344,7 @@ Public Class CreateProfile
             ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         End If
         ReturnData = ReturnValue.Split(Delimiters, StringSplitOptions.RemoveEmptyEntries)
+        If ReturnData.Length = 0 Then ReturnData = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
         If ReturnData(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
             If ReturnData.GetUpperBound(0) >= 1 Then
