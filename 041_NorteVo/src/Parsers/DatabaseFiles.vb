@@ -61,6 +61,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
 
             ' Only the first field decides success. Any other marker, not just "[ERROR]", takes
             ' the error branch.
@@ -131,6 +132,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -248,6 +250,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -311,6 +314,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -377,6 +381,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -442,6 +447,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -507,6 +513,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -572,6 +579,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -637,6 +645,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -706,6 +715,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -775,6 +785,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -844,6 +855,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -918,6 +930,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -978,6 +991,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -1043,6 +1057,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -1102,6 +1117,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -1161,6 +1177,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
