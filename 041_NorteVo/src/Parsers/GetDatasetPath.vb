@@ -36,6 +36,7 @@ Namespace Parsers
             End If
 
             RetValues = ReturnValue.Split(separator, System.StringSplitOptions.RemoveEmptyEntries)
+            If RetValues.Length = 0 Then RetValues = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
             ' Any first field other than exactly [OK] is an error, including both substituted
             ' error texts.
             If RetValues(0) = "[OK]" Then
