@@ -37,6 +37,7 @@ Namespace Parsers
             End If
 
             RetValues = ReturnValue.Split(separator, System.StringSplitOptions.RemoveEmptyEntries)
+            If RetValues.Length = 0 Then RetValues = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
             If RetValues(0) = "[OK]" Then
                 ReturnType = ReturnTypes.OK
                 ' Only field 1 is kept, so any text after a further separator is not part of
