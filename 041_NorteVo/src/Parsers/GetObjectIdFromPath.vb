@@ -36,6 +36,7 @@ Namespace Parsers
             ' With separator "|", the reply "[OK]|42" gives ID 42. Empty fields between separators
             ' are discarded first.
             RetValues = ReturnValue.Split(separator, System.StringSplitOptions.RemoveEmptyEntries)
+            If RetValues.Length = 0 Then RetValues = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
             If RetValues(0) = "[OK]" Then
                 ReturnType = ReturnTypes.OK
                 If RetValues.GetUpperBound(0) >= 1 Then
