@@ -37,6 +37,7 @@ Namespace Parsers
             End If
 
             RetValues = ReturnValue.Split(separator, System.StringSplitOptions.RemoveEmptyEntries)
+            If RetValues.Length = 0 Then RetValues = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
             ' Only an exact [OK] first field counts as success. Every other value sets ERROR.
             If RetValues(0) = "[OK]" Then
                 ReturnType = ReturnTypes.OK
