@@ -36,6 +36,7 @@ Namespace Parsers
 
             ' Empty fields are removed, so "[OK]||p" with separator "|" still yields ReportPath p.
             RetValues = ReturnValue.Split(separator, System.StringSplitOptions.RemoveEmptyEntries)
+            If RetValues.Length = 0 Then RetValues = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
             If RetValues(0) = "[OK]" Then
                 ReturnType = ReturnTypes.OK
                 If RetValues.GetUpperBound(0) >= 1 Then
