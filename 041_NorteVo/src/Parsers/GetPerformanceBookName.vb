@@ -39,6 +39,7 @@ Namespace Parsers
             End If
 
             RetValues = ReturnValue.Split(separator, System.StringSplitOptions.RemoveEmptyEntries)
+            If RetValues.Length = 0 Then RetValues = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
             ' An exact [OK] first field is the only success. The substituted error texts never
             ' match it.
             If RetValues(0) = "[OK]" Then
