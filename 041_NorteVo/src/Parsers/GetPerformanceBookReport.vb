@@ -39,6 +39,7 @@ Namespace Parsers
             ' Empty fields are dropped, so "[OK]||<r/>" with separator "|" still puts the XML at
             ' index 1.
             RetValues = ReturnValue.Split(separator, System.StringSplitOptions.RemoveEmptyEntries)
+            If RetValues.Length = 0 Then RetValues = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
             If RetValues(0) = "[OK]" Then
                 ReturnType = ReturnTypes.OK
                 If RetValues.GetUpperBound(0) >= 1 Then
