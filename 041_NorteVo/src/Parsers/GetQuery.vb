@@ -37,6 +37,7 @@ Namespace Parsers
             ' With separator "|", "[OK]|<q/>" gives QueryXML "<q/>". Empty fields are removed
             ' before indexing.
             RetValues = ReturnValue.Split(separator, System.StringSplitOptions.RemoveEmptyEntries)
+            If RetValues.Length = 0 Then RetValues = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
             If RetValues(0) = "[OK]" Then
                 ReturnType = ReturnTypes.OK
                 If RetValues.GetUpperBound(0) >= 1 Then
