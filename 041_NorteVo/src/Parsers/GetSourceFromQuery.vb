@@ -38,6 +38,7 @@ Namespace Parsers
             ' Empty fields are dropped before indexing, so consecutive separators do not create
             ' empty slots.
             RetValues = ReturnValue.Split(separator, System.StringSplitOptions.RemoveEmptyEntries)
+            If RetValues.Length = 0 Then RetValues = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
             If RetValues(0) = "[OK]" Then
                 ReturnType = ReturnTypes.OK
                 ' Field 1 is skipped. With separator "|", "[OK]|a|p|t" gives SourcePath p and
