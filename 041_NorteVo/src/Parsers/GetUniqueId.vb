@@ -36,6 +36,7 @@ Namespace Parsers
 
             ' With separator "|", "[OK]|15" gives UID 15. Empty fields are discarded first.
             RetValues = ReturnValue.Split(separator, System.StringSplitOptions.RemoveEmptyEntries)
+            If RetValues.Length = 0 Then RetValues = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
             If RetValues(0) = "[OK]" Then
                 ReturnType = ReturnTypes.OK
                 If RetValues.GetUpperBound(0) >= 1 Then
