@@ -28,6 +28,7 @@ Public Class GetUserType
         ' that its message reaches ErrorMessage.
         If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         Parts = ReturnValue.Split(Spacer, StringSplitOptions.RemoveEmptyEntries)
+        If Parts.Length = 0 Then Parts = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
         If Parts(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
             If Parts.GetUpperBound(0) >= 1 Then UserType = Parts(1)
