@@ -35,6 +35,7 @@ Public Class Ping
         ' For example, "[OK]-|-Windows-TRUE-C:\Home" gives separator "|", OS "Windows",
         ' compression on and home "C:\Home".
         Parts = ReturnValue.Split("-".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
+        If Parts.Length = 0 Then Parts = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
         If Parts(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
             If Parts.GetUpperBound(0) >= 1 Then AppSeparator = Parts(1)
@@ -93,6 +94,7 @@ Public Class UpdateUser
         ' and its message.
         If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         Parts = ReturnValue.Split(Spacer, StringSplitOptions.RemoveEmptyEntries)
+        If Parts.Length = 0 Then Parts = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
         ' The status must match "[OK]" exactly, including case and spacing.
         If Parts(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
@@ -137,6 +139,7 @@ Public Class UpdateRole
         If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
         If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         Parts = ReturnValue.Split(Spacer, StringSplitOptions.RemoveEmptyEntries)
+        If Parts.Length = 0 Then Parts = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
         If Parts(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
             If Parts.GetUpperBound(0) >= 1 Then
@@ -178,6 +181,7 @@ Public Class UpdateProfile
         If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
         If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         Parts = ReturnValue.Split(Spacer, StringSplitOptions.RemoveEmptyEntries)
+        If Parts.Length = 0 Then Parts = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
         If Parts(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
             If Parts.GetUpperBound(0) >= 1 Then
@@ -220,6 +224,7 @@ Public Class MoveObject
         If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
         If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         Parts = ReturnValue.Split(Spacer, StringSplitOptions.RemoveEmptyEntries)
+        If Parts.Length = 0 Then Parts = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
         If Parts(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
             If Parts.GetUpperBound(0) >= 1 Then
@@ -267,6 +272,7 @@ Public Class ValidateUserSignon
         If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
         If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         Parts = ReturnValue.Split(Spacer, StringSplitOptions.RemoveEmptyEntries)
+        If Parts.Length = 0 Then Parts = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
         If Parts(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
             If Parts.GetUpperBound(0) >= 1 Then
@@ -321,6 +327,7 @@ Public Class UserCanSchedule
         If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
         If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         Parts = ReturnValue.Split(Spacer, StringSplitOptions.RemoveEmptyEntries)
+        If Parts.Length = 0 Then Parts = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
         If Parts(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
             If Parts.GetUpperBound(0) >= 1 Then Value = Parts(1)
@@ -358,6 +365,7 @@ Public Class GetWorldPath
         If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
         If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         Parts = ReturnValue.Split(Spacer, StringSplitOptions.RemoveEmptyEntries)
+        If Parts.Length = 0 Then Parts = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
         If Parts(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
             If Parts.GetUpperBound(0) >= 1 Then WorldPath = Parts(1)
@@ -393,6 +401,7 @@ Public Class GetWorld
         If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
         If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         Parts = ReturnValue.Split(Spacer, StringSplitOptions.RemoveEmptyEntries)
+        If Parts.Length = 0 Then Parts = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
         If Parts(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
             If Parts.GetUpperBound(0) >= 1 Then WorldXML = Parts(1)
