@@ -35,8 +35,9 @@ Public Class UpdatePerformanceBookAttributes
         If ReturnValue.Trim = "" Then ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
         If InStr(ReturnValue, appSeparator) = 0 Then ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
         ' RemoveEmptyEntries drops blank fields. A reply made only of separators leaves Parts
-        ' empty, and Parts(0) then throws.
+        ' empty, so it is read as an invalid response.
         Parts = ReturnValue.Split(Spacer, StringSplitOptions.RemoveEmptyEntries)
+        If Parts.Length = 0 Then Parts = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
         If Parts(0) = "[OK]" Then
             ReturnType = ReturnTypes.OK
             If Parts.GetUpperBound(0) >= 1 Then
