@@ -416,16 +416,16 @@ Public Class QueryGroupScheduling
     End Sub
 
     ''' <summary>
-    ''' Centers the spinner roughly on the list, clamped so it never sits left of or above it. With
-    ''' the designer sizes (list at 189,0 and 643x499; spinner 75x45), X = (189+643)/2 - 75/4 =
-    ''' 397.25, giving 397, and Y = 499/2 - 45/4 = 238.25, giving 238.
+    ''' Centers the spinner on the list, clamped so it never sits left of or above it. With the
+    ''' designer sizes (list at 189,0 and 643x499; spinner 75x45), X = 189 + 643/2 - 75/2 = 473
+    ''' and Y = 499/2 - 45/2 = 227.
     ''' </summary>
     Private Sub ShowLoadingCircle()
         Dim p As New Drawing.Point
         LoadingCircle.Visible = False
         LoadingCircle.Active = False
-        p.X = CInt(((lvObjects.Location.X + lvObjects.Width) / 2) - (LoadingCircle.Width / 4))
-        p.Y = CInt(((lvObjects.Location.Y + lvObjects.Height) / 2) - (LoadingCircle.Height / 4))
+        p.X = CInt((lvObjects.Location.X + (lvObjects.Width / 2)) - (LoadingCircle.Width / 2))
+        p.Y = CInt((lvObjects.Location.Y + (lvObjects.Height / 2)) - (LoadingCircle.Height / 2))
         If p.X < lvObjects.Location.X Then p.X = lvObjects.Location.X
         If p.Y < lvObjects.Location.Y Then p.Y = lvObjects.Location.Y
         LoadingCircle.Location = p
