@@ -152,10 +152,10 @@ Partial Public Class BlueSkyOpenSaveForm
         p = New Point
         LoadingCircle.Visible = False
         LoadingCircle.Active = False
-        ' This centres on half of the grid's right and bottom edges, offset by a quarter of the
-        ' circle's size. Example: grid X=200, Width=400 and circle Width=80 give 600/2 - 20 = 280.
-        p.X = CInt(((Me.grd.Location.X + Me.grd.Width) / 2) - (LoadingCircle.Width / 4))
-        p.Y = CInt(((Me.grd.Location.Y + Me.grd.Height) / 2) - (LoadingCircle.Height / 4))
+        ' This centres the circle on the grid. Example: grid X=200, Width=400 and circle Width=80
+        ' give 200 + 400/2 - 80/2 = 360.
+        p.X = CInt((Me.grd.Location.X + (Me.grd.Width / 2)) - (LoadingCircle.Width / 2))
+        p.Y = CInt((Me.grd.Location.Y + (Me.grd.Height / 2)) - (LoadingCircle.Height / 2))
         ' The position is clamped so the circle never starts left of or above the grid.
         If p.X < Me.grd.Location.X Then p.X = Me.grd.Location.X
         If p.Y < Me.grd.Location.Y Then p.Y = Me.grd.Location.Y
@@ -182,8 +182,8 @@ Partial Public Class BlueSkyOpenSaveForm
         If LoadingCircle.Visible = False Then
             Exit Sub
         End If
-        p.X = CInt(((Me.grd.Location.X + Me.grd.Width) / 2) - (LoadingCircle.Width / 4))
-        p.Y = CInt(((Me.grd.Location.Y + Me.grd.Height) / 2) - (LoadingCircle.Height / 4))
+        p.X = CInt((Me.grd.Location.X + (Me.grd.Width / 2)) - (LoadingCircle.Width / 2))
+        p.Y = CInt((Me.grd.Location.Y + (Me.grd.Height / 2)) - (LoadingCircle.Height / 2))
         If p.X < Me.grd.Location.X Then p.X = Me.grd.Location.X
         If p.Y < Me.grd.Location.Y Then p.Y = Me.grd.Location.Y
         LoadingCircle.Location = p
