@@ -314,11 +314,11 @@ Public Class LocalOpenSaveForm
         LoadingCircle.Visible = False
         LoadingCircle.Active = False
 
-        ' This places the spinner from the list's bounds. With the list at X 52, width 565 and a
-        ' 33-pixel spinner: 617 / 2 - 8.25 = 300.25, which rounds to 300. It is then clamped so it
-        ' never sits left of or above the list.
-        ptCenter.X = CInt(((objListView.Location.X + objListView.Width) / 2) - (LoadingCircle.Width / 4))
-        ptCenter.Y = CInt(((objListView.Location.Y + objListView.Height) / 2) - (LoadingCircle.Height / 4))
+        ' This centres the spinner on the list. With the list at X 52, width 565 and a 33-pixel
+        ' spinner: 52 + 282.5 - 16.5 = 318. It is then clamped so it never sits left of or above
+        ' the list.
+        ptCenter.X = CInt((objListView.Location.X + (objListView.Width / 2)) - (LoadingCircle.Width / 2))
+        ptCenter.Y = CInt((objListView.Location.Y + (objListView.Height / 2)) - (LoadingCircle.Height / 2))
         If ptCenter.X < objListView.Location.X Then ptCenter.X = objListView.Location.X
         If ptCenter.Y < objListView.Location.Y Then ptCenter.Y = objListView.Location.Y
         LoadingCircle.Location = ptCenter
@@ -340,8 +340,8 @@ Public Class LocalOpenSaveForm
         ' The spinner is moved only while it is showing.
         If LoadingCircle.Visible = False Then Exit Sub
 
-        ptCenter.X = CInt(((objListView.Location.X + objListView.Width) / 2) - (LoadingCircle.Width / 4))
-        ptCenter.Y = CInt(((objListView.Location.Y + objListView.Height) / 2) - (LoadingCircle.Height / 4))
+        ptCenter.X = CInt((objListView.Location.X + (objListView.Width / 2)) - (LoadingCircle.Width / 2))
+        ptCenter.Y = CInt((objListView.Location.Y + (objListView.Height / 2)) - (LoadingCircle.Height / 2))
         If ptCenter.X < objListView.Location.X Then ptCenter.X = objListView.Location.X
         If ptCenter.Y < objListView.Location.Y Then ptCenter.Y = objListView.Location.Y
         LoadingCircle.Location = ptCenter
