@@ -326,12 +326,11 @@ Public Class LocalOpenSaveFormV2
         LoadingCircle.Active = False
 
         'Position the location of the LoadingCircle
-        pnt.X = CInt((Me.grd.Location.X + Me.grd.Width) / 2 - Me.LoadingCircle.Width / 4)
-        pnt.Y = CInt((Me.grd.Location.Y + Me.grd.Height) / 2 - Me.LoadingCircle.Height / 4)
-        ' Places the circle near the middle of the grid and clamps it to the grid's top-left
-        ' corner. With the designer layout (grid at 52,35, 565 by 326; circle 33 by 31): X = (52 +
-        ' 565) / 2 - 33 / 4 = 300.25, giving 300; Y = (35 + 326) / 2 - 31 / 4 = 172.75, giving
-        ' 173.
+        pnt.X = CInt(Me.grd.Location.X + Me.grd.Width / 2 - Me.LoadingCircle.Width / 2)
+        pnt.Y = CInt(Me.grd.Location.Y + Me.grd.Height / 2 - Me.LoadingCircle.Height / 2)
+        ' Places the circle in the middle of the grid and clamps it to the grid's top-left
+        ' corner. With the designer layout (grid at 52,35, 565 by 326; circle 33 by 31): X = 52 +
+        ' 565 / 2 - 33 / 2 = 318; Y = 35 + 326 / 2 - 31 / 2 = 182.5, giving 182.
         If pnt.X < Me.grd.Location.X Then pnt.X = Me.grd.Location.X
         If pnt.Y < Me.grd.Location.Y Then pnt.Y = Me.grd.Location.Y
 
@@ -354,10 +353,10 @@ Public Class LocalOpenSaveFormV2
         If Not Me.LoadingCircle.Visible Then Exit Sub
 
         'Position the location of the LoadingCircle
-        pnt.X = CInt((Me.grd.Location.X + Me.grd.Width) / 2 - Me.LoadingCircle.Width / 4)
+        pnt.X = CInt(Me.grd.Location.X + Me.grd.Width / 2 - Me.LoadingCircle.Width / 2)
         ' Same formula as ShowLoadingCircle, so keep the two in step. This only moves a circle
         ' that is already shown.
-        pnt.Y = CInt((Me.grd.Location.Y + Me.grd.Height) / 2 - Me.LoadingCircle.Height / 4)
+        pnt.Y = CInt(Me.grd.Location.Y + Me.grd.Height / 2 - Me.LoadingCircle.Height / 2)
         If pnt.X < Me.grd.Location.X Then pnt.X = Me.grd.Location.X
         If pnt.Y < Me.grd.Location.Y Then pnt.Y = Me.grd.Location.Y
         Me.LoadingCircle.Location = pnt
