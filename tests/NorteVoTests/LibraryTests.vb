@@ -42,6 +42,19 @@ Public Class LibraryTests
     End Sub
 
     <Fact>
+    Public Sub Replies_OfOnlySeparatorsOrWithAnErrorInPlaceOfTheOwnerId_AreErrors()
+        Dim book As New Parsers.WritePerformanceBookFile("|~||~|", "|~|")
+        Assert.Equal(Parsers.ReturnTypes.ERROR, book.ReturnType)
+        Assert.Equal(Parsers.ReturnTypes.ERROR, New Parsers.GetQuery("|~|", "|~|").ReturnType)
+        Dim owner As New Parsers.GetOwnerInfo("admin|~|7", "|~|")
+        Assert.Equal("admin", owner.Owner)
+        Assert.Equal(7, owner.OwnerId)
+        Dim bad As New Parsers.GetOwnerInfo("[ERROR]|~|no such report", "|~|")
+        Assert.Equal(Parsers.ReturnTypes.ERROR, bad.ReturnType)
+        Assert.Contains("no such report", bad.ErrorMessage)
+    End Sub
+
+    <Fact>
     Public Sub DirectoryTreeReply_CompressedWithSolreVio_DeserializesToTheTree()
         Dim root As New BlueSkyDirectoryNode With {.Name = "World", .FullPath = "/h/World", .Type = BlueSkyDirectoryNode.NodeTypes.Directory}
         root.Nodes.Add(New BlueSkyDirectoryNode With {.Name = "Sales", .FullPath = "/h/World/Sales", .Type = BlueSkyDirectoryNode.NodeTypes.Directory})
