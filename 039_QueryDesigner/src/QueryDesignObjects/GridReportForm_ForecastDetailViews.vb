@@ -519,7 +519,7 @@ Partial Public Class GridReportForm
                 End If
             End If
 
-            If e.Column.VisibleIndex = 0 Then pxAdjust = 0
+            pxAdjust = 0
 
             If Not (m_ufDetailView Is Nothing) Then
                 If e.Column.VisibleIndex < m_ufDetailView.VisibleColumns.Count Then
@@ -563,7 +563,7 @@ Partial Public Class GridReportForm
                 End If
             End If
 
-            If e.Column.VisibleIndex = 0 Then pxAdjust = 0
+            pxAdjust = 0
 
             If Not (m_HistoryDetailView Is Nothing) Then
                 If e.Column.VisibleIndex < m_HistoryDetailView.VisibleColumns.Count Then
@@ -608,9 +608,7 @@ Partial Public Class GridReportForm
                 End If
             End If
 
-            If e.Column.VisibleIndex = 0 Then
-                pxAdjust = 0
-            End If
+            pxAdjust = 0
 
             If Not (m_ufDetailView Is Nothing) Then
                 If e.Column.VisibleIndex < m_ufDetailView.VisibleColumns.Count Then
