@@ -102,7 +102,7 @@ Partial Public Class PivotReportForm
                         'We do NOT want the editor to perface a close with a cleanup
                         m_EditorRuntime.DoCleanUpOnClose = False
 
-                        'Now, we initialize the editor
+                        'Now, we set the user (ShowEditor initializes the editor)
                         m_EditorRuntime.UserId = m_Report.CurrentUserId
                         m_EditorRuntime.UserName = m_Report.CurrentUserName
                         'Finally, show the form
