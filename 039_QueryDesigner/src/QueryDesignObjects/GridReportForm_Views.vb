@@ -50,14 +50,12 @@ Partial Public Class GridReportForm
                 ' The code at the end of this routine will add them to the new view.
                 viewname = GetCurrentViewName()
                 bsrview = m_Report.Views.ItemData(viewname)
+                BSreportViewMasterDefault = New QueryDesigner.Documents.BlueSkyOlapReportView(getname.NewName)
                 If Not bsrview Is Nothing Then
                     ' DirectCast throws if Clone returns another type, and the Catch below then
                     ' reports the error.
                     copyStickyNoteDefs = DirectCast(bsrview.StickyNoteDefs.Clone(), QueryDesigner.Controls.StickyNoteDefinitionCollection)
-                End If
-                BSreportViewMasterDefault = New QueryDesigner.Documents.BlueSkyOlapReportView(getname.NewName)
 
-                If Not bsrview Is Nothing Then
                     bsrview.CopyViewSettings(BSreportViewMasterDefault)
 
                     BSreportViewMasterDefault.FieldOptions = bsrview.FieldOptions.Clone()
