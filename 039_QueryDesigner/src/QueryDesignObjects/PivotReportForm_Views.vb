@@ -144,13 +144,11 @@ Partial Public Class PivotReportForm
                 sCurrentViewName = GetCurrentViewName()
                 Dim viewOriginal As BlueSkyOlapReportView = m_Report.Views.ItemData(sCurrentViewName)
 
+                newView = New BlueSkyOlapReportView(nameform.NewName)
                 If viewOriginal IsNot Nothing Then
                     ' The new view gets the cloned collection, not the original view's collection
                     ' object.
                     aStickyNoteDefs = viewOriginal.StickyNoteDefs.Clone
-                End If
-                newView = New BlueSkyOlapReportView(nameform.NewName)
-                If viewOriginal IsNot Nothing Then
                     viewOriginal.CopyViewSettings(newView)
                     newView.FieldOptions = viewOriginal.FieldOptions.Clone
                 End If
