@@ -48,6 +48,10 @@ Public Class GenericEditorConfiguration
         m_Timeout = WebServiceTimeoutInSeconds * 1000
         m_CurrentUserId = UserId
         m_CurrentUserName = UserName
+        ShowConfig(Config)
+    End Sub
+
+    Private Sub ShowConfig(ByVal Config As GenericTableEditorConfig)
         ' No config means a new editor. Id -1 marks it as never saved, which makes
         ' SaveEditorToServer fetch an id and makes btnSharing save before sharing.
         If Config Is Nothing Then
@@ -93,26 +97,8 @@ Public Class GenericEditorConfiguration
         m_CurrentUserName = UserName
         ' This must follow the assignments above, because OpenEditorFromServer checks the service
         ' using m_WebServiceURL and m_Timeout. It returns Nothing when the check fails or the
-        ' server reports an error.
-        m_EditorConfig = OpenEditorFromServer(EditorConfigPath)
-        If m_EditorConfig Is Nothing Then
-            m_EditorConfig = New BrasaZa.GenericTableEditorConfig
-            m_CurrentConnection = New DBInstance.DatabaseClasses.ConnectionObject
-            m_CurrentConnection.DefaultDateFormat = "MM/dd/yyyy"
-            Me.lblDateFormat.Text = ""
-            m_CurrentID = -1
-            Me.lblID.Text = "-1"
-            Exit Sub
-        End If
-        m_CurrentConnection = m_EditorConfig.Connection.Clone
-        If m_CurrentConnection.DefaultDateFormat Is Nothing Then
-            m_CurrentConnection.DefaultDateFormat = ""
-        End If
-        Me.lblDateFormat.Text = m_CurrentConnection.DefaultDateFormat
-        Me.llDatabaseConnection.Text = m_CurrentConnection.BuildConnectString(False, True)
-        m_CurrentID = m_EditorConfig.Id
-        Me.lblID.Text = m_EditorConfig.Id.ToString
-        Me.txtConfigName.Properties.ReadOnly = True
+        ' server reports an error, and then the form starts as a new editor.
+        ShowConfig(OpenEditorFromServer(EditorConfigPath))
     End Sub
 
     Private Sub GenericEditorConfiguration_Load(sender As Object, e As System.EventArgs) Handles Me.Load
