@@ -58,9 +58,7 @@ Public Class ReportProperties
         Try
             xmlReturnString = vWebService.Ping(NorteVo.Globals.GenCert("Ping"))
         Catch ex As System.Net.WebException
-            NorteVo.Globals.bsMessageBox("Server is currently not available", NorteVo.bsMsgBox.Buttons.OK, NorteVo.bsMsgBox.MsgBoxStyle.Exclamation, "Ping")
-            Me.Close()
-            Exit Sub
+            ' The reply stays empty, which the parser below reports as a failure.
         End Try
         PingParser = New NorteVo.Parsers.Ping(xmlReturnString)
         If PingParser.ReturnType = NorteVo.Parsers.ReturnTypes.Failure Then
