@@ -93,8 +93,8 @@ Public Class SelectFieldValuesCheckbox
             Return m_DataTable
         End Get
         Set(ByVal Value As DataTable)
-            ' The list is filled immediately, so InitSelectedValues and ShowDateFormats must be
-            ' set before DataSource or they will not be applied.
+            ' The list is filled immediately, so InitSelectedValues must be set before DataSource
+            ' or it will not be applied. With ShowDateFormats, Load refills it in the default format.
             m_DataTable = Value
             Call FillList()
         End Set
