@@ -147,23 +147,17 @@ Partial Public Class WorldQueryBuilder
                 Next
             Else
                 ' No easy conditions selected
-                For Each ctl In cScroller.Controls
-                    arrRemove.Add(ctl)
+                For i As Integer = cScroller.Controls.Count - 1 To 0 Step -1
+                    cScroller.Controls(i).Dispose()
                 Next
                 cScroller.Controls.Clear()
-                For Each ctl In arrRemove
-                    ctl.Dispose()
-                Next
             End If
         Else
             ' No easy conditions selected
-            For Each ctl In cScroller.Controls
-                arrRemove.Add(ctl)
+            For i As Integer = cScroller.Controls.Count - 1 To 0 Step -1
+                cScroller.Controls(i).Dispose()
             Next
             cScroller.Controls.Clear()
-            For Each ctl In arrRemove
-                ctl.Dispose()
-            Next
         End If
 
         ' The report is rebuilt from whatever editors remain, including the case where all were
