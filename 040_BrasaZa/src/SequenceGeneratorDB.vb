@@ -185,7 +185,6 @@ Public Class SequenceGeneratorDB
             Dim bDone As Boolean = False
             While bDone = False
                 CurVal = Me.CurVal
-                cMessageOut = ""
                 DBI.RunNonQuery(DBConn, sSQL, 60, cMessageOut)
                 If Not cMessageOut Is Nothing AndAlso Not cMessageOut.Trim = "" Then
                     NewVal = -1
