@@ -682,8 +682,6 @@ Partial Public Class GenericDataSourceWizard
             pdf.SetDataSource(dt, dt.Rows.Count)
             pdf.SetTitle("Preview...")
             pdf.ShowDialog()
-            pdf.Dispose()
-            pdf = Nothing
 
         Catch ex As Exception
             bsMessageBox(ex.Message, , , "Error")
