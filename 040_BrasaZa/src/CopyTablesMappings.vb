@@ -452,11 +452,9 @@ Public Class CopyTablesMappings
 
                     'Load the table definition in the background
                     If RevertToFactoryDefaultMatrix() = True Then
-                        ' The copied factory file is read back into the existing matrix before the
-                        ' grid is rebuilt from it.
-                        m_Matrix.ReadFile()
-                        m_Matrix.CreateMatrixTablePrimaryKey()
-                        m_Matrix.MatrixTable.AcceptChanges()
+                        ' The copied factory file is read back as at load, key and baseline
+                        ' included, before the grid is rebuilt from it.
+                        ReadDataTypeMatrix()
 
                         'Reconfigure the grid and display the data
                         ConfigureGrid()
