@@ -303,8 +303,8 @@ Public Class GenericTableEditorConfigFunctions
     End Sub
 
     ''' <summary>
-    ''' Returns True when the user cancels. False is returned when the file could not be opened
-    ''' in time, or on an exception, whose error is then shown in a message box.
+    ''' Returns True when the file is written or the user cancels. False is returned when the file
+    ''' could not be opened in time, or on an exception, whose error is then shown in a message box.
     ''' </summary>
     Public Function FileExport() As Boolean
         Dim msg As String
