@@ -465,11 +465,10 @@ Module Module1
             If m_Stream Is Nothing Then
                 'delete file if it exists, once per run
                 Try
-                    If Not DayLogCleared AndAlso System.IO.File.Exists(FileName) Then
+                    If Not DayLogCleared Then
                         DayLogCleared = True
-                        System.IO.File.Delete(FileName)
+                        If System.IO.File.Exists(FileName) Then System.IO.File.Delete(FileName)
                     End If
-                    DayLogCleared = True
                 Catch ex As Exception
                     'do nothing
                 End Try
