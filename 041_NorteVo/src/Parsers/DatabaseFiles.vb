@@ -61,7 +61,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
-            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" + ReturnValue + "]"}
 
             ' Only the first field decides success. Any other marker, not just "[ERROR]", takes
             ' the error branch.
@@ -132,7 +132,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
-            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" + ReturnValue + "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -250,7 +250,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
-            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" + ReturnValue + "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -314,7 +314,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
-            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" + ReturnValue + "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -381,7 +381,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
-            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" + ReturnValue + "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -447,7 +447,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
-            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" + ReturnValue + "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -513,7 +513,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
-            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" + ReturnValue + "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -579,7 +579,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
-            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" + ReturnValue + "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -645,7 +645,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
-            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" + ReturnValue + "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -715,7 +715,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
-            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" + ReturnValue + "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -785,7 +785,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
-            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" + ReturnValue + "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -855,7 +855,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
-            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" + ReturnValue + "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -930,7 +930,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
-            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" + ReturnValue + "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -991,7 +991,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
-            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" + ReturnValue + "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -1057,7 +1057,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
-            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" + ReturnValue + "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -1117,7 +1117,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
-            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" + ReturnValue + "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
@@ -1177,7 +1177,7 @@ Namespace Parsers
 
             ' Split the first element from the string, this is the return type
             ReturnArray = ReturnValue.Split(SplitArray, StringSplitOptions.RemoveEmptyEntries)
-            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" & ReturnValue & "]"}
+            If ReturnArray.Length = 0 Then ReturnArray = New String() {"[ERROR]", "Invalid response from the Server [" + ReturnValue + "]"}
 
             If ReturnArray(0) = "[OK]" Then
                 ' Good to go, return type already set
