@@ -52,6 +52,7 @@ Public Class LibraryTests
         Dim bad As New Parsers.GetOwnerInfo("[ERROR]|~|no such report", "|~|")
         Assert.Equal(Parsers.ReturnTypes.ERROR, bad.ReturnType)
         Assert.Contains("no such report", bad.ErrorMessage)
+        Assert.Equal(Parsers.ReturnTypes.ERROR, New Parsers.GetOwnerInfo(Nothing, "|~|").ReturnType)
     End Sub
 
     <Fact>

@@ -73,8 +73,8 @@ Namespace Parsers
             Dim RetValues() As String
             Dim separator(1) As String
 
-            ' Defaults of "" and -1 remain when the reply has fewer than two fields, including
-            ' both substituted error texts when those do not split.
+            ' Defaults of "" and -1 remain when the reply has fewer than two fields. The
+            ' substituted error texts join [ERROR] with the separator, so they are reported as ERROR.
             Owner = ""
             OwnerId = -1
             ErrorMessage = ""
@@ -83,13 +83,13 @@ Namespace Parsers
             separator(0) = appSeparator
 
             If ReturnValue Is Nothing Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
             End If
             If ReturnValue.Trim = "" Then
-                ReturnValue = "[ERROR]-Server Error, no response from the server"
+                ReturnValue = "[ERROR]" & appSeparator & "Server Error, no response from the server"
             End If
             If InStr(ReturnValue, appSeparator) = 0 Then
-                ReturnValue = "[ERROR]-Invalid response from the Server [" & ReturnValue & "]"
+                ReturnValue = "[ERROR]" & appSeparator & "Invalid response from the Server [" & ReturnValue & "]"
             End If
 
             ' With separator "|", "x|7" gives Owner x and OwnerId 7. Empty fields are dropped
