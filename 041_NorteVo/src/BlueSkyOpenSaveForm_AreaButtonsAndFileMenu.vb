@@ -394,6 +394,22 @@ Partial Public Class BlueSkyOpenSaveForm
                 DirNode = CType(DataRow.Item("BSDirNode"), BlueSkyDirectoryNode)
             End If
         End If
+        ' Enable/Disable based on dataTable
+        If Not m_DataTable Is Nothing Then
+            ' Open, Sep1 and Delete follow whether the current listing has any rows; the
+            ' performance book rules below still hide Delete for a folder. When m_DataTable is
+            ' Nothing, these three items keep the visibility they had at the previous opening.
+            If m_DataTable.Rows.Count > 0 Then
+                OpenToolStripMenuItem.Visible = True
+                Sep1ToolStripMenuItem.Visible = True
+                DeleteToolStripMenuItem.Visible = True
+            Else
+                OpenToolStripMenuItem.Visible = False
+                Sep1ToolStripMenuItem.Visible = False
+                DeleteToolStripMenuItem.Visible = False
+            End If
+        End If
+
         ' For Performance Books, only allow Delete for Files vs. Directories.
         If m_CurrentArea = ServerAreas.PerformanceBooks Then
             NewFolderToolStripMenuItem.Visible = False
@@ -420,24 +436,6 @@ Partial Public Class BlueSkyOpenSaveForm
         ' For worlds, add Roles for all folders
         If m_CurrentArea = ServerAreas.World Then
             RolesToolStripMenuItem.Visible = True
-        End If
-
-        ' Enable/Disable based on dataTable
-        If Not m_DataTable Is Nothing Then
-            ' Open, Sep1 and Delete follow whether the current listing has any rows; Delete stays
-            ' hidden for a folder in the performance book areas. When m_DataTable is Nothing,
-            ' these three items keep the visibility they had at the previous opening.
-            If m_DataTable.Rows.Count > 0 Then
-                OpenToolStripMenuItem.Visible = True
-                Sep1ToolStripMenuItem.Visible = True
-                DeleteToolStripMenuItem.Visible = Not (DirNode IsNot Nothing AndAlso _
-                    DirNode.Type = BlueSkyDirectoryNode.NodeTypes.Directory AndAlso _
-                    (m_CurrentArea = ServerAreas.PerformanceBooks Or m_CurrentArea = ServerAreas.PerformanceBookReports))
-            Else
-                OpenToolStripMenuItem.Visible = False
-                Sep1ToolStripMenuItem.Visible = False
-                DeleteToolStripMenuItem.Visible = False
-            End If
         End If
 
         ' Disable Open for File Dialog
