@@ -8,8 +8,7 @@ Imports DevExpress.XtraTreeList
 ''' </summary>
 Public Class FavoritesTree
     ''' <summary>
-    ''' These must match the image order in ImageList1. The code itself uses the literals 0, 1 and
-    ''' 2.
+    ''' These must match the image order in ImageList1.
     ''' </summary>
     Public Const FOLDER_INDEX As Integer = 0
     Public Const REPORT_INDEX As Integer = 1
@@ -79,7 +78,7 @@ Public Class FavoritesTree
                     ListItems(0) = r.GroupName
                     rootNode = FavTree.AppendNode(ListItems, ownerNode)
                     rootNode.Tag = Nothing
-                    rootNode.StateImageIndex = 0
+                    rootNode.StateImageIndex = FOLDER_INDEX
                     ancestor = r.GroupName
                     If Not focused Then
                         focused = True
@@ -96,9 +95,9 @@ Public Class FavoritesTree
                 ' Any OwnershipType other than "OWNER" gets index 2, and only index 1 is moved on
                 ' drop or has Rename hidden.
                 If r.OwnershipType = "OWNER" Then
-                    rptNode.StateImageIndex = 1
+                    rptNode.StateImageIndex = REPORT_INDEX
                 Else
-                    rptNode.StateImageIndex = 2
+                    rptNode.StateImageIndex = SHAREDREPORT_INDEX
                 End If
 
                 If Not hasData Then
@@ -345,7 +344,7 @@ Public Class FavoritesTree
         SelectedNode = GetSelectedNode()
         If SelectedNode IsNot Nothing Then
             ' Only owned reports lose Rename. Folders and shared reports keep it.
-            If SelectedNode.StateImageIndex = 1 Then
+            If SelectedNode.StateImageIndex = REPORT_INDEX Then
                 ' if the selected node is a report (state = 1), then turn off the rename menu 
                 mnuRename.Visible = False
             End If
@@ -380,7 +379,7 @@ Public Class FavoritesTree
 
             node = e.Data.GetData("DevExpress.XtraTreeList.Nodes.TreeListNode")
             ' Folders are rejected here as well as in DragEnter.
-            If node.StateImageIndex = 0 Then
+            If node.StateImageIndex = FOLDER_INDEX Then
                 ' folder nodes are not moved
                 e.Effect = DragDropEffects.None
                 Exit Sub
@@ -393,9 +392,9 @@ Public Class FavoritesTree
                 Exit Sub
             End If
             Dim FolderNode As TreeListNode = GetTopMostNode(targetNode)
-            If node.StateImageIndex = 1 Then    ' if source is a favorites report node, then ...
+            If node.StateImageIndex = REPORT_INDEX Then    ' if source is a favorites report node, then ...
 
-                If targetNode.StateImageIndex = 1 Then ' and the target is also a favorites report node, then ...
+                If targetNode.StateImageIndex = REPORT_INDEX Then ' and the target is also a favorites report node, then ...
 
                     ' Reordering within one folder changes only the tree; nothing is written to
                     ' the favorites file.
@@ -428,7 +427,7 @@ Public Class FavoritesTree
 
                 ' This is not an Else branch: after a report-to-report drop, targetNode still has
                 ' index 1, so this block does not run as well.
-                If targetNode.StateImageIndex = 0 Then  ' if the target is a folder, then ...
+                If targetNode.StateImageIndex = FOLDER_INDEX Then  ' if the target is a folder, then ...
                     KeyName = CStr(node(0))
                     rpt = CType(node.Tag, FavoriteReportObject)
                     reportPath = rpt.ReportPath
@@ -466,7 +465,7 @@ Public Class FavoritesTree
 
         If isValidSource Then
             sourceNode = e.Data.GetData("DevExpress.XtraTreeList.Nodes.TreeListNode")
-            If sourceNode.StateImageIndex = 0 Then
+            If sourceNode.StateImageIndex = FOLDER_INDEX Then
                 'This node cannot be moved.
                 e.Effect = DragDropEffects.None
             Else
@@ -522,7 +521,7 @@ Public Class FavoritesTree
                 ListItems(0) = d.NewName
                 f = FavTree.AppendNode(ListItems, selectedNode)
                 f.Tag = Nothing
-                f.StateImageIndex = 0
+                f.StateImageIndex = FOLDER_INDEX
             End If
 
         Catch ex As Exception
