@@ -243,9 +243,9 @@ Module Module1
             Dim xml As String = ws.Ping(NorteVo.Globals.GenCert("Ping"))
             Dim p As New Parsers.Ping(xml)
 
-            ' The separator from the server is used only when ReturnType is 0; otherwise vFields
+            ' The separator from the server is used only when ReturnType is OK; otherwise vFields
             ' keeps "~BSSEP~". Processing goes on whatever ReturnType is.
-            If p.ReturnType = 0 Then
+            If p.ReturnType = Parsers.ReturnTypes.OK Then
                 vFields = p.AppSeparator
                 ArgArray(0) = vFields
             End If
