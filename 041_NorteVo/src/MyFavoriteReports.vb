@@ -60,9 +60,7 @@ Public Class MyFavoriteReports
         Return CType(Me.InnerList(i), FavoriteReportObject)
     End Function
     Public Function IndexOf(ByVal f As FavoriteReportObject) As Integer
-        Dim i As Integer
-        i = Me.InnerList.IndexOf(f)
-        Return i
+        Return Me.InnerList.IndexOf(f)
     End Function
     ''' <summary>
     ''' The loop does not stop at the first match, so the last entry with this exact, case-sensitive
