@@ -165,9 +165,7 @@ Public Class BlueSkyDirectoryNodes
     End Function
 
     Public Function IndexOf(ByVal dn As BlueSkyDirectoryNode) As Integer
-        Dim idx As Integer
-        idx = Me.InnerList.IndexOf(dn)
-        Return idx
+        Return Me.InnerList.IndexOf(dn)
     End Function
 
     Public Sub Remove(ByVal dn As BlueSkyDirectoryNode)
