@@ -198,12 +198,9 @@ Public Class KPISpreadsheetView
 
     Public Function DecodeToByte(ByVal enc As String) As Byte()
 
-        Dim b As Byte()
-
         ' Input that is not valid Base64 throws a FormatException, which is reported through
         ' e.Error.
-        b = System.Convert.FromBase64String(enc)
-        Return b
+        Return System.Convert.FromBase64String(enc)
 
     End Function
 
