@@ -660,7 +660,7 @@ Partial Public Class BlueSkyOpenSaveForm
         Dim ValStr As String()
         Dim valLoc As String
         Dim Seps As String()
-        Dim itmIME As String()
+        Dim queryValues As String()
 
         dt = Nothing
         valLoc = ""
@@ -670,8 +670,8 @@ Partial Public Class BlueSkyOpenSaveForm
         Dim LineSeps(1) As String
         LineSeps(0) = lineSep
 
-        itmIME = QueriesResult.Split(LineSeps, StringSplitOptions.RemoveEmptyEntries)
-        If itmIME.GetUpperBound(0) > 0 Then
+        queryValues = QueriesResult.Split(LineSeps, StringSplitOptions.RemoveEmptyEntries)
+        If queryValues.GetUpperBound(0) > 0 Then
             dt = New DataTable("Queries")
 
             dc = New DataColumn("ID", GetType(System.Int32))
@@ -681,9 +681,9 @@ Partial Public Class BlueSkyOpenSaveForm
             dc = New DataColumn("LOCATION", GetType(System.String))
             dt.Columns.Add(dc)
             Dim mystr As String
-            For i As Integer = 1 To itmIME.GetUpperBound(0)
+            For i As Integer = 1 To queryValues.GetUpperBound(0)
 
-                mystr = itmIME(i)
+                mystr = queryValues(i)
                 ' StringSplitOptions.None keeps empty fields so positions stay fixed: field 0 is
                 ' the ID, 3 the query name, 5 the location. A line with fewer than six fields
                 ' throws to the caller's Catch.
