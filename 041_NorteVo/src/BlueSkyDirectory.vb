@@ -171,7 +171,6 @@ Public Class BlueSkyDirectory
 
 
     Public Function MemoryStreamToText(ms As System.IO.MemoryStream) As String
-        Dim RetVal As String = ""
         Dim buff() As Byte
 
         If ms Is Nothing Then Return ""
@@ -183,9 +182,7 @@ Public Class BlueSkyDirectory
         ms.Position = 0
         ms.Read(buff, 0, ms.Length)
 
-        RetVal = System.Text.Encoding.UTF8.GetString(buff)
-
-        Return RetVal
+        Return System.Text.Encoding.UTF8.GetString(buff)
     End Function
 
     Public Function MemoryStreamFromText(TextString As String) As System.IO.MemoryStream
@@ -456,7 +453,6 @@ Public Class BlueSkyDirectory
         Dim sWork As String = FullPathAndName
         Dim i As Integer
         Dim iPlace As Integer
-        Dim RetVal As String
 
         For i = sWork.Length - 1 To 0 Step -1
             If sWork.Chars(i) = "\" Then
@@ -465,9 +461,7 @@ Public Class BlueSkyDirectory
             End If
         Next
 
-        RetVal = sWork.Substring(0, iPlace + 1)
-
-        Return RetVal
+        Return sWork.Substring(0, iPlace + 1)
     End Function
 
 
@@ -548,9 +542,7 @@ Public Class BlueSkyDirectory
             ' InStr gives the 1-based position of the first period, so PeriodLoc - 1 is its
             ' 0-based index and the result keeps the dot: "C:\Docs\a.tar.gz" gives ".tar.gz".
             ' With no period, PeriodLoc is 0, Substring(-1) throws and "" is returned.
-            Dim sWork As String = FullPathAndName.Substring(PeriodLoc - 1)
-
-            Return sWork
+            Return FullPathAndName.Substring(PeriodLoc - 1)
 
         Catch ex As Exception
             Return ""
