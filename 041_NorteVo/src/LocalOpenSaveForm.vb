@@ -690,10 +690,7 @@ Public Class LocalOpenSaveForm
     ''' </summary>
     Public Function FindTreeListNode(ByVal bsn As BlueSkyDirectoryNode) As DevExpress.XtraTreeList.Nodes.TreeListNode
 
-        Dim bsNode As DevExpress.XtraTreeList.Nodes.TreeListNode
-
-        bsNode = FindTreeListNode(bsn.FullPath)
-        Return (bsNode)
+        Return FindTreeListNode(bsn.FullPath)
 
     End Function
     Public Function FindTreeListNode(ByVal FullPath As String) As DevExpress.XtraTreeList.Nodes.TreeListNode
