@@ -70,7 +70,6 @@ Public Class SolreVio
     End Function
 
     Public Function DecompressString(ByVal StringToDecompress As String) As String
-        Dim UncompressedString As String = ""
         Dim aStrings As String() = StringToDecompress.Split(" ")
         Dim byteUncompress(aStrings.Length - 1) As Byte
 
@@ -78,9 +77,7 @@ Public Class SolreVio
             byteUncompress(iLoop) = System.Convert.ToByte(aStrings(iLoop))
         Next
 
-        UncompressedString = System.Text.UTF8Encoding.UTF8.GetString(Decompress(m_CompressionType, byteUncompress))
-
-        Return UncompressedString
+        Return System.Text.UTF8Encoding.UTF8.GetString(Decompress(m_CompressionType, byteUncompress))
     End Function
 
     Private Function Compress(ByVal algo As CompressionTypes, ByVal data() As Byte) As Byte()
