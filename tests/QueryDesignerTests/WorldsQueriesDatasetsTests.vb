@@ -633,7 +633,7 @@ Public Class WorldsQueriesDatasetsTests
             AnswerServerDialog(name)
             Field(Of ToolStripMenuItem)(main, "mnuReportSave").PerformClick()
             Dim doc As BlueSkyOlapReport = r.ReportDoc
-            Dim path As String = DirectCast(r, Object).CurrentWorkbookPath
+            Dim path As String = r.CurrentWorkbookPath
 
             ' Scheduled as the workbook's schedule does it: compiled to the scheduled folder, the schedule stored.
             Dim ws = S.Proxy()
