@@ -669,7 +669,7 @@ Namespace DevExpress.XtraGrid.Views.Base
             If VisualOptions IsNot Nothing AndAlso (ol.StoreVisualOptions OrElse ol.StoreAllOptions) Then
                 Dim e As Xml.XmlElement = AddElement(root, "View")
                 For Each p As Reflection.PropertyInfo In VisualOptions.GetType().GetProperties()
-                    If p.CanWrite AndAlso (p.PropertyType.IsPrimitive OrElse p.PropertyType.IsEnum) Then e.SetAttribute(p.Name, CStr(p.GetValue(VisualOptions, Nothing).ToString()))
+                    If p.CanWrite AndAlso (p.PropertyType.IsPrimitive OrElse p.PropertyType.IsEnum) Then e.SetAttribute(p.Name, p.GetValue(VisualOptions, Nothing).ToString())
                 Next
             End If
             doc.Save(stream)
