@@ -374,7 +374,7 @@ Public Class MainForm
         Dim dbh As BrasaZa.DatabaseClasses.DBInstance = Nothing
         Dim tableList As BrasaZa.DatabaseClasses.TableObject
         Dim listItem As String = ""
-        Dim isAccess As Boolean = False
+        Dim isExcel As Boolean = False
         Dim filter As String = "*"
         Dim dict As New SortedList()
         Dim tableQuery As BrasaZa.DatabaseClasses.TableCollection
@@ -389,9 +389,9 @@ Public Class MainForm
             '-- Build connectionObject for source.
             sourceCo = BuildConnectionObject(Locations.Source)
             If sourceCo.ConnectionType = ConnectionTypes.Excel Then
-                isAccess = True
+                isExcel = True
             Else
-                isAccess = False
+                isExcel = False
             End If
 
             dbh = New BrasaZa.DatabaseClasses.DBInstance(sourceCo.BuildConnectString, sourceCo.ConnectionType)
@@ -424,7 +424,7 @@ Public Class MainForm
                     For Each listItem In dict.Values
                         ' Excel sheet names are wrapped in brackets before they are listed. The
                         ' checked text is later passed unchanged to the copy as the table name.
-                        If isAccess Then
+                        If isExcel Then
                             listItem = "[" & listItem & "]"
                         End If
                         lstTables.Items.Add(listItem, CheckState.Unchecked)
