@@ -278,8 +278,7 @@ End Class
     ''' CellValueUpdate does not override Equals.
     ''' </summary>
     Public Function IndexOf(ByVal CVU As CellValueUpdate) As Integer
-        Dim idx As Integer = Me.InnerList.IndexOf(CVU)
-        Return idx
+        Return Me.InnerList.IndexOf(CVU)
     End Function
 
     ''' <summary>
