@@ -176,8 +176,7 @@ Public Class ExcelerationTables : Inherits CollectionBase
 		Return eTableO
 	End Function
 	Public Function IndexOf(ByVal TableObj As ExcelerationTable) As Integer
-		Dim idx As Integer = InnerList.IndexOf(TableObj)
-		Return idx
+		Return InnerList.IndexOf(TableObj)
 	End Function
 	Public Function IndexOf(ByVal TableName As String) As Integer
 		Dim idx As Integer = -1
