@@ -563,8 +563,7 @@ Namespace DatabaseClasses
     End Function
 
     Public Function IndexOf(ByVal TableObj As TableObject) As Integer
-      Dim idx As Integer = Me.InnerList.IndexOf(TableObj)
-      Return idx
+      Return Me.InnerList.IndexOf(TableObj)
     End Function
 
     Public Function IndexOf(ByVal CanonicalTableName As String) As Integer
