@@ -42,8 +42,7 @@ Namespace CRTextFiles
         ''' </summary>
         Default Public Property Item(ByVal idx As Integer) As TextFileStructure
             Get
-                Dim Ls = InnerList(idx)
-                Return CType(Ls, TextFileStructure)
+                Return CType(InnerList(idx), TextFileStructure)
             End Get
             Set(ByVal Value As TextFileStructure)
                 InnerList(idx) = Value
@@ -65,8 +64,7 @@ Namespace CRTextFiles
         End Function
 
         Public Function IndexOf(ByVal str As TextFileStructure) As Integer
-            Dim i As Integer = InnerList.IndexOf(str)
-            Return i
+            Return InnerList.IndexOf(str)
         End Function
 
         ''' <summary>
