@@ -125,8 +125,7 @@ Public Class ExcelSheetViewer
         ToSSGearRange = range
     End Function
     Private Function ToExcelMailRange(ByVal range As String) As String
-        Dim result As String = range.Replace("$", "")
-        Return result
+        Return range.Replace("$", "")
     End Function
     ''' <summary>
     ''' As a side effect this also fills txtRange. Range addresses lose their "$" signs, so
