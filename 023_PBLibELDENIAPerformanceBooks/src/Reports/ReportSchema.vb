@@ -34,8 +34,7 @@ Namespace Reports
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property fieldName() As String
             Get
-                Dim ret As String = Me.__fieldName
-                return ret
+                Return Me.__fieldName
             End Get
             Set
                 Me.__fieldName = value
@@ -45,8 +44,7 @@ Namespace Reports
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property title() As String
             Get
-                Dim ret As String = Me.__title
-                return ret
+                Return Me.__title
             End Get
             Set
                 Me.__title = value
@@ -306,8 +304,7 @@ Namespace Reports
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property field() As String
             Get
-                Dim ret As String = Me.__field
-                return ret
+                Return Me.__field
             End Get
             Set
                 Me.__field = value
@@ -317,8 +314,7 @@ Namespace Reports
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property dataType() As String
             Get
-                Dim ret As String = Me.__dataType
-                return ret
+                Return Me.__dataType
             End Get
             Set
                 Me.__dataType = value
@@ -328,8 +324,7 @@ Namespace Reports
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property currencySymbol() As String
             Get
-                Dim ret As String = Me.__currencySymbol
-                return ret
+                Return Me.__currencySymbol
             End Get
             Set
                 Me.__currencySymbol = value
@@ -339,8 +334,7 @@ Namespace Reports
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property alignSymbol() As String
             Get
-                Dim ret As String = Me.__alignSymbol
-                return ret
+                Return Me.__alignSymbol
             End Get
             Set
                 Me.__alignSymbol = value
@@ -350,8 +344,7 @@ Namespace Reports
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property useThousandsSeparator() As Boolean
             Get
-                Dim ret As Boolean = Me.__useThousandsSeparator
-                return ret
+                Return Me.__useThousandsSeparator
             End Get
             Set
                 ' Any assignment, even False, marks the attribute as present, so it is written on
@@ -364,8 +357,7 @@ Namespace Reports
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property precision() As String
             Get
-                Dim ret As String = Me.__precision
-                return ret
+                Return Me.__precision
             End Get
             Set
                 ' Setting precision, even to Nothing, marks it as present.
@@ -377,8 +369,7 @@ Namespace Reports
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property rounding() As String
             Get
-                Dim ret As String = Me.__rounding
-                return ret
+                Return Me.__rounding
             End Get
             Set
                 Me.__rounding = value
@@ -461,8 +452,7 @@ Namespace Reports
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property name() As String
             Get
-                Dim ret As String = Me.__name
-                return ret
+                Return Me.__name
             End Get
             Set
                 Me.__name = value
@@ -472,8 +462,7 @@ Namespace Reports
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property [default]() As String
             Get
-                Dim ret As String = Me.__default
-                return ret
+                Return Me.__default
             End Get
             Set
                 Me.__default = value
@@ -621,8 +610,7 @@ Namespace Reports
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property MixedValue() As String
             Get
-                Dim ret As String = Me.__MixedValue
-                return ret
+                Return Me.__MixedValue
             End Get
             Set
                 Me.__MixedValue = value
@@ -684,8 +672,7 @@ Namespace Reports
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property field() As String
             Get
-                Dim ret As String = Me.__field
-                return ret
+                Return Me.__field
             End Get
             Set
                 Me.__field = value
@@ -695,8 +682,7 @@ Namespace Reports
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property value() As String
             Get
-                Dim ret As String = Me.__value
-                return ret
+                Return Me.__value
             End Get
             Set
                 ' Any assignment marks value as present for serialization.
@@ -742,8 +728,7 @@ Namespace Reports
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property emptyDataset() As String
             Get
-                Dim ret As String = Me.__emptyDataset
-                return ret
+                Return Me.__emptyDataset
             End Get
             Set
                 Me.__emptyDataset = value
@@ -804,8 +789,7 @@ Namespace Reports
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property fromValue() As String
             Get
-                Dim ret As String = Me.__fromValue
-                return ret
+                Return Me.__fromValue
             End Get
             Set
                 Me.__fromValue = value
@@ -815,8 +799,7 @@ Namespace Reports
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property toValue() As String
             Get
-                Dim ret As String = Me.__toValue
-                return ret
+                Return Me.__toValue
             End Get
             Set
                 Me.__toValue = value
@@ -826,8 +809,7 @@ Namespace Reports
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property fromRatio() As Byte
             Get
-                Dim ret As Byte = Me.__fromRatio
-                return ret
+                Return Me.__fromRatio
             End Get
             Set
                 ' Assigning marks fromRatio as present, including an assignment of 0.
@@ -839,8 +821,7 @@ Namespace Reports
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property toRatio() As Byte
             Get
-                Dim ret As Byte = Me.__toRatio
-                return ret
+                Return Me.__toRatio
             End Get
             Set
                 Me.__toRatio = value
