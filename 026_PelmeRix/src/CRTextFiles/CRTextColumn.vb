@@ -106,13 +106,13 @@ Namespace CRTextFiles
                 Case "Boolean"
                     Ret = CType(Nothing, Boolean)
                 Case "Char"
-                    Ret = CType("", String)
+                    Ret = ""
                 Case "String"
-                    Ret = CType("", String)
+                    Ret = ""
                 Case "DateTime"
-                    Ret = CType("", String)
+                    Ret = ""
                 Case "Date"
-                    Ret = CType("", String)
+                    Ret = ""
                 Case "Decimal"
                     Ret = CType(0, Decimal)
                 Case "Double"
@@ -124,9 +124,9 @@ Namespace CRTextFiles
                 Case "SmallInt"
                     Ret = CType(0, Short)
                 Case "Varchar"
-                    Ret = CType("", String)
+                    Ret = ""
                 Case Else
-                    Ret = CType("", String)
+                    Ret = ""
             End Select
             Return Ret
         End Function
