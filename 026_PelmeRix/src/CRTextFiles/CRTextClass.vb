@@ -406,8 +406,7 @@ Namespace CRTextFiles
 #Region "General Calls"
 
         Public Function GetNewRow() As CRTextRow
-            Dim Tr As New CRTextRow(fs)
-            Return Tr
+            Return New CRTextRow(fs)
         End Function
 
         ''' <summary>
