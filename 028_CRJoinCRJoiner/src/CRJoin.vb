@@ -947,7 +947,7 @@ Public Class CRJoin
                             If x > astrbuf.GetUpperBound(0) Then
                                 strBuf = ""
                             Else
-                                strBuf = CStr(astrbuf(x))
+                                strBuf = astrbuf(x)
                             End If
                         Catch ex As Exception
 
