@@ -482,7 +482,7 @@ Public Class CRJoin
         Dim entry As FileStructure
         Dim strType As String = ""
         Dim strColumnAlias As String
-        Dim strCode As String
+        Dim strColumnName As String
         Dim arr() As String
 
         Dim dr As UltraGridRow
@@ -502,9 +502,9 @@ Public Class CRJoin
             ' Type lookup requires exactly one "." in the alias, as in "SECTION.COLUMN". The
             ' comparison is case-sensitive, and the last matching entry wins.
             If arr.GetUpperBound(0) = 1 Then
-                strCode = arr(1)
+                strColumnName = arr(1)
                 For Each entry In m_Fs
-                    If entry.AliasColumnName = strCode Then
+                    If entry.AliasColumnName = strColumnName Then
                         strType = entry.MapDataTypeToVB
                     End If
                 Next
