@@ -247,13 +247,13 @@ Public Class GetParametersForm
     '            change header GUI
     Private Sub ug_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles ug.InitializeLayout
         Dim num_visible_cols As Integer
-        Dim num_cols As Integer
+        Dim client_width As Integer
         Dim col As Infragistics.Win.UltraWinGrid.UltraGridColumn
         Dim temp_col As Infragistics.Win.UltraWinGrid.UltraGridColumn
 
-        ' num_cols holds the client width in pixels. With 503 pixels and two visible columns, each
+        ' client_width is in pixels. With 503 pixels and two visible columns, each
         ' column gets CInt(251.5) = 252.
-        num_cols = e.Layout.ColScrollRegions(0).GetClientWidth(e.Layout.RowScrollRegions(0))
+        client_width = e.Layout.ColScrollRegions(0).GetClientWidth(e.Layout.RowScrollRegions(0))
 
         num_visible_cols = 0
 
@@ -267,7 +267,7 @@ Public Class GetParametersForm
         For Each col In e.Layout.Bands(0).Columns
             ' Hidden columns also get a width but are not counted. At least one visible column is
             ' required.
-            col.Width = CInt(num_cols / num_visible_cols)
+            col.Width = CInt(client_width / num_visible_cols)
         Next
 
         e.Layout.Bands(0).Columns("NAME").Header.Caption = "Parameter Name"
