@@ -118,7 +118,7 @@ Namespace CRTextFiles
                 Case "Double"
                     Ret = CType(0, Double)
                 Case "Integer"
-                    Ret = CType(0, Integer)
+                    Ret = 0
                 Case "Number"
                     Ret = CType(0, Double)
                 Case "SmallInt"
