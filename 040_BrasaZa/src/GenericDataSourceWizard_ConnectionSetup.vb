@@ -566,7 +566,7 @@ Partial Public Class GenericDataSourceWizard
         Dim s As String = ""
         Dim dbConn As DatabaseClasses.DBInstance = Nothing
         Dim sa As String()
-        Dim s3 As String = ""
+        Dim selectedCatalog As String = ""
         Dim indx2 As Integer = 0
         Dim indx3 As Integer = 0
         Dim selTbls As DatabaseClasses.TableCollection
@@ -578,12 +578,12 @@ Partial Public Class GenericDataSourceWizard
             lstTables.BeginUpdate()
             Try
                 If lstCatalogs.SelectedIndex >= 0 Then
-                    s3 = CStr(lstCatalogs.SelectedItem)
-                    If s3 Is Nothing Then s3 = ""
+                    selectedCatalog = CStr(lstCatalogs.SelectedItem)
+                    If selectedCatalog Is Nothing Then selectedCatalog = ""
                     ' The catalog is copied only when non-blank, so a blank pick leaves the typed
                     ' catalog in place.
-                    If s3.Trim <> "" Then
-                        txtCatalog.Text = s3
+                    If selectedCatalog.Trim <> "" Then
+                        txtCatalog.Text = selectedCatalog
                     End If
                 End If
             Catch ex As Exception
