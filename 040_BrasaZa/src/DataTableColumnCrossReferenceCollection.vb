@@ -124,10 +124,8 @@ Public Class DataTableColumnCrossReferenceCollection
     End Function
     '********************************************************************************************************************************
     Public Function IndexOf(ByVal TheObject As DataTableColumnCrossReference) As Integer
-        Dim idx As Integer
         ' Matches by reference, not by names. Returns -1 when the object is absent.
-        idx = InnerList.IndexOf(TheObject)
-        Return idx
+        Return InnerList.IndexOf(TheObject)
     End Function
     '********************************************************************************************************************************
     Public Function IndexOf(ByVal DataTableColumnName As String) As Integer
