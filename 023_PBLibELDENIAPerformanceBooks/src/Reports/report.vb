@@ -574,33 +574,25 @@ Namespace Reports
         <System.Runtime.InteropServices.DispId(-4)> Function GetEnumerator() As System.Collections.IEnumerator
             ' DispId(-4) marks this as the enumerator for COM clients. Reading quadrantCollection
             ' here creates the collection if it was Nothing.
-            Dim returnEnumerator As System.Collections.IEnumerator
-            returnEnumerator = Me.quadrantCollection.GetEnumerator
-            Return returnEnumerator
+            Return Me.quadrantCollection.GetEnumerator
         End Function
 
         ''' <remarks/>
         Function Add(ByVal obj As quadrant) As quadrant
-            Dim returnObj As quadrant
-            returnObj = Me.quadrantCollection.Add(obj)
-            Return returnObj
+            Return Me.quadrantCollection.Add(obj)
         End Function
 
         ''' <remarks/>
         <System.Xml.Serialization.XmlIgnore()> Default ReadOnly Property Item(ByVal index As Integer) As quadrant
             Get
-                Dim returnObj As quadrant
-                returnObj = Me.quadrantCollection.Item(index)
-                Return returnObj
+                Return Me.quadrantCollection.Item(index)
             End Get
         End Property
 
         ''' <remarks/>
         <System.Xml.Serialization.XmlIgnore()> ReadOnly Property Count() As Integer
             Get
-                Dim returnValue As Integer
-                returnValue = Me.quadrantCollection.Count
-                Return returnValue
+                Return Me.quadrantCollection.Count
             End Get
         End Property
 
@@ -720,33 +712,25 @@ Namespace Reports
         <System.Runtime.InteropServices.DispId(-4)> Function GetEnumerator() As System.Collections.IEnumerator
             ' DispId(-4) marks this as the enumerator for COM clients. Reading defaultsCollection
             ' here creates the collection if it was Nothing.
-            Dim returnEnumerator As System.Collections.IEnumerator
-            returnEnumerator = Me.defaultsCollection.GetEnumerator
-            Return returnEnumerator
+            Return Me.defaultsCollection.GetEnumerator
         End Function
 
         ''' <remarks/>
         Function Add(ByVal obj As QuadrantTitleDefaults) As QuadrantTitleDefaults
-            Dim returnObj As QuadrantTitleDefaults
-            returnObj = Me.defaultsCollection.Add(obj)
-            Return returnObj
+            Return Me.defaultsCollection.Add(obj)
         End Function
 
         ''' <remarks/>
         <System.Xml.Serialization.XmlIgnore()> Default ReadOnly Property Item(ByVal index As Integer) As QuadrantTitleDefaults
             Get
-                Dim returnObj As QuadrantTitleDefaults
-                returnObj = Me.defaultsCollection.Item(index)
-                Return returnObj
+                Return Me.defaultsCollection.Item(index)
             End Get
         End Property
 
         ''' <remarks/>
         <System.Xml.Serialization.XmlIgnore()> ReadOnly Property Count() As Integer
             Get
-                Dim returnValue As Integer
-                returnValue = Me.defaultsCollection.Count
-                Return returnValue
+                Return Me.defaultsCollection.Count
             End Get
         End Property
 
