@@ -247,9 +247,7 @@ Public Class GridFieldDefaultValueCollection
     End Function
 
     Public Function IndexOf(ByVal TheObject As GridFieldDefaultValue) As Integer
-        Dim Idx As Integer
-        Idx = InnerList.IndexOf(TheObject)
-        Return Idx
+        Return InnerList.IndexOf(TheObject)
     End Function
 
     ''' <summary>
@@ -393,9 +391,7 @@ Public Class GridFieldSequenceCodeCollection
     End Function
 
     Public Function IndexOf(ByVal TheObject As GridFieldSequenceCode) As Integer
-        Dim Idx As Integer
-        Idx = InnerList.IndexOf(TheObject)
-        Return Idx
+        Return InnerList.IndexOf(TheObject)
     End Function
 
     Public Function IndexOf(ByVal FieldName As String) As Integer
