@@ -216,10 +216,8 @@
     ''' <param name="SS">UpdateSpreadsheet object to find</param>
     ''' <returns>returns -1 if not found</returns>
     Public Overloads Function IndexOf(ByVal SS As UpdateSpreadsheet) As Integer
-        Dim Result As Integer
         ' This matches by the object's Equals, not by FilePath.
-        Result = InnerList.IndexOf(SS)
-        Return Result
+        Return InnerList.IndexOf(SS)
     End Function
     ''' <summary>
     ''' Returns an index location where the FilePath matches the passed FilePath paramater
