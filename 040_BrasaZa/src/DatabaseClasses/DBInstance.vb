@@ -515,10 +515,7 @@ Public Class DBInstance
         Return (tbc)
     End Function
     Public Function GetTablesOnly(ByVal Schema As String) As TableCollection
-        Dim tbc As TableCollection = Nothing
-
-        tbc = _GetTables(Schema, "Tables")
-        Return (tbc)
+        Return _GetTables(Schema, "Tables")
     End Function
 
     ''' <summary>
