@@ -110,7 +110,6 @@ Public Class GenericTableEditorConfigFunctions
 
     Public Function MemoryStreamToText(ByVal ms As MemoryStream) As String
         Dim bytes() As Byte
-        Dim xml_text As String = ""
 
         If ms Is Nothing Then Return ""
 
@@ -121,9 +120,7 @@ Public Class GenericTableEditorConfigFunctions
         ms.Read(bytes, 0, CInt(ms.Length))
 
         ' Decoded as UTF-8 whatever m_Encoding holds.
-        xml_text = Encoding.UTF8.GetString(bytes)
-
-        Return xml_text
+        Return Encoding.UTF8.GetString(bytes)
 
     End Function
 
