@@ -151,7 +151,7 @@ Public Class ExportGridDataWizard
 
     Private Sub btnOK_Click(sender As System.Object, e As System.EventArgs) Handles btnOK.Click
         Dim sDelimiter As String = ""
-        Dim sTitle As String = ""
+        Dim sExtension As String = ""
         If Me.txtFilename.Text.Trim = "" Then
             NorteVo.Globals.bsMessageBox("Please enter a file name...", bsMsgBox.Buttons.OKOnly, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
             Exit Sub
@@ -176,21 +176,21 @@ Public Class ExportGridDataWizard
                     ' missing or other extension gets ".XLSX" appended, so "report" becomes
                     ' "report.XLSX" and "report.txt" becomes "report.txt.XLSX".
                     If Me.ExportTypeList.SelectedIndex = 0 Then
-                        sTitle = Path.GetExtension(Me.txtFilename.Text)
-                        If (sTitle Is Nothing) Then
-                            sTitle = ""
+                        sExtension = Path.GetExtension(Me.txtFilename.Text)
+                        If (sExtension Is Nothing) Then
+                            sExtension = ""
                         End If
 
-                        If sTitle.Trim = "" Then
+                        If sExtension.Trim = "" Then
                             'set default to xlsx.
-                            sTitle = ".XLSX"
+                            sExtension = ".XLSX"
                             Me.txtFilename.Text = Me.txtFilename.Text & ".XLSX"
                             If File.Exists(Me.txtFilename.Text) AndAlso NorteVo.Globals.bsMessageBox("The specified file already exists.  Overwrite?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Overwrite?") = bsMsgBox.ReturnValues.No Then Exit Sub
                         Else
-                            sTitle = sTitle.ToUpper
-                            If ((sTitle <> ".XLS") And (sTitle <> ".XLSX")) Then
+                            sExtension = sExtension.ToUpper
+                            If ((sExtension <> ".XLS") And (sExtension <> ".XLSX")) Then
                                 'if the user tried anything else...still default to XLSX
-                                sTitle = ".XLSX"
+                                sExtension = ".XLSX"
                                 Me.txtFilename.Text = Me.txtFilename.Text & ".XLSX"
                                 If File.Exists(Me.txtFilename.Text) AndAlso NorteVo.Globals.bsMessageBox("The specified file already exists.  Overwrite?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Overwrite?") = bsMsgBox.ReturnValues.No Then Exit Sub
                             End If
@@ -200,9 +200,9 @@ Public Class ExportGridDataWizard
 
                     Select Case Me.ExportTypeList.SelectedIndex
                         Case 0 'XLS
-                            ' sTitle is always ".XLS" or ".XLSX" here, because the block above
+                            ' sExtension is always ".XLS" or ".XLSX" here, because the block above
                             ' normalised it.
-                            Select Case sTitle
+                            Select Case sExtension
                                 Case ".XLS"
                                     Dim exportOptionsX As New DevExpress.XtraPrinting.XlsExportOptions(DevExpress.XtraPrinting.TextExportMode.Value, True)
                                     gc.ExportToXls(Me.txtFilename.Text, exportOptionsX)
