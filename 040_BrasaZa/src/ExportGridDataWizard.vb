@@ -282,26 +282,26 @@ Public Class ExportGridDataWizard
     End Sub
 
     Private Function GetSeparator() As String
-        Dim sdotType As String = ""
+        Dim sSeparator As String = ""
         Select Case cboDelimiters.Text
             Case "Tab"
-                sdotType = ControlChars.Tab.ToString()
+                sSeparator = ControlChars.Tab.ToString()
             Case "Comma (CSV)"
-                sdotType = ","
+                sSeparator = ","
             Case "Pipe"
-                sdotType = "|"
+                sSeparator = "|"
             Case "Star"
-                sdotType = "*"
+                sSeparator = "*"
             Case "Other"
                 ' A blank "Other" delimiter falls back to Tab rather than exporting with no
                 ' separator.
                 If (txtOther.Text.Trim = "") Then
-                    sdotType = ControlChars.Tab.ToString()
+                    sSeparator = ControlChars.Tab.ToString()
                 Else
-                    sdotType = txtOther.Text
+                    sSeparator = txtOther.Text
                 End If
         End Select
 
-        Return sdotType
+        Return sSeparator
     End Function
 End Class
