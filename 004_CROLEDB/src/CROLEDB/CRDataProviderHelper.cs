@@ -1,6 +1,5 @@
 using System;
 
-using Microsoft.VisualBasic.CompilerServices;
 using System.Data;
 using System.Data.SqlClient;
 using System.Data.OleDb;
@@ -146,10 +145,8 @@ namespace CROLEDB.CROLEDB
 				InitializeTables();
 			}
 			catch (Exception excFailed) {
-				ProjectData.SetProjectError(excFailed);
 				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
-				ProjectData.ClearProjectError();
 			}
 		}
 
@@ -165,10 +162,8 @@ namespace CROLEDB.CROLEDB
 				InitializeTables();
 			}
 			catch (Exception excFailed) {
-				ProjectData.SetProjectError(excFailed);
 				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
-				ProjectData.ClearProjectError();
 			}
 		}
 
@@ -183,10 +178,8 @@ namespace CROLEDB.CROLEDB
 				InitializeTables();
 			}
 			catch (Exception excFailed) {
-				ProjectData.SetProjectError(excFailed);
 				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
-				ProjectData.ClearProjectError();
 			}
 		}
 		
@@ -228,13 +221,11 @@ namespace CROLEDB.CROLEDB
 				}
 			}
 			catch (Exception excFailed) {
-				ProjectData.SetProjectError(excFailed);
 				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
 				// Success leaves ErrorCode unchanged, so an earlier -1 persists. Check the return
 				// value.
 				status = false;
-				ProjectData.ClearProjectError();
 			}
 			finally
 			{
@@ -284,11 +275,9 @@ namespace CROLEDB.CROLEDB
 				cn.Close();
 			}
 			catch (Exception e) {
-				ProjectData.SetProjectError(e);
 				m_ErrorMessage = e.Message;
 				m_NativeError = -1;
 				ret = false;
-				ProjectData.ClearProjectError();
 			}
 			finally
 			{
@@ -297,17 +286,13 @@ namespace CROLEDB.CROLEDB
 					// When Open failed these are null. The resulting exceptions are ignored.
 					reader.Close();
 				}
-				catch (Exception e) {
-					ProjectData.SetProjectError(e);
-					ProjectData.ClearProjectError();
+				catch (Exception) {
 				}
 				try
 				{
 					cn.Close();
 				}
-				catch (Exception e) {
-					ProjectData.SetProjectError(e);
-					ProjectData.ClearProjectError();
+				catch (Exception) {
 				}
 			}
 			return ret;
@@ -334,12 +319,10 @@ namespace CROLEDB.CROLEDB
 				
 			}
 			catch (Exception excFailed) {
-				ProjectData.SetProjectError(excFailed);
 				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
 				// Null signals failure. Callers must check it, or read ErrorCode, before binding.
 				dtTable = null;
-				ProjectData.ClearProjectError();
 			}
 			finally
 			{
@@ -347,9 +330,7 @@ namespace CROLEDB.CROLEDB
 				{
 					da = null;
 				}
-				catch (Exception e) {
-					ProjectData.SetProjectError(e);
-					ProjectData.ClearProjectError();
+				catch (Exception) {
 				}
 			}
 			return dtTable;
