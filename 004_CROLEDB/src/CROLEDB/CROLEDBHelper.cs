@@ -103,13 +103,11 @@ namespace CROLEDB.CROLEDB
 				}
 				catch (System.Exception e)
 				{
-					ProjectData.SetProjectError(e);
 					m_ErrorMessage = e.Message;
 					m_NativeError = -1;
 					// After a failure this field stays null, so every later read fails again at
 					// Clear and returns null.
 					m_ProvidersDataTable = null;
-					ProjectData.ClearProjectError();
 				}
 				return m_ProvidersDataTable;
 			}
@@ -151,10 +149,8 @@ namespace CROLEDB.CROLEDB
 				InitializeTables();
 			}
 			catch (System.Exception excFailed) {
-				ProjectData.SetProjectError(excFailed);
 				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
-				ProjectData.ClearProjectError();
 			}
 		}
 
@@ -174,10 +170,8 @@ namespace CROLEDB.CROLEDB
 				m_NumRows = NumRows;
 			}
 			catch (System.Exception excFailed) {
-				ProjectData.SetProjectError(excFailed);
 				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
-				ProjectData.ClearProjectError();
 			}
 		}
 
@@ -196,10 +190,8 @@ namespace CROLEDB.CROLEDB
 				m_ProvidersDataTable.Columns.Add(new DataColumn("VERSION_INDEPENDENT_PROGID"));
 			}
 			catch (System.Exception excFailed) {
-				ProjectData.SetProjectError(excFailed);
 				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
-				ProjectData.ClearProjectError();
 			}
 		}
 
@@ -254,13 +246,11 @@ namespace CROLEDB.CROLEDB
 				}
 			}
 			catch (System.Exception excFailed) {
-				ProjectData.SetProjectError(excFailed);
 				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
 				// A failure part way through keeps the rows added so far. The table may be partial
 				// even though false is returned.
 				status = false;
-				ProjectData.ClearProjectError();
 			}
 			finally
 			{
@@ -309,9 +299,7 @@ namespace CROLEDB.CROLEDB
 							progid = Conversions.ToString(subKey.GetValue(valuenames[0]));
 						}
 					}
-					catch (System.Exception e) {
-						ProjectData.SetProjectError(e);
-						ProjectData.ClearProjectError();
+					catch (System.Exception) {
 					}
 					try
 					{
@@ -322,17 +310,13 @@ namespace CROLEDB.CROLEDB
 							versionIndependentProgid = Conversions.ToString(subKey.GetValue(valuenames[0]));
 						}
 					}
-					catch (System.Exception e) {
-						ProjectData.SetProjectError(e);
-						ProjectData.ClearProjectError();
+					catch (System.Exception) {
 					}
 					try
 					{
 						provname = Conversions.ToString(providerKey.GetValue(valuenames[0]));
 					}
-					catch (System.Exception e) {
-						ProjectData.SetProjectError(e);
-						ProjectData.ClearProjectError();
+					catch (System.Exception) {
 					}
 					// Add the progid & version string to our table
 					providerRow["PROGID"] = progid;
@@ -341,11 +325,9 @@ namespace CROLEDB.CROLEDB
 				}
 			}
 			catch (System.Exception excFailed) {
-				ProjectData.SetProjectError(excFailed);
 				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
 				providerRow = null;
-				ProjectData.ClearProjectError();
 			}
 			finally
 			{
@@ -383,11 +365,9 @@ namespace CROLEDB.CROLEDB
 				m_TablesDataTable = cn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, new object[] {null, null, null, null});
 			}
 			catch (System.Exception excFailed) {
-				ProjectData.SetProjectError(excFailed);
 				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
 				status = false;
-				ProjectData.ClearProjectError();
 			}
 			finally
 			{
@@ -455,11 +435,9 @@ namespace CROLEDB.CROLEDB
 				cn.Close();
 			}
 			catch (System.Exception e) {
-				ProjectData.SetProjectError(e);
 				m_ErrorMessage = e.Message;
 				m_NativeError = -1;
 				ret = false;
-				ProjectData.ClearProjectError();
 			}
 			finally
 			{
@@ -470,17 +448,13 @@ namespace CROLEDB.CROLEDB
 					// absorbed.
 					reader.Close();
 				}
-				catch (System.Exception e) {
-					ProjectData.SetProjectError(e);
-					ProjectData.ClearProjectError();
+				catch (System.Exception) {
 				}
 				try
 				{
 					cn.Close();
 				}
-				catch (System.Exception e) {
-					ProjectData.SetProjectError(e);
-					ProjectData.ClearProjectError();
+				catch (System.Exception) {
 				}
 			}
 			return ret;
@@ -522,11 +496,9 @@ namespace CROLEDB.CROLEDB
 				cn.Close();
 			}
 			catch (System.Exception e) {
-				ProjectData.SetProjectError(e);
 				m_ErrorMessage = e.Message;
 				m_NativeError = -1;
 				ret = false;
-				ProjectData.ClearProjectError();
 			}
 			finally
 			{
@@ -534,17 +506,13 @@ namespace CROLEDB.CROLEDB
 				{
 					reader.Close();
 				}
-				catch (System.Exception e) {
-					ProjectData.SetProjectError(e);
-					ProjectData.ClearProjectError();
+				catch (System.Exception) {
 				}
 				try
 				{
 					cn.Close();
 				}
-				catch (System.Exception e) {
-					ProjectData.SetProjectError(e);
-					ProjectData.ClearProjectError();
+				catch (System.Exception) {
 				}
 			}
 			return ret;
@@ -572,7 +540,6 @@ namespace CROLEDB.CROLEDB
 				RecsAf = cmd.ExecuteNonQuery();
 			}
 			catch (System.Exception e) {
-				ProjectData.SetProjectError(e);
 				ret = false;
 				if (e != null)
 				{
@@ -593,7 +560,6 @@ namespace CROLEDB.CROLEDB
 				// though without the inner message or stack.
 				m_ErrorMessage = e.Message;
 				m_NativeError = -1;
-				ProjectData.ClearProjectError();
 			}
 			finally
 			{
@@ -608,9 +574,7 @@ namespace CROLEDB.CROLEDB
 						cn.Close();
 					}
 				}
-				catch (System.Exception e) {
-					ProjectData.SetProjectError(e);
-					ProjectData.ClearProjectError();
+				catch (System.Exception) {
 				}
 				finally
 				{
@@ -641,11 +605,9 @@ namespace CROLEDB.CROLEDB
 				da.Fill(dtTable);
 			}
 			catch (System.Exception excFailed) {
-				ProjectData.SetProjectError(excFailed);
 				m_ErrorMessage = excFailed.Message;
 				m_NativeError = -1;
 				dtTable = null;
-				ProjectData.ClearProjectError();
 			}
 			finally
 			{
@@ -653,9 +615,7 @@ namespace CROLEDB.CROLEDB
 				{
 					da = null;
 				}
-				catch (System.Exception e) {
-					ProjectData.SetProjectError(e);
-					ProjectData.ClearProjectError();
+				catch (System.Exception) {
 				}
 			}
 			return dtTable;
