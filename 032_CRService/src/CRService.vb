@@ -380,7 +380,7 @@ Public Class VISEnterpriseServer
     ''' </summary>
     Public Shared Function ReadTextFile(ByVal sFile As String) As String
         Dim fsSRC As IO.FileStream = Nothing
-        Dim tasSRC As IO.StreamReader = Nothing
+        Dim srSRC As IO.StreamReader = Nothing
         ReadTextFile = ""
         If IO.File.Exists(sFile) = False Then
             ReadTextFile = "No output found"
@@ -391,16 +391,16 @@ Public Class VISEnterpriseServer
             ' FileShare.Read lets other readers open the file but blocks writers while it is
             ' open.
             fsSRC = New IO.FileStream(sFile, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
-            tasSRC = New IO.StreamReader(fsSRC)
+            srSRC = New IO.StreamReader(fsSRC)
 
-            ReadTextFile = tasSRC.ReadToEnd
+            ReadTextFile = srSRC.ReadToEnd
         Catch ex As Exception
             Throw ex
         Finally
             ' The reader is closed before its underlying stream.
-            If tasSRC IsNot Nothing Then
-                tasSRC.Close()
-                tasSRC = Nothing
+            If srSRC IsNot Nothing Then
+                srSRC.Close()
+                srSRC = Nothing
             End If
             If fsSRC IsNot Nothing Then
                 fsSRC.Close()
