@@ -505,7 +505,7 @@ Partial Public Class CRServer
 
         Dim myCRD As XDoc.CRDocument.CRCodeDom = Nothing
         Dim myCRA As CRAdmin.CRAdmin.CRAssemblyFunctions = Nothing
-        Dim myCpILE As PelreTo.PririRia.CRCompilerErrorCollection = Nothing
+        Dim myCompileErrors As PelreTo.PririRia.CRCompilerErrorCollection = Nothing
         Dim sStartPath As String
         Dim fs As FileStream = Nothing
 
@@ -589,12 +589,12 @@ Partial Public Class CRServer
 
             myCRD.CompileVB()
 
-            myCpILE = New PelreTo.PririRia.CRCompilerErrorCollection()
+            myCompileErrors = New PelreTo.PririRia.CRCompilerErrorCollection()
 
-            myCpILE.BuildCollection(myCRD.Errors)
+            myCompileErrors.BuildCollection(myCRD.Errors)
 
             CRO.Output = myCRD.Output.ToString
-            CRO.CompileErrors = myCpILE
+            CRO.CompileErrors = myCompileErrors
 
             If InStr(CRO.Output.ToUpper, "ERROR") > 0 Then CRO.CompileErrors.HasErrors = True
             If InStr(CRO.Output.ToUpper, "FATAL") > 0 Then CRO.CompileErrors.HasErrors = True
@@ -658,7 +658,7 @@ Partial Public Class CRServer
             End If
 
             myCRD = Nothing
-            myCpILE = Nothing
+            myCompileErrors = Nothing
 
             If Not myCRI Is Nothing Then
                 myCRI.Cleanup()
