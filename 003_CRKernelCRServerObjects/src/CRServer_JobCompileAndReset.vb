@@ -322,10 +322,10 @@ Partial Public Class CRServer
                 Next
             End If
             Dim sqliteAssembly As New CRAdmin.CRAdmin.CRAssembly("System.Data.SQLite", "", xstr, False)
-            Dim xcracssembly As CRAdmin.CRAdmin.CRAssembly = Nothing
+            Dim existingSqliteAssembly As CRAdmin.CRAdmin.CRAssembly = Nothing
             If AppDomainFuncs.AssemblyCollection IsNot Nothing Then
-                xcracssembly = AppDomainFuncs.AssemblyCollection.ItemData("System.Data.SQLite")
-                If xcracssembly Is Nothing Then
+                existingSqliteAssembly = AppDomainFuncs.AssemblyCollection.ItemData("System.Data.SQLite")
+                If existingSqliteAssembly Is Nothing Then
                     AppDomainFuncs.AssemblyCollection.Add(sqliteAssembly)
                 End If
             End If
