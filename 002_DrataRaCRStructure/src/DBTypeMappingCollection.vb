@@ -40,8 +40,7 @@ Public Class DBTypeMappingCollection
     End Function
 
     Public Function IndexOf(ByVal t As DBTypeMapping) As Integer
-        Dim i As Integer = InnerList.IndexOf(t)
-        Return i
+        Return InnerList.IndexOf(t)
     End Function
 
     Public Function IndexOf(ByVal sDBName As String, ByVal sVISType As String) As Integer
