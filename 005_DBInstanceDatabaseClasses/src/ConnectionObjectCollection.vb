@@ -729,9 +729,7 @@ Public Class ConnectionObject
     ''' </summary>
     Private Function BuildSqlLiteConnectString(ByVal HidePassword As Boolean) As String
 
-        Dim lsConnectString As String = "Data Source=" & Me.m_Server
-
-        Return lsConnectString
+        Return "Data Source=" & Me.m_Server
 
     End Function
 
