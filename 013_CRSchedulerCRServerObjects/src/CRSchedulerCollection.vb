@@ -67,8 +67,7 @@ Public Class CRSchedulerCollection
     End Function
 
     Public Function IndexOf(ByVal js As CRScheduler) As Integer
-        Dim idx As Integer = InnerList.IndexOf(js)
-        Return idx
+        Return InnerList.IndexOf(js)
     End Function
 
     ''' <summary>
