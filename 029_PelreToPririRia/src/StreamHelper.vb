@@ -47,9 +47,7 @@ Public Module StreamHelper
 
         target.Position = 0
         ' The image reads from target for its lifetime, so target stays open.
-        Dim img As Image = Image.FromStream(target)
-
-        Return img
+        Return Image.FromStream(target)
     End Function
 
     Public Sub WriteLong(ByVal data As Long, ByVal target As Stream)
