@@ -90,8 +90,7 @@ Public Class UploadCompiledJobs
 
 
     Public Function IndexOf(ByVal job As UploadCompiledJob) As Int32
-        Dim iIndex As Int32 = InnerList.IndexOf(job)
-        Return iIndex
+        Return InnerList.IndexOf(job)
 
     End Function
 
