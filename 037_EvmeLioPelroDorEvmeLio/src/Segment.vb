@@ -147,8 +147,7 @@ Public Class Segments
     End Property
 
     Public Function IndexOf(ByVal le As Segment) As Integer
-        Dim QIA As Integer = MyBase.InnerList.IndexOf(le)
-        Return QIA
+        Return MyBase.InnerList.IndexOf(le)
     End Function
 
     Public Sub Add(ByVal Item As Segment)
