@@ -248,11 +248,11 @@ Public Class VISEnterpriseServer
 
             ' Clears leftover temp files from a previous run at every start.
             MyTempServerDirs = New CRServerDirectoryInfo(sTempPath)
-            If CType(MyTempServerDirs, CRServerDirectoryInfo) IsNot Nothing Then
+            If MyTempServerDirs IsNot Nothing Then
                 Dim f As IO.FileInfo
-                If CType(MyTempServerDirs, CRServerDirectoryInfo).ServerFiles IsNot Nothing Then
+                If MyTempServerDirs.ServerFiles IsNot Nothing Then
                     'CLEAN EXISTING FILES.
-                    For Each f In CType(MyTempServerDirs, CRServerDirectoryInfo).ServerFiles
+                    For Each f In MyTempServerDirs.ServerFiles
                         Try
                             ' A file that cannot be deleted is skipped and left in place, so
                             ' one locked file does not stop startup.
