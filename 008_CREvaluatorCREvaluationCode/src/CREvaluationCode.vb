@@ -591,15 +591,15 @@ Public Class CREvaluatorInterface
 	End Sub
 
 	Public Sub GetObjectData(ByVal info As SerializationInfo, ByVal context As StreamingContext) Implements ISerializable.GetObjectData
-		info.AddValue("m_FunctionName", CType(m_FunctionName, System.String))
-		info.AddValue("m_Params", CType(m_Params, System.Object))
-		info.AddValue("m_ReturnType", CType(m_ReturnType, System.String))
-		info.AddValue("m_Code", CType(m_Code, System.String))
-		info.AddValue("m_ReturnValue", CType(m_ReturnValue, System.Object))
-		info.AddValue("m_Imports", CType(m_Imports, System.String))
-		info.AddValue("m_LastError", CType(m_LastError, System.String))
-		info.AddValue("m_IsValid", CType(m_IsValid, System.Boolean))
-		info.AddValue("m_GroupName", CType(m_GroupName, System.String))
+		info.AddValue("m_FunctionName", m_FunctionName)
+		info.AddValue("m_Params", m_Params)
+		info.AddValue("m_ReturnType", m_ReturnType)
+		info.AddValue("m_Code", m_Code)
+		info.AddValue("m_ReturnValue", m_ReturnValue)
+		info.AddValue("m_Imports", m_Imports)
+		info.AddValue("m_LastError", m_LastError)
+		info.AddValue("m_IsValid", m_IsValid)
+		info.AddValue("m_GroupName", m_GroupName)
 	End Sub
 
 
