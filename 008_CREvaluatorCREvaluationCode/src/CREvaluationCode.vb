@@ -335,7 +335,7 @@ Public Class CREvaluatorFunctions
 	''' deserialize all leave ei as Nothing.
 	''' </summary>
 	Public Function ReadInterface() As Boolean
-		Dim False_var As Boolean = True
+		Dim b_result As Boolean = True
 		' ei is cleared first so the Finally block can judge success by whether ei is Nothing.
 		ei = Nothing
 		CleanUp()
@@ -353,25 +353,25 @@ Public Class CREvaluatorFunctions
 					Using reader As XmlReader = XmlReader.Create(infile_stream, settings)
 						ei = CType(s.Deserialize(reader), CREvaluatorInterface)
 					End Using
-					False_var = True
+					b_result = True
 				Else
-					False_var = False
+					b_result = False
 				End If
 			End If
 		Catch ex As Exception
 			MsgBox(ParseException(ex))
-			False_var = False
+			b_result = False
 			ei = Nothing
 			CleanUp()
 		Finally
 			If ei Is Nothing Then
-				False_var = False
+				b_result = False
 			Else
-				False_var = True
+				b_result = True
 			End If
 			CleanUp()
 		End Try
-		Return False_var
+		Return b_result
 
 	End Function
 
