@@ -405,32 +405,32 @@ Public Class CREvaluatorFunctions
 	''' </summary>
 	Private Function GetLockedFileHandle(ByVal fm As FileMode, ByVal fa As FileAccess) As Boolean
 
-		Dim False_var As Boolean = True
+		Dim keep_trying As Boolean = True
 
 		Dim i As Integer
 
 		Dim b_result As Boolean = False
 
 		i = 0
-		While False_var
+		While keep_trying
 			Try
 
 				infile_stream = New FileStream(m_Filename, fm, fa, FileShare.None)
 				b_result = True
-				False_var = False
+				keep_trying = False
 			Catch ex As Exception
 				infile_stream = Nothing
-				False_var = True
+				keep_trying = True
 			Finally
 				If (b_result = False) Then
 					i = i + 1
 					' The sleep also runs after the final failed attempt.
 					System.Threading.Thread.Sleep(1000)
 					If i > m_FileTimeout Then
-						False_var = False
+						keep_trying = False
 					End If
 				Else
-					False_var = False
+					keep_trying = False
 				End If
 			End Try
 		End While
