@@ -109,8 +109,7 @@ Public Class BSParametersCollection
     ''' <param name="p">parameter to seek</param> 
     ''' <returns>The index of value if found in the list; otherwise, -1</returns> 
     Public Overloads Function IndexOf(ByVal p As BSParameter) As Integer
-        Dim ParmNum As Integer = Me.InnerList.IndexOf(p)
-        Return ParmNum
+        Return Me.InnerList.IndexOf(p)
     End Function
 
     ''' <summary>
