@@ -111,9 +111,7 @@ Public Class BlueSkyGroupCollection
     End Function
 
     Public Function IndexOf(ByVal TheObject As BlueSkyGroup) As Integer
-        Dim idx As Integer = Me.InnerList.IndexOf(TheObject)
-
-        Return idx
+        Return Me.InnerList.IndexOf(TheObject)
     End Function
 
     ''' <summary>
