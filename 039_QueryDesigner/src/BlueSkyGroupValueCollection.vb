@@ -89,9 +89,7 @@ Public Class BlueSkyGroupValueCollection
     End Function
 
     Public Function IndexOf(ByVal TheObject As BlueSkyGroupValue) As Integer
-        Dim idx As Integer = Me.InnerList.IndexOf(TheObject)
-
-        Return idx
+        Return Me.InnerList.IndexOf(TheObject)
     End Function
 
     ''' <summary>
