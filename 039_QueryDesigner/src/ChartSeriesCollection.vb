@@ -106,8 +106,7 @@ Imports System.Xml.Serialization
     End Function
 
     Public Function IndexOf(ByVal Value As ChartSeries) As Integer
-        Dim idx As Integer = InnerList.IndexOf(Value)
-        Return idx
+        Return InnerList.IndexOf(Value)
     End Function
 
     Public Function IndexOf(ByVal Id As Integer) As Integer
