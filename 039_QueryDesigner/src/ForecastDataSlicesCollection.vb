@@ -239,10 +239,7 @@ Public Class ForecastDataSlicesCollection
     ''' copy returns -1.
     ''' </summary>
     Public Function IndexOf(ByVal TheObject As ForecastDataSlices) As Integer
-        Dim idx As Integer
-
-        idx = InnerList.IndexOf(TheObject)
-        Return idx
+        Return InnerList.IndexOf(TheObject)
 
     End Function
 
