@@ -253,9 +253,7 @@ Public Class ModelLogInfoCollection
     End Function
 
     Public Function IndexOf(ByVal TheObject As ModelLogInfo) As Integer
-        Dim idx As Integer
-        idx = Me.InnerList.IndexOf(TheObject)
-        Return idx
+        Return Me.InnerList.IndexOf(TheObject)
     End Function
 
     ''' <summary>
