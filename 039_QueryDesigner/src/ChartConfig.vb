@@ -741,8 +741,7 @@ Imports DevExpress.XtraGrid.Columns
     Public Function GetColor(ByVal ColorArg As Integer) As Color
 
         Dim dc As Color = Color.FromArgb(ColorArg)
-        Dim col As Color = Globals.ConvertColorToMeaningfulColor(dc)
-        Return col
+        Return Globals.ConvertColorToMeaningfulColor(dc)
     End Function
 
 End Class
