@@ -756,9 +756,7 @@ Partial Public Class ForecastGenerator
     Public Function DateTimeToJulian(ByVal vDate As Date) As String
         Dim JDate As Long = CLng(Format(Year(vDate), "0000") & Format((DateDiff("d", CDate("01/01/" & Format(Year(vDate), "0000")), vDate) + 1), "000"))
 
-        Dim sDate As String = JDate.ToString
-
-        Return sDate
+        Return JDate.ToString
 
     End Function
 
