@@ -266,9 +266,7 @@ Public Class BSParameterFunctions
             End If
 
             If Not (m_Parameter Is Nothing) Then
-                Dim ostr As String
-                ostr = Me.m_Parameter.ReplaceParameterValues(sText)
-                Return ostr
+                Return Me.m_Parameter.ReplaceParameterValues(sText)
             Else
                 Return sText
             End If
