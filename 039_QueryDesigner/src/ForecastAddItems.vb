@@ -609,7 +609,7 @@ Public Class ForecastAddItems
                         schemaColumn = New FileStructure
                         schemaColumn.SimpleColumnName = "BSDP_DATE_GROUPING"
                         schemaColumn.Datatype = "DateTime"
-                        schemaColumn.Value = CType(uniqueDateNum, Date)
+                        schemaColumn.Value = uniqueDateNum
                         ss += delimeter + schemaColumn.PrepForSQL(schemaColumn.Value, Me.m_ConnObject.ConnectionType, Me.m_ConnObject.DefaultDateFormat)
 
                         ss += ");" + NL
