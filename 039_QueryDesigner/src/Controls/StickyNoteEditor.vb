@@ -66,7 +66,7 @@ Public Class StickyNoteEditor
         For I = 0 To cboSkin.Items.Count - 1
             ' The skin combo items must match the SkinTypes names exactly; with no match nothing
             ' is selected and the preview keeps m_Skin.
-            If cboSkin.Items(I) = CType(m_Skin, SkinTypes).ToString Then
+            If cboSkin.Items(I) = m_Skin.ToString Then
                 cboSkin.SelectedIndex = I
                 Exit For
             End If
