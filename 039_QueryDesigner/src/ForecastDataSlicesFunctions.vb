@@ -362,7 +362,7 @@ Public Class ForecastDataSlicesFunctions
         ' get different keys. Sorting on the key is what brings one group field's entries next to
         ' each other. A group field that shows up again after a different one starts a second IN
         ' clause.
-        SortedList.Add(CStr(DataSlice.GROUP_FIELD & SortMe.ToString), DataSlice)
+        SortedList.Add(DataSlice.GROUP_FIELD & SortMe.ToString, DataSlice)
         SortMe = SortMe + 1
       End If
     Next
