@@ -79,15 +79,15 @@ Public Module ChartViewOptions
             '...adjust it as well
             If TypeOf Chart.SeriesTemplate.View Is DevExpress.XtraCharts.LineSeriesView Then
                 CType(Chart.SeriesTemplate.View, DevExpress.XtraCharts.LineSeriesView).LineMarkerOptions.Visible = cVisible
-                CType(CType(Chart.SeriesTemplate.View, DevExpress.XtraCharts.LineSeriesView).LineMarkerOptions, DevExpress.XtraCharts.MarkerBase).Kind = kind
+                CType(Chart.SeriesTemplate.View, DevExpress.XtraCharts.LineSeriesView).LineMarkerOptions.Kind = kind
             End If
             If TypeOf Chart.SeriesTemplate.View Is DevExpress.XtraCharts.SplineSeriesView Then
                 CType(Chart.SeriesTemplate.View, DevExpress.XtraCharts.SplineSeriesView).LineMarkerOptions.Visible = cVisible
-                CType(CType(Chart.SeriesTemplate.View, DevExpress.XtraCharts.SplineSeriesView).LineMarkerOptions, DevExpress.XtraCharts.MarkerBase).Kind = kind
+                CType(Chart.SeriesTemplate.View, DevExpress.XtraCharts.SplineSeriesView).LineMarkerOptions.Kind = kind
             End If
             If TypeOf Chart.SeriesTemplate.View Is DevExpress.XtraCharts.StepLineSeriesView Then
                 CType(Chart.SeriesTemplate.View, DevExpress.XtraCharts.StepLineSeriesView).LineMarkerOptions.Visible = cVisible
-                CType(CType(Chart.SeriesTemplate.View, DevExpress.XtraCharts.StepLineSeriesView).LineMarkerOptions, DevExpress.XtraCharts.MarkerBase).Kind = kind
+                CType(Chart.SeriesTemplate.View, DevExpress.XtraCharts.StepLineSeriesView).LineMarkerOptions.Kind = kind
             End If
 
         Catch ex As Exception
