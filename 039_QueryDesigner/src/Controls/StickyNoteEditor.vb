@@ -255,8 +255,8 @@ Public Class StickyNoteEditor
     End Sub
 
     Private Sub txtBubbleHelpText_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtBubbleHelpText.KeyUp
-        ' Key code 13 is Enter; it applies the changes and moves focus to the preview.
-        If e.KeyCode = 13 Then
+        ' Enter applies the changes and moves focus to the preview.
+        If e.KeyCode = Keys.Enter Then
             ApplyChanges()
             cSn.Select()
             e.Handled = True
