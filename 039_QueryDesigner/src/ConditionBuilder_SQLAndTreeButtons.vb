@@ -107,13 +107,13 @@ Partial Public Class ConditionBuilder
 
         'Show "Where" or "And" or "Or"?
         Select Case n.ImageIndex
-            Case 0  'WHERE
+            Case WHERE_ICON  'WHERE
                 ConditionPrefix = ""
-            Case 3  'PARENS
+            Case HAVING_ICON  'PARENS
                 ConditionPrefix = ""
-            Case 1  'AND
+            Case AND_ICON  'AND
                 ConditionPrefix = " AND "
-            Case 2  'OR
+            Case OR_ICON  'OR
                 ConditionPrefix = " OR "
         End Select
 
@@ -232,11 +232,11 @@ Partial Public Class ConditionBuilder
             n = cdTree.Nodes(0)
             If n Is Nothing = False Then
                 If cboConditionType.SelectedIndex = 1 Then
-                    n.ImageIndex = 3
-                    n.SelectImageIndex = 3
+                    n.ImageIndex = HAVING_ICON
+                    n.SelectImageIndex = HAVING_ICON
                 Else
-                    n.ImageIndex = 0
-                    n.SelectImageIndex = 0
+                    n.ImageIndex = WHERE_ICON
+                    n.SelectImageIndex = WHERE_ICON
                 End If
             End If
         End If
@@ -402,21 +402,21 @@ Partial Public Class ConditionBuilder
         If cdTree.Nodes.Count <= 1 Then
             'First node of conditions tree 
             If ParentNode Is Nothing = False Then
-                NewNode.ImageIndex = 1   'AND
-                NewNode.SelectImageIndex = 1  'AND
+                NewNode.ImageIndex = AND_ICON   'AND
+                NewNode.SelectImageIndex = AND_ICON  'AND
             Else
                 If cboConditionType.SelectedIndex = 1 Then  'PARENS
-                    NewNode.ImageIndex = 3
-                    NewNode.SelectImageIndex = 3
+                    NewNode.ImageIndex = HAVING_ICON
+                    NewNode.SelectImageIndex = HAVING_ICON
                 Else
-                    NewNode.ImageIndex = 0   'WHERE
-                    NewNode.SelectImageIndex = 0  'WHERE
+                    NewNode.ImageIndex = WHERE_ICON   'WHERE
+                    NewNode.SelectImageIndex = WHERE_ICON  'WHERE
                 End If
             End If
         Else
             'More than 1 node
-            NewNode.ImageIndex = 1   'AND
-            NewNode.SelectImageIndex = 1  'AND
+            NewNode.ImageIndex = AND_ICON   'AND
+            NewNode.SelectImageIndex = AND_ICON  'AND
         End If
 
         Return NewNode
@@ -436,15 +436,15 @@ Partial Public Class ConditionBuilder
         ' Same rule as for dropped fields: only the sole root node gets WHERE or PARENS.
         If cdTree.Nodes.Count <= 1 Then
             If cboConditionType.SelectedIndex = 1 Then  'PARENS
-                NewConditionNode.ImageIndex = 3
-                NewConditionNode.SelectImageIndex = 3
+                NewConditionNode.ImageIndex = HAVING_ICON
+                NewConditionNode.SelectImageIndex = HAVING_ICON
             Else
-                NewConditionNode.ImageIndex = 0   'WHERE
-                NewConditionNode.SelectImageIndex = 0  'WHERE
+                NewConditionNode.ImageIndex = WHERE_ICON   'WHERE
+                NewConditionNode.SelectImageIndex = WHERE_ICON  'WHERE
             End If
         Else
-            NewConditionNode.ImageIndex = 1   'AND
-            NewConditionNode.SelectImageIndex = 1  'AND
+            NewConditionNode.ImageIndex = AND_ICON   'AND
+            NewConditionNode.SelectImageIndex = AND_ICON  'AND
         End If
 
         Call BuildSQL()
@@ -460,7 +460,7 @@ Partial Public Class ConditionBuilder
             End If
             If n.ParentNode Is Nothing = True Then
                 'This is the root node
-                If n.ImageIndex = 0 Or n.ImageIndex = 3 Then
+                If n.ImageIndex = WHERE_ICON Or n.ImageIndex = HAVING_ICON Then
                     Exit Sub
                 Else
                     cdTree.Nodes.Remove(n)
@@ -476,9 +476,9 @@ Partial Public Class ConditionBuilder
             ' And binds tighter than Or, so this reads (not WHERE and not PARENS) or has a parent.
             ' The first root node keeps its WHERE or PARENS marker, while a child node can always
             ' be switched.
-            If n.ImageIndex <> 0 And n.ImageIndex <> 3 Or n.ParentNode Is Nothing = False Then
-                n.ImageIndex = 1
-                n.SelectImageIndex = 1
+            If n.ImageIndex <> WHERE_ICON And n.ImageIndex <> HAVING_ICON Or n.ParentNode Is Nothing = False Then
+                n.ImageIndex = AND_ICON
+                n.SelectImageIndex = AND_ICON
             End If
         End If
     End Sub
@@ -489,9 +489,9 @@ Partial Public Class ConditionBuilder
         If n Is Nothing = False Then
             ' Same precedence as in btnSetToAND_Click: only a root WHERE or PARENS node is left
             ' unchanged.
-            If n.ImageIndex <> 0 And n.ImageIndex <> 3 Or n.ParentNode Is Nothing = False Then
-                n.ImageIndex = 2
-                n.SelectImageIndex = 2
+            If n.ImageIndex <> WHERE_ICON And n.ImageIndex <> HAVING_ICON Or n.ParentNode Is Nothing = False Then
+                n.ImageIndex = OR_ICON
+                n.SelectImageIndex = OR_ICON
             End If
         End If
     End Sub
@@ -505,21 +505,21 @@ Partial Public Class ConditionBuilder
 
         If n Is Nothing = False Then
             ' A WHERE or PARENS node is never moved up, because it already heads the list.
-            If n.ImageIndex <> 0 And n.ImageIndex <> 3 Then
+            If n.ImageIndex <> WHERE_ICON And n.ImageIndex <> HAVING_ICON Then
                 If n.PrevNode Is Nothing = False Then
                     ' Moving above the WHERE or PARENS node swaps the markers first. The node that
                     ' ends up first still has no AND or OR prefix, and the displaced node takes
                     ' over this node's connector.
-                    If n.PrevNode.ImageIndex = 0 Or _
-                       n.PrevNode.ImageIndex = 3 Then
+                    If n.PrevNode.ImageIndex = WHERE_ICON Or _
+                       n.PrevNode.ImageIndex = HAVING_ICON Then
                         n.PrevNode.ImageIndex = n.ImageIndex
                         n.PrevNode.SelectImageIndex = n.SelectImageIndex
                         If cboConditionType.SelectedIndex = 1 Then  'PARENS
-                            n.ImageIndex = 3
-                            n.SelectImageIndex = 3
+                            n.ImageIndex = HAVING_ICON
+                            n.SelectImageIndex = HAVING_ICON
                         Else
-                            n.ImageIndex = 0   'WHERE
-                            n.SelectImageIndex = 0  'WHERE
+                            n.ImageIndex = WHERE_ICON   'WHERE
+                            n.SelectImageIndex = WHERE_ICON  'WHERE
                         End If
                         cdTree.SetNodeIndex(n, cdTree.GetNodeIndex(n.PrevNode))
                         cdTree.Refresh()
@@ -539,16 +539,16 @@ Partial Public Class ConditionBuilder
             ' The WHERE or PARENS node can only move down by handing its marker to the next
             ' sibling and taking that sibling's connector, so the leading condition never gets an
             ' AND or OR prefix.
-            If n.ImageIndex = 0 Or n.ImageIndex = 3 Then
+            If n.ImageIndex = WHERE_ICON Or n.ImageIndex = HAVING_ICON Then
                 If n.NextNode Is Nothing = False Then
                     n.ImageIndex = n.NextNode.ImageIndex
                     n.SelectImageIndex = n.NextNode.SelectImageIndex
                     If cboConditionType.SelectedIndex = 1 Then  'PARENS
-                        n.NextNode.ImageIndex = 3
-                        n.NextNode.SelectImageIndex = 3
+                        n.NextNode.ImageIndex = HAVING_ICON
+                        n.NextNode.SelectImageIndex = HAVING_ICON
                     Else
-                        n.NextNode.ImageIndex = 0   'WHERE
-                        n.NextNode.SelectImageIndex = 0  'WHERE
+                        n.NextNode.ImageIndex = WHERE_ICON   'WHERE
+                        n.NextNode.SelectImageIndex = WHERE_ICON  'WHERE
                     End If
                     cdTree.SetNodeIndex(n, cdTree.GetNodeIndex(n.NextNode))
                     cdTree.Refresh()
