@@ -609,7 +609,7 @@ Partial Public Class ForecastDocumentUI
     Public Function DateTimeToJulian(ByVal vDate As DateTime) As String
         Dim ms As Long
 
-        ms = CLng(Format(DateAndTime.Year(vDate), "0000") & Format(DateAndTime.DateDiff("d", CDate("01/01/" & (Format(DateAndTime.Year(vDate), "0000"))), vDate, Microsoft.VisualBasic.FirstDayOfWeek.Sunday, Microsoft.VisualBasic.FirstWeekOfYear.Jan1) + 1, "000"))
+        ms = CLng(Format(Year(vDate), "0000") & Format(DateDiff("d", CDate("01/01/" & (Format(Year(vDate), "0000"))), vDate) + 1, "000"))
 
         Return ms.ToString
     End Function
