@@ -148,15 +148,15 @@ End Class
         End If
     End Sub
     Public Function VerifyCheckSum(ByVal p As String) As Boolean
-        Dim qqq As String = ""
+        Dim StoredPassword As String = ""
         Dim Results As Boolean = False
         If CheckSum Is Nothing Then CheckSum = ""
         If p Is Nothing Then p = ""
         If CheckSum.Trim = "" And p.Trim = "" Then Return True
         Dim c As New BrasaZa.CryptographyServices.Crypto("ENCRYPTION_KEY_PLACEHOLDER")
-        qqq = c.DecryptString(CheckSum, True)
-        qqq = qqq.Trim(Chr(0), " "c)
-        If qqq = p Then Results = True
+        StoredPassword = c.DecryptString(CheckSum, True)
+        StoredPassword = StoredPassword.Trim(Chr(0), " "c)
+        If StoredPassword = p Then Results = True
         Return Results
     End Function
 End Class
