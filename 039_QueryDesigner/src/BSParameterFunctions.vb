@@ -430,9 +430,9 @@ Public Class BSParameterFunctions
                 For Each n As BSParameter In Me.m_Parameter
                     If ctr >= pNum Then
                         dr = dt.NewRow
-                        dr("Name") = CStr(n.pName)
-                        dr("DEFAULTVALUE") = CStr(n.pValue)
-                        dr("Prompt") = CStr(n.pPrompt)
+                        dr("Name") = n.pName
+                        dr("DEFAULTVALUE") = n.pValue
+                        dr("Prompt") = n.pPrompt
                         dt.Rows.Add(dr)
                     End If
                     ctr = ctr + 1
