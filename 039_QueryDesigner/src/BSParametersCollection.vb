@@ -218,11 +218,11 @@ Public Class BSParametersCollection
 
                 For Each n As BSParameter In Me.InnerList
                     dr = dt.NewRow
-                    dr("PROMPT") = CStr(n.pPrompt)
-                    dr("NAME") = CStr(n.pName)
-                    dr("DEFAULTVALUE") = CStr(n.pValue)
-                    dr("FORMATMASK") = CStr(n.pFormatMask)
-                    dr("HELPTEXT") = CStr(n.pHelpText)
+                    dr("PROMPT") = n.pPrompt
+                    dr("NAME") = n.pName
+                    dr("DEFAULTVALUE") = n.pValue
+                    dr("FORMATMASK") = n.pFormatMask
+                    dr("HELPTEXT") = n.pHelpText
                     dt.Rows.Add(dr)
                     ctr = ctr + 1
                 Next
