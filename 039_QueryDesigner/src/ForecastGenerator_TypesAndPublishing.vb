@@ -61,10 +61,10 @@ Partial Public Class ForecastGenerator
             If (lds.ConnObject.ConnectionType = ConnectionTypes.Access) Then
 
                 ' Answering No, or a failed delete, leaves before any connection is opened.
-                If IO.File.Exists(CStr(lds.OfficeFileName)) Then
+                If IO.File.Exists(lds.OfficeFileName) Then
                     If NorteVo.Globals.bsMessageBox(lds.OfficeFileName & " already exists..." & Buffer & Buffer & "Overwrite?", bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "File Exists") = bsMsgBox.ReturnValues.Yes Then
                         Try
-                            IO.File.Delete(CStr(lds.OfficeFileName))
+                            IO.File.Delete(lds.OfficeFileName)
                         Catch ex As Exception
                             NorteVo.Globals.bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Critical, "Error")
                             Exit Sub
