@@ -318,7 +318,7 @@ Partial Public Class ForecastGenerator
         Dim Units As Decimal = 0.0
 
         Dim AggregatedDollars As Decimal = 0.0
-        Dim AggregatedUnits As Decimal = 0.0
+        Dim AggregatedCost As Decimal = 0.0
         Dim PriceClassObj As PriceClass
         Dim PriceListFuncObj As PriceListFunctions
         Dim ThisPrice As Decimal = 0.0
@@ -506,7 +506,7 @@ Partial Public Class ForecastGenerator
                             PriceClassObj = PriceListFuncObj.GetPrice(bsNewCustomerId, bsNewProductId, FcstHorizonDate)
 
                             AggregatedDollars = 0.0
-                            AggregatedUnits = 0.0
+                            AggregatedCost = 0.0
 
                             ThisPrice = 0.0
 
@@ -518,19 +518,19 @@ Partial Public Class ForecastGenerator
                                 ThisPrice = PriceClassObj.SellingPrice
                                 ThisCost = PriceClassObj.Cost
                                 AggregatedDollars = Math.Round(Units * PriceClassObj.SellingPrice, 2)
-                                ' Despite its name this is units times cost, and it fills the COST
+                                ' This is units times cost, and it fills the COST
                                 ' column, while AggregatedDollars fills DOLLARS. Math.Round on
                                 ' Decimal rounds halves to even. For example, 12.5 units at a
                                 ' price of 3.999 gives 49.9875 and stores 49.99, and at a cost of
                                 ' 2.1 it gives 26.25.
-                                AggregatedUnits = Math.Round(Units * PriceClassObj.Cost, 2)
+                                AggregatedCost = Math.Round(Units * PriceClassObj.Cost, 2)
                             End If
 
                             ' The invariant culture keeps "." as the decimal separator, so a comma
                             ' locale cannot split one value into two inside the VALUES list.
                             sInsertSingleRecString.Append(Units.ToString(Globalization.CultureInfo.InvariantCulture) & ", ")
                             sInsertSingleRecString.Append(AggregatedDollars.ToString(Globalization.CultureInfo.InvariantCulture) & ", ")
-                            sInsertSingleRecString.Append(AggregatedUnits.ToString(Globalization.CultureInfo.InvariantCulture) & ", ")
+                            sInsertSingleRecString.Append(AggregatedCost.ToString(Globalization.CultureInfo.InvariantCulture) & ", ")
                             sInsertSingleRecString.Append(ThisPrice.ToString(Globalization.CultureInfo.InvariantCulture) & ", ")
                             sInsertSingleRecString.Append(ThisCost.ToString(Globalization.CultureInfo.InvariantCulture))
 
