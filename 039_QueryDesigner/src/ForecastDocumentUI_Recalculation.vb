@@ -690,7 +690,7 @@ Partial Public Class ForecastDocumentUI
                 enddte = New Date(Now.Year + 2, 12, 31)
 
                 ' Create a datasource for the cell
-                dsDetail = CType(CType(ea.HitInfo.ValueInfo, DevExpress.XtraPivotGrid.PivotFieldValueEventArgs).CreateDrillDownDataSource, PivotDrillDownDataSource)
+                dsDetail = ea.HitInfo.ValueInfo.CreateDrillDownDataSource
 
                 ' Add the missing events
                 fgen.AddMissingEventRows(dsDetail, startdte, enddte, wculook)
