@@ -137,9 +137,9 @@ Partial Public Class ForecastDocumentUI
         Dim fldval As Object
         Dim FirstTime As Boolean = True
 
-        ars = CType(ea.HitInfo.ValueInfo, DevExpress.XtraPivotGrid.PivotFieldValueEventArgs).GetHigherLevelFields
-        fld = CType(ea.HitInfo.ValueInfo, DevExpress.XtraPivotGrid.PivotFieldValueEventArgs).Field
-        fldval = CType(ea.HitInfo.ValueInfo, DevExpress.XtraPivotGrid.PivotFieldValueEventArgs).Value
+        ars = ea.HitInfo.ValueInfo.GetHigherLevelFields
+        fld = ea.HitInfo.ValueInfo.Field
+        fldval = ea.HitInfo.ValueInfo.Value
         If ars IsNot Nothing Then
             If ars.GetUpperBound(0) >= 0 Then
                 For i = 0 To ars.GetUpperBound(0)
@@ -164,7 +164,7 @@ Partial Public Class ForecastDocumentUI
                     End Select
 
 
-                    val = CType(ea.HitInfo.ValueInfo, DevExpress.XtraPivotGrid.PivotFieldValueEventArgs).GetHigherLevelFieldValue(ars(i))
+                    val = ea.HitInfo.ValueInfo.GetHigherLevelFieldValue(ars(i))
                     If val IsNot Nothing Then
                         FieldValue = val.ToString
                         FieldValue = prep(FieldValue)
@@ -245,14 +245,14 @@ Partial Public Class ForecastDocumentUI
         Dim sb As New System.Text.StringBuilder
         Dim StrVal As String
 
-        ars = CType(ea.HitInfo.ValueInfo, DevExpress.XtraPivotGrid.PivotFieldValueEventArgs).GetHigherLevelFields
-        fld = CType(ea.HitInfo.ValueInfo, DevExpress.XtraPivotGrid.PivotFieldValueEventArgs).Field
-        fldval = CType(ea.HitInfo.ValueInfo, DevExpress.XtraPivotGrid.PivotFieldValueEventArgs).Value
+        ars = ea.HitInfo.ValueInfo.GetHigherLevelFields
+        fld = ea.HitInfo.ValueInfo.Field
+        fldval = ea.HitInfo.ValueInfo.Value
         If ars IsNot Nothing Then
             If ars.GetUpperBound(0) >= 0 Then
                 For i = 0 To ars.GetUpperBound(0)
                     StrVal = ""
-                    val = CType(ea.HitInfo.ValueInfo, DevExpress.XtraPivotGrid.PivotFieldValueEventArgs).GetHigherLevelFieldValue(ars(i))
+                    val = ea.HitInfo.ValueInfo.GetHigherLevelFieldValue(ars(i))
                     If val IsNot Nothing Then
                         StrVal = val.ToString
                     End If
