@@ -434,13 +434,13 @@ Partial Public Class ForecastDocumentUI
             ' When the saved name is not found, current stays 0 and the first palette is used.
             If PaletteNames(i) = Def.LastChartPaletteName Then current = i
             AddHandler chip.ItemClick, AddressOf miPaletteName_Click
-            CType(Me.BarMenuChartPalette, BarCustomContainerItem).ItemLinks.Add(chip)
+            Me.BarMenuChartPalette.ItemLinks.Add(chip)
             i += 1
         End While
 
         If PaletteNames.Length > 0 Then
             Dim ChoseChip As BarCheckItem
-            ChoseChip = TryCast(CType(Me.BarMenuChartPalette, BarCustomContainerItem).ItemLinks(current).Item, BarCheckItem)
+            ChoseChip = TryCast(Me.BarMenuChartPalette.ItemLinks(current).Item, BarCheckItem)
             If Me.BarMenuChartPalette IsNot Nothing Then
                 ' The click handler is called directly to apply the saved palette and check its
                 ' menu item.
@@ -457,7 +457,7 @@ Partial Public Class ForecastDocumentUI
         Chart.PaletteName = item.Caption
         ' All items are unchecked first, so only the chosen palette stays checked. The choice is
         ' then persisted on the definition.
-        For Each ch As BarCheckItemLink In CType(Me.BarMenuChartPalette, BarCustomContainerItem).ItemLinks
+        For Each ch As BarCheckItemLink In Me.BarMenuChartPalette.ItemLinks
             CType(ch.Item, BarCheckItem).Checked = False
         Next
         item.Checked = True
@@ -483,7 +483,7 @@ Partial Public Class ForecastDocumentUI
 
         If PaletteNames.Length > 0 Then
             Dim ChoseChip As BarCheckItem
-            ChoseChip = TryCast(CType(Me.BarMenuChartPalette, BarCustomContainerItem).ItemLinks(current).Item, BarCheckItem)
+            ChoseChip = TryCast(Me.BarMenuChartPalette.ItemLinks(current).Item, BarCheckItem)
             If Me.BarMenuChartPalette IsNot Nothing Then
                 miPaletteName_Click(Me.BarManager1, New ItemClickEventArgs(ChoseChip, Nothing))
                 ChoseChip.Checked = True
