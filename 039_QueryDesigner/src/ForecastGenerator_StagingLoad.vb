@@ -435,7 +435,7 @@ far2:
                             Throw New Exception(CStr(ds.Tables(0).Rows(0)("ERRORMESSAGE")))
                         End If
 
-                        dt = CType(ds.Tables(0), DataTable)
+                        dt = ds.Tables(0)
 
 
                     Else
@@ -445,7 +445,7 @@ far2:
                 Else
 
                     ' Only the first table of the returned DataSet is loaded.
-                    dt = CType(ds.Tables(0), DataTable)
+                    dt = ds.Tables(0)
 
                 End If
 
