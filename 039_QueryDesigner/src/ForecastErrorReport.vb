@@ -751,7 +751,7 @@ Public Class ForecastErrorReport
             DS = e.CreateDrillDownDataSource
             ' Only unbound fields get a value here. Bound fields such as FORECAST and HISTORY keep
             ' the grid's own summary.
-            If Not CType(e.DataField, PivotGridField).UnboundFieldName Is Nothing Then
+            If Not e.DataField.UnboundFieldName Is Nothing Then
 
                 For X = 0 To DS.RowCount - 1
 
@@ -773,17 +773,17 @@ Public Class ForecastErrorReport
                 ' it, not from per-row ratios. For example, forecast 120 and sales 100 gives a
                 ' difference of 20. This block matches on Name, so the field names set in
                 ' InitPivotGridLayout must stay identical to these strings.
-                If CType(e.DataField, PivotGridField).Name = "fieldForecastError" Then
+                If e.DataField.Name = "fieldForecastError" Then
                     e.Value = SumOfForecastCol - SumOfHistoryCol
                 End If
 
-                If CType(e.DataField, PivotGridField).Name = "fieldGenForecastError" Then
+                If e.DataField.Name = "fieldGenForecastError" Then
                     e.Value = SumOfGenForecastCol - SumOfHistoryCol
                 End If
 
                 ' Consumed is sales/forecast. For example, 100/120 = 0.8333, shown as 83.3%. A
                 ' zero forecast shows 0 rather than dividing by zero.
-                If CType(e.DataField, PivotGridField).Name = "fieldForecastPercConsumed" Then
+                If e.DataField.Name = "fieldForecastPercConsumed" Then
 
                     If SumOfForecastCol <> 0 Then
                         PercConsumedVal = SumOfHistoryCol / SumOfForecastCol
@@ -795,7 +795,7 @@ Public Class ForecastErrorReport
 
                 End If
 
-                If CType(e.DataField, PivotGridField).Name = "fieldGenForecastPercConsumed" Then
+                If e.DataField.Name = "fieldGenForecastPercConsumed" Then
 
                     If SumOfGenForecastCol <> 0 Then
                         PercConsumedVal = SumOfHistoryCol / SumOfGenForecastCol
@@ -809,7 +809,7 @@ Public Class ForecastErrorReport
 
                 ' Error is ((s-f)/s)*-1. For example, ((100-120)/100)*-1 = 0.20, shown as 20.0%.
                 ' Both sums zero gives 0. Exactly one sum zero gives 1, shown as 100.0%.
-                If CType(e.DataField, PivotGridField).Name = "fieldForecastPercError" Then
+                If e.DataField.Name = "fieldForecastPercError" Then
 
                     If SumOfHistoryCol <> 0 And SumOfForecastCol <> 0 Then
                         ErrVal = (((SumOfHistoryCol - SumOfForecastCol) / SumOfHistoryCol) * -1)
@@ -822,7 +822,7 @@ Public Class ForecastErrorReport
 
                 End If
 
-                If CType(e.DataField, PivotGridField).Name = "fieldGenForecastPercError" Then
+                If e.DataField.Name = "fieldGenForecastPercError" Then
 
                     If SumOfHistoryCol <> 0 And SumOfGenForecastCol <> 0 Then
                         ErrVal = (((SumOfHistoryCol - SumOfGenForecastCol) / SumOfHistoryCol) * -1)
@@ -838,7 +838,7 @@ Public Class ForecastErrorReport
                 ' The % difference divides by the mean of forecast and sales. For example,
                 ' (120-100)/((120+100)/2) = 20/110 = 0.1818, shown as 18.2%. The zero cases follow
                 ' the same 0 or 1 rule as % error.
-                If CType(e.DataField, PivotGridField).Name = "fieldForecastDiff" Then
+                If e.DataField.Name = "fieldForecastDiff" Then
 
                     If SumOfHistoryCol <> 0 And SumOfForecastCol <> 0 Then
                         ErrVal = ((SumOfForecastCol - SumOfHistoryCol) / ((SumOfForecastCol + SumOfHistoryCol) / 2))
@@ -851,7 +851,7 @@ Public Class ForecastErrorReport
 
                 End If
 
-                If CType(e.DataField, PivotGridField).Name = "fieldGenForecastDiff" Then
+                If e.DataField.Name = "fieldGenForecastDiff" Then
 
                     If SumOfHistoryCol <> 0 And SumOfGenForecastCol <> 0 Then
                         ErrVal = ((SumOfGenForecastCol - SumOfHistoryCol) / ((SumOfGenForecastCol + SumOfHistoryCol) / 2))
