@@ -322,27 +322,22 @@ Public Class ForecastLogic
                     Me.m_SettingsEx.szExsm(0) = CChar("*")
                     Me.m_SettingsEx.szExsm(1) = CChar("*")
                     Me.m_SettingsEx.eModelMode = FpLib.EnumModelMode.MODE_AUTO
-                    Exit Select
                 Case ExponentialSmoothingTypes.Simple
                     Me.m_SettingsEx.szExsm(0) = CChar("N")
                     Me.m_SettingsEx.szExsm(1) = CChar("N")
                     Me.m_SettingsEx.eModelMode = FpLib.EnumModelMode.MODE_SIMPLE
-                    Exit Select
                 Case ExponentialSmoothingTypes.Holt
                     Me.m_SettingsEx.szExsm(0) = CChar("L")
                     Me.m_SettingsEx.szExsm(1) = CChar("N")
                     Me.m_SettingsEx.eModelMode = FpLib.EnumModelMode.MODE_HOLT
-                    Exit Select
                 Case ExponentialSmoothingTypes.Winters
                     Me.m_SettingsEx.szExsm(0) = CChar("L")
                     Me.m_SettingsEx.szExsm(1) = CChar("M")
                     Me.m_SettingsEx.eModelMode = FpLib.EnumModelMode.MODE_WINTERS
-                    Exit Select
                 Case ExponentialSmoothingTypes.WintersAdditive
                     Me.m_SettingsEx.szExsm(0) = CChar("L")
                     Me.m_SettingsEx.szExsm(1) = CChar("A")
                     Me.m_SettingsEx.eModelMode = FpLib.EnumModelMode.MODE_AUTO
-                    Exit Select
                 Case Else
                     Exit Select
             End Select
@@ -358,25 +353,21 @@ Public Class ForecastLogic
                     Me.m_SettingsEx.bVSIncrement = 0
                     Me.m_SettingsEx.bVSDelta = 0
                     Me.m_SettingsEx.dVSValue = CType(0, System.Double)
-                    Exit Select
                 Case VerySimpleModelTypes.SameAsLastYearPlusPercent
                     Me.m_SettingsEx.bVSPercent = -1
                     Me.m_SettingsEx.bVSIncrement = 0
                     Me.m_SettingsEx.bVSDelta = 0
                     Me.m_SettingsEx.dVSValue = CDbl(VSMSALYP)
-                    Exit Select
                 Case VerySimpleModelTypes.SameAsLastYearPlusIncrement
                     Me.m_SettingsEx.bVSPercent = 0
                     Me.m_SettingsEx.bVSIncrement = -1
                     Me.m_SettingsEx.bVSDelta = 0
                     Me.m_SettingsEx.dVSValue = CDbl(VSMSALYI)
-                    Exit Select
                 Case VerySimpleModelTypes.FixedValue
                     Me.m_SettingsEx.bVSPercent = 0
                     Me.m_SettingsEx.bVSIncrement = 0
                     Me.m_SettingsEx.bVSDelta = 0
                     Me.m_SettingsEx.dVSValue = CDbl(VSMFIXED)
-                    Exit Select
             End Select
         End If
 
@@ -386,19 +377,14 @@ Public Class ForecastLogic
             Select Case CFITType
                 Case CurveFitTypes.Automatic
                     CurveFit.iCurve = 0
-                    Exit Select
                 Case CurveFitTypes.Exponential
                     CurveFit.iCurve = 3
-                    Exit Select
                 Case CurveFitTypes.GrowthCurve
                     CurveFit.iCurve = 4
-                    Exit Select
                 Case CurveFitTypes.Quadratic
                     CurveFit.iCurve = 2
-                    Exit Select
                 Case CurveFitTypes.StraightLine
                     CurveFit.iCurve = 1
-                    Exit Select
             End Select
         End If
 
