@@ -352,7 +352,7 @@ Public Class ForecastLogic
                     Me.m_SettingsEx.bVSPercent = -1
                     Me.m_SettingsEx.bVSIncrement = 0
                     Me.m_SettingsEx.bVSDelta = 0
-                    Me.m_SettingsEx.dVSValue = CType(0, System.Double)
+                    Me.m_SettingsEx.dVSValue = 0
                 Case VerySimpleModelTypes.SameAsLastYearPlusPercent
                     Me.m_SettingsEx.bVSPercent = -1
                     Me.m_SettingsEx.bVSIncrement = 0
