@@ -249,7 +249,7 @@ Public Class CommentsForum
         If (e.KeyCode = Keys.Delete) And (grd.MainView Is GridView1) AndAlso GridView1.ActiveEditor Is Nothing Then
             If NorteVo.Globals.bsMessageBox("Delete the selected rows?", 2, 1, "Delete?") = NorteVo.bsMsgBox.ReturnValues.IDOK Then
                 RowHandle = GridView1.FocusedRowHandle
-                Row = CType(GridView1.GetDataRow(RowHandle), DataRow)
+                Row = GridView1.GetDataRow(RowHandle)
                 If Not Row Is Nothing Then
                     If Not IsDBNull(Row.Item("USERNAME")) Then
                         UserName = CStr(Row.Item("USERNAME"))
