@@ -187,7 +187,7 @@ Partial Public Class ForecastDocumentUI
                 'Save view
                 layoutStream = New IO.MemoryStream
                 ' The stream is rewound to the start so UpdateViewStream reads the whole layout.
-                grd.SaveLayoutToStream(CType(layoutStream, System.IO.Stream), OptionsLayoutBase.FullLayout)
+                grd.SaveLayoutToStream(layoutStream, OptionsLayoutBase.FullLayout)
                 layoutStream.Flush()
                 layoutStream.Seek(0, IO.SeekOrigin.Begin)
                 Def.Views.UpdateViewStream(DefaultViewName, layoutStream)
