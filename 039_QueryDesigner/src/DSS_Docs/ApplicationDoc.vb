@@ -61,23 +61,23 @@ Partial Public Class ApplicationDoc
     ''' This document's own editors appear only if GetDescendents includes it.
     ''' </summary>
     Public Overrides Function GetDescendentsOfType(ByVal inEditorType As String) As System.Collections.Generic.List(Of Editor)
-        Dim outApplicationDocs As New List(Of Editor)
+        Dim outEditors As New List(Of Editor)
 
         For Each applicationDoc As ApplicationDoc In GetDescendents()
-            outApplicationDocs.AddRange(applicationDoc.GetEditorsByType(inEditorType))
+            outEditors.AddRange(applicationDoc.GetEditorsByType(inEditorType))
         Next applicationDoc
 
-        Return outApplicationDocs
+        Return outEditors
     End Function
 
     Public Overrides Function GetDescendentsOfTypes(ByVal inEditorTypes() As String) As System.Collections.Generic.List(Of Editor)
-        Dim outApplicationDocs As New List(Of Editor)
+        Dim outEditors As New List(Of Editor)
 
         For Each applicationDoc As ApplicationDoc In GetDescendents()
-            outApplicationDocs.AddRange(applicationDoc.GetEditorsByTypes(inEditorTypes))
+            outEditors.AddRange(applicationDoc.GetEditorsByTypes(inEditorTypes))
         Next applicationDoc
 
-        Return outApplicationDocs
+        Return outEditors
     End Function
 
     ''' <summary>
