@@ -591,7 +591,7 @@ Partial Public Class ForecastGenerator
                                 ' as a list between BEGIN and END;.
                                 If OutputDataSource.ConnObject.ConnectionType = ConnectionTypes.Oracle Then
                                     'Need to wrap in Begin (statements) End; per IBM BPC tech
-                                    InsertSql = "BEGIN " & InsertSql.ToString & " END;"
+                                    InsertSql = "BEGIN " & InsertSql & " END;"
                                 End If
                                 FcstAffectedRows = DBI.RunNonQuery(ConnDb, InsertSql, 600, ErrorMessage)
                                 If ErrorMessage Is Nothing Then ErrorMessage = ""
