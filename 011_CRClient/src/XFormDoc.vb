@@ -1581,7 +1581,7 @@ Public Class XFormDoc
             End If
 
             ' The Enter key is marked handled so it does not go on to the default processing.
-            If e.KeyValue = 13 Then
+            If e.KeyValue = Keys.Enter Then
                 ' ******* Enter Key
                 e.Handled = True
             End If
