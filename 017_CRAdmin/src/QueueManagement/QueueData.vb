@@ -873,7 +873,7 @@ Namespace QueueManagement
         sLogText = Now.ToShortDateString() & " " & Now.ToShortTimeString() & ": "
 
         'Write the text contents to the file
-        sw = New StreamWriter(CType(fsLogFile, System.IO.Stream))
+        sw = New StreamWriter(fsLogFile)
         ' WriteLine plus sNewLine leaves a blank line after each entry.
         sw.WriteLine(sLogText & sOutput & sNewLine)
         sw.Flush()
