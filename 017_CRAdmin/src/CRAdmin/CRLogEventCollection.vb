@@ -57,8 +57,7 @@ Public Class CRLogEventCollection : Inherits CollectionBase
     Return CType(InnerList.Item(j), CRLogEvent)
   End Function
   Public Function IndexOf(ByVal le As CRLogEvent) As Integer
-    Dim i As Integer = InnerList.IndexOf(le)
-    Return i
+    Return InnerList.IndexOf(le)
   End Function
   Public Sub Remove(ByVal le As CRLogEvent)
     InnerList.Remove(le)
