@@ -741,9 +741,7 @@ End Class
     End Function
 
     Public Function IndexOf(ByVal ass As CRAssembly) As Integer
-        Dim Index As Integer = Me.InnerList.IndexOf(ass)
-
-        Return Index
+        Return Me.InnerList.IndexOf(ass)
     End Function
 
     Public Sub Remove(ByVal ass As CRAssembly)
