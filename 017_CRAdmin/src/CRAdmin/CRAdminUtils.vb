@@ -576,8 +576,7 @@ Public Class CRParametersCollection
 
     Default Public Property Item(ByVal idx As Integer) As CRParameter
         Get
-            Dim p As CRParameter = CType(Me.InnerList(idx), CRParameter)
-            Return p
+            Return CType(Me.InnerList(idx), CRParameter)
         End Get
         Set(ByVal Value As CRParameter)
             Me.InnerList(idx) = Value
@@ -587,9 +586,7 @@ Public Class CRParametersCollection
     Public Function ItemData(ByVal p As CRParameter) As CRParameter
         ' If p is not in the list, IndexOf gives -1 and the indexer throws.
         Dim idx As Integer = Me.InnerList.IndexOf(p)
-        Dim result As CRParameter = CType(Me.InnerList(idx), CRParameter)
-
-        Return result
+        Return CType(Me.InnerList(idx), CRParameter)
     End Function
 
     Public Function ItemData(ByVal pName As String) As CRParameter
@@ -606,9 +603,7 @@ Public Class CRParametersCollection
 
     ' Succinct call to IndexOf
     Public Function IndexOf(ByVal p As CRParameter) As Integer
-        Dim idx As Integer = Me.InnerList.IndexOf(p)
-
-        Return idx
+        Return Me.InnerList.IndexOf(p)
     End Function 'IndexOf
 
     Public Function IndexOf(ByVal pName As String) As Integer
