@@ -124,9 +124,7 @@ Namespace CRAdmin
         End Function
 
         Public Function CodeItemCount() As Integer
-            Dim RetCodeItemCount As Integer
-            RetCodeItemCount = InnerList.Count
-            Return RetCodeItemCount
+            Return InnerList.Count
         End Function
 
         Default Public Property Item(ByVal idx As Integer) As CRCodeItem
@@ -143,9 +141,7 @@ Namespace CRAdmin
             ' ci must be in the list. Otherwise IndexOf gives -1 and the lookup throws
             ' ArgumentOutOfRangeException.
             i = InnerList.IndexOf(ci)
-            Dim RetCodeItem As CRCodeItem
-            RetCodeItem = CType(InnerList(i), CRCodeItem)
-            Return RetCodeItem
+            Return CType(InnerList(i), CRCodeItem)
         End Function
 
 
@@ -168,9 +164,7 @@ Namespace CRAdmin
         End Function
 
         Public Function IndexOf(ByVal ci As CRCodeItem) As Integer
-            Dim RetIndex As Integer
-            RetIndex = InnerList.IndexOf(ci)
-            Return RetIndex
+            Return InnerList.IndexOf(ci)
         End Function
 
         Public Function IndexOf(ByVal Index As String) As Integer
