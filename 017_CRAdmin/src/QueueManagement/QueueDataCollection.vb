@@ -61,9 +61,7 @@ Namespace QueueManagement
         End Function
 
         Public Function IndexOf(ByVal p As QueueData) As Integer
-            Dim idx As Integer
-            idx = Me.InnerList.IndexOf(p)
-            Return idx
+            Return Me.InnerList.IndexOf(p)
         End Function
 
         ''' <summary>
