@@ -203,9 +203,7 @@ End Class
     End Function
 
     Public Function IndexOf(ByVal prc As CRProcessInfo) As Integer
-        Dim x As Integer
-        x = InnerList.IndexOf(prc)
-        Return x
+        Return InnerList.IndexOf(prc)
     End Function
 
     ''' <summary>
