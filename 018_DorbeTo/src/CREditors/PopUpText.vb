@@ -2,8 +2,7 @@ Imports VIS.CodingWindow
 
 Namespace CREditors
 ''' <summary>
-''' Borderless tool window whose label shows one overload at a time. r is the shown overload's
-''' zero-based index and t is the index of the last one.
+''' Borderless tool window whose label shows one overload at a time.
 ''' </summary>
 Public Class PopUpText
     Private WithEvents rtf As TextArea
@@ -12,7 +11,7 @@ Public Class PopUpText
     Public IsHidden As Boolean
     Private m_CurrentMethods As ArrayList
     Private m_CurrentPoint As Point
-    Private r, t As Integer
+    Private m_ShownIndex, m_LastIndex As Integer
     Public PeriodPressed As Boolean
 
     Private _Enabled As Boolean = True
@@ -74,13 +73,13 @@ Public Class PopUpText
         drawingPos = New Point(rtf.TextView.DrawingPosition.X + LocStart, rtf.TextView.DrawingPosition.Y + rtf.Document.GetVisibleLine(caretPos.Y) * rtf.TextView.FontHeight - rtf.TextView.TextArea.VirtualTop.Y + rtf.TextView.FontHeight + heightrtr)
         Dim Pos As Point = rtf.PointToScreen(drawingPos)
         Pos.Y += rtf.Font.Height
-        ' Each new display starts at the first overload. When the list is Nothing, t is 0 but
-        ' nothing is shown.
-        r = 0
+        ' Each new display starts at the first overload. When the list is Nothing, m_LastIndex is 0
+        ' but nothing is shown.
+        m_ShownIndex = 0
         If m_CurrentMethods Is Nothing Then
-            t = 0
+            m_LastIndex = 0
         Else
-            t = m_CurrentMethods.Count - 1
+            m_LastIndex = m_CurrentMethods.Count - 1
         End If
         ShowList(Pos)
     End Sub
@@ -139,12 +138,12 @@ Public Class PopUpText
         If m_CurrentMethods.Count = 0 Then
             Return ""
         End If
-        m = CType(m_CurrentMethods(r), CRReflection.Method)
+        m = CType(m_CurrentMethods(m_ShownIndex), CRReflection.Method)
         name = m.Name
         Dim p As CRReflection.CRParameterInfo
         Dim anyParams As Boolean
         Dim m_Text As String = ""
-        m_Text &= (r + 1) & " of " & t + 1 & ": "
+        m_Text &= (m_ShownIndex + 1) & " of " & m_LastIndex + 1 & ": "
         m_Text &= name + "("
         anyParams = False
         If m.pParams IsNot Nothing Then
@@ -206,23 +205,23 @@ Public Class PopUpText
     End Sub
     ''' <summary>
     ''' Up wraps from the first overload to the last and Down from the last to the first. For
-    ''' example, with t = 2, Up at r = 0 gives r = 2.
+    ''' example, with m_LastIndex = 2, Up at m_ShownIndex = 0 gives m_ShownIndex = 2.
     ''' </summary>
     Private Sub KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles frm.KeyUp
         If _Enabled = False Then Return
         Select Case e.KeyCode
             Case Keys.Up
-                If r <= 0 Then
-                    r = t
+                If m_ShownIndex <= 0 Then
+                    m_ShownIndex = m_LastIndex
                 Else
-                    r -= 1
+                    m_ShownIndex -= 1
                 End If
                 ShowList(m_CurrentPoint)
             Case Keys.Down
-                If r >= t Then
-                    r = 0
+                If m_ShownIndex >= m_LastIndex Then
+                    m_ShownIndex = 0
                 Else
-                    r += 1
+                    m_ShownIndex += 1
                 End If
                 ShowList(m_CurrentPoint)
             Case Keys.Escape
@@ -298,11 +297,11 @@ Public Class PopUpText
         ' Any exception here, including a Nothing method list, is swallowed and leaves only the
         ' gradient.
         Try
-            m = CType(m_CurrentMethods(r), CRReflection.Method)
+            m = CType(m_CurrentMethods(m_ShownIndex), CRReflection.Method)
             If m Is Nothing Then Return
             name = m.Name
             startX = 0
-            txt = (r + 1) & " of " & t + 1 & ": "
+            txt = (m_ShownIndex + 1) & " of " & m_LastIndex + 1 & ": "
             Dim size As SizeF = CalcStringSize(txt)
             e.Graphics.DrawString(txt, _text.Font, Brushes.Gray, startX, 0)
             startX = startX + size.Width
