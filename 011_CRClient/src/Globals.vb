@@ -2338,7 +2338,6 @@ Module Globals
             Return ""
         End If
         Try
-            Dim num As String = InStr(FullPathAndName, ".")
             Dim strText As String = FullPathAndName
             'Removed negative sign from search to eliminate use
             'of periods in folder names
