@@ -451,8 +451,8 @@ Public Class CRJobStatisticsFunctions
             If Me.GetLockedFileHandle(FileMode.Open, fa) Then
                 ' got open file handle 
                 If Not infile_stream Is Nothing Then
-                    Dim som As New XmlSerializer(GetType(CRJobStatisticsCollection))
-                    m_JobStatistics = CType(som.Deserialize(infile_stream), CRJobStatisticsCollection)
+                    Dim serializer As New XmlSerializer(GetType(CRJobStatisticsCollection))
+                    m_JobStatistics = CType(serializer.Deserialize(infile_stream), CRJobStatisticsCollection)
                     LoadJobStatisticsList = True
                 Else
                     LoadJobStatisticsList = False
@@ -489,8 +489,8 @@ Public Class CRJobStatisticsFunctions
             End If
             If Not infile_stream Is Nothing Then
                 ' got open file handle 
-                Dim som As New XmlSerializer(GetType(CRJobStatisticsCollection))
-                som.Serialize(infile_stream, m_JobStatistics)
+                Dim serializer As New XmlSerializer(GetType(CRJobStatisticsCollection))
+                serializer.Serialize(infile_stream, m_JobStatistics)
                 WriteJobStatisticsFile = True
             Else
                 WriteJobStatisticsFile = False
