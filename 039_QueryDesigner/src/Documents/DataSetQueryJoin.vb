@@ -85,7 +85,7 @@ Namespace Documents
 
         Public Function Add(ByVal Value As DataSetQueryJoin) As DataSetQueryJoin
             InnerList.Add(Value)
-            Return (CType(Value, DataSetQueryJoin))
+            Return (Value)
         End Function
 
         Public Function JoinCount() As Integer
