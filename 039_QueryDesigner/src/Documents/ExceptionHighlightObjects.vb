@@ -27,7 +27,7 @@ Public Class ExceptionHighlightObjects
             Return CType(Me.InnerList(idx), ExceptionHighlightObject)
         End Get
         Set(ByVal Value As ExceptionHighlightObject)
-            Me.InnerList(idx) = CType(Value, ExceptionHighlightObject)
+            Me.InnerList(idx) = Value
         End Set
     End Property
     ''' <summary>
