@@ -177,7 +177,7 @@ Namespace Documents
             Dim tIdx As Integer = -1
             Dim obj As SortCondition = Nothing
             For Each obj In Me.InnerList
-                Dim ltGrid As SortCondition = CType(obj, SortCondition)
+                Dim ltGrid As SortCondition = obj
                 If ltGrid.FieldName = FieldName Then
                     tIdx = InnerList.IndexOf(obj)
                 End If
@@ -458,7 +458,7 @@ Namespace Documents
             Dim tIdx As Integer = -1
             Dim obj As SortObject = Nothing
             For Each obj In Me.InnerList
-                Dim ltGrid As SortObject = CType(obj, SortObject)
+                Dim ltGrid As SortObject = obj
                 ' NodeTag is an Object, so this = is a late-bound comparison resolved at run time.
                 ' The scan keeps going after a match, so with repeated tags the last match wins. A
                 ' Nothing entry in the list throws here.
