@@ -255,9 +255,7 @@ Imports System.Xml.Serialization
 		End Get
 		Set(ByVal Value As PivotGridFunction)
 
-			'PivotGridFunction attempting to be added to the collection must
-			'be cast as PivotGridFunction using CType() function
-			InnerList(idx) = CType(Value, PivotGridFunction)
+			InnerList(idx) = Value
 		End Set
 	End Property
 
@@ -487,9 +485,7 @@ Public Class PivotGridFunctionParameters
 		End Get
 		Set(ByVal Value As PivotGridFunctionParameter)
 
-			'PivotGridFunctionParameter attempting to be added to the collection must
-			'be cast as PivotGridFunctionParameter using CType() function
-			InnerList(idx) = CType(Value, PivotGridFunctionParameter)
+			InnerList(idx) = Value
 		End Set
 	End Property
 
