@@ -510,7 +510,7 @@ Public Class ERDocument
         ' is rewritten to wrap the column in it. For example, the query id a.PRICE becomes
         ' AVG(a.PRICE), so dragging the field itself applies its default.
         If Not DefaultAggrValue.Trim = "" AndAlso Not DefaultAggrValue = FileStructure.DefaultAggrFunctions.SUM.ToString And Not DefaultAggrValue = FileStructure.DefaultAggrFunctions.GROUP.ToString And Not DefaultAggrValue = FileStructure.DefaultAggrFunctions.AsDefined.ToString Then
-            ParentNode.Tag = fieldId & BrasaZa.Globals.MyTagDelimiter(0) & CStr(DefaultAggrValue) & "(" & q_Id & ")" & BrasaZa.Globals.MyTagDelimiter(0) & alias_value
+            ParentNode.Tag = fieldId & BrasaZa.Globals.MyTagDelimiter(0) & DefaultAggrValue & "(" & q_Id & ")" & BrasaZa.Globals.MyTagDelimiter(0) & alias_value
         End If
 
         ' Numeric and calculated fields are offered SUM, AVG, COUNT, MIN, MAX, STDEV, GROUP and
@@ -628,7 +628,7 @@ Public Class ERDocument
         nativeConn = Nothing
         Connected = False
         ConnectCount = 0
-        Delim = CStr(".")
+        Delim = "."
         TestCatalog = ""
         delimChar = CChar(".")
         fsc_lookup_ok = False
@@ -747,7 +747,7 @@ Public Class ERDocument
                             ' is left alone.
                             TestStringSet = t.Table.CanonicalTableName.Split(delimChar)
                             If TestStringSet.GetUpperBound(0) > 0 Then
-                                TestCatalog = CStr(TestStringSet(0))
+                                TestCatalog = TestStringSet(0)
                                 If Not TestCatalog Is Nothing Then
                                     If TestCatalog.Trim.ToUpper = st.Trim.ToUpper Then
                                         'change CATALOG
@@ -764,7 +764,7 @@ Public Class ERDocument
                                             Else
                                                 Delim = "."
                                             End If
-                                            TestCatalog = TestCatalog & Delim & CStr(TestStringSet(loopCounter))
+                                            TestCatalog = TestCatalog & Delim & TestStringSet(loopCounter)
                                         Next
                                         t.Table.CanonicalTableName = TestCatalog
                                     End If
@@ -779,7 +779,7 @@ Public Class ERDocument
                                 If fs.ActualColumnName.Contains(".") Then
                                     TestStringSet = fs.ActualColumnName.Split(delimChar)
                                     If TestStringSet.GetUpperBound(0) > 0 Then
-                                        TestCatalog = CStr(TestStringSet(0))
+                                        TestCatalog = TestStringSet(0)
                                         If Not TestCatalog Is Nothing Then
                                             If TestCatalog.Trim.ToUpper = st.Trim.ToUpper Then
                                                 'change CATALOG
@@ -793,7 +793,7 @@ Public Class ERDocument
                                                     Else
                                                         Delim = "."
                                                     End If
-                                                    TestCatalog = TestCatalog & Delim & CStr(TestStringSet(loopCounter))
+                                                    TestCatalog = TestCatalog & Delim & TestStringSet(loopCounter)
                                                 Next
                                                 fs.ActualColumnName = TestCatalog
                                             End If
@@ -1987,7 +1987,7 @@ Public Class ERDocument
         For Each val In ListHashTable.Keys
             If CInt(ListHashTable.Item(val)) > GuessNumber Then
                 GuessNumber = CInt(ListHashTable.Item(val))
-                GuessString = CStr(val)
+                GuessString = val
             End If
         Next
         'Now select the guess value based on which Many occurs the most
