@@ -1587,7 +1587,7 @@ Public Class ERDocument
         For Each CJoins In m_Joins
             ' A join is emitted only when both of its aliases are in AliasesList. Conditions for
             ' tables no longer in the query are dropped.
-            If CBool(Not HashAliasValues(CJoins.FromTableAlias) Is Nothing) And CBool(Not HashAliasValues(CJoins.ToTableAlias) Is Nothing) Then
+            If Not HashAliasValues(CJoins.FromTableAlias) Is Nothing And Not HashAliasValues(CJoins.ToTableAlias) Is Nothing Then
                 Select Case CJoins.JoinType
 
                     Case cLine.JoinTypes.InnerJoin
@@ -1612,7 +1612,7 @@ Public Class ERDocument
 
         'NEED TO BE ABLE TO SEND A
         'ZERO LENGTH STRING FOR A JOIN LIST SO ...
-        If CBool(ConnectJunction.Trim <> "") Then
+        If ConnectJunction.Trim <> "" Then
             ' The result has the form "((a.ID = b.AID) AND (b.ID = c.BID))". When no join applies,
             ' "" is returned with no parentheses, so callers can leave the clause out.
             ConnectJunction = "(" & ConnectJunction & ")"
@@ -1663,7 +1663,7 @@ Public Class ERDocument
 
         'Then let's start analyzing our data extracting the pertinant joins from our joins structure
         For Each CJoins In m_Joins
-            If CBool(Not HashAliasValues(CJoins.FromTableAlias) Is Nothing) And CBool(Not HashAliasValues(CJoins.ToTableAlias) Is Nothing) Then
+            If Not HashAliasValues(CJoins.FromTableAlias) Is Nothing And Not HashAliasValues(CJoins.ToTableAlias) Is Nothing Then
                 Select Case CJoins.JoinType
 
                     Case cLine.JoinTypes.InnerJoin
@@ -1686,7 +1686,7 @@ Public Class ERDocument
 
         'NEED TO BE ABLE TO SEND A
         'ZERO LENGTH STRING FOR A JOIN LIST SO ...
-        If CBool(ConnectJunction.Trim <> "") Then
+        If ConnectJunction.Trim <> "" Then
             ConnectJunction = "(" & ConnectJunction & ")"
         End If
 
@@ -1962,7 +1962,7 @@ Public Class ERDocument
 
         'Then let's start analyzing our data extracting the pertinant joins from our joins structure
         For Each CJoins In m_Joins
-            If CBool(Not ht.Item(CJoins.FromTableAlias) Is Nothing) And CBool(Not ht.Item(CJoins.ToTableAlias) Is Nothing) Then
+            If Not ht.Item(CJoins.FromTableAlias) Is Nothing And Not ht.Item(CJoins.ToTableAlias) Is Nothing Then
                 ' "MANY" is compared without regard to case. A join can add to both of its ends
                 ' when both levels are Many.
                 If CJoins.JoinToTableLevel.ToUpper = "MANY" Then
