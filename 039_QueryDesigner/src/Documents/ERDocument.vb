@@ -702,7 +702,7 @@ Public Class ERDocument
                     loopCount = loopCount + 1
                     ' Progress is the share of tables processed so far. For example, table 3 of 4
                     ' gives 3 / 4 * 100 = 75, clamped to 100.
-                    pctComplete = CInt(System.Math.Abs(CDbl(CDbl(loopCount) / CDbl(ConnectCount))) * 100)
+                    pctComplete = CInt(System.Math.Abs(CDbl(loopCount) / CDbl(ConnectCount)) * 100)
                     If pctComplete > 100 Then pctComplete = 100
                     t.Table.OriginalConnection.ConnectionType = Connection.ConnectionType
                     t.Table.OriginalConnection.Driver = Connection.Driver
