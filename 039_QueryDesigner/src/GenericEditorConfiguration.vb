@@ -165,7 +165,7 @@ Public Class GenericEditorConfiguration
                         ' combo lists only real group names.
                         For i = 0 To values.GetUpperBound(0)
                             If values(i) Is Nothing Then values(i) = ""
-                            If CStr(values(i)).Trim <> "" Then
+                            If values(i).Trim <> "" Then
                                 cboGroupName.Properties.Items.Add(values(i))
                             End If
                         Next
