@@ -530,7 +530,7 @@ Public Class GroupsEditor
                     'make the grid column visible    
                     grdColumn.Visible = True
                     'set the column position
-                    grdColumn.VisibleIndex = CInt(newCustomGroupColumnNumber)
+                    grdColumn.VisibleIndex = newCustomGroupColumnNumber
 
                     'there is no way to change the column type if the grid column is already
                     'bound to the datasource, so we have to manually copy all data from
