@@ -325,7 +325,7 @@ Partial Public Class GridReportForm
                             YearCount = CInt(dr("HistoryYear"))
                             ' Every column after HistoryYear holds a history value whose column
                             ' name is read as a YYYYMMDD date. Null values chart as 0.
-                            For ii = CType(HistoryYearIndex + 1, Integer) To dtHistory.Columns.Count - 1
+                            For ii = HistoryYearIndex + 1 To dtHistory.Columns.Count - 1
                                 htbldate = YYYYMMDDToDate(dtHistory.Columns(ii).ColumnName)
                                 ' An exact date from the forecast definition is preferred over the
                                 ' date in the column name. It is looked up by history year and
@@ -411,7 +411,7 @@ Partial Public Class GridReportForm
                             bFirst = True
                             rowId = 0
                             YearCount = CInt(dr("ForecastYear"))
-                            For ii = CType(optimisticYear + 1, Integer) To dtOptimistic.Columns.Count - 1
+                            For ii = optimisticYear + 1 To dtOptimistic.Columns.Count - 1
                                 ' RECORD_ID is skipped, and the other columns after ForecastYear
                                 ' are read as YYYYMMDD dates. Null values chart as 0. These points
                                 ' are added in column order and are not sorted.
@@ -445,7 +445,7 @@ Partial Public Class GridReportForm
                             bFirst = True
                             rowId = 0
                             YearCount = CInt(dr("ForecastYear"))
-                            For ii = CType(pessimisticYear + 1, Integer) To dtPessimistic.Columns.Count - 1
+                            For ii = pessimisticYear + 1 To dtPessimistic.Columns.Count - 1
                                 ' Same rules as the optimistic forecast: RECORD_ID is skipped,
                                 ' nulls become 0, and points keep column order.
                                 If Not dtPessimistic.Columns(ii).ColumnName.ToUpper = "RECORD_ID" Then
@@ -469,7 +469,7 @@ Partial Public Class GridReportForm
                     ' The base forecast comes from the grid row itself and is charted as the
                     ' "Forecast" series.
                     YearCount = CInt(rv.Row("ForecastYear"))
-                    For ii = CType(GroupIndex + 1, Integer) To dt.Columns.Count - 1
+                    For ii = GroupIndex + 1 To dt.Columns.Count - 1
                         If Not dt.Columns(ii).ColumnName.ToUpper = "RECORD_ID" Then
                             htbldate = YYYYMMDDToDate(dt.Columns(ii).ColumnName)
 
