@@ -429,7 +429,7 @@ Partial Public Class GridReportForm
             If IsNumeric(input) Then
                NewTotal = CType(input, Decimal)
 
-               sqlStr = CType(GridView1, GridView).FilterPanelText
+               sqlStr = GridView1.FilterPanelText
                If sqlStr Is Nothing Then
                   sqlStr = ""
                End If
