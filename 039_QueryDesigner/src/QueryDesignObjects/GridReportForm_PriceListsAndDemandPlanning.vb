@@ -508,7 +508,7 @@ Partial Public Class GridReportForm
                         ' The entered value is split over the view's rows, so +90 across 3 rows
                         ' adds 30 to each; the RowCount > 0 check above keeps this from dividing
                         ' by zero.
-                        NewRowValue = CDec(Form.NewValue / col.View.RowCount)
+                        NewRowValue = Form.NewValue / col.View.RowCount
 
                         For row = 0 To col.View.RowCount - 1
 
@@ -552,7 +552,7 @@ Partial Public Class GridReportForm
                         ' Each row gets the same per-row share as Evenly, but only rows whose
                         ' current value is above zero take it; zero and negative rows are left
                         ' unchanged.
-                        NewRowValue = CDec(Form.NewValue / col.View.RowCount)
+                        NewRowValue = Form.NewValue / col.View.RowCount
 
                         For row = 0 To col.View.RowCount - 1
 
@@ -596,7 +596,7 @@ Partial Public Class GridReportForm
                         m_Report.DatasetResultsDS.Tables("FORECAST").PrimaryKey = pk
                         ' Unlike Evenly, each row gets the whole entered value, so +10 over 4 rows
                         ' raises the column total by 40.
-                        NewRowValue = CDec(Form.NewValue)
+                        NewRowValue = Form.NewValue
 
                         For row = 0 To col.View.RowCount - 1
                            ' Save off the forecast detail record id so that
@@ -636,7 +636,7 @@ Partial Public Class GridReportForm
                         m_Report.DatasetResultsDS.Tables("FORECAST").PrimaryKey = pk
                         ' Each row above zero gets the whole entered value; zero and negative rows
                         ' are left unchanged.
-                        NewRowValue = CDec(Form.NewValue)
+                        NewRowValue = Form.NewValue
 
                         For row = 0 To col.View.RowCount - 1
                            ' Save off the forecast detail record id so that
