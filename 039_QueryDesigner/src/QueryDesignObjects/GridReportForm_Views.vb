@@ -54,7 +54,7 @@ Partial Public Class GridReportForm
                 If Not bsrview Is Nothing Then
                     ' DirectCast throws if Clone returns another type, and the Catch below then
                     ' reports the error.
-                    copyStickyNoteDefs = DirectCast(bsrview.StickyNoteDefs.Clone(), QueryDesigner.Controls.StickyNoteDefinitionCollection)
+                    copyStickyNoteDefs = bsrview.StickyNoteDefs.Clone()
 
                     bsrview.CopyViewSettings(BSreportViewMasterDefault)
 
