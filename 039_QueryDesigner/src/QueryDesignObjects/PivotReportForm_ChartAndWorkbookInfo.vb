@@ -537,7 +537,7 @@ Namespace QueryDesignObjects
             Dim b As DevExpress.XtraTab.XtraTabPage
             ' The tab order is the report order, so SelectedReportIndex indexes into this list.
             For Each b In ViewTabs.TabPages
-                returnValue.Add(CType(b.Text, String))
+                returnValue.Add(b.Text)
             Next
             Return returnValue
         End Function
