@@ -305,7 +305,7 @@ Public Class ReportPrintSettings
             End If
 
             If (Not (NVL(HeaderRight) = "")) Then
-                PrintComponentLink.PageHeaderFooter.Header.Content.Item(2) = FixNewlines(CType(Me.HeaderRight, String))
+                PrintComponentLink.PageHeaderFooter.Header.Content.Item(2) = FixNewlines(Me.HeaderRight)
             End If
 
             PrintComponentLink.Landscape = Me.Landscape
