@@ -855,7 +855,7 @@ Public Class ShareObjectForm
                 If Total > 0 Then
                     ' The first half of the bar covers gathering. For example, 3 of 4 items gives
                     ' 75, then 75/2 = 37.5, which Math.Round makes 38 (round half to even).
-                    p = Math.Round(Math.Abs(CInt(count2) / CInt(Total)) * 100)
+                    p = Math.Round(Math.Abs(count2 / Total) * 100)
                     p = Math.Round(Math.Abs(p / 2))
                     pg.EditValue = p
                     Application.DoEvents()
@@ -935,7 +935,7 @@ Public Class ShareObjectForm
                         If Total > 0 Then
                             ' This loop also maps onto 0 to 50, the same halving as the gathering
                             ' loop.
-                            p = Math.Round(Math.Abs(CInt(count2) / CInt(Total)) * 100)
+                            p = Math.Round(Math.Abs(count2 / Total) * 100)
                             p = Math.Round(Math.Abs(p / 2))
                             pg.EditValue = p
                             Application.DoEvents()
