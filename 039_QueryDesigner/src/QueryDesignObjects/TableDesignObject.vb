@@ -1470,10 +1470,10 @@ Namespace QueryDesignObjects
         pts(4).X = x2
         pts(4).Y = y2
 
-        rect.X = CType(dblMidPoint, Integer)
+        rect.X = dblMidPoint
         rect.Y = 0
-        rect.Width = CType(sqrPtSize, Integer)
-        rect.Height = CType(sqrPtSize, Integer)
+        rect.Width = sqrPtSize
+        rect.Height = sqrPtSize
 
         linGrBrush = New System.Drawing.Drawing2D.LinearGradientBrush(rect, baseColor, Color.White, Drawing2D.LinearGradientMode.Vertical)
 
