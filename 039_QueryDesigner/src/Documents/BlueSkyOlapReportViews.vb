@@ -79,8 +79,7 @@ Namespace Documents
         Return Me.InnerList.Item(idx)
     End Function
     Public Function IndexOf(ByVal v As BlueSkyOlapReportView) As Integer
-        Dim idx As Integer = Me.InnerList.IndexOf(v)
-        Return idx
+        Return Me.InnerList.IndexOf(v)
     End Function
     ''' <summary>
     ''' The new name is not checked against the other views. If it matches one, name lookups then
