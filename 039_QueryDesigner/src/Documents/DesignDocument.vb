@@ -759,9 +759,7 @@ Namespace Documents
         ''' </summary>
         Public Function IndexOf(ByVal so As BlueSkyOlapReportFieldOption) As Integer
 
-            Dim indx As Integer = InnerList.IndexOf(so)
-
-            Return indx
+            Return InnerList.IndexOf(so)
         End Function
 
         Public Sub Remove(ByVal so As BlueSkyOlapReportFieldOption)
