@@ -50,8 +50,7 @@ Public Class ExceptionHighlightObjects
         Return CType(Me.InnerList(idx), ExceptionHighlightObject)
     End Function
     Public Function IndexOf(ByVal obj As ExceptionHighlightObject) As Integer
-        Dim idx As Integer = Me.InnerList.IndexOf(obj)
-        Return idx
+        Return Me.InnerList.IndexOf(obj)
     End Function
 
     ''' <summary>
