@@ -265,8 +265,7 @@ Namespace Documents
         ''' Returns the numeric index of a query based on the query object
         ''' </summary>
         Public Function IndexOf(ByVal Query As QueryDocument) As Integer
-            Dim idx As Integer = InnerList.IndexOf(Query)
-            Return idx
+            Return InnerList.IndexOf(Query)
         End Function
 
         ''' <summary>
