@@ -269,8 +269,7 @@ Public Class QuickQueryConditions
         Return CType(InnerList(i), QuickQueryCondition)
     End Function
     Public Function IndexOf(ByVal so As QuickQueryCondition) As Integer
-        Dim i As Integer = InnerList.IndexOf(so)
-        Return i
+        Return InnerList.IndexOf(so)
     End Function
     Public Overloads Sub Remove(ByVal so As QuickQueryCondition)
         InnerList.Remove(so)
