@@ -76,8 +76,7 @@ Public Class PBDataFormats
     End Function
 
     Public Function IndexOf(ByVal df As PBDataFormat) As Integer
-        Dim ix As Integer = InnerList.IndexOf(df)
-        Return ix
+        Return InnerList.IndexOf(df)
     End Function
 
     Public Sub Remove(ByVal df As PBDataFormat)
