@@ -244,8 +244,7 @@ Public Class PivotFieldCollection
     End Function
 
     Public Function IndexOf(ByVal TheObject As PivotField) As Integer
-        Dim A As Integer = Me.InnerList.IndexOf(TheObject)
-        Return A
+        Return Me.InnerList.IndexOf(TheObject)
     End Function
 
     Public Function IndexOf(ByVal FieldName As String) As Integer
