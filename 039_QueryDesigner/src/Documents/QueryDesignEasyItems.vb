@@ -259,8 +259,7 @@ Namespace Documents
         End Function
 
         Public Function IndexOf(ByVal obj As ConditionsEasyObject) As Integer
-            Dim idx As Integer = Me.InnerList.IndexOf(obj)
-            Return idx
+            Return Me.InnerList.IndexOf(obj)
         End Function
 
         Public Sub Remove(ByVal obj As ConditionsEasyObject)
@@ -427,8 +426,7 @@ Namespace Documents
         End Function
 
         Public Function IndexOf(ByVal obj As ConditionEasyObjectValue) As Integer
-            Dim idx As Integer = Me.InnerList.IndexOf(obj)
-            Return idx
+            Return Me.InnerList.IndexOf(obj)
         End Function
 
         Public Sub Remove(ByVal obj As ConditionEasyObjectValue)
