@@ -209,9 +209,8 @@ Namespace Documents
         ''' <remarks></remarks>
         Function IndexOf(ByVal so As SortCondition) As Integer
             'returns the index to the list object
-            Dim tIdx As Integer = Me.InnerList.IndexOf(so)
             ' The result is -1 when so is not in the collection.
-            Return tIdx
+            Return Me.InnerList.IndexOf(so)
         End Function
         ''' <summary>
         ''' Removes a SortCondition object from the collection
@@ -490,8 +489,7 @@ Namespace Documents
         ''' <remarks></remarks>
         Function IndexOf(ByVal so As SortObject) As Integer
             'returns the index to the list object
-            Dim tIdx As Integer = Me.InnerList.IndexOf(so)
-            Return tIdx
+            Return Me.InnerList.IndexOf(so)
         End Function
         ''' <summary>
         ''' Removes a sortObject object from the collection
