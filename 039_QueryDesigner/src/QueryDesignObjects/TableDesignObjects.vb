@@ -81,8 +81,7 @@ End Class
     End Function
 
     Public Function IndexOf(ByVal TableObj As xmlTableDesignObject) As Integer
-        Dim idx As Integer = InnerList.IndexOf(TableObj)
-        Return idx
+        Return InnerList.IndexOf(TableObj)
     End Function
 
     ''' <summary>
@@ -285,8 +284,7 @@ End Class
     End Function
 
     Public Function IndexOf(ByVal TableObj As TableDesignObject) As Integer
-        Dim idx As Integer = InnerList.IndexOf(TableObj)
-        Return idx
+        Return InnerList.IndexOf(TableObj)
     End Function
 
     ''' <summary>
