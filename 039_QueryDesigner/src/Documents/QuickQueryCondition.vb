@@ -229,8 +229,7 @@ Public Class QuickQueryConditions
         ' Serialize leaves the stream at its end, so it must be rewound before Deserialize can
         ' read from the start.
         mStream.Seek(0, SeekOrigin.Begin)
-        Dim o As QuickQueryConditions = CType(binFormatter.Deserialize(mStream), QuickQueryConditions)
-        Return o
+        Return CType(binFormatter.Deserialize(mStream), QuickQueryConditions)
     End Function
     Public Function ConditionCount() As Integer
         Return InnerList.Count()
