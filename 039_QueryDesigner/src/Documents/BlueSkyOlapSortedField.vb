@@ -199,9 +199,7 @@ Namespace Documents
             Return CType(Me.InnerList(idx), BlueSkyOlapSortedField)
         End Function
         Public Function IndexOf(ByVal so As BlueSkyOlapSortedField) As Integer
-            Dim idx As Integer
-            idx = Me.InnerList.IndexOf(so)
-            Return idx
+            Return Me.InnerList.IndexOf(so)
         End Function
         Public Sub Remove(ByVal so As BlueSkyOlapSortedField)
             Me.InnerList.Remove(so)
