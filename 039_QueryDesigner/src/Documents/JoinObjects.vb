@@ -147,9 +147,7 @@ Public Class JoinObjects
     End Function
 
     Public Function IndexOf(ByVal jn As JoinObject) As Int32
-        Dim Indx As Int32
-        Indx = Me.InnerList.IndexOf(jn)
-        Return Indx
+        Return Me.InnerList.IndexOf(jn)
     End Function
 
     Public Sub Remove(ByVal jn As JoinObject)
