@@ -77,9 +77,7 @@ Public Class StringCounter
     ''' value.
     ''' </summary>
     Public Function IndexOf(ByVal sc As StringCount) As Integer
-        Dim idx As Integer
-        idx = Me.InnerList.IndexOf(sc)
-        Return idx
+        Return Me.InnerList.IndexOf(sc)
     End Function
 
     Public Function GreaterThanZeroList() As ArrayList
