@@ -275,9 +275,7 @@ Namespace Documents
         End Function
 
         Public Function IndexOf(ByVal node As WorldTreeNode) As Integer
-            Dim j As Integer
-            j = InnerList.IndexOf(node)
-            Return j
+            Return InnerList.IndexOf(node)
         End Function
 
         ''' <summary>
