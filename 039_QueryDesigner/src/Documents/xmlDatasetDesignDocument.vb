@@ -91,9 +91,7 @@ Public Class DatasetQueryCollection
     End Function
 
     Function IndexOf(ByVal st As DatasetQuery) As Integer
-        Dim index As Integer
-        index = InnerList.IndexOf(st)
-        Return index
+        Return InnerList.IndexOf(st)
     End Function
 
     Sub Remove(ByVal st As DatasetQuery)
