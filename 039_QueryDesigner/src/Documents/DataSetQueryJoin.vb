@@ -118,8 +118,7 @@ Namespace Documents
 
 
         Public Function IndexOf(ByVal jn As DataSetQueryJoin) As Integer
-            Dim Index As Integer = InnerList.IndexOf(jn)
-            Return (Index)
+            Return (InnerList.IndexOf(jn))
         End Function
 
         Public Sub Remove(ByVal jn As DataSetQueryJoin)
