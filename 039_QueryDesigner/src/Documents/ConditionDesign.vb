@@ -551,9 +551,7 @@ Namespace Documents
         End Sub
 
         Public Function IndexOf(ByVal ConditionsObject As Conditions) As Integer
-            Dim retval As Integer
-            retval = Me.InnerList.IndexOf(ConditionsObject)
-            Return retval
+            Return Me.InnerList.IndexOf(ConditionsObject)
         End Function
 
         Public Sub Remove(ByVal ConditionsObject As Conditions)
@@ -871,9 +869,7 @@ Namespace Documents
 
 
         Public Function IndexOf(ByVal node As ConditionNode) As Integer
-            Dim retval As Integer
-            retval = Me.InnerList.IndexOf(node)
-            Return retval
+            Return Me.InnerList.IndexOf(node)
         End Function
 
         Public Sub Remove(ByVal node As ConditionNode)
