@@ -357,8 +357,7 @@ Imports System.Xml.Serialization
 	End Function
 
 	Public Function IndexOf(ByVal fx As PivotGridFunction) As Integer
-		Dim Idx As Integer = InnerList.IndexOf(fx)
-		Return (Idx)
+		Return (InnerList.IndexOf(fx))
 	End Function
 
 	Public Sub Remove(ByVal fx As PivotGridFunction)
@@ -563,8 +562,7 @@ Public Class PivotGridFunctionParameters
 	End Function
 
 	Public Function IndexOf(ByVal fxp As PivotGridFunctionParameter) As Integer
-		Dim Idx As Integer = InnerList.IndexOf(fxp)
-		Return (Idx)
+		Return (InnerList.IndexOf(fxp))
 	End Function
 
 	Public Sub Remove(ByVal fxp As PivotGridFunctionParameter)
