@@ -368,12 +368,12 @@ Namespace QueryDesignObjects
                 sn.HeaderText = "Note"
                 sn.HeaderToolTip = ""
                 sn.ShowHeaderDate = False
-                Dim strTag As Integer = 0
-                strTag = m_Report.StickyNoteCounter
+                Dim noteNumber As Integer = 0
+                noteNumber = m_Report.StickyNoteCounter
                 ' Tag and Alias get the same value. Selection matches notes by Tag and closing
                 ' looks them up by Alias, so both must identify the same note.
-                sn.Tag = "STICKY" & strTag.ToString
-                sn.Alias = "STICKY" & strTag.ToString
+                sn.Tag = "STICKY" & noteNumber.ToString
+                sn.Alias = "STICKY" & noteNumber.ToString
 
                 AddHandler sn.StickyNoteClosed, AddressOf StickyNoteClosedEvent
                 AddHandler sn.StickyNoteSelected, AddressOf StickyNoteSelected
@@ -419,10 +419,10 @@ Namespace QueryDesignObjects
                             sn.xmlStickyNote = xmlStickyNote
                             sn.InitializeSerializedMembers()
 
-                            Dim strTag As Integer = 0
-                            strTag = m_Report.StickyNoteCounter
-                            sn.Tag = "STICKY" & strTag.ToString
-                            sn.Alias = "STICKY" & strTag.ToString
+                            Dim noteNumber As Integer = 0
+                            noteNumber = m_Report.StickyNoteCounter
+                            sn.Tag = "STICKY" & noteNumber.ToString
+                            sn.Alias = "STICKY" & noteNumber.ToString
 
                             AddHandler sn.StickyNoteClosed, AddressOf StickyNoteClosedEvent
                             AddHandler sn.StickyNoteSelected, AddressOf StickyNoteSelected
