@@ -1420,7 +1420,7 @@ Namespace QueryDesignObjects
         Dim x4 As Integer, y4 As Integer
         Dim x5 As Integer, y5 As Integer
 
-        Dim dblMidPoint As Integer, sqrPtSize As Integer = 20
+        Dim leftX As Integer, sqrPtSize As Integer = 20
         Dim midPt As Integer = CType(sqrPtSize / 2, Integer)
 
         Dim myPen As New System.Drawing.Pen(Color.Black)
@@ -1437,7 +1437,7 @@ Namespace QueryDesignObjects
         x1 = Me.Left + 10
         y1 = Me.Top - 30
 
-        dblMidPoint = x1 - midPt
+        leftX = x1 - midPt
 
         'Top point.
         x2 = x1
@@ -1470,7 +1470,7 @@ Namespace QueryDesignObjects
         pts(4).X = x2
         pts(4).Y = y2
 
-        rect.X = dblMidPoint
+        rect.X = leftX
         rect.Y = 0
         rect.Width = sqrPtSize
         rect.Height = sqrPtSize
