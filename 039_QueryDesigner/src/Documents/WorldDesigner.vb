@@ -1423,9 +1423,9 @@ Public Class WorldDesigner
                 sMsg = "Delete: " & itemNode.Item(0) & "?"
             End If
             If NorteVo.Globals.bsMessageBox(sMsg, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Delete?") = bsMsgBox.ReturnValues.Yes Then
-                ' 16 is CALC_FIELD. The tag's first part is the calculation id and must be
+                ' The tag's first part is the calculation id and must be
                 ' numeric.
-                If itemNode.StateImageIndex = 16 Then
+                If itemNode.StateImageIndex = CALC_FIELD Then
                     'Remove this calculated column object from the calculations collection
                     If Not itemNode.Tag Is Nothing Then
                         parts = CStr(itemNode.Tag).Split(BrasaZa.Globals.MyTagDelimiter, StringSplitOptions.None)
@@ -1617,7 +1617,7 @@ Public Class WorldDesigner
         Dim AliasText As String = ""
         Dim QueryText As String = ""
         Dim Node As DevExpress.XtraTreeList.Nodes.TreeListNode = Me.GetSelectedFieldIds(fieldid, QueryText, AliasText)
-        If Node.StateImageIndex = 16 Then
+        If Node.StateImageIndex = CALC_FIELD Then
             'Rename the object
             NodeKey = Node.Item(0)
             xDoc.Calculations.UpdateCalcFieldNames(fieldid, NodeKey)
@@ -1674,7 +1674,7 @@ Public Class WorldDesigner
                         Application.DoEvents()
                     ElseIf TypeOf e.Node.Tag Is String Then
                         Dim nd As DevExpress.XtraTreeList.Nodes.TreeListNode = Me.GetSelectedFieldIds(i, QueryText, AliasText)
-                        If nd.StateImageIndex = 16 Then
+                        If nd.StateImageIndex = CALC_FIELD Then
                             PropertyGrid.SelectedObject = Nothing
                             PropertyGrid.SelectedObject = xDoc.Calculations.ItemData(i)
                             PropertyGrid.RetrieveFields()
@@ -2266,7 +2266,7 @@ SkipRest:
             If oFrm.Status Then
                 nd.Item(0) = oFrm.Value
             End If
-        ElseIf nd.StateImageIndex = 16 Then
+        ElseIf nd.StateImageIndex = CALC_FIELD Then
             'Editing a calculated column
             Dim wto As WorldTreeObject = BuildWorldTreeObject(True)
             For Each tbl In xDoc.Tables
@@ -2470,7 +2470,7 @@ SkipRest:
             End If
         End If
 
-        If nd.StateImageIndex = 16 Then
+        If nd.StateImageIndex = CALC_FIELD Then
             'Editing a calculated column
             fs = xDoc.Calculations.ItemData(i)
             If Not fs Is Nothing Then
