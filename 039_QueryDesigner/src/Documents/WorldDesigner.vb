@@ -1626,7 +1626,7 @@ Public Class WorldDesigner
             PropertyGrid.RetrieveFields()
             PropertyGrid.Refresh()
             Application.DoEvents()
-        ElseIf Node.StateImageIndex = 8 Then
+        ElseIf Node.StateImageIndex = idxConditionItem Then
             'Rename the object
             NodeKey = Node.Item(0)
             c = CType(Node.Tag, Conditions)
@@ -2294,7 +2294,7 @@ SkipRest:
                     Application.DoEvents()
                 End If
             End If
-        ElseIf nd.StateImageIndex = 8 Then
+        ElseIf nd.StateImageIndex = idxConditionItem Then
             EditCondition(nd)
         End If
 
@@ -2340,7 +2340,7 @@ SkipRest:
             f.ShowDialog()
             If f.Status Then
                 ndParent = GetParentNode(strConditions)
-                ndAdd = WorldTree.AppendNode(New Object() {newnm}, ndParent.Id, 8, 8, 8)
+                ndAdd = WorldTree.AppendNode(New Object() {newnm}, ndParent.Id, idxConditionItem, idxConditionItem, idxConditionItem)
 
                 'Create an object and store in the xdoc.Conditions collection, then 
                 'Store the condition object in the Tag
@@ -2491,7 +2491,7 @@ SkipRest:
         End If
 
         ' Condition rename looks the condition up by its current caption.
-        If nd.StateImageIndex = 8 Then
+        If nd.StateImageIndex = idxConditionItem Then
             'Editing a condition
             If Not nd Is Nothing Then
                 If Not nd(0) Is Nothing Then
