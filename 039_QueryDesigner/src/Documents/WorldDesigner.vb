@@ -1376,13 +1376,13 @@ Public Class WorldDesigner
             ' Of the four roots only Folders has StateImageIndex 0; InitializeComponent gives
             ' Common Conditions 7, Hierarchies 3 and Roles 6. So "0 or 1" means the Folders root
             ' or a folder inside it. Any other selection falls back to the Folders root.
-            If parentNode.StateImageIndex = 0 Or parentNode.StateImageIndex = 1 Then
+            If parentNode.StateImageIndex = idxFolders Or parentNode.StateImageIndex = idxFolder Then
                 'The selected node is a top or folder level, we can add here
                 newnd = WorldTree.AppendNode(ndData, parentNode.Id)
                 parentNode.Expanded = True
                 If Not newnd Is Nothing Then
                     ' State 1 marks the node as a folder for drag rules, rename and delete.
-                    newnd.StateImageIndex = 1
+                    newnd.StateImageIndex = idxFolder
                 End If
             Else
                 'Not a valid place to add the node, try to add it to the Folders node
@@ -1391,7 +1391,7 @@ Public Class WorldDesigner
                     newnd = WorldTree.AppendNode(ndData, parentNode.Id)
                     parentNode.Expanded = True
                     If Not newnd Is Nothing Then
-                        newnd.StateImageIndex = 1
+                        newnd.StateImageIndex = idxFolder
                     End If
                 End If
             End If
@@ -1417,7 +1417,7 @@ Public Class WorldDesigner
         End If
         parentNode = itemNode.ParentNode
         If Not parentNode Is Nothing Then
-            If itemNode.StateImageIndex = 1 Then
+            If itemNode.StateImageIndex = idxFolder Then
                 sMsg = "Delete folder: " & itemNode.Item(0) & "?" & vbCrLf & "Note: This will delete all of the elements under this folder as well!"
             Else
                 sMsg = "Delete: " & itemNode.Item(0) & "?"
@@ -1799,13 +1799,13 @@ Public Class WorldDesigner
                     e.Effect = DragDropEffects.None
                 End If
 
-            ElseIf draggedNode.StateImageIndex = 1 And Not topmostnode.StateImageIndex = 0 Then
+            ElseIf draggedNode.StateImageIndex = idxFolder And Not topmostnode.StateImageIndex = idxFolders Then
                 'A folder may only be moved to another area of the treeview
                 e.Effect = DragDropEffects.None
-            ElseIf BrasaZa.Globals.IsNodeAFieldNode(draggedNode) And Not topmostnode.StateImageIndex = 0 Then
+            ElseIf BrasaZa.Globals.IsNodeAFieldNode(draggedNode) And Not topmostnode.StateImageIndex = idxFolders Then
                 ' Fields may only land somewhere under the Folders root.
                 e.Effect = DragDropEffects.None
-            ElseIf draggedNode.StateImageIndex = 1 And BrasaZa.Globals.IsNodeAFieldNode(targetNode) Then
+            ElseIf draggedNode.StateImageIndex = idxFolder And BrasaZa.Globals.IsNodeAFieldNode(targetNode) Then
                 'Parent moved to another node (null). MoveNode automatically takes the next node up and brings the children
                 WorldTree.MoveNode(draggedNode, targetNode.ParentNode, True)
                 ' MoveNode carries the folder's children with it.
@@ -1826,7 +1826,7 @@ Public Class WorldDesigner
             topmostnode = GetTopMostNode(targetNode)
             If Not topmostnode Is Nothing Then
                 ' Drops whose root is not Folders are ignored.
-                If topmostnode.StateImageIndex <> 0 Then
+                If topmostnode.StateImageIndex <> idxFolders Then
                     Return
                 End If
             End If
@@ -2258,7 +2258,7 @@ SkipRest:
             End If
         End If
 
-        If nd.StateImageIndex = 1 Then
+        If nd.StateImageIndex = idxFolder Then
             oFrm = New GetNameForm()
             oFrm.Setup("Folder name", "Folder name:")
             oFrm.Value = nd.Item(0)
@@ -2460,7 +2460,7 @@ SkipRest:
             End If
         End If
 
-        If nd.StateImageIndex = 1 Then
+        If nd.StateImageIndex = idxFolder Then
             oFrm = New GetNameForm()
             oFrm.Setup("Folder name", "Folder name:")
             oFrm.Value = nd.Item(0)
