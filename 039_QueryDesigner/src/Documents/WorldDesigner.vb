@@ -57,8 +57,7 @@ Public Class WorldDesigner
     Private Const idxRoles As Integer = 6
 
     ''' <summary>
-    ''' State image indexes for field nodes, matching WorldTreeImages slots 9 to 16. Elsewhere the
-    ''' literals 1, 8 and 16 stand for a folder, a condition item and CALC_FIELD.
+    ''' State image indexes for field nodes, matching WorldTreeImages slots 9 to 16.
     ''' </summary>
     Private Const FOLDER_ITEM As Integer = 1
     Private Const BOOL_FIELD As Integer = 9
