@@ -241,27 +241,27 @@ Public Class SelectSecurityObject
       ' Each root's StateImageIndex is its section's index. DirTree_FocusedNodeChanged and
       ' LoadListView rely on this to know which list to load.
       UserNode = DirTree.AppendNode(New Object() {"Users"}, Nothing)
-      UserNode.StateImageIndex = 0
+      UserNode.StateImageIndex = USER_INDEX
       RoleNode = DirTree.AppendNode(New Object() {"Roles"}, Nothing)
-      RoleNode.StateImageIndex = 1
+      RoleNode.StateImageIndex = ROLE_INDEX
       ProfileNode = DirTree.AppendNode(New Object() {"Profiles"}, Nothing)
-      ProfileNode.StateImageIndex = 2
+      ProfileNode.StateImageIndex = PROFILE_INDEX
 
       For Each sto In d.Values
         ' The type match ignores case. Objects of any other type are dropped.
         Select Case sto.ObjectType.ToUpper()
           Case "USER"
             n = DirTree.AppendNode(New Object() {sto.ObjectName}, UserNode)
-            n.StateImageIndex = 0
+            n.StateImageIndex = USER_INDEX
             ' The node holds its own clone, so later changes to the sorted copy do not reach it.
             n.Tag = sto.Clone
           Case "ROLE"
             n = DirTree.AppendNode(New Object() {sto.ObjectName}, RoleNode)
-            n.StateImageIndex = 1
+            n.StateImageIndex = ROLE_INDEX
             n.Tag = sto.Clone
           Case "PROFILE"
             n = DirTree.AppendNode(New Object() {sto.ObjectName}, ProfileNode)
-            n.StateImageIndex = 2
+            n.StateImageIndex = PROFILE_INDEX
             n.Tag = sto.Clone
         End Select
       Next
