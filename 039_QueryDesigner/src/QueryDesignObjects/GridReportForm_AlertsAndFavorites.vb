@@ -594,15 +594,15 @@ Partial Public Class GridReportForm
         Dim FavItemMgr As FavoriteReportsForm
 
 
-        Dim bOwnerRef As String = ""
+        Dim sOwnerShared As String = ""
 
         Try
 
-            ' bOwnerRef is "SHARED" for any user other than the owner, else "OWNER".
+            ' sOwnerShared is "SHARED" for any user other than the owner, else "OWNER".
             If m_Report.OwnerId <> m_Report.CurrentUserId Then
-                bOwnerRef = "SHARED"
+                sOwnerShared = "SHARED"
             Else
-                bOwnerRef = "OWNER"
+                sOwnerShared = "OWNER"
             End If
 
             FavItemMgr = New FavoriteReportsForm( _
@@ -610,7 +610,7 @@ Partial Public Class GridReportForm
             m_CurUserName, _
             m_Report.ReportName, _
             CurrentWorkbookPath, _
-            bOwnerRef, _
+            sOwnerShared, _
             "Default", 0, "")
 
             FavItemMgr.ShowDialog()
