@@ -427,16 +427,12 @@ Namespace Documents
 
         Public Property BackColor() As System.Drawing.Color
             Get
-                Dim C As System.Drawing.Color
-
                 ' The getter rebuilds the colour from m_BackColorArgB and never reads m_BackColor,
                 ' so assigning BackColorArgB alone changes what this returns. A value of 0 reads
                 ' back as fully transparent black, not Color.Empty. The result is never a named
                 ' colour, so setting Color.Red (ToArgb = -65536) and reading it back gives a
                 ' colour that is not equal to Color.Red.
-                C = Drawing.Color.FromArgb(m_BackColorArgB)
-
-                Return C
+                Return Drawing.Color.FromArgb(m_BackColorArgB)
             End Get
             Set(ByVal Value As System.Drawing.Color)
                 m_BackColor = Value
@@ -448,13 +444,9 @@ Namespace Documents
 
         Public Property BackColor2() As System.Drawing.Color
             Get
-                Dim C As System.Drawing.Color
-
                 ' Reads m_BackColor2ArgB only, so the same rules as BackColor apply: 0 gives
                 ' transparent black and named colours come back unnamed.
-                C = Drawing.Color.FromArgb(m_BackColor2ArgB)
-
-                Return C
+                Return Drawing.Color.FromArgb(m_BackColor2ArgB)
             End Get
             Set(ByVal Value As System.Drawing.Color)
                 m_BackColor2 = Value
@@ -464,13 +456,9 @@ Namespace Documents
 
         Public Property BorderColor() As System.Drawing.Color
             Get
-                Dim C As System.Drawing.Color
-
                 ' Reads m_BorderColorArgB only, so the same rules as BackColor apply: 0 gives
                 ' transparent black and named colours come back unnamed.
-                C = Drawing.Color.FromArgb(m_BorderColorArgB)
-
-                Return C
+                Return Drawing.Color.FromArgb(m_BorderColorArgB)
             End Get
             Set(ByVal Value As System.Drawing.Color)
                 m_BorderColor = Value
@@ -480,13 +468,9 @@ Namespace Documents
 
         Public Property ForeColor() As System.Drawing.Color
             Get
-                Dim C As System.Drawing.Color
-
                 ' Reads m_ForeColorArgB only, so the same rules as BackColor apply: 0 gives
                 ' transparent black and named colours come back unnamed.
-                C = Drawing.Color.FromArgb(m_ForeColorArgB)
-
-                Return C
+                Return Drawing.Color.FromArgb(m_ForeColorArgB)
             End Get
             Set(ByVal Value As System.Drawing.Color)
                 m_ForeColor = Value
