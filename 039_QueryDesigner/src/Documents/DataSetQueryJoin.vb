@@ -111,8 +111,7 @@ Namespace Documents
 
             ' find the matching item and return it
             Dim Index As Integer = InnerList.IndexOf(jn)
-            Dim jg As DataSetQueryJoin = CType(InnerList(Index), DataSetQueryJoin)
-            Return (jg)
+            Return (CType(InnerList(Index), DataSetQueryJoin))
 
         End Function
 
