@@ -178,9 +178,8 @@ Namespace Reports
         ''' </summary>
         Public Function Remove(ByVal index As Integer) As dataColumn
             Dim obj As dataColumn = Me.dataColumnCollection(index)
-            Dim ret As dataColumn = obj
             Me.dataColumnCollection.Remove(obj)
-            return ret
+            Return obj
         End Function
         
         Public Sub Remove(ByVal obj As Object)
@@ -584,9 +583,8 @@ Namespace Reports
         
         Public Function Remove(ByVal index As Integer) As consumerscolumn
             Dim obj As consumerscolumn = Me.columnCollection(index)
-            Dim ret As consumerscolumn = obj
             Me.columnCollection.Remove(obj)
-            return ret
+            Return obj
         End Function
         
         Public Sub Remove(ByVal obj As Object)
