@@ -210,7 +210,6 @@ Public Class BlueSkyOfficeAddInFramework
         Dim MyQueryDoc As Documents.QueryDocument = Nothing
         Dim showmsg As String
         Dim MineOrShared As BlueSkyOpenSaveForm.MyOrSharedAreas
-        Dim crlf As String = Microsoft.VisualBasic.vbCr & Microsoft.VisualBasic.vbLf
 
         Try
 
@@ -267,8 +266,8 @@ Public Class BlueSkyOfficeAddInFramework
 
                 End If
 
-                showmsg = "Would you like to Save this query to reuse in the future?" & crlf & crlf
-                showmsg &= "NOTE: If you do not save this query, you will not be able" & crlf
+                showmsg = "Would you like to Save this query to reuse in the future?" & vbCrLf & vbCrLf
+                showmsg &= "NOTE: If you do not save this query, you will not be able" & vbCrLf
                 showmsg &= "to refresh this workbook as the query will not be available"
                 If NorteVo.Globals.bsMessageBox(showmsg, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Save?") = bsMsgBox.ReturnValues.Yes Then
 
@@ -461,7 +460,6 @@ Public Class BlueSkyOfficeAddInFramework
         Dim MyDescription As String = ""
         Dim Owner As String = ""
         Dim MyOwner As Parsers.GetDatasetOwner = Nothing
-        Dim crlf As String = Microsoft.VisualBasic.vbCrLf
         Dim MsgRtn As bsMsgBox.ReturnValues
         Dim SaveAsResult As DatasetResult
         Dim MyQQWizard As QuickQueryWizardForm
@@ -571,9 +569,9 @@ Public Class BlueSkyOfficeAddInFramework
                         ' appears.
                         If Owner.ToUpper <> m_UserName.ToUpper Then
 
-                            showmsg = "This query is owned by " & Owner & "." & crlf & crlf
-                            showmsg = showmsg & "In order to modify it, you must Save it under your account, thereby creating your own personal copy of this query." & crlf & crlf
-                            showmsg = showmsg & "Would you like to Save this query?" & crlf & crlf
+                            showmsg = "This query is owned by " & Owner & "." & vbCrLf & vbCrLf
+                            showmsg = showmsg & "In order to modify it, you must Save it under your account, thereby creating your own personal copy of this query." & vbCrLf & vbCrLf
+                            showmsg = showmsg & "Would you like to Save this query?" & vbCrLf & vbCrLf
                             MsgRtn = NorteVo.Globals.bsMessageBox(showmsg, bsMsgBox.Buttons.OKCancel, bsMsgBox.MsgBoxStyle.Question, "Save As?")
 
                             If MsgRtn = bsMsgBox.ReturnValues.OK Then
@@ -985,7 +983,6 @@ Public Class BlueSkyOfficeAddInFramework
         Dim stream As IO.MemoryStream = Nothing
         Dim objlist As New System.Collections.ArrayList
         Dim msg As String
-        Dim crlf As String = vbCr & vbLf
         Dim Result As New DatasetResult
 
         Try
