@@ -107,13 +107,13 @@ Partial Public Class ConditionBuilder
 
         'Show "Where" or "And" or "Or"?
         Select Case n.ImageIndex
-            Case WHERE_ICON  'WHERE
+            Case WHERE_ICON
                 ConditionPrefix = ""
-            Case HAVING_ICON  'PARENS
+            Case HAVING_ICON
                 ConditionPrefix = ""
-            Case AND_ICON  'AND
+            Case AND_ICON
                 ConditionPrefix = " AND "
-            Case OR_ICON  'OR
+            Case OR_ICON
                 ConditionPrefix = " OR "
         End Select
 
@@ -226,7 +226,7 @@ Partial Public Class ConditionBuilder
     Private Sub cboConditionType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboConditionType.SelectedIndexChanged
         Dim n As DevExpress.XtraTreeList.Nodes.TreeListNode
 
-        ' Only the first root node carries the WHERE or PARENS marker, so changing the condition
+        ' Only the first root node carries the WHERE or HAVING marker, so changing the condition
         ' type restyles only that node.
         If cdTree.Nodes Is Nothing = False AndAlso cdTree.Nodes.Count > 0 Then
             n = cdTree.Nodes(0)
@@ -398,25 +398,25 @@ Partial Public Class ConditionBuilder
         NewNode.Tag = FromWorldNode.Tag
 
         ' Nodes.Count counts root nodes only. A new root that is the only root becomes WHERE or
-        ' PARENS, following cboConditionType; a node under a parent always becomes AND.
+        ' HAVING, following cboConditionType; a node under a parent always becomes AND.
         If cdTree.Nodes.Count <= 1 Then
             'First node of conditions tree 
             If ParentNode Is Nothing = False Then
-                NewNode.ImageIndex = AND_ICON   'AND
-                NewNode.SelectImageIndex = AND_ICON  'AND
+                NewNode.ImageIndex = AND_ICON
+                NewNode.SelectImageIndex = AND_ICON
             Else
-                If cboConditionType.SelectedIndex = 1 Then  'PARENS
+                If cboConditionType.SelectedIndex = 1 Then  'HAVING
                     NewNode.ImageIndex = HAVING_ICON
                     NewNode.SelectImageIndex = HAVING_ICON
                 Else
-                    NewNode.ImageIndex = WHERE_ICON   'WHERE
-                    NewNode.SelectImageIndex = WHERE_ICON  'WHERE
+                    NewNode.ImageIndex = WHERE_ICON
+                    NewNode.SelectImageIndex = WHERE_ICON
                 End If
             End If
         Else
             'More than 1 node
-            NewNode.ImageIndex = AND_ICON   'AND
-            NewNode.SelectImageIndex = AND_ICON  'AND
+            NewNode.ImageIndex = AND_ICON
+            NewNode.SelectImageIndex = AND_ICON
         End If
 
         Return NewNode
@@ -433,18 +433,18 @@ Partial Public Class ConditionBuilder
         ' until the cells are filled.
         NewConditionNode = cdTree.AppendNode(New Object() {Nothing, Nothing, Nothing, Nothing}, Nothing)
 
-        ' Same rule as for dropped fields: only the sole root node gets WHERE or PARENS.
+        ' Same rule as for dropped fields: only the sole root node gets WHERE or HAVING.
         If cdTree.Nodes.Count <= 1 Then
-            If cboConditionType.SelectedIndex = 1 Then  'PARENS
+            If cboConditionType.SelectedIndex = 1 Then  'HAVING
                 NewConditionNode.ImageIndex = HAVING_ICON
                 NewConditionNode.SelectImageIndex = HAVING_ICON
             Else
-                NewConditionNode.ImageIndex = WHERE_ICON   'WHERE
-                NewConditionNode.SelectImageIndex = WHERE_ICON  'WHERE
+                NewConditionNode.ImageIndex = WHERE_ICON
+                NewConditionNode.SelectImageIndex = WHERE_ICON
             End If
         Else
-            NewConditionNode.ImageIndex = AND_ICON   'AND
-            NewConditionNode.SelectImageIndex = AND_ICON  'AND
+            NewConditionNode.ImageIndex = AND_ICON
+            NewConditionNode.SelectImageIndex = AND_ICON
         End If
 
         Call BuildSQL()
@@ -473,8 +473,8 @@ Partial Public Class ConditionBuilder
         Dim n As DevExpress.XtraTreeList.Nodes.TreeListNode = GetSelectedConditionsNode()
 
         If n Is Nothing = False Then
-            ' And binds tighter than Or, so this reads (not WHERE and not PARENS) or has a parent.
-            ' The first root node keeps its WHERE or PARENS marker, while a child node can always
+            ' And binds tighter than Or, so this reads (not WHERE and not HAVING) or has a parent.
+            ' The first root node keeps its WHERE or HAVING marker, while a child node can always
             ' be switched.
             If n.ImageIndex <> WHERE_ICON And n.ImageIndex <> HAVING_ICON Or n.ParentNode Is Nothing = False Then
                 n.ImageIndex = AND_ICON
@@ -487,7 +487,7 @@ Partial Public Class ConditionBuilder
         Dim n As DevExpress.XtraTreeList.Nodes.TreeListNode = GetSelectedConditionsNode()
 
         If n Is Nothing = False Then
-            ' Same precedence as in btnSetToAND_Click: only a root WHERE or PARENS node is left
+            ' Same precedence as in btnSetToAND_Click: only a root WHERE or HAVING node is left
             ' unchanged.
             If n.ImageIndex <> WHERE_ICON And n.ImageIndex <> HAVING_ICON Or n.ParentNode Is Nothing = False Then
                 n.ImageIndex = OR_ICON
@@ -504,22 +504,22 @@ Partial Public Class ConditionBuilder
         Dim n As DevExpress.XtraTreeList.Nodes.TreeListNode = GetSelectedConditionsNode()
 
         If n Is Nothing = False Then
-            ' A WHERE or PARENS node is never moved up, because it already heads the list.
+            ' A WHERE or HAVING node is never moved up, because it already heads the list.
             If n.ImageIndex <> WHERE_ICON And n.ImageIndex <> HAVING_ICON Then
                 If n.PrevNode Is Nothing = False Then
-                    ' Moving above the WHERE or PARENS node swaps the markers first. The node that
+                    ' Moving above the WHERE or HAVING node swaps the markers first. The node that
                     ' ends up first still has no AND or OR prefix, and the displaced node takes
                     ' over this node's connector.
                     If n.PrevNode.ImageIndex = WHERE_ICON Or _
                        n.PrevNode.ImageIndex = HAVING_ICON Then
                         n.PrevNode.ImageIndex = n.ImageIndex
                         n.PrevNode.SelectImageIndex = n.SelectImageIndex
-                        If cboConditionType.SelectedIndex = 1 Then  'PARENS
+                        If cboConditionType.SelectedIndex = 1 Then  'HAVING
                             n.ImageIndex = HAVING_ICON
                             n.SelectImageIndex = HAVING_ICON
                         Else
-                            n.ImageIndex = WHERE_ICON   'WHERE
-                            n.SelectImageIndex = WHERE_ICON  'WHERE
+                            n.ImageIndex = WHERE_ICON
+                            n.SelectImageIndex = WHERE_ICON
                         End If
                         cdTree.SetNodeIndex(n, cdTree.GetNodeIndex(n.PrevNode))
                         cdTree.Refresh()
@@ -536,19 +536,19 @@ Partial Public Class ConditionBuilder
         Dim n As DevExpress.XtraTreeList.Nodes.TreeListNode = GetSelectedConditionsNode()
 
         If n Is Nothing = False Then
-            ' The WHERE or PARENS node can only move down by handing its marker to the next
+            ' The WHERE or HAVING node can only move down by handing its marker to the next
             ' sibling and taking that sibling's connector, so the leading condition never gets an
             ' AND or OR prefix.
             If n.ImageIndex = WHERE_ICON Or n.ImageIndex = HAVING_ICON Then
                 If n.NextNode Is Nothing = False Then
                     n.ImageIndex = n.NextNode.ImageIndex
                     n.SelectImageIndex = n.NextNode.SelectImageIndex
-                    If cboConditionType.SelectedIndex = 1 Then  'PARENS
+                    If cboConditionType.SelectedIndex = 1 Then  'HAVING
                         n.NextNode.ImageIndex = HAVING_ICON
                         n.NextNode.SelectImageIndex = HAVING_ICON
                     Else
-                        n.NextNode.ImageIndex = WHERE_ICON   'WHERE
-                        n.NextNode.SelectImageIndex = WHERE_ICON  'WHERE
+                        n.NextNode.ImageIndex = WHERE_ICON
+                        n.NextNode.SelectImageIndex = WHERE_ICON
                     End If
                     cdTree.SetNodeIndex(n, cdTree.GetNodeIndex(n.NextNode))
                     cdTree.Refresh()
