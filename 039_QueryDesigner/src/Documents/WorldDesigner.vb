@@ -1373,14 +1373,14 @@ Public Class WorldDesigner
         parentNode = GetSelectedNode()
         If Not parentNode Is Nothing Then
             ' Of the four roots only Folders has StateImageIndex 0; InitializeComponent gives
-            ' Common Conditions 7, Hierarchies 3 and Roles 6. So "0 or 1" means the Folders root
-            ' or a folder inside it. Any other selection falls back to the Folders root.
+            ' Common Conditions 7, Hierarchies 3 and Roles 6. So idxFolders or idxFolder means the
+            ' Folders root or a folder inside it. Any other selection falls back to the Folders root.
             If parentNode.StateImageIndex = idxFolders Or parentNode.StateImageIndex = idxFolder Then
                 'The selected node is a top or folder level, we can add here
                 newnd = WorldTree.AppendNode(ndData, parentNode.Id)
                 parentNode.Expanded = True
                 If Not newnd Is Nothing Then
-                    ' State 1 marks the node as a folder for drag rules, rename and delete.
+                    ' idxFolder marks the node as a folder for drag rules, rename and delete.
                     newnd.StateImageIndex = idxFolder
                 End If
             Else
@@ -1422,8 +1422,7 @@ Public Class WorldDesigner
                 sMsg = "Delete: " & itemNode.Item(0) & "?"
             End If
             If NorteVo.Globals.bsMessageBox(sMsg, bsMsgBox.Buttons.YesNo, bsMsgBox.MsgBoxStyle.Question, "Delete?") = bsMsgBox.ReturnValues.Yes Then
-                ' The tag's first part is the calculation id and must be
-                ' numeric.
+                ' The tag's first part is the calculation id and must be numeric.
                 If itemNode.StateImageIndex = CALC_FIELD Then
                     'Remove this calculated column object from the calculations collection
                     If Not itemNode.Tag Is Nothing Then
@@ -1606,8 +1605,8 @@ Public Class WorldDesigner
     End Function
 
     ''' <summary>
-    ''' Keeps the document in step with a renamed caption. State 16 renames the calculation by id.
-    ''' State 8 renames the condition. Field nodes update the table's descriptive name.
+    ''' Keeps the document in step with a renamed caption. CALC_FIELD renames the calculation by id.
+    ''' idxConditionItem renames the condition. Field nodes update the table's descriptive name.
     ''' </summary>
     Private Sub WorldTree_CellValueChanged(ByVal sender As Object, ByVal e As DevExpress.XtraTreeList.CellValueChangedEventArgs) Handles WorldTree.CellValueChanged
         Dim c As Conditions
