@@ -52,8 +52,6 @@ Partial Public Class GridReportForm
                 bsrview = m_Report.Views.ItemData(viewname)
                 BSreportViewMasterDefault = New QueryDesigner.Documents.BlueSkyOlapReportView(getname.NewName)
                 If Not bsrview Is Nothing Then
-                    ' DirectCast throws if Clone returns another type, and the Catch below then
-                    ' reports the error.
                     copyStickyNoteDefs = bsrview.StickyNoteDefs.Clone()
 
                     bsrview.CopyViewSettings(BSreportViewMasterDefault)
