@@ -338,8 +338,6 @@ Public Class ForecastLogic
                     Me.m_SettingsEx.szExsm(0) = CChar("L")
                     Me.m_SettingsEx.szExsm(1) = CChar("A")
                     Me.m_SettingsEx.eModelMode = FpLib.EnumModelMode.MODE_AUTO
-                Case Else
-                    Exit Select
             End Select
         End If
 
