@@ -519,17 +519,15 @@ Partial Public Class GridReportForm
                 End If
             End If
 
-            pxAdjust = 0
-
             If Not (m_ufDetailView Is Nothing) Then
                 If e.Column.VisibleIndex < m_ufDetailView.VisibleColumns.Count Then
-                    m_ufDetailView.VisibleColumns.Item(e.Column.VisibleIndex).Width = e.Column.Width + pxAdjust
+                    m_ufDetailView.VisibleColumns.Item(e.Column.VisibleIndex).Width = e.Column.Width
                 End If
             End If
 
             If Not (m_lfDetailView Is Nothing) Then
                 If e.Column.VisibleIndex < m_lfDetailView.VisibleColumns.Count Then
-                    m_lfDetailView.VisibleColumns.Item(e.Column.VisibleIndex).Width = e.Column.Width + pxAdjust
+                    m_lfDetailView.VisibleColumns.Item(e.Column.VisibleIndex).Width = e.Column.Width
                 End If
             End If
 
@@ -563,17 +561,15 @@ Partial Public Class GridReportForm
                 End If
             End If
 
-            pxAdjust = 0
-
             If Not (m_HistoryDetailView Is Nothing) Then
                 If e.Column.VisibleIndex < m_HistoryDetailView.VisibleColumns.Count Then
-                    m_HistoryDetailView.VisibleColumns.Item(e.Column.VisibleIndex).Width = e.Column.Width + pxAdjust
+                    m_HistoryDetailView.VisibleColumns.Item(e.Column.VisibleIndex).Width = e.Column.Width
                 End If
             End If
 
             If Not (m_lfDetailView Is Nothing) Then
                 If e.Column.VisibleIndex < m_lfDetailView.VisibleColumns.Count Then
-                    m_lfDetailView.VisibleColumns.Item(e.Column.VisibleIndex).Width = e.Column.Width + pxAdjust
+                    m_lfDetailView.VisibleColumns.Item(e.Column.VisibleIndex).Width = e.Column.Width
                 End If
             End If
 
@@ -608,17 +604,15 @@ Partial Public Class GridReportForm
                 End If
             End If
 
-            pxAdjust = 0
-
             If Not (m_ufDetailView Is Nothing) Then
                 If e.Column.VisibleIndex < m_ufDetailView.VisibleColumns.Count Then
-                    m_ufDetailView.VisibleColumns.Item(e.Column.VisibleIndex).Width = e.Column.Width + pxAdjust
+                    m_ufDetailView.VisibleColumns.Item(e.Column.VisibleIndex).Width = e.Column.Width
                 End If
             End If
 
             If Not (m_HistoryDetailView Is Nothing) Then
                 If e.Column.VisibleIndex < m_HistoryDetailView.VisibleColumns.Count Then
-                    m_HistoryDetailView.VisibleColumns.Item(e.Column.VisibleIndex).Width = e.Column.Width + pxAdjust
+                    m_HistoryDetailView.VisibleColumns.Item(e.Column.VisibleIndex).Width = e.Column.Width
                 End If
             End If
 
