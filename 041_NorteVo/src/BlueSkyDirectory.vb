@@ -486,9 +486,7 @@ Public Class BlueSkyDirectory
 
             ' This takes everything after the last backslash, so "C:\Docs\a.xml" gives
             ' "a.xml".
-            sWork = FullPathAndName.Substring(iPlace + 1)
-
-            Return sWork
+            Return FullPathAndName.Substring(iPlace + 1)
 
         Catch ex As Exception
             Return ""
@@ -521,9 +519,7 @@ Public Class BlueSkyDirectory
             ' "C:\Docs\report.xml", iPlace is 7 and PeriodLoc is 15, which gives Substring(8,
             ' 6) = "report". A name with no period, or a period in any folder name, gives a
             ' negative length, and the catch returns "".
-            sWork = FullPathAndName.Substring(iPlace + 1, (PeriodLoc - 1) - (iPlace + 1))
-
-            Return sWork
+            Return FullPathAndName.Substring(iPlace + 1, (PeriodLoc - 1) - (iPlace + 1))
 
         Catch ex As Exception
             Return ""
