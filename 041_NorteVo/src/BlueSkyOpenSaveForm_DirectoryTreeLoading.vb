@@ -147,19 +147,24 @@ Partial Public Class BlueSkyOpenSaveForm
         Return node
     End Function
 
-    Private Sub ShowLoadingCircle()
-        Dim p As Point
-        p = New Point
-        LoadingCircle.Visible = False
-        LoadingCircle.Active = False
-        ' This centres the circle on the grid. Example: grid X=200, Width=400 and circle Width=80
-        ' give 200 + 400/2 - 80/2 = 360.
+    ''' <summary>
+    ''' Where the loading circle goes: centred on the grid. Example: grid X=200, Width=400 and
+    ''' circle Width=80 give 200 + 400/2 - 80/2 = 360.
+    ''' </summary>
+    Private Function LoadingCircleLocation() As Point
+        Dim p As New Point
         p.X = CInt((Me.grd.Location.X + (Me.grd.Width / 2)) - (LoadingCircle.Width / 2))
         p.Y = CInt((Me.grd.Location.Y + (Me.grd.Height / 2)) - (LoadingCircle.Height / 2))
         ' The position is clamped so the circle never starts left of or above the grid.
         If p.X < Me.grd.Location.X Then p.X = Me.grd.Location.X
         If p.Y < Me.grd.Location.Y Then p.Y = Me.grd.Location.Y
-        LoadingCircle.Location = p
+        Return p
+    End Function
+
+    Private Sub ShowLoadingCircle()
+        LoadingCircle.Visible = False
+        LoadingCircle.Active = False
+        LoadingCircle.Location = LoadingCircleLocation()
         LoadingCircle.Visible = True
         LoadingCircle.Active = True
         ' The directory load that follows is a synchronous web call. DoEvents lets the circle
@@ -177,16 +182,10 @@ Partial Public Class BlueSkyOpenSaveForm
     ''' This only repositions the circle while a load is showing it, and never makes it visible.
     ''' </summary>
     Private Sub ShowLoadingCircleOnFormResize()
-        Dim p As Point
-        p = New Point
         If LoadingCircle.Visible = False Then
             Exit Sub
         End If
-        p.X = CInt((Me.grd.Location.X + (Me.grd.Width / 2)) - (LoadingCircle.Width / 2))
-        p.Y = CInt((Me.grd.Location.Y + (Me.grd.Height / 2)) - (LoadingCircle.Height / 2))
-        If p.X < Me.grd.Location.X Then p.X = Me.grd.Location.X
-        If p.Y < Me.grd.Location.Y Then p.Y = Me.grd.Location.Y
-        LoadingCircle.Location = p
+        LoadingCircle.Location = LoadingCircleLocation()
     End Sub
 
     Private Sub SetupListView()
