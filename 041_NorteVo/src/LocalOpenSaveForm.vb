@@ -308,20 +308,24 @@ Public Class LocalOpenSaveForm
         Return (treeNode)
 
     End Function
-    Private Sub ShowLoadingCircle()
+    ''' <summary>
+    ''' This centres the spinner on the list. With the list at X 52, width 565 and a 33-pixel
+    ''' spinner: 52 + 282.5 - 16.5 = 318. It is then clamped so it never sits left of or above
+    ''' the list.
+    ''' </summary>
+    Private Function LoadingCircleLocation() As Point
         Dim ptCenter As New Point
-
-        LoadingCircle.Visible = False
-        LoadingCircle.Active = False
-
-        ' This centres the spinner on the list. With the list at X 52, width 565 and a 33-pixel
-        ' spinner: 52 + 282.5 - 16.5 = 318. It is then clamped so it never sits left of or above
-        ' the list.
         ptCenter.X = CInt((objListView.Location.X + (objListView.Width / 2)) - (LoadingCircle.Width / 2))
         ptCenter.Y = CInt((objListView.Location.Y + (objListView.Height / 2)) - (LoadingCircle.Height / 2))
         If ptCenter.X < objListView.Location.X Then ptCenter.X = objListView.Location.X
         If ptCenter.Y < objListView.Location.Y Then ptCenter.Y = objListView.Location.Y
-        LoadingCircle.Location = ptCenter
+        Return ptCenter
+    End Function
+    Private Sub ShowLoadingCircle()
+        LoadingCircle.Visible = False
+        LoadingCircle.Active = False
+
+        LoadingCircle.Location = LoadingCircleLocation()
         LoadingCircle.Visible = True
         LoadingCircle.Active = True
         ' This lets the spinner paint before the caller blocks on loading.
@@ -335,16 +339,10 @@ Public Class LocalOpenSaveForm
 
     End Sub
     Private Sub ShowLoadingCircleOnFormResize()
-        Dim ptCenter As New Point
-
         ' The spinner is moved only while it is showing.
         If LoadingCircle.Visible = False Then Exit Sub
 
-        ptCenter.X = CInt((objListView.Location.X + (objListView.Width / 2)) - (LoadingCircle.Width / 2))
-        ptCenter.Y = CInt((objListView.Location.Y + (objListView.Height / 2)) - (LoadingCircle.Height / 2))
-        If ptCenter.X < objListView.Location.X Then ptCenter.X = objListView.Location.X
-        If ptCenter.Y < objListView.Location.Y Then ptCenter.Y = objListView.Location.Y
-        LoadingCircle.Location = ptCenter
+        LoadingCircle.Location = LoadingCircleLocation()
     End Sub
     Private Sub SetupListView()
 
