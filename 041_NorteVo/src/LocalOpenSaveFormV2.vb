@@ -319,22 +319,26 @@ Public Class LocalOpenSaveFormV2
         Return treeNode
     End Function
 
-    Private Sub ShowLoadingCircle()
+    ''' <summary>
+    ''' Places the circle in the middle of the grid and clamps it to the grid's top-left
+    ''' corner. With the designer layout (grid at 52,35, 565 by 326; circle 33 by 31): X = 52 +
+    ''' 565 / 2 - 33 / 2 = 318; Y = 35 + 326 / 2 - 31 / 2 = 182.5, giving 182.
+    ''' </summary>
+    Private Function LoadingCircleLocation() As Point
         Dim pnt As New Point()
+        pnt.X = CInt(Me.grd.Location.X + Me.grd.Width / 2 - Me.LoadingCircle.Width / 2)
+        pnt.Y = CInt(Me.grd.Location.Y + Me.grd.Height / 2 - Me.LoadingCircle.Height / 2)
+        If pnt.X < Me.grd.Location.X Then pnt.X = Me.grd.Location.X
+        If pnt.Y < Me.grd.Location.Y Then pnt.Y = Me.grd.Location.Y
+        Return pnt
+    End Function
 
+    Private Sub ShowLoadingCircle()
         Me.LoadingCircle.Visible = False
         LoadingCircle.Active = False
 
         'Position the location of the LoadingCircle
-        pnt.X = CInt(Me.grd.Location.X + Me.grd.Width / 2 - Me.LoadingCircle.Width / 2)
-        pnt.Y = CInt(Me.grd.Location.Y + Me.grd.Height / 2 - Me.LoadingCircle.Height / 2)
-        ' Places the circle in the middle of the grid and clamps it to the grid's top-left
-        ' corner. With the designer layout (grid at 52,35, 565 by 326; circle 33 by 31): X = 52 +
-        ' 565 / 2 - 33 / 2 = 318; Y = 35 + 326 / 2 - 31 / 2 = 182.5, giving 182.
-        If pnt.X < Me.grd.Location.X Then pnt.X = Me.grd.Location.X
-        If pnt.Y < Me.grd.Location.Y Then pnt.Y = Me.grd.Location.Y
-
-        Me.LoadingCircle.Location = pnt
+        Me.LoadingCircle.Location = LoadingCircleLocation()
         Me.LoadingCircle.Visible = True
         LoadingCircle.Active = True
 
@@ -349,17 +353,11 @@ Public Class LocalOpenSaveFormV2
         Application.DoEvents()
     End Sub
     Private Sub ShowLoadingCircleOnFormResize()
-        Dim pnt As New Point()
+        ' This only moves a circle that is already shown.
         If Not Me.LoadingCircle.Visible Then Exit Sub
 
         'Position the location of the LoadingCircle
-        pnt.X = CInt(Me.grd.Location.X + Me.grd.Width / 2 - Me.LoadingCircle.Width / 2)
-        ' Same formula as ShowLoadingCircle, so keep the two in step. This only moves a circle
-        ' that is already shown.
-        pnt.Y = CInt(Me.grd.Location.Y + Me.grd.Height / 2 - Me.LoadingCircle.Height / 2)
-        If pnt.X < Me.grd.Location.X Then pnt.X = Me.grd.Location.X
-        If pnt.Y < Me.grd.Location.Y Then pnt.Y = Me.grd.Location.Y
-        Me.LoadingCircle.Location = pnt
+        Me.LoadingCircle.Location = LoadingCircleLocation()
     End Sub
     Private Sub SetupListView()
     End Sub
