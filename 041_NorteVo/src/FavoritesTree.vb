@@ -201,7 +201,7 @@ Public Class FavoritesTree
             If sel IsNot Nothing Then
                 ' Column 0 of the parent node is the folder name. A root-level report has no
                 ' parent, so it gets an empty folder name.
-                frm = New FavoriteReportsForm(m_ServerName, m_UserName, sel.ReportName, sel.ReportPath, sel.OwnershipType, If(SelectedNode.ParentNode Is Nothing, "", CStr(SelectedNode.ParentNode(0))), sel.Ordinal, sel.Comment)
+                frm = New FavoriteReportsForm(m_ServerName, m_UserName, sel.ReportName, sel.ReportPath, sel.OwnershipType, ParentFolderName(SelectedNode), sel.Ordinal, sel.Comment)
                 frm.ShowDialog()
 
                 ' The tree is reloaded whatever the dialog returned. Focus is sought by the
@@ -243,7 +243,7 @@ Public Class FavoritesTree
                 Rpt.Cleanup()
                 Rpt = Nothing
                 ' Any error is swallowed, so a failed removal leaves the tree as it was.
-                LoadTheTree(m_ServerName, m_UserName, If(SelectedNode.ParentNode Is Nothing, Nothing, CStr(SelectedNode.ParentNode(0))), expanded)
+                LoadTheTree(m_ServerName, m_UserName, ParentFolderName(SelectedNode), expanded)
             End If
         Catch ex As Exception
             '  do nothing
@@ -408,7 +408,7 @@ Public Class FavoritesTree
                         rpt = CType(node.Tag, FavoriteReportObject)
                         reportPath = rpt.ReportPath
                         ' same folder as target
-                        newFolder = If(targetNode.ParentNode Is Nothing, "", CStr(targetNode.ParentNode(0)))
+                        newFolder = ParentFolderName(targetNode)
                         Try
                             ' Sorting is suspended during the move and resumed in Finally, so it
                             ' resumes even if MoveNode throws.
@@ -486,6 +486,14 @@ Public Class FavoritesTree
         Loop
 
         Return node
+    End Function
+
+    ''' <summary>
+    ''' Column 0 of the node's parent, which is the folder name; "" for a node at root level.
+    ''' </summary>
+    Private Function ParentFolderName(ByVal node As TreeListNode) As String
+        If node.ParentNode Is Nothing Then Return ""
+        Return CStr(node.ParentNode(0))
     End Function
 
     ''' <summary>
