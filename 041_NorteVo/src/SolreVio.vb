@@ -159,19 +159,14 @@ Public Class SolreVio
     Private Function RetrieveBytesFromStream(ByVal stream As System.IO.Stream, ByVal bytesblock As Integer) As Byte()
         Dim bytesread As Integer, totalread As Integer = 0
         Dim buffer() As Byte
-        Try
-            While (True)
-                ReDim Preserve buffer(0 To totalread + bytesblock)
-                bytesread = stream.Read(buffer, totalread, bytesblock)
-                If bytesread = 0 Then Exit While
-                totalread += bytesread
-            End While
-            ReDim Preserve buffer(0 To totalread - 1)
-            Return buffer
-
-        Catch ex As Exception
-            Throw
-        End Try
+        While (True)
+            ReDim Preserve buffer(0 To totalread + bytesblock)
+            bytesread = stream.Read(buffer, totalread, bytesblock)
+            If bytesread = 0 Then Exit While
+            totalread += bytesread
+        End While
+        ReDim Preserve buffer(0 To totalread - 1)
+        Return buffer
     End Function
 
 End Class
