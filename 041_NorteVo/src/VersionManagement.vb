@@ -36,8 +36,8 @@ Public Class VersionManagement
     End Sub
 
     Private Sub VersionManagement_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        ' Any failure during load is caught here and leaves the list unfilled; the cursor is reset
-        ' either way.
+        ' Any failure during load is caught here, shown to the user and leaves the list unfilled;
+        ' the cursor is reset either way.
         Try
             Cursor = Cursors.WaitCursor
             Me.lblObjectName.Text = Path.GetFileNameWithoutExtension(m_ObjectPath)
