@@ -57,6 +57,13 @@ Public Class FormsTests
                                        End Function)
     End Function
 
+    ''' <summary>Deletes the favourites files that MyFavoriteReportsFile keeps for this server.</summary>
+    Private Shared Sub DeleteFavourites(ByVal server As String)
+        For Each file As String In Directory.GetFiles(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "ELDENIA"), "Favorites_" & server & "_*")
+            IO.File.Delete(file)
+        Next
+    End Sub
+
     <Fact>
     Public Sub MessageBox_ReturnsTheButtonPressed_UnderTheCallersNames()
         Dim shown = AnswerNextMessageBox("btnYes")
@@ -111,9 +118,7 @@ Public Class FormsTests
             Assert.Equal("Q2", CStr(report(0)))
             Assert.Equal("SHARED", CType(report.Tag, FavoriteReportObject).OwnershipType)
         End Using
-        For Each file As String In Directory.GetFiles(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "ELDENIA"), "Favorites_" & server & "_*")
-            IO.File.Delete(file)
-        Next
+        DeleteFavourites(server)
     End Sub
 
     <Fact>
@@ -135,9 +140,7 @@ Public Class FormsTests
             End Using
             Assert.Equal({"Q1"}, (From r As FavoriteReportObject In New MyFavoriteReportsFile(server, "ann").Favorites Select r.ReportName).ToArray)
         Finally
-            For Each file As String In Directory.GetFiles(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "ELDENIA"), "Favorites_" & server & "_*")
-                IO.File.Delete(file)
-            Next
+            DeleteFavourites(server)
         End Try
     End Sub
 
@@ -419,9 +422,7 @@ Public Class FormsTests
         Assert.Equal("Plans", favs(0).GroupName)
         Assert.Equal("OWNER", favs(0).OwnershipType)
         Assert.EndsWith("Liked.XML", favs(0).ReportPath)
-        For Each file As String In Directory.GetFiles(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "ELDENIA"), "Favorites_" & server & "_*")
-            IO.File.Delete(file)
-        Next
+        DeleteFavourites(server)
     End Sub
 
     <Fact>
