@@ -748,6 +748,11 @@ Partial Public Class CRServer
                     sExe = myCRC.ExeFile
                     sArgs = ""
 
+                    If Not IsPathInsideFolder(CacheFilesPath, sExe) Then
+                        CRServer_SendError("The cache job is not inside the cache folder", 0, "ProcessCacheJob", "ExRunAttempt: Attempting to run cache job", "Command: " & sExe)
+                        Exit Sub
+                    End If
+
                     myProc = New CRAdmin.CRAdmin.CRProcess(sExe, sArgs)
 
                     myProc.RunNoWait()
