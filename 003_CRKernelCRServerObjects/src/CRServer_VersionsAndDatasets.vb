@@ -487,6 +487,11 @@ Partial Public Class CRServer
                 End If
             End If
 
+            If Not IsPathUnderFolder(SaveDirectory & JobName, SaveDirectory) Then
+                CRServer_SendError("Job file is not inside the job folder", 0, "ProcessBuildDataset", "b. Checking for valid job path in ProcessBuildDataset", "")
+                Exit Sub
+            End If
+
             AssemblyLocation = AppDomain.CurrentDomain.BaseDirectory
 
             If AssemblyLocation.Chars(AssemblyLocation.Length - 1) <> "\"c Then AssemblyLocation &= "\"
