@@ -114,4 +114,19 @@ Public Class QueueTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub QueueData_KeepsItsStatusThroughBinarySerialization()
+        Dim qd As New QueueData("Job", "JOB", "alice", "job.sh", "", "/tmp/job/")
+        qd.Status = QueueData.QueueStatus.Running
+        qd.PID = 42
+        Dim f As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
+        Using ms As New MemoryStream
+            f.Serialize(ms, qd)
+            ms.Position = 0
+            Dim back As QueueData = CType(f.Deserialize(ms), QueueData)
+            Assert.Equal(QueueData.QueueStatus.Running, back.Status)
+            Assert.Equal(42, back.PID)
+        End Using
+    End Sub
+
 End Class

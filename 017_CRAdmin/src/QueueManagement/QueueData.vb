@@ -140,7 +140,7 @@ Namespace QueueManagement
 
       Try
         m_Status = New QueueStatus
-        m_Status = CType(info.GetValue("m_Status", GetType(QueueStatus)), QueueStatus)
+        m_Status = CType(info.GetValue("m_Status", GetType(Int32)), QueueStatus)
       Catch ex As Exception
         m_Status = QueueStatus.Queued
       End Try
