@@ -143,4 +143,23 @@ Public Class CRAdminTests
         Assert.EndsWith(vbLf & "100000" & vbLf, output)
     End Sub
 
+    ' A job's program runs from its crj_ folder (CRJobWorld's JobPath): the files its own CRJobWorld names are the ones
+    ' the server's CRJobWorld names for that job.
+    <Fact>
+    Public Sub JobWorld_AJobRunningFromItsFolderNamesTheServersFiles()
+        Dim root As String = TempDir()
+        Dim server As New CRJobWorld("Nightly", "\", "Dom", root)
+        Dim jobDir As String = server.ExePathOnly.Replace("\", "/")
+        Directory.CreateDirectory(jobDir)
+        File.Copy(GetType(CRJobWorld).Assembly.Location, jobDir & "CRAdmin.dll")
+        Dim d As AppDomain = AppDomain.CreateDomain("Nightly.exe", Nothing, New AppDomainSetup With {.ApplicationBase = jobDir})
+        Try
+            Dim job As CRJobWorld = CType(d.CreateInstanceAndUnwrap(GetType(CRJobWorld).Assembly.FullName, GetType(CRJobWorld).FullName), CRJobWorld)
+            Dim files As Func(Of CRJobWorld, String()) = Function(w) {w.LogFileName, w.StatsFileName, w.ControlFileName, w.ParameterFileName}.Select(Function(f) f.Replace("\", "/").Replace("//", "/")).ToArray
+            Assert.Equal(files(server), files(job))
+        Finally
+            AppDomain.Unload(d)
+        End Try
+    End Sub
+
 End Class

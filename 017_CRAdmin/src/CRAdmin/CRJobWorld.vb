@@ -295,7 +295,6 @@ Namespace CRAdmin
 
         Dim JobPortion As String
         Dim RelativePath As String = "", I As Integer, SlashLoc As Integer
-        Dim JobFolder As String
 
         m_FileTimeout = 30
 
@@ -335,20 +334,19 @@ Namespace CRAdmin
         End If
 
         ' Setup the remaining values
-        JobFolder = "crj_" & ExeFriendlyName.Trim & "\"
         ' The job path, DLL path, design file, exe folder and status XML stay "". The scheduler
         ' path stays Nothing.
         m_PathOnly = SourcePath
         m_JobName = ExeFriendlyName
-        m_VBFileName = SourcePath & JobFolder & ExeFriendlyName.Trim & ".vb"
-        m_CSFileName = SourcePath & JobFolder & ExeFriendlyName.Trim & ".cs"
-        ' Files go in a crj_ subfolder of the running directory. With the example above and
-        ' "Nightly.exe", this gives "...\crj_Nightly\crj_Nightly\NightlyLog.crf".
-        m_LogFileName = SourcePath & JobFolder & ExeFriendlyName.Trim & "Log.crf"
-        m_StatsFileName = SourcePath & JobFolder & ExeFriendlyName.Trim & "Stats.crf"
-        m_ControlFileName = SourcePath & JobFolder & ExeFriendlyName.Trim & "Ctrl.crf"
-        m_ParameterFileName = SourcePath & JobFolder & ExeFriendlyName.Trim & "Param.crf"
-        m_JobStatusFileName = SourcePath & JobFolder & ExeFriendlyName.Trim & "Status.crf"
+        m_VBFileName = SourcePath & ExeFriendlyName.Trim & ".vb"
+        m_CSFileName = SourcePath & ExeFriendlyName.Trim & ".cs"
+        ' Files go in the running directory, which is the job's crj_ folder. With the example above
+        ' and "Nightly.exe", this gives "...\crj_Nightly\NightlyLog.crf".
+        m_LogFileName = SourcePath & ExeFriendlyName.Trim & "Log.crf"
+        m_StatsFileName = SourcePath & ExeFriendlyName.Trim & "Stats.crf"
+        m_ControlFileName = SourcePath & ExeFriendlyName.Trim & "Ctrl.crf"
+        m_ParameterFileName = SourcePath & ExeFriendlyName.Trim & "Param.crf"
+        m_JobStatusFileName = SourcePath & ExeFriendlyName.Trim & "Status.crf"
 
     End Sub
 
