@@ -380,6 +380,8 @@ Public Class CRDataViewer
     Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
         Try
             ' This uses the range typed by the user and never starts the job.
+            m_PageMath.Start = CType(txtFrom.Value, Long)
+            m_PageMath.End = CType(txtTo.Value, Long)
             Call LoadCacheBlock(CType(txtFrom.Value, Long), CType(txtTo.Value, Long), False)
             Call GridGotoFirstRow()
             If Not ug.ActiveRow Is Nothing Then

@@ -163,6 +163,13 @@ Public Class ViewDataTests
                 Assert.Equal({700, "part 501"}, {sheet.LastRowNum, sheet.GetRow(1).GetCell(1).StringCellValue.TrimEnd})
             End Using
             Assert.Empty(p.Messages.Where(Function(m) Not m.Contains("File exported")))
+            Program.Ctl(Of NumericUpDown)(v, "txtFrom").Value = 101                ' a range typed and refreshed: paging goes on
+            Program.Ctl(Of NumericUpDown)(v, "txtTo").Value = 600                  ' from it
+            Program.Ctl(Of Button)(v, "btnRefresh").PerformClick()
+            Assert.Equal({"101", "500"}, {CStr(ug2.Rows(0).Cells("ID").Value).Trim, ug2.Rows.Count.ToString})
+            ug2.ActiveCell = ug2.Rows(499).Cells(0)
+            Program.Raise(ug2, "OnKeyUp", New KeyEventArgs(Keys.Down))
+            Assert.Equal({"601", "600", "601"}, {CStr(ug2.Rows(0).Cells("ID").Value).Trim, ug2.Rows.Count.ToString, Program.Ctl(Of NumericUpDown)(v, "txtFrom").Value.ToString})
             v.Close()
 
             ' Admin's option off: a double-click opens the step's property form
