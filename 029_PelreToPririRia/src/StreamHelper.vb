@@ -66,7 +66,12 @@ Public Module StreamHelper
 
     Public Function ReadLong(ByVal source As Stream) As Long
         Dim data8 As Byte() = New Byte(7) {}
-        source.Read(data8, 0, 8)
+        Dim offset As Integer = 0
+        Do While offset < 8
+            Dim numRead As Integer = source.Read(data8, offset, 8 - offset)
+            If numRead <= 0 Then Exit Do
+            offset += numRead
+        Loop
 
         Dim data As Long
         data += data8(0) * CDbl(1)

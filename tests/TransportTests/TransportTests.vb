@@ -204,6 +204,22 @@ Public Class TransportTests
     End Sub
 
     <Fact>
+    Public Sub A_frame_whose_length_arrives_in_two_pieces_is_read_whole()
+        Dim raw As New TcpClient("127.0.0.1", m_Port)
+        Dim server As EchoServer = Nothing
+        Assert.True(m_Factory.Servers.TryTake(server, 5000))
+        Dim stream As NetworkStream = raw.GetStream()
+        Dim frame As New MemoryStream
+        StreamHelper.WriteObject(New CRSimpleMessage("split"), frame)
+        stream.Write(frame.ToArray(), 0, 3)
+        Thread.Sleep(300)
+        stream.Write(frame.ToArray(), 3, CInt(frame.Length) - 3)
+
+        Assert.Equal("split", CType(NextObject(server.Received), CRSimpleMessage).Message)
+        raw.Close()
+    End Sub
+
+    <Fact>
     Public Sub CRSendAndWaitForm_closes_with_the_expected_reply()
         Connect()
         Dim ping As New CRProcessCommand("PING", CRProcessCommand.CRCommandState.Ask)
