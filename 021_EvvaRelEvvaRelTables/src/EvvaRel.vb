@@ -222,7 +222,7 @@ Imports System.Runtime.Serialization
             Case "Integer"
                 s1 = GetType(Integer)
             Case "Number"
-                s1 = GetType(Integer)
+                s1 = GetType(Decimal)
             Case "SmallInt"
                 s1 = GetType(Short)
             Case "Varchar"

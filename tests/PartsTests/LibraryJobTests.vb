@@ -111,6 +111,19 @@ Public Class LibraryJobTests
     End Sub
 
     <Fact>
+    Public Sub KeyedTable_GetDataTableKeepsANumbersDecimals()
+        Dim fs As New EvvaRelFileStructure()
+        fs.Add("CODE", "CODE", True, "Varchar", 10, 0)
+        fs.Add("PRICE", "PRICE", False, "Number", 10, 2)
+        Dim t As New EvvaRelTable(EvvaRelTable.HashTypes.CaseSensitive, fs)
+        Dim r As EvvaRelRow = t.GetNewRow()
+        r.SetValue("CODE", "A1")
+        r.SetValue("PRICE", 12.75D)
+        Assert.True(t.Add(r))
+        Assert.Equal(12.75D, t.GetDataTable().Rows(0)("PRICE"))
+    End Sub
+
+    <Fact>
     Public Sub KeyedTable_ReadOfMissingFileReportsIt()
         Dim t As New EvvaRelTable()
         Assert.Null(t.Read(TempPath(".ht")))
