@@ -75,11 +75,6 @@ Public Class FileStructure
 
 			Try
 				Me.ShouldWrite = info.GetBoolean("ShouldWrite")
-				' A stored False is loaded as True, so after deserialisation ShouldWrite is always
-				' True. Only ShouldRead keeps a saved False.
-				If Me.ShouldWrite = False Then
-					Me.ShouldWrite = True
-				End If
 			Catch ex As Exception
 				Me.ShouldWrite = True
 			End Try

@@ -62,4 +62,20 @@ Public Class TypeMappingTests
         Assert.Equal(" Note     VARCHAR(12)", Column("Note", "Memo", 12, 0).GetCreateTableDefinition(oracle))
     End Sub
 
+    <Fact>
+    Public Sub ColumnLayout_KeepsTheReadAndWriteFlagsThroughASaveAndLoad()
+        Dim layout As New CRFileStructure()
+        Dim col As FileStructure = layout.Add(Column("Note", "String", 12, 0))
+        col.ShouldRead = False
+        col.ShouldWrite = False
+        Dim stream As New MemoryStream()
+        Dim formatter As New Runtime.Serialization.Formatters.Binary.BinaryFormatter()
+        formatter.Serialize(stream, layout)
+        stream.Position = 0
+        Dim loaded As FileStructure = CType(CType(formatter.Deserialize(stream), CRFileStructure)(0), FileStructure)
+        Assert.Equal("Note", loaded.ActualColumnName)
+        Assert.False(loaded.ShouldRead)
+        Assert.False(loaded.ShouldWrite)
+    End Sub
+
 End Class
