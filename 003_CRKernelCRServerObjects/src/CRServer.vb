@@ -214,6 +214,7 @@ Partial Public Class CRServer
                 Catch
                 End Try
             End If
+            oServerInitFile = New CRServerInitFile
             If oServerInitFile IsNot Nothing Then
                 If oServerInitFile.ConfigSettings IsNot Nothing Then
                     Me.DBBuilderLocation = oServerInitFile.ConfigSettings.DBBuilderLocation
