@@ -57,6 +57,8 @@ Public Class DSSConfigurationFunctions
         Finally
             If m_ConfigSettings Is Nothing Then
                 m_ConfigSettings = New DSSConfiguration
+                ' A file that is there but cannot be read grants nothing, and no password opens it.
+                If File.Exists(m_Filename) Then m_ConfigSettings = New DSSConfiguration With {.CheckSum = "?", .CanExport = False, .CanPrint = False, .CanClipboard = False, .CanPPT = False}
                 Results = False
                 Cleanup()
             Else
@@ -156,7 +158,7 @@ End Class
         Dim c As New BrasaZa.CryptographyServices.Crypto("ENCRYPTION_KEY_PLACEHOLDER")
         StoredPassword = c.DecryptString(CheckSum, True)
         StoredPassword = StoredPassword.Trim(Chr(0), " "c)
-        If StoredPassword = p Then Results = True
+        If StoredPassword <> "" AndAlso StoredPassword = p Then Results = True
         Return Results
     End Function
 End Class

@@ -258,6 +258,20 @@ Public Class ReportTests
         End Try
     End Sub
 
+    ''' <summary>A package without a settings file gets one that grants all and asks no password; a settings file that is
+    ''' there but cannot be read (left empty, as a cut-short write leaves it) grants nothing and passes no password.</summary>
+    <Fact>
+    Public Sub WorkbookPackage_AnUnreadableSettingsFileGrantsNothing()
+        Dim folder As String = Path.Combine(S.Folder, "dss" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(folder)
+        Dim cfg As QueryDesigner.DSSConfiguration = New QueryDesigner.DSSConfigurationFunctions(folder).ConfigSettings
+        Assert.Equal({True, True}, {cfg.CanExport, cfg.VerifyCheckSum("")})
+        File.WriteAllText(Path.Combine(folder, "cfg.dat"), "")
+        cfg = New QueryDesigner.DSSConfigurationFunctions(folder).ConfigSettings
+        Assert.Equal({False, False, False, False, False}, {cfg.CanExport, cfg.CanPrint, cfg.CanClipboard, cfg.CanPPT, cfg.VerifyCheckSum("")})
+        Assert.NotEqual("", cfg.CheckSum.Trim)
+    End Sub
+
     ''' <summary>A saved workbook shared with another user from the Workbooks menu is recorded for that user and is
     ''' listed among the workbooks shared with them.</summary>
     <Fact>
