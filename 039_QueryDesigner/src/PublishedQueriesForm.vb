@@ -584,9 +584,9 @@ Public Class PublishedQueriesForm
                 If oIDParser.ReturnType = Parsers.ReturnTypes.ReturnsData Then
 
                     ' System administrators skip the per-object access check. For everyone else, a
-                    ' missing or blank answer counts as "NONE". "NONE" and "USER" both block
-                    ' opening. The comparisons are exact and case-sensitive, and any other value
-                    ' lets the document open.
+                    ' missing or blank answer counts as "NONE". Only "ADMINISTRATOR" and "DESIGNER"
+                    ' let the document open; "USER" and any other value block it. The comparisons
+                    ' are exact and case-sensitive.
                     If Me.m_IsUserASysAdmin = False Then
                         sSecurity = bsess.GetUserAccessRightsToObject(oIDParser.ID, Me.m_CurrentUserId, "QUERY", NorteVo.Globals.GenCert("GetUserAccessRightsToObject"))
                         If sSecurity Is Nothing = True Then
@@ -597,7 +597,7 @@ Public Class PublishedQueriesForm
                             sSecurity = "NONE"
                         End If
 
-                        If sSecurity = "NONE" Then
+                        If sSecurity <> "ADMINISTRATOR" AndAlso sSecurity <> "DESIGNER" AndAlso sSecurity <> "USER" Then
                             NorteVo.Globals.bsMessageBox("You do not have access to this object" & sNewLine & sNewLine & "Please verify security settings, or request access" & sNewLine & "and try again.", , NorteVo.bsMsgBox.MsgBoxStyle.Information, "Security")
                             Return cd
                         ElseIf sSecurity = "USER" Then
