@@ -577,9 +577,9 @@ Namespace Documents
 								mgr.DeserializeFromText(bspr.WorldXML)
 								mgr.Document.InitializeFromOpen(Nothing)
 								m_WorldDoc = mgr.Document
-								' A failure loading user profiles is ignored, and the SQL is built
-								' without profile security. A negative `RunAsUserId` skips
-								' profiles entirely.
+								' A failure loading user profiles ends the build with its error
+								' text, so no SQL is built without profile security. A negative
+								' `RunAsUserId` skips profiles entirely.
 								Try
 									If RunAsUserId >= 0 Then
 										TraceLog("ForecastWizardTrace.log", "Calling WS.GetProfilesForUser()")
@@ -591,6 +591,7 @@ Namespace Documents
 										End If
 									End If
 								Catch ex As Exception
+									Throw
 								End Try
 								m_Document.RuntimeParameters = Parameters
 								If m_Document.RuntimeParameters Is Nothing Then
