@@ -202,6 +202,13 @@ Public Class WorldsQueriesDatasetsTests
             ' The query builder's Oracle join syntax keeps the profile's condition too.
             rows = S.Proxy().RunQueryViaWorld(world.Id, mgr.Document.BuildSQL(mgr.WorldDocument, True, False, "Oracle"), 60, "c").Tables(0)
             Assert.Equal({"Acme:2", "Acme:5", "Cog:1"}, From r As DataRow In rows.Rows Select v = r(0) & ":" & r(1) Order By v)
+            ' While the service cannot give the user's profiles, its error comes back and no SQL is built without them.
+            S.Exec("ALTER TABLE PROFILE_MEMBERS RENAME TO PROFILE_MEMBERS_AWAY")
+            Try
+                Assert.StartsWith("ERROR: ", mgr.BuildSQL(mgr.Document, S.Url, ivan, "u" & name, Nothing, False))
+            Finally
+                S.Exec("ALTER TABLE PROFILE_MEMBERS_AWAY RENAME TO PROFILE_MEMBERS")
+            End Try
         Finally
             OnPostgreSQL(String.Format("DROP TABLE {0}O; DROP TABLE {0}C", name))
         End Try

@@ -702,6 +702,8 @@ Public Class QueryDocument
                 If Profiles.Tables.Count > 0 Then
                     If Not Profiles.Tables.Item(0) Is Nothing Then
                         profileTable = Profiles.Tables.Item(0)
+                        'the server's error reply: the user's profiles are not known, so no SQL may go without them
+                        If profileTable.TableName = "ERRORS" AndAlso profileTable.Rows.Count > 0 AndAlso Not IsDBNull(profileTable.Rows(0)("ERRORMESSAGE")) Then Throw New Exception(CStr(profileTable.Rows(0)("ERRORMESSAGE")))
                         If profileTable.TableName = "PROFILES" Then
                             For Each dRow In profileTable.Rows
                                 If Not IsDBNull(dRow.Item("WORLD_ID")) Then worldId = CType(dRow.Item("WORLD_ID"), Integer)
