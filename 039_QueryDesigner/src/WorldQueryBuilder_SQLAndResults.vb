@@ -426,13 +426,15 @@ Partial Public Class WorldQueryBuilder
                     'SEC01-FROM NOW ON THE WS CONNECTION OBJECT MANAGES ALL CONNECTION ISSUES.  DON'T HANDLE HERE...
                     Try
 
-                        ' Profiles are loaded only for a non-negative user id. A failure here is
-                        ' swallowed, and the query still runs without profile security set up.
+                        ' Profiles are loaded only for a non-negative user id. A failure here
+                        ' stops the run with its error, so the query never runs without profile
+                        ' security set up.
                         If m_RunAsUserId >= 0 Then
                             dsProfiles = ws.GetProfilesForUser(m_RunAsUserId, NorteVo.Globals.GenCert("GetProfilesForUser"))
                             If Not dsProfiles Is Nothing Then xQuery.InitializeUserProfileSecurity(dsProfiles)
                         End If
                     Catch ex As Exception
+                        Throw
                     End Try
                     xQuery.RuntimeParameters = m_RuntimeParameters
                     If xQuery.RuntimeParameters Is Nothing Then xQuery.RuntimeParameters = New BSParametersCollection
