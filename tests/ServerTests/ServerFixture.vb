@@ -61,16 +61,8 @@ Public Class ServerFixture
     ''' </summary>
     Public Function Ask(ByVal Command As String, ByVal Payload As Object, ByVal Reply As String, Optional ByVal Seconds As Integer = 60) As Object
         Dim got As New Concurrent.BlockingCollection(Of PelreTo.PririRia.CRProcessCommand)
-        Dim conn As New PelreTo.PririRia.SmartConnection
-        conn.RunInBackground = True
-        AddHandler conn.DataReceived, Sub(data As Object) got.Add(CType(data, PelreTo.PririRia.CRProcessCommand))
-        conn.ConnectTo("127.0.0.1", Port)
+        Dim conn As PelreTo.PririRia.SmartConnection = Open(got, Nothing)
         Try
-            ' As 011 does, the request goes once the server has sent the client its connection data (the server reads its
-            ' files for it while the connection's requests are already being answered).
-            Dim hello As PelreTo.PririRia.CRProcessCommand = Nothing
-            While got.TryTake(hello, 30000) AndAlso hello.Command <> "SENDCLIENTINFO"
-            End While
             Dim cmd As New PelreTo.PririRia.CRProcessCommand(Command, PelreTo.PririRia.CRProcessCommand.CRCommandState.Execute)
             cmd.ObjectToProcess = Payload
             conn.Send(cmd)
@@ -88,6 +80,21 @@ Public Class ServerFixture
         Finally
             conn.Disconnect()
         End Try
+    End Function
+
+    ''' <summary>
+    ''' A connection as 011 opens it, once the server has sent it its connection data (Hello, the SENDCLIENTINFO command):
+    ''' as 011 does, requests go only after that (the server reads its files for it while the connection's requests are
+    ''' already being answered). Got receives what the server sends.
+    ''' </summary>
+    Public Function Open(ByVal Got As Concurrent.BlockingCollection(Of PelreTo.PririRia.CRProcessCommand), ByRef Hello As PelreTo.PririRia.CRProcessCommand) As PelreTo.PririRia.SmartConnection
+        Dim conn As New PelreTo.PririRia.SmartConnection
+        conn.RunInBackground = True
+        AddHandler conn.DataReceived, Sub(data As Object) Got.Add(CType(data, PelreTo.PririRia.CRProcessCommand))
+        conn.ConnectTo("127.0.0.1", Port)
+        While Got.TryTake(Hello, 30000) AndAlso Hello.Command <> "SENDCLIENTINFO"
+        End While
+        Return conn
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose

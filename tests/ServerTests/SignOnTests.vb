@@ -27,15 +27,9 @@ Public Class SignOnTests
     Public Sub ConnectionDataCarriesTheBuilderAndWatermarkLocationsOfTheSettings()
         Dim ini As New CRServerInit.CR.CRServerInitFile
         ini.Cleanup()
-        Dim got As New Concurrent.BlockingCollection(Of PelreTo.PririRia.CRProcessCommand)
-        Dim conn As New PelreTo.PririRia.SmartConnection
-        conn.RunInBackground = True
-        AddHandler conn.DataReceived, Sub(data As Object) got.Add(CType(data, PelreTo.PririRia.CRProcessCommand))
-        conn.ConnectTo("127.0.0.1", S.Port)
+        Dim hello As PelreTo.PririRia.CRProcessCommand = Nothing
+        Dim conn As PelreTo.PririRia.SmartConnection = S.Open(New Concurrent.BlockingCollection(Of PelreTo.PririRia.CRProcessCommand), hello)
         Try
-            Dim hello As PelreTo.PririRia.CRProcessCommand = Nothing
-            While got.TryTake(hello, 30000) AndAlso hello.Command <> "SENDCLIENTINFO"
-            End While
             Dim info As CRAdmin.CRAdmin.CRConnObject = CType(hello.ObjectToProcess, CRAdmin.CRAdmin.CRConnObject)
             Assert.Equal(ini.ConfigSettings.DBBuilderLocation, info.DBBuilderLocation)
             Assert.Equal(ini.ConfigSettings.DBWatermarkLocation, info.DBWatermarkLocation)
