@@ -322,6 +322,21 @@ Public Class WorldsQueriesDatasetsTests
         End Using
     End Sub
 
+    ''' <summary>A second join drawn on the dataset builder's designer takes an alias of its own.</summary>
+    <Fact>
+    Public Sub DatasetBuilder_ASecondJoinTakesItsOwnAlias()
+        Using b As New QueryDesigner.DataSetBuilder(S.Url, S.AdminId, "admin")
+            b.Show()
+            ClickOn(b, "btnNewQuery_ItemClick")
+            ClickOn(b, "btnNewQuery_ItemClick")
+            ClickOn(b, "btnNewQuery_ItemClick")
+            Dim doc As DatasetDocument = b.DatasetDoc
+            doc.AddConnector(doc.DatasetArray(0), doc.DatasetArray(1))
+            doc.AddConnector(doc.DatasetArray(1), doc.DatasetArray(2))
+            Assert.Equal({"jo1", "jo2"}, From j As JoinObject In doc.ConnectionArray Select j.Alias)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ErrorPaths_AnEmptyWorldHasNoConnectionToChangeAndAQueryWithNoFieldsTellsTheDatabasesError()
         Dim messages = AnswerMessageBoxes()

@@ -377,9 +377,9 @@ Namespace Documents
             sAlias = "jo"
             bNotUnique = True
             lIdx = 1
-            ' With no more than one join in the array, jo1 is returned without scanning.
+            ' With no join in the array but the one given, jo1 is returned without scanning.
             If m_ConnectionArray Is Nothing Then Return "jo1"
-            If m_ConnectionArray.Count <= 1 Then Return "jo1"
+            If m_ConnectionArray.Count = 0 OrElse (m_ConnectionArray.Count = 1 AndAlso m_ConnectionArray.IndexOf(jo) = 0) Then Return "jo1"
 
             ' Loop while not unique
             While bNotUnique
