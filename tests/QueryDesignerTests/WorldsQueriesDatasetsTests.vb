@@ -534,6 +534,37 @@ Public Class WorldsQueriesDatasetsTests
         End Try
     End Sub
 
+    ''' <summary>The Office add-in's quick query opened for edit and switched to the dataset builder in its wizard: the
+    ''' builder opens once, and cancelled there the query is left as it was.</summary>
+    <Fact>
+    Public Sub OfficeAddIn_AQuickQuerySwitchedToTheDatasetBuilderOpensItOnce()
+        Dim name As String = Unique().ToLower
+        Dim dataset As New DatasetDocument With {.Id = New Parsers.GetUniqueId(S.Proxy().GetUniqueId("c"), S.Sep).UID, .Description = name,
+            .ValtaTecOfficeQueryType = DatasetDocument.ValtaTecOfficeQueryTypes.QuickQuery}
+        Assert.Equal("[OK]", S.Proxy().SaveDataset(dataset.Id, S.Home & "\SPDatasets\" & name & ".XML", New DatasetDocumentManager With {.Document = dataset}.SerializeToText, False, name, "MsOffice", S.AdminId, "", "c"))
+        Dim messages = Answer(True)
+        Dim addin As New QueryDesigner.BlueSkyOffice.BlueSkyOfficeAddInFramework(S.Url, 60000, "admin", S.Sep)
+        Assert.True(addin.Initialize())
+        AnswerNext(Of QueryDesigner.QuickQueryWizardForm)(Sub(w) ClickOn(w, "llAdvancedQueryBuilder_LinkClicked"))
+        Dim builders As Integer
+        Dim closer As New Timer With {.Interval = 100}
+        AddHandler closer.Tick, Sub()
+                                    For Each b In Application.OpenForms.OfType(Of QueryDesigner.DataSetBuilder).Where(Function(x) x.Visible).ToList
+                                        builders += 1
+                                        b.Close()
+                                    Next
+                                End Sub
+        closer.Start()
+        Try
+            Dim opened = addin.OpenDataset(dataset.Id, True)
+            Assert.True(opened.ReturnType = QueryDesigner.BlueSkyOffice.DatasetResult.ReturnTypes.Cancelled, opened.ErrorString & String.Join("; ", messages))
+        Finally
+            closer.Stop()
+            addin.Cleanup()
+        End Try
+        Assert.Equal(1, builders)
+    End Sub
+
     ''' <summary>The list of values answered once it lists its rows (Mono shows it before its Load makes its view):
     ''' the values it offers kept, the row of the value picked, OK.</summary>
     Private Shared Sub AnswerListOfValues(ByVal value As String, ByVal offered As List(Of String))

@@ -718,8 +718,9 @@ Public Class BlueSkyOfficeAddInFramework
                         End If
 
                         ' Full datasets reopen in the builder. Changes are saved back to the same
-                        ' path and Id before offering to run.
-                        If m_DatasetDoc.ValtaTecOfficeQueryType = Documents.DatasetDocument.ValtaTecOfficeQueryTypes.Dataset Then
+                        ' path and Id before offering to run. A quick query switched to the builder
+                        ' in the wizard has had its builder above.
+                        If m_DatasetDoc.ValtaTecOfficeQueryType = Documents.DatasetDocument.ValtaTecOfficeQueryTypes.Dataset AndAlso MyQQWizard Is Nothing Then
                             MyResult = ShowDatasetBuilder()
                             If (MyResult.ReturnType <> DatasetResult.ReturnTypes.Cancelled) And _
                                 (MyResult.ReturnType <> DatasetResult.ReturnTypes.HasErrors) Then
