@@ -43,4 +43,23 @@ Public Class CanvasTests
             Assert.Equal(New Point(start.X + 30, start.Y + 20), table.Location)
         End Using
     End Sub
+
+    ''' <summary>A field of a table's list, and a folder of the tree, let go on the tree's blank area below its nodes:
+    ''' nothing is added or moved.</summary>
+    <Fact>
+    Public Sub WorldDesigner_ADropBelowTheTreesNodesAddsAndMovesNothing()
+        Using f As New WorldDesigner With {.WebServiceURL = S.Url}
+            f.Show()
+            Dim tree = Field(Of DevExpress.XtraTreeList.TreeList)(f, "WorldTree")
+            tree.FocusedNode = f.GetParentNode("Folders")
+            f.GetType.GetMethod("btnNewFolder_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {f, EventArgs.Empty})
+            Dim folder = f.GetParentNode("Folders").Nodes(0)
+            Dim blank = tree.PointToScreen(New Point(5, tree.ClientSize.Height - 2))
+            Dim drop = f.GetType.GetMethod("WorldTree_DragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            drop.Invoke(f, {tree, New DragEventArgs(New DataObject(DataFormats.Text, "1" & BrasaZa.Globals.MyTagDelimiter(0) & "a.ID" & BrasaZa.Globals.MyTagDelimiter(0) & "ID"), 0, blank.X, blank.Y, DragDropEffects.Copy, DragDropEffects.Copy)})
+            drop.Invoke(f, {tree, New DragEventArgs(New DataObject(folder), 0, blank.X, blank.Y, DragDropEffects.Move, DragDropEffects.Move)})
+            Assert.Same(f.GetParentNode("Folders"), folder.ParentNode)
+            Assert.Equal(0, folder.Nodes.Count)
+        End Using
+    End Sub
 End Class

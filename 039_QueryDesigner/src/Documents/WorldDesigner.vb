@@ -1525,11 +1525,12 @@ Public Class WorldDesigner
     End Function
 
     ''' <summary>
-    ''' Walks ParentNode up to the root. BasedOnNode must not be Nothing.
+    ''' Walks ParentNode up to the root. A BasedOnNode of Nothing gives Nothing.
     ''' </summary>
     Private Function GetTopMostNode(ByVal BasedOnNode As DevExpress.XtraTreeList.Nodes.TreeListNode) As DevExpress.XtraTreeList.Nodes.TreeListNode
         Dim topmostnode As DevExpress.XtraTreeList.Nodes.TreeListNode = BasedOnNode
         Dim parent As DevExpress.XtraTreeList.Nodes.TreeListNode
+        If topmostnode Is Nothing Then Return Nothing
         parent = topmostnode.ParentNode
         While Not parent Is Nothing
             topmostnode = parent
@@ -1777,6 +1778,11 @@ Public Class WorldDesigner
             End If
             'Get the target Node
             targetNode = hti.Node
+            ' A drop on the blank area below the nodes moves nothing.
+            If targetNode Is Nothing Then
+                e.Effect = DragDropEffects.None
+                Return
+            End If
             'Save the topmost node pos to make sure that we
             'are not putting this node somewhere that it shouldn't go
             topmostnode = GetTopMostNode(targetNode)
