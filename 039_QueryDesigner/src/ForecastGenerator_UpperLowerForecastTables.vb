@@ -41,7 +41,7 @@ Partial Public Class ForecastGenerator
         Dim RecordsAffected As Integer = 0
         Try
             SQL = "UPDATE " & Def.Id & "_MODELS "
-            SQL &= "SET (RECORD_ID = " & HistoryRecId.ToString & ") "
+            SQL &= "SET RECORD_ID = " & HistoryRecId.ToString & " "
             SQL &= ModelWHERE
 
             RecordsAffected = ForecastDBI.RunNonQuery(ForecastDbConnectionObject, SQL, 10, Status)

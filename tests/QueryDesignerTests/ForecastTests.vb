@@ -623,4 +623,21 @@ Public Class ForecastTests
         Assert.Equal(New Object() {"C1", "TREND", New Date(1999, 1, 1), "No Price record found, unable to calculate dollars"}, errors.Rows.Cast(Of DataRow).Single().ItemArray)
     End Sub
 
+    ''' <summary>A model whose history record has a new id takes that id, as the models' synchronising asks.</summary>
+    <Fact>
+    Public Sub AModelTakesTheNewIdOfItsHistoryRecord()
+        Dim def As ForecastDefinition = Definition(1, "TREND")
+        Sqlite("forecast.db", String.Format("CREATE TABLE {0}_MODELS (CUSTOMER VARCHAR(20), PRODUCT VARCHAR(20), RECORD_ID INTEGER); INSERT INTO {0}_MODELS VALUES ('C1', 'TREND', 3);", def.Id))
+        Dim gen As New ForecastGenerator(def, def.ForecastConnectionObject)
+        Dim log As String = ""
+        gen.UpdateModelRecordId(" WHERE (CUSTOMER = 'C1') AND (PRODUCT = 'TREND')", 7, log)
+        gen.CleanUp()
+        Assert.Equal("", log)
+        Using cn As New Data.SQLite.SQLiteConnection("Data Source=" & def.ForecastConnectionObject.Server),
+              cmd As New Data.SQLite.SQLiteCommand(String.Format("SELECT RECORD_ID FROM {0}_MODELS", def.Id), cn)
+            cn.Open()
+            Assert.Equal(7L, CLng(cmd.ExecuteScalar()))
+        End Using
+    End Sub
+
 End Class
