@@ -174,8 +174,8 @@ Public Class ForecastBuilderUIrw
             FoGe.RebuildModelLogTable(False)
             FoGe.RebuildEventTypesTable(False)
 
-            ' Only Generate and HistoryOnly do work past the table rebuilds above. Any other run
-            ' type ends after them.
+            ' Only Generate, HistoryOnly and ReGenerate do work past the table rebuilds above. Any
+            ' other run type ends after them.
             If m_RunType = ForecastGlobals.RunTypes.Generate Then
                 'start generating
                 FoGe.Log = "Started: " & Now.ToShortDateString & " " & Now.ToShortTimeString & eol & eol
@@ -212,6 +212,11 @@ Public Class ForecastBuilderUIrw
                 FoGe.LoadHistory(Me.bw, m_RuntimeParameters)
                 If bw.CancellationPending Then Return
 
+            End If
+
+            If m_RunType = ForecastGlobals.RunTypes.ReGenerate Then
+                FoGe.Log = "Started: " & Now.ToShortDateString & " " & Now.ToShortTimeString & eol & eol
+                FoGe.GenerateForecast(Me.bw, ForecastGlobals.RunTypes.ReGenerate, m_ReGenerateWHEREClause, Date.MinValue)
             End If
 
         Catch exn As NullReferenceException

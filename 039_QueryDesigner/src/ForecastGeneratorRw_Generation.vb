@@ -194,7 +194,7 @@ Partial Public Class ForecastGeneratorRw
                 Log += vbNewLine & "Total Pivot Query Rows: GenerateForecast(): " & TotalRowCount.ToString & mNL
 
                 'now multiply it by expected horizon dates
-                If RunType = ForecastGlobals.RunTypes.ReGenerate Then
+                If RunType = ForecastGlobals.RunTypes.ReGenerate AndAlso FromDate <> DateTime.MinValue Then
                     HorizonDates = GetHorizonDates(FromDate)
                 Else
                     HorizonDates = GetHorizonDates()

@@ -190,6 +190,27 @@ Public Class ForecastTests
         Assert.True(f("SEASON").TrueForAll(Function(r) CDate(r("DATEBUCKET")).Year = 2025))
     End Sub
 
+    ''' <summary>The generation window's ReGenerate run forecasts again the selection it is given, over the horizon after
+    ''' the history, and says so.</summary>
+    <Fact>
+    Public Sub TheGenerationWindowRegeneratesTheSelectionItIsGiven()
+        Dim def As ForecastDefinition = Definition(36, "TREND", "SEASON")
+        NewGenerator(def).CleanUp()
+        Sqlite("forecast.db", String.Format("DELETE FROM {0}_FORECAST WHERE DATA_TYPE = 'Forecast' AND PRODUCT = 'TREND';", def.Id))
+        Using b As New ForecastBuilderUIrw(def, def.ForecastConnectionObject, ForecastGlobals.RunTypes.ReGenerate, "PRODUCT = 'TREND'")
+            b.Show()
+            b.Start()
+            Dim lbl = Field(Of Windows.Forms.Control)(b, "lblStatus")
+            PumpUntil(Function() lbl.Text.StartsWith("Done") OrElse lbl.Text.StartsWith("ERROR"), 120)
+            Assert.Equal("Done!  The Forecast has been re-generated...", lbl.Text)
+        End Using
+        Dim gen As New ForecastGeneratorRw(def, def.ForecastConnectionObject, def.UserName)
+        Dim f As Dictionary(Of String, List(Of DataRow)) = Rows(gen)
+        gen.CleanUp()
+        Assert.Equal(12, f("TREND").Count)
+        Assert.True(f("TREND").TrueForAll(Function(r) CDate(r("DATEBUCKET")).Year = 2025))
+    End Sub
+
     ''' <summary>A forecast of a two month horizon generated again replaces its months, as a longer one does.</summary>
     <Fact>
     Public Sub AShortHorizonGeneratedAgainReplacesItsMonths()
