@@ -508,6 +508,9 @@ Partial Public Class ForecastDocumentUI
                             AdjValue = OrigVal + CDec(OrigVal * (GetPercentApply.NewValue / 100))
                             Ajustment = AdjValue - OrigVal
                             Ajustment = System.Math.Round(Ajustment, 2)
+                            If AdjustByType = AdjustByTypes.Value Then
+                                Ajustment = GetPercentApply.NewValue
+                            End If
 
                             If outsorted = 0 Then
                                 outsorted = FindAllocationLine(drAlloc)

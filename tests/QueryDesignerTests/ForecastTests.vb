@@ -335,6 +335,29 @@ Public Class ForecastTests
         Assert.Empty(m_Shown)
     End Sub
 
+    ''' <summary>Adjust by Value on a forecast month's cell (its context menu) adds the value entered, in units, as the
+    ''' month's allocation adjustment line.</summary>
+    <Fact>
+    Public Sub AdjustByValueAddsTheValueEntered()
+        Dim def As ForecastDefinition = OpenableForecast(24, "TREND")
+        Using doc As New ForecastDocumentUI(def, def.ForecastConnectionObject, S.Sep)
+            doc.Show()
+            Assert.True(PumpUntil(Function() Field(Of CellAttributes)(doc, "m_CellAttr") IsNot Nothing, 30))
+            Dim cells = Field(Of DevExpress.XtraPivotGrid.PivotGridControl)(doc, "grd").Cells
+            Dim ds = (From x In Enumerable.Range(0, cells.ColumnCount) From y In Enumerable.Range(0, cells.RowCount)
+                      Let c = cells.GetCellInfo(x, y) Where c IsNot Nothing Select c.CreateDrillDownDataSource()).First(Function(d) d.RowCount = 1 AndAlso CStr(d(0)("DATATYPE")) = "Forecast")
+            Dim month As Date = CDate(ds(0)("DATEBUCKET"))
+            AnswerNext(Of GetForecastValueForm)(Sub(f)
+                                                    Field(Of DevExpress.XtraEditors.TextEdit)(f, "txtValue").Text = "10"
+                                                    Field(Of DevExpress.XtraEditors.SimpleButton)(f, "btnOK").PerformClick()
+                                                End Sub)
+            doc.GetType.GetMethod("AdjustByValue_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(doc, {New DevExpress.Utils.Menu.DXMenuItem With {.Tag = ds}, EventArgs.Empty})
+            Dim adj = Field(Of DataTable)(doc, "m_DataTable").Select("DATATYPE = '" & ForecastDocumentUI.AdjustmentPrefix & ForecastDocumentUI.AllocationAdjText & "' AND UNITS <> 0")
+            Assert.Equal({Tuple.Create(month, 10D)}, adj.Select(Function(r) Tuple.Create(CDate(r("DATEBUCKET")), CDec(r("UNITS")))))
+        End Using
+        Assert.Empty(m_Shown)
+    End Sub
+
     ''' <summary>A save that cannot write the forecast's lines (their table is gone from the forecast database) is told and
     ''' returns False, so the main window does not take the document for saved.</summary>
     <Fact>
