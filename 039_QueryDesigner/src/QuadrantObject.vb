@@ -1731,6 +1731,9 @@ Public Class QuadrantObject
         strError = ""
 
         Try
+            'no data loaded, nothing to look for
+            If m_ObjectData Is Nothing Then Return blnReturn
+
             'these are the x, y, groupby fields
             'Make sure that we have everything we need and that the
             'elements appear in the dataset

@@ -338,6 +338,17 @@ Public Class BooksTests
         Assert.Empty(messages)
     End Sub
 
+    ''' <summary>A quadrant whose load brought no data, its X axis set: its fields verify, with no message.</summary>
+    <Fact>
+    Public Sub Quadrant_WithNoDataItsFieldsVerifyWithNoMessage()
+        Dim messages = Answer()
+        Using quadrant As New QuadrantObject
+            quadrant.XAxis = "Name"
+            Assert.True(quadrant.VerifyFields())
+        End Using
+        Assert.Empty(messages)
+    End Sub
+
     <Fact>
     Public Sub FieldFormats_AFieldMadeNumericIsSavedWithTheReportAndItsHeaderShown()
         WithQueryAndBook(
