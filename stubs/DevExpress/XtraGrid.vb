@@ -913,6 +913,12 @@ Namespace DevExpress.XtraGrid.Views.Base
             End Get
         End Property
 
+        Public ReadOnly Property DataRowCount As Integer
+            Get
+                Return RowCount
+            End Get
+        End Property
+
         Friend Sub RaiseKeyDown(e As KeyEventArgs)
             RaiseEvent KeyDown(Me, e)
         End Sub
@@ -1246,12 +1252,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Set(value As Integer)
                 If GridControl IsNot Nothing AndAlso value >= 0 Then GridControl.HorizontalScrollingOffset = value
             End Set
-        End Property
-
-        Public ReadOnly Property DataRowCount As Integer
-            Get
-                Return RowCount
-            End Get
         End Property
 
         Public ReadOnly Property VisibleColumns As List(Of GridColumn)

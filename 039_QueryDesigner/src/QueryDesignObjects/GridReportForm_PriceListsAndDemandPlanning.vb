@@ -455,7 +455,7 @@ Partial Public Class GridReportForm
                      ' first UpdateDataSetCell call, whichever option was chosen.
                      m_Report.DatasetResultsDS.Tables("FORECAST").PrimaryKey = pk
 
-                     For row = 0 To col.View.RowCount - 1
+                     For row = 0 To col.View.DataRowCount - 1
 
                         ' Save off the forecast detail record id so that
                         ' the value that is no longer valid can be updated
@@ -499,18 +499,18 @@ Partial Public Class GridReportForm
 
                   If Form.SpreadOption = GetForecastValueForm.SpreadOptions.Evenly Then
 
-                     If col.View.RowCount > 0 Then
+                     If col.View.DataRowCount > 0 Then
 
                         ' Take the newly entered forecast value and set its value 
                         ' to the NewVal setting
                         pk(0) = m_Report.DatasetResultsDS.Tables("FORECAST").Columns("RECORD_ID")
                         m_Report.DatasetResultsDS.Tables("FORECAST").PrimaryKey = pk
                         ' The entered value is split over the view's rows, so +90 across 3 rows
-                        ' adds 30 to each; the RowCount > 0 check above keeps this from dividing
+                        ' adds 30 to each; the DataRowCount > 0 check above keeps this from dividing
                         ' by zero.
-                        NewRowValue = Form.NewValue / col.View.RowCount
+                        NewRowValue = Form.NewValue / col.View.DataRowCount
 
-                        For row = 0 To col.View.RowCount - 1
+                        For row = 0 To col.View.DataRowCount - 1
 
                            ' Save off the forecast detail record id so that
                            ' the value that is no longer valid can be updated
@@ -543,7 +543,7 @@ Partial Public Class GridReportForm
 
                   If Form.SpreadOption = GetForecastValueForm.SpreadOptions.EvenlyToNonZero Then
 
-                     If col.View.RowCount > 0 Then
+                     If col.View.DataRowCount > 0 Then
 
                         ' Take the newly entered forecast value and set its value 
                         ' to the NewVal setting
@@ -552,9 +552,9 @@ Partial Public Class GridReportForm
                         ' Each row gets the same per-row share as Evenly, but only rows whose
                         ' current value is above zero take it; zero and negative rows are left
                         ' unchanged.
-                        NewRowValue = Form.NewValue / col.View.RowCount
+                        NewRowValue = Form.NewValue / col.View.DataRowCount
 
-                        For row = 0 To col.View.RowCount - 1
+                        For row = 0 To col.View.DataRowCount - 1
 
                            ' Save off the forecast detail record id so that
                            ' the value that is no longer valid can be updated
@@ -588,7 +588,7 @@ Partial Public Class GridReportForm
 
                   If Form.SpreadOption = GetForecastValueForm.SpreadOptions.Addition Then
 
-                     If col.View.RowCount > 0 Then
+                     If col.View.DataRowCount > 0 Then
 
                         ' Take the newly entered forecast value and set its value 
                         ' to the NewVal setting
@@ -598,7 +598,7 @@ Partial Public Class GridReportForm
                         ' raises the column total by 40.
                         NewRowValue = Form.NewValue
 
-                        For row = 0 To col.View.RowCount - 1
+                        For row = 0 To col.View.DataRowCount - 1
                            ' Save off the forecast detail record id so that
                            ' the value that is no longer valid can be updated
                            ' in the database.
@@ -628,7 +628,7 @@ Partial Public Class GridReportForm
 
                   If Form.SpreadOption = GetForecastValueForm.SpreadOptions.AdditionToNonZero Then
 
-                     If col.View.RowCount > 0 Then
+                     If col.View.DataRowCount > 0 Then
 
                         ' Take the newly entered forecast value and set its value 
                         ' to the NewVal setting
@@ -638,7 +638,7 @@ Partial Public Class GridReportForm
                         ' are left unchanged.
                         NewRowValue = Form.NewValue
 
-                        For row = 0 To col.View.RowCount - 1
+                        For row = 0 To col.View.DataRowCount - 1
                            ' Save off the forecast detail record id so that
                            ' the value that is no longer valid can be updated
                            ' in the database.
