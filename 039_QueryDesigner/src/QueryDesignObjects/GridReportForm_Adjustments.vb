@@ -253,8 +253,8 @@ Partial Public Class GridReportForm
     End Sub
 
     ''' <summary>
-    ''' This scales every visible row of the column whose summary was clicked by one percentage. The
-    ''' column comes from the menu item's Tag.
+    ''' This scales every data row that the filter leaves in the column whose summary was clicked,
+    ''' also rows of collapsed groups, by one percentage. The column comes from the menu item's Tag.
     ''' </summary>
     Private Sub AdjustByPercentAtSummary(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim f As GetForecastValueForm
@@ -298,7 +298,7 @@ Partial Public Class GridReportForm
 
                         'Set the new value in the grid and then update each cell so the rule 
                         'sets the preferred value...
-                        For i = 0 To col.View.RowCount - 1
+                        For i = 0 To col.View.DataRowCount - 1
                             recID = col.View.GetRowCellValue(i, "RECORD_ID")
                             If Not IsDBNull(col.View.GetRowCellValue(i, col)) Then
                                 curValue = CDec(col.View.GetRowCellValue(i, col))
@@ -494,7 +494,7 @@ Partial Public Class GridReportForm
 
                         'Set the new value in the grid and then update each cell so the rule 
                         'sets the preferred value...
-                        For i = 0 To col.View.RowCount - 1
+                        For i = 0 To col.View.DataRowCount - 1
                             recID = col.View.GetRowCellValue(i, "RECORD_ID")
                             If Not IsDBNull(col.View.GetRowCellValue(i, col)) Then
                                 val = CDec(col.View.GetRowCellValue(i, col))
