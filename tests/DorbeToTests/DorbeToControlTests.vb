@@ -153,4 +153,11 @@ Public Class DorbeToControlTests
         Assert.Equal("System.String", concat.ReturnType)
         Assert.NotEmpty(concat.pParams)
     End Sub
+
+    <Fact>
+    Public Sub PrettyCodeIndentsTheMemberAfterAnEndSubAtItsLevel()
+        Dim pc As New CREditors.CRVBPrettyCode With {.TextIn = "Public Class A" & vbLf & "Public Sub F()" & vbLf & "x = 1" & vbLf & "End Sub" & vbLf & "Public Sub G()" & vbLf & "End Sub" & vbLf & "End Class"}
+        pc.PrettyCode()
+        Assert.Equal({"Public Class A", vbTab & "Public Sub F()", vbTab & vbTab & "x = 1", vbTab & "End Sub", vbTab & "Public Sub G()", vbTab & "End Sub", "End Class", ""}, pc.TextOut.ToString.Split(CChar(vbLf)))
+    End Sub
 End Class

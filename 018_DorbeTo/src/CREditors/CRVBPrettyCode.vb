@@ -51,15 +51,12 @@ Public Class CRVBPrettyCode
             If InStr(line, " Class ") > 0 And line(0) <> "'" Then
                 NumTabs += 1
             End If
-        Else
-            NumTabs -= 1
         End If
         If Trim(line) <> "End Enum" Then
             If InStr(line, " Enum ") > 0 And line(0) <> "'" Then
                 NumTabs += 1
             End If
         Else
-            NumTabs -= 1
             If NumTabs < 0 Then
                 NumTabs = 0
             End If
@@ -69,7 +66,6 @@ Public Class CRVBPrettyCode
                 NumTabs += 1
             End If
         Else
-            NumTabs -= 1
             If NumTabs < 0 Then
                 NumTabs = 0
             End If
@@ -79,7 +75,6 @@ Public Class CRVBPrettyCode
                 NumTabs += 1
             End If
         Else
-            NumTabs -= 1
             If NumTabs < 0 Then
                 NumTabs = 0
             End If
@@ -89,7 +84,6 @@ Public Class CRVBPrettyCode
                 NumTabs += 1
             End If
         Else
-            NumTabs -= 1
             If NumTabs < 0 Then
                 NumTabs = 0
             End If
@@ -188,8 +182,6 @@ Public Class CRVBPrettyCode
             If InStr(line, "Namespace") > 0 And line(0) <> "'" Then
                 NumTabs += 1
             End If
-        Else
-            NumTabs -= 1
         End If
         ' Case, Else, ElseIf, Catch and Finally were lowered by one in AdjustTabsEndings. Adding
         ' one back keeps them aligned with their block while their bodies stay indented.
