@@ -172,6 +172,15 @@ Public Class ReportTests
         Assert.Equal(name, New ValtaTecOlapReportManager().DeserializeFromText(xml).ReportName)
     End Sub
 
+    ''' <summary>A workbook's views are copied whole, each view under its own name.</summary>
+    <Fact>
+    Public Sub Workbook_ViewsCloneAsAViewCollection()
+        Dim views As New BlueSkyOlapReportViews
+        views.Add(New BlueSkyOlapReportView("Sales"))
+        Dim copy As BlueSkyOlapReportViews = Assert.IsType(Of BlueSkyOlapReportViews)(views.Clone())
+        Assert.Equal("Sales", copy(0).ViewName)
+    End Sub
+
     ''' <summary>The export wizard as a report opens it (Text first), on a grid of one value, the file name typed.</summary>
     Private Shared Function ExportWizard(ByVal value As String, ByVal file As String) As QueryDesigner.ExportGridDataWizard
         Dim dt As New DataTable

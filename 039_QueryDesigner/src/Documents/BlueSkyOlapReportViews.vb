@@ -31,13 +31,13 @@ Namespace Documents
     Public Sub Insert(ByVal InsertAtIndex As Integer, ByVal Value As BlueSkyOlapReportView)
         Me.InnerList.Insert(InsertAtIndex, Value)
     End Sub
-    Public Function Clone() As BlueSkyOlapReportView
+    Public Function Clone() As BlueSkyOlapReportViews
         Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
         Dim ms As New MemoryStream
         bf.Serialize(ms, Me)
         ms.Seek(0, SeekOrigin.Begin)
 
-        Dim obj As BlueSkyOlapReportView = bf.Deserialize(ms)
+        Dim obj As BlueSkyOlapReportViews = bf.Deserialize(ms)
         Return obj
     End Function
     Public Function ViewCount() As Integer
