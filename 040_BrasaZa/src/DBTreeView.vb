@@ -600,7 +600,7 @@ Public Class DBTreeView
         Else
             If (RepositoryTree.Selection.Count > 0) Then
                 If Not RepositoryTree.Selection(0).ParentNode Is Nothing Then
-                    RepositoryTree.Selection(0).ParentNode.Nodes.Remove(DBTree.Selection(0))
+                    RepositoryTree.Selection(0).ParentNode.Nodes.Remove(RepositoryTree.Selection(0))
                 End If
             End If
         End If
