@@ -28,14 +28,11 @@ Public Class TextEditorPopup
             Return txtTextEditor.RichTextBox.Rtf
         End Get
         Set(ByVal value As String)
-            ' If the value is not RTF and the error message contains "file format", it is loaded
-            ' as plain text. Other errors are swallowed and the content stays unchanged.
+            ' If the value cannot be loaded as RTF, it is loaded as plain text.
             Try
                 txtTextEditor.RichTextBox.Rtf = value
             Catch ex As Exception
-                If InStr(ex.Message.ToUpper, "FILE FORMAT") > 0 Then
-                    txtTextEditor.Text = value
-                End If
+                txtTextEditor.Text = value
             End Try
         End Set
     End Property

@@ -53,4 +53,12 @@ Public Class DatabaseWizardTests
             Exec("DROP TABLE " & table)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub TheTextEditorTakesTextThatIsNotRTFAsPlainText()
+        Using f As New TextEditorPopup
+            f.RTFValue = "Only {name = 'O\'Brien'}"
+            Assert.Equal("Only {name = 'O\'Brien'}", f.TextValue)
+        End Using
+    End Sub
 End Class
