@@ -76,7 +76,7 @@ Public Class MyFavoriteReports
         Return i
     End Function
 
-    Public Function GetReportPathByName(ByVal RptName As String) As Integer
+    Public Function GetReportPathByName(ByVal RptName As String) As String
         Dim f As FavoriteReportObject
         Dim i As Integer
         Dim path As String = ""

@@ -174,4 +174,12 @@ Public Class LibraryTests
         Assert.Null(New BlueSkyDirectoryNodes().ItemData("/h/World/West"))
     End Sub
 
+    <Fact>
+    Public Sub FavoriteReports_GetReportPathByName_ReturnsThePath()
+        Dim favs As New MyFavoriteReports
+        favs.Add("Sales", "OWNER", "Q1", "/World/Q1.XML", "")
+        Assert.Equal("/World/Q1.XML", favs.GetReportPathByName("Q1"))
+        Assert.Equal("", favs.GetReportPathByName("Q2"))
+    End Sub
+
 End Class
