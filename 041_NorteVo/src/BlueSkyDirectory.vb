@@ -202,17 +202,19 @@ Public Class BlueSkyDirectory
     ''' <remarks>Only populates subdirectories - not files contained in the directories</remarks>
     Public Function GetDirectoryTreeNodes(ByVal StartingDirectory As String) As BlueSkyDirectoryNode
         Dim RetVal As New BlueSkyDirectoryNode
+        Dim RootDirectory As String = StartingDirectory
 
         ' The trailing backslash is removed so the Replace calls below strip the start path
         ' and leave child paths that begin with "\". For example, "C:\Docs\" becomes
         ' "C:\Docs", and child "C:\Docs\A" gets RelativePath "\A". A drive root "C:\" becomes
-        ' "C:", which has no backslash, so the root Name is "".
+        ' "C:", which has no backslash, so the root Name is "". The folder itself is read
+        ' through the path as given, since "C:" alone names the current folder on that drive.
         If StartingDirectory IsNot Nothing AndAlso StartingDirectory.EndsWith("\") AndAlso StartingDirectory.Length > 0 Then
             StartingDirectory = StartingDirectory.Substring(0, StartingDirectory.Length - 1)
         End If
 
         Try
-            Dim oDI As New System.IO.DirectoryInfo(StartingDirectory)
+            Dim oDI As New System.IO.DirectoryInfo(RootDirectory)
 
             RetVal.FullPath = StartingDirectory
             ' The root's RelativePath is "\", and children hold paths relative to
@@ -224,7 +226,7 @@ Public Class BlueSkyDirectory
 
             ' Any exception is swallowed, so the caller always gets a node. A missing or
             ' unreadable start folder gives a node with no children rather than an error.
-            RecurseSubDirsOnly(RetVal, StartingDirectory, StartingDirectory)
+            RecurseSubDirsOnly(RetVal, RootDirectory, StartingDirectory)
 
         Catch ex As Exception
             ' just swallow this
@@ -246,15 +248,17 @@ Public Class BlueSkyDirectory
         Dim RetVal As New BlueSkyDirectoryNode
         Dim oDI As System.IO.DirectoryInfo
         Dim myRelativePath As String = ""
+        Dim RootDirectory As String = StartingDirectory
 
-        ' This is the same trimming as in GetDirectoryTreeNodes. Files in the base folder then
-        ' get RelativePath "\", matching the root node.
+        ' This is the same trimming as in GetDirectoryTreeNodes, and the folder is read through
+        ' the path as given. Files in the base folder then get RelativePath "\", matching the
+        ' root node.
         If StartingDirectory IsNot Nothing AndAlso StartingDirectory.EndsWith("\") AndAlso StartingDirectory.Length > 0 Then
             StartingDirectory = StartingDirectory.Substring(0, StartingDirectory.Length - 1)
         End If
 
         Try
-            oDI = New System.IO.DirectoryInfo(StartingDirectory)
+            oDI = New System.IO.DirectoryInfo(RootDirectory)
 
             RetVal.FullPath = StartingDirectory
             RetVal.RelativePath = "\"
@@ -265,11 +269,11 @@ Public Class BlueSkyDirectory
             ' Subdirectories are added to the root before the base folder's files, but
             ' RecurseSubDirs adds each subfolder's files before its subfolders. Child order
             ' therefore differs between the root and deeper levels.
-            RecurseSubDirs(RetVal, StartingDirectory, StartingDirectory)
+            RecurseSubDirs(RetVal, RootDirectory, StartingDirectory)
 
             '====================================================
             ' Files in the base directory
-            Dim oDI2 As New System.IO.DirectoryInfo(StartingDirectory)
+            Dim oDI2 As New System.IO.DirectoryInfo(RootDirectory)
             Dim oFI() As System.IO.FileInfo = oDI2.GetFiles(Me.m_FileSearchPattern)
 
             If oFI IsNot Nothing Then
