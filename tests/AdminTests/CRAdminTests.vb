@@ -67,6 +67,13 @@ Public Class CRAdminTests
     End Sub
 
     <Fact>
+    Public Sub JobStatus_AChangeThatCannotBeWrittenIsNotReportedAsSaved()
+        ' The status file's folder is not there, so the write cannot open the file.
+        Dim file As String = TempDir() & "Removed/CRJobStatus.xml"
+        Assert.False(New CRJobStatusFunctions(file, 30).AddOrUpdateStatus("Nightly", CRJobStatus.StatusTypes.Running, CRJobStatus.JobTypes.Job, CRJobStatusFunctions.UpdateFromToFlag.UpdateFrom, "2026-12-15", "01:00", "4242", "Jobs\Nightly"))
+    End Sub
+
+    <Fact>
     Public Sub LogEvents_AddReadAndKeepTheLastLines()
         Dim file As String = TempDir() & "Nightly.log"
         Dim log As New CRLogEventFunctions(file, 30)

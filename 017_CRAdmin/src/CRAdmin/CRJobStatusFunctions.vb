@@ -89,6 +89,7 @@ Public Class CRJobStatusFunctions
                         ByVal RunFromDate As String, ByVal RunFromTime As String, _
                         ByVal RunToDate As String, ByVal RunToTime As String) As Boolean
         Dim JobIndex As Integer
+        Dim result As Boolean = True
         JobIndex = -1
         If File.Exists(m_Filename) Then
             ' An unreadable file stops the change before anything is written, so the file keeps
@@ -111,7 +112,7 @@ Public Class CRJobStatusFunctions
                 m_JobStatus.Item(JobIndex).RunFromTime = RunFromTime
                 m_JobStatus.Item(JobIndex).RunToDate = RunToDate
                 m_JobStatus.Item(JobIndex).RunToTime = RunToTime
-                WriteJobStatusFile()
+                result = WriteJobStatusFile()
                 ' Dropped after writing so the next call reloads from the file rather than reuse
                 ' this copy. JobStatusCollection is Nothing after any add, update or delete.
                 m_JobStatus = Nothing
@@ -129,13 +130,13 @@ Public Class CRJobStatusFunctions
                 LogRow.RunToDate = RunToDate
                 LogRow.RunToTime = RunToTime
                 m_JobStatus.Add(LogRow)
-                WriteJobStatusFile()
+                result = WriteJobStatusFile()
                 m_JobStatus = Nothing
             End If
 
         End If
         Cleanup()
-        Return True
+        Return result
 
     End Function
     Public Function AddOrUpdateStatus(ByVal JobName As String, _
@@ -145,6 +146,7 @@ Public Class CRJobStatusFunctions
         ByVal sProcessID As String, _
         ByVal RelativePath As String) As Boolean
         Dim JobIndex As Integer
+        Dim result As Boolean = True
         JobIndex = -1
         If File.Exists(m_Filename) Then
             If (LoadJobStatusList()) = False Then ' load from file (works out path etc)
@@ -177,7 +179,7 @@ Public Class CRJobStatusFunctions
                         m_JobStatus.Item(JobIndex).RunToDate = TheDate
                         m_JobStatus.Item(JobIndex).RunToTime = TheTime
                 End Select
-                WriteJobStatusFile()
+                result = WriteJobStatusFile()
                 m_JobStatus = Nothing
             Else
                 ' append
@@ -206,17 +208,18 @@ Public Class CRJobStatusFunctions
                         LogRow.RunToTime = TheTime
                 End Select
                 m_JobStatus.Add(LogRow)
-                WriteJobStatusFile()
+                result = WriteJobStatusFile()
                 m_JobStatus = Nothing
             End If
 
         End If
         Cleanup()
-        Return True
+        Return result
 
     End Function
     Public Function DeleteJob(ByVal JobName As String, ByVal RelativePath As String) As Boolean
         Dim JobIndex As Integer
+        Dim result As Boolean = True
         JobIndex = -1
         If File.Exists(m_Filename) Then
             If (LoadJobStatusList()) = False Then ' load from file (works out path etc)
@@ -233,12 +236,12 @@ Public Class CRJobStatusFunctions
             If JobIndex >= 0 Then
                 'remove
                 m_JobStatus.Remove(JobIndex)
-                WriteJobStatusFile()
+                result = WriteJobStatusFile()
                 m_JobStatus = Nothing
             End If
         End If
         Cleanup()
-        Return True
+        Return result
 
     End Function
 
