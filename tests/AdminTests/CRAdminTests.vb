@@ -74,6 +74,14 @@ Public Class CRAdminTests
     End Sub
 
     <Fact>
+    Public Sub JobStatus_AFileNotWrittenYetIsAnsweredAtOnce()
+        Dim file As String = TempDir() & "CRJobStatus.xml"
+        Dim watch As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
+        Assert.Null(New CRJobStatusFunctions(file, 30).GetJobStatus("Nightly"))
+        Assert.True(watch.Elapsed.TotalSeconds < 10, watch.Elapsed.ToString())
+    End Sub
+
+    <Fact>
     Public Sub LogEvents_AddReadAndKeepTheLastLines()
         Dim file As String = TempDir() & "Nightly.log"
         Dim log As New CRLogEventFunctions(file, 30)

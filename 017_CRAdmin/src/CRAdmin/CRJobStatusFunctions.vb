@@ -321,14 +321,17 @@ Public Class CRJobStatusFunctions
                 RetryFlag = False
             Catch ex As Exception
                 infile_stream = Nothing
-                RetryFlag = True
+                ' A missing file or folder, or a path that cannot name a file, stays so: only other
+                ' errors, such as a lock held by another process, are retried.
+                RetryFlag = Not (TypeOf ex Is FileNotFoundException OrElse TypeOf ex Is DirectoryNotFoundException OrElse _
+                                 TypeOf ex Is ArgumentException OrElse TypeOf ex Is NotSupportedException)
             Finally
-                If Not (ReturnValue) Then ' file could not be opened as required
+                If Not (ReturnValue) AndAlso RetryFlag Then ' file could not be opened as required
                     RetryCount = RetryCount + 1
                     Thread.Sleep(1000)
-                    ' Each failed open sleeps one second before this check, so the timeout is a
-                    ' count of seconds spent retrying. With the minimum of 30, the open is tried
-                    ' up to 31 times before giving up.
+                    ' Each failed open that is retried sleeps one second before this check, so the
+                    ' timeout is a count of seconds spent retrying. With the minimum of 30, the open
+                    ' is tried up to 31 times before giving up.
                     If (RetryCount > m_FileTimeout) Then
                         RetryFlag = False
                     End If
