@@ -155,8 +155,9 @@ Public Class CRCacheWorker
         Dim objCRJobStatus As CRAdmin.CRAdmin.CRJobStatus = Nothing
         Try
             objCRJobStatus = GetCacheJobStatus()
-            ' A job that is not running counts as already stopped, so no stop flag is written.
-            If objCRJobStatus.JobStatus <> CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Running Then
+            ' A job that is not running counts as already stopped, so no stop flag is written. A job
+            ' whose status cannot be read is still asked to stop.
+            If Not (objCRJobStatus Is Nothing) AndAlso objCRJobStatus.JobStatus <> CRAdmin.CRAdmin.CRJobStatus.StatusTypes.Running Then
                 Return True
             End If
             objCRJobControl = New CRAdmin.CRAdmin.CRJobControl(JobControlFile, intTimeout)

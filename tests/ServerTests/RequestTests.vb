@@ -107,4 +107,23 @@ Public Class RequestTests
             c.Close()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub ReportCacheJobWhoseStatusCannotBeReadIsAskedToStop()
+        Dim c As VISServer = S.Connect()
+        Dim ini As New CRServerInit.CR.CRServerInitFile
+        Dim cache As String = ini.ConfigSettings.ReportCacheDirectory & "RptCache43\"
+        ini.Cleanup()
+        Directory.CreateDirectory(cache)
+        Try
+            File.WriteAllText(cache & "Ctrl.crf", "1")
+            ' The status file holds no job yet, so the job's state cannot be read from it.
+            Call New CRAdmin.CRAdmin.CRJobStatusFunctions(cache & "Status.crf", 30).CreateNew()
+            Assert.Equal("Unable to delete report cache directory", c.CleanupReportCache(cache, cache & "Ctrl.crf", cache & "Status.crf"))
+            Assert.Equal(0, New CRAdmin.CRAdmin.CRJobControl(cache & "Ctrl.crf", 30).GetFlag())
+        Finally
+            Directory.Delete(cache, True)
+            c.Close()
+        End Try
+    End Sub
 End Class
