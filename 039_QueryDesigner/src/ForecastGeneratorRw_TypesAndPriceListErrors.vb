@@ -43,8 +43,7 @@ Partial Public Class ForecastGeneratorRw
         Dim DaArray As New ArrayList
         Dim WhereStmt As String = ""
         Try
-            ' Any failure, including this one, is caught below, so callers get an empty or partly
-            ' filled list rather than an exception.
+            ' Any failure, including this one and a failed query, reaches the caller as an exception.
             If Not IsForecastDatabaseOpen() Then Throw New Exception("Forecast database is not open")
             ' Both bounds are inclusive and are formatted with the connection's DefaultDateFormat
             ' before going through prep.
@@ -80,6 +79,7 @@ Partial Public Class ForecastGeneratorRw
                 Case Else
             End Select
             rdr = Me.ForecastDBI.RunQueryGetReader(Sql, 1800, ErrMsg)
+            If ErrMsg IsNot Nothing AndAlso ErrMsg.Trim <> "" Then Throw New Exception(ErrMsg)
             If rdr IsNot Nothing Then
                 While rdr.Read()
                     ' A NULL group value is still added as Date.MinValue, so the list keeps one
@@ -90,6 +90,7 @@ Partial Public Class ForecastGeneratorRw
                 End While
             End If
         Catch ex As Exception
+            Throw
         Finally
             ' The reader is closed in Finally so it is released even when Read or CDate throws.
             If rdr IsNot Nothing Then

@@ -684,4 +684,17 @@ Public Class ForecastTests
         End Using
     End Sub
 
+    ''' <summary>A forecast database without its calendar tells so when the dates of the events are built, rather
+    ''' than giving no dates.</summary>
+    <Fact>
+    Public Sub TheEventDatesOfADatabaseWithoutItsCalendarFailWithTheDatabasesMessage()
+        Dim def As ForecastDefinition = Definition(1, "TREND")
+        Dim gen As New ForecastGeneratorRw(def, Sqlite("nocalendar.db", "CREATE TABLE OTHER (A INTEGER)"), def.UserName)
+        Try
+            Assert.Contains("CALENDAR", Assert.ThrowsAny(Of Exception)(Function() gen.BuildDateArray(New Date(2022, 1, 1), New Date(2022, 3, 1))).Message)
+        Finally
+            gen.CleanUp()
+        End Try
+    End Sub
+
 End Class
