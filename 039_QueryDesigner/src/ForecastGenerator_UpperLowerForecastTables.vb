@@ -772,7 +772,7 @@ Partial Public Class ForecastGenerator
                         End If
                         nonGroupValue = fStruct.PrepForSQL(nonGroupValue, dataType, _
                                                            ForecastDbConnectionObject.ConnectionType)
-                        If nonGroupValue.Trim = "''" Then 'cell = DBNull
+                        If nonGroupValue.Trim = "''" AndAlso (obj Is Nothing OrElse IsDBNull(obj)) Then 'cell = DBNull
                             '----------------------------------------------------------------------------------------------
                             'THIS CASE ONLY HAPPENS WITH DBNULL CELL CONTENTS.  THE CONCATENATED STRING CAUSES nothing.Trim 
                             '   TO BE = "''".  HENCE, cellString.trim = "''"
@@ -786,7 +786,7 @@ Partial Public Class ForecastGenerator
                             nonGroupValue = "0"
                         End If
 
-                        sql &= seperator & "(" & fldName & " = " & nonGroupValue & ")"
+                        sql &= seperator & "(" & fldName & IIf(nonGroupValue = "NULL", " IS NULL", " = " & nonGroupValue) & ")"
                     Next fldName
                 Else
                     ' This form matches on the record id alone. When the cell has no value, -1 is

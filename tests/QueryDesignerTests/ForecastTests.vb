@@ -697,4 +697,33 @@ Public Class ForecastTests
         End Try
     End Sub
 
+    ''' <summary>A grid row whose item is missing or empty finds its model by the row's filter.</summary>
+    <Fact>
+    Public Sub AGridRowWithAMissingOrEmptyItemFindsItsModel()
+        Dim def As ForecastDefinition = Definition(1, "TREND")
+        Sqlite("forecast.db", String.Format("CREATE TABLE {0}_MODELS (CUSTOMER VARCHAR(20), PRODUCT VARCHAR(20), RECORD_ID INTEGER); INSERT INTO {0}_MODELS VALUES ('C1', NULL, 3); INSERT INTO {0}_MODELS VALUES ('C2', '', 4);", def.Id))
+        Dim dt As New DataTable
+        dt.Columns.Add("CUSTOMER", GetType(String))
+        dt.Columns.Add("PRODUCT", GetType(String))
+        dt.Rows.Add("C1", DBNull.Value)
+        dt.Rows.Add("C2", "")
+        Dim view As New DevExpress.XtraGrid.Views.Grid.GridView
+        Dim gen As New ForecastGenerator(def, def.ForecastConnectionObject)
+        Dim log As String = ""
+        Using f As New Windows.Forms.Form, grd As New DevExpress.XtraGrid.GridControl With {.MainView = view}
+            f.Controls.Add(grd)
+            grd.DataSource = dt
+            gen.UpdateModelRecordId(gen.BuildWHEREFromGridView(view, 0, ForecastGenerator.WHEREBasedOn.GroupFields), 7, log)
+            gen.UpdateModelRecordId(gen.BuildWHEREFromGridView(view, 1, ForecastGenerator.WHEREBasedOn.GroupFields), 8, log)
+        End Using
+        gen.CleanUp()
+        Assert.Equal("", log)
+        Assert.Empty(m_Shown)
+        Using cn As New Data.SQLite.SQLiteConnection("Data Source=" & def.ForecastConnectionObject.Server),
+              cmd As New Data.SQLite.SQLiteCommand(String.Format("SELECT GROUP_CONCAT(RECORD_ID) FROM (SELECT RECORD_ID FROM {0}_MODELS ORDER BY CUSTOMER)", def.Id), cn)
+            cn.Open()
+            Assert.Equal("7,8", CStr(cmd.ExecuteScalar()))
+        End Using
+    End Sub
+
 End Class
