@@ -245,7 +245,7 @@ Partial Public Class PerformanceBookColorPicker
 
             End If
         Catch ex As Exception
-
+            bsMessageBox(ex.Message, bsMsgBox.Buttons.OK, bsMsgBox.MsgBoxStyle.Exclamation, "Error")
         Finally
             If lstream IsNot Nothing Then
                 lstream.Close()

@@ -488,6 +488,24 @@ Public Class BooksTests
     End Sub
 
     <Fact>
+    Public Sub ColorPicker_AFavoriteThatCannotBeSavedSaysSo()
+        Dim aside As Func(Of Boolean) = StandAside
+        StandAside = Function() False
+        Dim boxes = AnswerMessageBoxes()
+        Using f As New PerformanceBookColorPicker
+            f.Show()
+            AnswerNext(Of NorteVo.GetNameForm)(
+                Sub(n)
+                    Field(Of TextBox)(n, "txtName").Text = "Blues/Greens"
+                    Field(Of Button)(n, "btnOK").PerformClick()
+                End Sub)
+            Field(Of DevExpress.XtraEditors.SimpleButton)(f, "BtnAddFavorite").PerformClick()
+        End Using
+        StandAside = aside
+        Assert.Single(boxes)
+    End Sub
+
+    <Fact>
     Public Sub Designer_PropertiesRenameTheBookAndPickedProfilesAreItsFilters()
         Dim profile As String = "East" & Guid.NewGuid.ToString("N").Substring(0, 6)
         S.Exec("INSERT INTO PROFILES (PROFILE_NAME, WORLD_ID, COLUMN_NAME, OPERATOR, VALUE1) VALUES (@p0, 1, 'REGION', '=', 'EAST')", profile)
