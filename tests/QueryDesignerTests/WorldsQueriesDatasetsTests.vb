@@ -337,6 +337,23 @@ Public Class WorldsQueriesDatasetsTests
         End Using
     End Sub
 
+    ''' <summary>A query deleted from the dataset builder's designer takes its own joins with it and leaves the others, also
+    ''' those of a query whose name begins with its own (q10 beside q1).</summary>
+    <Fact>
+    Public Sub DatasetBuilder_ADeletedQueryLeavesTheJoinsOfOthers()
+        Using b As New QueryDesigner.DataSetBuilder(S.Url, S.AdminId, "admin")
+            b.Show()
+            For i As Integer = 1 To 10
+                ClickOn(b, "btnNewQuery_ItemClick")
+            Next
+            Dim doc As DatasetDocument = b.DatasetDoc
+            doc.AddConnector(doc.DatasetArray(0), doc.DatasetArray(2))
+            doc.AddConnector(doc.DatasetArray(9), doc.DatasetArray(1))
+            doc.DatasetArray(0).DeleteDatasetQuery()
+            Assert.Equal({"q10"}, From j As JoinObject In doc.ConnectionArray Select j.FromTableAlias)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ErrorPaths_AnEmptyWorldHasNoConnectionToChangeAndAQueryWithNoFieldsTellsTheDatabasesError()
         Dim messages = AnswerMessageBoxes()

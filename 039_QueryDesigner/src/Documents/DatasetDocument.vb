@@ -1018,8 +1018,7 @@ Namespace Documents
 
             'Create new connection
             If m_Container Is Nothing Then g = Nothing Else g = m_Container.CreateGraphics()
-            ' The join key is the two query tags joined by "2". Deleting a query relies on this,
-            ' because any key that contains the query's tag is treated as touching it.
+            ' The join key is the two query tags joined by "2".
             Dim ConnectionKey As String = FromObject.Tag & "2" & ToObject.Tag
 
             'Validate the join connection (must be able to join the underlying fields)
@@ -1111,9 +1110,8 @@ Namespace Documents
 
                 removalkey = connection.ConnectionKey
 
-                ' Match the tag anywhere inside the join key, since the key holds both the From
-                ' and To tags.
-                lThisConnectorRefersToAnObjectBeingRemoved = (InStr(removalkey, ObjectKey) > 0)
+                ' Match the join's ends by alias: a tag can stand inside another join's key.
+                lThisConnectorRefersToAnObjectBeingRemoved = (pS = ObjectPtr.Alias Or pT = ObjectPtr.Alias)
                 If lThisConnectorRefersToAnObjectBeingRemoved Then removalindicies.Add(removalkey)
             Next
 
