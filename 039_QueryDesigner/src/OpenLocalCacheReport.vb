@@ -178,9 +178,9 @@ Public Class OpenLocalCacheReport
                     LoadTreeFromBSNRecursively(wTree, TreeNode, DirNode, FoldersOnly, HeaderNodeName)
                 End If
             Else
-                ' At the top level, an entry is added only if it has child nodes, so entries with
-                ' no children here are not shown.
-                If DirNode.Nodes.Count > 0 Then
+                ' At the top level, a folder is added only if it has child nodes, so empty folders
+                ' here are not shown. Files are always added.
+                If DirNode.Type = BlueSkyDirectoryNode.NodeTypes.File OrElse DirNode.Nodes.Count > 0 Then
                     'Add this parent node
                     TreeNode = AddTreeNodeFromBSN(wTree, DirNode, TreeParentNode, HeaderNodeName)
                     ' Top-level folders start collapsed. Deeper nodes keep the tree's default.

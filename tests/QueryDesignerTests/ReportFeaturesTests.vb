@@ -242,6 +242,24 @@ Partial Public Class ReportTests
         End Try
     End Sub
 
+    ''' <summary>A workbook's report file kept straight in the user's local cache folder is listed in Open Local Cache
+    ''' Report.</summary>
+    <Fact>
+    Public Sub LocalCacheReport_ListsAWorkbookKeptInTheCacheFolderItself()
+        Dim user As String = "Local" & Guid.NewGuid.ToString("N")
+        Dim folder As String = New QueryDesigner.Documents.BlueSkyOlapReport().BuildCurrentUserCachePath(user).Replace("\", "/")
+        Try
+            File.WriteAllText(Path.Combine(folder, "Sales.rpt"), "<x/>")
+            Using dlg As New QueryDesigner.OpenLocalCacheReport(user)
+                dlg.Show()
+                Dim tree = Field(Of DevExpress.XtraTreeList.TreeList)(dlg, "FilesTree")
+                Assert.Equal({"Sales.rpt"}, From n As DevExpress.XtraTreeList.Nodes.TreeListNode In tree.Nodes(0).Nodes Select CStr(n.GetValue(0)))
+            End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
     ''' <summary>The image snapshot (Copy Chart to Clipboard) asks chart, grid or both; the grid is captured and put
     ''' on the clipboard with no error (Mono's clipboard keeps the image object, which the code disposes after, so
     ''' it cannot be read back here).</summary>
