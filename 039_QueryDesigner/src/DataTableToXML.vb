@@ -189,8 +189,8 @@ Public Class DataTableToXML
     End Function
 
     ''' <summary>
-    ''' Returns OrigXML unchanged when no element named Field appears in it, or when parsing or
-    ''' querying fails. The empty Catch falls through to strXML, which still holds the input.
+    ''' Returns OrigXML unchanged when no element named Field appears in it. When parsing or
+    ''' querying fails, the error goes to the caller.
     ''' sOperator is placed into the XPath as written, so it must be an XPath operator.
     ''' </summary>
     Public Function FilterXMLData(ByVal OrigXML As String, ByVal Field As String, ByVal sOperator As String, ByVal Value As String) As String
@@ -243,7 +243,7 @@ Public Class DataTableToXML
             Return strXML
 
         Catch ex As Exception
-
+            Throw
         Finally
             xDoc = Nothing
         End Try
@@ -282,7 +282,7 @@ Public Class DataTableToXML
             nsmgr = New XmlNamespaceManager(xDoc.NameTable)
 
             ' An operator BuildXQueryString does not handle yields an empty expression.
-            ' SelectNodes rejects it, and the Catch returns OrigXML.
+            ' SelectNodes rejects it, and the error goes to the caller.
             strFilter = BuildXQueryString(Field, sOperator, Value1, Value2)
             nodeList = xDoc.SelectNodes(strFilter, nsmgr)
             cr = vbCrLf
@@ -299,7 +299,7 @@ Public Class DataTableToXML
             Return strXML
 
         Catch ex As Exception
-            Return OrigXML
+            Throw
         Finally
             xDoc = Nothing
         End Try
