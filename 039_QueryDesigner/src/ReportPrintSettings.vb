@@ -15,7 +15,7 @@ Public Class ReportPrintSettingsFile
     Private infile_stream As FileStream
 
     Private m_Filename As String
-    Private m_Filetimeout As Integer
+    Private m_Filetimeout As Integer = 3
 
     Public Sub New(ByVal FileName As String)
         m_Filename = FileName

@@ -203,6 +203,28 @@ Partial Public Class ReportTests
         End Try
     End Sub
 
+    ''' <summary>A print settings file (the forecast accuracy report's accuracy.ps) that another instance holds open for a
+    ''' moment is read once it is let go, with the landscape saved in it.</summary>
+    <Fact>
+    Public Sub PrintSettingsFile_IsReadOnceAnotherInstanceLetsGoOfIt()
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "accuracy" & Guid.NewGuid.ToString("N") & ".ps")
+        Dim saved As New QueryDesigner.ReportPrintSettingsFile(path)
+        saved.ConfigSettings.Landscape = True
+        Assert.True(saved.WriteConfigFile())
+        Try
+            Dim held As New FileStream(path, FileMode.Open, FileAccess.Read, FileShare.None)
+            Dim letGo = Threading.Tasks.Task.Run(Sub()
+                                                     Threading.Thread.Sleep(1500)
+                                                     held.Close()
+                                                 End Sub)
+            Dim read As New QueryDesigner.ReportPrintSettingsFile(path)
+            letGo.Wait()
+            Assert.True(read.ConfigSettings.Landscape)
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
+
     ''' <summary>A run workbook's report file exported into the user's local cache opens again from File, Open Local
     ''' Cache Report (the report's cache folder, beside its CACHE.DB), in a grid window with the rows of the run.</summary>
     <Fact>
