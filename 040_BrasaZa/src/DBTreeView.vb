@@ -928,7 +928,7 @@ Public Class DBTreeView
             Else
                 If (RepositoryTree.Selection.Count > 0) Then
                     If RepositoryTree.Selection(0).Level = NL_CATALOGS Then
-                        SortTables(DBTree.Selection(0))
+                        SortTables(RepositoryTree.Selection(0))
                     End If
                 End If
             End If
