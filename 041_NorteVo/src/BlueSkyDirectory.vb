@@ -963,6 +963,8 @@ Public Class BlueSkyDirectory
                 RetVal = listViewControl.SmallImageList.Images.IndexOfKey(myFI.Extension)
             Else
                 RetVal = listViewControl.SmallImageList.Images.IndexOfKey(myFI.Extension)
+                smallImage.Dispose()
+                largeImage.Dispose()
             End If
 
         Catch ex As Exception
