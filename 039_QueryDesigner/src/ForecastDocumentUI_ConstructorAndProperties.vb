@@ -354,6 +354,7 @@ Partial Public Class ForecastDocumentUI
 
         Catch ex As Exception
             UpdateStatus("", 0)
+            NorteVo.Globals.bsMessageBox(ex.Message, , , "Error")
         Finally
             ' Runs even if loading failed, so the loaded state never counts as unsaved changes.
             Def.IsDirty = False
