@@ -385,8 +385,8 @@ Partial Public Class ForecastDocumentUI
         Dim HasProductColumn As Boolean = False
         Dim HasDollarsColumn As Boolean = False
 
-        ' Any exception is swallowed. The caller gets only the messages gathered so far, and UNITS
-        ' may be written without COST.
+        ' Any exception message is added to the messages gathered so far, and UNITS may be
+        ' written without COST.
         Try
 
             If Not Me.m_DataTable.Columns("COST") Is Nothing Then
@@ -478,6 +478,8 @@ Partial Public Class ForecastDocumentUI
             End If
 
         Catch ex As Exception
+            sb.Append(ex.Message)
+            sb.Append(nl)
         End Try
 
         Return sb.ToString
