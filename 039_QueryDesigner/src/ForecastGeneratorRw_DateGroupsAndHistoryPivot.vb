@@ -110,6 +110,7 @@ Partial Public Class ForecastGeneratorRw
 
 			Command = ForecastDB.CreateCommand
 			Reader = ForecastDBI.RunQuery(ForecastDB, Command, SQL, 1800, resp)
+			If resp IsNot Nothing AndAlso resp.Trim <> "" Then Throw New Exception(resp)
 			If Not Reader Is Nothing Then
 				Do While Reader.Read
 					If Not IsDBNull(Reader("BSDP_JUL_DATE_GROUPING")) Then
